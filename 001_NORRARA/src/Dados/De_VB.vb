@@ -1,0 +1,182 @@
+Namespace Dados
+    Public Enum ModosComandosSql
+        SQL
+        CRUD
+        TABELAS
+        DB
+    End Enum
+
+    Public Enum TiposComandosSql
+        Outros
+        [Select]
+        Insert
+        Update
+        Delete
+    End Enum
+
+    ''' <summary>
+    ''' Access is 0 and SqlServer takes 1 implicitly; 2 is unused, so SqLite stays 3.
+    ''' </summary>
+    Public Enum TiposDB
+        Nenhum = -1
+        Access = 0
+        SqlServer
+        SqLite = 3
+    End Enum
+
+    ''' <summary>
+    ''' Values are explicit and non-contiguous, e.g. dbText = 10, dbMemo = 12, so new members must
+    ''' not reuse a gap by accident.
+    ''' </summary>
+    Public Enum TiposDadosDB
+        dbUndefined = 0
+        dbByte = 1
+        dbInteger = 4
+        dbDouble = 7
+        dbDate = 8
+        dbText = 10
+        dbObject = 11
+        dbMemo = 12
+        dbAutoIncrement = 13
+    End Enum
+
+    Public Enum TiposLog
+        Gravar
+        Excluir
+        Outros
+        Backup
+        Seguranca
+        Config
+    End Enum
+
+    Public Enum TiposMov
+        Primeiro
+        Anterior
+        Proximo
+        Ultimo
+    End Enum
+End Namespace
+
+Namespace Impressao
+    Public Structure PrinterInfo
+        Dim DeviceName As String
+        Dim Port As String
+        Dim Name As String
+    End Structure
+
+    Public Enum enOrientacaoImpressora
+        cdlAuto = 0
+        cdlPortrait = 1
+        cdlLandScape = 2
+    End Enum
+
+End Namespace
+
+Namespace PDF
+    Public Enum FontName
+        Helvetica
+        Courier
+        Times
+        Symbol
+        Zapfdingbats
+    End Enum
+
+    ''' <summary>
+    ''' Sequential 0 to 4, not bit flags, so styles cannot be OR-combined; BoldItalic is its own
+    ''' member.
+    ''' </summary>
+    Public Enum FontStyle
+        Normal
+        Italic
+        Bold
+        BoldItalic
+        Underline
+
+    End Enum
+
+    Public Structure FontVariant
+        Dim Name As FontName
+        Dim Style As FontStyle
+        Dim Size As Single
+    End Structure
+End Namespace
+
+Namespace Rede.Mail
+    ''' <summary>
+    ''' Holds two parallel sets of the same settings: the unprefixed fields and the Usuario_ ones.
+    ''' </summary>
+    Public Structure AcessoEmails
+        Public SMTP As String
+        Public Email As String
+        Public Senha As String
+        Public Porta As Integer
+        Public LoginSMTP As String
+        Public Usuario_SMTP As String
+        Public Usuario_Email As String
+        Public Usuario_Senha As String
+        Public Usuario_Porta As Integer
+        Public Usuario_LoginSMTP As String
+    End Structure
+End Namespace
+
+Namespace Visual
+    ''' <summary>
+    ''' Nenhum is -1, so Texto through XLS take 0 to 3.
+    ''' </summary>
+    Public Enum ModosImpressao
+        Nenhum = -1
+        Texto
+        HTML
+        PDF
+        XLS
+    End Enum
+
+    Public Enum SituacaoConsultas
+        NaoTem = 0
+        Desatualizada = 1
+        Pronta = 2
+        Processando = 3
+    End Enum
+
+    ''' <summary>
+    ''' Values run from Check = -3 to NumerosLetrasSomente = 8, all explicit.
+    ''' </summary>
+    Public Enum TiposDados
+        Check = -3
+        Combo = -2
+        Bloqueado = -1
+        Texto = 0
+        Inteiros = 1
+        Decimais = 2
+        NumerosLetras = 3
+        Datas = 4
+        Horas = 5
+        DescontoComposto = 6
+        SequenciaNumeros = 7
+        NumerosLetrasSomente = 8
+    End Enum
+
+    Public Enum TiposSaida
+        Tela
+        Impressora
+    End Enum
+
+    Public Enum enCalendarView
+        CalView_Compact = 0
+        CalView_Reduced = 1
+        CalView_Normal = 2
+    End Enum
+End Namespace
+
+Namespace Visual.Chart
+
+    Public Enum enChartType
+        ChartLines
+        ChartBars
+        ChartPie
+        ChartBarsHorizontal
+        ChartCombinedBars
+        ChartCombinedBarsHorizontal
+    End Enum
+
+End Namespace

@@ -1,0 +1,182 @@
+Imports System.ComponentModel
+Imports System.ComponentModel.DataAnnotations
+Imports System.Security
+
+Namespace Visual
+''' <summary>
+''' Text button that previews the printout; Ctrl+W on its form clicks it. Text, size, anchor and
+''' autosize are fixed here and exposed read-only.
+''' </summary>
+<SecuritySafeCritical> _
+Public NotInheritable Class ButtonVisualizar
+
+    Private HandlerMontado As Boolean
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+
+        ' With GrowAndShrink the width follows the text, but it never drops below this 60x24
+        ' minimum.
+        Me.MinimumSize = New Size(60, 24)
+        MyBase.AutoSize = True
+        MyBase.AutoSizeMode = AutoSizeMode.GrowAndShrink
+        ' Keeps the button at the right edge as the form widens.
+        MyBase.Anchor = (AnchorStyles.Top Or AnchorStyles.Right)
+        MyBase.Size = New Size(61, 24)
+        MyBase.Text = "Visualizar"
+        MyBase.UseVisualStyleBackColor = True
+    End Sub
+
+    Private Sub PressImp(sender As Object, e As KeyEventArgs)
+        ' KeyCode carries no modifiers and only Control is tested, so Ctrl+Shift+W also clicks.
+        ' e.Handled is not checked, so a ButtonVisImpressao on the same form, also bound to
+        ' Ctrl+W, does not stop this one.
+        If e.KeyCode = Keys.W And e.Control = True Then
+            e.Handled = True
+            Me.PerformClick()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Raises Click directly and skips the base check that the button can be selected, so Ctrl+W
+    ''' clicks it even when it is disabled or hidden.
+    ''' </summary>
+    Public Shadows Sub PerformClick()
+        MyBase.OnClick(New EventArgs)
+    End Sub
+
+    ' Tem que usar o propio controle para registrar a tecla 
+    ' porque as vezes o Form não existe ainda
+    Private Sub HandlerInstall(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+        ' Paint repeats, so this flag keeps one handler per button. While FindForm returns
+        ' Nothing, the next paint tries again.
+        If HandlerMontado = False Then
+            Dim fm As Form
+            fm = Me.FindForm
+            If fm Is Nothing = False Then
+                AddHandler fm.KeyDown, AddressOf PressImp
+                HandlerMontado = True
+            End If
+        End If
+
+    End Sub
+
+#Region "Esconde Propiedades"
+    <EditorBrowsable(EditorBrowsableState.Never), Bindable(False), Editable(False), _
+        DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), _
+        Browsable(False)> _
+        Public Overloads ReadOnly Property ImageList As ImageList
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    <EditorBrowsable(EditorBrowsableState.Never), Bindable(False), Editable(False), _
+        DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), _
+        Browsable(False)> _
+    Public Overloads ReadOnly Property ImageIndex As Integer
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    <EditorBrowsable(EditorBrowsableState.Never), Bindable(False), Editable(False), _
+        DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), _
+        Browsable(False)> _
+    Public Overloads ReadOnly Property ImageKey As String
+        Get
+            Return String.Empty
+        End Get
+    End Property
+
+    <EditorBrowsable(EditorBrowsableState.Never), Bindable(False), Editable(False), _
+DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), _
+Browsable(False)> _
+Public Overloads ReadOnly Property ImageAlign As ContentAlignment
+        Get
+            Return ContentAlignment.BottomCenter
+        End Get
+    End Property
+
+    <EditorBrowsable(EditorBrowsableState.Never), Bindable(False), Editable(False), _
+        DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), _
+        Browsable(False)> _
+    Public Overloads ReadOnly Property BackgroundImage As Image
+        Get
+            Return Nothing
+        End Get
+    End Property
+
+    <EditorBrowsable(EditorBrowsableState.Never), Bindable(False), Editable(False), _
+                   DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), _
+                   Browsable(False)> _
+    Public Overloads ReadOnly Property BackgroundImageLayout As System.Windows.Forms.ImageLayout
+        Get
+            Return MyBase.BackgroundImageLayout()
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Unlike the image buttons, Image is fully hidden here, since this button shows only text.
+    ''' </summary>
+    <EditorBrowsable(EditorBrowsableState.Never), Bindable(False), Editable(False), _
+        DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden), _
+        Browsable(False)> _
+    Public Overloads ReadOnly Property Image As Image
+        Get
+            Return MyBase.Image
+        End Get
+    End Property
+
+    <Editable(False), _
+        DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public Overloads ReadOnly Property Size As Size
+        Get
+            Return MyBase.Size
+        End Get
+    End Property
+#End Region
+
+    <Editable(False), _
+        DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public Overloads ReadOnly Property UseVisualStyleBackColor As Boolean
+        Get
+            Return MyBase.UseVisualStyleBackColor
+        End Get
+    End Property
+
+    <Editable(False), _
+    DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+Public Overloads ReadOnly Property Text As String
+        Get
+            Return MyBase.Text
+        End Get
+    End Property
+
+    <Editable(False), _
+    DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+Public Overloads ReadOnly Property Anchor As System.Windows.Forms.AnchorStyles
+        Get
+            Return MyBase.Anchor()
+        End Get
+    End Property
+
+    <Editable(False), _
+    DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+Public Overloads ReadOnly Property AutoSize As Boolean
+        Get
+            Return MyBase.AutoSize
+        End Get
+    End Property
+
+    <Editable(False), _
+    DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+Public Overloads ReadOnly Property AutoSizeMode As AutoSizeMode
+        Get
+            Return MyBase.AutoSizeMode
+        End Get
+    End Property
+
+End Class
+End Namespace

@@ -1,0 +1,32 @@
+Namespace Visual.WinForms
+Partial Class ButtonGravarFechar
+
+    Private iContainer1 As System.ComponentModel.IContainer
+#Region "ToolTips"
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+#End Region
+
+    Private Sub InitializeComponent()
+        Me.iContainer1 = New System.ComponentModel.Container
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.iContainer1)
+
+        Me.SuspendLayout()
+
+        '
+        'ButtonGravarFechar
+        '
+        Me.Anchor = AnchorStyles.Top Or AnchorStyles.Right
+        Me.AutoSize = True
+        Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.Margin = New System.Windows.Forms.Padding(0, 0, 3, 0)
+        Me.MinimumSize = New System.Drawing.Size(60, 24)
+        Me.Size = New System.Drawing.Size(60, 24)
+        Me.Text = "Ok"
+
+        Me.ToolTip1.SetToolTip(Me, "Ok")
+
+        Me.ResumeLayout(False)
+    End Sub
+
+End Class
+End Namespace

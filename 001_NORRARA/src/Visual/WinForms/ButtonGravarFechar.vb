@@ -1,0 +1,34 @@
+Imports System.ComponentModel
+Imports System.Windows.Forms
+Imports System.Windows
+
+Namespace Visual.WinForms
+<Security.SecuritySafeCritical()> _
+Partial Public NotInheritable Class ButtonGravarFechar
+    Inherits System.Windows.Forms.Button
+#Region "Sub New"
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call.
+
+    End Sub
+
+    Public Overrides Property Text() As String
+        Get
+            Return MyBase.Text
+        End Get
+        Set(ByVal value As String)
+            ' Ignores the value passed in; the caption stays "Ok". This button hooks no shortcut.
+            MyBase.Text = "Ok"
+        End Set
+    End Property
+
+#End Region
+
+End Class
+End Namespace

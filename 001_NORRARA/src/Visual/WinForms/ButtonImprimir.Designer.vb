@@ -1,0 +1,27 @@
+Namespace Visual.WinForms
+Partial Class ButtonImprimir
+
+    Private iContainer1 As System.ComponentModel.IContainer
+#Region "ToolTips"
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+#End Region
+
+    Private Sub InitializeComponent()
+        Me.iContainer1 = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ButtonImprimir))
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.iContainer1)
+        Me.SuspendLayout()
+
+        '
+        'ButtonImprimir
+        '
+        Me.Image = CType(resources.GetObject("ButtonImprimir.Image"), System.Drawing.Image)
+        Me.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
+        Me.Size = New System.Drawing.Size(24, 24)
+        Me.ToolTip1.SetToolTip(Me, "Imprimir Alt+I")
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,30 @@
+Namespace Visual.WinForms
+Partial Class ButtonNovo
+
+    Private iContainer1 As System.ComponentModel.IContainer
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+
+    Private Sub InitializeComponent()
+        Me.iContainer1 = New System.ComponentModel.Container
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.iContainer1)
+
+        Me.SuspendLayout()
+        '
+        'ButtonNovo
+        '
+
+        Me.AutoSize = True
+        Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.Margin = New System.Windows.Forms.Padding(0, 0, 3, 0)
+        Me.MinimumSize = New System.Drawing.Size(60, 24)
+        Me.Anchor = AnchorStyles.Top Or AnchorStyles.Right
+        Me.Size = New System.Drawing.Size(60, 24)
+        Me.Text = "&Novo"
+
+        Me.ToolTip1.SetToolTip(Me, "Limpar / Incluir Alt+N")
+
+        Me.ResumeLayout(False)
+    End Sub
+
+End Class
+End Namespace

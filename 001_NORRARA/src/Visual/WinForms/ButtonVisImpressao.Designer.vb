@@ -1,0 +1,26 @@
+Namespace Visual.WinForms
+Partial Class ButtonVisImpressao
+
+    Private iContainer1 As System.ComponentModel.IContainer
+#Region "ToolTips"
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+#End Region
+
+    Private Sub InitializeComponent()
+        Me.iContainer1 = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ButtonVisImpressao))
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.iContainer1)
+        Me.SuspendLayout()
+
+        '
+        'ButtonVisImpressao
+        '
+        Me.Image = CType(resources.GetObject("ButtonImprimir.Image"), System.Drawing.Image)
+        Me.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
+        Me.Size = New System.Drawing.Size(24, 24)
+        Me.ToolTip1.SetToolTip(Me, "Visualizar Impressão Alt+W")
+        Me.ResumeLayout(False)
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,4 @@
+Partial Public NotInheritable Class ProductForm
+    Inherits System.Windows.Forms.Form
+
+End Class

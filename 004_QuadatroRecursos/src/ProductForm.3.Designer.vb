@@ -1,0 +1,4 @@
+Partial Class ProductForm
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,116 @@
+<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial NotInheritable Class RecordEditForm4
+    Inherits System.Windows.Forms.Form
+
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso _components IsNot Nothing Then
+            _components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Requerido pelo Windows Form Designer
+    Private _components As System.ComponentModel.IContainer
+
+    Public HintTip As System.Windows.Forms.ToolTip
+    Friend WithEvents _startDatePicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents _activeCheck As NORRARA.Visual.CheckBox
+    Friend WithEvents _codeBox As System.Windows.Forms.TextBox
+    Friend WithEvents _typeCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents _itemGrid As NORRARA.Visual.FlexGrid
+    Friend WithEvents _searchTab As System.Windows.Forms.TabPage
+    Friend WithEvents _searchTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents _searchButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _searchCodeBox As NORRARA.Visual.TextBox
+    Friend WithEvents _noteBox As System.Windows.Forms.TextBox
+    Friend WithEvents _categoryLookupButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _categoryBox As NORRARA.Visual.TextBox
+    Friend WithEvents _addressBox As System.Windows.Forms.TextBox
+    Friend WithEvents _cityBox As System.Windows.Forms.TextBox
+    Friend WithEvents _stateBox As System.Windows.Forms.TextBox
+    Friend WithEvents _zipBox As System.Windows.Forms.TextBox
+    Friend WithEvents _phoneBox As System.Windows.Forms.TextBox
+    Friend WithEvents _faxBox As System.Windows.Forms.TextBox
+    Friend WithEvents _emailBox As NORRARA.Visual.TextBox
+    Friend WithEvents _websiteBox As NORRARA.Visual.TextBox
+    Friend WithEvents _contactBox As NORRARA.Visual.TextBox
+    Friend WithEvents _firstLink As NORRARA.Visual.LinkLabel
+    Friend WithEvents _secondLink As NORRARA.Visual.LinkLabel
+    Friend WithEvents _codeLabel As System.Windows.Forms.Label
+    Friend WithEvents _nameLabel As System.Windows.Forms.Label
+    Friend WithEvents _typeLabel As System.Windows.Forms.Label
+    Friend WithEvents _addressLabel As System.Windows.Forms.Label
+    Friend WithEvents _cityLabel As System.Windows.Forms.Label
+    Friend WithEvents _stateLabel As System.Windows.Forms.Label
+    Friend WithEvents _zipLabel As System.Windows.Forms.Label
+    Friend WithEvents _phoneLabel As System.Windows.Forms.Label
+    Friend WithEvents _faxLabel As System.Windows.Forms.Label
+    Friend WithEvents _detailsGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents _contactTab As System.Windows.Forms.TabPage
+    Friend WithEvents _contactNoteBox As System.Windows.Forms.TextBox
+    Friend WithEvents _formatButton As System.Windows.Forms.Button
+    Friend WithEvents _historyTab As System.Windows.Forms.TabPage
+    Friend WithEvents _mainTabs As System.Windows.Forms.TabControl
+    Friend WithEvents _historyFilterBox As NORRARA.Visual.TextBox
+    Friend WithEvents _historyNoteBox As NORRARA.Visual.TextBox
+    Friend WithEvents _historyLookupButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _historyCodeBox As System.Windows.Forms.TextBox
+    Friend WithEvents _historyTitleBox As System.Windows.Forms.TextBox
+    Friend WithEvents _historyAmountBox As System.Windows.Forms.TextBox
+    Friend WithEvents _historySearchButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _searchFilterBox As NORRARA.Visual.TextBox
+    Friend WithEvents _productLookupButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _productCodeBox As NORRARA.Visual.TextBox
+    Friend WithEvents _endDatePicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents _dueDatePicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents _closeButton As NORRARA.Visual.ButtonFechar
+    Friend WithEvents _saveButton As NORRARA.Visual.ButtonGravar
+    Friend WithEvents _newButton As NORRARA.Visual.ButtonNovo
+    Friend WithEvents _deleteButton As NORRARA.Visual.ButtonExcluir
+    Friend WithEvents _firstButton As NORRARA.Visual.ButtonPrimeiro
+    Friend WithEvents _previousButton As NORRARA.Visual.ButtonAnterior
+    Friend WithEvents _nextButton As NORRARA.Visual.ButtonProximo
+    Friend WithEvents _lastButton As NORRARA.Visual.ButtonUltimo
+    Friend WithEvents _printButton As NORRARA.Visual.ButtonImprimir
+    Friend WithEvents _printPreviewButton As NORRARA.Visual.ButtonVisImpressao
+    Friend WithEvents _lockButton As NORRARA.Visual.ButtonBloquear
+    Friend WithEvents _statusFlag As NORRARA.Visual.InfoFlag
+    Friend WithEvents _optionsGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents _enableCheck As NORRARA.Visual.CheckBox
+    Friend WithEvents _inputBox As System.Windows.Forms.TextBox
+    Friend WithEvents _alertButton As NORRARA.Visual.ButtonAlerta
+    Friend WithEvents _alertLabel As System.Windows.Forms.Label
+    Friend WithEvents _nameLabel2 As System.Windows.Forms.Label
+    Friend WithEvents _dateLabel As System.Windows.Forms.Label
+    Friend WithEvents _helpLink As NORRARA.Visual.LinkLabel
+    Friend WithEvents _ownerLabel As System.Windows.Forms.Label
+    Friend WithEvents _detailsLink As NORRARA.Visual.LinkLabel
+    Friend WithEvents _scopeLabel As System.Windows.Forms.Label
+    Friend WithEvents _noteLabel As System.Windows.Forms.Label
+    Friend WithEvents _referenceLink As NORRARA.Visual.LinkLabel
+    Friend WithEvents _noteLabel2 As System.Windows.Forms.Label
+    Friend WithEvents _extraLabel As System.Windows.Forms.Label
+    Friend WithEvents _filterTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents _extraGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents _exportButton As System.Windows.Forms.Button
+    Friend WithEvents _exportPathBox As System.Windows.Forms.TextBox
+    Friend WithEvents _exportLabel As System.Windows.Forms.Label
+    Friend WithEvents _detailsTab As System.Windows.Forms.TabPage
+    Friend WithEvents _detailsGroup2 As System.Windows.Forms.GroupBox
+    Friend WithEvents _codeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents _quickSearchButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _descriptionTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents _helpLinkLabel As NORRARA.Visual.LinkLabel
+    Friend WithEvents _categoryComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents _captionLabel As System.Windows.Forms.Label
+    Friend WithEvents _cancelButton As System.Windows.Forms.Button
+    Public IsDirty As Boolean
+    Public IsLoaded As Boolean
+    Private _discountRulesEnabled As Boolean
+End Class

@@ -1,0 +1,53 @@
+Partial Class RecordEditorForm5
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents _relativeSearchButtonNine As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _relativeBoxTen As System.Windows.Forms.TextBox
+    Friend WithEvents _relativeBoxEleven As System.Windows.Forms.TextBox
+    Friend WithEvents _relativeSearchButtonTen As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _relativeText As NORRARA.Visual.TextBox
+    Friend WithEvents _relativeTextTwo As NORRARA.Visual.TextBox
+    Friend WithEvents _relativeTextThree As NORRARA.Visual.TextBox
+    Friend WithEvents _relativeTextFour As NORRARA.Visual.TextBox
+    Friend WithEvents _relativeTextFive As NORRARA.Visual.TextBox
+    Friend WithEvents _relativeTextSix As NORRARA.Visual.TextBox
+    Friend WithEvents _relativeTextSeven As NORRARA.Visual.TextBox
+    Friend WithEvents _relativeTextEight As NORRARA.Visual.TextBox
+    Friend WithEvents _relativeTextNine As NORRARA.Visual.TextBox
+    Friend WithEvents _relativeTextTen As NORRARA.Visual.TextBox
+    Friend WithEvents _relativeRadioOne As System.Windows.Forms.RadioButton
+    Friend WithEvents _relativeRadioTwo As System.Windows.Forms.RadioButton
+    Friend WithEvents _relativeTextEleven As NORRARA.Visual.TextBox
+    Friend WithEvents _relativeTextTwelve As NORRARA.Visual.TextBox
+    Friend WithEvents _relativeLabel As System.Windows.Forms.Label
+    Friend WithEvents _relativeLink As NORRARA.Visual.LinkLabel
+    Friend WithEvents _relativeLinkTwo As NORRARA.Visual.LinkLabel
+    Friend WithEvents _relativeLabelTwo As System.Windows.Forms.Label
+    Friend WithEvents _relativeLinkThree As NORRARA.Visual.LinkLabel
+    Friend WithEvents _relativeLinkFour As NORRARA.Visual.LinkLabel
+    Friend WithEvents _relativeLinkFive As NORRARA.Visual.LinkLabel
+    Friend WithEvents _relativeLinkSix As NORRARA.Visual.LinkLabel
+    Friend WithEvents _relativeLinkSeven As NORRARA.Visual.LinkLabel
+    Friend WithEvents _relativeLinkEight As NORRARA.Visual.LinkLabel
+    Friend WithEvents _relativeLinkNine As NORRARA.Visual.LinkLabel
+    Friend WithEvents _relativeLinkTen As NORRARA.Visual.LinkLabel
+    Friend WithEvents _relativeLinkEleven As NORRARA.Visual.LinkLabel
+    Friend WithEvents _relativeGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents _gridTab As System.Windows.Forms.TabPage
+    Friend WithEvents _resultsGrid As NORRARA.Visual.FlexGrid
+    Friend WithEvents _gridTabTwo As System.Windows.Forms.TabPage
+    Friend WithEvents _resultsGridTwo As NORRARA.Visual.FlexGrid
+    Friend WithEvents _historyTab As System.Windows.Forms.TabPage
+    Friend WithEvents _historyTabs As System.Windows.Forms.TabControl
+    Friend WithEvents _closeHelperButton As System.Windows.Forms.Button
+    Friend WithEvents _lockButton As NORRARA.Visual.ButtonBloquear
+    Friend WithEvents _printPreviewButton As NORRARA.Visual.ButtonVisImpressao
+    Friend WithEvents _printButton As NORRARA.Visual.ButtonImprimir
+    Friend WithEvents _lastButton As NORRARA.Visual.ButtonUltimo
+    Friend WithEvents _nextButton As NORRARA.Visual.ButtonProximo
+    Friend WithEvents _previousButton As NORRARA.Visual.ButtonAnterior
+    Friend WithEvents _firstButton As NORRARA.Visual.ButtonPrimeiro
+    Friend WithEvents _deleteButton As NORRARA.Visual.ButtonExcluir
+    Friend WithEvents _newButton As NORRARA.Visual.ButtonNovo
+    Friend WithEvents _saveButton As NORRARA.Visual.ButtonGravar
+End Class

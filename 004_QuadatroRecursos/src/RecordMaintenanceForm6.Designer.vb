@@ -1,0 +1,310 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class RecordMaintenanceForm6
+    Inherits System.Windows.Forms.Form
+
+    'Descartar substituições de formulário para limpar a lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Exigido pelo Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(RecordMaintenanceForm6))
+        Me.HelpToolTip = New System.Windows.Forms.ToolTip(Me.components)
+        Me.TypeCombo = New System.Windows.Forms.ComboBox()
+        Me.QuickSearchButton = New NORRARA.Visual.ButtonPesqRapida()
+        Me.NotesBox = New System.Windows.Forms.TextBox()
+        Me.DescriptionBox = New System.Windows.Forms.TextBox()
+        Me.CodeBox = New NORRARA.Visual.TextBox()
+        Me.ButtonPanel = New System.Windows.Forms.GroupBox()
+        Me.CloseButton = New NORRARA.Visual.ButtonFechar()
+        Me.SaveButton = New NORRARA.Visual.ButtonGravar()
+        Me.NewButton = New NORRARA.Visual.ButtonNovo()
+        Me.DeleteButton = New NORRARA.Visual.ButtonExcluir()
+        Me.FirstButton = New NORRARA.Visual.ButtonPrimeiro()
+        Me.PreviousButton = New NORRARA.Visual.ButtonAnterior()
+        Me.NextButton = New NORRARA.Visual.ButtonProximo()
+        Me.LastButton = New NORRARA.Visual.ButtonUltimo()
+        Me.PrintButton = New NORRARA.Visual.ButtonImprimir()
+        Me.PrintPreviewButton = New NORRARA.Visual.ButtonVisImpressao()
+        Me.LockCheckBox = New NORRARA.Visual.ButtonBloquear()
+        Me.StatusFlag = New NORRARA.Visual.InfoFlag()
+        Me.TypeLabel = New System.Windows.Forms.Label()
+        Me.NotesLabel = New System.Windows.Forms.Label()
+        Me.DescriptionLabel = New System.Windows.Forms.Label()
+        Me.CodeLabel = New System.Windows.Forms.Label()
+        Me.ButtonPanel.SuspendLayout()
+        CType(Me.StatusFlag, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'TypeCombo
+        '
+        Me.TypeCombo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.TypeCombo.Location = New System.Drawing.Point(112, 57)
+        Me.TypeCombo.Margin = New System.Windows.Forms.Padding(3, 3, 3, 0)
+        Me.TypeCombo.Name = "TypeCombo"
+        Me.TypeCombo.Size = New System.Drawing.Size(428, 21)
+        Me.TypeCombo.TabIndex = 6
+        '
+        'QuickSearchButton
+        '
+        Me.QuickSearchButton.Location = New System.Drawing.Point(196, 11)
+        Me.QuickSearchButton.Margin = New System.Windows.Forms.Padding(0)
+        Me.QuickSearchButton.Name = "QuickSearchButton"
+        Me.QuickSearchButton.TabIndex = 2
+        Me.QuickSearchButton.TabStop = False
+        '
+        'NotesBox
+        '
+        Me.NotesBox.Location = New System.Drawing.Point(112, 81)
+        Me.NotesBox.Margin = New System.Windows.Forms.Padding(3, 3, 3, 0)
+        Me.NotesBox.MaxLength = 0
+        Me.NotesBox.Multiline = True
+        Me.NotesBox.Name = "NotesBox"
+        Me.NotesBox.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.NotesBox.Size = New System.Drawing.Size(490, 74)
+        Me.NotesBox.TabIndex = 8
+        '
+        'DescriptionBox
+        '
+        Me.DescriptionBox.Location = New System.Drawing.Point(112, 35)
+        Me.DescriptionBox.Margin = New System.Windows.Forms.Padding(3, 3, 3, 0)
+        Me.DescriptionBox.MaxLength = 40
+        Me.DescriptionBox.Name = "DescriptionBox"
+        Me.DescriptionBox.Size = New System.Drawing.Size(490, 20)
+        Me.DescriptionBox.TabIndex = 4
+        '
+        'CodeBox
+        '
+        Me.CodeBox.CaracterEspecialPermitir = String.Empty
+        Me.CodeBox.Location = New System.Drawing.Point(112, 12)
+        Me.CodeBox.Margin = New System.Windows.Forms.Padding(3, 3, 3, 0)
+        Me.CodeBox.MaxLength = 10
+        Me.CodeBox.Name = "CodeBox"
+        Me.CodeBox.Size = New System.Drawing.Size(82, 20)
+        Me.CodeBox.TabIndex = 1
+        Me.CodeBox.TipoDados = NORRARA.Visual.TiposDados.Numerico
+        '
+        'ButtonPanel
+        '
+        Me.ButtonPanel.Controls.Add(Me.CloseButton)
+        Me.ButtonPanel.Controls.Add(Me.SaveButton)
+        Me.ButtonPanel.Controls.Add(Me.NewButton)
+        Me.ButtonPanel.Controls.Add(Me.DeleteButton)
+        Me.ButtonPanel.Controls.Add(Me.FirstButton)
+        Me.ButtonPanel.Controls.Add(Me.PreviousButton)
+        Me.ButtonPanel.Controls.Add(Me.NextButton)
+        Me.ButtonPanel.Controls.Add(Me.LastButton)
+        Me.ButtonPanel.Controls.Add(Me.PrintButton)
+        Me.ButtonPanel.Controls.Add(Me.PrintPreviewButton)
+        Me.ButtonPanel.Controls.Add(Me.LockCheckBox)
+        Me.ButtonPanel.Controls.Add(Me.StatusFlag)
+        Me.ButtonPanel.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.ButtonPanel.Location = New System.Drawing.Point(0, 158)
+        Me.ButtonPanel.Name = "ButtonPanel"
+        Me.ButtonPanel.Padding = New System.Windows.Forms.Padding(0)
+        Me.ButtonPanel.Size = New System.Drawing.Size(608, 42)
+        Me.ButtonPanel.TabIndex = 9
+        Me.ButtonPanel.TabStop = False
+        '
+        'CloseButton
+        '
+        Me.CloseButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.CloseButton.Location = New System.Drawing.Point(543, 12)
+        Me.CloseButton.Margin = New System.Windows.Forms.Padding(0, 0, 3, 0)
+        Me.CloseButton.MinimumSize = New System.Drawing.Size(60, 24)
+        Me.CloseButton.Name = "CloseButton"
+        Me.CloseButton.TabIndex = 10
+        '
+        'SaveButton
+        '
+        Me.SaveButton.Location = New System.Drawing.Point(417, 12)
+        Me.SaveButton.Margin = New System.Windows.Forms.Padding(0, 0, 3, 0)
+        Me.SaveButton.MinimumSize = New System.Drawing.Size(60, 24)
+        Me.SaveButton.Name = "SaveButton"
+        Me.SaveButton.TabIndex = 8
+        '
+        'NewButton
+        '
+        Me.NewButton.Location = New System.Drawing.Point(354, 12)
+        Me.NewButton.Margin = New System.Windows.Forms.Padding(0, 0, 3, 0)
+        Me.NewButton.MinimumSize = New System.Drawing.Size(60, 24)
+        Me.NewButton.Name = "NewButton"
+        Me.NewButton.TabIndex = 7
+        '
+        'DeleteButton
+        '
+        Me.DeleteButton.Location = New System.Drawing.Point(480, 12)
+        Me.DeleteButton.Margin = New System.Windows.Forms.Padding(0, 0, 3, 0)
+        Me.DeleteButton.MinimumSize = New System.Drawing.Size(60, 24)
+        Me.DeleteButton.Name = "DeleteButton"
+        Me.DeleteButton.TabIndex = 9
+        '
+        'FirstButton
+        '
+        Me.FirstButton.Location = New System.Drawing.Point(6, 12)
+        Me.FirstButton.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
+        Me.FirstButton.Name = "FirstButton"
+        Me.FirstButton.TabIndex = 0
+        '
+        'PreviousButton
+        '
+        Me.PreviousButton.Location = New System.Drawing.Point(33, 12)
+        Me.PreviousButton.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
+        Me.PreviousButton.Name = "PreviousButton"
+        Me.PreviousButton.TabIndex = 1
+        '
+        'NextButton
+        '
+        Me.NextButton.Location = New System.Drawing.Point(60, 12)
+        Me.NextButton.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
+        Me.NextButton.Name = "NextButton"
+        Me.NextButton.TabIndex = 2
+        '
+        'LastButton
+        '
+        Me.LastButton.Location = New System.Drawing.Point(87, 12)
+        Me.LastButton.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
+        Me.LastButton.Name = "LastButton"
+        Me.LastButton.TabIndex = 3
+        '
+        'PrintButton
+        '
+        Me.PrintButton.Enabled = False
+        Me.PrintButton.Location = New System.Drawing.Point(117, 12)
+        Me.PrintButton.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
+        Me.PrintButton.Name = "PrintButton"
+        Me.PrintButton.TabIndex = 4
+        '
+        'PrintPreviewButton
+        '
+        Me.PrintPreviewButton.Enabled = False
+        Me.PrintPreviewButton.Location = New System.Drawing.Point(144, 12)
+        Me.PrintPreviewButton.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
+        Me.PrintPreviewButton.Name = "PrintPreviewButton"
+        Me.PrintPreviewButton.TabIndex = 5
+        '
+        'LockCheckBox
+        '
+        Me.LockCheckBox.Appearance = System.Windows.Forms.Appearance.Button
+        Me.LockCheckBox.Location = New System.Drawing.Point(171, 12)
+        Me.LockCheckBox.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
+        Me.LockCheckBox.Name = "LockCheckBox"
+        Me.LockCheckBox.NaoDestacarBloqueado = False
+        Me.LockCheckBox.TabIndex = 6
+        Me.LockCheckBox.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'StatusFlag
+        '
+        Me.StatusFlag.Disabled = False
+        Me.StatusFlag.Location = New System.Drawing.Point(198, 12)
+        Me.StatusFlag.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
+        Me.StatusFlag.Name = "StatusFlag"
+        Me.StatusFlag.TabIndex = 17
+        Me.StatusFlag.TabStop = False
+        '
+        'TypeLabel
+        '
+        Me.TypeLabel.AutoSize = True
+        Me.TypeLabel.Location = New System.Drawing.Point(36, 60)
+        Me.TypeLabel.Margin = New System.Windows.Forms.Padding(0)
+        Me.TypeLabel.Name = "TypeLabel"
+        Me.TypeLabel.Size = New System.Drawing.Size(73, 13)
+        Me.TypeLabel.TabIndex = 5
+        Me.TypeLabel.Text = StringResources.GetCachedString(1276627818)
+        Me.TypeLabel.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        'NotesLabel
+        '
+        Me.NotesLabel.AutoSize = True
+        Me.NotesLabel.Location = New System.Drawing.Point(33, 84)
+        Me.NotesLabel.Margin = New System.Windows.Forms.Padding(0)
+        Me.NotesLabel.Name = "NotesLabel"
+        Me.NotesLabel.Size = New System.Drawing.Size(76, 13)
+        Me.NotesLabel.TabIndex = 7
+        Me.NotesLabel.Text = StringResources.GetCachedString(1276819562)
+        Me.NotesLabel.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        'DescriptionLabel
+        '
+        Me.DescriptionLabel.AutoSize = True
+        Me.DescriptionLabel.Location = New System.Drawing.Point(54, 38)
+        Me.DescriptionLabel.Margin = New System.Windows.Forms.Padding(0)
+        Me.DescriptionLabel.Name = "DescriptionLabel"
+        Me.DescriptionLabel.Size = New System.Drawing.Size(55, 13)
+        Me.DescriptionLabel.TabIndex = 3
+        Me.DescriptionLabel.Text = StringResources.GetCachedString(1276819533)
+        Me.DescriptionLabel.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        'CodeLabel
+        '
+        Me.CodeLabel.AutoSize = True
+        Me.CodeLabel.Location = New System.Drawing.Point(69, 15)
+        Me.CodeLabel.Margin = New System.Windows.Forms.Padding(0)
+        Me.CodeLabel.Name = "CodeLabel"
+        Me.CodeLabel.Size = New System.Drawing.Size(40, 13)
+        Me.CodeLabel.TabIndex = 0
+        Me.CodeLabel.Text = StringResources.GetCachedString(1276778758)
+        Me.CodeLabel.TextAlign = System.Drawing.ContentAlignment.TopRight
+        '
+        'RecordMaintenanceForm6
+        '
+        Me.ClientSize = New System.Drawing.Size(608, 200)
+        Me.Controls.Add(Me.TypeCombo)
+        Me.Controls.Add(Me.QuickSearchButton)
+        Me.Controls.Add(Me.NotesBox)
+        Me.Controls.Add(Me.DescriptionBox)
+        Me.Controls.Add(Me.CodeBox)
+        Me.Controls.Add(Me.ButtonPanel)
+        Me.Controls.Add(Me.TypeLabel)
+        Me.Controls.Add(Me.NotesLabel)
+        Me.Controls.Add(Me.DescriptionLabel)
+        Me.Controls.Add(Me.CodeLabel)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.Location = New System.Drawing.Point(3, 22)
+        Me.MaximizeBox = False
+        Me.Name = "RecordMaintenanceForm6"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = StringResources.GetCachedString(1276627798)
+        Me.ButtonPanel.ResumeLayout(False)
+        Me.ButtonPanel.PerformLayout()
+        CType(Me.StatusFlag, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Public HelpToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents TypeCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents QuickSearchButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents NotesBox As System.Windows.Forms.TextBox
+    Friend WithEvents DescriptionBox As System.Windows.Forms.TextBox
+    Friend WithEvents CodeBox As NORRARA.Visual.TextBox
+    Friend WithEvents CloseButton As NORRARA.Visual.ButtonFechar
+    Friend WithEvents SaveButton As NORRARA.Visual.ButtonGravar
+    Friend WithEvents NewButton As NORRARA.Visual.ButtonNovo
+    Friend WithEvents DeleteButton As NORRARA.Visual.ButtonExcluir
+    Friend WithEvents FirstButton As NORRARA.Visual.ButtonPrimeiro
+    Friend WithEvents PreviousButton As NORRARA.Visual.ButtonAnterior
+    Friend WithEvents NextButton As NORRARA.Visual.ButtonProximo
+    Friend WithEvents LastButton As NORRARA.Visual.ButtonUltimo
+    Friend WithEvents PrintButton As NORRARA.Visual.ButtonImprimir
+    Friend WithEvents PrintPreviewButton As NORRARA.Visual.ButtonVisImpressao
+    Friend WithEvents LockCheckBox As NORRARA.Visual.ButtonBloquear
+    Friend WithEvents StatusFlag As NORRARA.Visual.InfoFlag
+    Friend WithEvents ButtonPanel As System.Windows.Forms.GroupBox
+    Friend WithEvents TypeLabel As System.Windows.Forms.Label
+    Friend WithEvents NotesLabel As System.Windows.Forms.Label
+    Friend WithEvents DescriptionLabel As System.Windows.Forms.Label
+    Friend WithEvents CodeLabel As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,56 @@
+Partial Class SearchForm4
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SubtitleLabel2 As System.Windows.Forms.Label
+    Friend WithEvents CaptionLabel As System.Windows.Forms.Label
+    Friend WithEvents Label114 As System.Windows.Forms.Label
+    Friend WithEvents ResultsPanel As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents ExactMatchBox As System.Windows.Forms.CheckBox
+    Friend WithEvents ActiveOnlyBox As NORRARA.Visual.CheckBox
+    Friend WithEvents IncludeInactiveBox As System.Windows.Forms.CheckBox
+    Friend WithEvents FilterLayout As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents ApplyButton As System.Windows.Forms.Button
+    Friend WithEvents CodeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ClearButton As System.Windows.Forms.Button
+    Friend WithEvents HelpLink2 As NORRARA.Visual.LinkLabel
+    Friend WithEvents OptionsGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents SearchButton As System.Windows.Forms.Button
+    Friend WithEvents ResetLink As NORRARA.Visual.LinkLabel
+    Friend WithEvents QuickSearchButton2 As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents ManageLink As NORRARA.Visual.LinkLabel
+    Friend WithEvents CategoryCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents CategoryLabel As System.Windows.Forms.Label
+    Friend WithEvents CodeFilterBox As NORRARA.Visual.TextBox
+    Friend WithEvents DescriptionBox As NORRARA.Visual.TextBox
+    Friend WithEvents DescriptionCaptionLabel As System.Windows.Forms.Label
+    Friend WithEvents ResultsTab As System.Windows.Forms.TabPage
+    Friend WithEvents ResultsGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents ResultsLabel As System.Windows.Forms.Label
+    Friend WithEvents SelectAllBox As NORRARA.Visual.CheckBox
+    Friend WithEvents ShowHiddenBox As NORRARA.Visual.CheckBox
+    Friend WithEvents ExportButton As System.Windows.Forms.Button
+    Friend WithEvents FastSearchButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents SortCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents ResultGrid As NORRARA.Visual.FlexGrid
+    Friend WithEvents SupportLink2 As NORRARA.Visual.LinkLabel
+    Friend WithEvents SortLabel As System.Windows.Forms.Label
+    Friend WithEvents PageSizeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents PageSizeCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents PageSizeLabel As System.Windows.Forms.Label
+    Friend WithEvents GridInfoLabel As System.Windows.Forms.Label
+    Friend WithEvents DelayedSearchBox As NORRARA.Visual.TextBox
+    Friend WithEvents DelayedSearchLabel As System.Windows.Forms.Label
+    Friend WithEvents CompactSearchBox As NORRARA.Visual.TextBox
+    Friend WithEvents CompactSearchLabel As System.Windows.Forms.Label
+    Friend WithEvents RowLimitBox As System.Windows.Forms.TextBox
+    Friend WithEvents RowLimitLabel As System.Windows.Forms.Label
+    Friend WithEvents RefreshCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents ModeGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents ModeRadioA As System.Windows.Forms.RadioButton
+    Friend WithEvents ModeRadioB As System.Windows.Forms.RadioButton
+    Friend WithEvents ModeLabel As System.Windows.Forms.Label
+    Friend WithEvents FooterTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents FooterLabel As System.Windows.Forms.Label
+    Friend WithEvents FooterCheck As NORRARA.Visual.CheckBox
+    Friend WithEvents ReadOnlyTextBox As System.Windows.Forms.TextBox
+End Class

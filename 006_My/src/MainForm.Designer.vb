@@ -1,0 +1,42 @@
+Partial Public NotInheritable Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents _menuSeparatorFile As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents _openItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuSeparatorSecond As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents _saveItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _menuSeparatorThird As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents _printItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _exitItem As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents _mainMenu As System.Windows.Forms.MenuStrip
+    Public WithEvents _logoPicture As System.Windows.Forms.PictureBox
+    Public WithEvents _nameColumn As System.Windows.Forms.ColumnHeader
+    Public WithEvents _sizeColumn As System.Windows.Forms.ColumnHeader
+    Public WithEvents _fileList As NORRARA.Visual.WinForms.ListView
+    Public WithEvents _previewPicture As System.Windows.Forms.PictureBox
+    Public WithEvents _infoPanel As NORRARA.Visual.WinForms.PainelInfo
+    Public WithEvents _statusLabelLeft As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents _statusLabelRight As System.Windows.Forms.ToolStripStatusLabel
+    Public WithEvents _bottomStatusBar As NORRARA.Visual.WinForms.StatusBar
+    Public WithEvents _iconList As System.Windows.Forms.ImageList
+    Public WithEvents _newButton As System.Windows.Forms.ToolStripButton
+    Public WithEvents _openButton As System.Windows.Forms.ToolStripButton
+    Public WithEvents _toolbarSeparatorOne As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents _saveButton As System.Windows.Forms.ToolStripButton
+    Public WithEvents _saveAsButton As System.Windows.Forms.ToolStripButton
+    Public WithEvents _deleteButton As System.Windows.Forms.ToolStripButton
+    Public WithEvents _toolbarSeparatorTwo As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents _refreshButton As System.Windows.Forms.ToolStripButton
+    Public WithEvents _helpButton As System.Windows.Forms.ToolStripButton
+    Public WithEvents _toolbarSeparatorThree As System.Windows.Forms.ToolStripSeparator
+    Public WithEvents _settingsButton As System.Windows.Forms.ToolStripButton
+    Public WithEvents _mainToolbar As System.Windows.Forms.ToolStrip
+    Public WithEvents _folderTree As System.Windows.Forms.TreeView
+    Public WithEvents _treeImages As System.Windows.Forms.ImageList
+    Public WithEvents _listImages As System.Windows.Forms.ImageList
+    Public WithEvents _detailNameColumn As System.Windows.Forms.ColumnHeader
+    Public WithEvents _detailSizeColumn As System.Windows.Forms.ColumnHeader
+    Public WithEvents _contentList As NORRARA.Visual.WinForms.ListView
+    Public WithEvents _searchList As NORRARA.Visual.WinForms.ListView
+    Public WithEvents _largeIcons As System.Windows.Forms.ImageList
+End Class
