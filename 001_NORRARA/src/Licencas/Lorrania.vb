@@ -13,6 +13,16 @@ Namespace Licencas
             FnCalc = 3
         End Enum
 
+        ''' <summary>Os sistemas sob o nome que a base de dados e a licença WebDB usam (mesmos valores de Sistemas).</summary>
+        Public Enum SistemasLorrania
+            Nenhum = Sistemas.Nenhum
+            Quadatro = Sistemas.Quadatro
+            RufusQuadatro = Sistemas.Quadatro
+            Homunk = Sistemas.Homunk
+            FnCalc = Sistemas.FnCalc
+            RepVendas = 6
+        End Enum
+
         ''' <summary>
         ''' The values are not contiguous (there is no 1 or 4), so store or compare the numeric
         ''' value, never a position in a list.
@@ -43,6 +53,17 @@ Namespace Licencas
             Public AtivaNFSe As Boolean
             Public AtivaContabil As Boolean
             Public AtivaBancos As Boolean
+        End Structure
+
+        ''' <summary>Dados de licença enviados ao servidor WebDB ao abrir a conexão (BaseWebDB.Licenca).</summary>
+        Public Structure LicencasWebDB
+            Public IdSistema As Integer
+            Public VersaoSistema As String
+            Public EdicaoSistema As Integer
+            Public Licenca_SenhaAtivacao As String
+            Public Licenca_NomePC As String
+            Public Licenca_TokenSeg As String
+            Public Licenca_Data As Date
         End Structure
 
         Public Structure LicencasOutros

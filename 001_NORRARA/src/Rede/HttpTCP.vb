@@ -7,7 +7,7 @@ Imports System.IO
 
 Namespace Rede
 ''' <summary>Rotinas de Acesso WEB/HTTP/TCP.</summary>
-<Security.SecuritySafeCritical()>
+<System.Security.SecuritySafeCritical()>
 Public NotInheritable Class HttpTCP
     ''' <summary> 
     ''' Define se as chamadas por UploadString e DownloadString usam a validação padrão dos certificados SSL ou uma rotina própria que aceita apenas certificados sem erros de política. 
