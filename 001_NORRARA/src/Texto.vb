@@ -170,6 +170,14 @@
     End Function
 
     ''' <summary>
+    ''' Tira os espaços e quebras de linha do início e do fim do texto
+    ''' </summary>
+    Public Shared Function Trim(Text As String) As String
+        If Text Is Nothing Then Return String.Empty
+        Return Text.Trim()
+    End Function
+
+    ''' <summary>
     ''' Funçao VB RightStr com tratamento para valores acima do tamanho da string
     ''' </summary>
     Public Shared Function RightStr(ByVal Text As String, ByVal Length As Integer) As String
