@@ -91,15 +91,15 @@ Public NotInheritable Class Arquivos
         Return If(ComSeparador, Arquivo.Substring(0, Pos + 1), Arquivo.Substring(0, Pos))
     End Function
 
-    ''' <summary>Extensão do arquivo com o ponto (".png"), em minúsculas.</summary>
+    ''' <summary>Extensão do arquivo com o ponto (".png").</summary>
     Public Shared Function RetornaExtensaoArquivo(Arquivo As String, Optional ByRef ErrosRetorno As String = "") As String
         Dim Nome As String = RetornaNomeArquivo(Arquivo, True)
         Dim Pos As Integer = Nome.LastIndexOf("."c)
-        Return If(Pos < 0, String.Empty, Nome.Substring(Pos).ToLower)
+        Return If(Pos < 0, String.Empty, Nome.Substring(Pos))
     End Function
 
     Public Shared Function RetornaTipoArquivo(Arquivo As String) As TiposArquivosGenericos
-        Select Case RetornaExtensaoArquivo(Arquivo)
+        Select Case RetornaExtensaoArquivo(Arquivo).ToLower
             Case ".jpg", ".jpeg", ".png", ".gif", ".bmp", ".tif", ".tiff", ".ico", ".svg", ".wmf", ".emf"
                 Return TiposArquivosGenericos.Imagem
             Case ".mp3", ".wav", ".wma", ".ogg", ".aac", ".flac", ".mid"

@@ -334,6 +334,33 @@ Partial Friend NotInheritable Class FontMetrics
         Private _fontStyle As NORRARA.PDF.FontStyle
         Private _fontSize As Integer
 
+        Public Property FontName As NORRARA.PDF.FontName
+            Get
+                Return _fontName
+            End Get
+            Set(value As NORRARA.PDF.FontName)
+                _fontName = value
+            End Set
+        End Property
+
+        Public Property FontStyle As NORRARA.PDF.FontStyle
+            Get
+                Return _fontStyle
+            End Get
+            Set(value As NORRARA.PDF.FontStyle)
+                _fontStyle = value
+            End Set
+        End Property
+
+        Public Property FontSize As Integer
+            Get
+                Return _fontSize
+            End Get
+            Set(value As Integer)
+                _fontSize = value
+            End Set
+        End Property
+
     End Class
 
 

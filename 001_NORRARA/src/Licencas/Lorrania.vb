@@ -97,7 +97,7 @@ Namespace Licencas
 
             ' Each item is "value - name", e.g. "1 - Ulian", in whatever order Geral.Enumerar
             ' yields.
-            For Each val In Geral.Enumerar(GetType(Revendas))
+            For Each val As Object In Geral.Enumerar(GetType(Revendas))
                 Lista.Add(CInt(val) & " - " & val.ToString)
             Next
 
@@ -109,7 +109,7 @@ Namespace Licencas
 
             Lista = New List(Of String)
 
-            For Each val In Geral.Enumerar(GetType(Sistemas))
+            For Each val As Object In Geral.Enumerar(GetType(Sistemas))
                 Lista.Add(CInt(val) & " - " & val.ToString)
             Next
 
@@ -121,7 +121,7 @@ Namespace Licencas
 
             Lista = New List(Of String)
 
-            For Each val In Geral.Enumerar(GetType(EdicoesQuadatro))
+            For Each val As Object In Geral.Enumerar(GetType(EdicoesQuadatro))
                 Lista.Add(CInt(val) & " - " & val.ToString)
             Next
 

@@ -77,7 +77,7 @@ Public NotInheritable Class Cripto 'Classe para criptografar e descriptografar t
                     If Cont <= Len(Texto) Then
                         Decripto = CInt(Val(Mid(TextoCodificados, Contador, 4))) Xor Cripto
                         If Decripto <= 255 Then
-                            Mid(Texto, Cont, 1) = Chr$(Decripto)
+                            Mid(Texto, Cont, 1) = Chr(Decripto)
                         Else
                             Decripto = 0
                         End If
