@@ -1445,6 +1445,7 @@ Public NotInheritable Class Formatacao
         Brasil
         MonthYear
         DataLonga
+        DD_Slash_MM_Slash_YYYY = Brasil
     End Enum
 
 End Class

@@ -535,4 +535,14 @@ Public NotInheritable Class Geral
     Public Shared Function NomeMaquina() As String
         Return My.Computer.Name
     End Function
+
+    ''' <summary>O mesmo que NomeMaquina.</summary>
+    Public Shared Function RetornaNomeMaquina() As String
+        Return NomeMaquina()
+    End Function
+
+    ''' <summary>O mesmo que VersaoSistema(InfoVersao, ModoReduzido).</summary>
+    Public Shared Function RetornaVersaoSistema(ByVal InfoVersao As System.Version, Optional ByVal ModoReduzido As Boolean = False) As String
+        Return VersaoSistema(InfoVersao, ModoReduzido)
+    End Function
 End Class

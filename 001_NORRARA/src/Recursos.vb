@@ -208,6 +208,11 @@ Option Strict On
             Return String.Empty
         End Try
     End Function
+
+    ''' <summary>O mesmo que RecTexto.</summary>
+    Public Shared Function RecArquivoTexto(NomeArquivo As String, Optional ByVal vAsm As Reflection.Assembly = Nothing, Optional ForceLatin1 As Boolean = True, Optional Encoding As Text.Encoding = Nothing) As String
+        Return RecTexto(NomeArquivo, vAsm, ForceLatin1, Encoding)
+    End Function
 #End Region
 
 #Region "Métodos de uso avançado"

@@ -144,6 +144,10 @@ Public Class ResLib
     Public Shared Function RecDados(ByVal NomeArquivo As String) As Byte()
         Return Recursos.RecDados(NomeArquivo, System.Reflection.Assembly.GetExecutingAssembly)
     End Function
+    ''' <summary>Texto de recurso pelo número: os textos numerados não estão no projeto, devolve "#" &amp; Id.</summary>
+    Public Shared Function RecString(ByVal Id As Integer) As String
+        Return "#" & Id
+    End Function
     Public Shared Function RecTexto(ByVal NomeArquivo As String, Optional ByVal ForceLatin1 As Boolean = True, Optional ByVal Encoding As System.Text.Encoding = Nothing) As String
         Return Recursos.RecTexto(NomeArquivo, System.Reflection.Assembly.GetExecutingAssembly, ForceLatin1, Encoding)
     End Function
