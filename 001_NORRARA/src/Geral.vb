@@ -39,6 +39,8 @@ Public NotInheritable Class Geral
         Falha
         Ok
         Erro
+        Leitura_Ok = Ok
+        ErroPadrao = Erro
     End Enum
 
     ''' <summary>

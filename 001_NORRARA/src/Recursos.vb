@@ -209,6 +209,11 @@ Option Strict On
         End Try
     End Function
 
+    ''' <summary>O mesmo que TestaIcone.</summary>
+    Public Shared Function TestaImagemIcone(NomeArquivoImagem As String) As Boolean
+        Return TestaIcone(NomeArquivoImagem)
+    End Function
+
     ''' <summary>O mesmo que RecTexto.</summary>
     Public Shared Function RecArquivoTexto(NomeArquivo As String, Optional ByVal vAsm As Reflection.Assembly = Nothing, Optional ForceLatin1 As Boolean = True, Optional Encoding As Text.Encoding = Nothing) As String
         Return RecTexto(NomeArquivo, vAsm, ForceLatin1, Encoding)

@@ -169,6 +169,26 @@
 
     End Function
 
+    ''' <summary>O mesmo que CountStr.</summary>
+    Public Shared Function ContaCaracteres(ByVal Text As String, ByVal Find As String, Optional ByVal Compare As StringComparison = StringComparison.CurrentCultureIgnoreCase, Optional ByVal UseRegex As Boolean = False) As Integer
+        Return CountStr(Text, Find, Compare, UseRegex)
+    End Function
+
+    ''' <summary>O mesmo que LeftStr.</summary>
+    Public Shared Function GetLeftText(ByVal Text As String, ByVal Length As Integer) As String
+        Return LeftStr(Text, Length)
+    End Function
+
+    ''' <summary>O mesmo que RightStr.</summary>
+    Public Shared Function GetRightText(ByVal Text As String, ByVal Length As Integer) As String
+        Return RightStr(Text, Length)
+    End Function
+
+    ''' <summary>O mesmo que FindStr(Text, Find, CaseSensitive).</summary>
+    Public Shared Function ContainsTextStr(Text As String, Find As String, Optional CaseSensitive As Boolean = False) As Boolean
+        Return FindStr(Text, Find, CaseSensitive)
+    End Function
+
     ''' <summary>
     ''' Tira os espaços e quebras de linha do início e do fim do texto
     ''' </summary>
