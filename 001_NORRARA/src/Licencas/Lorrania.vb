@@ -4,6 +4,9 @@ Namespace Licencas
         Public Enum Revendas
             Nenhuma = 0
             Ulian = 1
+            Oficial = 2
+            RevendaPELTERIO = 3
+            Torrovel = 4
         End Enum
 
         Public Enum Sistemas
@@ -11,6 +14,7 @@ Namespace Licencas
             Quadatro = 1
             Homunk = 2
             FnCalc = 3
+            NORRARA = 4
         End Enum
 
         ''' <summary>Os sistemas sob o nome que a base de dados e a licença WebDB usam (mesmos valores de Sistemas).</summary>
@@ -33,6 +37,64 @@ Namespace Licencas
             Profissional = 3
             Producao = 5
             Extintores = 6
+            Basico = Basica
+            Pro = Profissional
+            Business = 7
+            Corporativo = 8
+            Fiscal = 9
+            Plus = 10
+            Ultra = 11
+            PlantaoMedico = 12
+            Terapeutica = 13
+            Varejo = 14
+            juridico_completo = 15
+        End Enum
+
+        ''' <summary>
+        ''' Versões do Quadatro, em ordem crescente (os testes comparam com &gt;=).
+        ''' </summary>
+        Public Enum VersoesQuadatro
+            Nenhuma = 0
+            Quadatro1
+            P3
+            Quadatro4
+            Quadatro7
+            Quadatro8
+            Plus
+            Smart
+            Lorrania
+            Oblano
+            Dratevik
+        End Enum
+
+        ''' <summary>
+        ''' Tipos de usuário. Os valores 3 a 5 e 7 são os administrativos e o de configuração da licença.
+        ''' </summary>
+        Public Enum TiposUsuarios
+            Usuario = 0
+            UsuarioVendedor = 1
+            Cliente = 2
+            Administrador = 3
+            AdminMaster = 4
+            SuperMaster = 5
+            Supervisor = 6
+            UsuarioAdministrador = 7
+            UsuarioAdminNovoRep = 8
+            AdminRep = 9
+            AdminSql = 10
+            Administrador_Mestre = 11
+            Administrador_da_Central = 12
+            Administrador_da_Filial = 13
+            Administrador_de_Contrato = 14
+            Agente = 15
+            SubAgente = 16
+            Gestor = 17
+            Motorista = 18
+            Programador = 19
+            Registo_Factemp = 20
+            KioskFW = 21
+            TerminalWEB = 22
+            TerminalWM = 23
         End Enum
 
         ''' <summary>

@@ -62,6 +62,28 @@ Namespace Licencas
             End Get
         End Property
 
+        Public Enum TipoSite
+            Principal
+            Loja
+            Forum
+            cnPadrao = Principal
+            cnForum = Forum
+        End Enum
+
+        ''' <summary>Endereço da página do sistema do tipo dado (principal, loja ou fórum).</summary>
+        Public Shared ReadOnly Property SiteQuadatro(ByVal ComHttp As Boolean, ByVal Tipo As TipoSite) As String
+            Get
+                Select Case Tipo
+                    Case TipoSite.Loja
+                        Return SiteQuadatro(ComHttp) & "/loja"
+                    Case TipoSite.Forum
+                        Return SiteQuadatro(ComHttp) & "/forum"
+                    Case Else
+                        Return SiteQuadatro(ComHttp)
+                End Select
+            End Get
+        End Property
+
         ''' <summary>
         ''' Only Ulian gets its own address. Nenhuma and any other value fall back to the system
         ''' address.
