@@ -342,6 +342,34 @@ Public NotInheritable Class Formatacao
     End Enum
 
     ''' <summary>
+    ''' Alinhamentos de ImpEsp: os mesmos de DisplayFormat (Esquerda = espaços à esquerda, Direita = espaços à direita),
+    ''' mais Centro; Texto, Normal, Nenhum e left escrevem o texto à esquerda (espaços à direita).
+    ''' </summary>
+    Public Enum IEsp
+        Esquerda = DisplayFormat.Esquerda
+        Direita = DisplayFormat.Direita
+        Numero = DisplayFormat.Decimal_
+        Data = DisplayFormat.Datas
+        Centro = 100
+        Es = Esquerda
+        Texto = Direita
+        Normal = Direita
+        Nenhum = Direita
+        left = Direita
+    End Enum
+
+    ''' <summary>
+    ''' Imprime o texto no tamanho dado (FormatAligned), ou centralizado nele com IEsp.Centro.
+    ''' </summary>
+    Public Shared Function ImpEsp(ByVal Texto As String, ByVal Tamanho As Integer, Optional ByVal Tipo As IEsp = IEsp.Direita, Optional ByVal Decimais As Integer = 2) As String
+        If Tipo = IEsp.Centro Then
+            If Texto Is Nothing Then Texto = String.Empty
+            Return CentralizaTexto(Texto, Tamanho).PadRight(Tamanho).Substring(0, Math.Max(Tamanho, 0))
+        End If
+        Return FormatAligned(Texto, Tamanho, CType(Tipo, DisplayFormat), Decimais)
+    End Function
+
+    ''' <summary>
     ''' Formata um Número, tais como 2000 seria formatada para 2.000 e afins.
     ''' </summary>
     ''' <param name="Numero">Número a converter.</param>
