@@ -1,7 +1,7 @@
 Imports System.Runtime.CompilerServices
 
 ''' <summary>As rotinas de texto de Texto (LeftStr, RightStr, SplitStr, JoinStr) como métodos de String.</summary>
-Public Module FormatacaoExtensoes
+Friend Module FormatacaoExtensoes
 
     <Extension()>
     Public Function LeftStr(Text As String, Length As Integer) As String
