@@ -734,13 +734,13 @@ Public NotInheritable Class ArquivosXls : Implements IDisposable
     Public Shared Function ConverteOdsParaExcel(ArquivoOds As String, Optional ByRef ArquivoXls As String = "", Optional ByRef ErrosRetorno As String = "", Optional ByRef Saida As String = "", Optional NomearAutoPeloOds As Boolean = False) As Boolean
         ' The executable path is cached in the per-user VB program settings. If the cached path is
         ' empty or no longer exists, the install is searched again.
-        Dim LibreOffice As String = Trim(GetSetting(ApplicationInfo.Info.ProductName, "libreoffice", "localexecutavel", String.Empty))
+        Dim LibreOffice As String = Trim(GetSetting(My.Application.Info.ProductName, "libreoffice", "localexecutavel", String.Empty))
         If LibreOffice = String.Empty OrElse Not ArquivoExiste(LibreOffice, False) Then LibreOffice = LocalizarLibreOffice()
         If LibreOffice = String.Empty Then
             ErrosRetorno = "Não foi encontrado o pacote instalado do LibreOffice, versão integral" : Return False
         End If
         ' Whatever path was used is written back to the cache on every call that gets this far.
-        SaveSetting(ApplicationInfo.Info.ProductName, "libreoffice", "localexecutavel", LibreOffice)
+        SaveSetting(My.Application.Info.ProductName, "libreoffice", "localexecutavel", LibreOffice)
         If String.IsNullOrWhiteSpace(ArquivoXls) Then
             If NomearAutoPeloOds Then
                 ' With automatic naming, the target is the Windows temp folder plus the ods base

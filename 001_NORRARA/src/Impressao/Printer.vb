@@ -208,12 +208,12 @@ Namespace Impressao
 
             ' A name whose extension is not .txt (any case) gets .txt appended. For example,
             ' "relatorio.dat" becomes "relatorio.dat.txt" and "notas" becomes "notas.txt".
-            If ComputerInfo.FileSystem.GetFileInfo(sFileName).Extension.Trim.ToLower <> ".txt" Then sFileName += ".txt"
+            If My.Computer.FileSystem.GetFileInfo(sFileName).Extension.Trim.ToLower <> ".txt" Then sFileName += ".txt"
 
             ' An existing file with the final name is deleted without asking, even when the name
             ' came from the caller and no overwrite prompt was shown.
-            If ComputerInfo.FileSystem.FileExists(sFileName) Then
-                ComputerInfo.FileSystem.DeleteFile(sFileName)
+            If My.Computer.FileSystem.FileExists(sFileName) Then
+                My.Computer.FileSystem.DeleteFile(sFileName)
             End If
 
             mprtDoc.PrinterSettings.PrintFileName = sFileName
