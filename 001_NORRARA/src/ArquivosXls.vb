@@ -585,6 +585,8 @@ Public NotInheritable Class ArquivosXls : Implements IDisposable
         Dotted
         Thick
         Doubled
+        ' Name another part uses for the plain line.
+        Regular_Border = Solid
     End Enum
 
     ''' <summary>

@@ -13,6 +13,10 @@ Namespace Impressao
             Epson_LX300_FX880 = 1
             HP_Generico = 2
             EmiliaPC = 3
+            ' Names the other parts use. Padrao is the generic Epson set; Custom_223CM has no set of
+            ' its own, so like Grafico it falls to Case Else and prints plain text.
+            Padrao = Epson_Generico
+            Custom_223CM = 4
         End Enum
 
         'Carrega os Parametros conforme Modelo da Impressora

@@ -18,6 +18,19 @@ Namespace PDF
             ALIGN_LEFT = &H1
             ALIGN_RIGHT = &H2
             ALIGN_FJUSTIFY = &H3
+            ' Names the other parts use for the same values.
+            Center = ALIGN_CENTER
+            Left = ALIGN_LEFT
+            Right = ALIGN_RIGHT
+            PDF_ALIGN_CENTER = ALIGN_CENTER
+            PDF_ALIGN_LEFT = ALIGN_LEFT
+            PDF_ALIGN_RIGHT = ALIGN_RIGHT
+            alCenter = ALIGN_CENTER
+            alLeft = ALIGN_LEFT
+            alRight = ALIGN_RIGHT
+            pdfalCenter = ALIGN_CENTER
+            pdfalLeft = ALIGN_LEFT
+            pdfalRight = ALIGN_RIGHT
         End Enum
 
         ''' <summary>
@@ -31,6 +44,12 @@ Namespace PDF
             BORDER_BOTTOM = &H3
             BORDER_LEFT = &H4
             BORDER_RIGHT = &H5
+            ' Names the other parts use for the same values.
+            None = BORDER_NONE
+            NoBorder = BORDER_NONE
+            Borda_Nenhum = BORDER_NONE
+            Moldura = BORDER_ALL
+            pdfbordBorda = BORDER_ALL
         End Enum
 
         ''' <summary>
@@ -53,6 +72,15 @@ Namespace PDF
             DRAW_NORMAL = &H0
             DRAW_DRAW = &H1
             DRAW_DRAWBORDER = &H2
+            ' Names the other parts use for the same values.
+            Outline = DRAW_NORMAL
+            mdCopy = DRAW_NORMAL
+            dmNormal = DRAW_NORMAL
+            DesenharDrawMd = DRAW_NORMAL
+            Interior = DRAW_DRAW
+            mdNormal = DRAW_DRAW
+            dmColor = DRAW_DRAW
+            PreencherDrawMd = DRAW_DRAW
         End Enum
 
         Public Enum PDFFontStl As Byte
@@ -60,6 +88,16 @@ Namespace PDF
             FONT_ITALIC = &H1
             FONT_BOLD = &H2
             FONT_UNDERLINE = &H3
+            ' Names the other parts use for the same values.
+            Normal = FONT_NORMAL
+            Regular = FONT_NORMAL
+            flRegular = FONT_NORMAL
+            Bold = FONT_BOLD
+            PDF_STL_BOLD = FONT_BOLD
+            flBold = FONT_BOLD
+            pdffstBold = FONT_BOLD
+            ' Bold and italic together (SetFont gives it both names).
+            BoldItalic = &H4
         End Enum
 
         Public Enum PDFFormatPage As Byte
@@ -68,6 +106,9 @@ Namespace PDF
             FORMAT_A5 = &H2
             FORMAT_LETTER = &H3
             FORMAT_LEGAL = &H4
+            ' Names the other parts use for the same values.
+            A4 = FORMAT_A4
+            Letter = FORMAT_LETTER
         End Enum
 
         Public Enum PDFLayoutMode As Byte
@@ -75,11 +116,19 @@ Namespace PDF
             LAYOUT_CONTINOUS = &H1
             LAYOUT_TWO = &H2
             LAYOUT_DEFAULT = &H3
+            ' Names the other parts use for the same values.
+            SinglePage = LAYOUT_SINGLE
+            SingleColumn = LAYOUT_CONTINOUS
+            ContinuousPages = LAYOUT_CONTINOUS
+            Continuo = LAYOUT_CONTINOUS
         End Enum
 
         Public Enum PDFOrientation As Byte
             ORIENT_PAYSAGE = &H0
             ORIENT_PORTRAIT = &H1
+            ' Names the other parts use for the same values.
+            Landscape = ORIENT_PAYSAGE
+            Portrait = ORIENT_PORTRAIT
         End Enum
 
         Public Enum PDFStyleLgn As Byte
@@ -88,12 +137,31 @@ Namespace PDF
             pPDF_DASHDOT = &H2
             pPDF_DASHDOTDOT = &H3
             pPDF_DOT = &H4
+            ' Names the other parts use for the same values.
+            Solid = pPDF_SOLID
+            Normal = pPDF_SOLID
+            Continuous = pPDF_SOLID
+            PDF_STL_LINE_SOLID = pPDF_SOLID
+            PDF_Style_Solid = pPDF_SOLID
+            SolidoDrawMd = pPDF_SOLID
+            Trace_continuo = pPDF_SOLID
+            flNext = pPDF_SOLID
+            TraceSingle = pPDF_DASH
+            TracejadoDrawMd = pPDF_DASH
+            DashDot = pPDF_DASHDOT
+            Dasdotdot = pPDF_DASHDOTDOT
+            PDF_STL_LINE_DOT = pPDF_DOT
+            flDot = pPDF_DOT
         End Enum
 
         Public Enum PDFUnitStr As Byte
             UNIT_PT = &H0
             UNIT_MM = &H1
             UNIT_CM = &H2
+            ' Names the other parts use for the same values.
+            MM = UNIT_MM
+            Millimeter = UNIT_MM
+            MilimetrosMm = UNIT_MM
         End Enum
 
         Public Enum PDFZoomMode As Byte
@@ -101,6 +169,11 @@ Namespace PDF
             ZOOM_FULLWIDTH = &H1
             ZOOM_REAL = &H2
             ZOOM_DEFAULT = &H3
+            ' Names the other parts use for the same values.
+            Inteiro = ZOOM_FULLPAGE
+            Real = ZOOM_REAL
+            ZoomDefault = ZOOM_DEFAULT
+            Unknown = ZOOM_DEFAULT
         End Enum
 
 #End Region
@@ -757,13 +830,26 @@ Namespace PDF
                     _lineStyle = "[] 0 d"
             End Select
         End Sub
+        ''' <summary>
+        ''' Style name(s) matched by SetFont. Taken from the value, since the style values have several
+        ''' names; BoldItalic gives both names.
+        ''' </summary>
+        Private Shared Function NomeEstilo(ByVal Estilo As PDFFontStl) As String
+            Select Case Estilo
+                Case PDFFontStl.FONT_ITALIC : Return "FONT_ITALIC"
+                Case PDFFontStl.FONT_BOLD : Return "FONT_BOLD"
+                Case PDFFontStl.FONT_UNDERLINE : Return "FONT_UNDERLINE"
+                Case PDFFontStl.BoldItalic : Return "FONT_BOLD FONT_ITALIC"
+                Case Else : Return "FONT_NORMAL"
+            End Select
+        End Function
         Public Sub SetFont(ByVal FontTypeName As PDFCreatorFonts.PDFFontTypeName, ByVal FontSize As Integer, Optional ByVal FontStyle As PDFFontStl = PDFFontStl.FONT_NORMAL, Optional ByVal FontStyleStr As String = "")
             '/// Set the font parameter * POSSIBLE COMBINATION = U, I, B, UI, UBI etc
             Dim ok As String
 
             ' Style names are matched as text against the enum names, so FontStyleStr may combine
             ' them, e.g. "FONT_BOLD FONT_ITALIC".
-            If Trim(FontStyleStr) = String.Empty Then FontStyleStr = FontStyle.ToString
+            If Trim(FontStyleStr) = String.Empty Then FontStyleStr = NomeEstilo(FontStyle)
             ok = String.Empty
             Select Case FontTypeName
                 Case PDFCreatorFonts.PDFFontTypeName.FONT_COURIER
@@ -777,10 +863,10 @@ Namespace PDF
                 Case Else
                     ok = "Helvetica"
             End Select
-            _italic = FontStyleStr.Contains(PDFFontStl.FONT_ITALIC.ToString)
-            _bold = FontStyleStr.Contains(PDFFontStl.FONT_BOLD.ToString)
+            _italic = FontStyleStr.Contains(NomeEstilo(PDFFontStl.FONT_ITALIC))
+            _bold = FontStyleStr.Contains(NomeEstilo(PDFFontStl.FONT_BOLD))
             _fontFamily = ok
-            _underline = FontStyleStr.Contains(PDFFontStl.FONT_UNDERLINE.ToString)
+            _underline = FontStyleStr.Contains(NomeEstilo(PDFFontStl.FONT_UNDERLINE))
             If _italic AndAlso Not _bold Then
                 If ok = "Times" Then
                     ok = "Times-Italic"
@@ -808,13 +894,13 @@ Namespace PDF
             _fontIndex = _fontCounter
             _fontSize = FontSize
             '// Ajusta o arquivo das fontes
-            If FontStyleStr = PDFFontStl.FONT_UNDERLINE.ToString Then
+            If FontStyleStr = NomeEstilo(PDFFontStl.FONT_UNDERLINE) Then
                 ' The metrics file follows one style only; a combined style string is measured
                 ' with the normal file.
                 _fontFile = PDFCreatorFonts.PDFFontesArquivos.PDF_FONT_NORMAL
-            ElseIf FontStyleStr = PDFFontStl.FONT_ITALIC.ToString Then
+            ElseIf FontStyleStr = NomeEstilo(PDFFontStl.FONT_ITALIC) Then
                 _fontFile = PDFCreatorFonts.PDFFontesArquivos.PDF_FONT_ITALIC
-            ElseIf FontStyleStr = PDFFontStl.FONT_BOLD.ToString Then
+            ElseIf FontStyleStr = NomeEstilo(PDFFontStl.FONT_BOLD) Then
                 _fontFile = PDFCreatorFonts.PDFFontesArquivos.PDF_FONT_BOLD
             Else
                 _fontFile = PDFCreatorFonts.PDFFontesArquivos.PDF_FONT_NORMAL

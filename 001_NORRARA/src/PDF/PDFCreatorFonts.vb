@@ -28,6 +28,12 @@ Public NotInheritable Class PDFCreatorFonts
         PDF_FONT_ITALIC = 1
         PDF_FONT_BOLD = 2
         PDF_FONT_BOLDITALIC = 3
+        ' Names the other parts use for the same values.
+        Regular = PDF_FONT_NORMAL
+        Padrao = PDF_FONT_NORMAL
+        NormalTrueType = PDF_FONT_NORMAL
+        PDF_FONT_NOT_SUBSET = PDF_FONT_NORMAL
+        faNenhum = PDF_FONT_NORMAL
     End Enum
 
     Public Enum PDFFontTypeName
@@ -36,6 +42,15 @@ Public NotInheritable Class PDFCreatorFonts
         FONT_TIMES = 2
         FONT_SYMBOL = 3
         FONT_ZAPFDINGBATS = 4
+        ' Names the other parts use for the same values. Helvetica is the PDF face behind Arial; there
+        ' is no narrow face, so the narrow name draws Helvetica too.
+        Arial = FONT_ARIAL
+        Helvetica = FONT_ARIAL
+        ftHelvetica = FONT_ARIAL
+        PDF_FONT_HELVETICA = FONT_ARIAL
+        pdffontNarrow = FONT_ARIAL
+        Courier = FONT_COURIER
+        Times = FONT_TIMES
     End Enum
 
     Sub New()
