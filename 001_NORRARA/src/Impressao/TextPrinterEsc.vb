@@ -20,7 +20,7 @@ Namespace Impressao
         End Enum
 
         'Carrega os Parametros conforme Modelo da Impressora
-        Public Sub New(ByVal vPrinterModel As PadroesImpressaoModoTexto)
+        Public Sub New(Optional ByVal vPrinterModel As PadroesImpressaoModoTexto = PadroesImpressaoModoTexto.Epson_Generico)
             ' The fields hold the raw sequences. Each public property converts its field through
             ' ConvertePseudoCharChar on every read.
             _PrinterModel = vPrinterModel
