@@ -13,10 +13,14 @@ Namespace Impressao
             Epson_LX300_FX880 = 1
             HP_Generico = 2
             EmiliaPC = 3
+            ' Names the other parts use. Padrao is the generic Epson set; Custom_223CM has no set of
+            ' its own, so like Grafico it falls to Case Else and prints plain text.
+            Padrao = Epson_Generico
+            Custom_223CM = 4
         End Enum
 
         'Carrega os Parametros conforme Modelo da Impressora
-        Public Sub New(ByVal vPrinterModel As PadroesImpressaoModoTexto)
+        Public Sub New(Optional ByVal vPrinterModel As PadroesImpressaoModoTexto = PadroesImpressaoModoTexto.Epson_Generico)
             ' The fields hold the raw sequences. Each public property converts its field through
             ' ConvertePseudoCharChar on every read.
             _PrinterModel = vPrinterModel
