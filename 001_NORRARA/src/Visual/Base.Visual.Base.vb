@@ -1,7 +1,7 @@
-Namespace Visual
+﻿Namespace Visual
 
     <System.Security.SecuritySafeCritical>
-    Public NotInheritable Class ItemListaMarcar
+    Public NotInheritable Class ItemCheck
 
         Public Sub New()
             ' A new item starts unchecked, with an empty description rather than Nothing.
@@ -11,6 +11,24 @@ Namespace Visual
 
         Public Property Marcado As Boolean
         Public Property Descricao As String
+
+        Public Property Text As String
+            Get
+                Return Descricao
+            End Get
+            Set(value As String)
+                Descricao = value
+            End Set
+        End Property
+
+        Public Property Checked As Boolean
+            Get
+                Return Marcado
+            End Get
+            Set(value As Boolean)
+                Marcado = value
+            End Set
+        End Property
 
     End Class
 

@@ -1,4 +1,4 @@
-Imports NORRARA.Visual.Controles
+Imports NORRARA.Visual.WinForms.Grid
 
 Namespace Visual.Telas
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
@@ -36,7 +36,7 @@ Partial Public NotInheritable Class frmSelecionar
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmSelecionar))
         Me.lblDescricao = New System.Windows.Forms.Label()
         Me.imgLogo = New System.Windows.Forms.PictureBox()
-        Me.GridSelecao = New NORRARA.Visual.Controles.FlexGrid()
+        Me.GridSelecao = New NORRARA.Visual.FlexGrid()
         Me.BarraComandos = New System.Windows.Forms.GroupBox()
         Me.cmdOk = New System.Windows.Forms.Button()
         Me.cmdCancelar = New System.Windows.Forms.Button()

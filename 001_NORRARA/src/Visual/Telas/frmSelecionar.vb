@@ -1,6 +1,6 @@
 Imports NORRARA.Dados
 Imports NORRARA.Utils
-Imports NORRARA.Visual.Controles
+Imports NORRARA.Visual.WinForms.Grid
 Imports NORRARA.Visual.Utils
 
 Namespace Visual.Telas

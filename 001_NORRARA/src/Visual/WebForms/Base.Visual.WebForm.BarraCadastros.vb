@@ -95,7 +95,7 @@ Namespace Visual.WebForms
         Private WithEvents btnExcluir As New Button
         Private WithEvents btnAtualizar As New Button
         Private WithEvents btnFechar As New Button
-        Private WithEvents txtFiltrarPor As New TextBox
+        Private WithEvents txtFiltrarPor As New System.Web.UI.WebControls.TextBox
         Private WithEvents btnGravar As New Button
         Private WithEvents btnGravar2 As New Button
         Private WithEvents btnCancelar As New Button

@@ -13,7 +13,7 @@ Namespace Visual.WebForms
 ''' Controle para grids na página web
 ''' </summary>
 ''' <remarks></remarks>
-<Security.SecuritySafeCritical()> Public NotInheritable Class FlexTable
+<System.Security.SecuritySafeCritical()> Public NotInheritable Class FlexTable
     Inherits Table
     Implements INamingContainer
 

@@ -8,7 +8,7 @@ Namespace Visual.WebForms
     ''' Builds a query string from the route values, rewrites the request to the page with it, then
     ''' hands over the page's own handler.
     ''' </summary>
-    <Security.SecuritySafeCritical()>
+    <System.Security.SecuritySafeCritical()>
     Public NotInheritable Class HttpHandlerRoute
         Implements IRouteHandler
         Public Sub New(ByVal virtualPath As String, Optional ByVal extraQuery As String = "")

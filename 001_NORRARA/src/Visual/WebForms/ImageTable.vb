@@ -10,7 +10,7 @@ Namespace Visual.WebForms
     ''' Shows images grouped by folder, one header row per folder, followed by rows of ImageColumns
     ''' thumbnails.
     ''' </summary>
-    <Security.SecuritySafeCritical()>
+    <System.Security.SecuritySafeCritical()>
     Public NotInheritable Class ImageTable
         Inherits Table
         Implements System.Web.UI.INamingContainer

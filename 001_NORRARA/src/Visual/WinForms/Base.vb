@@ -66,7 +66,7 @@ Namespace Visual.WinForms
                                          Optional ByRef PalavraInteira As Microsoft.VisualBasic.TriState = TriState.UseDefault, _
                                          Optional ByRef CaseSensitive As Microsoft.VisualBasic.TriState = TriState.UseDefault, _
                                          Optional ByRef SubstituirTodos As Microsoft.VisualBasic.TriState = TriState.UseDefault, _
-                                         Optional ByRef ProcurarEm As ItemListaMarcar() = Nothing, _
+                                         Optional ByRef ProcurarEm As ItemCheck() = Nothing, _
                                          Optional Titulo As String = "", _
                                          Optional ForcarSubstituirTodos As Boolean = False) As Boolean
 

@@ -12,7 +12,7 @@ Public NotInheritable Class ProgressoPopUp
     ''' Each instance owns one popup form, created and shown with the instance. After Finalizar, the
     ''' members that use it throw NullReferenceException.
     ''' </summary>
-    Private oProgressoPopUp As New frmProgressoPopUp
+    Private oProgressoPopUp As New WaitForm
 
     ''' <summary>
     ''' Cria a instância
@@ -21,7 +21,7 @@ Public NotInheritable Class ProgressoPopUp
         With oProgressoPopUp
             ' PermitirFechar(False) is set before Show and reversed only in Finalizar, just before
             ' Close.
-            .PermitirFechar(False)
+            .SetClosingAllowed(False)
             .Show()
             ' Base.DoEvents after each change lets the popup repaint while the caller keeps the UI
             ' thread busy with its own work.
@@ -37,7 +37,7 @@ Public NotInheritable Class ProgressoPopUp
         If Not oProgressoPopUp Is Nothing Then
             Try
                 With oProgressoPopUp
-                    .PermitirFechar(True)
+                    .SetClosingAllowed(True)
                     .Close()
                     .Dispose()
                 End With
@@ -59,10 +59,10 @@ Public NotInheritable Class ProgressoPopUp
     '''<para>Não deve ser utilizada em conjunto com BarraProgresso1.Maximum, caso contrário ocorrem imprevisíveis</para></remarks>
     Public Property Max() As Integer
         Get
-            Return oProgressoPopUp.pbProgresso1.Maximum
+            Return oProgressoPopUp.DetailProgressBar.Maximum
         End Get
         Set(ByVal value As Integer)
-            oProgressoPopUp.pbProgresso1.Maximum = value
+            oProgressoPopUp.DetailProgressBar.Maximum = value
             Base.DoEvents()
         End Set
     End Property
@@ -77,10 +77,10 @@ Public NotInheritable Class ProgressoPopUp
     '''<para>Não deve ser utilizada em conjunto com BarraProgresso1.Minimum, caso contrário ocorrem imprevisíveis</para></remarks>
     Public Property Min() As Integer
         Get
-            Return oProgressoPopUp.pbProgresso1.Minimum
+            Return oProgressoPopUp.DetailProgressBar.Minimum
         End Get
         Set(ByVal value As Integer)
-            oProgressoPopUp.pbProgresso1.Minimum = value
+            oProgressoPopUp.DetailProgressBar.Minimum = value
             Base.DoEvents()
         End Set
     End Property
@@ -99,7 +99,7 @@ Public NotInheritable Class ProgressoPopUp
     ''' </summary>
     ''' <param name="Value">Novo status</param>
     Public Sub Status(ByVal Value As String)
-        oProgressoPopUp.lblStatus.Text = Value
+        oProgressoPopUp.StatusLabel.Text = Value
         Base.DoEvents()
     End Sub
 
@@ -111,11 +111,11 @@ Public NotInheritable Class ProgressoPopUp
     ''' <remarks>Não deve ser utilizada em conjunto com BarraProgresso1.Value, caso contrário ocorrem imprevisíveis</remarks>
     Public Property Value() As Integer
         Get
-            Return oProgressoPopUp.pbProgresso1.Value
+            Return oProgressoPopUp.DetailProgressBar.Value
         End Get
         Set(ByVal value As Integer)
             ' Clamped to Maximum only; a value below Minimum passes through unchanged.
-            oProgressoPopUp.pbProgresso1.Value = System.Math.Min(value, oProgressoPopUp.pbProgresso1.Maximum)
+            oProgressoPopUp.DetailProgressBar.Value = System.Math.Min(value, oProgressoPopUp.DetailProgressBar.Maximum)
             Base.DoEvents()
         End Set
     End Property
@@ -130,11 +130,11 @@ Public NotInheritable Class ProgressoPopUp
     ''' ShowProgress2 e HideProgress2 para exibi-la ou esconde-la.</para></remarks>
     Public Property Value2() As Integer
         Get
-            Return oProgressoPopUp.pbProgresso2.Value
+            Return oProgressoPopUp.MainProgressBar.Value
         End Get
         Set(ByVal value As Integer)
             ' Same rule as Value: only Maximum bounds the second bar.
-            oProgressoPopUp.pbProgresso2.Value = System.Math.Min(value, oProgressoPopUp.pbProgresso2.Maximum)
+            oProgressoPopUp.MainProgressBar.Value = System.Math.Min(value, oProgressoPopUp.MainProgressBar.Maximum)
             Base.DoEvents()
         End Set
     End Property
@@ -149,10 +149,10 @@ Public NotInheritable Class ProgressoPopUp
     '''<para>Não deve ser utilizada em conjunto com BarraProgresso2.Maximum, caso contrário ocorrem imprevisíveis</para></remarks>
     Public Property Max2() As Integer
         Get
-            Return oProgressoPopUp.pbProgresso2.Maximum
+            Return oProgressoPopUp.MainProgressBar.Maximum
         End Get
         Set(ByVal value As Integer)
-            oProgressoPopUp.pbProgresso2.Maximum = value
+            oProgressoPopUp.MainProgressBar.Maximum = value
             Base.DoEvents()
         End Set
     End Property
@@ -167,10 +167,10 @@ Public NotInheritable Class ProgressoPopUp
     '''<para>Não deve ser utilizada em conjunto com BarraProgresso2.Minimum, caso contrário ocorrem imprevisíveis</para></remarks>
     Public Property Min2() As Integer
         Get
-            Return oProgressoPopUp.pbProgresso2.Minimum
+            Return oProgressoPopUp.MainProgressBar.Minimum
         End Get
         Set(ByVal value As Integer)
-            oProgressoPopUp.pbProgresso2.Minimum = value
+            oProgressoPopUp.MainProgressBar.Minimum = value
             ' Unlike Min, this setter also brings the popup in front of other windows.
             oProgressoPopUp.BringToFront()
             Base.DoEvents()
@@ -181,7 +181,7 @@ Public NotInheritable Class ProgressoPopUp
     ''' Método para apresentar a barra de progresso 2 do progresso
     ''' </summary>
     Public Sub ShowProgress2()
-        oProgressoPopUp.pbProgresso2.Visible = True
+        oProgressoPopUp.MainProgressBar.Visible = True
         Base.DoEvents()
         ' The second bar starts hidden; showing it also raises the popup above other windows.
         oProgressoPopUp.BringToFront()
@@ -191,7 +191,7 @@ Public NotInheritable Class ProgressoPopUp
     ''' Método para esconder a barra de progresso 2 do progresso
     ''' </summary>
     Public Sub HideProgress2()
-        oProgressoPopUp.pbProgresso2.Visible = False
+        oProgressoPopUp.MainProgressBar.Visible = False
         Base.DoEvents()
     End Sub
 
@@ -203,11 +203,11 @@ Public NotInheritable Class ProgressoPopUp
     ''' conjunto com o método "Value" desta classe, caso contrário ocorrem imprevisíveis</para></remarks>
     <ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden), _
      ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Always), ComponentModel.Browsable(False)> _
-    Public ReadOnly Property BarraProgresso1() As ProgressBar
+    Public ReadOnly Property BarraProgresso1() As System.Windows.Forms.ProgressBar
         Get
             ' The live bar is returned. Setting its Value directly skips the clamp to Maximum that
             ' Value applies, and Max and Min write this same bar.
-            Return oProgressoPopUp.pbProgresso1
+            Return oProgressoPopUp.DetailProgressBar
         End Get
     End Property
 
@@ -219,11 +219,11 @@ Public NotInheritable Class ProgressoPopUp
     ''' conjunto com o método "Value2" desta classe, caso contrário ocorrem imprevisíveis</para></remarks>
     <ComponentModel.Browsable(False), ComponentModel.DesignerSerializationVisibility(ComponentModel.DesignerSerializationVisibility.Hidden), _
      ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Always)> _
-    Public ReadOnly Property BarraProgresso2() As ProgressBar
+    Public ReadOnly Property BarraProgresso2() As System.Windows.Forms.ProgressBar
         Get
             ' Same as BarraProgresso1 for the second bar, whose Value is otherwise clamped by
             ' Value2.
-            Return oProgressoPopUp.pbProgresso2
+            Return oProgressoPopUp.MainProgressBar
         End Get
     End Property
 End Class

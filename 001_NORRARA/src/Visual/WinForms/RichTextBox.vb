@@ -32,7 +32,7 @@ Public Class RichTextBox
 #End Region
 
 #Region "Declaração Timer"
-    Private WithEvents DelayedTextChangedTimer As New Timer()
+    Private WithEvents DelayedTextChangedTimer As New System.Windows.Forms.Timer()
 #End Region
 
     Public Sub New()

@@ -34,7 +34,7 @@ Namespace Visual.WinForms.Chart
         Private m_DrawInSimpleMode As Boolean = False
         Private m_DrawInGradientMode As Boolean = True
         Private m_DrawLegendCircles As Boolean = False
-        Private WithEvents m_ChartSeries As ChartSeries
+        Private WithEvents m_ChartSeries As NORRARA.Visual.Chart.ChartSeries
         Private m_AllowZoom As Boolean = True
 
         Private _AllowContextMenu As Boolean = True
@@ -260,7 +260,7 @@ Namespace Visual.WinForms.Chart
                 Me.DoPaint()
             End Set
         End Property
-        ReadOnly Property Series As ChartSeries
+        ReadOnly Property Series As NORRARA.Visual.Chart.ChartSeries
             Get
                 Return Me.m_ChartSeries
             End Get

@@ -25,7 +25,7 @@ Namespace Visual.WinForms.Grid
     ''' The DataGridView control can be bound to a data source or can be populated with data in unbound mode.
     ''' </remarks>
     <ToolboxBitmap(GetType(DataGridView)), System.Security.SecuritySafeCritical()> _
-    Public NotInheritable Class FlexGrid
+    Public Class FlexGrid
 
 #Region " Public Events "
 

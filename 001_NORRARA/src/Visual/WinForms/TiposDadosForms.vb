@@ -1,0 +1,22 @@
+Namespace Visual.WinForms
+
+    ''' <summary>
+    ''' Tipos de dados dos controles WinForms. Os valores são os mesmos de Visual.TiposDados,
+    ''' de modo que CType entre os dois tipos não perde nada.
+    ''' </summary>
+    Public Enum TiposDadosForms
+        vEstiloCheck = TiposDados.Check
+        vEstiloCombo = TiposDados.Combo
+        vBloqueado = TiposDados.Bloqueado
+        vTextoLivre = TiposDados.Texto
+        vNumeros_Inteiros = TiposDados.Inteiros
+        vNumeros_Decimais = TiposDados.Decimais
+        vNumeros_e_Letras = TiposDados.NumerosLetras
+        vDatas = TiposDados.Datas
+        vHoras = TiposDados.Horas
+        vDescontoComposto = TiposDados.DescontoComposto
+        vSequenciaNumeros = TiposDados.SequenciaNumeros
+        vNumeros_e_Letras_Somente = TiposDados.NumerosLetrasSomente
+    End Enum
+
+End Namespace
