@@ -239,7 +239,7 @@ Namespace Visual.WebForms
 
     Private Sub InsertCtrlCheckbox(ByRef Cell As TableCell, ByVal Caption As String, ByVal Row As Integer, ByVal Col As Integer, _
                                    ByVal ForeColor As Color, ByVal BackColor As Color, ByVal Header As Boolean)
-        Dim ChkBox As New CheckBox
+        Dim ChkBox As New System.Web.UI.WebControls.CheckBox
         ChkBox.Text = HttpUtility.HtmlEncode(Caption)
         ChkBox.BackColor = BackColor
         ChkBox.ForeColor = ForeColor
@@ -429,11 +429,11 @@ Namespace Visual.WebForms
         End If
     End Sub
     Public Sub MarcarTodos_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
-        If TypeOf sender Is CheckBox Then
+        If TypeOf sender Is System.Web.UI.WebControls.CheckBox Then
             ' The header checkbox was tagged with GetValGroupID(0, Col), which is the bare column
             ' number.
-            Dim Col% = Numeros.ValInt(CType(sender, CheckBox).ValidationGroup)
-            Dim Checked As Boolean = CType(sender, CheckBox).Checked
+            Dim Col% = Numeros.ValInt(CType(sender, System.Web.UI.WebControls.CheckBox).ValidationGroup)
+            Dim Checked As Boolean = CType(sender, System.Web.UI.WebControls.CheckBox).Checked
             ' The loop starts at 1, so the header row whose checkbox fired this event is left
             ' alone.
             For I = 1 To Me.Rows.Count - 1
@@ -448,15 +448,15 @@ Namespace Visual.WebForms
     ''' </summary>
     Default Public Property CellChecked(ByVal Row As Integer, ByVal Col As Integer) As Boolean
         Get
-            If Me.Rows(Row).Cells(Col).Controls.Count > 0 AndAlso TypeOf Me.Rows(Row).Cells(Col).Controls(0) Is CheckBox Then
-                Return CType(Me.Rows(Row).Cells(Col).Controls(0), CheckBox).Checked
+            If Me.Rows(Row).Cells(Col).Controls.Count > 0 AndAlso TypeOf Me.Rows(Row).Cells(Col).Controls(0) Is System.Web.UI.WebControls.CheckBox Then
+                Return CType(Me.Rows(Row).Cells(Col).Controls(0), System.Web.UI.WebControls.CheckBox).Checked
             Else
                 Return False
             End If
         End Get
         Set(ByVal Value As Boolean)
-            If Me.Rows(Row).Cells(Col).Controls.Count > 0 AndAlso TypeOf Me.Rows(Row).Cells(Col).Controls(0) Is CheckBox Then
-                CType(Me.Rows(Row).Cells(Col).Controls(0), CheckBox).Checked = Value
+            If Me.Rows(Row).Cells(Col).Controls.Count > 0 AndAlso TypeOf Me.Rows(Row).Cells(Col).Controls(0) Is System.Web.UI.WebControls.CheckBox Then
+                CType(Me.Rows(Row).Cells(Col).Controls(0), System.Web.UI.WebControls.CheckBox).Checked = Value
             End If
         End Set
     End Property
@@ -555,8 +555,8 @@ Namespace Visual.WebForms
             ' and hyperlinks is encoded on write and decoded on read, so values round-trip
             ' unchanged.
             If Me.Rows(Row).Cells(Col).Controls.Count > 0 Then
-                If TypeOf Me.Rows(Row).Cells(Col).Controls(0) Is CheckBox Then
-                    Return HttpUtility.HtmlDecode(CType(Me.Rows(Row).Cells(Col).Controls(0), CheckBox).Text)
+                If TypeOf Me.Rows(Row).Cells(Col).Controls(0) Is System.Web.UI.WebControls.CheckBox Then
+                    Return HttpUtility.HtmlDecode(CType(Me.Rows(Row).Cells(Col).Controls(0), System.Web.UI.WebControls.CheckBox).Text)
                 ElseIf TypeOf Me.Rows(Row).Cells(Col).Controls(0) Is LinkButton Then
                     Return HttpUtility.HtmlDecode(CType(Me.Rows(Row).Cells(Col).Controls(0), LinkButton).Text)
                 ElseIf TypeOf Me.Rows(Row).Cells(Col).Controls(0) Is TextBox Then
@@ -593,8 +593,8 @@ Namespace Visual.WebForms
         End Get
         Set(ByVal Value As String)
             If Me.Rows(Row).Cells(Col).Controls.Count > 0 Then
-                If TypeOf Me.Rows(Row).Cells(Col).Controls(0) Is CheckBox Then
-                    CType(Me.Rows(Row).Cells(Col).Controls(0), CheckBox).Text = HttpUtility.HtmlEncode(Value) : Exit Property
+                If TypeOf Me.Rows(Row).Cells(Col).Controls(0) Is System.Web.UI.WebControls.CheckBox Then
+                    CType(Me.Rows(Row).Cells(Col).Controls(0), System.Web.UI.WebControls.CheckBox).Text = HttpUtility.HtmlEncode(Value) : Exit Property
                 ElseIf TypeOf Me.Rows(Row).Cells(Col).Controls(0) Is LinkButton Then
                     CType(Me.Rows(Row).Cells(Col).Controls(0), LinkButton).Text = HttpUtility.HtmlEncode(Value) : Exit Property
                 ElseIf TypeOf Me.Rows(Row).Cells(Col).Controls(0) Is TextBox Then

@@ -247,7 +247,7 @@ Namespace Visual.WebForms
                         Case FormTableFieldStyle.FTFStyleCheckBox
                             ' Checkboxes read as "1" or "0". The setter treats any nonzero Val as
                             ' checked, so the value round-trips.
-                            Return If(CType(Rows(i).Cells(1).Controls(0), CheckBox).Checked, "1", "0")
+                            Return If(CType(Rows(i).Cells(1).Controls(0), System.Web.UI.WebControls.CheckBox).Checked, "1", "0")
                         Case FormTableFieldStyle.FTFStyleButton
                             Return CType(Rows(i).Cells(1).Controls(0), Button).Text
                         Case FormTableFieldStyle.FTFStyleCheckBoxList
@@ -272,7 +272,7 @@ Namespace Visual.WebForms
                         Case FormTableFieldStyle.FTFStyleTextBox, _
                              FormTableFieldStyle.FTFStyleTextArea, _
                              FormTableFieldStyle.FTFStyleTextBoxPassword
-                            Return CType(Rows(i).Cells(1).Controls(0), TextBox).Text
+                            Return CType(Rows(i).Cells(1).Controls(0), System.Web.UI.WebControls.TextBox).Text
                         Case FormTableFieldStyle.FTFStyleImage
                             Return CType(Rows(i).Cells(1).Controls(0), System.Web.UI.WebControls.HyperLink).NavigateUrl
                         Case FormTableFieldStyle.FTFStyleTextBox2Decimals
@@ -312,7 +312,7 @@ Namespace Visual.WebForms
                             ' BuildEditTitulo's bold wrapper is not added here.
                             CType(Rows(i).Cells(1).Controls(0), System.Web.UI.HtmlControls.HtmlGenericControl).InnerHtml = value
                         Case FormTableFieldStyle.FTFStyleCheckBox
-                            CType(Rows(i).Cells(1).Controls(0), CheckBox).Checked = If(Val(value) = 0, False, True)
+                            CType(Rows(i).Cells(1).Controls(0), System.Web.UI.WebControls.CheckBox).Checked = If(Val(value) = 0, False, True)
                         Case FormTableFieldStyle.FTFStyleButton
                             CType(Rows(i).Cells(1).Controls(0), Button).Text = value
                         Case FormTableFieldStyle.FTFStyleCheckBoxList
@@ -369,7 +369,7 @@ Namespace Visual.WebForms
                             FormTableFieldStyle.FTFStyleTextBoxPassword
                             ' Text values are trimmed on the way in, so leading and trailing
                             ' spaces never reach the editor.
-                            CType(Rows(i).Cells(1).Controls(0), TextBox).Text = Trim(value)
+                            CType(Rows(i).Cells(1).Controls(0), System.Web.UI.WebControls.TextBox).Text = Trim(value)
                         Case FormTableFieldStyle.FTFStyleImage
                             With CType(Rows(i).Cells(1).Controls(0), System.Web.UI.WebControls.HyperLink)
                                 ' The image folder is prepended as is, so PastaImagensUrl needs
@@ -406,7 +406,7 @@ Namespace Visual.WebForms
         End Property
 
         Private Sub BuildEditTextBox(ByRef cl As TableCell, idx As Integer, TextArea As Boolean, Password As Boolean)
-            Dim tb As New TextBox
+            Dim tb As New System.Web.UI.WebControls.TextBox
             tb.Text = _Fields(idx).Value
             tb.MaxLength = _Fields(idx).MaxLenght
             ' Fields of 254 characters or more span 90% of the cell. Shorter fields get as many
@@ -645,7 +645,7 @@ Namespace Visual.WebForms
 
 
         Private Sub BuildEditCheckBox(ByRef cl As TableCell, idx As Integer)
-            Dim chk As New CheckBox
+            Dim chk As New System.Web.UI.WebControls.CheckBox
             chk.Checked = If(Val(_Fields(idx).Value) = 0, False, True)
             chk.Text = _Fields(idx).Text
             chk.BackColor = BackColor

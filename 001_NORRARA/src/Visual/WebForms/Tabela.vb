@@ -209,7 +209,7 @@ Namespace Visual.WebForms
 
         Public Sub AddCol_CheckBox(ByVal sImageURL As String, Optional ByVal sTextToolTip As String = "", Optional ByVal vWidth As String = "")
             Dim c As New TableCell
-            Dim i As New CheckBox
+            Dim i As New System.Web.UI.WebControls.CheckBox
             Dim ColIndex As Integer
 
             With c
@@ -334,7 +334,7 @@ Namespace Visual.WebForms
             Dim cell As TableCell
             Dim btn As LinkButton
             Dim anc As HtmlControls.HtmlAnchor
-            Dim chk As CheckBox
+            Dim chk As System.Web.UI.WebControls.CheckBox
             Dim RowIndex As Integer
             Dim vBackColor As Color
             Dim txtBoxInteiro As TextBox_Inteiros
@@ -431,7 +431,7 @@ Namespace Visual.WebForms
                     ElseIf bEhCheckBox Then
                         'Checkbox
 
-                        chk = New CheckBox
+                        chk = New System.Web.UI.WebControls.CheckBox
                         With chk
                             .Checked = False
                             .Text = String.Empty
@@ -503,8 +503,8 @@ Namespace Visual.WebForms
                 cel = Me.TabelaInterna.Rows(Row).Cells(Col)
                 ' Non-checkbox cells read as False and ignore writes. An out-of-range Row or Col
                 ' throws from the Rows and Cells collections.
-                If cel.Controls.Count > 0 AndAlso TypeOf cel.Controls(0) Is CheckBox Then _
-                    vRet = DirectCast(cel.Controls(0), CheckBox).Checked
+                If cel.Controls.Count > 0 AndAlso TypeOf cel.Controls(0) Is System.Web.UI.WebControls.CheckBox Then _
+                    vRet = DirectCast(cel.Controls(0), System.Web.UI.WebControls.CheckBox).Checked
                 cel = Nothing
 
                 Return vRet
@@ -513,8 +513,8 @@ Namespace Visual.WebForms
                 Dim cel As TableCell
 
                 cel = Me.TabelaInterna.Rows(Row).Cells(Col)
-                If cel.Controls.Count > 0 AndAlso TypeOf cel.Controls(0) Is CheckBox Then _
-                    DirectCast(cel.Controls(0), CheckBox).Checked = value
+                If cel.Controls.Count > 0 AndAlso TypeOf cel.Controls(0) Is System.Web.UI.WebControls.CheckBox Then _
+                    DirectCast(cel.Controls(0), System.Web.UI.WebControls.CheckBox).Checked = value
                 cel = Nothing
             End Set
         End Property

@@ -88,7 +88,7 @@ Public NotInheritable Class UploadTable
         Dim _list_files As IO.FileInfo() = Nothing
         Dim file_name As String
         Dim s1 As String
-        Dim txt As TextBox
+        Dim txt As System.Web.UI.WebControls.TextBox
         Dim lnk As LinkButton
         Dim file_ext As String
         Dim usarColuna As Boolean
@@ -198,7 +198,7 @@ Public NotInheritable Class UploadTable
                             _cel.Align = "Center"
                             _cel.VAlign = "Bottom"
                             _cel.Width = "25%"
-                            txt = New TextBox
+                            txt = New System.Web.UI.WebControls.TextBox
                             txt.TextMode = TextBoxMode.MultiLine
                             txt.Rows = 6
                             txt.MaxLength = 254
