@@ -6,7 +6,7 @@ Friend NotInheritable Class TypedDataGridColumn
     Inherits Windows.Forms.DataGridViewColumn
 
     ''' <summary>
-    ''' Its cells are CustomTextCell. Data type, maximum length and decimal places default to Texto,
+    ''' Its cells are FontStyledTextCell. Data type, maximum length and decimal places default to Texto,
     ''' 0 and 0.
     ''' </summary>
     Private _NumeroCasasDecimais As Integer
@@ -14,7 +14,7 @@ Friend NotInheritable Class TypedDataGridColumn
     Private _ctd As NORRARA.Visual.TiposDados = NORRARA.Visual.TiposDados.Texto
 
     Public Sub New()
-        MyBase.New(New CustomTextCell)
+        MyBase.New(New FontStyledTextCell)
     End Sub
 
     Public Property MaxLength() As Integer
@@ -42,9 +42,9 @@ Friend NotInheritable Class TypedDataGridColumn
             Return MyBase.CellTemplate
         End Get
         Set(ByVal value As Windows.Forms.DataGridViewCell)
-            ' Nothing is accepted. Otherwise the cell's type must be CustomTextCell or a type it
-            ' derives from, so a subclass of CustomTextCell is rejected.
-            If value IsNot Nothing AndAlso Not value.[GetType]().IsAssignableFrom(GetType(CustomTextCell)) Then
+            ' Nothing is accepted. Otherwise the cell's type must be FontStyledTextCell or a type it
+            ' derives from, so a subclass of FontStyledTextCell is rejected.
+            If value IsNot Nothing AndAlso Not value.[GetType]().IsAssignableFrom(GetType(FontStyledTextCell)) Then
                 Throw New InvalidCastException("Must be a CalendarCell")
             End If
             MyBase.CellTemplate = value

@@ -139,7 +139,7 @@ Namespace Visual
     End Enum
 
     ''' <summary>
-    ''' Values run from Check = -3 to NumerosLetrasSomente = 8, all explicit.
+    ''' Values run from Check = -3 to Livre = 9, all explicit.
     ''' </summary>
     Public Enum TiposDados
         Check = -3
@@ -154,6 +154,8 @@ Namespace Visual
         DescontoComposto = 6
         SequenciaNumeros = 7
         NumerosLetrasSomente = 8
+        ' Texto livre devolvido sem Trim (InputDialog).
+        Livre = 9
     End Enum
 
     Public Enum TiposSaida

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Namespace Visual
 
 <System.Security.SecuritySafeCritical()> _
-Public NotInheritable Class CheckBox
+Public Class CheckBox
     Inherits System.Windows.Forms.CheckBox
 
     ''' <summary>

@@ -8,7 +8,7 @@ Imports System.Windows.Forms
 Namespace Visual
 
 <System.Security.SecuritySafeCritical()> _
-Public NotInheritable Class ComboBox
+Public Class ComboBox
     Inherits System.Windows.Forms.ComboBox
 
     ''' <summary>

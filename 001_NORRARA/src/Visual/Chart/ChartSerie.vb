@@ -129,6 +129,11 @@ Public NotInheritable Class ChartSerie
             Return Me.xChartPoints.Item(Index)
         End Get
     End Property
+    Public ReadOnly Property Item(ByVal Index As Integer) As ChartPoint
+        Get
+            Return Me.ItemPoint(Index)
+        End Get
+    End Property
     Public ReadOnly Property Count() As Integer
         Get
             Count = Me.xChartPoints.Count
@@ -279,6 +284,11 @@ Public NotInheritable Class ChartSeries
     Default Public ReadOnly Property ItemSerie(ByVal Index As Integer) As ChartSerie
         Get
             Return Me.xChartSeries.Item(Index)
+        End Get
+    End Property
+    Public ReadOnly Property Item(ByVal Index As Integer) As ChartSerie
+        Get
+            Return Me.ItemSerie(Index)
         End Get
     End Property
     ''' <summary>

@@ -49,9 +49,9 @@ Namespace Visual.WinForms
 
             ' A new dialog is created for each call and disposed after it returns. The typed value
             ' comes back through the ByRef Retorno.
-            Dim objDigitar As New frmDigitar
+            Dim objDigitar As New InputDialog
             Dim blnRetorno As Boolean = objDigitar. _
-                Digitar(Titulo, Descricao, Retorno, MaxLength, TipoDados, ModoSenha, CaracterEspecialPermitir)
+                ShowPrompt(Titulo, Descricao, Retorno, MaxLength, TipoDados, ModoSenha, CaracterEspecialPermitir)
             objDigitar.Dispose()
             Return blnRetorno
 
@@ -72,9 +72,9 @@ Namespace Visual.WinForms
 
             ' Same pattern as Digitar: one dialog per call, disposed afterwards. The search
             ' options come back through the ByRef arguments.
-            Dim objLocalizar As New frmLocalizar
+            Dim objLocalizar As New EntryEditDialog
             Dim blnRetorno As Boolean = objLocalizar. _
-                Localizar(ProcurarPor, _
+                ShowEditor(ProcurarPor, _
                           SubstituirPor, _
                           ModoSubstituir, _
                           PalavraInteira, _

@@ -34,7 +34,7 @@ Partial Public NotInheritable Class ButtonFechar
 
             ' Esc clicks only when a focused control exists and is not a grid, calendar, list or
             ' command button, which keep Esc for themselves.
-            If frm.ActiveControl IsNot Nothing AndAlso Not TypeOf frm.ActiveControl Is Grid.FlexGrid AndAlso Not TypeOf frm.ActiveControl Is NORRARA.Visual.WinForms.CommandButton AndAlso Not TypeOf frm.ActiveControl Is NORRARA.Visual.WinForms.CheckedListBoxEx AndAlso Not TypeOf frm.ActiveControl Is NORRARA.Visual.WinForms.DataGridViewEx AndAlso Not TypeOf frm.ActiveControl Is SoftCalendarView Then
+            If frm.ActiveControl IsNot Nothing AndAlso Not TypeOf frm.ActiveControl Is Grid.FlexGrid AndAlso Not TypeOf frm.ActiveControl Is NORRARA.Visual.WinForms.CommandButton AndAlso Not TypeOf frm.ActiveControl Is NORRARA.Visual.CheckedListBox AndAlso Not TypeOf frm.ActiveControl Is System.Windows.Forms.DataGridView AndAlso Not TypeOf frm.ActiveControl Is SoftCalendarView Then
                 'Simula chamada do clique nesse botão pelo click
                 PerformClick()
             End If

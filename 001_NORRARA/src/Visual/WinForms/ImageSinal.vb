@@ -1,6 +1,6 @@
 Imports System.Reflection
 Imports NORRARA.apoio
-Imports NORRARA.apoio.Recursos
+Imports NORRARA.Recursos
 Imports NORRARA.Visual.WinForms.Grid
 
 Namespace Visual.WinForms

@@ -1,4 +1,4 @@
-Imports NORRARA.apoio.Base
+Imports NORRARA.Visual.WinForms.Base
 
 Namespace Visual.WinForms
 

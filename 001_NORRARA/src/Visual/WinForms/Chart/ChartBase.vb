@@ -97,7 +97,7 @@ Namespace Visual.WinForms.Chart
             Append_Menu(-12, "Dialogo_Zoom_5X", True)
 
             ' Assigning the WithEvents field hooks the series event handled by AbsNumbers_Changed.
-            m_ChartSeries = New ChartSeries()
+            m_ChartSeries = New NORRARA.Visual.Chart.ChartSeries()
             pnlContainer = New System.Windows.Forms.UserControl()
 
             MyBase.Controls.Add(pnlContainer)
