@@ -2,10 +2,10 @@ Imports Microsoft.VisualBasic
 Imports System.Web.UI
 Imports System.Web
 Imports System.Web.UI.WebControls
-Imports NORRARA.Comum.Arquivos
+Imports NORRARA.Arquivos
 Imports NORRARA.Comum.Visual
 Imports System.Web.HttpContext
-Imports NORRARA.Web.ServidorWeb
+Imports NORRARA.Visual.WebForms.ServidorWeb
 Imports System.Web.Routing
 Imports System.Web.Caching
 

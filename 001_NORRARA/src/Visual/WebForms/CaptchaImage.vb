@@ -4,7 +4,7 @@ Imports System.Web.HttpContext
 Imports System.Web.SessionState
 Imports System.Security.Cryptography
 Imports NORRARA.Seguranca
-Imports NORRARA.Comum.Imagens
+Imports NORRARA.Imagens
 
 Namespace Visual.WebForms
     ''' <summary>

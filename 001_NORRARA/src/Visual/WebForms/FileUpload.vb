@@ -39,22 +39,22 @@ Namespace Visual.WebForms
 
             Directory = Trim(Directory)
             ' The directory and file name are joined by plain concatenation below.
-            Directory = Comum.Arquivos.AdDirSep(Directory, False, String.Empty, False)
+            Directory = Arquivos.AdDirSep(Directory, False, String.Empty, False)
 
             ' A blank name falls back to the name from RetornaNomeArquivo applied to the
             ' client-supplied FileName.
             If (Trim(NewFileName) = String.Empty) Then
-                NewFileName = Comum.Arquivos.RetornaNomeArquivo(MyBase.FileName, True)
+                NewFileName = Arquivos.RetornaNomeArquivo(MyBase.FileName, True)
             End If
             ' An existing file with the same name is deleted before saving, so the upload replaces
             ' it.
-            If (Comum.Arquivos.ArquivoExiste(Directory & NewFileName, False)) Then
-                Comum.Arquivos.ApagarArquivo(Directory & NewFileName, False, True, String.Empty)
+            If (Arquivos.ArquivoExiste(Directory & NewFileName, False)) Then
+                Arquivos.ApagarArquivo(Directory & NewFileName, False, True, String.Empty)
             End If
 
             MyBase.PostedFile.SaveAs(Directory & NewFileName)
             ' Success means only that the file exists after SaveAs.
-            Return (Comum.Arquivos.ArquivoExiste(Directory & NewFileName, False))
+            Return (Arquivos.ArquivoExiste(Directory & NewFileName, False))
         End Function
 
 
@@ -82,7 +82,7 @@ Namespace Visual.WebForms
             Else
                 ' Fallback: the extension alone is enough, compared ignoring case in the form
                 ' RetornaExtensaoArquivo returns.
-                Dim Extensao As String = Comum.Arquivos.RetornaExtensaoArquivo(MyBase.PostedFile.FileName, String.Empty)
+                Dim Extensao As String = Arquivos.RetornaExtensaoArquivo(MyBase.PostedFile.FileName, String.Empty)
                 If (Extensao.ToLower = ExtensaoArquivo.ToLower) Then
                     Return True
                 Else

@@ -637,7 +637,7 @@ Namespace Visual.WebForms
         ''' ProcessUploadedFiles.
         ''' </summary>
         Private Sub BuildEditImageUpload(ByRef cl As TableCell, idx As Integer)
-            Dim img As New ImageUpload
+            Dim img As New FileUpload
             img.CssClass = ClassFormTextBox
             cl.Controls.Add(img)
             img.ID = FormatProperty(_Fields(idx).Name, "ImageUpload", idx)

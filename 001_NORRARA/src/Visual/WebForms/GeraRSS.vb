@@ -122,7 +122,7 @@ Namespace Visual.WebForms
         Public ReadOnly Property [EditorURL]() As String
             Get
                 ' Written as the channel link.
-                Return NORRARA.ServidorWeb.DominioURL(True)
+                Return NORRARA.Visual.WebForms.ServidorWeb.DominioURL(True)
             End Get
         End Property
 
@@ -131,7 +131,7 @@ Namespace Visual.WebForms
 
         Public ReadOnly Property Copyright() As String
             Get
-                Return NORRARA.ServidorWeb.DominioURL(False)
+                Return NORRARA.Visual.WebForms.ServidorWeb.DominioURL(False)
             End Get
         End Property
 

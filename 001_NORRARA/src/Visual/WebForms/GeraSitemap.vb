@@ -41,7 +41,7 @@ Namespace Visual.WebForms
         Public ReadOnly Property PastaGerarArquivos() As String
             Get
                 ' Output folder for sitemap.txt, index_sitemap.txt and sitemap.xml.
-                Return NORRARA.ServidorWeb.PastaLocal(False)
+                Return NORRARA.Visual.WebForms.ServidorWeb.PastaLocal(False)
             End Get
         End Property
 
@@ -68,7 +68,7 @@ Namespace Visual.WebForms
             Arquivos.ApagarArquivo(Me.PastaGerarArquivos & "/sitemap.xml", False, True, String.Empty)
 
             ' gera a lista com todas as páginas .ASPX, .HTML, .HTM, etc, do projeto
-            Dim lLista As String() = Arquivos.ListarArquivos(NORRARA.ServidorWeb.PastaLocal(False), "*.*", True, False, String.Empty)
+            Dim lLista As String() = Arquivos.ListarArquivos(NORRARA.Visual.WebForms.ServidorWeb.PastaLocal(False), "*.*", True, False, String.Empty)
 
             ' If no files are listed, nothing is generated, GeradoOk stays False and the deleted
             ' files are not recreated.
@@ -88,10 +88,10 @@ Namespace Visual.WebForms
 
                 ' gera o link interno a ser apresentado aos leitores robots
                 ' devem ser apresentados no formato: /xyz/paginaconteudointerno.html /?var=Teste
-                Dim sURL As String = NORRARA.ServidorWeb.DominioURL(True)
+                Dim sURL As String = NORRARA.Visual.WebForms.ServidorWeb.DominioURL(True)
                 ' Physical root that is stripped from each file path to get its site-relative
                 ' part.
-                Dim sPastaAplicacao = NORRARA.ServidorWeb.PastaLocal(False)
+                Dim sPastaAplicacao = NORRARA.Visual.WebForms.ServidorWeb.PastaLocal(False)
 
                 Me.mListaArq = New List(Of InfoArquivo)
                 For Each sArquivo As String In lListaFiltrada
@@ -101,7 +101,7 @@ Namespace Visual.WebForms
                         ' Each ignored folder is made absolute and matched case-insensitively as a
                         ' path prefix. A folder with the same name deeper in the tree does not
                         ' match.
-                        If sArquivo.StartsWith(NORRARA.ServidorWeb.ConverteCaminhoRelativoParaAbsoulto(sIgnorar), StringComparison.InvariantCultureIgnoreCase) Then
+                        If sArquivo.StartsWith(NORRARA.Visual.WebForms.ServidorWeb.ConverteCaminhoRelativoParaAbsoulto(sIgnorar), StringComparison.InvariantCultureIgnoreCase) Then
                             bValida = False
                             Exit For
                         End If
@@ -151,7 +151,7 @@ Namespace Visual.WebForms
         Private Function GerarIndexSitemap() As Boolean
             ' grava o arquivo de index
             Try
-                Dim sUrlBase As String = NORRARA.ServidorWeb.DominioURL(True)
+                Dim sUrlBase As String = NORRARA.Visual.WebForms.ServidorWeb.DominioURL(True)
                 Dim sTXT As New StringBuilder
 
                 sTXT.AppendLine("URL BASE: " & sUrlBase)
@@ -181,7 +181,7 @@ Namespace Visual.WebForms
             ' grava o arquivo estruturado XML
             Try
                 Dim sPastaRaizAplicacao As String = Me.PastaGerarArquivos
-                Dim sURL As String = NORRARA.ServidorWeb.DominioURL(True)
+                Dim sURL As String = NORRARA.Visual.WebForms.ServidorWeb.DominioURL(True)
 
                 Dim xSiteMap As XmlTextWriter
                 ' The writer opens the target file directly instead of building the document in
@@ -238,7 +238,7 @@ Namespace Visual.WebForms
                         ' Files directly in the application root get priority 1, and every other
                         ' file gets 0.8. The test is an exact string comparison.
                         Dim sPastaArquivo As String = Arquivos.RetornaNomePasta(sArqGravacao, True)
-                        If sPastaArquivo = NORRARA.ServidorWeb.PastaLocal(False) Then
+                        If sPastaArquivo = NORRARA.Visual.WebForms.ServidorWeb.PastaLocal(False) Then
                             ' é da raíz da aplicação, valor 100% no item
                             sCfq = "1"
                         Else

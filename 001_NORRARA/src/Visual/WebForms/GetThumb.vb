@@ -43,7 +43,7 @@ Namespace Visual.WebForms
                 ' converter as its last argument.
                 Dim bSaveJpeg As Boolean = (NORRARA.Arquivos.RetornaExtensaoArquivo(Arquivo, String.Empty) = ".png" OrElse NORRARA.Arquivos.RetornaExtensaoArquivo(Arquivo, String.Empty) = ".gif")
 
-                Dim sHtml As String = NORRARA.Visual.WebForms.Imagens.ConverteImagemParaBase64Html(vImage, False, String.Empty, Width, bSaveJpeg)
+                Dim sHtml As String = NORRARA.Imagens.ConverteImagemParaBase64Html(vImage, False, String.Empty, Width, bSaveJpeg)
 
                 ' The thumbnail is disposed once converted; the returned HTML is a separate
                 ' string.

@@ -255,6 +255,20 @@ Namespace Visual.WebForms
             mAlinhamentoColunas.Add(ColIndex, HorizontalAlign.Center)
         End Sub
 
+        ''' <summary>
+        ''' Caixa de marcação do cabeçalho: marca ou desmarca a coluna inteira (o número da coluna
+        ''' vem no ValidationGroup). A linha 0, a do cabeçalho, fica como está.
+        ''' </summary>
+        Private Sub aqs(ByVal sender As Object, ByVal e As System.EventArgs)
+            If TypeOf sender Is System.Web.UI.WebControls.CheckBox Then
+                Dim Col As Integer = Numeros.ValInt(CType(sender, System.Web.UI.WebControls.CheckBox).ValidationGroup)
+                Dim Checked As Boolean = CType(sender, System.Web.UI.WebControls.CheckBox).Checked
+                For Row As Integer = 1 To Me.TabelaInterna.Rows.Count - 1
+                    If Col < Me.TabelaInterna.Rows(Row).Cells.Count Then Me.CellChecked(Row, Col) = Checked
+                Next
+            End If
+        End Sub
+
         Public Sub AddCol_LinkButton(ByVal sText As String, Optional ByVal sToolTip As String = "", Optional ByVal vAlign As HorizontalAlign = HorizontalAlign.NotSet, Optional ByVal vWidth As String = "")
             Dim c As New TableCell
             Dim i As New Label

@@ -496,7 +496,7 @@ Public NotInheritable Class SoftCalendarView
                     AddHandler vNew.MenuEventClick, AddressOf OnDayMenuEventClick
                     AddHandler vNew.ChangedZoom, AddressOf ChangedZoom
                     With vNew
-                        .InitializeDay()
+                        .Calendar_Load()
                         Controls.Add(vNew)
                         vDaysInfo.Add(vNew)
                     End With
