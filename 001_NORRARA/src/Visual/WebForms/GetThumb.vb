@@ -22,8 +22,8 @@ Namespace Visual.WebForms
         ''' em uso não seja Windows, irá retornar  uma string vazia.
         ''' </remarks>
         Public Function CriaMiniaturaImagem(ByVal Arquivo As String, _
-                                            Optional ByVal Width As Short = 0, _
-                                            Optional ByVal Height As Short = 0, _
+                                            Optional ByVal Width As Integer = 0, _
+                                            Optional ByVal Height As Integer = 0, _
                                             Optional ByRef ErrosRetorno As String = "", _
                                             Optional ByVal Background As System.Drawing.KnownColor = System.Drawing.KnownColor.White) _
                                             As String
@@ -68,8 +68,8 @@ Namespace Visual.WebForms
         ''' em uso não seja Windows, irá retornar  uma string vazia.
         ''' </remarks>
         Public Function CriaMiniaturaImagem(ByVal Imagem As System.Drawing.Image, _
-                                            Optional ByVal Width As Short = 0, _
-                                            Optional ByVal Height As Short = 0, _
+                                            Optional ByVal Width As Integer = 0, _
+                                            Optional ByVal Height As Integer = 0, _
                                             Optional ByRef ErrosRetorno As String = "", _
                                             Optional ByVal Background As System.Drawing.KnownColor = System.Drawing.KnownColor.White) _
                                             As String
