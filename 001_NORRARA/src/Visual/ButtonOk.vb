@@ -9,7 +9,7 @@ Namespace Visual
 ''' ends a modal form with DialogResult.OK.
 ''' </summary>
 <SecuritySafeCritical>
-Public NotInheritable Class ButtonOk : Inherits Button
+Public Class ButtonOk : Inherits Button
 
     Private WithEvents buttonToolTip As System.Windows.Forms.ToolTip
     Private ctrlEnterOnly As Boolean = False

@@ -1,6 +1,6 @@
 Namespace Visual.WinForms
 
-    Partial Public NotInheritable Class ButtonBloquear
+    Partial Public Class ButtonBloquear
         Inherits System.Windows.Forms.CheckBox
 
 #Region " Windows Form Designer generated code "

@@ -1,7 +1,7 @@
 Namespace Visual.WinForms
 
     <System.Security.SecuritySafeCritical()> _
-    Public NotInheritable Class ButtonBloquear
+    Public Class ButtonBloquear
 
         Private mblnNaoDestacarBloqueado As Boolean
 

@@ -1,6 +1,6 @@
 Namespace Visual.WinForms
 
-    Partial Public NotInheritable Class ButtonCancelar
+    Partial Public Class ButtonCancelar
         Inherits System.Windows.Forms.Button
 
 #Region " Windows Form Designer generated code "

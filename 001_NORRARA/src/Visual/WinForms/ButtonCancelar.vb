@@ -1,7 +1,7 @@
 Namespace Visual.WinForms
 
     <System.Security.SecuritySafeCritical()> _
-    Public NotInheritable Class ButtonCancelar
+    Public Class ButtonCancelar
 
         Private mblnIsHandled As Boolean
 

@@ -1,6 +1,6 @@
 Namespace Visual.WinForms
 
-    Partial Public NotInheritable Class ButtonConsultar
+    Partial Public Class ButtonConsultar
         Inherits System.Windows.Forms.Button
 
 #Region " Windows Form Designer generated code "

@@ -1,7 +1,7 @@
 Namespace Visual.WinForms
 
     <System.Security.SecuritySafeCritical()> _
-    Public NotInheritable Class ButtonConsultar
+    Public Class ButtonConsultar
 
         Public Sub New()
             InitializeComponent()

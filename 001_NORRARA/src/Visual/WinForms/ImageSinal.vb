@@ -6,7 +6,7 @@ Imports NORRARA.Visual.WinForms.Grid
 Namespace Visual.WinForms
 
     <System.Security.SecuritySafeCritical()> _
-    Public NotInheritable Class ImageSinal
+    Public Class ImageSinal
 
         Public Enum enSinais As Short
             vSinal_Verde

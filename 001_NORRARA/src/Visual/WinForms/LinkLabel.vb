@@ -1,7 +1,7 @@
 Namespace Visual.WinForms
 
     <System.Security.SecuritySafeCritical()> _
-    Public NotInheritable Class LinkLabel
+    Public Class LinkLabel
         Inherits System.Windows.Forms.LinkLabel
 
         Public Sub New()

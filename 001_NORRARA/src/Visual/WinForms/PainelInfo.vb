@@ -2,7 +2,7 @@ Namespace Visual.WinForms
 
     <System.Security.SecuritySafeCritical()> _
     <System.Drawing.ToolboxBitmap(GetType(System.Windows.Forms.NotifyIcon))> _
-    Public NotInheritable Class PainelInfo
+    Public Class PainelInfo
 
         Public Sub New()
             InitializeComponent()

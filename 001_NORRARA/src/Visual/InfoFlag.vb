@@ -1,0 +1,70 @@
+Namespace Visual
+
+    ''' <summary>
+    ''' Sinal de situação do registro na tela: o ImageSinal de Visual.WinForms com a interface
+    ''' Signal/Start/IsGray/Disabled. Os valores de Flags são os de ImageSinal.enSinais.
+    ''' </summary>
+    <System.Security.SecuritySafeCritical()> _
+    Public Class InfoFlag
+        Inherits Visual.WinForms.ImageSinal
+
+        Public Enum Flags As Short
+            ''' <summary>Registro gravado (verde).</summary>
+            Green = Visual.WinForms.ImageSinal.enSinais.vSinal_Verde
+            ''' <summary>Registro alterado e não gravado (vermelho).</summary>
+            Red = Visual.WinForms.ImageSinal.enSinais.vSinal_Vermelho
+            ''' <summary>Registro novo (cinza): alterações não mudam o sinal.</summary>
+            Gray = Visual.WinForms.ImageSinal.enSinais.vSinal_Novo
+            ''' <summary>Atenção (amarelo).</summary>
+            Yellow = Visual.WinForms.ImageSinal.enSinais.vSinal_Atencao
+            Verde = Green
+            Vermelho = Red
+            Cinza = Gray
+            Novo = Gray
+            Amarelo = Yellow
+            Atencao = Yellow
+        End Enum
+
+        ''' <summary>
+        ''' Mostra o sinal dado.
+        ''' </summary>
+        Public Sub Signal(ByVal Flag As Flags)
+            Me.AlteraSinal(CType(Flag, Visual.WinForms.ImageSinal.enSinais))
+        End Sub
+
+        ''' <summary>
+        ''' Passa a acompanhar as alterações dos campos do formulário, menos os controles dados.
+        ''' </summary>
+        Public Sub Start(ByVal ParamArray ControlesIgnorar As System.Windows.Forms.Control())
+            Me.Initialize(ControlesIgnorar)
+        End Sub
+
+        ''' <summary>
+        ''' True enquanto o sinal é o de registro novo (cinza).
+        ''' </summary>
+        <System.ComponentModel.Browsable(False), System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+        Public Property IsGray() As Boolean
+            Get
+                Return Me.Novo
+            End Get
+            Set(ByVal value As Boolean)
+                Me.Novo = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' True faz as alterações dos campos deixarem o sinal como está (BloqueiaEventoForm).
+        ''' </summary>
+        <System.ComponentModel.DefaultValue(False)> _
+        Public Property Disabled() As Boolean
+            Get
+                Return Me.BloqueiaEventoForm
+            End Get
+            Set(ByVal value As Boolean)
+                Me.BloqueiaEventoForm = value
+            End Set
+        End Property
+
+    End Class
+
+End Namespace
