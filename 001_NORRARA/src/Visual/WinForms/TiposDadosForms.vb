@@ -17,6 +17,21 @@ Namespace Visual.WinForms
         vDescontoComposto = TiposDados.DescontoComposto
         vSequenciaNumeros = TiposDados.SequenciaNumeros
         vNumeros_e_Letras_Somente = TiposDados.NumerosLetrasSomente
+        ' Outros nomes com que as partes chamam os mesmos tipos.
+        Texto = vTextoLivre
+        TBString = vTextoLivre
+        Inteiro = vNumeros_Inteiros
+        InteiroPositivo = vNumeros_Inteiros
+        TBNumero = vNumeros_Inteiros
+        TBCodigo = vNumeros_Inteiros
+        Numerico = vNumeros_Decimais
+        FFNumerico = vNumeros_Decimais
+        FFValor = vNumeros_Decimais
+        TBValor = vNumeros_Decimais
+        DecimalPositivo = vNumeros_Decimais
+        FFAlfanumerico = vNumeros_e_Letras
+        TBData = vDatas
+        FFCombo = vEstiloCombo
     End Enum
 
 End Namespace
