@@ -5,7 +5,7 @@ Namespace Visual
 ''' Displays a progress dialog. MUST BE USED INSIDE A SUB! Not inside a Function!
 ''' </summary>
 <Security.SecuritySafeCritical()>
-Public NotInheritable Class PopUpProgress
+Public Class PopUpProgress
 
 #Region "Variáveis/Propriedades"
 

@@ -64,4 +64,12 @@ Namespace Visual.WinForms
         Inherits Button
     End Class
 
+    ''' <summary>
+    ''' Barra de situação (StatusStrip) dos formulários.
+    ''' </summary>
+    <System.Security.SecuritySafeCritical()> _
+    Public Class StatusBar
+        Inherits StatusStrip
+    End Class
+
 End Namespace
