@@ -65,6 +65,27 @@ Namespace Visual.WinForms
     End Class
 
     ''' <summary>
+    ''' O campo de filtro de Visual (Visual.CampoVariavel) com TipoDados dado em TiposDadosForms.
+    ''' </summary>
+    <System.Security.SecuritySafeCritical()> _
+    Public Class CampoVariavel
+        Inherits NORRARA.Visual.CampoVariavel
+
+        Public Shadows Property TipoDados() As TiposDadosForms
+            Get
+                Return CType(MyBase.TipoDados, TiposDadosForms)
+            End Get
+            Set(ByVal value As TiposDadosForms)
+                MyBase.TipoDados = CType(value, TiposDados)
+            End Set
+        End Property
+
+        Public Overloads Sub ConfiguraCampo(ByVal Titulo As String, ByVal TipoDados As TiposDadosForms, ByVal Tamanho As Short, ByVal CampoCriterio As String, ByVal Separador As String, ByVal Operador As String, Optional ByVal PesquisaRapida As Boolean = False, Optional ByVal CodigoPesquisa As String = "", Optional ByVal LerTabela As Boolean = False, Optional ByVal DataIni As String = "", Optional ByVal DataFim As String = "", Optional ByVal Tabela As String = "", Optional ByVal CampoChave As String = "", Optional ByVal CampoDescricao As String = "", Optional ByVal Itens() As String = Nothing, Optional ByVal Variavel As String = "")
+            MyBase.ConfiguraCampo(Titulo, CType(TipoDados, TiposDados), Tamanho, CampoCriterio, Separador, Operador, PesquisaRapida, CodigoPesquisa, LerTabela, DataIni, DataFim, Tabela, CampoChave, CampoDescricao, Itens, Variavel)
+        End Sub
+    End Class
+
+    ''' <summary>
     ''' Barra de situação (StatusStrip) dos formulários.
     ''' </summary>
     <System.Security.SecuritySafeCritical()> _
