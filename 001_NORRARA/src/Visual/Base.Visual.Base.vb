@@ -50,6 +50,9 @@
             Processando
             Inicio
             Final
+            Atualizando = Processando
+            Iniciando = Inicio
+            Finalizando = Final
         End Enum
 
         Public Property Item As Integer

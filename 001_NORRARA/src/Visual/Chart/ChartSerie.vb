@@ -11,7 +11,7 @@ Namespace Visual.Chart
 ''' ChartSeries.ComputeSweepAngles and stay 0 until it runs.
 ''' </summary>
 <System.Security.SecuritySafeCritical()> _
-Public NotInheritable Class ChartPoint
+Public Class ChartPoint
 
     Private xPercent As Single
     Private xAccumPercent As Single
@@ -69,7 +69,7 @@ End Class
 ''' marks the series as uncoloured for ChartSeries.SetSeriesColorAuto when bAllSeries is False.
 ''' </summary>
 <System.Security.SecuritySafeCritical()> _
-Public NotInheritable Class ChartSerie
+Public Class ChartSerie
 
     Private xSerieName As String = String.Empty
     Private xSerieCaption As String = String.Empty
