@@ -139,7 +139,7 @@ Namespace Visual
     End Enum
 
     ''' <summary>
-    ''' Values run from Check = -3 to NumerosLetrasSomente = 8, all explicit.
+    ''' Values run from Check = -3 to Livre = 9, all explicit.
     ''' </summary>
     Public Enum TiposDados
         Check = -3
@@ -154,6 +154,76 @@ Namespace Visual
         DescontoComposto = 6
         SequenciaNumeros = 7
         NumerosLetrasSomente = 8
+        ' Texto livre devolvido sem Trim (InputDialog).
+        Livre = 9
+        ' Outros nomes com que as partes chamam os mesmos tipos.
+        Caracter = Texto
+        Caracteres = Texto
+        Caractere = Texto
+        Textos = Texto
+        Textual = Texto
+        TextoLivre = Texto
+        [String] = Texto
+        [Char] = Texto
+        tdString = Texto
+        tdTexto = Texto
+        tdCaracter = Texto
+        TipoString = Texto
+        Geral = Texto
+        Padrao = Texto
+        Inteiro = Inteiros
+        NumeroInteiro = Inteiros
+        NumInteiro = Inteiros
+        Numerico_Inteiro = Inteiros
+        NumerosIntegers = Inteiros
+        ApenasInteiros = Inteiros
+        ApenasNumerosPositivos = Inteiros
+        Inteiro_Positivo = Inteiros
+        SomenteNumeros = Inteiros
+        Informa_Numeros = Inteiros
+        TipoInteger = Inteiros
+        tdInteiro = Inteiros
+        mInt = Inteiros
+        [Integer] = Inteiros
+        [Short] = Inteiros
+        Vr_Int = Inteiros
+        Numerico_0 = Inteiros
+        Numero = Inteiros
+        Numeros = Inteiros
+        Numerico = Decimais
+        Numérico = Decimais
+        Numericos = Decimais
+        Valor = Decimais
+        Moeda = Decimais
+        Monetario = Decimais
+        Dinheiro = Decimais
+        [Decimal] = Decimais
+        NumerosDecimais = Decimais
+        Real = Decimais
+        Percentual = Decimais
+        Percentual2 = Decimais
+        tdNumerico = Decimais
+        tdNumeric = Decimais
+        tdDecimal = Decimais
+        tdCurrency = Decimais
+        [Double] = Decimais
+        TipoMoney = Decimais
+        ValorReal = Decimais
+        Numerico_2 = Decimais
+        Flutuante = Decimais
+        Alfanumerico = NumerosLetras
+        AlphaNum = NumerosLetras
+        Alfanumericos = NumerosLetras
+        Data = Datas
+        tdDate = Datas
+        tdData = Datas
+        Hora = Horas
+        CheckBox = Check
+        tdCheckBox = Check
+        [Boolean] = Check
+        Logico = Check
+        TipoBool = Check
+        Lista = Combo
     End Enum
 
     Public Enum TiposSaida

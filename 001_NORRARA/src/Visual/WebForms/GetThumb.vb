@@ -22,8 +22,8 @@ Namespace Visual.WebForms
         ''' em uso não seja Windows, irá retornar  uma string vazia.
         ''' </remarks>
         Public Function CriaMiniaturaImagem(ByVal Arquivo As String, _
-                                            Optional ByVal Width As Short = 0, _
-                                            Optional ByVal Height As Short = 0, _
+                                            Optional ByVal Width As Integer = 0, _
+                                            Optional ByVal Height As Integer = 0, _
                                             Optional ByRef ErrosRetorno As String = "", _
                                             Optional ByVal Background As System.Drawing.KnownColor = System.Drawing.KnownColor.White) _
                                             As String
@@ -43,7 +43,7 @@ Namespace Visual.WebForms
                 ' converter as its last argument.
                 Dim bSaveJpeg As Boolean = (NORRARA.Arquivos.RetornaExtensaoArquivo(Arquivo, String.Empty) = ".png" OrElse NORRARA.Arquivos.RetornaExtensaoArquivo(Arquivo, String.Empty) = ".gif")
 
-                Dim sHtml As String = NORRARA.Visual.WebForms.Imagens.ConverteImagemParaBase64Html(vImage, False, String.Empty, Width, bSaveJpeg)
+                Dim sHtml As String = NORRARA.Imagens.ConverteImagemParaBase64Html(vImage, False, String.Empty, Width, bSaveJpeg)
 
                 ' The thumbnail is disposed once converted; the returned HTML is a separate
                 ' string.
@@ -68,8 +68,8 @@ Namespace Visual.WebForms
         ''' em uso não seja Windows, irá retornar  uma string vazia.
         ''' </remarks>
         Public Function CriaMiniaturaImagem(ByVal Imagem As System.Drawing.Image, _
-                                            Optional ByVal Width As Short = 0, _
-                                            Optional ByVal Height As Short = 0, _
+                                            Optional ByVal Width As Integer = 0, _
+                                            Optional ByVal Height As Integer = 0, _
                                             Optional ByRef ErrosRetorno As String = "", _
                                             Optional ByVal Background As System.Drawing.KnownColor = System.Drawing.KnownColor.White) _
                                             As String

@@ -1,12 +1,12 @@
 Imports System.Reflection
 Imports NORRARA.apoio
-Imports NORRARA.apoio.Recursos
+Imports NORRARA.Recursos
 Imports NORRARA.Visual.WinForms.Grid
 
 Namespace Visual.WinForms
 
     <System.Security.SecuritySafeCritical()> _
-    Public NotInheritable Class ImageSinal
+    Public Class ImageSinal
 
         Public Enum enSinais As Short
             vSinal_Verde
