@@ -201,7 +201,7 @@ Public NotInheritable Class BackupTexto
                                     Optional ByVal PerguntarNomeArquivo As Boolean = False, _
                                     Optional ByVal ExibirSelecaoTabelas As Boolean = True, _
                                     Optional ByRef ErrosRetorno As String = "", _
-                                    Optional ByRef listaTabelasSistema As Tabelas = Nothing) As Boolean
+                                    Optional ByRef listaTabelasSistema As ITabelas = Nothing) As Boolean
 
         Dim i As Integer
 

@@ -105,7 +105,26 @@ Public MustInherit Class BaseDados
                                          Optional ByVal CharSet As String = "utf8",
                                          Optional ByVal CaseSensitive As Boolean = False) As Boolean
 
-    Friend MustOverride Function ListarIndices(ByVal NomeTabela As String, ByRef ErrosRetorno As String) As InfoIndice()
+    Friend MustOverride Function ListarIndices(ByVal NomeTabela As String, Optional ByRef ErrosRetorno As String = "") As InfoIndice()
+
+    ''' <summary>
+    ''' Lista as bases de dados do servidor. Motores sem essa noção retornam uma lista vazia.
+    ''' </summary>
+    Public Overridable Function DBRetornaListaBaseDados() As String()
+        Return New String() {}
+    End Function
+
+    ''' <summary>
+    ''' Abre a conexão a partir de uma string de conexão completa. Motores que não a aceitam retornam False.
+    ''' </summary>
+    Public Overridable Function DBAbrirConString(ByVal ConnectionString As String,
+                                                 Optional ByRef ErrosRetorno As String = "",
+                                                 Optional ByVal IniciarPadroesConexao As Boolean = True,
+                                                 Optional ByVal CharSet As String = "utf8",
+                                                 Optional ByVal CaseSensitive As Boolean = False) As Boolean
+        ErrosRetorno = "DBAbrirConString: " & vInfo.Tipo.ToString
+        Return False
+    End Function
 
 #End Region
 
@@ -251,7 +270,7 @@ Public MustInherit Class BaseDados
     ''' <param name="funcExibirProgresso">Exibir progresso.</param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function DBConverteNulos(ByRef ListaTabelas As Tabelas,
+    Public Function DBConverteNulos(ByRef ListaTabelas As ITabelas,
                                     Optional ByRef ErrosRetorno As String = "",
                                     Optional funcExibirProgresso As EventHandler = Nothing) As Boolean
 
@@ -279,7 +298,7 @@ Public MustInherit Class BaseDados
     ''' <param name="ErrosRetorno">Retorna os erros processados em caso de falha de atualização.</param>
     ''' <returns>True para tabelas atualizadas com sucesso, False para erro no processamento.</returns>
     ''' <remarks></remarks>
-    Public Function DBAtualizaTabelas(ByRef ListaTabelas As Tabelas,
+    Public Function DBAtualizaTabelas(ByRef ListaTabelas As ITabelas,
                                       Optional ByRef ErrosRetorno As String = "",
                                       Optional funcExibirProgresso As EventHandler = Nothing) As Boolean
 
@@ -462,7 +481,7 @@ Public MustInherit Class BaseDados
     End Function
 
     Friend Overridable Sub AplicaIndice(ByVal NomeTabela As String, ByVal CampoIndice As String,
-                                          ByRef ErrosRetorno As String, ByRef listaIndicesApagados() As String)
+                                          Optional ByRef ErrosRetorno As String = "", Optional ByRef listaIndicesApagados() As String = Nothing)
 
         Me.TBExecutaSql(StringLookup.nw(-1217741334) & NomeTabela.ToLower & StringLookup.nw(-1217742637) & CampoIndice, ErrosRetorno, String.Empty, Nothing, True)
 
@@ -843,6 +862,29 @@ Public MustInherit Class BaseDados
         Return False
 
     End Function
+
+    ''' <summary>
+    ''' Verifica se um campo existe na tabela informada.
+    ''' </summary>
+    Public Function TBCampoExiste(ByVal NomeTabela As String, ByVal NomeCampo As String) As Boolean
+        Return ExisteCampo(NomeTabela, NomeCampo, True, String.Empty)
+    End Function
+
+    ''' <summary>
+    ''' Verifica se uma base de dados existe no servidor, pela lista de DBRetornaListaBaseDados.
+    ''' </summary>
+    Public Overridable Function DBBaseDadosExiste(ByVal NomeBaseDados As String) As Boolean
+        For Each nomeAtual As String In DBRetornaListaBaseDados()
+            If nomeAtual.Trim.Equals(NomeBaseDados.Trim, StringComparison.CurrentCultureIgnoreCase) Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Chamado pelos motores após gravar. BaseDados não guarda resultados em cache, então não há o que limpar aqui.
+    ''' </summary>
+    Protected Overridable Sub LimparCache()
+    End Sub
 
 #End Region
 
@@ -1579,7 +1621,7 @@ Public MustInherit Class BaseDados
     ''' <param name="listaTabelas">Define quantas e quais tabelas existem na estrutura.</param>
     ''' <param name="IncluirNomeTabela">Incluir o nome da tabela na consulta, normalmente sugerido para processamento de "JOIN" com duas ou mais tabelas.</param>
     ''' <returns>Retorna a descrição dos critérios.</returns>
-    Public Function DescreverCriterios(ByVal Sql As String, ByRef listaTabelas As Tabelas, Optional ByVal IncluirNomeTabela As Boolean = False) As String
+    Public Function DescreverCriterios(ByVal Sql As String, ByRef listaTabelas As ITabelas, Optional ByVal IncluirNomeTabela As Boolean = False) As String
         Dim converte As New SqlConverte()
         Return converte.DescreveCriterios(Sql, listaTabelas, IncluirNomeTabela)
 

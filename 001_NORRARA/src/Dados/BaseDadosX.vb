@@ -157,7 +157,7 @@ Namespace Dados
                                ByVal Criterio As String,
                                ByVal CamposRetorno As Object,
                                ByRef ObjetosRetorno As Object,
-                               Optional ByVal MoverPara As NORRARA.TiposMov = NORRARA.TiposMov.Primeiro,
+                               Optional ByVal MoverPara As Dados.TiposMov = Dados.TiposMov.Primeiro,
                                Optional ByVal CamposOrdenar As String = "",
                                Optional ByVal AgruparSemelhantes As Boolean = False,
                                Optional ByVal CriteriosAdicionais As String = "")
@@ -276,7 +276,7 @@ Namespace Dados
                                      ByVal NumeroAtual As Integer,
                                      ByVal CampoRetorno As String,
                                      ByRef ObjetoRetorno As Object,
-                                     Optional ByVal MoverPara As NORRARA.TiposMov = NORRARA.TiposMov.Primeiro,
+                                     Optional ByVal MoverPara As Dados.TiposMov = Dados.TiposMov.Primeiro,
                                      Optional ByVal CriteriosAdicionais As String = "")
             Try
                 Dim Valor As String = ""
@@ -428,7 +428,7 @@ Namespace Dados
         End Function
 
         Public Function TBGravaRegistro(ByVal NomeTabela As String,
-                                        ByRef Dados As NORRARA.CamposValores,
+                                        ByRef Dados As Dados.CamposValores,
                                         ByVal Criterios As String,
                                         Optional ByVal PerguntarAdicionar As Boolean = False,
                                         Optional ByVal PerguntarAlterar As Boolean = True,
@@ -504,7 +504,7 @@ Namespace Dados
 
         End Function
 
-        Public Function DescreverCriterios(ByVal Sql As String, ByRef Tabelas As Tabelas) As String
+        Public Function DescreverCriterios(ByVal Sql As String, ByRef Tabelas As ITabelas) As String
             Return Conexao.DescreverCriterios(Sql, Tabelas)
         End Function
 
@@ -563,7 +563,7 @@ Namespace Dados
             End If
         End Sub
 
-        Private Sub sGerarEventoLog(ByVal NomeTabela As String, ByVal Criterios As String, ByVal TipoLog As NORRARA.TiposLog, ByVal RegistrosAfetados As Integer, ByVal ObservEventos As String, ByVal SQL As String)
+        Private Sub sGerarEventoLog(ByVal NomeTabela As String, ByVal Criterios As String, ByVal TipoLog As Dados.TiposLog, ByVal RegistrosAfetados As Integer, ByVal ObservEventos As String, ByVal SQL As String)
             If GravarLogEventos AndAlso LCase$(NomeTabela) <> "tabgrupos" AndAlso LCase$(NomeTabela) <> "dbdadosinfo" AndAlso RegistrosAfetados > 0 AndAlso NomeTabela <> String.Empty Then
                 RaiseEvent LogEventos(Conexao, NomeTabela, Trim(LCase$(Criterios) & " : " & ObservEventos), TipoLog, SQL)
             End If

@@ -122,10 +122,27 @@ Namespace Dados
             ' Success is judged afterwards by ErrosRetorno being blank, so it must start empty.
             ErrosRetorno = String.Empty
             '### Cria a base de dados
-            MyBase.TBExecutaSql("create database " & NomeBaseDados.ToLower.Trim & " CHARACTER SET " & op, ErrosRetorno, String.Empty, Nothing, False)
+            Me.TBExecutaSql("create database " & NomeBaseDados.ToLower.Trim & " CHARACTER SET " & op, ErrosRetorno, String.Empty, Nothing, False)
             '###
 
             Return String.IsNullOrWhiteSpace(ErrosRetorno)
+
+        End Function
+
+        Friend Overrides Function ListaNomesIndices() As String()
+
+            Dim rs As Recordset = Nothing
+            Dim lista As New List(Of String)
+
+            If Me.TBExecutaSql("SELECT DISTINCT lower(index_name) FROM information_schema.statistics WHERE table_schema = DATABASE();", rs, String.Empty, String.Empty, Nothing, False) > 0 Then
+                Do While rs.EOF = False
+                    lista.Add(rs.Value(0).ToString)
+                    rs.MoveNext()
+                Loop
+                rs = Nothing
+            End If
+
+            Return lista.ToArray
 
         End Function
 
@@ -203,17 +220,17 @@ Namespace Dados
 
         End Function
 
-        Public Overrides Sub TBApagaIndice(ByVal NomeTabela As String, ByVal NomeIndice As String)
+        Friend Overrides Sub ApagarIndice(ByVal NomeTabela As String, ByVal NomeIndice As String)
 
             Dim strSql As String
 
             ' Both forms always run and their errors are discarded, so dropping an index that does
             ' not exist reports nothing.
             strSql = "DROP INDEX " & NomeIndice.ToLower & " ON " & NomeTabela.ToLower
-            MyBase.TBExecutaSql(strSql, String.Empty, String.Empty, Nothing, False)
+            Me.TBExecutaSql(strSql, String.Empty, String.Empty, Nothing, False)
 
             strSql = "ALTER TABLE " & NomeTabela.ToLower & " DROP INDEX " & NomeIndice.ToLower
-            MyBase.TBExecutaSql(strSql, String.Empty, String.Empty, Nothing, False)
+            Me.TBExecutaSql(strSql, String.Empty, String.Empty, Nothing, False)
 
         End Sub
 
@@ -223,7 +240,7 @@ Namespace Dados
 
                 ' The index is dropped first so that re-creating it under the same name does not
                 ' fail as a duplicate.
-                If ApagarAntes = True Then Me.TBApagaIndice(NomeTabela, NomeIndice)
+                If ApagarAntes = True Then Me.ApagarIndice(NomeTabela, NomeIndice)
 
                 Dim strSql As String = String.Empty
                 If Primario = True Then
@@ -234,7 +251,7 @@ Namespace Dados
                     strSql = "CREATE INDEX " & NomeIndice.ToLower & " ON " & NomeTabela.ToLower & "(" & CamposIndice.Replace(";"c, ","c) & ")"
                 End If
 
-                MyBase.TBExecutaSql(strSql, ErrosRetorno, String.Empty, Nothing, False)
+                Me.TBExecutaSql(strSql, ErrosRetorno, String.Empty, Nothing, False)
 
                 ' True only means no exception was thrown. A failed CREATE is reported only
                 ' through ErrosRetorno.
@@ -251,7 +268,7 @@ Namespace Dados
         ''' varchar carries no length here; callers append "(n)". decimal(1,0) holds only -9 to 9.
         ''' Unlisted types map to an empty string.
         ''' </summary>
-        Public Overrides Function DBTiposDadosDBParaType(ByVal TipoDados As IRecordset.TiposDadosDB) As String
+        Friend Overrides Function NomeTipoSql(ByVal TipoDados As TiposDadosDB) As String
 
             Select Case TipoDados
                 Case IRecordset.TiposDadosDB.dbAutoIncrement
@@ -281,20 +298,20 @@ Namespace Dados
         ''' whole names, is dropped. Its name is appended to the names already passed in, so the
         ''' caller can rebuild those indexes after the column changes.
         ''' </summary>
-        Friend Overrides Sub TBCamposLimpo(ByVal NomeTabela As String, ByVal NomeCampo As String, Optional ByRef ErrosRetorno As String = "", Optional ByRef indicesEncontrados() As String = Nothing)
+        Friend Overrides Sub AplicaIndice(ByVal NomeTabela As String, ByVal NomeCampo As String, Optional ByRef ErrosRetorno As String = "", Optional ByRef indicesEncontrados() As String = Nothing)
 
             Dim lst As New List(Of String)
             If indicesEncontrados IsNot Nothing AndAlso indicesEncontrados.Length > 0 Then
                 lst.AddRange(indicesEncontrados)
             End If
 
-            Dim listaIndices() As ITabelas.InfoIndice = Me.DBRetornaListaIndices(NomeTabela, ErrosRetorno)
+            Dim listaIndices() As ITabelas.InfoIndice = Me.ListarIndices(NomeTabela, ErrosRetorno)
             If listaIndices IsNot Nothing AndAlso listaIndices.Count > 0 Then
 
                 For Each i As ITabelas.InfoIndice In listaIndices
 
                     If i.Campos.ToLower.Split(";"c).Contains(NomeCampo.ToLower()) = True Then
-                        Me.TBApagaIndice(NomeTabela, i.Nome)
+                        Me.ApagarIndice(NomeTabela, i.Nome)
                         lst.Add(i.Nome)
                     End If
 
@@ -304,11 +321,11 @@ Namespace Dados
 
             indicesEncontrados = lst.ToArray
 
-            MyBase.TBCamposLimpo(NomeTabela, NomeCampo)
+            MyBase.AplicaIndice(NomeTabela, NomeCampo)
 
         End Sub
 
-        Protected Overrides Function TBAtualizaCampo(ByVal CampoExisteNoBanco As Boolean, ByVal CampoEstaDiferenteNoBanco As Boolean, ByVal NomeTabela As String, ByVal Campo As String, ByVal TipoCampo As NORRARA.Dados.IRecordset.TiposDadosDB, ByVal Tamanho As Short, ByRef ErrosRetorno As String, ByRef InfoCampoNoBanco As ITabelas.InfoCampo, ByRef listaIndicesApagados() As String) As Boolean
+        Protected Overrides Function TBAtualizaCampo(ByVal CampoExisteNoBanco As Boolean, ByVal CampoEstaDiferenteNoBanco As Boolean, ByVal NomeTabela As String, ByVal Campo As String, ByVal TipoCampo As TiposDadosDB, ByVal Tamanho As Integer, ByRef ErrosRetorno As String, ByRef InfoCampoNoBanco As ITabelas.InfoCampo, ByRef listaIndicesApagados() As String) As Boolean
 
             Try
 
@@ -335,14 +352,14 @@ Namespace Dados
                     ErrosRetorno = String.Empty
 
                     If TipoCampo = IRecordset.TiposDadosDB.dbAutoIncrement Then
-                        MyBase.TBExecutaSql("ALTER TABLE " & NomeTabela & " ADD " & Campo.ToLower & " int NOT NULL AUTO_INCREMENT PRIMARY KEY", ErrosRetorno, String.Empty, Nothing, False)
+                        Me.TBExecutaSql("ALTER TABLE " & NomeTabela & " ADD " & Campo.ToLower & " int NOT NULL AUTO_INCREMENT PRIMARY KEY", ErrosRetorno, String.Empty, Nothing, False)
                     Else
                         ' For dbText with Tamanho 50 this adds "varchar(50) default ''". A Tamanho
                         ' of zero or less adds no length.
-                        MyBase.TBExecutaSql("ALTER TABLE " & NomeTabela & " ADD " & Campo.ToLower & " " & Me.DBTiposDadosDBParaType(TipoCampo) & If(Tamanho <= 0, String.Empty, "(" & CInt(Tamanho) & ")") & " default " & strDefault, ErrosRetorno, String.Empty, Nothing, False)
+                        Me.TBExecutaSql("ALTER TABLE " & NomeTabela & " ADD " & Campo.ToLower & " " & Me.NomeTipoSql(TipoCampo) & If(Tamanho <= 0, String.Empty, "(" & CInt(Tamanho) & ")") & " default " & strDefault, ErrosRetorno, String.Empty, Nothing, False)
 
                         If ErrosRetorno Is Nothing Then
-                            MyBase.TBExecutaSql("UPDATE " & NomeTabela & " SET " & Campo & "=" & strDefault & " WHERE coalesce(" & Campo & ",-1) = -1", String.Empty, String.Empty, Nothing, False)
+                            Me.TBExecutaSql("UPDATE " & NomeTabela & " SET " & Campo & "=" & strDefault & " WHERE coalesce(" & Campo & ",-1) = -1", String.Empty, String.Empty, Nothing, False)
                         End If
                     End If
 
@@ -368,7 +385,7 @@ Namespace Dados
                         ErrosRetorno = String.Empty
 
                         '### Altera a definição do campo existente
-                        MyBase.TBExecutaSql("ALTER TABLE " & NomeTabela & " CHANGE " & Campo.ToLower & " " & Campo.ToLower & " " & Me.DBTiposDadosDBParaType(TipoCampo) & If(Tamanho <= 0, String.Empty, "(" & CInt(Tamanho) & ")") & " default " & strDefault, ErrosRetorno, String.Empty, Nothing, False)
+                        Me.TBExecutaSql("ALTER TABLE " & NomeTabela & " CHANGE " & Campo.ToLower & " " & Campo.ToLower & " " & Me.NomeTipoSql(TipoCampo) & If(Tamanho <= 0, String.Empty, "(" & CInt(Tamanho) & ")") & " default " & strDefault, ErrosRetorno, String.Empty, Nothing, False)
                         If String.IsNullOrWhiteSpace(ErrosRetorno) = False Then
 
                             Dim erroCancTran As String = String.Empty
@@ -412,7 +429,7 @@ Namespace Dados
 
             ErrosRetorno = String.Empty
 
-            MyBase.TBExecutaSql("OPTIMIZE TABLE " & Join(tabelas, ","), ErrosRetorno, String.Empty, Nothing, False)
+            Me.TBExecutaSql("OPTIMIZE TABLE " & Join(tabelas, ","), ErrosRetorno, String.Empty, Nothing, False)
 
             Return String.IsNullOrWhiteSpace(ErrosRetorno)
 
@@ -424,7 +441,7 @@ Namespace Dados
 
             ' Nothing is treated as an empty password. Single quotes are doubled, so O'k is sent
             ' as 'O''k'. Only the account at 'localhost' is changed.
-            MyBase.TBExecutaSql("SET PASSWORD FOR " & Me.Info.Usuario & "@'localhost'=PASSWORD('" & If(SenhaNova, String.Empty).Replace("'", "''") & "');", retorno, String.Empty, Nothing, False)
+            Me.TBExecutaSql("SET PASSWORD FOR " & Me.Info.Usuario & "@'localhost'=PASSWORD('" & If(SenhaNova, String.Empty).Replace("'", "''") & "');", retorno, String.Empty, Nothing, False)
 
             Return String.IsNullOrWhiteSpace(retorno)
 
@@ -503,7 +520,7 @@ Namespace Dados
         ''' merged, so rows (ix,a) and (ix,b) give one entry with Campos "a;b". The merged entry is
         ''' removed and added again, so it moves to the end of the list.
         ''' </summary>
-        Public Overrides Function DBRetornaListaIndices(ByVal NomeTabela As String, Optional ByRef ErrosRetorno As String = "") As ITabelas.InfoIndice()
+        Friend Overrides Function ListarIndices(ByVal NomeTabela As String, Optional ByRef ErrosRetorno As String = "") As ITabelas.InfoIndice()
 
             Try
 

@@ -161,12 +161,12 @@ Public NotInheritable Class BaseWebDB
         End Try
     End Function
 
-    Public Overrides Sub TBApagaIndice(ByVal NomeTabela As String, ByVal NomeIndice As String)
+    Friend Overrides Sub ApagarIndice(ByVal NomeTabela As String, ByVal NomeIndice As String)
         ' This throws instead of returning False, so callers must catch the exception.
         Throw New NotSupportedException("Base de dados web não permite alteração de tabelas")
     End Sub
 
-    Public Overrides Function DBTiposDadosDBParaType(ByVal TipoDados As IRecordset.TiposDadosDB) As String
+    Friend Overrides Function NomeTipoSql(ByVal TipoDados As TiposDadosDB) As String
         Throw New NotSupportedException("Base de dados web não permite criação de tabelas")
     End Function
 
@@ -179,7 +179,7 @@ Public NotInheritable Class BaseWebDB
         Return False
     End Function
 
-    Friend Overrides Sub DBVerificarBancoDados(Servidor As String, TokenId As String, Optional ByRef ErrosRetorno As String = "", Optional ByRef ListaErros() As String = Nothing)
+    Friend Sub DBVerificarBancoDados(Servidor As String, TokenId As String, Optional ByRef ErrosRetorno As String = "", Optional ByRef ListaErros() As String = Nothing)
         ErrosRetorno = "Não permitido em base de dados WebDb"
     End Sub
 
@@ -213,7 +213,7 @@ Public NotInheritable Class BaseWebDB
         End Try
     End Function
 
-    Protected Overrides Function TBAtualizaCampo(ByVal CampoExisteNoBanco As Boolean, ByVal CampoEstaDiferenteNoBanco As Boolean, ByVal NomeTabela As String, ByVal Campo As String, ByVal TipoCampo As IRecordset.TiposDadosDB, ByVal Tamanho As Short, ByRef ErrosRetorno As String, ByRef InfoCampoNoBanco As ITabelas.InfoCampo, ByRef listaIndicesApagados() As String) As Boolean
+    Protected Overrides Function TBAtualizaCampo(ByVal CampoExisteNoBanco As Boolean, ByVal CampoEstaDiferenteNoBanco As Boolean, ByVal NomeTabela As String, ByVal Campo As String, ByVal TipoCampo As TiposDadosDB, ByVal Tamanho As Integer, ByRef ErrosRetorno As String, ByRef InfoCampoNoBanco As ITabelas.InfoCampo, ByRef listaIndicesApagados() As String) As Boolean
         ErrosRetorno = "Não permitido em base de dados WebDb"
         Return False
     End Function
@@ -223,9 +223,13 @@ Public NotInheritable Class BaseWebDB
         Return False
     End Function
 
-    Public Overrides Function DBRetornaListaIndices(ByVal NomeTabela As String, Optional ByRef ErrosRetorno As String = "") As ITabelas.InfoIndice()
+    Friend Overrides Function ListarIndices(ByVal NomeTabela As String, Optional ByRef ErrosRetorno As String = "") As ITabelas.InfoIndice()
         ErrosRetorno = "Não permitido em base de dados WebDb"
         Return {}
+    End Function
+
+    Friend Overrides Function ListaNomesIndices() As String()
+        Return New String() {}
     End Function
 
 End Class

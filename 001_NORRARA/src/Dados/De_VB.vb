@@ -22,6 +22,34 @@ Namespace Dados
         Access = 0
         SqlServer
         SqLite = 3
+        MySql = 4
+        Oracle = 5
+        WebDb = 6
+        PostgreSQL = 7
+        Firebird = 8
+        MSAccess = Access
+        MSSQLServer = SqlServer
+        Postgres = PostgreSQL
+        Firebird_FB = Firebird
+    End Enum
+
+    ''' <summary>
+    ''' Same members and values as TiposDB (the name the table catalogues and InfoBaseDados use).
+    ''' </summary>
+    Public Enum TiposBaseDados
+        Nenhum = -1
+        Access = 0
+        SqlServer
+        SqLite = 3
+        MySql = 4
+        Oracle = 5
+        WebDb = 6
+        PostgreSQL = 7
+        Firebird = 8
+        MSAccess = Access
+        MSSQLServer = SqlServer
+        Postgres = PostgreSQL
+        Firebird_FB = Firebird
     End Enum
 
     ''' <summary>

@@ -1,4 +1,5 @@
 Namespace Dados
+Partial Class ITabelas
 Public Structure InfoCampo
     Public Nome As String
     Public Descricao As String
@@ -19,4 +20,5 @@ Public Structure InfoCampo
 
 
 End Structure
+End Class
 End Namespace

@@ -1,4 +1,5 @@
 Namespace Dados
+Partial Class ITabelas
 Public Structure InfoChaveEstrangeira
     ''' <summary>
     ''' Nome do campo na tabela
@@ -31,4 +32,5 @@ Public Structure InfoChaveEstrangeira
     End Function
 
 End Structure
+End Class
 End Namespace

@@ -1,4 +1,5 @@
 Namespace Dados
+Partial Class ITabelas
 
     ''' <summary>
     ''' Esta Struct tem a finalidade básica de atribuir uma nova estrutura de definição de índice
@@ -26,5 +27,5 @@ Namespace Dados
         Public Primario As Boolean
 
     End Structure
-
+End Class
 End Namespace

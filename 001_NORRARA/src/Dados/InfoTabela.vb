@@ -3,6 +3,7 @@ Option Explicit On
 Option Infer Off
 
 Namespace Dados
+Partial Class ITabelas
 
     ''' <summary>
     ''' Esta Classe tem a finalidade básica de atribuir uma nova estrutura de definição de tabela com os
@@ -184,5 +185,5 @@ Namespace Dados
         End Function
 
     End Class
-
- End Namespace
+End Class
+End Namespace

@@ -1,4 +1,5 @@
 Namespace Dados
+Partial Class ITabelas
     ''' <summary>
     ''' Name and SQL text of a view, used when comparing schemas.
     ''' </summary>
@@ -13,4 +14,5 @@ Namespace Dados
         End Sub
 
     End Class
+End Class
 End Namespace

@@ -1,6 +1,6 @@
 Namespace Dados
 <Security.SecuritySafeCritical()> Public NotInheritable Class SqlConverte
-    Private mTabelas As Tabelas
+    Private mTabelas As ITabelas
 
     Public Shared Function TypeParaTiposDadosDB(ByVal SystemType As Type, ByVal Tamanho As Integer, Optional ByVal AutoIncrement As Boolean = False) As TiposDadosDB
         ' AutoIncrement takes priority over both the type and the length.
@@ -48,7 +48,7 @@ Namespace Dados
         End Select
     End Function
 
-    Public Function DescreveCriterios(ByVal Sql As String, ByRef listaTabelas As Tabelas, Optional ByVal IncluirNomeTabela As Boolean = False) As String
+    Public Function DescreveCriterios(ByVal Sql As String, ByRef listaTabelas As ITabelas, Optional ByVal IncluirNomeTabela As Boolean = False) As String
         ' ProcessaParametroWhere reads this field while DescreveWhere runs, so it must be set
         ' before that call. Concurrent calls on one instance overwrite each other's table list.
         mTabelas = listaTabelas
@@ -132,7 +132,11 @@ Namespace Dados
 
 End Class
 
-<Security.SecuritySafeCritical()> Public MustInherit Class Tabelas
+''' <summary>
+''' Catálogo de tabelas e views. As estruturas InfoTabela, InfoCampo, InfoIndice, InfoView e InfoChaveEstrangeira
+''' estão aninhadas aqui (arquivos Info*.vb).
+''' </summary>
+<Security.SecuritySafeCritical()> Partial Public MustInherit Class ITabelas
     Protected VersaoCoreTabelas As Long = 0
     Protected listaTabelas As List(Of InfoTabela)
     Protected listaViews As List(Of InfoView)
@@ -406,5 +410,16 @@ End Class
     End Function
 #End Region
 
+End Class
+
+''' <summary>
+''' Nome usado pelos catálogos mais antigos; é o mesmo ITabelas.
+''' </summary>
+<Security.SecuritySafeCritical()> Public MustInherit Class Tabelas
+    Inherits ITabelas
+
+    Public Sub New(ByVal TipoBaseDados As TiposDB, ByVal CarLike As String, ByVal CarData As String, Optional ByVal MontarLista As Boolean = True)
+        MyBase.New(TipoBaseDados, CarLike, CarData, MontarLista)
+    End Sub
 End Class
 End Namespace
