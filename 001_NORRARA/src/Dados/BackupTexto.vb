@@ -1,10 +1,10 @@
 Imports System.IO
 Imports System.Text
 Imports System.Windows.Forms
-Imports NORRARA.Dados.Arquivos
-Imports NORRARA.Dados.ArquivosZip
-Imports NORRARA.Dados.Formatacao
-Imports NORRARA.Dados.Numeros
+Imports NORRARA.Arquivos
+Imports NORRARA.ArquivosZip
+Imports NORRARA.Formatacao
+Imports NORRARA.Numeros
 Imports NORRARA.Dados.SqlConverte
 Imports NORRARA.Strings
 

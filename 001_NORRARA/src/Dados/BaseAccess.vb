@@ -44,7 +44,7 @@ Namespace Dados
 
                 ' Only the .accdb extension, in any case, selects the ACE provider. Every other
                 ' file opens with Jet 4.0.
-                If RetornaExtensaoArquivo(NomeBaseDados, String.Empty).ToLower = ".accdb" Then vDriverDB = "Microsoft.ACE.OLEDB.12.0" Else vDriverDB = "Microsoft.JET.OLEDB.4.0"
+                If Arquivos.RetornaExtensaoArquivo(NomeBaseDados, String.Empty).ToLower = ".accdb" Then vDriverDB = "Microsoft.ACE.OLEDB.12.0" Else vDriverDB = "Microsoft.JET.OLEDB.4.0"
 
                 vStrBuilder.Add("Provider", vDriverDB)
                 vStrBuilder.Add("Data Source", NomeBaseDados)
@@ -83,15 +83,15 @@ Namespace Dados
 
         Public Overrides Function DBCriaBaseDados(ByVal NomeBaseDados As String, Optional ByRef ErrosRetorno As String = "") As Boolean
             ' An existing file is never overwritten.
-            If ArquivoExiste(NomeBaseDados, False) Then
+            If Arquivos.ArquivoExiste(NomeBaseDados, False) Then
                 ErrosRetorno = "Arquivo """ & NomeBaseDados & """ já existe."
                 DBCriaBaseDados = False
                 Exit Function
             End If
 
-            RecArquivo("activedataaccess.mdb", NomeBaseDados, Nothing)
+            Recursos.RecArquivo("activedataaccess.mdb", NomeBaseDados, Nothing)
             ' Success is judged only by whether the target file exists after RecArquivo.
-            DBCriaBaseDados = ArquivoExiste(NomeBaseDados, False)
+            DBCriaBaseDados = Arquivos.ArquivoExiste(NomeBaseDados, False)
         End Function
 
         Friend Overrides Function ListaNomesIndices() As String()
@@ -111,7 +111,7 @@ Namespace Dados
 
                 ' With ProcessarSQL False the text is run as given, which callers building their
                 ' own DDL rely on.
-                SQLPosProcessada = If(ProcessarSQL, StringSQL(SQL), SQL)
+                SQLPosProcessada = If(ProcessarSQL, ac.fg(SQL), SQL)
 
                 Dim vLinhasSQL = SqlAnalisa.DesmontaSqlLote(SQLPosProcessada)
 
@@ -400,12 +400,12 @@ Namespace Dados
 
                 ' Temporary files from an earlier run are removed so the copy and the compaction
                 ' can create them again.
-                If ArquivoExiste(vArquivoAssinaYTemp, False) Then ApagarArquivo(vArquivoAssinaYTemp, False, True, String.Empty)
-                If ArquivoExiste(vArquivoTemp, False) Then ApagarArquivo(vArquivoTemp, False, True, String.Empty)
+                If Arquivos.ArquivoExiste(vArquivoAssinaYTemp, False) Then Arquivos.ApagarArquivo(vArquivoAssinaYTemp, False, True, String.Empty)
+                If Arquivos.ArquivoExiste(vArquivoTemp, False) Then Arquivos.ApagarArquivo(vArquivoTemp, False, True, String.Empty)
 
                 ' A backup copy of the original is made before anything else and is left in place
                 ' after success.
-                CopiarArquivo(Info.BaseDados, vArquivoAssinaYTemp, True, True, String.Empty)
+                Arquivos.CopiarArquivo(Info.BaseDados, vArquivoAssinaYTemp, True, True, String.Empty)
 
                 Dim vJetEngine As Object
                 Dim vConexaoOrigem As String = "Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & Info.BaseDados & StringTable.nw(-1217741239) & Info.Usuario & StringTable.nw(-1217741223) & Info.Senha & StringTable.nw(-1217741187)
@@ -418,8 +418,8 @@ Namespace Dados
                 vJetEngine.GetType().InvokeMember("CompactDatabase", Reflection.BindingFlags.InvokeMethod, Nothing, vJetEngine, New Object() {vConexaoOrigem, vConexaoDestino})
 
                 ' The original is deleted only after the compaction has finished.
-                ApagarArquivo(Info.BaseDados, False, True, String.Empty)
-                RenomearArquivo(vArquivoTemp, Info.BaseDados, True, String.Empty)
+                Arquivos.ApagarArquivo(Info.BaseDados, False, True, String.Empty)
+                Arquivos.RenomearArquivo(vArquivoTemp, Info.BaseDados, True, String.Empty)
 
                 sucesso = True
             Catch ex As Exception
@@ -448,7 +448,7 @@ Namespace Dados
 
                 ' Only the view body goes through StringSQL. The full statement is run with
                 ' ProcessarSQL False, so it is not processed twice.
-                TBExecutaSql("CREATE VIEW " & NomeView & " AS " & StringSQL(SQLView), ErrosRetorno, String.Empty, Nothing, False)
+                TBExecutaSql("CREATE VIEW " & NomeView & " AS " & ac.fg(SQLView), ErrosRetorno, String.Empty, Nothing, False)
 
                 DBCriaView = String.IsNullOrWhiteSpace(ErrosRetorno)
             Catch ex As Exception

@@ -229,12 +229,12 @@ Namespace Dados
                             CType(ObjRet, DateTimePicker).Value = Tmp1.ValueDate(i)
                         ElseIf TypeOf ObjRet Is ItemText Then
                             CType(ObjRet, ItemText).Text = Tmp1.ValueStr(i)
-                        ElseIf TypeOf ObjRet Is ComboBox Then
-                            CType(ObjRet, ComboBox).SelectedIndex = Visual.Forms.LocalizaItemCombo(CType(ObjRet, ComboBox), Tmp1.Value(i).ToString, True, True, -1)
+                        ElseIf TypeOf ObjRet Is Windows.Forms.ComboBox Then
+                            CType(ObjRet, Windows.Forms.ComboBox).SelectedIndex = Visual.Forms.LocalizaItemCombo(CType(ObjRet, Windows.Forms.ComboBox), Tmp1.Value(i).ToString, True, True, -1)
                         ElseIf TypeOf ObjRet Is RadioButton Then
                             CType(ObjRet, RadioButton).Checked = Tmp1.ValueInteger(i) <> 0
-                        ElseIf TypeOf ObjRet Is TextBox Then
-                            CType(ObjRet, TextBox).Text = Tmp1.Value(i).ToString
+                        ElseIf TypeOf ObjRet Is Windows.Forms.TextBox Then
+                            CType(ObjRet, Windows.Forms.TextBox).Text = Tmp1.Value(i).ToString
                         ElseIf TypeOf ObjRet Is Control Then
                             CType(ObjRet, Control).Text = Tmp1.Value(i).ToString
                         ElseIf TypeOf ObjRet Is CampoVariavel Then
@@ -248,8 +248,8 @@ Namespace Dados
                         CType(ObjetosRetorno, DateTimePicker).Value = Tmp1.ValueDate(0)
                     ElseIf TypeOf ObjetosRetorno Is ItemText Then
                         CType(ObjetosRetorno, ItemText).Text = Tmp1.ValueStr(0)
-                    ElseIf TypeOf ObjetosRetorno Is ComboBox Then
-                        CType(ObjetosRetorno, ComboBox).SelectedIndex = Visual.Forms.LocalizaItemCombo(CType(ObjetosRetorno, ComboBox), Tmp1.Value(0).ToString, True, True, -1)
+                    ElseIf TypeOf ObjetosRetorno Is Windows.Forms.ComboBox Then
+                        CType(ObjetosRetorno, Windows.Forms.ComboBox).SelectedIndex = Visual.Forms.LocalizaItemCombo(CType(ObjetosRetorno, Windows.Forms.ComboBox), Tmp1.Value(0).ToString, True, True, -1)
                     ElseIf TypeOf ObjetosRetorno Is RadioButton Then
                         CType(ObjetosRetorno, RadioButton).Checked = Tmp1.ValueInteger(0) <> 0
                     ElseIf TypeOf ObjetosRetorno Is Control Then
@@ -305,8 +305,8 @@ Namespace Dados
                 Tmp1 = Nothing
 
                 If Valor.Length > 0 Then
-                    If TypeOf ObjetoRetorno Is ComboBox Then
-                        CType(ObjetoRetorno, ComboBox).SelectedIndex = Visual.Forms.LocalizaItemCombo(CType(ObjetoRetorno, ComboBox), Numeros.ValInt(Valor).ToString, True, True, -1)
+                    If TypeOf ObjetoRetorno Is Windows.Forms.ComboBox Then
+                        CType(ObjetoRetorno, Windows.Forms.ComboBox).SelectedIndex = Visual.Forms.LocalizaItemCombo(CType(ObjetoRetorno, Windows.Forms.ComboBox), Numeros.ValInt(Valor).ToString, True, True, -1)
                     ElseIf TypeOf ObjetoRetorno Is RadioButton Then
                         CType(ObjetoRetorno, RadioButton).Checked = Val(Valor) <> 0
                     Else

@@ -344,6 +344,57 @@ Namespace Dados
 
 #End Region
 
+#Region "Get com índice Integer"
+
+        ' Os índices chegam como Integer na maior parte das chamadas; estas sobrecargas repassam para as de Short,
+        ' para que Integer não fique entre Short e String na escolha da sobrecarga.
+
+        Public ReadOnly Property Value(ByVal FieldIndex As Integer) As Object
+            Get
+                Return Me.Value(CShort(FieldIndex))
+            End Get
+        End Property
+
+        Public ReadOnly Property ValueStr(ByVal FieldIndex As Integer) As String
+            Get
+                Return Me.ValueStr(CShort(FieldIndex))
+            End Get
+        End Property
+
+        Public ReadOnly Property FieldType(ByVal FieldIndex As Integer) As TiposDadosDB
+            Get
+                Return Me.FieldType(CShort(FieldIndex))
+            End Get
+        End Property
+
+        Public ReadOnly Property FieldSize(ByVal FieldIndex As Integer) As Short
+            Get
+                Return Me.FieldSize(CShort(FieldIndex))
+            End Get
+        End Property
+
+        Public Function ValueObject(ByVal FieldIndex As Integer) As Byte()
+            Return Me.ValueObject(CShort(FieldIndex))
+        End Function
+
+        Public Function ValueDate(ByVal FieldIndex As Integer) As Date
+            Return Me.ValueDate(CShort(FieldIndex))
+        End Function
+
+        Public Function ValueLong(ByVal FieldIndex As Integer) As Long
+            Return Me.ValueLong(CShort(FieldIndex))
+        End Function
+
+        Public Function ValueDouble(ByVal FieldIndex As Integer, Optional ByVal MaxDecimais As Integer = 9) As Double
+            Return Me.ValueDouble(CShort(FieldIndex), MaxDecimais)
+        End Function
+
+        Public Function ValueInteger(ByVal FieldIndex As Integer) As Integer
+            Return Me.ValueInteger(CShort(FieldIndex))
+        End Function
+
+#End Region
+
 #Region "Movimentação"
 
         ''' <summary>

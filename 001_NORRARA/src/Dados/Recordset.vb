@@ -264,7 +264,7 @@ Namespace Dados
         If r Is Nothing OrElse r.ToString.Length = 0 Then
           Return -1S
         Else
-          Return ValInt(r.ToString)
+          Return Numeros.ValInt(r.ToString)
         End If
       End Get
     End Property
@@ -397,7 +397,7 @@ Namespace Dados
           Dim retVal As Date
           ' Externalizado.
           Dim msGMTOffSet As String = String.Empty
-          retVal = CDateEx(sDataTemp, msGMTOffSet, False)
+          retVal = DataHora.CDateEx(sDataTemp, msGMTOffSet, False)
 
           ' Dates on or before 1/1/1753, the lowest SQL Server datetime, are not stored at all and
           ' read back as String.Empty. Stored dates become text in the current culture's short
@@ -767,7 +767,7 @@ Namespace Dados
         If ret Is Nothing OrElse ret.Length = 0 Then
           Return -1S
         Else
-          Return ValInt(ret)
+          Return Numeros.ValInt(ret)
         End If
       End Get
     End Property
@@ -896,7 +896,7 @@ Namespace Dados
             Dim retVal As Date
             ' Externalizado.
             Dim msGMTOffSet As String = String.Empty
-            retVal = CDateEx(sDataTemp, msGMTOffSet, False)
+            retVal = DataHora.CDateEx(sDataTemp, msGMTOffSet, False)
 
             ' Same date rule as Recordset: a date on or before 1/1/1753 is not written.
             If retVal > #1/1/1753# Then
