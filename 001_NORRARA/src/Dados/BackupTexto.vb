@@ -142,7 +142,7 @@ Public NotInheritable Class BackupTexto
                     Using fileStream = New FileStream(ArquivoTextoBackup, FileMode.Create)
                         Using sw = New StreamWriter(fileStream, Encoding.UTF8)
                             Dim GrandesDados As Boolean = (rs.RecordCount > 200000 OrElse rs.FieldCount > 80)   ' Nível de otimização
-                            rs.SaveIni(String.Empty, sw, GrandesDados)
+                            rs.ExportToIni(String.Empty, sw, GrandesDados)
                             sw.Flush()
                             sw.Close()
                         End Using
@@ -292,7 +292,7 @@ Public NotInheritable Class BackupTexto
                 If Arquivo.Length > 0 AndAlso Tabela.Length > 0 AndAlso lista.Length > 0 Then
 
                     Dim dsARQ As New Recordset()
-                    dsARQ.OpenIni(lista, ErrosRetorno)
+                    dsARQ.OpenFromIni(lista, ErrosRetorno)
                     Dim TotalRegistrosTabela As Integer = dsARQ.RecordCount
                     If Not TabelasBanco.Contains(Tabela) Then
                         ErrosRetorno = $"Tabela '{Tabela}' não existe ou a coluna indicada não existe."
@@ -338,7 +338,7 @@ Public NotInheritable Class BackupTexto
                             End If
                         Next
 
-                        PropBaseDados.TBGravaRegistro(Tabela, Campos, Valores, , True, ErrosRetorno)
+                        PropBaseDados.TBGravaRegistro(Tabela, Campos, Valores, String.Empty, True, ErrosRetorno)
 
                         dsARQ.MoveNext()
                         RaiseEvent Processando2($"Registro: {Texto2} ({J + 1} de {TotalRegistrosTabela})")

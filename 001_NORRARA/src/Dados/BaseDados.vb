@@ -306,7 +306,7 @@ Public MustInherit Class BaseDados
             'Cria as tabelas de dados.
             Dim I As Integer
             For I = 0 To ListaTabelas.TotalTabelas - 1
-                If Not DBCriaTabela(ListaTabelas.Item(I), ErrosRetorno) Then
+                If Not DBCriaTabela(ListaTabelas(I), ErrosRetorno) Then
                     ErrosRetorno = "Tabela: " & ListaTabelas(I).Nome & vbCrLf & ErrosRetorno & ")"
                     Return False
                 End If

@@ -580,7 +580,7 @@ Public NotInheritable Class BaseSqLite
         Try
             'apaga o resquicio de tabela ou view com este mesmo nome
             If ExisteView(NomeView) Then
-                Me.ApagaView(NomeView)
+                Me.ApagaView(NomeView, ErrosRetorno)
             End If
             '
             ErrosRetorno = String.Empty

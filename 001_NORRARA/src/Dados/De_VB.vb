@@ -27,14 +27,11 @@ Namespace Dados
         WebDb = 6
         PostgreSQL = 7
         Firebird = 8
-        MSAccess = Access
-        MSSQLServer = SqlServer
-        Postgres = PostgreSQL
-        Firebird_FB = Firebird
     End Enum
 
     ''' <summary>
-    ''' Same members and values as TiposDB (the name the table catalogues and InfoBaseDados use).
+    ''' Same members and values as TiposDB (the name the table catalogues and InfoBaseDados use), plus the
+    ''' other spellings those callers use for the same servers.
     ''' </summary>
     Public Enum TiposBaseDados
         Nenhum = -1
@@ -66,6 +63,8 @@ Namespace Dados
         dbObject = 11
         dbMemo = 12
         dbAutoIncrement = 13
+        dbLong = dbInteger
+        dbBoolean = dbInteger
     End Enum
 
     Public Enum TiposLog

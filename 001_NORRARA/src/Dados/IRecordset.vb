@@ -38,6 +38,8 @@ Namespace Dados
             dbObject = 11
             dbMemo = 12
             dbAutoIncrement = 13
+            dbLong = dbInteger
+            dbBoolean = dbInteger
         End Enum
 
         Protected iFieldCount As Short = 0

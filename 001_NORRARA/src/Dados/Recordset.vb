@@ -703,6 +703,23 @@ Namespace Dados
 
 #End Region
 
+    ''' <summary>
+    ''' Tabela de esquema dos campos carregados (ColumnName, ColumnOrdinal, ColumnSize, DataType), no formato de DbDataReader.GetSchemaTable.
+    ''' </summary>
+    Public ReadOnly Property DataTable As Data.DataTable
+      Get
+        Dim tabela As New Data.DataTable("SchemaTable")
+        tabela.Columns.Add("ColumnName", GetType(String))
+        tabela.Columns.Add("ColumnOrdinal", GetType(Integer))
+        tabela.Columns.Add("ColumnSize", GetType(Integer))
+        tabela.Columns.Add("DataType", GetType(Type))
+        For i As Short = 0 To CShort(Me.FieldCount - 1)
+          tabela.Rows.Add(Me.FieldName(i), CInt(i), CInt(Me.FieldSize(i)), SqlConverte.TiposDadosDBParaType(CType(Me.FieldType(i), TiposDadosDB)))
+        Next
+        Return tabela
+      End Get
+    End Property
+
   End Class
 
   ''' <summary>

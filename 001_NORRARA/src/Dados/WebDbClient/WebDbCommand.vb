@@ -205,7 +205,7 @@ Inherits System.Data.Common.DbCommand
             End If
             Throw New Exception(RetornoTexto)
         Else
-            pTransaction.Scripts.Add(Me.CommandText)
+            pTransaction._commands.Add(Me.CommandText)
             Return 0
         End If
     End Function

@@ -22,7 +22,7 @@ Inherits System.Data.Common.DbConnectionStringBuilder
 
 
     Public Shared Function GetTokenId(ByVal Info As String) As String
-        Dim Des As String = NORRARA.Seguranca.Cripto.DesCriptoPadrao(Info, "<chave-token>")
+        Dim Des As String = NORRARA.Seguranca.Cripto.DesCriptoPadrao(Info, "<chave-token>", False)
         Dim Ret As String = String.Empty
         Dim Ini As New ArquivosIni
         If Ini.CarregarIni(Split(Des, Chr(254), -1, CompareMethod.Binary), "", True) Then
