@@ -1680,7 +1680,12 @@ Public MustInherit Class BaseDados
             End If
 
             Dim sqLiteCommand As System.Data.SQLite.SQLiteCommand = vConexao.CreateCommand
-            sqLiteCommand.CommandText = "SELECT * FROM " & NomeTabela.Trim.ToLower & " WHERE type = 'table'"
+            If NomeTabela.Trim.Length = 0 Then
+                ' Lista de tabelas: só a coluna do nome (DBRetornaListaTabelas lê uma coluna no SQLite).
+                sqLiteCommand.CommandText = "SELECT name FROM sqlite_master WHERE type = 'table'"
+            Else
+                sqLiteCommand.CommandText = "SELECT * FROM " & NomeTabela.Trim.ToLower & " WHERE type = 'table'"
+            End If
             sqLiteCommand.CommandType = CommandType.Text
             dt = sqLiteCommand.ExecuteReader
 
@@ -1688,7 +1693,7 @@ Public MustInherit Class BaseDados
             dt = vConexao.GetSchema(NomeTabela).CreateDataReader
         Else
             Dim restrictions() As String = New String() {vInfo.BaseDados}
-            dt = vConexao.GetSchema("Columns", restrictions).CreateDataReader
+            dt = vConexao.GetSchema("Tables", restrictions).CreateDataReader
         End If
 
         Return dt

@@ -68,6 +68,8 @@ Namespace Dados
                     xBaseDados = New BaseSqlServer
                 Case TiposDB.SqLite
                     xBaseDados = New BaseSqLite
+                Case TiposDB.MySql
+                    xBaseDados = New BaseMySql
                 Case Else
                     xBaseDados = New BaseAccess
             End Select

@@ -95,7 +95,7 @@ Namespace Dados
                 End If
                 '###
 
-                cmd.CommandText = "set collation_connection = " & CharSet
+                cmd.CommandText = "SET NAMES " & CharSet
                 cmd.ExecuteNonQuery()
 
                 cmd.CommandText = "SET CHARACTER SET " & CharSet
@@ -143,6 +143,19 @@ Namespace Dados
             End If
 
             Return lista.ToArray
+
+        End Function
+
+        ''' <summary>
+        ''' Nome e tipo (BASE TABLE ou VIEW) de cada tabela da base aberta, nas duas colunas que DBRetornaListaTabelas e
+        ''' ListaViews leem.
+        ''' </summary>
+        Friend Overrides Function LerSchema(ByVal NomeTabela As String) As DbDataReader
+
+            Dim cmd As MySqlCommand = CType(Me.vConexao, MySqlConnection).CreateCommand
+            cmd.Transaction = CType(Me.TransacaoAtual, MySqlTransaction)
+            cmd.CommandText = "SELECT table_name, table_type FROM information_schema.tables WHERE table_schema = DATABASE()"
+            Return cmd.ExecuteReader
 
         End Function
 
@@ -497,7 +510,7 @@ Namespace Dados
                 End If
                 '###
 
-                cmd.CommandText = "set collation_connection = " & CharSet
+                cmd.CommandText = "SET NAMES " & CharSet
                 cmd.ExecuteNonQuery()
 
                 cmd.CommandText = "SET CHARACTER SET " & CharSet

@@ -169,6 +169,11 @@ Namespace Dados
                 Case TiposDB.SqLite
                     BD = New BaseSqLite
 
+                Case TiposDB.MySql
+                    BD = New BaseMySql
+                    ' MySQL is a server like SQL Server: no file to create.
+                    PodeCriarBase = False
+
                 Case TiposDB.Access
                     BD = New BaseAccess
 
