@@ -169,7 +169,7 @@ Public NotInheritable Class BaseSqLite
         Dim lt As New List(Of String)
         '
         Dim Rst As Recordset = Nothing
-        Dim SQL As String = "select lower(name) from sqlite_master where type='table' order by name"
+        Dim SQL As String = "select lower(name) from sqlite_master where type='index' order by name"
         Dim Err As String = String.Empty
         Dim SQLPos As String = String.Empty
         Dim Res As Integer = Me.TBExecutaSql(SQL, Rst, Err, SQLPos, Nothing, False)

@@ -57,7 +57,7 @@ Public NotInheritable Class BaseWebDB
         Try
             ' An empty server name falls back to the default host.
             If ((Servidor Is Nothing) OrElse (Servidor.Length = 0)) Then
-                Servidor = "dapawebdb.com"
+                Servidor = "localhost"
             End If
 
             Dim Parametros As New NORRARA.Dados.WebDbClient.WebDbConnectionStringBuilder()
