@@ -6,7 +6,7 @@ Imports NORRARA.ArquivosZip
 Imports NORRARA.Formatacao
 Imports NORRARA.Numeros
 Imports NORRARA.Dados.SqlConverte
-Imports NORRARA.Strings
+Imports NORRARA.Dados.TextosOcultos
 
 Namespace Dados
 ''' <summary>

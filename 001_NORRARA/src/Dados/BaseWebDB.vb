@@ -7,6 +7,11 @@ Public NotInheritable Class BaseWebDB
     Inherits BaseDados
 
     ''' <summary>
+    ''' Separador das linhas INI do token decifrado: o mesmo Chr(254) de WebDbConnectionStringBuilder.GetTokenId.
+    ''' </summary>
+    Private Const Splitter2 As Char = ChrW(254)
+
+    ''' <summary>
     ''' Licenca must be assigned before DBAbrir, which reads its fields to build the connection
     ''' string.
     ''' </summary>

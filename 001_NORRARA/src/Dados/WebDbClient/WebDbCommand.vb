@@ -300,7 +300,7 @@ Inherits System.Data.Common.DbCommand
         ConStrBuilder = Nothing
 
         Dim Saida As String = String.Empty 'Variável de processamento das mensagens de erro do envio
-        Dim ComplementoUrl As String = "" & CStr(WebDbMode) & "" & Geral.RetornaNomeMaquina()
+        Dim ComplementoUrl As String = "" & CStr(WebDbMode) & "" & Geral.NomeMaquina()
         Dim Hash As Byte() = Nothing
         Dim ErroLocal As String = String.Empty
         Dim SignatureMac As String = Seguranca.Hash.HashMD5(".php" & DataHora.DataHoraUtc0().ToString("HHmmss") & ChrW(250) & ComplementoUrl & ChrW(251),
