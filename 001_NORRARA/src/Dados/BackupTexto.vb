@@ -1,12 +1,12 @@
 Imports System.IO
 Imports System.Text
 Imports System.Windows.Forms
-Imports NORRARA.Dados.Arquivos
-Imports NORRARA.Dados.ArquivosZip
-Imports NORRARA.Dados.Formatacao
-Imports NORRARA.Dados.Numeros
+Imports NORRARA.Arquivos
+Imports NORRARA.ArquivosZip
+Imports NORRARA.Formatacao
+Imports NORRARA.Numeros
 Imports NORRARA.Dados.SqlConverte
-Imports NORRARA.Strings
+Imports NORRARA.Dados.TextosOcultos
 
 Namespace Dados
 ''' <summary>
@@ -142,7 +142,7 @@ Public NotInheritable Class BackupTexto
                     Using fileStream = New FileStream(ArquivoTextoBackup, FileMode.Create)
                         Using sw = New StreamWriter(fileStream, Encoding.UTF8)
                             Dim GrandesDados As Boolean = (rs.RecordCount > 200000 OrElse rs.FieldCount > 80)   ' Nível de otimização
-                            rs.SaveIni(String.Empty, sw, GrandesDados)
+                            rs.ExportToIni(String.Empty, sw, GrandesDados)
                             sw.Flush()
                             sw.Close()
                         End Using
@@ -201,7 +201,7 @@ Public NotInheritable Class BackupTexto
                                     Optional ByVal PerguntarNomeArquivo As Boolean = False, _
                                     Optional ByVal ExibirSelecaoTabelas As Boolean = True, _
                                     Optional ByRef ErrosRetorno As String = "", _
-                                    Optional ByRef listaTabelasSistema As Tabelas = Nothing) As Boolean
+                                    Optional ByRef listaTabelasSistema As ITabelas = Nothing) As Boolean
 
         Dim i As Integer
 
@@ -292,7 +292,7 @@ Public NotInheritable Class BackupTexto
                 If Arquivo.Length > 0 AndAlso Tabela.Length > 0 AndAlso lista.Length > 0 Then
 
                     Dim dsARQ As New Recordset()
-                    dsARQ.OpenIni(lista, ErrosRetorno)
+                    dsARQ.OpenFromIni(lista, ErrosRetorno)
                     Dim TotalRegistrosTabela As Integer = dsARQ.RecordCount
                     If Not TabelasBanco.Contains(Tabela) Then
                         ErrosRetorno = $"Tabela '{Tabela}' não existe ou a coluna indicada não existe."
@@ -338,7 +338,7 @@ Public NotInheritable Class BackupTexto
                             End If
                         Next
 
-                        PropBaseDados.TBGravaRegistro(Tabela, Campos, Valores, , True, ErrosRetorno)
+                        PropBaseDados.TBGravaRegistro(Tabela, Campos, Valores, String.Empty, True, ErrosRetorno)
 
                         dsARQ.MoveNext()
                         RaiseEvent Processando2($"Registro: {Texto2} ({J + 1} de {TotalRegistrosTabela})")

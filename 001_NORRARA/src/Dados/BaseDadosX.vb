@@ -68,6 +68,8 @@ Namespace Dados
                     xBaseDados = New BaseSqlServer
                 Case TiposDB.SqLite
                     xBaseDados = New BaseSqLite
+                Case TiposDB.MySql
+                    xBaseDados = New BaseMySql
                 Case Else
                     xBaseDados = New BaseAccess
             End Select
@@ -157,7 +159,7 @@ Namespace Dados
                                ByVal Criterio As String,
                                ByVal CamposRetorno As Object,
                                ByRef ObjetosRetorno As Object,
-                               Optional ByVal MoverPara As NORRARA.TiposMov = NORRARA.TiposMov.Primeiro,
+                               Optional ByVal MoverPara As Dados.TiposMov = Dados.TiposMov.Primeiro,
                                Optional ByVal CamposOrdenar As String = "",
                                Optional ByVal AgruparSemelhantes As Boolean = False,
                                Optional ByVal CriteriosAdicionais As String = "")
@@ -229,12 +231,12 @@ Namespace Dados
                             CType(ObjRet, DateTimePicker).Value = Tmp1.ValueDate(i)
                         ElseIf TypeOf ObjRet Is ItemText Then
                             CType(ObjRet, ItemText).Text = Tmp1.ValueStr(i)
-                        ElseIf TypeOf ObjRet Is ComboBox Then
-                            CType(ObjRet, ComboBox).SelectedIndex = Visual.Forms.LocalizaItemCombo(CType(ObjRet, ComboBox), Tmp1.Value(i).ToString, True, True, -1)
+                        ElseIf TypeOf ObjRet Is Windows.Forms.ComboBox Then
+                            CType(ObjRet, Windows.Forms.ComboBox).SelectedIndex = Visual.Forms.LocalizaItemCombo(CType(ObjRet, Windows.Forms.ComboBox), Tmp1.Value(i).ToString, True, True, -1)
                         ElseIf TypeOf ObjRet Is RadioButton Then
                             CType(ObjRet, RadioButton).Checked = Tmp1.ValueInteger(i) <> 0
-                        ElseIf TypeOf ObjRet Is TextBox Then
-                            CType(ObjRet, TextBox).Text = Tmp1.Value(i).ToString
+                        ElseIf TypeOf ObjRet Is Windows.Forms.TextBox Then
+                            CType(ObjRet, Windows.Forms.TextBox).Text = Tmp1.Value(i).ToString
                         ElseIf TypeOf ObjRet Is Control Then
                             CType(ObjRet, Control).Text = Tmp1.Value(i).ToString
                         ElseIf TypeOf ObjRet Is CampoVariavel Then
@@ -248,8 +250,8 @@ Namespace Dados
                         CType(ObjetosRetorno, DateTimePicker).Value = Tmp1.ValueDate(0)
                     ElseIf TypeOf ObjetosRetorno Is ItemText Then
                         CType(ObjetosRetorno, ItemText).Text = Tmp1.ValueStr(0)
-                    ElseIf TypeOf ObjetosRetorno Is ComboBox Then
-                        CType(ObjetosRetorno, ComboBox).SelectedIndex = Visual.Forms.LocalizaItemCombo(CType(ObjetosRetorno, ComboBox), Tmp1.Value(0).ToString, True, True, -1)
+                    ElseIf TypeOf ObjetosRetorno Is Windows.Forms.ComboBox Then
+                        CType(ObjetosRetorno, Windows.Forms.ComboBox).SelectedIndex = Visual.Forms.LocalizaItemCombo(CType(ObjetosRetorno, Windows.Forms.ComboBox), Tmp1.Value(0).ToString, True, True, -1)
                     ElseIf TypeOf ObjetosRetorno Is RadioButton Then
                         CType(ObjetosRetorno, RadioButton).Checked = Tmp1.ValueInteger(0) <> 0
                     ElseIf TypeOf ObjetosRetorno Is Control Then
@@ -276,7 +278,7 @@ Namespace Dados
                                      ByVal NumeroAtual As Integer,
                                      ByVal CampoRetorno As String,
                                      ByRef ObjetoRetorno As Object,
-                                     Optional ByVal MoverPara As NORRARA.TiposMov = NORRARA.TiposMov.Primeiro,
+                                     Optional ByVal MoverPara As Dados.TiposMov = Dados.TiposMov.Primeiro,
                                      Optional ByVal CriteriosAdicionais As String = "")
             Try
                 Dim Valor As String = ""
@@ -305,8 +307,8 @@ Namespace Dados
                 Tmp1 = Nothing
 
                 If Valor.Length > 0 Then
-                    If TypeOf ObjetoRetorno Is ComboBox Then
-                        CType(ObjetoRetorno, ComboBox).SelectedIndex = Visual.Forms.LocalizaItemCombo(CType(ObjetoRetorno, ComboBox), Numeros.ValInt(Valor).ToString, True, True, -1)
+                    If TypeOf ObjetoRetorno Is Windows.Forms.ComboBox Then
+                        CType(ObjetoRetorno, Windows.Forms.ComboBox).SelectedIndex = Visual.Forms.LocalizaItemCombo(CType(ObjetoRetorno, Windows.Forms.ComboBox), Numeros.ValInt(Valor).ToString, True, True, -1)
                     ElseIf TypeOf ObjetoRetorno Is RadioButton Then
                         CType(ObjetoRetorno, RadioButton).Checked = Val(Valor) <> 0
                     Else
@@ -428,7 +430,7 @@ Namespace Dados
         End Function
 
         Public Function TBGravaRegistro(ByVal NomeTabela As String,
-                                        ByRef Dados As NORRARA.CamposValores,
+                                        ByRef Dados As Dados.CamposValores,
                                         ByVal Criterios As String,
                                         Optional ByVal PerguntarAdicionar As Boolean = False,
                                         Optional ByVal PerguntarAlterar As Boolean = True,
@@ -504,7 +506,7 @@ Namespace Dados
 
         End Function
 
-        Public Function DescreverCriterios(ByVal Sql As String, ByRef Tabelas As Tabelas) As String
+        Public Function DescreverCriterios(ByVal Sql As String, ByRef Tabelas As ITabelas) As String
             Return Conexao.DescreverCriterios(Sql, Tabelas)
         End Function
 
@@ -563,7 +565,7 @@ Namespace Dados
             End If
         End Sub
 
-        Private Sub sGerarEventoLog(ByVal NomeTabela As String, ByVal Criterios As String, ByVal TipoLog As NORRARA.TiposLog, ByVal RegistrosAfetados As Integer, ByVal ObservEventos As String, ByVal SQL As String)
+        Private Sub sGerarEventoLog(ByVal NomeTabela As String, ByVal Criterios As String, ByVal TipoLog As Dados.TiposLog, ByVal RegistrosAfetados As Integer, ByVal ObservEventos As String, ByVal SQL As String)
             If GravarLogEventos AndAlso LCase$(NomeTabela) <> "tabgrupos" AndAlso LCase$(NomeTabela) <> "dbdadosinfo" AndAlso RegistrosAfetados > 0 AndAlso NomeTabela <> String.Empty Then
                 RaiseEvent LogEventos(Conexao, NomeTabela, Trim(LCase$(Criterios) & " : " & ObservEventos), TipoLog, SQL)
             End If
