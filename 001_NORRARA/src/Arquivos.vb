@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports System.Text
 
 ''' <summary>Rotinas de arquivos e pastas.</summary>
@@ -135,6 +135,11 @@ Public NotInheritable Class Arquivos
             CriarPasta(Pasta)
         End If
         Return Pasta
+    End Function
+
+    ''' <summary>Pasta temporária do sistema, com o separador ao fim.</summary>
+    Public Shared Function RetornaWindowsTemp() As String
+        Return RetornaPastaTemp()
     End Function
 
     Public Shared Function RetornaPastaDesktop() As String
@@ -305,13 +310,13 @@ Public NotInheritable Class Arquivos
     End Function
 
     ''' <summary>Renomeia (move) o arquivo, substituindo o destino.</summary>
-    Public Shared Function RenomearArquivo(Origem As String, Destino As String, Optional ByRef ErrosRetorno As String = "") As Boolean
+    Public Shared Function RenomearArquivo(Origem As String, Destino As String, Optional ExibirErros As Boolean = False, Optional ByRef ErrosRetorno As String = "") As Boolean
         Try
             If ArquivoExiste(Destino) Then File.Delete(Destino)
             File.Move(Origem, Destino)
             Return True
         Catch ex As Exception
-            ErrosRetorno = ex.Message
+            TrataErro(ex, ExibirErros, ErrosRetorno)
             Return False
         End Try
     End Function
