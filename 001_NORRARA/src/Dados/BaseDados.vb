@@ -494,6 +494,8 @@ Public MustInherit Class BaseDados
     ''' <summary>
     ''' Método para criar a tabela utilizando o Database.
     ''' </summary>
+    Private Const CampoProvisorio As String = "norrara_provisorio"
+
     Public Function DBCriaTabela(ByVal Estrutura As InfoTabela,
                                  Optional ByRef ErrosRetorno As String = "") As Boolean
         Try
@@ -506,6 +508,9 @@ Public MustInherit Class BaseDados
 
             If bPrecisaCriarTabela Then
                 TBExecutaSql("DROP TABLE IF EXISTS " & nomeTab & ";", ErrosRetorno, String.Empty, Nothing, True)
+                If Not String.IsNullOrWhiteSpace(ErrosRetorno) Then Throw New Exception(ErrosRetorno)
+                ' A tabela nasce com uma coluna provisória; os campos entram pelo TBAtualizaCampo abaixo e a provisória sai no fim.
+                TBExecutaSql("CREATE TABLE " & nomeTab & " (" & CampoProvisorio & " INTEGER)", ErrosRetorno, String.Empty, Nothing, False)
                 If Not String.IsNullOrWhiteSpace(ErrosRetorno) Then Throw New Exception(ErrosRetorno)
             Else
                 'Listar os índices que existem de antemão
@@ -567,8 +572,8 @@ Public MustInherit Class BaseDados
 
             End If
 
-            If ExisteCampo(nomeTab, "codigo", False, String.Empty) Then
-                AplicaIndice(nomeTab, "codigo", String.Empty, Nothing)
+            If ExisteCampo(nomeTab, CampoProvisorio, False, String.Empty) Then
+                AplicaIndice(nomeTab, CampoProvisorio, String.Empty, Nothing)
             End If
 
             Return True
