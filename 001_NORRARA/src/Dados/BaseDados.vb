@@ -492,10 +492,13 @@ Public MustInherit Class BaseDados
 #Region "Criar tabelas via componentes NORRARA.Dados"
 
     ''' <summary>
-    ''' Método para criar a tabela utilizando o Database.
+    ''' Coluna com que DBCriaTabela cria uma tabela nova; sai depois que os campos foram incluídos.
     ''' </summary>
     Private Const CampoProvisorio As String = "norrara_provisorio"
 
+    ''' <summary>
+    ''' Método para criar a tabela utilizando o Database.
+    ''' </summary>
     Public Function DBCriaTabela(ByVal Estrutura As InfoTabela,
                                  Optional ByRef ErrosRetorno As String = "") As Boolean
         Try
@@ -509,7 +512,7 @@ Public MustInherit Class BaseDados
             If bPrecisaCriarTabela Then
                 TBExecutaSql("DROP TABLE IF EXISTS " & nomeTab & ";", ErrosRetorno, String.Empty, Nothing, True)
                 If Not String.IsNullOrWhiteSpace(ErrosRetorno) Then Throw New Exception(ErrosRetorno)
-                ' A tabela nasce com uma coluna provisória; os campos entram pelo TBAtualizaCampo abaixo e a provisória sai no fim.
+                ' A tabela nasce com uma coluna provisória; os campos entram pelo TBAtualizaCampo abaixo e a provisória sai antes dos índices.
                 TBExecutaSql("CREATE TABLE " & nomeTab & " (" & CampoProvisorio & " INTEGER)", ErrosRetorno, String.Empty, Nothing, False)
                 If Not String.IsNullOrWhiteSpace(ErrosRetorno) Then Throw New Exception(ErrosRetorno)
             Else
@@ -560,6 +563,11 @@ Public MustInherit Class BaseDados
 
             Next
 
+            ' Antes dos índices: no SQLite a remoção da coluna recria a tabela sem eles.
+            If ExisteCampo(nomeTab, CampoProvisorio, False, String.Empty) Then
+                AplicaIndice(nomeTab, CampoProvisorio, String.Empty, Nothing)
+            End If
+
             If Estrutura.Indices IsNot Nothing Then
                 'Monta o índice.
                 For Each _indice As InfoIndice In Estrutura.Indices
@@ -570,10 +578,6 @@ Public MustInherit Class BaseDados
 
                 Next
 
-            End If
-
-            If ExisteCampo(nomeTab, CampoProvisorio, False, String.Empty) Then
-                AplicaIndice(nomeTab, CampoProvisorio, String.Empty, Nothing)
             End If
 
             Return True

@@ -334,7 +334,8 @@ Namespace Dados
 
             indicesEncontrados = lst.ToArray
 
-            MyBase.AplicaIndice(NomeTabela, NomeCampo)
+            ' Remove a coluna (o SQL da versão base é guardado por chave e não serve aqui).
+            Me.TBExecutaSql("ALTER TABLE " & NomeTabela.ToLower & " DROP COLUMN " & NomeCampo.ToLower, ErrosRetorno, String.Empty, Nothing, False)
 
         End Sub
 

@@ -639,7 +639,9 @@ Public NotInheritable Class BaseSqLite
         Info = New List(Of InfoIndice)
         Dim IdxList As New List(Of String)
         Dim Cmd As SQLiteCommand = db.CreateCommand
-        Cmd.CommandText = "PRAGMA index_list(" & LiteralSql(TableName.ToLower) & ")"
+        ' PRAGMA index_list has no "sql" column; the definitions read below are in sqlite_master. Automatic indexes
+        ' (UNIQUE/PRIMARY KEY constraints) have no sql there and are left out.
+        Cmd.CommandText = "SELECT name, sql FROM sqlite_master WHERE type = 'index' AND sql IS NOT NULL AND tbl_name = " & LiteralSql(TableName.ToLower) & " COLLATE NOCASE"
         Cmd.CommandType = System.Data.CommandType.Text
         Dim Reader As SQLiteDataReader = Cmd.ExecuteReader
         Dim oName As Integer = Reader.GetOrdinal("name")
