@@ -446,9 +446,9 @@ Public NotInheritable Class Arquivos
         End Try
     End Function
 
-    ''' <summary>Lê um valor de arquivo INI (ArquivosIniApi.LeINI).</summary>
-    Public Shared Function LerINI(Secao As String, Chave As String, ArquivoIni As String, Optional ChaveCripto As String = "") As String
-        Return ArquivosIniApi.LeINI(Secao, Chave, ArquivoIni, False, ChaveCripto)
+    ''' <summary>Lê um valor de arquivo INI, ou ValorPadrao se a seção ou a chave faltam.</summary>
+    Public Shared Function LerINI(Secao As String, Chave As String, ArquivoIni As String, Optional ValorPadrao As String = "") As String
+        Return Kernel32.GetPrivateProfileString(Secao, Chave, ValorPadrao, ArquivoIni)
     End Function
 #End Region
 

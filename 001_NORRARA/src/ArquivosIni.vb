@@ -8,12 +8,6 @@ Partial Public NotInheritable Class ArquivosIni
     'Variaveis Privadas
     Private _ArquivoIni As New Dictionary(Of String, IniEntry)
 
-    ''' <summary>
-    ''' Auto makes the runtime choose the ANSI or Unicode entry point and marshal the strings to
-    ''' match.
-    ''' </summary>
-    Private Declare Auto Function WritePrivateProfileString Lib "Kernel32" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-
 #Region "Classes internas"
 
     Partial Private Structure IniEntry

@@ -4,14 +4,6 @@ Imports NORRARA.Seguranca
 Public NotInheritable Class ArquivosIniApi
 
     ''' <summary>
-    ''' Returns zero when the write fails.
-    ''' </summary>
-    Private Declare Auto Function WritePrivateProfileString Lib "Kernel32" (ByVal lpAppName As String,
-        ByVal lpKeyName As String,
-        ByVal lpString As String,
-        ByVal lpFileName As String) As Integer
-
-    ''' <summary>
     ''' Grava o valor duma chave
     ''' </summary>
     ''' <param name="ChaveCripto">Se informado (!= vazia) criptografa a Secao, chave e valor, não criptografar o ArquivoInit</param>

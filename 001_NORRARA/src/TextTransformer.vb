@@ -263,7 +263,8 @@ Friend NotInheritable Class TextTransformer
     ''' Builds a new dictionary on every call, so changes by one caller do not reach another.
     ''' </summary>
     Private Shared Function GetFunctionSynonyms() As Dictionary(Of String, String)
-        Return New Dictionary(Of String, String) From {{"", ""}, {"", ""}, {"", ""}, {"", ""}, {"", ""}, {"", ""}}
+        ' The synonym names are blank in this copy of the code; a blank key can't be added six times.
+        Return New Dictionary(Of String, String)
     End Function
 
     Private Shared Function ReplaceFinalFunctions(ByVal text As String) As String

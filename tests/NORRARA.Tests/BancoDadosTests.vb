@@ -1,0 +1,89 @@
+Imports NORRARA.Dados
+
+''' <summary>Banco de dados pelo BaseDadosX: SQLite em arquivo e MariaDB pelo BaseMySql.</summary>
+Public Class BancoDadosTests
+
+    Private Shared Function NovoArquivo(extensao As String) As String
+        Return Path.Combine(Path.GetTempPath(), "norrara-" & Guid.NewGuid().ToString("N") & extensao)
+    End Function
+
+    Private Shared Sub GravaELe(db As BaseDadosX, parametros As System.Data.Common.DbParameterCollection)
+        Dim t As New ITabelas.InfoTabela
+        t.Nome = "clientes"
+        t.Campos.Add(ITabelas.InfoCampo.Criar("codigo", TiposDadosDB.dbInteger))
+        t.Campos.Add(ITabelas.InfoCampo.Criar("nome", TiposDadosDB.dbText, 50))
+        t.Campos.Add(ITabelas.InfoCampo.Criar("saldo", TiposDadosDB.dbDouble))
+        Dim erros As String = ""
+        Assert.True(db.Conexao.DBCriaTabela(t, erros), erros)
+        Assert.Contains("clientes", db.Conexao.DBRetornaListaTabelas().Select(Function(n) n.ToLower()))
+
+        Dim cmd = db.Conexao.Conexao.CreateCommand()
+        For Each par In {New Object() {"@c", 1}, New Object() {"@n", "Ana d'Ávila"}, New Object() {"@s", 10.5}}
+            Dim p = cmd.CreateParameter() : p.ParameterName = CStr(par(0)) : p.Value = par(1) : parametros.Add(p)
+        Next
+        db.Conexao.TBExecutaSql("INSERT INTO clientes (codigo, nome, saldo) VALUES (@c, @n, @s)", erros, "", parametros, False)
+        Assert.Equal("", erros)
+
+        Dim rs As Recordset = Nothing
+        Assert.Equal(1, db.TBExecutaSql("select codigo, nome, saldo from clientes order by codigo", rs, erros, False))
+        Assert.Equal(1, rs.RecordCount)
+        Assert.Equal(1, rs.ValueInteger(0))
+        Assert.Equal("Ana d'Ávila", rs.ValueStr("nome"))
+        Assert.Equal(10.5, rs.ValueDouble("saldo"))
+        Assert.Equal("Ana d'Ávila", db.TBLerCampoTabela("nome", "clientes", "codigo = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub SQLite_CriaTabelaGravaELeRegistros()
+        Dim arquivo = NovoArquivo(".db")
+        Dim db As New BaseDadosX()
+        Dim erros As String = ""
+        Assert.True(db.DBAbrir(arquivo, "", "", False, "", "", TiposDB.SqLite, False, True, "Latin1", False, erros), erros)
+        Try
+            GravaELe(db, New System.Data.SQLite.SQLiteCommand().Parameters)
+        Finally
+            db.DBFechar()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MariaDB_CriaTabelaGravaELeRegistros()
+        If Environment.GetEnvironmentVariable("TEST_MYSQL") <> "1" Then Return
+        Dim nome = "norrara_" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim db As New BaseDadosX()
+        Assert.True(db.DBAbrir("mysql", "root", "test", False, "", "127.0.0.1", TiposDB.MySql))
+        db.TBExecutaSql("CREATE DATABASE " & nome, False)
+        db.DBFechar()
+        Assert.True(db.DBAbrir(nome, "root", "test", False, "", "127.0.0.1", TiposDB.MySql, False, True, "utf8"))
+        Try
+            GravaELe(db, New MySql.Data.MySqlClient.MySqlCommand().Parameters)
+        Finally
+            db.TBExecutaSql("DROP DATABASE " & nome, False)
+            db.DBFechar()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ConexaoRuim_NaoAbreEDevolveOErro()
+        Dim db As New BaseDadosX()
+        Dim erros As String = ""
+        Assert.False(db.DBAbrir("nada", "root", "errada", False, "", "127.0.0.1:1", TiposDB.MySql, True, True, "Latin1", False, erros))
+        Assert.NotEqual("", erros)
+        Assert.False(db.DBConectado())
+    End Sub
+
+    <Fact>
+    Public Sub TabelaInexistente_ConsultaFalhaComErro()
+        Dim db As New BaseDadosX()
+        Assert.True(db.DBAbrir(NovoArquivo(".db"), "", "", False, "", "", TiposDB.SqLite))
+        Try
+            Dim rs As Recordset = Nothing
+            Dim erros As String = ""
+            db.TBExecutaSql("select * from NaoExiste", rs, erros, False)
+            Assert.Contains("NaoExiste", erros)
+        Finally
+            db.DBFechar()
+        End Try
+    End Sub
+
+End Class

@@ -1,0 +1,49 @@
+''' <summary>E-mail pelo SmtpClientSSL e PDF pelo PDFCreator.</summary>
+Public Class EnvioTests
+
+    <Fact>
+    Public Sub Smtp_EnviaAoServidorLocal()
+        If Environment.GetEnvironmentVariable("TEST_SMTP") <> "1" Then Return
+        Dim assunto = "Teste " & Guid.NewGuid().ToString("N")
+        Dim erros As String = ""
+        Dim smtp As New Rede.Mail.SmtpClientSSL
+        Assert.True(smtp.EnviarEmailSmtp("127.0.0.1", "rotina@teste.example", "", "destino@teste.example", assunto, "Corpo do e-mail", Nothing, erros, 2525, TriState.False), erros)
+        Dim pasta = Environment.GetEnvironmentVariable("SMTP_MAILDIR")
+        If pasta IsNot Nothing Then
+            Assert.Contains(Directory.GetFiles(Path.Combine(pasta, "new")), Function(f) File.ReadAllText(f).Contains(assunto))
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub Smtp_SemDestinoOuServidorFalhaComMensagem()
+        Dim smtp As New Rede.Mail.SmtpClientSSL
+        Dim erros As String = ""
+        Assert.False(smtp.EnviarEmailSmtp("127.0.0.1", "a@b.example", "", "", "x", "y", Nothing, erros))
+        Assert.NotEqual("", erros)
+        erros = ""
+        Assert.False(smtp.EnviarEmailSmtp("", "a@b.example", "", "c@d.example", "x", "y", Nothing, erros))
+        Assert.NotEqual("", erros)
+    End Sub
+
+    ''' <summary>
+    ''' The PDF syntax that PDFCreator writes (objects, fonts, xref) comes from hidden strings, so the file is not a
+    ''' readable PDF yet; the test shows the document written with the page text in it.
+    ''' </summary>
+    <Fact>
+    Public Sub PdfCreator_EscreveODocumentoComOTexto()
+        Dim arquivo = Path.Combine(Path.GetTempPath(), "norrara-" & Guid.NewGuid().ToString("N") & ".pdf")
+        Dim pdf As New PDF.PDFCreator
+        pdf.PDFInit()
+        pdf.FileName = arquivo
+        pdf.PDFBeginDoc()
+        pdf.PDFTextOut("Relatorio de teste", 20, 20)
+        pdf.PDFEndPage()
+        pdf.PDFNewPage()
+        pdf.PDFTextOut("Segunda pagina", 20, 20)
+        pdf.PDFEndDoc()
+        Dim conteudo = File.ReadAllText(arquivo, Text.Encoding.GetEncoding(1252))
+        Assert.Contains("Relatorio de teste", conteudo)
+        Assert.Contains("Segunda pagina", conteudo)
+    End Sub
+
+End Class
