@@ -67,7 +67,7 @@ Public Class BancoDadosTests
     Public Sub ConexaoRuim_NaoAbreEDevolveOErro()
         Dim db As New BaseDadosX()
         Dim erros As String = ""
-        Assert.False(db.DBAbrir("nada", "root", "errada", False, "", "127.0.0.1:1", TiposDB.MySql, True, True, "Latin1", False, erros))
+        Assert.False(db.DBAbrir("nada", "root", "errada", False, "", "127.0.0.1", TiposDB.MySql, True, True, "Latin1", False, erros))
         Assert.NotEqual("", erros)
         Assert.False(db.DBConectado())
     End Sub
