@@ -7,7 +7,7 @@ Public Class EnvioTests
         Dim assunto = "Teste " & Guid.NewGuid().ToString("N")
         Dim erros As String = ""
         Dim smtp As New Rede.Mail.SmtpClientSSL
-        Assert.True(smtp.EnviarEmailSmtp("127.0.0.1", "rotina@teste.example", "", "destino@teste.example", assunto, "Corpo do e-mail", Nothing, erros, 2525, TriState.False), erros)
+        Assert.True(smtp.EnviarEmailSmtp("127.0.0.1", "rotina@teste.example", "", "destino@teste.example", assunto, "Corpo do e-mail", Nothing, erros, CInt(If(Environment.GetEnvironmentVariable("SMTP_PORT"), "2525")), TriState.False), erros)
         Dim pasta = Environment.GetEnvironmentVariable("SMTP_MAILDIR")
         If pasta IsNot Nothing Then
             Assert.Contains(Directory.GetFiles(Path.Combine(pasta, "new")), Function(f) File.ReadAllText(f).Contains(assunto))
