@@ -2,6 +2,56 @@ Namespace My
 
     Partial Friend NotInheritable Class MySettings
         Inherits Global.System.Configuration.ApplicationSettingsBase
+
+        Private Shared defaultInstance As MySettings = CType(Global.System.Configuration.ApplicationSettingsBase.Synchronized(New MySettings()), MySettings)
+
+        Public Shared ReadOnly Property [Default]() As MySettings
+            Get
+                Return defaultInstance
+            End Get
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property dirSmartExport() As String
+            Get
+                Return CType(Me("dirSmartExport"),String)
+            End Get
+            Set
+                Me("dirSmartExport") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public ReadOnly Property QUAVOTRA_ws_nfse_rs_caxias_nfse_ServicosPortService() As String
+            Get
+                Return CType(Me("QUAVOTRA_ws_nfse_rs_caxias_nfse_ServicosPortService"),String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public ReadOnly Property QUAVOTRA_ws_nfe_am_hom_RecepcaoEvento_RecepcaoEvento4() As String
+            Get
+                Return CType(Me("QUAVOTRA_ws_nfe_am_hom_RecepcaoEvento_RecepcaoEvento4"),String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public ReadOnly Property QUAVOTRA_ws_nfe_ce_hom_RecepcaoEvento_NFeRecepcaoEvento4() As String
+            Get
+                Return CType(Me("QUAVOTRA_ws_nfe_ce_hom_RecepcaoEvento_NFeRecepcaoEvento4"),String)
+            End Get
+        End Property
         
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _

@@ -1,0 +1,42 @@
+' Resolvedores dos textos ocultos que o código chama com chaves numéricas (ob, ab.ob, ModoDev.Xobfus,
+' canUO.canUO.can, Resources.GetString). Não decodificam nada: devolvem "#" & chave.
+
+Namespace Core
+
+    ''' <summary>Resolvedor chamado como ab.ob(n) e, dentro de Core, como ob(n).</summary>
+    Public Module ab
+        Public Function ob(ByVal chave As Long) As String
+            Return "#" & chave
+        End Function
+    End Module
+
+    ''' <summary>Resolvedor chamado como ModoDev.Xobfus(n).</summary>
+    Public NotInheritable Class ModoDev
+        Public Shared Function Xobfus(ByVal chave As Long) As String
+            Return "#" & chave
+        End Function
+    End Class
+
+End Namespace
+
+Namespace canUO
+
+    ''' <summary>Resolvedor chamado como canUO.canUO.can(n).</summary>
+    Public NotInheritable Class canUO
+        Public Shared Function can(ByVal chave As Long) As String
+            Return "#" & chave
+        End Function
+    End Class
+
+End Namespace
+
+Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
+
+    ''' <summary>Resolvedor chamado como Resources.GetString(nome).</summary>
+    Friend NotInheritable Class Resources
+        Friend Shared Function GetString(ByVal chave As String) As String
+            Return "#" & chave
+        End Function
+    End Class
+
+End Namespace

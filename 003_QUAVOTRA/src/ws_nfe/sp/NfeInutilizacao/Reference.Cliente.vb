@@ -1,0 +1,51 @@
+' Cliente SOAP do serviço NFeInutilizacao4 (ws_nfe.sp.NfeInutilizacao), no estilo gerado a partir do WSDL: só as operações chamadas.
+' O endereço vem de My.Settings (QUAVOTRA_ws_nfe_sp_NfeInutilizacao_NFeInutilizacao4).
+Option Strict Off
+Option Explicit On
+
+Imports System.Web.Services
+Imports System.Web.Services.Protocols
+Imports System.Xml.Serialization
+
+Namespace ws_nfe.sp.NfeInutilizacao
+
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Web.Services.WebServiceBindingAttribute(Name:="NFeInutilizacao4Soap12", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeInutilizacao4")>  _
+    Public Class NFeInutilizacao4
+        Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
+
+        Public Sub New()
+            MyBase.New
+            Me.SoapVersion = System.Web.Services.Protocols.SoapProtocolVersion.Soap12
+            Me.Url = Global.QUAVOTRA.My.MySettings.Default.QUAVOTRA_ws_nfe_sp_NfeInutilizacao_NFeInutilizacao4
+        End Sub
+
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://www.portalfiscal.inf.br/nfe/wsdl/NFeInutilizacao4/nfeInutilizacaoNF", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
+        Public Function nfeInutilizacaoNF(<System.Xml.Serialization.XmlElementAttribute([Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeInutilizacao4")> ByVal nfeDadosMsg As System.Xml.XmlNode) As <System.Xml.Serialization.XmlElementAttribute("nfeResultMsg", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeInutilizacao4")> System.Xml.XmlNode
+            Dim results() As Object = Me.Invoke("nfeInutilizacaoNF", New Object() {nfeDadosMsg})
+            Return CType(results(0), System.Xml.XmlNode)
+        End Function
+    End Class
+
+    <System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    Public Class nfeInutilizacaoNFCompletedEventArgs
+        Inherits System.ComponentModel.AsyncCompletedEventArgs
+
+        Private results() As Object
+
+        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+            MyBase.New(exception, cancelled, userState)
+            Me.results = results
+        End Sub
+
+        Public ReadOnly Property Result() As Object
+            Get
+                Me.RaiseExceptionIfNecessary
+                Return Me.results(0)
+            End Get
+        End Property
+    End Class
+
+End Namespace
