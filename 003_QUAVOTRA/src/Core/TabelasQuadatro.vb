@@ -28,30 +28,6 @@ Namespace Core
     End Sub
 
     ''' <summary>
-    ''' Members are numbered from 0 in declaration order, so CaixaDebitosACredito is 16. Inserting
-    ''' or reordering a member renumbers every member after it.
-    ''' </summary>
-    Public Enum OrigensFluxoCaixa
-        CaixaAcertoManual = 0
-        CaixaTitulosEmitidos
-        CaixaTitulosTerceiros
-        CaixaFolhaPgto
-        CaixaRecibosEmitidos
-        CaixaChequesEmitidos
-        CaixaChequesTerceiros
-        CaixaHospedagem
-        CaixaComandas
-        CaixaProjecoesContratos
-        CaixaProjecoesPediVenda
-        CaixaVendaAvulsa
-        CaixaCompraAvulsa
-        CaixaComissoes
-        CaixaComissoesDevolvidas
-        CaixaEmissaoCupomFiscal
-        CaixaDebitosACredito
-    End Enum
-
-    ''' <summary>
     ''' Any value without a matching Case, such as an integer 17 cast to the enum, returns
     ''' "Desconhecida". A new member needs its own Case here.
     ''' </summary>

@@ -1,6 +1,6 @@
 Imports System.Text, System.Xml, System.Text.RegularExpressions
 Imports NORRARA
-Imports NORRARA.Formatacao, NORRARA.Arquivos, NORRARA.Numeros, QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.FuncoesNFe, QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.EstruturaNFe
+Imports NORRARA.Formatacao, NORRARA.Arquivos, NORRARA.Numeros, QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util.FuncoesNFe, QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util.EstruturaNFe
 Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.FuncoesNFE_Impressao, QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.FuncoesNFe_Devolucao
 
 Namespace Quadatro.Recursos.Faturamento.NFE.Util

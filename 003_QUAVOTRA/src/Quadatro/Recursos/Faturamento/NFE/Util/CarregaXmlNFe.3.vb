@@ -1,4 +1,4 @@
-Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Estrutura
+Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util.EstruturaNFe
 Imports NORRARA.DadosEnumViradosExt
 Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util.FuncoesNFe
 Imports NORRARA.Enumeradores

@@ -10,7 +10,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
         ''' returns one record per matched item. It returns Nothing with QTDItens = 0 when any step
         ''' of the path is missing, so callers must test for Nothing before indexing.
         ''' </summary>
-        Private Function LerProdutosNF(ByRef EstruturaRelacaoNF() As String, ByRef QTDItens As Integer) As QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.EstruturaNFe.NFeProdutosNF()
+        Private Function LerProdutosNF(ByRef EstruturaRelacaoNF() As String, ByRef QTDItens As Integer) As QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util.EstruturaNFe.NFeProdutosNF()
             Dim SUB_DET As XmlNode
             Dim NodeAUX, NodeAUX2, NodeAux_imposto As XmlNode
             Dim i As Integer

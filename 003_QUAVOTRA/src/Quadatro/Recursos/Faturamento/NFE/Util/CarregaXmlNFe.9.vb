@@ -1,4 +1,4 @@
-Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.EstruturaNFe
+Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util.EstruturaNFe
 Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Interop
 Imports System.Xml
 Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.AcoesNFe

@@ -1,7 +1,7 @@
-Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.EstruturaNFe
+Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util.EstruturaNFe
 Imports System.Xml
 Imports System.Xml.Serialization
-Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.EstruturaNFe.TNFe.TInfNFe.TTotal
+Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util.EstruturaNFe.TNFe.TInfNFe.TTotal
 Imports NORRARA
 
 Namespace Quadatro.Recursos.Faturamento.NFE.Util

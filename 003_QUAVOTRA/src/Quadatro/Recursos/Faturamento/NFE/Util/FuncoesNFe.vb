@@ -499,7 +499,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
         ''' <summary>
         ''' Gerando o QR Code para a Nota Fiscal do Consumidor Eletrônico - NFCe, que substitui ao código de barras, passou a ser obrigatório por decisão do CONFAZ e começou a ser obrigatório também a partir de 01/10/2015.
         ''' </summary>
-        Public Shared Function QrCodeMontaImagemBase64(ByRef vNFe As Faturamento.NFE.EstruturaNFe.NFeNotaFiscal, _
+        Public Shared Function QrCodeMontaImagemBase64(ByRef vNFe As Faturamento.NFE.Util.EstruturaNFe.NFeNotaFiscal, _
                                                        ByVal NFCe_cIdToken As String, _
                                                        ByVal NFCe_CSC As String, _
                                                        ByVal AutorizacaoDigestValue As String, _
@@ -603,7 +603,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
         ''' consumer, not an import, a domestic recipient, different emitter and recipient UFs, and
         ''' a blank recipient IE. The UF comparisons are case-sensitive.
         ''' </summary>
-        Public Shared Function PermiteCalcularICMSUFDestPartilhaDIFAL(ByRef vNFe As Faturamento.NFE.EstruturaNFe.NFeNotaFiscal) As Boolean
+        Public Shared Function PermiteCalcularICMSUFDestPartilhaDIFAL(ByRef vNFe As Faturamento.NFE.Util.EstruturaNFe.NFeNotaFiscal) As Boolean
 
             Return (vNFe.Cabecalho.FinalidadeNF <> EstruturaNFe.NFETiposFinalidades.NFETipoFinalidadesDevolucao AndAlso _
                     Not vNFe.Cabecalho.TipoEntrada AndAlso _

@@ -2208,6 +2208,12 @@ eMensagens:
 
 #End Region
 
+        'Orientação da página do documento impresso
+        Private Enum OrientacaoPagina
+            Retrato
+            Paisagem
+        End Enum
+
         'Controle do array de XMLs(Lote de Nota Fiscal)
         Private NotInheritable Class NotaDANFE
             'Objeto referente ao XML

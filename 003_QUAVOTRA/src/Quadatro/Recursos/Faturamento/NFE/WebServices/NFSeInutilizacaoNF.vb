@@ -12,7 +12,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
     ''' Classe contendo as instruções para transmissão do XML do Web Service de Inutilização de NF da prefeitura 
     ''' das cidades que emitem NFe através do Sistema GovBR.
     ''' </summary>
-    <Security.SecuritySafeCritical()>
+    <System.Security.SecuritySafeCritical()>
     Public NotInheritable Class NFSeInutilizacaoNF
 
 #Region " Transmitir XML de Inutilização de Nota - Método Público "

@@ -8,7 +8,7 @@ Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util.FuncoesNFe
 Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util.CertificadoDigital
 
 Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
-    <Security.SecuritySafeCritical()> _
+    <System.Security.SecuritySafeCritical()> _
     Public NotInheritable Class NFeStatusServico
 
         ''' <summary>
@@ -23,7 +23,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
                 ' Selection works on a local copy, so the caller's argument is changed only after
                 ' a certificate is found.
-                Dim sID_SubjectCertificadoIN As String = sIDSubjectCertificado, vCertificadoDigital As CertificadoDigital = SelecionarCertificado(sID_SubjectCertificadoIN)
+                Dim sID_SubjectCertificadoIN As String = sIDSubjectCertificado, vCertificadoDigital As Util.CertificadoDigital = SelecionarCertificado(sID_SubjectCertificadoIN)
 
                 ' Without a certificate no request is built or sent.
                 If vCertificadoDigital Is Nothing Then
@@ -93,7 +93,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
         ''' and returns the first node of the answer, or Nothing. Neither ByRef argument is
         ''' reassigned here.
         ''' </summary>
-        Private Function NFeAutorizacao(ByRef oCertificadoDigital As CertificadoDigital, ByRef vNodeEnviNFE As XmlNode, ByVal vlUnidadeFederativaCodigoIBGE As Byte, ByVal vbAmbienteHomologacao As Boolean, ByVal vbNFCe As Boolean,
+        Private Function NFeAutorizacao(ByRef oCertificadoDigital As Util.CertificadoDigital, ByRef vNodeEnviNFE As XmlNode, ByVal vlUnidadeFederativaCodigoIBGE As Byte, ByVal vbAmbienteHomologacao As Boolean, ByVal vbNFCe As Boolean,
                                         ByRef sErrosRetorno As String) As XmlNode
 
             Try
