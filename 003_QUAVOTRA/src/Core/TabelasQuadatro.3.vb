@@ -1,7 +1,6 @@
 Namespace Core
 
 Partial Public NotInheritable Class TabelasQuadatro
-  Implements NORRARA.Dados.ITabelas
 
 
 #Region "Criacao das tabelas"

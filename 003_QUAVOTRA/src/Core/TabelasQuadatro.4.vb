@@ -4,7 +4,6 @@ Imports NORRARA.Dados.ITabelas
 Namespace Core
 
 Partial Public NotInheritable Class TabelasQuadatro
-    Implements NORRARA.Dados.ITabelas
 
 
 #Region "Oblano"

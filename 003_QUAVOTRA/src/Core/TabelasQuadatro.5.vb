@@ -2,7 +2,6 @@ Imports NORRARA.Dados
 
 Namespace Core
 Partial Public NotInheritable Class TabelasQuadatro
-    Implements NORRARA.Dados.ITabelas
 
     ''' <summary>
     ''' Adds the metadata tables of a Quadatro1 store to listaTabelas. Each table gets a name, a

@@ -2,7 +2,6 @@ Imports QUAVOTRA.SC.Quadatro.Base
 
 Namespace Core
 Partial Public NotInheritable Class TabelasQuadatro
-    Implements NORRARA.Dados.ITabelas
 
     ''' <summary>
     ''' Returns one string holding every cash-flow operation entry, each after the first preceded by
