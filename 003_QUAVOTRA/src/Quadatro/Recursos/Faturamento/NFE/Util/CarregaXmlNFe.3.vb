@@ -11,7 +11,11 @@ Imports System.Security
 Namespace Quadatro.Recursos.Faturamento.NFE.Util
 Partial Public NotInheritable Class CarregaXmlNFe
 
-    Private pb As Xml.XmlNode
+    Private ReadOnly Property pb As Xml.XmlNode
+        Get
+            Return NodeXML
+        End Get
+    End Property
 
     ''' <summary>
     ''' This returns Nothing if any step of caminho is missing, and also when no duplicata with a
@@ -58,7 +62,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
                             End If
                         ElseIf nodePagto.Attributes.GetNamedItem("tipo").InnerText = "4" Then
                             If nodePagto.ChildNodes.Count > 0 AndAlso Not nodePagto.ChildNodes(0) Is Nothing Then
-                                valorTipo4 = ValEx(nodePagto.ChildNodes(0).InnerText)
+                                valorTipo4 = Numeros.ValEx(nodePagto.ChildNodes(0).InnerText)
                             End If
                         End If
                     End If
@@ -105,7 +109,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
 
                             nodeCampo = RetornaNodeXML(nodeDuplicata, "vDup", String.Empty, False, False)
                             If Not nodeCampo Is Nothing Then
-                                duplicatas(indice).Valor = ValEx(Trim(nodeCampo.InnerText))
+                                duplicatas(indice).Valor = Numeros.ValEx(Trim(nodeCampo.InnerText))
                                 nodeCampo = Nothing
                             End If
                             indice += 1
@@ -162,7 +166,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
                             nodeCampo = Nothing
                             nodeCampo = RetornaNodeXML(nodePagto, "vPag", String.Empty, False, False)
                             If Not nodeCampo Is Nothing Then
-                                formas(indice).Valor = ValEx(nodeCampo.InnerText)
+                                formas(indice).Valor = Numeros.ValEx(nodeCampo.InnerText)
                                 nodeCampo = Nothing
                             End If
                             indice += 1

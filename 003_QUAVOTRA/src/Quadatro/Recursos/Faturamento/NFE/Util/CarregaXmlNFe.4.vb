@@ -17,16 +17,17 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             Dim Sequencial As Integer
             Dim item As XmlNode
             Dim TSQL As String
+            Dim produtosNF() As QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util.EstruturaNFe.NFeProdutosNF
 
             ' Set before any early exit, so every Exit Function below returns Nothing and leaves
             ' the count at zero.
-            LerProdutosNF = Nothing
+            LerProdutosNF = Nothing : produtosNF = Nothing
             QTDItens = 0
             ' The walk starts at the class-level document and goes down one path element at a
             ' time. An empty EstruturaRelacaoNF (UBound = -1) skips the loop and leaves SUB_DET at
             ' the document itself. EstruturaRelacaoNF itself must not be Nothing, because UBound
             ' is called on it.
-            SUB_DET = ArquivoXML
+            SUB_DET = NodeXML
             For i = 0 To UBound(EstruturaRelacaoNF)
                 ' Each step searches below the node found by the previous step, so the order of
                 ' the path elements must match the nesting in the XML.
@@ -54,13 +55,13 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                         ' The array grows by one slot per item, and Preserve copies the existing
                         ' records each time. Index Sequencial is the last slot, so the With below
                         ' writes into the record just created.
-                        ReDim Preserve LerProdutosNF(Sequencial)
+                        ReDim Preserve produtosNF(Sequencial)
 
-                        With LerProdutosNF(Sequencial).Produto
+                        With produtosNF(Sequencial).Produto
 
                             .Codigo = LeCampoXML_R(NodeAUX, Ctextoc(482, "Cíóçgö"))
                             ' Only digits are kept from the field before it is stored.
-                            .EAN = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(534, "Céç6ö")))
+                            .EAN = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(534, "Céç6ö")))
 
                             'SE VIER NULL OU SÓ AO DO DO SVVVVV SEM GTIN OU SEM ENTAO É NULO
                             If (.EAN Is Nothing OrElse .EAN.ToUpper.Equals(Ctextoc(507, "AllñJí"))) Then
@@ -102,7 +103,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                             'Valor Total do produto
                             .ValorTotal = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(628, "Clíóçtlîrlöö")))  'NUMERO 2 DECIMAIS
 
-                            .CF = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(514, "Cêüòö")))
+                            .CF = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(514, "Cêüòö")))
                             ' This is a Boolean compare, not an assignment of the number. Only a
                             ' value of exactly 1 gives True; 0 or any other number gives False.
                             .SomaTotalProdutos = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(544, "Clëûü"))) = 1
@@ -121,7 +122,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                         If Not (NodeAUX2 Is Nothing) Then
                             ' The text is trimmed before storing. The field is left untouched when
                             ' the node is absent.
-                            LerProdutosNF(Sequencial).Produto.Complemento = Trim(NodeAUX2.InnerText)
+                            produtosNF(Sequencial).Produto.Complemento = Trim(NodeAUX2.InnerText)
                         End If
 
                         'Valor aproximado dos impostos
@@ -132,18 +133,18 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
 
 
                             'NÚMERO SEMPRE COM 2 DECIMAIS
-                            LerProdutosNF(Sequencial).Imposto.ImpostosAprox.ValorImpostosAprox = Numeros.ValEx(LeCampoXML_R(NodeAUX2, Ctextoc(633, "Clîüêöïöö")))
+                            produtosNF(Sequencial).Imposto.ImpostosAprox.ValorImpostosAprox = Numeros.ValEx(LeCampoXML_R(NodeAUX2, Ctextoc(633, "Clîüêöïöö")))
                             ' ValorIPI read in this block is only provisional. The IPI block
                             ' further down assigns ValorIPI again when its group is present, and
                             ' because it runs later, its value wins.
                             NodeAux_imposto = RetornaNodeXML(NodeAUX2, Ctextoc(647, "Céíçöiöö"), "", False, False)
                             If Not (NodeAux_imposto Is Nothing) Then
                                 'NÚMERO SEMPRE COM 2 DECIMAIS
-                                LerProdutosNF(Sequencial).Imposto.PercDevolvido = Numeros.ValEx(LeCampoXML_R(NodeAux_imposto, Ctextoc(641, "Cíúçööçšööö")))
+                                produtosNF(Sequencial).Imposto.PercDevolvido = Numeros.ValEx(LeCampoXML_R(NodeAux_imposto, Ctextoc(641, "Cíúçööçšööö")))
 
                                 NodeAUX = RetornaPrimeiroNodeXML(NodeAux_imposto, Ctextoc(626, "Cíöðö"))
                                 If Not (NodeAUX Is Nothing) Then
-                                    LerProdutosNF(Sequencial).Imposto.ValorIPI = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Clíóîüöö")))
+                                    produtosNF(Sequencial).Imposto.ValorIPI = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Clíóîüöö")))
                                 End If
                             End If
 
@@ -155,7 +156,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                             ' read keep whatever an earlier group or the default left.
                             NodeAux_imposto = RetornaNodeXML(NodeAUX2, Ctextoc(468, "C®ïçíçöíçÿö"), "", False, False)
                             If Not (NodeAux_imposto Is Nothing) Then
-                                With LerProdutosNF(Sequencial).Imposto
+                                With produtosNF(Sequencial).Imposto
                                     ' Each group reads only its own subset of fields. Reordering
                                     ' these blocks changes which values survive when several
                                     ' groups are present.
@@ -166,7 +167,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö")))
 
                                         'NÃO UTILIZAR STRING ABAIXO. SE USAR ALGO DE COMPARAÇÃO O RESTO FICA PROPENSO A NÃO FUNCIONAR SE POR ACASO TIVER ZEROS A ESQUERDA.
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
 
                                         'O campo não é mandador para NT 2015
                                         'O fisco solicitou não enviar caso não haja lei. - EXEMPLO substituir retido 
@@ -191,7 +192,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
                                         'NÃO UTILIZAR STRING ABAIXO. SE USAR ALGO DE COMPARAÇÃO O RESTO FICA PROPENSO A NÃO FUNCIONAR SE POR ACASO TIVER ZEROS A ESQUERDA.
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
                                         .BaseICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Cêàôüêö"))) 'NÚMERO 2 DECIMAIS
                                         .ValorICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(681, "Cêàôöêö"))) 'NÚMERO 2 DECIMAIS
                                         .PICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(1353, "ÁëÞ7ÃÚÙ»½Ÿü8ÞÌ6"))) 'NÚMERO 2 DECIMAIS
@@ -221,7 +222,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
                                         'NÃO UTILIZAR STRING ABAIXO. SE USAR ALGO DE COMPARAÇÃO O RESTO FICA PROPENSO A NÃO FUNCIONAR SE POR ACASO TIVER ZEROS A ESQUERDA.
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
                                         'OBS: ESTE GRUPO TEM ICMS
                                         .BaseICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Cêàôüêö"))) 'NÚMERO 2 DECIMAIS
                                         .ValorICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(681, "Cêàôöêö"))) 'NÚMERO 2 DECIMAIS
@@ -241,7 +242,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
                                         'NÃO UTILIZAR STRING ABAIXO. SE USAR ALGO DE COMPARAÇÃO O RESTO FICA PROPENSO A NÃO FUNCIONAR SE POR ACASO TIVER ZEROS A ESQUERDA.
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
                                         .BaseICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Cêàôüêö"))) 'NÚMERO 2 DECIMAIS
                                         .ValorICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(681, "Cêàôöêö"))) 'NÚMERO 2 DECIMAIS
                                         .PICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(1353, "ÁëÞ7ÃÚÙ»½Ÿü8ÞÌ6"))) 'NÚMERO 2 DECIMAIS
@@ -268,7 +269,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
                                         'NÃO UTILIZAR STRING ABAIXO. SE USAR ALGO DE COMPARAÇÃO O RESTO FICA PROPENSO A NÃO FUNCIONAR SE POR ACASO TIVER ZEROS A ESQUERDA.
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
                                     End If
 
                                     NodeAUX = RetornaPrimeiroNodeXML(NodeAux_imposto, "")
@@ -278,7 +279,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
                                         'NÃO UTILIZAR STRING ABAIXO. SE USAR ALGO DE COMPARAÇÃO O RESTO FICA PROPENSO A NÃO FUNCIONAR SE POR ACASO TIVER ZEROS A ESQUERDA.
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
                                         .BaseICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Cêàôüêö"))) 'NÚMERO 2 DECIMAIS
                                         .ValorICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(681, "Cêàôöêö"))) 'NÚMERO 2 DECIMAIS
                                         .PICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(1353, "ÁëÞ7ÃÚÙ»½Ÿü8ÞÌ6"))) 'NÚMERO 2 DECIMAIS
@@ -299,7 +300,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
                                         'NÃO UTILIZAR STRING ABAIXO. SE USAR ALGO DE COMPARAÇÃO O RESTO FICA PROPENSO A NÃO FUNCIONAR SE POR ACASO TIVER ZEROS A ESQUERDA.
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
 
                                         .BaseICMS_ST = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(630, "Cêàôüô«Nç«"))) 'NÚMERO 2 DECIMAIS
                                         .ValorICMS_ST = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(425, "Cêàôô«Nç«"))) 'NÚMERO 2 DECIMAIS
@@ -325,7 +326,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
                                         'NÃO UTILIZAR STRING ABAIXO. SE USAR ALGO DE COMPARAÇÃO O RESTO FICA PROPENSO A NÃO FUNCIONAR SE POR ACASO TIVER ZEROS A ESQUERDA.
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
                                         .BaseICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Cêàôüêö"))) 'NÚMERO 2 DECIMAIS
                                         .ValorICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(681, "Cêàôöêö"))) 'NÚMERO 2 DECIMAIS
 
@@ -360,7 +361,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
                                         'NÃO UTILIZAR STRING ABAIXO. SE USAR ALGO DE COMPARAÇÃO O RESTO FICA PROPENSO A NÃO FUNCIONAR SE POR ACASO TIVER ZEROS A ESQUERDA.
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö"))) 'NÚMERO SEMPRE SEM DECIMAIS
 
                                         'OBS: ESTE GRUPO TEM ICMS
                                         .BaseICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Cêàôüêö"))) 'NÚMERO 2 DECIMAIS
@@ -392,7 +393,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
                                         'QUANTO AO SIMPLES NACIONAL A TAG CSOSN É EXCLUSIVO PARA O SIMPLES NACIONAL.
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, ""))
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, ""))
 
                                         .SimplesPercCreditoICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(707, "Clðç»Ÿ½ÚûâÚì®ü÷ĜììüïÊì1ÿ7ô"))) 'NÚMERO 2 DECIMAIS
                                         .SimplesValorCreditoICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(684, "Clðç»Ÿ½ÚûâÚì®ü÷Ĝïìêü1ÿ7ô"))) 'NÚMERO 2 DECIMAIS
@@ -405,7 +406,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         'NÚMERO SEMPRE SEM DECIMAL
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, ""))
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, ""))
                                     End If
 
                                     NodeAUX = RetornaPrimeiroNodeXML(NodeAux_imposto, "")
@@ -414,7 +415,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         'NÚMERO SEMPRE SEM DECIMAL
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, ""))
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, ""))
 
                                         .PMVA_ST = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(512, "Clöþöò÷®ÿì×1ŒÌÖö"))) 'NÚMERO 2 DECIMAIS
                                         .BaseICMS_ST = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(630, "Cêàôüô«Nç«"))) 'NÚMERO 2 DECIMAIS
@@ -435,7 +436,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         'NÚMERO SEMPRE SEM DECIMAL
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, ""))
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, ""))
 
                                         .PMVA_ST = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(512, "Clöþöò÷®ÿì×1ŒÌÖö"))) 'NÚMERO 2 DECIMAIS
                                         .BaseICMS_ST = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(630, "Cêàôüô«Nç«"))) 'NÚMERO 2 DECIMAIS
@@ -457,7 +458,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         'NÚMERO SEMPRE SEM DECIMAL
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, ""))
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, ""))
                                         .BaseICMS_ST = 0
                                         .ValorICMS_ST = 0
 
@@ -490,7 +491,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                         'NÚMERO SEMPRE SEM DECIMAL
                                         .ORIGEM_ICMS = Numeros.Val(LeCampoXML_R(NodeAUX, Ctextoc(463, "Cóçüööö"))) 'OBRIGATÓRIO NA NT 2015
 
-                                        .CST_ICMS = So_Numeros(LeCampoXML_R(NodeAUX, ""))
+                                        .CST_ICMS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, ""))
 
                                         'OBS: ESTE GRUPO TEM ICMS
                                         .BaseICMS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Cêàôüêö"))) 'NÚMERO 2 DECIMAIS
@@ -522,7 +523,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                             ' the value taken from the block above when both are present.
                             NodeAux_imposto = RetornaNodeXML(NodeAUX2, Ctextoc(626, "Cíöðö"), "", False, False)
                             If Not (NodeAux_imposto Is Nothing) Then
-                                With LerProdutosNF(Sequencial).Imposto
+                                With produtosNF(Sequencial).Imposto
 
                                     ' Read with Numeros.Val, so any fractional part is not kept.
                                     .EnquadramentoIPI = Numeros.Val(LeCampoXML_R(NodeAux_imposto, ""))
@@ -538,7 +539,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                     NodeAUX = RetornaPrimeiroNodeXML(NodeAux_imposto, Ctextoc(527, "Cîí÷û»ÿ"))
                                     If Not (NodeAUX Is Nothing) Then
 
-                                        .CST_IPI = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
+                                        .CST_IPI = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
                                         .BaseIPI = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Cêàôüêö")))
                                         .PIPI = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(524, "Céíçöü"))) 'NÚMERO 2 DECIMAIS
                                         ' True only when the rate is zero or less and the second
@@ -557,7 +558,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                     NodeAUX = RetornaPrimeiroNodeXML(NodeAux_imposto, Ctextoc(490, "C÷íçóëö"))
                                     If Not (NodeAUX Is Nothing) Then
 
-                                        .CST_IPI = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
+                                        .CST_IPI = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
 
                                     End If
 
@@ -568,7 +569,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                             NodeAux_imposto = RetornaNodeXML(NodeAUX2, Ctextoc(513, "Céðñòñîüðö"), "", False, False)
                             If Not (NodeAux_imposto Is Nothing) Then
 
-                                With LerProdutosNF(Sequencial).Imposto
+                                With produtosNF(Sequencial).Imposto
 
                                     ' PIS subgroups are probed in sequence with no exit after a
                                     ' match. A later present subgroup overwrites CST_PIS and the
@@ -576,7 +577,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                     NodeAUX = RetornaPrimeiroNodeXML(NodeAux_imposto, Ctextoc(517, "Céïýu÷öé"))
                                     If Not (NodeAUX Is Nothing) Then
 
-                                        .CST_PIS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
+                                        .CST_PIS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
                                         .BasePIS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Cêàôüêö")))
                                         .ValorPIS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(475, "Cêàôðö")))
                                         .PPIS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(525, "Céïücçö")))
@@ -585,7 +586,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                     NodeAUX = RetornaPrimeiroNodeXML(NodeAux_imposto, Ctextoc(856, "Cïòíçí÷öâéîö"))
                                     If Not (NodeAUX Is Nothing) Then
 
-                                        .CST_PIS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
+                                        .CST_PIS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
                                         ' Reads a different base field from the other PIS
                                         ' subgroups, so BasePIS may come from a differently named
                                         ' element depending on which subgroup is present.
@@ -599,7 +600,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                     NodeAUX = RetornaPrimeiroNodeXML(NodeAux_imposto, Ctextoc(569, "Cïîýóëö"))
                                     If Not (NodeAUX Is Nothing) Then
 
-                                        .CST_PIS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
+                                        .CST_PIS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
 
                                     End If
 
@@ -607,7 +608,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                     NodeAUX = RetornaPrimeiroNodeXML(NodeAux_imposto, Ctextoc(838, "Labelê½ÛÙÚÛü»ãðö"))
                                     If Not (NodeAUX Is Nothing) Then
 
-                                        .CST_PIS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
+                                        .CST_PIS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
 
                                         .BasePIS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Cêàôüêö")))
                                         .ValorPIS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(475, "Cêàôðö")))
@@ -621,7 +622,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                             NodeAux_imposto = RetornaNodeXML(NodeAUX2, Ctextoc(482, "C÷íçöðéîö"), "", False, False)
                             If Not (NodeAux_imposto Is Nothing) Then
 
-                                With LerProdutosNF(Sequencial).Imposto
+                                With produtosNF(Sequencial).Imposto
 
                                     ' COFINS follows the same rule as PIS: every present subgroup
                                     ' is read in order, and the later one wins for the fields it
@@ -630,7 +631,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                     If Not (NodeAUX Is Nothing) Then
 
                                         'COFINS
-                                        .CST_COFINS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
+                                        .CST_COFINS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
                                         .BaseCOFINS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Cêàôüêö")))
                                         .ValorCOFINS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(485, "Cêàôàôöö")))
                                         .PCOFINS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(528, "Céàîýøöëö"))) 'NÚMERO 2 DECIMAIS
@@ -641,7 +642,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                     If Not (NodeAUX Is Nothing) Then
 
                                         'COFINS
-                                        .CST_COFINS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
+                                        .CST_COFINS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
                                         ' Like the matching PIS subgroup, the base comes from a
                                         ' differently named element than in the other COFINS
                                         ' subgroups.
@@ -659,7 +660,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                     ' earlier subgroup or the defaults.
                                     If Not (NodeAUX Is Nothing) Then
 
-                                        .CST_COFINS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
+                                        .CST_COFINS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
 
                                     End If
 
@@ -667,7 +668,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                     If Not (NodeAUX Is Nothing) Then
 
                                         'COFINS
-                                        .CST_COFINS = So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
+                                        .CST_COFINS = Formatacao.So_Numeros(LeCampoXML_R(NodeAUX, Ctextoc(400, "Céòö")))
                                         .BaseCOFINS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(633, "Cêàôüêö")))
                                         .ValorCOFINS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(485, "Cêàôàôöö")))
                                         .PCOFINS = Numeros.ValEx(LeCampoXML_R(NodeAUX, Ctextoc(528, "Céàîýøöëö")))
@@ -686,7 +687,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
 
                                 ' These values go into the separate ICMSUFDest record and do not
                                 ' overwrite the ICMS fields read above.
-                                With LerProdutosNF(Sequencial).Imposto.ICMSUFDest
+                                With produtosNF(Sequencial).Imposto.ICMSUFDest
 
                                     .BaseICMS = Numeros.ValEx(LeCampoXML_R(NodeAux_imposto, Ctextoc(548, "Céçs÷÷ö"))) 'Número dois decimais
                                     .PICMS_FCP = Numeros.ValEx(LeCampoXML_R(NodeAux_imposto, Ctextoc(677, "Céçs÷÷öúçìö"))) 'Número dois decimais
@@ -706,7 +707,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                             ' group keep the default value of TipoServico.
                             If Not (NodeAux_imposto Is Nothing) Then
 
-                                With LerProdutosNF(Sequencial).Imposto
+                                With produtosNF(Sequencial).Imposto
                                     .BaseISSQN = Numeros.ValEx(LeCampoXML_R(NodeAux_imposto, Ctextoc(633, "Cêàôüêö"))) 'Número com dois decimais
                                     .PISSQN = Numeros.ValEx(LeCampoXML_R(NodeAux_imposto, Ctextoc(522, "Céïþö")))  'Número com dois decimais
                                     .ValorISSQN = Numeros.ValEx(LeCampoXML_R(NodeAux_imposto, Ctextoc(682, "Cêàôðö"))) 'Número com dois decimais
@@ -725,7 +726,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                     ' CFOP is compared as a number, so it must hold only digits to
                                     ' match. Text that Val cannot read fully will not equal any of
                                     ' the listed codes.
-                                    Select Case Numeros.Val(LerProdutosNF(Sequencial).Produto.CFOP)
+                                    Select Case Numeros.Val(produtosNF(Sequencial).Produto.CFOP)
 
                                         ' Any of these four codes marks the item as a service even
                                         ' when every ISSQN amount is zero.
@@ -736,7 +737,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                     ' Or evaluates every operand. A single positive ISSQN amount
                                     ' or a listed CFOP is enough to set True; otherwise the result
                                     ' is False.
-                                    LerProdutosNF(Sequencial).Produto.TipoServico = ((.PISSQN > 0) Or (.BaseISSQN > 0) Or (.ValorISSQN > 0) Or BooIsSqnCFOP)
+                                    produtosNF(Sequencial).Produto.TipoServico = ((.PISSQN > 0) Or (.BaseISSQN > 0) Or (.ValorISSQN > 0) Or BooIsSqnCFOP)
                                 End With
                             End If
 
@@ -754,6 +755,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             ' The count equals the number of matched children visited, which is the same as
             ' Sequencial after the loop.
             QTDItens = Sequencial
+            LerProdutosNF = produtosNF
 
         End Function
 

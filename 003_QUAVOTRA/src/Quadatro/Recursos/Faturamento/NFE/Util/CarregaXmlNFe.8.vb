@@ -6,7 +6,11 @@ Partial Public NotInheritable Class CarregaXmlNFe
     ''' <summary>
     ''' Root node that LeXMLDuplicatas walks from; it has to be set before that call.
     ''' </summary>
-    Private nodeLeitura As XmlNode
+    Private ReadOnly Property nodeLeitura As XmlNode
+        Get
+            Return NodeXML
+        End Get
+    End Property
     ''' <summary>
     ''' Fills every part of NotaFiscal from the node tree and always returns True. Each lookup
     ''' passes String.Empty as the default, so absent tags yield empty text.
@@ -22,34 +26,34 @@ Partial Public NotInheritable Class CarregaXmlNFe
             .ModeloNF = 98
             .TipoXmlNFe = TiposNFe.NFSe
             .CodigoUF = 0
-            .CodigoNF = CInt(Numeros.Val(IniReadVB(.Const.ioIDCodigoDaNF, Sections, String.Empty, False, False)))
+            .CodigoNF = CInt(Numeros.Val(LeCampoXML(.Const.ioIDCodigoDaNF, Sections, String.Empty, False, False)))
             .DescricaoCFOP = Constantes.CFOPNFSe
-            .SerieNF = Trim(IniReadVB(.Const.ioIDSerieDaNF, Sections, String.Empty, False, False))
-            .NumeroNF = CInt(Numeros.Val(IniReadVB(.Const.ioIDNumeroDaNF, Sections, String.Empty, False, False)))
-            .DataEmissao = FuncoesNFe.ProcessaDataXML(IniReadVB(.Const.ioIDDataDeEmissao, Sections, String.Empty, False, False))
+            .SerieNF = Trim(LeCampoXML(.Const.ioIDSerieDaNF, Sections, String.Empty, False, False))
+            .NumeroNF = CInt(Numeros.Val(LeCampoXML(.Const.ioIDNumeroDaNF, Sections, String.Empty, False, False)))
+            .DataEmissao = FuncoesNFe.ProcessaDataXML(LeCampoXML(.Const.ioIDDataDeEmissao, Sections, String.Empty, False, False))
             ' Keeps only hours and minutes, e.g. "14:32:10" becomes "14:32", while EmbarqueHora
             ' below keeps the full text.
-            .HoraEmissao = Trim(Left(IniReadVB(.Const.ioIDHoraDeEmissao, Sections, String.Empty, False, False), 5))
+            .HoraEmissao = Trim(Left(LeCampoXML(.Const.ioIDHoraDeEmissao, Sections, String.Empty, False, False), 5))
             ' Must follow the DataEmissao assignment, because it copies that value.
             .EmbarqueData = .DataEmissao
-            .EmbarqueHora = Trim(IniReadVB(.Const.ioIDHoraDeEmissao, Sections, String.Empty, False, False))
+            .EmbarqueHora = Trim(LeCampoXML(.Const.ioIDHoraDeEmissao, Sections, String.Empty, False, False))
             .TipoNF = 1 ' Saída da empresa.....
-            .Info.ChaveNFe = Trim(IniReadVB(.Const.ioIDChaveNFe, Sections, String.Empty, False, False))
-            .TipoImpressao = CInt(Numeros.Val(IniReadVB(.Const.ioIDTipoImpressao, Sections, String.Empty, False, False)))
+            .Info.ChaveNFe = Trim(LeCampoXML(.Const.ioIDChaveNFe, Sections, String.Empty, False, False))
+            .TipoImpressao = CInt(Numeros.Val(LeCampoXML(.Const.ioIDTipoImpressao, Sections, String.Empty, False, False)))
             ' The text is trimmed and matched without regard to case. Any value other than
             ' "OFFLINE", including an empty one, means normal emission.
-            If UCase(Trim(IniReadVB(.Const.ioIDTipoEmissao, Sections, String.Empty, False, False))) = "OFFLINE" Then
+            If UCase(Trim(LeCampoXML(.Const.ioIDTipoEmissao, Sections, String.Empty, False, False))) = "OFFLINE" Then
                 .TipoEmissao = EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoContingenciaFS
             Else
                 .TipoEmissao = EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoNormal
             End If
-            If .Info.SituacaoNF <> EstruturaNFe.NFeSituacaoNF.NFeSituacaoCancelada AndAlso UCase(Trim(IniReadVB(.Const.ioIDCancelado, Sections, String.Empty, False, False))) = "SIM" Then
+            If .Info.SituacaoNF <> EstruturaNFe.NFeSituacaoNF.NFeSituacaoCancelada AndAlso UCase(Trim(LeCampoXML(.Const.ioIDCancelado, Sections, String.Empty, False, False))) = "SIM" Then
                 .Info.SituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoCancelada
             End If
-            .TipoAmbiente = CInt(Numeros.Val(IniReadVB(.Const.ioIDTipoAmbiente, Sections, String.Empty, False, False))) '1=Produção
+            .TipoAmbiente = CInt(Numeros.Val(LeCampoXML(.Const.ioIDTipoAmbiente, Sections, String.Empty, False, False))) '1=Produção
             ' Codes 1, 3 and 4 map to their own process. Every other code falls back to the
             ' contributor's application.
-            Select Case Numeros.Val(IniReadVB(.Const.ioIDProcessoEmissao, Sections, String.Empty, False, False))
+            Select Case Numeros.Val(LeCampoXML(.Const.ioIDProcessoEmissao, Sections, String.Empty, False, False))
                 Case 1
                     .Processo = EstruturaNFe.NFETiposProcessosEmissao.NFETipoProcessosEmissaoAvulsaPeloFisco
                 Case 3
@@ -72,39 +76,39 @@ Partial Public NotInheritable Class CarregaXmlNFe
         '********************************************
         Sections = New String() {lfen, ltfp, lfni, lfem}
         With NotaFiscal.Emitente
-            Dim CodigoRegime As Integer = CInt(Numeros.Val(IniReadVB(.Const.ioIDEmpresaNoSimples, Sections, String.Empty, False, False)))
+            Dim CodigoRegime As Integer = CInt(Numeros.Val(LeCampoXML(.Const.ioIDEmpresaNoSimples, Sections, String.Empty, False, False)))
             ' Regime codes 1 and 2 mean Simples. Any other code, including a missing one, is
             ' treated as Normal.
             NotaFiscal.EmpresaNoSimples = If(CodigoRegime = 1 OrElse CodigoRegime = 2, EstruturaNFe.NFeSituacaoTributEmit.NFeSibTribEmitSimples, EstruturaNFe.NFeSituacaoTributEmit.NFeSibTribEmitNormal)
             ' Depends on EmpresaNoSimples being set on the line above.
             .EmitenteNoSimples = (NotaFiscal.EmpresaNoSimples = EstruturaNFe.NFeSituacaoTributEmit.NFeSibTribEmitSimples)
             .EmitenteNoSimplesFaturamentoExcedido = False
-            .DOC1 = Formatacao.So_Numeros(IniReadVB(.Const.ioIDCNPJ, Sections, String.Empty, False, False), False)
+            .DOC1 = Formatacao.So_Numeros(LeCampoXML(.Const.ioIDCNPJ, Sections, String.Empty, False, False), False)
             ' A document of 11 digits or fewer counts as a person, so an empty document also sets
             ' TipoPF.
             .TipoPF = (Len(.DOC1) <= 11)
             ' Raised after DOC1 holds only digits, so the handler gets the bare document and the
             ' Codigo field.
             RaiseEvent ProcurarTerceiro(.DOC1, .Codigo)
-            .Nome = Trim(IniReadVB(.Const.ioIDNome, Sections, String.Empty, False, False))
-            .IE = Trim(IniReadVB(.Const.ioIDInscEstadual, Sections, String.Empty, False, False))
+            .Nome = Trim(LeCampoXML(.Const.ioIDNome, Sections, String.Empty, False, False))
+            .IE = Trim(LeCampoXML(.Const.ioIDInscEstadual, Sections, String.Empty, False, False))
             .IE_ST = String.Empty
             .CNAE = String.Empty
-            .IM = Formatacao.So_Numeros(IniReadVB(.Const.ioIDInscMunicipal, Sections, String.Empty, False, False), False)
-            .Email = Trim(IniReadVB(.Const.ioIDEmail, Sections, String.Empty, False, False))
-            .Endereco.Fone = Trim(IniReadVB(.Const.ioIDFone, Sections, String.Empty, False, False))
+            .IM = Formatacao.So_Numeros(LeCampoXML(.Const.ioIDInscMunicipal, Sections, String.Empty, False, False), False)
+            .Email = Trim(LeCampoXML(.Const.ioIDEmail, Sections, String.Empty, False, False))
+            .Endereco.Fone = Trim(LeCampoXML(.Const.ioIDFone, Sections, String.Empty, False, False))
             ' The address fields below are read one level deeper than the fields above.
             Sections = New String() {lfen, ltfp, lfni, lfem, ieem}
-            .Endereco.Rua = Trim(IniReadVB(.Const.ioIDRua, Sections, String.Empty, False, False))
-            .Endereco.Numero = Trim(IniReadVB(.Const.ioIDRuaNumero, Sections, String.Empty, False, False))
-            .Endereco.Complemento = Trim(IniReadVB(.Const.ioIDRuaComplemento, Sections, String.Empty, False, False))
-            .Endereco.Bairro = Trim(IniReadVB(.Const.ioIDRuaBairro, Sections, String.Empty, False, False))
-            .Endereco.CidadeIBGE = CInt(Numeros.Val(Formatacao.So_Numeros(IniReadVB(.Const.ioIDRuaCidadeIBGE, Sections, String.Empty, False, False), False)))
-            .Endereco.Cidade = Trim(IniReadVB(.Const.ioIDRuaCidade, Sections, String.Empty, False, False))
-            .Endereco.UF = UCase(Trim(IniReadVB(.Const.ioIDRuaUF, Sections, String.Empty, False, False)))
-            .Endereco.Pais = Trim(IniReadVB(.Const.ioIDRuaPais, Sections, String.Empty, False, False))
-            .Endereco.PaisBACEN = CInt(Numeros.Val(Formatacao.So_Numeros(IniReadVB(.Const.ioIDRuaPaisBACEN, Sections, String.Empty, False, False), False)))
-            .Endereco.CEP = Formatacao.So_Numeros(IniReadVB(.Const.ioIDRuaCEP, Sections, String.Empty, False, False), False)
+            .Endereco.Rua = Trim(LeCampoXML(.Const.ioIDRua, Sections, String.Empty, False, False))
+            .Endereco.Numero = Trim(LeCampoXML(.Const.ioIDRuaNumero, Sections, String.Empty, False, False))
+            .Endereco.Complemento = Trim(LeCampoXML(.Const.ioIDRuaComplemento, Sections, String.Empty, False, False))
+            .Endereco.Bairro = Trim(LeCampoXML(.Const.ioIDRuaBairro, Sections, String.Empty, False, False))
+            .Endereco.CidadeIBGE = CInt(Numeros.Val(Formatacao.So_Numeros(LeCampoXML(.Const.ioIDRuaCidadeIBGE, Sections, String.Empty, False, False), False)))
+            .Endereco.Cidade = Trim(LeCampoXML(.Const.ioIDRuaCidade, Sections, String.Empty, False, False))
+            .Endereco.UF = UCase(Trim(LeCampoXML(.Const.ioIDRuaUF, Sections, String.Empty, False, False)))
+            .Endereco.Pais = Trim(LeCampoXML(.Const.ioIDRuaPais, Sections, String.Empty, False, False))
+            .Endereco.PaisBACEN = CInt(Numeros.Val(Formatacao.So_Numeros(LeCampoXML(.Const.ioIDRuaPaisBACEN, Sections, String.Empty, False, False), False)))
+            .Endereco.CEP = Formatacao.So_Numeros(LeCampoXML(.Const.ioIDRuaCEP, Sections, String.Empty, False, False), False)
         End With
 
         '************************************************
@@ -114,39 +118,39 @@ Partial Public NotInheritable Class CarregaXmlNFe
         With NotaFiscal.Terceiro
             ' The CNPJ is tried first and the CPF only when it is empty. Here TipoPF comes from
             ' which tag held the number, not from its length.
-            .DOC1 = Formatacao.So_Numeros(IniReadVB(.Const.ioIDCNPJ, Sections, String.Empty, False, False), False) : .TipoPF = False
+            .DOC1 = Formatacao.So_Numeros(LeCampoXML(.Const.ioIDCNPJ, Sections, String.Empty, False, False), False) : .TipoPF = False
             If .DOC1 = String.Empty Then
-                .DOC1 = Formatacao.So_Numeros(IniReadVB(.Const.ioIDCPF, Sections, String.Empty, False, False), False) : .TipoPF = True
+                .DOC1 = Formatacao.So_Numeros(LeCampoXML(.Const.ioIDCPF, Sections, String.Empty, False, False), False) : .TipoPF = True
             End If
             RaiseEvent ProcurarTerceiro(.DOC1, .Codigo)
-            .Nome = Trim(IniReadVB(.Const.ioIDNome, Sections, String.Empty, False, False))
-            .Email = Trim(IniReadVB(.Const.ioIDEmail, Sections, String.Empty, False, False))
-            .IE = IniReadVB(.Const.ioIDInscEstadual, Sections, String.Empty, False, False)
+            .Nome = Trim(LeCampoXML(.Const.ioIDNome, Sections, String.Empty, False, False))
+            .Email = Trim(LeCampoXML(.Const.ioIDEmail, Sections, String.Empty, False, False))
+            .IE = LeCampoXML(.Const.ioIDInscEstadual, Sections, String.Empty, False, False)
             ' "ISENTO" is kept as is. The match is exact and untrimmed; any other value is reduced
             ' to digits.
             If .IE <> "ISENTO" Then .IE = Formatacao.So_Numeros(.IE, False)
-            .IM = Formatacao.So_Numeros(IniReadVB(.Const.ioIDInscMunicipal, Sections, String.Empty, False, False), False)
+            .IM = Formatacao.So_Numeros(LeCampoXML(.Const.ioIDInscMunicipal, Sections, String.Empty, False, False), False)
             ' The second municipal registration key is used only when the first gives no digits.
-            If .IM = String.Empty Then .IM = Formatacao.So_Numeros(IniReadVB(.Const.ioIDInscMunicipal1, Sections, String.Empty, False, False), False)
-            .Endereco.Fone = Trim(IniReadVB(.Const.ioIDFone, Sections, String.Empty, False, False))
+            If .IM = String.Empty Then .IM = Formatacao.So_Numeros(LeCampoXML(.Const.ioIDInscMunicipal1, Sections, String.Empty, False, False), False)
+            .Endereco.Fone = Trim(LeCampoXML(.Const.ioIDFone, Sections, String.Empty, False, False))
             Sections = New String() {lfen, ltfp, lfni, ltec, iete}
-            .Endereco.Rua = Trim(IniReadVB(.Const.ioIDRua, Sections, String.Empty, False, False))
-            .Endereco.Numero = Trim(IniReadVB(.Const.ioIDRuaNumero, Sections, String.Empty, False, False))
-            .Endereco.Complemento = Trim(IniReadVB(.Const.ioIDRuaComplemento, Sections, String.Empty, False, False))
-            .Endereco.Bairro = Trim(IniReadVB(.Const.ioIDRuaBairro, Sections, String.Empty, False, False))
-            .Endereco.CidadeIBGE = CInt(Numeros.Val(Formatacao.So_Numeros(IniReadVB(.Const.ioIDRuaCidadeIBGE, Sections, String.Empty, False, False), False)))
-            .Endereco.Cidade = Trim(IniReadVB(.Const.ioIDRuaCidade, Sections, String.Empty, False, False))
-            .Endereco.UF = UCase(Trim(IniReadVB(.Const.ioIDRuaUF, Sections, String.Empty, False, False)))
-            .Endereco.Pais = Trim(IniReadVB(.Const.ioIDRuaPais, Sections, String.Empty, False, False))
-            .Endereco.PaisBACEN = CInt(Numeros.Val(Formatacao.So_Numeros(IniReadVB(.Const.ioIDRuaPaisBACEN, Sections, String.Empty, False, False), False)))
-            .Endereco.CEP = Formatacao.So_Numeros(IniReadVB(.Const.ioIDRuaCEP, Sections, String.Empty, False, False), False)
+            .Endereco.Rua = Trim(LeCampoXML(.Const.ioIDRua, Sections, String.Empty, False, False))
+            .Endereco.Numero = Trim(LeCampoXML(.Const.ioIDRuaNumero, Sections, String.Empty, False, False))
+            .Endereco.Complemento = Trim(LeCampoXML(.Const.ioIDRuaComplemento, Sections, String.Empty, False, False))
+            .Endereco.Bairro = Trim(LeCampoXML(.Const.ioIDRuaBairro, Sections, String.Empty, False, False))
+            .Endereco.CidadeIBGE = CInt(Numeros.Val(Formatacao.So_Numeros(LeCampoXML(.Const.ioIDRuaCidadeIBGE, Sections, String.Empty, False, False), False)))
+            .Endereco.Cidade = Trim(LeCampoXML(.Const.ioIDRuaCidade, Sections, String.Empty, False, False))
+            .Endereco.UF = UCase(Trim(LeCampoXML(.Const.ioIDRuaUF, Sections, String.Empty, False, False)))
+            .Endereco.Pais = Trim(LeCampoXML(.Const.ioIDRuaPais, Sections, String.Empty, False, False))
+            .Endereco.PaisBACEN = CInt(Numeros.Val(Formatacao.So_Numeros(LeCampoXML(.Const.ioIDRuaPaisBACEN, Sections, String.Empty, False, False), False)))
+            .Endereco.CEP = Formatacao.So_Numeros(LeCampoXML(.Const.ioIDRuaCEP, Sections, String.Empty, False, False), False)
         End With
 
         '********************************************
         ' Carrega os dados dos PRODUTOS
         '********************************************
         Sections = New String() {lfen, ltfp, lfni}
-        NotaFiscal.ListaProdutos = Me.LeXMLProdutosServicos(Sections, NotaFiscal.TotalProdutos)
+        NotaFiscal.ListaProdutos = Me.pf(Sections, NotaFiscal.TotalProdutos)
         If NotaFiscal.Cabecalho.CFOP = String.Empty Then
             If NotaFiscal.Emitente.Endereco.PaisBACEN <> NotaFiscal.Emitente.Endereco.PaisBACEN OrElse UCase(Trim(NotaFiscal.Emitente.Endereco.UF)) = "EX" Then
                 NotaFiscal.Cabecalho.CFOP = "7.949"
@@ -161,17 +165,17 @@ Partial Public NotInheritable Class CarregaXmlNFe
         '********************************************
         Sections = New String() {lfen, ltfp, lfni, lftr}
         With NotaFiscal.Transp
-            .Nome = Trim(IniReadVB(.Const.ioIDNome, Sections, String.Empty, False, False))
-            .DOC1 = Formatacao.So_Numeros(IniReadVB(.Const.ioIDCNPJ, Sections, String.Empty, False, False), False)
+            .Nome = Trim(LeCampoXML(.Const.ioIDNome, Sections, String.Empty, False, False))
+            .DOC1 = Formatacao.So_Numeros(LeCampoXML(.Const.ioIDCNPJ, Sections, String.Empty, False, False), False)
             .TipoPF = (Len(.DOC1) <= 11)
-            .IE = Trim(IniReadVB(.Const.ioIDInscEstadual, Sections, String.Empty, False, False))
-            .Placa = UCase(Trim(IniReadVB(.Const.ioIDPlacaCarro, Sections, String.Empty, False, False)))
+            .IE = Trim(LeCampoXML(.Const.ioIDInscEstadual, Sections, String.Empty, False, False))
+            .Placa = UCase(Trim(LeCampoXML(.Const.ioIDPlacaCarro, Sections, String.Empty, False, False)))
             .PlacaUF = String.Empty
             .CodigoANTT = "2112"
-            .Endereco = Trim(IniReadVB(.Const.ioIDRuaBairro, Sections, String.Empty, False, False))
-            .Cidade = Trim(IniReadVB(.Const.ioIDRuaCidade, Sections, String.Empty, False, False))
-            .UF = Trim(IniReadVB(.Const.ioIDRuaUF, Sections, String.Empty, False, False))
-            .TipoFrete = CInt(Numeros.Val(IniReadVB(.Const.ioIDTipoFrete, Sections, String.Empty, False, False)))
+            .Endereco = Trim(LeCampoXML(.Const.ioIDRuaBairro, Sections, String.Empty, False, False))
+            .Cidade = Trim(LeCampoXML(.Const.ioIDRuaCidade, Sections, String.Empty, False, False))
+            .UF = Trim(LeCampoXML(.Const.ioIDRuaUF, Sections, String.Empty, False, False))
+            .TipoFrete = CInt(Numeros.Val(LeCampoXML(.Const.ioIDTipoFrete, Sections, String.Empty, False, False)))
             ' Raised only after DOC1 and Nome are filled, since both go to the handler.
             RaiseEvent ProcurarTransp(.DOC1, .Nome, .Codigo)
         End With
@@ -185,25 +189,25 @@ Partial Public NotInheritable Class CarregaXmlNFe
             ' discount, the total, the withheld taxes and the ISSQN values come from the document.
             .ICMS.ValorProdutos = 0.0#
             .ValorTotalProdutos = 0.0#
-            .Desconto = Numeros.ValEx(IniReadVB(.Const.ioIDDesconto, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
+            .Desconto = Numeros.ValEx(LeCampoXML(.Const.ioIDDesconto, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
 
-            .ValorTotalNF = Numeros.ValEx(IniReadVB(.Const.ioIDValorTotal, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
+            .ValorTotalNF = Numeros.ValEx(LeCampoXML(.Const.ioIDValorTotal, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
             ' The discount and the total are read at the totals level before the section moves to
             ' the withheld subsection.
             Sections = New String() {lfen, ltfp, lfni, ltot, lfre}
 
-            .Retidos.ValorRetIR = Numeros.ValEx(IniReadVB(.Const.ioIDValorIR, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
-            .Retidos.ValorRetPIS = Numeros.ValEx(IniReadVB(.Const.ioIDValorPIS, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
-            .Retidos.ValorRetCOFINS = Numeros.ValEx(IniReadVB(.Const.ioIDValorCOFINS, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
-            .Retidos.ValorRetCSLL = Numeros.ValEx(IniReadVB(.Const.ioIDValorCSLL, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
-            .Retidos.ValorRetINSS = Numeros.ValEx(IniReadVB(.Const.ioIDValorINSS, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
+            .Retidos.ValorRetIR = Numeros.ValEx(LeCampoXML(.Const.ioIDValorIR, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
+            .Retidos.ValorRetPIS = Numeros.ValEx(LeCampoXML(.Const.ioIDValorPIS, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
+            .Retidos.ValorRetCOFINS = Numeros.ValEx(LeCampoXML(.Const.ioIDValorCOFINS, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
+            .Retidos.ValorRetCSLL = Numeros.ValEx(LeCampoXML(.Const.ioIDValorCSLL, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
+            .Retidos.ValorRetINSS = Numeros.ValEx(LeCampoXML(.Const.ioIDValorINSS, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
             ' The ISSQN values sit in their own subsection under the totals.
             Sections = New String() {lfen, ltfp, lfni, ltot, lfiq}
-            .ISSQN.ValorServicos = Numeros.ValEx(IniReadVB(.Const.ioIDValorServicos, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
-            .ISSQN.ValorBaseISSQN = Numeros.ValEx(IniReadVB(.Const.ioIDValorBaseISSQN, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
-            .ISSQN.ValorISSQN = Numeros.ValEx(IniReadVB(.Const.ioIDValorISSQN, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
-            .ISSQN.ValorBaseISSQN_ST = Numeros.ValEx(IniReadVB(.Const.ioIDValorBaseISSQN_ST, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
-            .ISSQN.ValorISSQN_ST = Numeros.ValEx(IniReadVB(.Const.ioIDValorISSQN_ST, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
+            .ISSQN.ValorServicos = Numeros.ValEx(LeCampoXML(.Const.ioIDValorServicos, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
+            .ISSQN.ValorBaseISSQN = Numeros.ValEx(LeCampoXML(.Const.ioIDValorBaseISSQN, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
+            .ISSQN.ValorISSQN = Numeros.ValEx(LeCampoXML(.Const.ioIDValorISSQN, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
+            .ISSQN.ValorBaseISSQN_ST = Numeros.ValEx(LeCampoXML(.Const.ioIDValorBaseISSQN_ST, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
+            .ISSQN.ValorISSQN_ST = Numeros.ValEx(LeCampoXML(.Const.ioIDValorISSQN_ST, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
             .ICMS.ValorBase = 0.0#
             .ICMS.ValorICMS = 0.0#
             .ICMS.ValorBaseST = 0.0#
@@ -226,7 +230,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
         Sections = New String() {lfen, ltfp, lfni, ltot}
         With NotaFiscal.Cobranca
             ' The invoice total is read from the totals section, not from the duplicates section.
-            NotaFiscal.Cobranca.Fatura.ValorTotal = Numeros.ValEx(IniReadVB(.Fatura.Const.ioIDValorTotal, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
+            NotaFiscal.Cobranca.Fatura.ValorTotal = Numeros.ValEx(LeCampoXML(.Fatura.Const.ioIDValorTotal, Sections, String.Empty, False, False), Numeros.TiposNumerosValEx.Padrao)
             .Fatura.Fatura = String.Empty
             Sections = New String() {lfen, ltfp, lfni, ldup}
             ' The emission date is passed so each installment due that same day is flagged as paid
@@ -239,28 +243,28 @@ Partial Public NotInheritable Class CarregaXmlNFe
         '********************************************
         Sections = New String() {lfen, ltfp, lfni}
         With NotaFiscal.Cabecalho
-            .Info.Obs = Trim(IniReadVB(.Info.Const.ioIDInfoComplemenar, Sections, String.Empty, True, True))
+            .Info.Obs = Trim(LeCampoXML(.Info.Const.ioIDInfoComplemenar, Sections, String.Empty, True, True))
             .Info.ObsFisco = String.Empty
 
-            .CodigoCidade = CInt(Numeros.Val(IniReadVB(.Const.ioIDRuaCidadeIBGE, Sections, String.Empty, False, False)))
+            .CodigoCidade = CInt(Numeros.Val(LeCampoXML(.Const.ioIDRuaCidadeIBGE, Sections, String.Empty, False, False)))
             With .Info
                 ' The protocol is read from a separate section directly under lfen, not under
                 ' lfni.
                 Sections = New String() {lfen, lpfp}
-                .Protocolo = Formatacao.So_Numeros(IniReadVB(.Const.ioIDNumeroProtocolo, Sections, String.Empty, False, False), False)
+                .Protocolo = Formatacao.So_Numeros(LeCampoXML(.Const.ioIDNumeroProtocolo, Sections, String.Empty, False, False), False)
 
                 ' Fallback for an empty protocol: it is then read from the other section, but only
                 ' when that section's value is 100.
                 If .Protocolo Is Nothing OrElse .Protocolo.Equals(String.Empty) Then
-                    If CInt(Numeros.Val(IniReadVB(.Const.ioID, New String() {"Demonstrativos de Desconto", "de Todos os Produtos"}, String.Empty, True, False))) = 100 Then
-                        T = IniReadVB(.Const.ioID, New String() {"Demonstrativos de Desconto", "de Todos os Produtos", NumeroDoProdutoNaNF}, String.Empty, True, False)
+                    If CInt(Numeros.Val(LeCampoXML(.Const.ioID, New String() {"Demonstrativos de Desconto", "de Todos os Produtos"}, String.Empty, True, False))) = 100 Then
+                        T = LeCampoXML(.Const.ioID, New String() {"Demonstrativos de Desconto", "de Todos os Produtos", NumeroDoProdutoNaNF}, String.Empty, True, False)
                         ' Strips the "Status :<NumeroNF> Autorizado" text, ignoring case, and
                         ' keeps the rest only if it is numeric.
                         T = Trim(Replace(T, "Status :" & NotaFiscal.Cabecalho.NumeroNF & " Autorizado", String.Empty, 1, -1, CompareMethod.Text))
                         If Numeros.IsNumeric(T) Then .Protocolo = Formatacao.So_Numeros(T, False)
                     End If
                 Else
-                    T = Trim(IniReadVB(.Const.ioIDNumeroProtocolo, Sections, String.Empty, True, False)).ToUpper
+                    T = Trim(LeCampoXML(.Const.ioIDNumeroProtocolo, Sections, String.Empty, True, False)).ToUpper
                     ' When the text has no S32 but has S33, S33 is turned into S32 so the split
                     ' below still yields the date and the time.
                     If Not T.Contains(S32) AndAlso T.Contains(S33) Then

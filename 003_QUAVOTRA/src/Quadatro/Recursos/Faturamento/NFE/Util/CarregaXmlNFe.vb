@@ -8,7 +8,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
 ''' <summary>
 ''' Realiza a carga dos dados de um XML da NFe
 ''' </summary>
-<Security.SecuritySafeCritical()> _
+<System.Security.SecuritySafeCritical()> _
 Partial Public NotInheritable Class CarregaXmlNFe
     ''' <summary>
     ''' Evento para a selecao de um terceiro
@@ -224,7 +224,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
                         End If
                         NodeXML = DocXML.DocumentElement
                     End If
-                    CarregaXml = LeCampoXML(sTextoXML, vDadosNF, sErrosRetorno)
+                    CarregaXml = LeXMLCTe(sTextoXML, vDadosNF, sErrosRetorno)
                     DocXML = Nothing : NodeXML = Nothing
                     Exit Function
                 ElseIf (RetornaNodeXML(DocXML, "InfRps") IsNot Nothing) OrElse _
@@ -251,7 +251,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
                             NodeXML = DocXML.DocumentElement
                         End If
                     End If
-                    CarregaXml = LeCampoXML(sTextoXML, vDadosNF, sErrosRetorno, XmlCancelamento)
+                    CarregaXml = LeNota(sTextoXML, vDadosNF, sErrosRetorno, XmlCancelamento)
                     DocXML = Nothing : NodeXML = Nothing
                     Exit Function
                 Else ' Outro Tipo
@@ -285,7 +285,7 @@ Aceitar_nfe:
         vDadosNF.Cabecalho.TipoXmlNFe = TiposNFe.NFe
 
         'Carrega as informações do arquivo
-        CarregaXml = LeCampoXML(sTextoXML, vDadosNF, sErrosRetorno, bPermiteCarregarCCe, XmlCancelamento, XmlDPEC)
+        CarregaXml = CarregarNotaFiscal(sTextoXML, vDadosNF, sErrosRetorno, bPermiteCarregarCCe, XmlCancelamento, XmlDPEC)
         DocXML = Nothing : NodeXML = Nothing
     End Function
 

@@ -10,7 +10,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
   ''' them. Enum values are written into the XML as plain numbers.
   ''' </summary>
   <SecuritySafeCritical()>
-  Public NotInheritable Class EstruturaNFe
+  Partial Public NotInheritable Class EstruturaNFe
     ''' <summary>
     ''' Builds the NF-e or NFC-e XML (infNFe versao 3.10) from vNFe and returns it only if both
     ''' checks at the end pass. On failure it returns an empty string and the messages come back
@@ -1872,6 +1872,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
     End Structure
 
     Public Structure NFeDadosTerceiro
+      Public Shared ReadOnly [Const] As New ConstantesCampos
       Public DOC1 As String
       Public TipoPF As Boolean
       Public Nome As String
@@ -1891,6 +1892,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
     End Structure
 
     Public Structure NFeObs
+      Public Shared ReadOnly [Const] As New ConstantesCampos
       Public Protocolo As String
       Public DataProtocolo As String
       Public ChaveNFe As String
@@ -1900,6 +1902,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
     End Structure
 
     Public Structure NFeCabecalho
+      Public Shared ReadOnly [Const] As New ConstantesCampos
       Public CodigoUF As Int16
       Public CodigoNF As Integer
       Public DescricaoCFOP As String
@@ -2073,6 +2076,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
     End Structure
 
     Public Structure NFeDadosFatura
+      Public Shared ReadOnly [Const] As New ConstantesCampos
       Public Fatura As String
       Public ValorTotal As Double
     End Structure
@@ -2116,6 +2120,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
     End Structure
 
     Public Structure NFeDadosTransp
+      Public Shared ReadOnly [Const] As New ConstantesCampos
       Public Codigo As Integer
       Public DOC1 As String
       Public TipoPF As Boolean
@@ -2363,6 +2368,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
     End Structure
 
     Public Structure NFeTotaisNF
+      Public Shared ReadOnly [Const] As New ConstantesCampos
       Public IPI As EstruturaNFe.NFeTotaisIPI
       Public ICMS As EstruturaNFe.NFeTotaisICMS
       Public ISSQN As EstruturaNFe.NFeTotaisISSQN
