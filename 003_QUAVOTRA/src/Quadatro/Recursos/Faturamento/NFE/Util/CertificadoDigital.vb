@@ -100,7 +100,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
 
             ' Also reached when the user cancels the dialog.
             If collectionCert.Count = 0 Then
-                Geral.MsgBox("Certificado digital inválido ou não selecionado ! A operação foi cancelada", MsgBoxStyle.Information, String.Empty)
+                NORRARA.Geral.MsgBox("Certificado digital inválido ou não selecionado ! A operação foi cancelada", MsgBoxStyle.Information, String.Empty)
                 Return False
             End If
             ' When several certificates match, the first is kept.
@@ -111,7 +111,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
 
         Public Sub ExibirCertSel()
             If oCertificado Is Nothing Then
-                Geral.MsgBox("Nenhum certificado digital foi selecionado.", MsgBoxStyle.Exclamation, String.Empty)
+                NORRARA.Geral.MsgBox("Nenhum certificado digital foi selecionado.", MsgBoxStyle.Exclamation, String.Empty)
                 Return
             End If
 

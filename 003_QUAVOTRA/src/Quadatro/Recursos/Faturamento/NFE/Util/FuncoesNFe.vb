@@ -27,6 +27,11 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
         ''' </summary>
         Public Const MensagemWebServiceCancelado As String = "Cancelado."
 
+        ' Pasta temporária e textos de erro da validação de arquivos.
+        Public Const FILE_TEMP_NFE As String = "NFe"
+        Public Const IDERRO_CORRECAO_ARQUIVO As String = ""
+        Public Const TEXTO_VALIDADO_SEFAS As String = ""
+
         ''' <summary>
         ''' Tag usada para quebrar linhas e separar informações nas tags do tipo memo (texto longo) da NFe.
         ''' </summary>

@@ -196,6 +196,15 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
         Public Const TAG_CTe_Compl_ObsFisco_Simples As String = "xTexto"
         Public Const TAG_NFeTotaisTotalProdutos As String = "vProd"
         Public Const XML_CTe_ID As String = "Id"
+
+        ' Cabeçalho do documento XML e abertura do elemento NFe.
+        Private Const ToCabecalho As String = "<?xml version=""1.0"" encoding=""UTF-8""?>"
+        Private Const ToId As String = "<NFe xmlns=""http://www.portalfiscal.inf.br/nfe"">"
+
+        ''' <summary>Texto padrão acrescentado às informações adicionais: nenhum.</summary>
+        Private Shared Function RetornaTextoPadraoInfAdic(ByVal sChaveNFe As String, ByVal sUF As String) As String
+            Return String.Empty
+        End Function
         Public Const HoraZeroXML As String = "00:00:00"
 
         Public Enum NFeModelos

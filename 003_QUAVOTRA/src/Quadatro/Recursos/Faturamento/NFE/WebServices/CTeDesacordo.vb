@@ -122,14 +122,14 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 ' replaced with a fixed hint so the caller always gets a message.
                 If Not ass.NFeAssinarXml(sArquivoTemp, String.Empty, sIDSubjectCertificado, sErrosRetorno, "infEVENTO", Node.ksEnvEvento) Then
                     If Trim(sErrosRetorno) = String.Empty Then sErrosRetorno = "Não foi possível assinar o documento XML. Verificar se o arquivo ""cfgSVC.ini"" existe e contém as configurações para o método RecepcaoEvento."
-                    Visual.WinForms.Base.DoEvents()
+                    NORRARA.Visual.WinForms.Base.DoEvents()
                     If Arquivos.ArquivoExiste(sArquivoTemp) Then Arquivos.ApagarArquivo(sArquivoTemp)
                     Return False
                 End If
                 If Arquivos.ArquivoExiste(sArquivoTemp) Then
                     ' carrega o xml na string
                     sXMLEnvio = Arquivos.LerArquivoTexto(sArquivoTemp, , , sErrosRetorno, False)
-                    Visual.WinForms.Base.DoEvents()
+                    NORRARA.Visual.WinForms.Base.DoEvents()
                     Arquivos.ApagarArquivo(sArquivoTemp)
                     ' An empty read returns False with whatever error the reader wrote into
                     ' sErrosRetorno.

@@ -256,7 +256,7 @@ Public NotInheritable Class NFSeConsultaNF
                 ' download only shows the errors and does not stop the method, so it can still
                 ' return True with sErrosRetorno holding the download message.
                 If Not nfeDownloadNF.DownloadNF(cUF, sCidade, anoMesPrefeituraAtual, (Len(anoMesPrefeituraAtual) <= 11), sChaveNFe, bAmbienteHomologacao, sIDSubjectCertificado, sErrosRetorno, sXMLDownload, sXMLAvulsoEmUnidadeDeNegocio) Then
-                    Geral.ExibeErros("Não é possível prosseguir com a consulta da NFe pois a mesma deve ser enviada antes para " & _
+                    NORRARA.Geral.ExibeErros("Não é possível prosseguir com a consulta da NFe pois a mesma deve ser enviada antes para " & _
                                      "a Secretaria da Fazenda:" & sErrosRetorno)
                 End If
 

@@ -382,7 +382,7 @@ Public NotInheritable Class NFSeRemessaNF
                 ' any part not received stays empty in the distribution XML.
                 If Not xDownLoadNF.DownloadNF(cUF, sCidade, vDadosNF.Emitente.DOC1, vDadosNF.Emitente.TipoPF, vDadosNF.Cabecalho.Info.ChaveNFe, _
                                               bAmbienteHomologacao, sIDSubjectCertificado, sErrosRetorno, sXMLConsultaNota, sXMLConsultaNotaCanc) Then
-                    Geral.ExibeErros("Erro na hora de fazer o download da NFe no web-services da NF-e, Motivo: " & sErrosRetorno)
+                    NORRARA.Geral.ExibeErros("Erro na hora de fazer o download da NFe no web-services da NF-e, Motivo: " & sErrosRetorno)
                 End If
 
                 ' The order is the RPS sent, the batch query response, the note, then the

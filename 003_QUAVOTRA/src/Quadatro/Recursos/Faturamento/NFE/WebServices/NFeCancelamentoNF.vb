@@ -222,7 +222,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                     ' ChaveEhDeNFCe's own result.
                     bEhNFCe = Val(oChaveNFe.ExtrairSerieDaChaveNFe(sChaveNFe)) >= 900
 
-                    oNode = NFeEventos.ValidarEObterRetornoEvento(oCertificado, xDoc.DocumentElement, _
+                    oNode = NFeEventos.ExecutarWebServiceEvento(oCertificado, xDoc.DocumentElement, _
                                                                   CByte(Val(cUF)), bAmbienteHomologacao, _
                                                                   oChaveNFe.ChaveEhDeNFCe(sChaveNFe), _
                                                                   bEhNFCe, _

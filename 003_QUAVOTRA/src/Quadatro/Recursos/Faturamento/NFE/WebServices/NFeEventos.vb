@@ -60,7 +60,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 ' looping.
 Retry:
 				Dim oXML As New Xml.XmlDocument, oNodeRetorno As Xml.XmlNode
-				Dim sRetorno$, iStatusOp%, sErrosReturn$, oEstrutura As ChavesNFe
+				Dim sRetorno$, iStatusOp%, sErrosReturn$ : Dim oEstrutura As ChavesNFe
 
 				sArquivoXML = String.Empty
 
@@ -95,13 +95,13 @@ Retry:
 				' generic text.
 				If Not oAssDigital.NFeAssinarXml(strArquivoTemp, String.Empty, sIDSubjectCertificado, sErrosRetorno, "infEvento", "id", String.Empty) Then
 					If Trim(sErrosRetorno) = String.Empty Then sErrosRetorno = "Não foi possível gerar a assinatura do arquivo XML."
-					Visual.WinForms.Base.DoEvents()
+					NORRARA.Visual.WinForms.Base.DoEvents()
 					If Arquivos.ArquivoExiste(strArquivoTemp, False) Then Arquivos.ApagarArquivo(strArquivoTemp, False, False, String.Empty)
 					Return False
 				Else
 					If Arquivos.ArquivoExiste(strArquivoTemp, False) Then
 						sArquivoXML = Arquivos.LerArquivoTexto(strArquivoTemp, True, Nothing, String.Empty, False)
-						Visual.WinForms.Base.DoEvents()
+						NORRARA.Visual.WinForms.Base.DoEvents()
 						Arquivos.ApagarArquivo(strArquivoTemp, False, False, String.Empty)
 					Else
 						sErrosRetorno = "Não foi possível gerar a assinatura do arquivo XML."

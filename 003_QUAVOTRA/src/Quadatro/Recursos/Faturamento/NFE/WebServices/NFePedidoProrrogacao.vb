@@ -179,7 +179,7 @@ Public NotInheritable Class NFePedidoProrrogacao
                 Dim oChaves As New ChavesNFe()
 
                 'Envia o arquivo
-                oXmlDoc = NFeEventos.EnviarEvento(oCertificado, oRetornoEnvio.DocumentElement, Val(cUF), _
+                oXmlDoc = NFeEventos.ExecutarWebServiceEvento(oCertificado, oRetornoEnvio.DocumentElement, Val(cUF), _
                     bAmbienteHomologacao, oChaves.ChaveEhDeNFCe(sChaveNFe), bPossuiSerieSemValidacao, bContingenciaSVCAN, bContingenciaSVCRS, sErrosRetorno)
 
                 oChaves = Nothing
@@ -424,7 +424,7 @@ roda:
                 Dim oChaves As New ChavesNFe()
 
                 'Envia o arquivo
-                oXmlDoc = NFeEventos.EnviarEvento(oCertificado, oRetornoEnvio.DocumentElement, Val(cUF), _
+                oXmlDoc = NFeEventos.ExecutarWebServiceEvento(oCertificado, oRetornoEnvio.DocumentElement, Val(cUF), _
                     bAmbienteHomologacao, oChaves.ChaveEhDeNFCe(sChaveNFe), bPossuiSerieSemValidacao, bContingenciaSVCAN, bContingenciaSVCRS, sErrosRetorno)
 
                 oChaves = Nothing
