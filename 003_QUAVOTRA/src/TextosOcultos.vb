@@ -15,6 +15,24 @@ Namespace Core
         Public Shared Function Xobfus(ByVal chave As Long) As String
             Return "#" & chave
         End Function
+
+        Friend Shared ReadOnly Property NFE_Erro_Consulta_Sem_Chave() As String
+            Get
+                Return "#" & "NFE_Erro_Consulta_Sem_Chave"
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property NFE_Erro_Consulta_Autenticacao_Dupla() As String
+            Get
+                Return "#" & "NFE_Erro_Consulta_Autenticacao_Dupla"
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property NFE_Erro_Layout_ChaveNFe() As String
+            Get
+                Return "#" & "NFE_Erro_Layout_ChaveNFe"
+            End Get
+        End Property
     End Class
 
 End Namespace
@@ -26,6 +44,24 @@ Namespace canUO
         Public Shared Function can(ByVal chave As Long) As String
             Return "#" & chave
         End Function
+
+        Friend Shared ReadOnly Property NFE_Erro_Consulta_Sem_Chave() As String
+            Get
+                Return "#" & "NFE_Erro_Consulta_Sem_Chave"
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property NFE_Erro_Consulta_Autenticacao_Dupla() As String
+            Get
+                Return "#" & "NFE_Erro_Consulta_Autenticacao_Dupla"
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property NFE_Erro_Layout_ChaveNFe() As String
+            Get
+                Return "#" & "NFE_Erro_Layout_ChaveNFe"
+            End Get
+        End Property
     End Class
 
 End Namespace
@@ -37,6 +73,24 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
         Friend Shared Function GetString(ByVal chave As String) As String
             Return "#" & chave
         End Function
+
+        Friend Shared ReadOnly Property NFE_Erro_Consulta_Sem_Chave() As String
+            Get
+                Return "#" & "NFE_Erro_Consulta_Sem_Chave"
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property NFE_Erro_Consulta_Autenticacao_Dupla() As String
+            Get
+                Return "#" & "NFE_Erro_Consulta_Autenticacao_Dupla"
+            End Get
+        End Property
+
+        Friend Shared ReadOnly Property NFE_Erro_Layout_ChaveNFe() As String
+            Get
+                Return "#" & "NFE_Erro_Layout_ChaveNFe"
+            End Get
+        End Property
     End Class
 
 End Namespace

@@ -736,14 +736,14 @@ Namespace Core
                 ' Both views in this region get their SQL from oi with a Boolean argument, which
                 ' returns the text assigned to Sql. They differ in name and description and in the
                 ' flag passed: False here, True for the next view.
-                infov.Sql = oi(False)
+                infov.Sql = CriaTabelaOperacoesCaixa(False)
                 listaViews.Add(infov)
 
                 infov = New InfoView
                 infov.Nome = ob(1125885259)
                 infov.Descricao = ob(1125885281)
                 ' Same builder as the previous view, called with True.
-                infov.Sql = oi(True)
+                infov.Sql = CriaTabelaOperacoesCaixa(True)
                 listaViews.Add(infov)
 
 #End Region

@@ -43,10 +43,10 @@ Partial Public NotInheritable Class TabelasQuadatro
 
 
         '' Caixa de folha de pagamento -- dependente tb
-        If TemPlanoSetor(True, True) Then
+        If VersoesIdPro(True, True) Then
             ' Code 0 is the only entry written without a leading ", ", so it has to stay first.
             sCOperacao += ", "
-            ' Payroll (code 12) is added only when TemPlanoSetor(True, True) holds. Its text
+            ' Payroll (code 12) is added only when VersoesIdPro(True, True) holds. Its text
             ' depends on bCarLike: "Folha de pagamento " when set, otherwise "Folha de pagamento
             ' R".
             sCOperacao = sCOperacao + "INSERT INTO " + C.TOperacao + " (" + C.NCod + ", " + C.NTipo + ", " +
@@ -106,7 +106,7 @@ Partial Public NotInheritable Class TabelasQuadatro
         End If
 
         '' Projeção de contratos
-        If TemPlanoSetor(True, True) Then
+        If VersoesIdPro(True, True) Then
             ' This uses the same plan test as payroll, so codes 12 and 98 are present together or
             ' both left out.
             sCOperacao += ", "

@@ -342,16 +342,16 @@ Namespace Core
             End With
             Me.listaTabelas.Add(X)
 
-            ' These calls run only after every table and view above is already in the lists. They
-            ' are called in this fixed order, which is not the order of the dates in their names.
-            Me.tabela_20150629_Dados_Basicos_Contabil()
-            Me.tabela_20150820_Tses_Vitima()
-            Me.tabela_20150507_Associacao()
-            Me.tabela_20150714_PossivelTSE_Vitima()
-            Me.tabela_20150713_Estado_PossivelTseVitima()
-            Me.tabela_20150714_Detalhe_PossivelTseVitima()
-            Me.tabela_20150811_Faccao()
-            Me.tabela_20150730_Estado_Monitoramento()
+            ' These calls run only after every table and view above is already in the lists: the
+            ' builders of the other pieces of this class, in the order of their files.
+            Me.oi()
+            Me.ObterTabelas()
+            Me.ok()
+            Me.ol()
+            Me.ICQuadatro1()
+            Me.ICQuadatro4()
+            Me.ICQuadatro7()
+            Me.ICQuadatro8()
 
         End Sub
 

@@ -20,6 +20,7 @@ Namespace ResLib
         ''' </summary>
         Public Const vTotal_ImagensUsuarios As Integer = 31
         Public Const vImg_Usuarios As String = "Usuarios"
+        Private Const D_S As String = "."
         ''' <summary>
         ''' ImagensUsuarios appends 0 to this prefix to key the extra image it adds when
         ''' bAdicionarMestre is True.

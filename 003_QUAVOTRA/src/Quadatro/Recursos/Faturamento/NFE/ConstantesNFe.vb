@@ -30,4 +30,17 @@ Namespace Quadatro.Recursos.Faturamento.NFE
         End Class
     End Class
 
+    ''' <summary>Nomes de nós dos retornos de eventos e de distribuição de DF-e.</summary>
+    Public NotInheritable Class Node
+        Public Const ksEnvEvento As String = "envEvento"
+        Public Const ksResDoc As String = "docZip"
+        Public Const kszipxml As String = "docZip"
+    End Class
+
+    Public NotInheritable Class Comuns
+        Public NotInheritable Class Enumerados
+            Public Const StatusWebserviceCancelado As String = Util.FuncoesNFe.MensagemWebServiceCancelado
+        End Class
+    End Class
+
 End Namespace

@@ -7,8 +7,14 @@ Namespace Quadatro.Recursos.Integracao.Bancos
     '*****************************************************************************************
 
 
-    <Security.SecuritySafeCritical()> _
+    <System.Security.SecuritySafeCritical()> _
     Public NotInheritable Class CNAB
+
+        ' Separadores e formatos de data dos arquivos CNAB.
+        Private Const D_S As String = "."
+        Private Const B As String = "/"
+        Private Const BCArquivoRemessa_Data As String = "ddMMyyyy"
+        Private Const BCArquivoRemessa_Data_YY As String = "ddMMyy"
 
 #Region " Métodos Públicos "
 

@@ -29,6 +29,9 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
 
         ' Pasta temporária e textos de erro da validação de arquivos.
         Public Const FILE_TEMP_NFE As String = "NFe"
+
+        ' Namespace dos documentos da NF-e.
+        Public Const ksNFe As String = "http://www.portalfiscal.inf.br/nfe"
         Public Const IDERRO_CORRECAO_ARQUIVO As String = ""
         Public Const TEXTO_VALIDADO_SEFAS As String = ""
 

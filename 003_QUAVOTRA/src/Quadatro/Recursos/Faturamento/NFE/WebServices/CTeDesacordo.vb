@@ -34,7 +34,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
                 ' The motive is stripped of accents and symbols before the length check, so the
                 ' minimum applies to the text that is actually sent.
-                sMotivo = Trim(Tira_Simbolos(Tira_Acentos(sMotivo), False, False, True))
+                sMotivo = Trim(Formatacao.Tira_Simbolos(Tira_Acentos(sMotivo), False, False, True))
 
                 ' Fewer than 15 characters after cleaning is rejected; exactly 15 is accepted.
                 If Len(sMotivo) < 15 Then
@@ -65,7 +65,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 End If
 
                 ' formata dados do emitente
-                sCNPJEmitente = ImpZeros(So_Numeros(sCNPJEmitente), 14)
+                sCNPJEmitente = Formatacao.ImpZeros(So_Numeros(sCNPJEmitente), 14)
 
                 ' carrega xml com o evento
                 Dim xml As New XmlDocument
@@ -78,7 +78,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
                 ' The event time is the local clock minus five minutes, formatted as UTC, so it
                 ' stays behind the current time even if the local clock runs slightly fast.
-                dhevento = Formata_DataHoraUTC(DateAdd(DateInterval.Minute, -5, Now))
+                dhevento = Formatacao.Formata_DataHoraUTC(DateAdd(DateInterval.Minute, -5, Now))
                 ' The same code goes into both the Id prefix and tpEvento, so the two always
                 ' match.
                 cdoevento = "190006"
@@ -89,7 +89,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
                 ' Example: sequence 1 is padded to "01", giving "ID190006" + key + "01"; a
                 ' 44-digit key gives a 54-character Id.
-                id = "ID" & cdoevento & sChaveCTe & ImpZeros(nSeqEvento, 2)
+                id = "ID" & cdoevento & sChaveCTe & Formatacao.ImpZeros(nSeqEvento, 2)
                 ' Values are concatenated without XML escaping, so none of them may contain markup
                 ' characters or LoadXml will fail later. tpAmb is 2 for homologation and 1 for
                 ' production.

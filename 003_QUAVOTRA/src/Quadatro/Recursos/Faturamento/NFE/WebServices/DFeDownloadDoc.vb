@@ -70,7 +70,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
                 ' Uses the same distribution call as document listing. Nothing means the error is
                 ' already in sErrosRetorno.
-                xRetDocumentos = DFeListarDocs.xNFe_wsiDistribuicaoDFe(oCertificado, xml.DocumentElement, CByte(Val(cUF)), bAmbienteHomologacao, sErrosRetorno)
+                xRetDocumentos = DFeListarDocs.ListarBase(oCertificado, xml.DocumentElement, CByte(Val(cUF)), bAmbienteHomologacao, sErrosRetorno)
                 oCertificado = Nothing
                 If xRetDocumentos Is Nothing Then
                     Return False

@@ -19,6 +19,8 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 #Region "Declarations"
 
         Private rr As String = "2.01"
+        Private Const sQt As String = """"
+        Private Const sVersaoWebserviceNFe As String = "1.00"
 
 #End Region
 
@@ -65,7 +67,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 ' Subject, so the same certificate both signs and authenticates the call.
                 oCertificado = QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util.CertificadoDigital.SelecionarCertificado(sAux, sErro)
                 If oCertificado Is Nothing Then
-                    sErrosRetorno = NFeStrConst.mcErrosRetornoSemCertificadoDigital_Emissao
+                    sErrosRetorno = Constantes.NFE.CERTIFICADO_DIGITAL_NAO_ENCONTRADO
                     Return False
                 End If
                 sIDSubjectCertificado = oCertificado.oCertificado.Subject
