@@ -36,6 +36,16 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://nfse.example/ServicosPort")>  _
+        Public ReadOnly Property QUAVOTRA_ws_nfse_rs_caxias_nfsehomol_ServicosPortService() As String
+            Get
+                Return CType(Me("QUAVOTRA_ws_nfse_rs_caxias_nfsehomol_ServicosPortService"),String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
          Global.System.Configuration.DefaultSettingValueAttribute("")>  _
         Public ReadOnly Property QUAVOTRA_ws_nfe_am_hom_RecepcaoEvento_RecepcaoEvento4() As String
             Get

@@ -65,14 +65,12 @@ Namespace ws_nfse.rs.caxias.nfse
         Private useDefaultCredentialsSetExplicitly As Boolean
         
         ''' <summary>
-        ''' The client starts pointed at the city's service address. Callers that need another
-        ''' endpoint set Url after construction.
+        ''' The client starts pointed at the service address from My.Settings. Callers that need
+        ''' another endpoint set Url after construction.
         ''' </summary>
         Public Sub New()
             MyBase.New
-            Me.Url = "https://nfse.caxias.rs.gov.br/portal/Servicos"
-            ' The default address uses HTTPS on port 443 with a remote host, so this test is False
-            ' for it and the Else branch runs.
+            Me.Url = Global.QUAVOTRA.My.MySettings.Default.QUAVOTRA_ws_nfse_rs_caxias_nfse_ServicosService
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 ' Default credentials are sent automatically only for a local high-port address.
                 ' The flag stays False so that a later move to a remote Url can withdraw them.

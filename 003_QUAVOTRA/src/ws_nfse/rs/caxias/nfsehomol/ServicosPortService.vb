@@ -94,7 +94,7 @@ Namespace ws_nfse.rs.caxias.nfsehomol
             MyBase.New
             ' Assigned through the shadowed Url property rather than MyBase, so the credential
             ' rule in its setter runs here too.
-            Me.Url = "https://nfse.example/ServicosPort"
+            Me.Url = Global.QUAVOTRA.My.MySettings.Default.QUAVOTRA_ws_nfse_rs_caxias_nfsehomol_ServicosPortService
             ' At this point the flag is still False, which is why the local case can later be
             ' undone by the Url setter.
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then

@@ -67,8 +67,8 @@ Namespace ws_nfse.rs.caxias.nfsehomol
         Public Sub New()
             MyBase.New
             ' This assignment goes through the shadowed setter below, so the credential check runs
-            ' here too. The address is absolute and https, so parsing it cannot fail.
-            Me.Url = "https://nfsehomol.caxias.rs.gov.br/portal/Servicos"
+            ' here too. The address comes from My.Settings.
+            Me.Url = Global.QUAVOTRA.My.MySettings.Default.QUAVOTRA_ws_nfse_rs_caxias_nfsehomol_ServicosService
             ' A constructor-time address on localhost (port 1024 or higher) sends the current
             ' Windows logon automatically. The flag stays false so a later move to a remote
             ' address can undo it.
