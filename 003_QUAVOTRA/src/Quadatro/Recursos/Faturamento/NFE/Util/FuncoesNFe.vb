@@ -32,6 +32,13 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
 
         ' Namespace dos documentos da NF-e.
         Public Const ksNFe As String = "http://www.portalfiscal.inf.br/nfe"
+
+        ' Elemento assinado no pedido de inutilização de NFS-e e prefixo dos arquivos temporários.
+        Public Const NumeroNFe As String = "inutilizarNota"
+
+        Public NotInheritable Class TipoArquivoNFe
+            Public Const Inutilizacao As String = "Inutilizacao"
+        End Class
         Public Const IDERRO_CORRECAO_ARQUIVO As String = ""
         Public Const TEXTO_VALIDADO_SEFAS As String = ""
 

@@ -221,6 +221,16 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             NFCE = 65
         End Enum
 
+        ''' <summary>Códigos de situação (cStat) do retorno da consulta de NFS-e.</summary>
+        Public Enum NFeSituacaoRetornoNFe
+            NFeSituacaoRetornoCanceladoPorRejeicao = 101
+            NFeSituacaoRetornoLoteRecebido = 103
+            NFeSituacaoRetornoLoteProcessado = 104
+            NFeSituacaoRetornoNFCanceladaExtemporaneamente = 151
+            NFeSituacaoRetornoCanceladoPorOutroMotivo = 155
+            NFeSituacaoRetornoNFDuplicada = 204
+        End Enum
+
         Public Enum NFeTiposNF
             Entrada = 0
             Saida = 1
