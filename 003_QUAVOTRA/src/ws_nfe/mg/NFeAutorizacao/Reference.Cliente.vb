@@ -9,6 +9,26 @@ Imports System.Xml.Serialization
 
 Namespace ws_nfe.mg.NFeAutorizacao
 
+    <System.SerializableAttribute(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true, [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeAutorizacao4")>  _
+    Public Class nfeResultMsg
+
+        Private anyField() As System.Xml.XmlNode
+
+        <System.Xml.Serialization.XmlTextAttribute(),  _
+         System.Xml.Serialization.XmlAnyElementAttribute()>  _
+        Public Property Any() As System.Xml.XmlNode()
+            Get
+                Return Me.anyField
+            End Get
+            Set
+                Me.anyField = value
+            End Set
+        End Property
+    End Class
+
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
      System.Web.Services.WebServiceBindingAttribute(Name:="NFeAutorizacao4Soap12", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeAutorizacao4")>  _
@@ -21,10 +41,16 @@ Namespace ws_nfe.mg.NFeAutorizacao
             Me.Url = Global.QUAVOTRA.My.MySettings.Default.QUAVOTRA_ws_nfe_mg_NFeAutorizacao_NFeAutorizacao4
         End Sub
 
+        Public Function NFeAutorizacao4Lote(ByVal nfeDadosMsg As nfeDadosMsg) As System.Xml.XmlNode()
+            Dim oResultado As nfeResultMsg = Me.NFeAutorizacao4LoteResultado(nfeDadosMsg)
+            If oResultado Is Nothing Then Return Nothing
+            Return oResultado.Any
+        End Function
+
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://www.portalfiscal.inf.br/nfe/wsdl/NFeAutorizacao4/NFeAutorizacao4Lote", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
-        Public Function NFeAutorizacao4Lote(<System.Xml.Serialization.XmlElementAttribute("nfeDadosMsg", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeAutorizacao4")> ByVal nfeDadosMsg As nfeDadosMsg) As <System.Xml.Serialization.XmlArrayAttribute("nfeResultMsg", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeAutorizacao4"), System.Xml.Serialization.XmlArrayItemAttribute(IsNullable:=false)> System.Xml.XmlNode()
-            Dim results() As Object = Me.Invoke("NFeAutorizacao4Lote", New Object() {nfeDadosMsg})
-            Return CType(results(0), System.Xml.XmlNode())
+        Public Function NFeAutorizacao4LoteResultado(<System.Xml.Serialization.XmlElementAttribute("nfeDadosMsg", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeAutorizacao4")> ByVal nfeDadosMsg As nfeDadosMsg) As <System.Xml.Serialization.XmlElementAttribute("nfeResultMsg", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeAutorizacao4")> nfeResultMsg
+            Dim results() As Object = Me.Invoke("NFeAutorizacao4LoteResultado", New Object() {nfeDadosMsg})
+            Return CType(results(0), nfeResultMsg)
         End Function
     End Class
 

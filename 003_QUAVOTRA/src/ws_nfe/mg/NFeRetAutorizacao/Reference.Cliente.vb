@@ -1,5 +1,5 @@
-' Cliente SOAP do serviço NFeRetAutorizacao4 (ws_nfe.mg.hom.NFeRetAutorizacao), no estilo gerado a partir do WSDL: só as operações chamadas.
-' O endereço vem de My.Settings (QUAVOTRA_ws_nfe_mg_hom_NFeRetAutorizacao_NFeRetAutorizacao4).
+' Cliente SOAP do serviço NFeRetAutorizacao4 (ws_nfe.mg.NFeRetAutorizacao), no estilo gerado a partir do WSDL: só as operações chamadas.
+' O endereço vem de My.Settings (QUAVOTRA_ws_nfe_mg_NFeRetAutorizacao_NFeRetAutorizacao4).
 Option Strict Off
 Option Explicit On
 
@@ -7,7 +7,27 @@ Imports System.Web.Services
 Imports System.Web.Services.Protocols
 Imports System.Xml.Serialization
 
-Namespace ws_nfe.mg.hom.NFeRetAutorizacao
+Namespace ws_nfe.mg.NFeRetAutorizacao
+
+    <System.SerializableAttribute(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true, [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeRetAutorizacao4")>  _
+    Public Class nfeResultMsg
+
+        Private anyField() As System.Xml.XmlNode
+
+        <System.Xml.Serialization.XmlTextAttribute(),  _
+         System.Xml.Serialization.XmlAnyElementAttribute()>  _
+        Public Property Any() As System.Xml.XmlNode()
+            Get
+                Return Me.anyField
+            End Get
+            Set
+                Me.anyField = value
+            End Set
+        End Property
+    End Class
 
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
@@ -18,13 +38,19 @@ Namespace ws_nfe.mg.hom.NFeRetAutorizacao
         Public Sub New()
             MyBase.New
             Me.SoapVersion = System.Web.Services.Protocols.SoapProtocolVersion.Soap12
-            Me.Url = Global.QUAVOTRA.My.MySettings.Default.QUAVOTRA_ws_nfe_mg_hom_NFeRetAutorizacao_NFeRetAutorizacao4
+            Me.Url = Global.QUAVOTRA.My.MySettings.Default.QUAVOTRA_ws_nfe_mg_NFeRetAutorizacao_NFeRetAutorizacao4
         End Sub
 
+        Public Function nfeRetAutorizacao4(ByVal nfeDadosMsg As nfeDadosMsg) As System.Xml.XmlNode()
+            Dim oResultado As nfeResultMsg = Me.nfeRetAutorizacao4Resultado(nfeDadosMsg)
+            If oResultado Is Nothing Then Return Nothing
+            Return oResultado.Any
+        End Function
+
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://www.portalfiscal.inf.br/nfe/wsdl/NFeRetAutorizacao4/nfeRetAutorizacao4", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
-        Public Function nfeRetAutorizacao4(<System.Xml.Serialization.XmlElementAttribute("nfeDadosMsg", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeRetAutorizacao4")> ByVal nfeDadosMsg As nfeDadosMsg) As <System.Xml.Serialization.XmlArrayAttribute("nfeResultMsg", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeRetAutorizacao4"), System.Xml.Serialization.XmlArrayItemAttribute(IsNullable:=false)> System.Xml.XmlNode()
-            Dim results() As Object = Me.Invoke("nfeRetAutorizacao4", New Object() {nfeDadosMsg})
-            Return CType(results(0), System.Xml.XmlNode())
+        Public Function nfeRetAutorizacao4Resultado(<System.Xml.Serialization.XmlElementAttribute("nfeDadosMsg", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeRetAutorizacao4")> ByVal nfeDadosMsg As nfeDadosMsg) As <System.Xml.Serialization.XmlElementAttribute("nfeResultMsg", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeRetAutorizacao4")> nfeResultMsg
+            Dim results() As Object = Me.Invoke("nfeRetAutorizacao4Resultado", New Object() {nfeDadosMsg})
+            Return CType(results(0), nfeResultMsg)
         End Function
     End Class
 

@@ -9,6 +9,26 @@ Imports System.Xml.Serialization
 
 Namespace ws_nfe.mg.NfeConsultaProtocolo
 
+    <System.SerializableAttribute(),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=true, [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeConsultaProtocolo4")>  _
+    Public Class nfeResultMsg
+
+        Private anyField() As System.Xml.XmlNode
+
+        <System.Xml.Serialization.XmlTextAttribute(),  _
+         System.Xml.Serialization.XmlAnyElementAttribute()>  _
+        Public Property Any() As System.Xml.XmlNode()
+            Get
+                Return Me.anyField
+            End Get
+            Set
+                Me.anyField = value
+            End Set
+        End Property
+    End Class
+
     <System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
      System.Web.Services.WebServiceBindingAttribute(Name:="NFeConsultaProtocolo4Soap12", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeConsultaProtocolo4")>  _
@@ -21,10 +41,16 @@ Namespace ws_nfe.mg.NfeConsultaProtocolo
             Me.Url = Global.QUAVOTRA.My.MySettings.Default.QUAVOTRA_ws_nfe_mg_NfeConsultaProtocolo_NFeConsultaProtocolo4
         End Sub
 
+        Public Function nfeConsultaNF(ByVal nfeDadosMsg As nfeDadosMsg) As System.Xml.XmlNode()
+            Dim oResultado As nfeResultMsg = Me.nfeConsultaNFResultado(nfeDadosMsg)
+            If oResultado Is Nothing Then Return Nothing
+            Return oResultado.Any
+        End Function
+
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://www.portalfiscal.inf.br/nfe/wsdl/NFeConsultaProtocolo4/nfeConsultaNF", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Bare)>  _
-        Public Function nfeConsultaNF(<System.Xml.Serialization.XmlElementAttribute("nfeDadosMsg", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeConsultaProtocolo4")> ByVal nfeDadosMsg As nfeDadosMsg) As <System.Xml.Serialization.XmlArrayAttribute("nfeResultMsg", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeConsultaProtocolo4"), System.Xml.Serialization.XmlArrayItemAttribute(IsNullable:=false)> System.Xml.XmlNode()
-            Dim results() As Object = Me.Invoke("nfeConsultaNF", New Object() {nfeDadosMsg})
-            Return CType(results(0), System.Xml.XmlNode())
+        Public Function nfeConsultaNFResultado(<System.Xml.Serialization.XmlElementAttribute("nfeDadosMsg", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeConsultaProtocolo4")> ByVal nfeDadosMsg As nfeDadosMsg) As <System.Xml.Serialization.XmlElementAttribute("nfeResultMsg", [Namespace]:="http://www.portalfiscal.inf.br/nfe/wsdl/NFeConsultaProtocolo4")> nfeResultMsg
+            Dim results() As Object = Me.Invoke("nfeConsultaNFResultado", New Object() {nfeDadosMsg})
+            Return CType(results(0), nfeResultMsg)
         End Function
     End Class
 
