@@ -1,0 +1,126 @@
+Imports System.IO
+Imports System.Security.Cryptography
+Imports System.Security.Cryptography.X509Certificates
+Imports System.Security.Cryptography.Xml
+Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE
+Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util
+
+Public Class NFeTestes
+
+    Private Const EmitenteCNPJ As String = "11222333000181"
+    Private Const MotivoTextosOcultos As String = "Os nomes das tags dos itens (det/prod) lidos por CarregaXmlNFe.LerProdutosNF são textos ocultos (Ctextoc): sem eles a carga da NF-e não lê os produtos."
+
+    ''' <summary>NF-e autorizada (nfeProc) montada no próprio teste.</summary>
+    Friend Shared Function XmlNFe(ByVal sChave As String) As String
+        Return "<?xml version=""1.0"" encoding=""UTF-8""?>" &
+            "<nfeProc versao=""4.00"" xmlns=""http://www.portalfiscal.inf.br/nfe""><NFe><infNFe versao=""4.00"" Id=""NFe" & sChave & """>" &
+            "<ide><cUF>35</cUF><cNF>12345678</cNF><natOp>VENDA</natOp><mod>55</mod><serie>1</serie><nNF>1234</nNF><dhEmi>2024-05-10T10:00:00-03:00</dhEmi><tpNF>1</tpNF><idDest>1</idDest><cMunFG>3550308</cMunFG><tpImp>1</tpImp><tpEmis>1</tpEmis><cDV>" & Right(sChave, 1) & "</cDV><tpAmb>2</tpAmb><finNFe>1</finNFe><indFinal>1</indFinal><indPres>1</indPres><procEmi>0</procEmi><verProc>1.0</verProc></ide>" &
+            "<emit><CNPJ>" & EmitenteCNPJ & "</CNPJ><xNome>Comercio Teste Ltda</xNome><enderEmit><xLgr>Rua A</xLgr><nro>10</nro><xBairro>Centro</xBairro><cMun>3550308</cMun><xMun>Sao Paulo</xMun><UF>SP</UF><CEP>01001000</CEP><cPais>1058</cPais><xPais>Brasil</xPais></enderEmit><IE>123456789</IE><CRT>3</CRT></emit>" &
+            "<dest><CPF>12345678909</CPF><xNome>Cliente Teste</xNome><enderDest><xLgr>Rua B</xLgr><nro>20</nro><xBairro>Centro</xBairro><cMun>3550308</cMun><xMun>Sao Paulo</xMun><UF>SP</UF><CEP>01002000</CEP><cPais>1058</cPais><xPais>Brasil</xPais></enderDest><indIEDest>9</indIEDest></dest>" &
+            "<det nItem=""1""><prod><cProd>P1</cProd><cEAN>SEM GTIN</cEAN><xProd>Produto Um</xProd><NCM>61091000</NCM><CFOP>5102</CFOP><uCom>UN</uCom><qCom>2.0000</qCom><vUnCom>50.00</vUnCom><vProd>100.00</vProd><cEANTrib>SEM GTIN</cEANTrib><uTrib>UN</uTrib><qTrib>2.0000</qTrib><vUnTrib>50.00</vUnTrib><indTot>1</indTot></prod>" &
+            "<imposto><ICMS><ICMS00><orig>0</orig><CST>00</CST><modBC>3</modBC><vBC>100.00</vBC><pICMS>18.00</pICMS><vICMS>18.00</vICMS></ICMS00></ICMS></imposto></det>" &
+            "<det nItem=""2""><prod><cProd>P2</cProd><cEAN>SEM GTIN</cEAN><xProd>Produto Dois</xProd><NCM>61091000</NCM><CFOP>5102</CFOP><uCom>UN</uCom><qCom>1.0000</qCom><vUnCom>50.00</vUnCom><vProd>50.00</vProd><cEANTrib>SEM GTIN</cEANTrib><uTrib>UN</uTrib><qTrib>1.0000</qTrib><vUnTrib>50.00</vUnTrib><indTot>1</indTot></prod>" &
+            "<imposto><ICMS><ICMS00><orig>0</orig><CST>00</CST><modBC>3</modBC><vBC>50.00</vBC><pICMS>18.00</pICMS><vICMS>9.00</vICMS></ICMS00></ICMS></imposto></det>" &
+            "<total><ICMSTot><vBC>150.00</vBC><vICMS>27.00</vICMS><vICMSDeson>0.00</vICMSDeson><vFCP>0.00</vFCP><vBCST>0.00</vBCST><vST>0.00</vST><vFCPST>0.00</vFCPST><vFCPSTRet>0.00</vFCPSTRet><vProd>150.00</vProd><vFrete>0.00</vFrete><vSeg>0.00</vSeg><vDesc>0.00</vDesc><vII>0.00</vII><vIPI>0.00</vIPI><vIPIDevol>0.00</vIPIDevol><vPIS>0.00</vPIS><vCOFINS>0.00</vCOFINS><vOutro>0.00</vOutro><vNF>150.00</vNF></ICMSTot></total>" &
+            "<transp><modFrete>9</modFrete></transp><infAdic><infCpl>Nota de teste</infCpl></infAdic></infNFe></NFe>" &
+            "<protNFe versao=""4.00""><infProt><tpAmb>2</tpAmb><verAplic>SP</verAplic><chNFe>" & sChave & "</chNFe><dhRecbto>2024-05-10T10:01:00-03:00</dhRecbto><nProt>135240000000001</nProt><cStat>100</cStat><xMotivo>Autorizado o uso da NF-e</xMotivo></infProt></protNFe></nfeProc>"
+    End Function
+
+    Friend Shared Function ChaveTeste() As String
+        Return New ChavesNFe().GeraChaveNFe("SP", New Date(2024, 5, 10), EmitenteCNPJ, "55", "1", 1234, EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoNormal)
+    End Function
+
+    <Fact>
+    Public Sub ChaveDeAcesso_GeradaComDigitoQueConfere()
+        Dim oChaves As New ChavesNFe()
+        Dim sChave As String = ChaveTeste()
+
+        Assert.Equal(44, sChave.Length)
+        Assert.StartsWith("352405" & EmitenteCNPJ & "55001000001234", sChave)
+        Assert.True(oChaves.VerificaChaveNFe(sChave))
+        Dim sDigitoErrado As String = CStr((CInt(Right(sChave, 1)) + 1) Mod 10)
+        Assert.False(oChaves.VerificaChaveNFe(Left(sChave, 43) & sDigitoErrado))
+        Assert.Equal(1234, oChaves.ExtrairNumeroDaChaveNFe(sChave))
+    End Sub
+
+    <Fact(Skip:=MotivoTextosOcultos)>
+    Public Sub CargaXml_LeEmitenteProdutosETotais()
+        Dim oNota As New EstruturaNFe.NFeNotaFiscal()
+        Dim sErros As String = String.Empty
+        Dim oCarga As New CarregaXmlNFe(EmitenteCNPJ)
+
+        Assert.True(oCarga.CarregaXml(XmlNFe(ChaveTeste()), oNota, sErros), sErros)
+        Assert.Equal(EmitenteCNPJ, oNota.Emitente.DOC1)
+        Assert.Equal("Comercio Teste Ltda", oNota.Emitente.Nome)
+        Assert.Equal(2, oNota.TotalProdutos)
+        Assert.Equal("Produto Dois", oNota.ListaProdutos(1).Produto.Descricao)
+        Assert.Equal(150.0, oNota.Totais.ValorTotalNF)
+    End Sub
+
+    <Fact>
+    Public Sub CargaXml_XmlInvalidoFalhaComAMensagemDoLeitor()
+        Dim oNota As New EstruturaNFe.NFeNotaFiscal()
+        Dim sErros As String = String.Empty
+
+        Assert.False(New CarregaXmlNFe(EmitenteCNPJ).CarregaXml("<nfeProc><NFe>", oNota, sErros))
+        Assert.False(String.IsNullOrEmpty(sErros))
+    End Sub
+
+    <Fact>
+    Public Sub Assinatura_AssinaInfNFeEAAssinaturaConfere()
+        Dim oCertificado As New X509Certificate2(CertificadoTeste.Pfx("Emitente Teste", "senha123"), "senha123", X509KeyStorageFlags.Exportable)
+        Dim sArquivo As String = Path.Combine(Path.GetTempPath(), "nfe_assinar_" & Guid.NewGuid().ToString("N") & ".xml")
+        Dim sXml As String = XmlNFe(ChaveTeste())
+        File.WriteAllText(sArquivo, sXml.Substring(sXml.IndexOf("<NFe>")).Replace("<NFe>", "<NFe xmlns=""http://www.portalfiscal.inf.br/nfe"">").Substring(0, sXml.Substring(sXml.IndexOf("<NFe>")).IndexOf("<protNFe") + 46))
+        Try
+            Dim oAssinatura As New AssinaturaDigital()
+            oAssinatura.Assinar(sArquivo, "NFe", "infNFe", oCertificado)
+
+            Dim oDoc As New XmlDocument() With {.PreserveWhitespace = False}
+            oDoc.Load(sArquivo)
+            Dim oAssinaturas As XmlNodeList = oDoc.GetElementsByTagName("Signature", SignedXml.XmlDsigNamespaceUrl)
+            Assert.Equal(1, oAssinaturas.Count)
+            Dim oConferir As New SignedXml(oDoc)
+            oConferir.LoadXml(CType(oAssinaturas(0), XmlElement))
+            Assert.True(oConferir.CheckSignature(oCertificado, True))
+            Assert.Equal("#NFe" & ChaveTeste(), oConferir.SignedInfo.References.Cast(Of Reference)().First().Uri)
+        Finally
+            File.Delete(sArquivo)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Assinatura_SenhaErradaNaoAbreOCertificadoESemChaveNaoAssina()
+        Dim aPfx As Byte() = CertificadoTeste.Pfx("Emitente Teste", "senha123")
+        Assert.ThrowsAny(Of CryptographicException)(Function() New X509Certificate2(aPfx, "outra"))
+
+        ' Sem a senha fica só a parte pública do certificado: a assinatura recusa-o.
+        Dim oSoPublico As New X509Certificate2(New X509Certificate2(aPfx, "senha123").RawData)
+        Dim sArquivo As String = Path.Combine(Path.GetTempPath(), "nfe_semchave_" & Guid.NewGuid().ToString("N") & ".xml")
+        File.WriteAllText(sArquivo, "<NFe xmlns=""http://www.portalfiscal.inf.br/nfe""><infNFe Id=""NFe1""><ide/></infNFe></NFe>")
+        Try
+            Assert.ThrowsAny(Of CryptographicException)(Sub() New AssinaturaDigital().Assinar(sArquivo, "NFe", "infNFe", oSoPublico))
+        Finally
+            File.Delete(sArquivo)
+        End Try
+    End Sub
+
+    <Fact(Skip:=MotivoTextosOcultos)>
+    Public Sub Danfe_GeraPdfDaNota()
+        Dim oEmissor As New NFeUtil.ConfigEmissorNFe()
+        oEmissor.EmitenteDoc1 = EmitenteCNPJ
+        Dim sPdf As String = Path.Combine(Path.GetTempPath(), "danfe_" & Guid.NewGuid().ToString("N") & ".pdf")
+        Dim sErros As String = String.Empty
+        Try
+            Assert.True(New GeraDANFE(oEmissor).GerarDANFE_XML(XmlNFe(ChaveTeste()), sPdf, False, "", "", sErros), sErros)
+            Dim aInicio(4) As Byte
+            Using oArquivo As FileStream = File.OpenRead(sPdf)
+                oArquivo.Read(aInicio, 0, 5)
+            End Using
+            Assert.Equal("%PDF-", Text.Encoding.ASCII.GetString(aInicio))
+        Finally
+            If File.Exists(sPdf) Then File.Delete(sPdf)
+        End Try
+    End Sub
+
+End Class
