@@ -13,7 +13,13 @@ Public Class NFeTestes
     ''' <summary>NF-e autorizada (nfeProc) montada no próprio teste.</summary>
     Friend Shared Function XmlNFe(ByVal sChave As String) As String
         Return "<?xml version=""1.0"" encoding=""UTF-8""?>" &
-            "<nfeProc versao=""4.00"" xmlns=""http://www.portalfiscal.inf.br/nfe""><NFe><infNFe versao=""4.00"" Id=""NFe" & sChave & """>" &
+            "<nfeProc versao=""4.00"" xmlns=""http://www.portalfiscal.inf.br/nfe"">" & XmlNFeSemProtocolo(sChave) &
+            "<protNFe versao=""4.00""><infProt><tpAmb>2</tpAmb><verAplic>SP</verAplic><chNFe>" & sChave & "</chNFe><dhRecbto>2024-05-10T10:01:00-03:00</dhRecbto><nProt>135240000000001</nProt><cStat>100</cStat><xMotivo>Autorizado o uso da NF-e</xMotivo></infProt></protNFe></nfeProc>"
+    End Function
+
+    ''' <summary>O elemento NFe sozinho, como vai para a assinatura.</summary>
+    Friend Shared Function XmlNFeSemProtocolo(ByVal sChave As String) As String
+        Return "<NFe xmlns=""http://www.portalfiscal.inf.br/nfe""><infNFe versao=""4.00"" Id=""NFe" & sChave & """>" &
             "<ide><cUF>35</cUF><cNF>12345678</cNF><natOp>VENDA</natOp><mod>55</mod><serie>1</serie><nNF>1234</nNF><dhEmi>2024-05-10T10:00:00-03:00</dhEmi><tpNF>1</tpNF><idDest>1</idDest><cMunFG>3550308</cMunFG><tpImp>1</tpImp><tpEmis>1</tpEmis><cDV>" & Right(sChave, 1) & "</cDV><tpAmb>2</tpAmb><finNFe>1</finNFe><indFinal>1</indFinal><indPres>1</indPres><procEmi>0</procEmi><verProc>1.0</verProc></ide>" &
             "<emit><CNPJ>" & EmitenteCNPJ & "</CNPJ><xNome>Comercio Teste Ltda</xNome><enderEmit><xLgr>Rua A</xLgr><nro>10</nro><xBairro>Centro</xBairro><cMun>3550308</cMun><xMun>Sao Paulo</xMun><UF>SP</UF><CEP>01001000</CEP><cPais>1058</cPais><xPais>Brasil</xPais></enderEmit><IE>123456789</IE><CRT>3</CRT></emit>" &
             "<dest><CPF>12345678909</CPF><xNome>Cliente Teste</xNome><enderDest><xLgr>Rua B</xLgr><nro>20</nro><xBairro>Centro</xBairro><cMun>3550308</cMun><xMun>Sao Paulo</xMun><UF>SP</UF><CEP>01002000</CEP><cPais>1058</cPais><xPais>Brasil</xPais></enderDest><indIEDest>9</indIEDest></dest>" &
@@ -22,8 +28,7 @@ Public Class NFeTestes
             "<det nItem=""2""><prod><cProd>P2</cProd><cEAN>SEM GTIN</cEAN><xProd>Produto Dois</xProd><NCM>61091000</NCM><CFOP>5102</CFOP><uCom>UN</uCom><qCom>1.0000</qCom><vUnCom>50.00</vUnCom><vProd>50.00</vProd><cEANTrib>SEM GTIN</cEANTrib><uTrib>UN</uTrib><qTrib>1.0000</qTrib><vUnTrib>50.00</vUnTrib><indTot>1</indTot></prod>" &
             "<imposto><ICMS><ICMS00><orig>0</orig><CST>00</CST><modBC>3</modBC><vBC>50.00</vBC><pICMS>18.00</pICMS><vICMS>9.00</vICMS></ICMS00></ICMS></imposto></det>" &
             "<total><ICMSTot><vBC>150.00</vBC><vICMS>27.00</vICMS><vICMSDeson>0.00</vICMSDeson><vFCP>0.00</vFCP><vBCST>0.00</vBCST><vST>0.00</vST><vFCPST>0.00</vFCPST><vFCPSTRet>0.00</vFCPSTRet><vProd>150.00</vProd><vFrete>0.00</vFrete><vSeg>0.00</vSeg><vDesc>0.00</vDesc><vII>0.00</vII><vIPI>0.00</vIPI><vIPIDevol>0.00</vIPIDevol><vPIS>0.00</vPIS><vCOFINS>0.00</vCOFINS><vOutro>0.00</vOutro><vNF>150.00</vNF></ICMSTot></total>" &
-            "<transp><modFrete>9</modFrete></transp><infAdic><infCpl>Nota de teste</infCpl></infAdic></infNFe></NFe>" &
-            "<protNFe versao=""4.00""><infProt><tpAmb>2</tpAmb><verAplic>SP</verAplic><chNFe>" & sChave & "</chNFe><dhRecbto>2024-05-10T10:01:00-03:00</dhRecbto><nProt>135240000000001</nProt><cStat>100</cStat><xMotivo>Autorizado o uso da NF-e</xMotivo></infProt></protNFe></nfeProc>"
+            "<transp><modFrete>9</modFrete></transp><infAdic><infCpl>Nota de teste</infCpl></infAdic></infNFe></NFe>"
     End Function
 
     Friend Shared Function ChaveTeste() As String
@@ -70,8 +75,7 @@ Public Class NFeTestes
     Public Sub Assinatura_AssinaInfNFeEAAssinaturaConfere()
         Dim oCertificado As New X509Certificate2(CertificadoTeste.Pfx("Emitente Teste", "senha123"), "senha123", X509KeyStorageFlags.Exportable)
         Dim sArquivo As String = Path.Combine(Path.GetTempPath(), "nfe_assinar_" & Guid.NewGuid().ToString("N") & ".xml")
-        Dim sXml As String = XmlNFe(ChaveTeste())
-        File.WriteAllText(sArquivo, sXml.Substring(sXml.IndexOf("<NFe>")).Replace("<NFe>", "<NFe xmlns=""http://www.portalfiscal.inf.br/nfe"">").Substring(0, sXml.Substring(sXml.IndexOf("<NFe>")).IndexOf("<protNFe") + 46))
+        File.WriteAllText(sArquivo, XmlNFeSemProtocolo(ChaveTeste()))
         Try
             Dim oAssinatura As New AssinaturaDigital()
             oAssinatura.Assinar(sArquivo, "NFe", "infNFe", oCertificado)
