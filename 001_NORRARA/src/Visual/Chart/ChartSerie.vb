@@ -11,7 +11,7 @@ Namespace Visual.Chart
 ''' ChartSeries.ComputeSweepAngles and stay 0 until it runs.
 ''' </summary>
 <System.Security.SecuritySafeCritical()> _
-Public NotInheritable Class ChartPoint
+Public Class ChartPoint
 
     Private xPercent As Single
     Private xAccumPercent As Single
@@ -69,7 +69,7 @@ End Class
 ''' marks the series as uncoloured for ChartSeries.SetSeriesColorAuto when bAllSeries is False.
 ''' </summary>
 <System.Security.SecuritySafeCritical()> _
-Public NotInheritable Class ChartSerie
+Public Class ChartSerie
 
     Private xSerieName As String = String.Empty
     Private xSerieCaption As String = String.Empty
@@ -127,6 +127,11 @@ Public NotInheritable Class ChartSerie
     Default Public ReadOnly Property ItemPoint(ByVal Index As Integer) As ChartPoint
         Get
             Return Me.xChartPoints.Item(Index)
+        End Get
+    End Property
+    Public ReadOnly Property Item(ByVal Index As Integer) As ChartPoint
+        Get
+            Return Me.ItemPoint(Index)
         End Get
     End Property
     Public ReadOnly Property Count() As Integer
@@ -279,6 +284,11 @@ Public NotInheritable Class ChartSeries
     Default Public ReadOnly Property ItemSerie(ByVal Index As Integer) As ChartSerie
         Get
             Return Me.xChartSeries.Item(Index)
+        End Get
+    End Property
+    Public ReadOnly Property Item(ByVal Index As Integer) As ChartSerie
+        Get
+            Return Me.ItemSerie(Index)
         End Get
     End Property
     ''' <summary>
