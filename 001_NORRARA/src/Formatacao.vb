@@ -458,6 +458,9 @@ Public NotInheritable Class Formatacao
 			Case FormatoDatas.MonthYear
 				Return ImpZeros(Data.Month.ToString, 2) & "/" & Data.Year
 
+			Case FormatoDatas.dd_mm_aa
+				Return ImpZeros(Data.Day.ToString, 2) & "/" & ImpZeros(Data.Month.ToString, 2) & "/" & ImpZeros(Right(Data.Year.ToString, 2), 2)
+
             Case FormatoDatas.DataLonga
                 Return Data.ToString(StringLookup.nw(-1217753006)) & " de " & Data.Year
 
@@ -1474,6 +1477,10 @@ Public NotInheritable Class Formatacao
         MonthYear
         DataLonga
         DD_Slash_MM_Slash_YYYY = Brasil
+        ' Names 003 uses: year-month-day (as in the NF-e XML) and day/month/two-digit year.
+        FormatoAmericano = Japones
+        ISO8601 = Japones
+        dd_mm_aa = 6
     End Enum
 
 End Class

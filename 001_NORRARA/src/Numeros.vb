@@ -8,6 +8,8 @@ Public NotInheritable Class Numeros
         ValExNumero = 0
         ValExMoeda = 1
         ValExPercentual = 2
+        ' Name 003 uses for the plain number parsing.
+        Padrao = ValExNumero
     End Enum
 
     ''' <summary>

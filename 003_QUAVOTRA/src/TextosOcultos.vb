@@ -94,3 +94,14 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
     End Class
 
 End Namespace
+
+Namespace Quadatro.Recursos.Faturamento.NFE.Util
+
+    ''' <summary>Resolvedor chamado como Ctextoc(n, texto) pelos leitores de XML.</summary>
+    Public Module TextosOcultosNFe
+        Public Function Ctextoc(ByVal chave As Long, Optional ByVal texto As String = "") As String
+            Return "#" & chave
+        End Function
+    End Module
+
+End Namespace

@@ -106,6 +106,8 @@ Namespace PDF
         Times
         Symbol
         Zapfdingbats
+        ' There is no narrow face: the narrow name draws Helvetica.
+        Narrow = Helvetica
     End Enum
 
     ''' <summary>

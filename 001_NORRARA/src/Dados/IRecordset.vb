@@ -40,6 +40,21 @@ Namespace Dados
             dbAutoIncrement = 13
             dbLong = dbInteger
             dbBoolean = dbInteger
+            ' Names the table catalogues of 003 use for the same values.
+            db_Long = dbInteger
+            db_Date = dbDate
+            db_Double = dbDouble
+            db_String = dbText
+            gdbLong = dbInteger
+            gdbDate = dbDate
+            gdbDouble = dbDouble
+            gdbText = dbText
+            dbBigint = dbInteger
+            dbVarchar = dbText
+            Int32 = dbInteger
+            Int64 = dbInteger
+            DateTime = dbDate
+            [String] = dbText
         End Enum
 
         Protected iFieldCount As Short = 0

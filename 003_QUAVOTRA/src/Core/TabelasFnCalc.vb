@@ -164,14 +164,14 @@ Namespace Core
             tmpInfoTabela = New InfoTabela
             tmpInfoTabela.Nome = "DSGERAL"
             tmpInfoTabela.Descricao = "DsGeral - Formulas Calc - De Para"
-            tmpInfoTabela.Campos.Add(InfoCampo.Criar("CODIGO", TiposDadosDB.dbLong, , "Identificador Inteiro Único do Registro (Pré Definido)"))
-            tmpInfoTabela.Campos.Add(InfoCampo.Criar("VERSAO", TiposDadosDB.dbBigint))
-            tmpInfoTabela.Campos.Add(InfoCampo.Criar("TIPOREGISTRO", TiposDadosDB.dbInteger))
-            tmpInfoTabela.Campos.Add(InfoCampo.Criar("IDENTIFICADOR", TiposDadosDB.dbBigint))
-            tmpInfoTabela.Campos.Add(InfoCampo.Criar("IDENTIFICADORANTERIOR", TiposDadosDB.dbInteger))
+            tmpInfoTabela.Campos.Add(InfoCampo.Criar("CODIGO", IRecordset.TiposDadosDB.dbLong, , "Identificador Inteiro Único do Registro (Pré Definido)"))
+            tmpInfoTabela.Campos.Add(InfoCampo.Criar("VERSAO", IRecordset.TiposDadosDB.dbBigint))
+            tmpInfoTabela.Campos.Add(InfoCampo.Criar("TIPOREGISTRO", IRecordset.TiposDadosDB.dbInteger))
+            tmpInfoTabela.Campos.Add(InfoCampo.Criar("IDENTIFICADOR", IRecordset.TiposDadosDB.dbBigint))
+            tmpInfoTabela.Campos.Add(InfoCampo.Criar("IDENTIFICADORANTERIOR", IRecordset.TiposDadosDB.dbInteger))
             ' The version checks read this text field and convert it to a Long with ValBigInt.
-            tmpInfoTabela.Campos.Add(InfoCampo.Criar("NUMERODSGERAL", TiposDadosDB.dbVarchar, 20))
-            tmpInfoTabela.Campos.Add(InfoCampo.Criar("FLAGEXCLUSAO", TiposDadosDB.dbLong))
+            tmpInfoTabela.Campos.Add(InfoCampo.Criar("NUMERODSGERAL", IRecordset.TiposDadosDB.dbVarchar, 20))
+            tmpInfoTabela.Campos.Add(InfoCampo.Criar("FLAGEXCLUSAO", IRecordset.TiposDadosDB.dbLong))
             tmpInfoTabela.Indices.Add(InfoIndice.Criar("PK_DSFDEPARA", "CODIGO", True))
             ListaTabelas.Add(tmpInfoTabela)
         End Sub

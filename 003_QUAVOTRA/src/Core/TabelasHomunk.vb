@@ -400,7 +400,7 @@ Namespace Core
 
 
             'Calcula-se o hash SHA-256 do conteúdo acima...
-            Dim hashVal As String = Seguranca.Hash.HashSHA256(vHash.ToString, True)
+            Dim hashVal As String = Seguranca.Hash.HashSHA2(vHash.ToString, True)
 
             vHash = Nothing
 

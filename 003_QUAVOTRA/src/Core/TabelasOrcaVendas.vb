@@ -198,15 +198,15 @@ Public NotInheritable Class TabelasOrcaVendas
         InfoTabela = New NORRARA.Dados.ITabelas.InfoTabela()
         InfoTabela.Nome = My.Resources.cViewInfoTabelaEstrutura
         InfoTabela.Descricao = My.Resources.cSqlTitulo_Var_Dic
-        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.cSqlVendas_codigo, TiposDadosDB.Int32, 0, My.Resources.cCampoInt))
-        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.cSqlVendas_custo_estrangeira, TiposDadosDB.Int64))
-        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.cSqlVendas_data, TiposDadosDB.DateTime))
-        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.cSqlVendas_custo_estrangeira_modificado, TiposDadosDB.Int64))
-        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.cSqlVendas_data_modificado, TiposDadosDB.DateTime))
+        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.cSqlVendas_codigo, IRecordset.TiposDadosDB.Int32, 0, My.Resources.cCampoInt))
+        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.cSqlVendas_custo_estrangeira, IRecordset.TiposDadosDB.Int64))
+        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.cSqlVendas_data, IRecordset.TiposDadosDB.DateTime))
+        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.cSqlVendas_custo_estrangeira_modificado, IRecordset.TiposDadosDB.Int64))
+        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.cSqlVendas_data_modificado, IRecordset.TiposDadosDB.DateTime))
         ' Version text is held in 20 characters. The largest Int64 has 19 digits, so any version
         ' written by InformaVersaoTabela fits; for example, 201811051915 takes 12.
-        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.cValue, TiposDadosDB.String, 20))
-        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.csqlcorrige_contas_metodo, TiposDadosDB.Int32))
+        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.cValue, IRecordset.TiposDadosDB.String, 20))
+        InfoTabela.Campos.Add(InfoCampo.Criar(My.Resources.csqlcorrige_contas_metodo, IRecordset.TiposDadosDB.Int32))
         ' The third argument is True here and nowhere else in this listing.
         InfoTabela.Indices.Add(InfoIndice.Criar(My.Resources.csqlcorrige_contas_versao, My.Resources.cSqlVendas_codigo, True))
         Me.listaTabelas.Add(InfoTabela)

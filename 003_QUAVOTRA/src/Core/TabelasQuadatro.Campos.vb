@@ -14,6 +14,12 @@ Namespace SC.Quadatro.Base
         Public Const OrigemDependenteOuManual As Integer = 1
     End Module
 
+    ''' <summary>Delimitadores dos textos literais nas instruções SQL.</summary>
+    Public NotInheritable Class CData
+        Public Const N As String = "'"
+        Public Const NF As String = "'"
+    End Class
+
 End Namespace
 
 Namespace Core

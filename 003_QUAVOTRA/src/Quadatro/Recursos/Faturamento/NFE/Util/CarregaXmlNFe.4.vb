@@ -45,7 +45,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             Sequencial = 0
             ' TSQL is computed once for the whole loop. Only the node name is lowered and trimmed
             ' before the compare, so the match ignores case only while this text is lower case.
-            TSQL = NORRARA.Strings.Ctextoc(511, "Clícós")
+            TSQL = Ctextoc(511, "Clícós")
             For Each item In SUB_DET.ChildNodes
                 ' Children with any other name are skipped entirely and do not advance Sequencial.
                 If LCase(Trim(item.Name)) = TSQL Then

@@ -904,7 +904,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             NotaAtual().Cabecalho.TipoEmissao = NFeTiposEmissao.NFeTipoEmissaoContingenciaFSDA Then
                 oPDF.PDFTextOut(sCodigoBarras, dX + 138 + 1, dY - 0.2)
             ElseIf NotaAtual().Cabecalho.TipoEmissao = NFeTiposEmissao.NFeTipoEmissaoContingenciaDPEC Then
-                oPDF.PDFTextOut(NotaAtual().DPEC.Numero & " - " & NORRARA.Formatacao.Formata_Data(NotaAtual().DPEC.Data, 3) & " " & NORRARA.Formatacao.Formata_Hora(NotaAtual().DPEC.Hora), dX + 138 + 1, dY - 0.2)
+                oPDF.PDFTextOut(NotaAtual().DPEC.Numero & " - " & NORRARA.Formatacao.Formata_Data(NotaAtual().DPEC.Data, NORRARA.Formatacao.FormatoDatas.Brasil) & " " & NORRARA.Formatacao.Formata_Hora(NotaAtual().DPEC.Hora), dX + 138 + 1, dY - 0.2)
             Else
                 ' Splitting on a space gives the date and the time. ReDim keeps index 1 present
                 ' when there is no time part, and drops any parts after the second.
@@ -1022,7 +1022,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                 Else
                     oPDF.PDFTextOut(NORRARA.Formatacao.Formata_CNPJ(NotaAtual().Terceiro.DOC1), dX + 1 + 124, dY - 0.2)
                 End If
-                oPDF.PDFTextOut(NORRARA.Formatacao.Formata_Data(NotaAtual().Cabecalho.DataEmissao, 3), dX + 1 + 165, dY - 0.2)
+                oPDF.PDFTextOut(NORRARA.Formatacao.Formata_Data(NotaAtual().Cabecalho.DataEmissao, NORRARA.Formatacao.FormatoDatas.Brasil), dX + 1 + 165, dY - 0.2)
 
                 'Box
                 dY = dY - 8 + 1
@@ -1041,7 +1041,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                 oPDF.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.pdffontNarrow, 9)
                 ' Dates not after 1/1/1753 are treated as unset and leave the field blank.
                 If NotaAtual().Cabecalho.EmbarqueData > #1/1/1753# Then
-                    oPDF.PDFTextOut(NORRARA.Formatacao.Formata_Data(NotaAtual().Cabecalho.EmbarqueData, 3), dX + 1 + 165, dY + oPDF.PDFTextHeight - 5 - 0.2)
+                    oPDF.PDFTextOut(NORRARA.Formatacao.Formata_Data(NotaAtual().Cabecalho.EmbarqueData, NORRARA.Formatacao.FormatoDatas.Brasil), dX + 1 + 165, dY + oPDF.PDFTextHeight - 5 - 0.2)
                 End If
 
                 dY = dY + oPDF.PDFTextHeight - 5
@@ -1136,7 +1136,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                             ElseIf NotaAtual().Cobranca.Duplicatas(iDuplicata).Vcto = NotaAtual().Cabecalho.DataEmissao Then
                                 sTexto = "a/c"
                             Else
-                                sTexto = NORRARA.Formatacao.Formata_Data(NotaAtual().Cobranca.Duplicatas(iDuplicata).Vcto, 3)
+                                sTexto = NORRARA.Formatacao.Formata_Data(NotaAtual().Cobranca.Duplicatas(iDuplicata).Vcto, NORRARA.Formatacao.FormatoDatas.Brasil)
                             End If
                         Else
                             sTexto = "Entrada"
@@ -1429,7 +1429,7 @@ eMensagens:
                     End Select
                     If sTipoContingencia <> String.Empty Then sTipoContingencia = sTipoContingencia & " - "
                     sTexto = sTexto & " encontra-se em Modo de Contingência do tipo " & sTipoContingencia & NotaAtual().Cabecalho.Contingencia.Motivo & _
-                       ", iniciada em " & NORRARA.Formatacao.Formata_Data(NotaAtual().Cabecalho.Contingencia.Data, 3) & " " & _
+                       ", iniciada em " & NORRARA.Formatacao.Formata_Data(NotaAtual().Cabecalho.Contingencia.Data, NORRARA.Formatacao.FormatoDatas.Brasil) & " " & _
                        NotaAtual().Cabecalho.Contingencia.Hora & "."
                 End If
 
@@ -2123,7 +2123,7 @@ eMensagens:
                     'Número, Série e Data de Emissão
                     sPagina = Replace(sPagina, "<nro_prot_danfe_id>", CStr(NotaAtual().Cabecalho.NumeroNF), 1, -1, CompareMethod.Text)
                     sPagina = Replace(sPagina, "<serie_prot_danfe_id>", TextoHtml(NotaAtual().Cabecalho.SerieNF), 1, -1, CompareMethod.Text)
-                    sPagina = Replace(sPagina, "<dt_prot_danfe_id>", TextoHtml(NORRARA.Formatacao.Formata_Data(NotaAtual().Cabecalho.DataEmissao, 3) & " " & NotaAtual().Cabecalho.HoraEmissao), 1, -1, CompareMethod.Text)
+                    sPagina = Replace(sPagina, "<dt_prot_danfe_id>", TextoHtml(NORRARA.Formatacao.Formata_Data(NotaAtual().Cabecalho.DataEmissao, NORRARA.Formatacao.FormatoDatas.Brasil) & " " & NotaAtual().Cabecalho.HoraEmissao), 1, -1, CompareMethod.Text)
                     sPagina = Replace(sPagina, "<uf_logo>", TextoHtml(NotaAtual().Emitente.Endereco.UF.ToLower()), 1, -1, CompareMethod.Text)
                     'Chave de Acesso
                     sPagina = Replace(sPagina, "<nfc_num_chave>", TextoHtml(FormataChaveAcesso()), 1, -1, CompareMethod.Text)

@@ -34,7 +34,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
                 ' The motive is stripped of accents and symbols before the length check, so the
                 ' minimum applies to the text that is actually sent.
-                sMotivo = Trim(Formatacao.Tira_Simbolos(Tira_Acentos(sMotivo), False, False, True))
+                sMotivo = Trim(Formatacao.Tira_Simbolos(Formatacao.Tira_Acentos(sMotivo), False, False, True))
 
                 ' Fewer than 15 characters after cleaning is rejected; exactly 15 is accepted.
                 If Len(sMotivo) < 15 Then
@@ -65,7 +65,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 End If
 
                 ' formata dados do emitente
-                sCNPJEmitente = Formatacao.ImpZeros(So_Numeros(sCNPJEmitente), 14)
+                sCNPJEmitente = Formatacao.ImpZeros(Formatacao.So_Numeros(sCNPJEmitente), 14)
 
                 ' carrega xml com o evento
                 Dim xml As New XmlDocument

@@ -58,7 +58,7 @@ Public NotInheritable Class NFSeRemessaNF
         ' actually selected.
         sIDSubjectCertificado = objCertificado.oCertificado.Subject
 
-        sArquivo01 = Arquivos.RetornaNovoArquivoTemp("XML-NFE", BaseDados.IDEmpresa, False)
+        sArquivo01 = Arquivos.RetornaNovoArquivoTemp("XML-NFE", "xml", False)
 
         oAssinador = New AssinaturaDigital
         ' Removes any old file first, so the signer only sees the XML written on the next line.
