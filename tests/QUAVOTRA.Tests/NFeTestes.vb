@@ -103,7 +103,8 @@ Public Class NFeTestes
         Dim sArquivo As String = Path.Combine(Path.GetTempPath(), "nfe_semchave_" & Guid.NewGuid().ToString("N") & ".xml")
         File.WriteAllText(sArquivo, "<NFe xmlns=""http://www.portalfiscal.inf.br/nfe""><infNFe Id=""NFe1""><ide/></infNFe></NFe>")
         Try
-            Assert.ThrowsAny(Of CryptographicException)(Sub() New AssinaturaDigital().Assinar(sArquivo, "NFe", "infNFe", oSoPublico))
+            Dim oAssinatura As New AssinaturaDigital()
+            Assert.ThrowsAny(Of CryptographicException)(Sub() oAssinatura.Assinar(sArquivo, "NFe", "infNFe", oSoPublico))
         Finally
             File.Delete(sArquivo)
         End Try
