@@ -392,7 +392,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             ' Slash is never kept, while plus, minus and dollar always are. At sign, asterisk and
             ' pipe are kept only when their flags are set. Symbols are removed before accents, and
             ' the result is trimmed.
-            RemoveAcentos = Trim(Tira_Acentos(Tira_Simbolos(Texto, PermiteArroba:=PermiteArroba, PermiteSinalMenos:=True, TrocarPor:=vbNullString, PermiteAsterisco:=PermiteAsterisco, PermitePipe:=PermitePipe, PermiteCifrao:=True)))
+            RemoveAcentos = Trim(Tira_Acentos(Tira_Simbolos(Texto, PermiteArroba:=PermiteArroba, PermiteSinalMenos:=True, PermiteAsterisco:=PermiteAsterisco, PermitePipe:=PermitePipe, PermiteCifrao:=True)))
 
             If TiraSimbolosFinal Then
                 ' This strips trailing characters until the last one is an ASCII letter or digit.
