@@ -12,6 +12,14 @@ Public NotInheritable Class Visual
         Desatualizada
         Pronta
         Processando
+        ' Names other versions of the programs use: 1 nothing found, 2 data found, 3 searching.
+        NaoConsultada = NaoTem
+        Falha = Desatualizada
+        Concluido = Pronta
+        Consultada = Pronta
+        cnDadosAtualizados = Pronta
+        Procurando = Processando
+        cnRealizandoConsulta = Processando
     End Enum
 
     ''' <summary>
@@ -23,6 +31,9 @@ Public NotInheritable Class Visual
         [HTML]
         [PDF]
         XLS
+        ' Graphic printing, and the name other versions use for no printing (dialog cancelled).
+        Grafico = 4
+        Cancelado = Nenhum
     End Enum
 
     Public Enum TiposSaida

@@ -17,6 +17,8 @@ Namespace Quadatro.Recursos.Geral
             Sucata = 3
             Material = 4
             Imobilizado = 5
+            ' Name other versions use for an ordinary product.
+            Normal = Produto
 
         End Enum
 
@@ -25,6 +27,8 @@ Namespace Quadatro.Recursos.Geral
             OrigemNacional = 0
             OrigemImportado = 1
             OrigemImportadoMercadoInterno = 2
+            ' Name other versions use for a national origin.
+            Nacional = OrigemNacional
         End Enum
 
         ''' <summary>
