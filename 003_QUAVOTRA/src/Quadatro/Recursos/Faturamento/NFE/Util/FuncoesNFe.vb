@@ -27,6 +27,21 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
         ''' </summary>
         Public Const MensagemWebServiceCancelado As String = "Cancelado."
 
+        ' Pasta temporária e textos de erro da validação de arquivos.
+        Public Const FILE_TEMP_NFE As String = "NFe"
+
+        ' Namespace dos documentos da NF-e.
+        Public Const ksNFe As String = "http://www.portalfiscal.inf.br/nfe"
+
+        ' Elemento assinado no pedido de inutilização de NFS-e e prefixo dos arquivos temporários.
+        Public Const NumeroNFe As String = "inutilizarNota"
+
+        Public NotInheritable Class TipoArquivoNFe
+            Public Const Inutilizacao As String = "Inutilizacao"
+        End Class
+        Public Const IDERRO_CORRECAO_ARQUIVO As String = ""
+        Public Const TEXTO_VALIDADO_SEFAS As String = ""
+
         ''' <summary>
         ''' Tag usada para quebrar linhas e separar informações nas tags do tipo memo (texto longo) da NFe.
         ''' </summary>
@@ -377,7 +392,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             ' Slash is never kept, while plus, minus and dollar always are. At sign, asterisk and
             ' pipe are kept only when their flags are set. Symbols are removed before accents, and
             ' the result is trimmed.
-            RemoveAcentos = Trim(Tira_Acentos(Tira_Simbolos(Texto, PermiteBarra:=False, PermiteArroba:=PermiteArroba, PermiteMaisMenos:=True, SimbolosLimpar:=vbNullString, PermiteAsterisco:=PermiteAsterisco, PermitePipe:=PermitePipe, PermiteCifrao:=True)))
+            RemoveAcentos = Trim(Tira_Acentos(Tira_Simbolos(Texto, PermiteArroba:=PermiteArroba, PermiteSinalMenos:=True, PermiteAsterisco:=PermiteAsterisco, PermitePipe:=PermitePipe, PermiteCifrao:=True)))
 
             If TiraSimbolosFinal Then
                 ' This strips trailing characters until the last one is an ASCII letter or digit.
@@ -499,7 +514,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
         ''' <summary>
         ''' Gerando o QR Code para a Nota Fiscal do Consumidor Eletrônico - NFCe, que substitui ao código de barras, passou a ser obrigatório por decisão do CONFAZ e começou a ser obrigatório também a partir de 01/10/2015.
         ''' </summary>
-        Public Shared Function QrCodeMontaImagemBase64(ByRef vNFe As Faturamento.NFE.EstruturaNFe.NFeNotaFiscal, _
+        Public Shared Function QrCodeMontaImagemBase64(ByRef vNFe As Faturamento.NFE.Util.EstruturaNFe.NFeNotaFiscal, _
                                                        ByVal NFCe_cIdToken As String, _
                                                        ByVal NFCe_CSC As String, _
                                                        ByVal AutorizacaoDigestValue As String, _
@@ -603,7 +618,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
         ''' consumer, not an import, a domestic recipient, different emitter and recipient UFs, and
         ''' a blank recipient IE. The UF comparisons are case-sensitive.
         ''' </summary>
-        Public Shared Function PermiteCalcularICMSUFDestPartilhaDIFAL(ByRef vNFe As Faturamento.NFE.EstruturaNFe.NFeNotaFiscal) As Boolean
+        Public Shared Function PermiteCalcularICMSUFDestPartilhaDIFAL(ByRef vNFe As Faturamento.NFE.Util.EstruturaNFe.NFeNotaFiscal) As Boolean
 
             Return (vNFe.Cabecalho.FinalidadeNF <> EstruturaNFe.NFETiposFinalidades.NFETipoFinalidadesDevolucao AndAlso _
                     Not vNFe.Cabecalho.TipoEntrada AndAlso _
