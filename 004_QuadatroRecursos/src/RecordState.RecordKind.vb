@@ -1,0 +1,14 @@
+Partial Public NotInheritable Class RecordState
+
+    ''' <summary>Kind of value a field of a layout holds (how it is printed).</summary>
+    Public Enum RecordKind
+        Texto = 0
+        Inteiro = 1
+        Inteiro_sem_cdm = 2
+        Data = 3
+        Hora = 4
+        Foto = 5
+        EANBarCode = 6
+    End Enum
+
+End Class

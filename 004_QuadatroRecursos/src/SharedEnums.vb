@@ -1,0 +1,432 @@
+' Enums used across the program's groups and declared in no file of it. Members are the ones
+' the code names; values are sequential except where the code shows one (Normal/None = 0).
+
+''' <summary>Modes in which a screen is opened or asked for (access checks, dialogs).</summary>
+Public Enum DialogMode
+    [Normal] = 0
+    [None] = 0
+    [Delete] = 1
+    [Edit] = 2
+    [View] = 3
+    [Save] = 4
+    [Nenhum] = 5
+    [BloqAção_Nenhum] = 6
+    [Consulta] = 7
+    [Autorizado] = 8
+    [Exclusao] = 9
+    [Insert] = 10
+    [Consultar] = 11
+    [Gravacao] = 12
+    [Nada] = 13
+    [Excluir] = 14
+    [Query] = 15
+    [Gravar] = 16
+    [Modal] = 17
+    [Report] = 18
+    [Warning] = 19
+    [NewRecord] = 20
+    [Question] = 21
+    [Senha] = 22
+    [Incluir] = 23
+    [RefreshData] = 24
+    [Imprimir] = 25
+    [Exportar] = 26
+    [Message] = 27
+    [Campo_Alterar] = 28
+    [Campo_Apagar] = 29
+    [Transacao_Executar] = 30
+    [BloqAção_Excluindo] = 31
+    [BloqAção_Incluindo] = 32
+    [Confirm] = 33
+    [MdiChild] = 34
+    [ConsultaProduto] = 35
+    [Preenchido] = 36
+    [ussVerdadeiro] = 37
+    [alteracao] = 38
+    [codigo] = 39
+    [eConfirmaExclusao] = 40
+    [eConfirmaGravacao] = 41
+    [Export] = 42
+    [ChangeStatus] = 43
+    [Centralizado] = 44
+    [Search] = 45
+    [Acesso] = 46
+    [Itens] = 47
+    [ItensPedido] = 48
+    [Processos] = 49
+    [Relatorios] = 50
+    [Edicao] = 51
+    [NoRefresh] = 52
+    [YesNo] = 53
+    [Deleting] = 54
+    [Saving] = 55
+    [Override] = 56
+    [Pergunta] = 57
+    [Update] = 58
+    [BD_Privilegio] = 59
+    [Activate] = 60
+    [Incompleto] = 61
+    [InUse] = 62
+    [Embedded] = 63
+    [Diretorio] = 64
+    [Exclamacao] = 65
+    [Informacao] = 66
+End Enum
+
+''' <summary>Role of a user of the program (stored as its number with the user).</summary>
+Public Enum UserRole
+    [Nenhum] = 0
+    [Comum] = 1
+    [Mestre] = 2
+    [Coordenador] = 3
+    [Revenda] = 4
+    [Suporte] = 5
+    [Dba] = 6
+    [Operador] = 7
+    [STIL_4964_93] = 8
+    [STIL_No_8078_90] = 9
+    [STIL_No_8078_90_RS] = 10
+    [Widget] = 11
+    [Feiticeira] = 12
+    [Maga] = 13
+End Enum
+
+''' <summary>Kind of output or document a routine produces.</summary>
+Public Enum OutputKind
+    [None] = 0
+    [Nfse] = 1
+    [Consumidor] = 2
+    [Nfe] = 3
+    [Layout] = 4
+    [Tertiary] = 5
+    [Secondary] = 6
+    [Primary] = 7
+    [Nfce] = 8
+    [Html] = 9
+    [Invoice] = 10
+    [Other] = 11
+    [estoque_oferta] = 12
+    [estoque] = 13
+    [Ecf] = 14
+    [Padrao] = 15
+    [Insert] = 16
+    [Transfer] = 17
+    [Refund] = 18
+    [Sale] = 19
+    [Cte] = 20
+    [Invalid] = 21
+    [Xml] = 22
+    [Batch] = 23
+    [Event] = 24
+    [NegadoTotal] = 25
+    [NegadoLeitura] = 26
+    [SoLeitura] = 27
+    [colecao] = 28
+    [VersaoAuditor] = 29
+    [Shipment] = 30
+    [BMF] = 31
+    [BMFPA] = 32
+    [Message] = 33
+    [Electronic] = 34
+    [Digital] = 35
+    [NotaComplementar] = 36
+    [Silent] = 37
+    [MessageBox] = 38
+    [NetTotal] = 39
+    [Products] = 40
+    [Mixed] = 41
+    [Services] = 42
+    [OrdemServico] = 43
+    [NaoIniciado] = 44
+    [Record] = 45
+    [Edit] = 46
+End Enum
+
+''' <summary>Bank or layout of a bank document.</summary>
+Public Enum DocumentKind
+    [Itau] = 0
+    [BancoDoBrasil] = 1
+    [Caixa] = 2
+    [ITA] = 3
+    [BRA] = 4
+    [SAN] = 5
+    [SAFRA] = 6
+    [Banrisul] = 7
+    [Santander] = 8
+    [Other] = 9
+    [CaixaEconomica] = 10
+    [Bradesco] = 11
+    [BB] = 12
+    [Avulso] = 13
+    [Standard] = 14
+    [Unibanco] = 15
+    [Bank237] = 16
+    [Carne] = 17
+    [SQLServerCETable] = 18
+    [FoxPro] = 19
+    [IndefinidoAinda] = 20
+    [ApenasImp] = 21
+    [Generico] = 22
+    [MestreCargasSefip] = 23
+    [RemessaSENDCREDS] = 24
+    [ImpostoCSLL] = 25
+    [BRS] = 26
+End Enum
+
+''' <summary>Kind of fiscal document.</summary>
+Public Enum DocumentKind2
+    [None] = 0
+    [Nfce] = 1
+    [Nfe] = 2
+    [CTe] = 3
+    [Nfse] = 4
+    [CteOs] = 5
+    [Sale] = 6
+    [Outros] = 7
+End Enum
+
+''' <summary>Status codes: the first six are the status numbers StatusCatalog lists (0 to 5).</summary>
+Public Enum StatusCode
+    [Agenda] = 0
+    [General] = 1
+    [Reminders] = 2
+    [SupplierPayable] = 3
+    [CommissionsPayable] = 4
+    [PaymentOrder] = 5
+    [None] = 6
+    [Isento] = 7
+    [Open] = 8
+    [Closed] = 9
+    [Cancelled] = 10
+    [Normal] = 11
+    [Service] = 12
+    [Inactive] = 13
+    [Cst00] = 14
+    [Cst01] = 15
+    [Cst02] = 16
+    [Cst03] = 17
+    [Cst04] = 18
+    [Cst05] = 19
+    [Cst06] = 20
+    [Cst07] = 21
+    [Cst08] = 22
+    [Cst09] = 23
+    [Cst49] = 24
+    [Cst50] = 25
+    [Cst51] = 26
+    [Cst52] = 27
+    [Cst53] = 28
+    [Cst54] = 29
+    [Cst55] = 30
+    [Cst56] = 31
+    [Cst60] = 32
+    [Cst61] = 33
+    [Cst62] = 34
+    [Cst63] = 35
+    [Cst64] = 36
+    [Cst65] = 37
+    [Cst66] = 38
+    [Cst67] = 39
+    [Cst70] = 40
+    [Cst71] = 41
+    [Cst72] = 42
+    [Cst73] = 43
+    [Cst74] = 44
+    [Cst75] = 45
+    [Cst98] = 46
+End Enum
+
+''' <summary>Kind of a record.</summary>
+Public Enum RecordKind
+    [None] = 0
+    [Cst53] = 1
+    [Cst03] = 2
+    [Appointment] = 3
+    [Servico] = 4
+    [Inbound] = 5
+    [Outbound] = 6
+    [Cst00] = 7
+    [Cst50] = 8
+    [Free] = 9
+    [TakeOver] = 10
+    [Renewed] = 11
+    [Duplicate] = 12
+    [Admission] = 13
+    [Anthropometric] = 14
+    [Periodic] = 15
+    [SimplePeriodic] = 16
+    [FunctionChange] = 17
+    [ReturnToWork] = 18
+    [Production] = 19
+    [Consignment] = 20
+    [GLEctivum] = 21
+    [ProductionOrder] = 22
+    [Sharing] = 23
+    [Budget] = 24
+    [Sale] = 25
+    [Adjustment] = 26
+    [Cst01] = 27
+    [Cst02] = 28
+    [Cst04] = 29
+    [Cst05] = 30
+    [Cst49] = 31
+    [Cst51] = 32
+    [Cst52] = 33
+    [Cst54] = 34
+    [Cst55] = 35
+End Enum
+
+''' <summary>Kind of an entry or of a service-invoice provider.</summary>
+Public Enum EntryKind
+    [Item] = 0
+    [Receivable] = 1
+    [Payable] = 2
+    [Ncm] = 3
+    [Atende_Homol] = 4
+    [Atende_NFe] = 5
+    [AMD] = 6
+    [EQUIPLANO] = 7
+    [GovBR] = 8
+    [Fiorilli] = 9
+    [BHISS] = 10
+    [Nota_Control] = 11
+    [Nota_Control_Vit] = 12
+    [fiscal_fortaleza] = 13
+    [ISSINTERNET] = 14
+    [GoiKank] = 15
+    [InBHA] = 16
+    [eGoverne_Web] = 17
+    [Consignment] = 18
+    [Document] = 19
+    [TIPO_AlteraçãoEconômicaPrazo] = 20
+    [TIPO_Cumulativo] = 21
+    [BudgetImport] = 22
+    [Statement] = 23
+    [Ambos] = 24
+    [Cancelado] = 25
+    [Devolucao] = 26
+    [Delivery] = 27
+    [Phase] = 28
+End Enum
+
+''' <summary>How a charge is calculated.</summary>
+Public Enum CalcKind
+    [None] = 0
+    [Nenhum] = 0
+    [Percentual] = 1
+    [PercentualBanrisul] = 2
+    [ValorFixo] = 3
+    [Percent] = 4
+End Enum
+
+''' <summary>How interest is charged.</summary>
+Public Enum InterestMode
+    [Nenhum] = 0
+    [ValorDiario] = 1
+    [Exempt] = 2
+    [Isento] = 3
+    [Mensal] = 4
+    [Diario] = 5
+    [TaxaMensal] = 6
+    [DailyPercent] = 7
+    [MonthlyPercent] = 8
+End Enum
+
+''' <summary>Layout variant of a bank file.</summary>
+Public Enum ColumnSpec
+    [Alternativo] = 0
+    [Padrao] = 1
+    [Cliente] = 2
+    [Registered] = 3
+End Enum
+
+''' <summary>Counting rule of days.</summary>
+Public Enum GroupCode
+    [NoProtest] = 0
+    [DiasUteis] = 1
+    [WorkingDays] = 2
+End Enum
+
+''' <summary>Kind of a bank document, or tax situation code.</summary>
+Public Enum DocumentCode
+    [Check] = 0
+    [CondoFee] = 1
+    [Installment] = 2
+    [ServiceBill] = 3
+    [Receipt] = 4
+    [PromissoryNote] = 5
+    [Cst41] = 6
+    [Cst51] = 7
+    [Csosn101] = 8
+    [Csosn400] = 9
+    [MerchantInvoice] = 10
+    [InsuranceNote] = 11
+    [ServiceReceipt] = 12
+    [Contract] = 13
+    [CoInsurance] = 14
+    [ServiceInvoice] = 15
+    [BillOfExchange] = 16
+    [DebitNote] = 17
+    [DebtDocument] = 18
+    [Warrant] = 19
+    [RuralNote] = 20
+    [SchoolFee] = 21
+    [CreditNote] = 22
+    [Lease] = 23
+    [Voucher] = 24
+    [Other] = 25
+    [Cheque] = 26
+    [DuplicataMercantil] = 27
+    [DuplicataMercantilIndicacao] = 28
+    [DuplicataServico] = 29
+    [DuplicataServicoIndicacao] = 30
+    [DuplicataRural] = 31
+    [LetraCambio] = 32
+    [NotaCreditoComercial] = 33
+    [NotaCreditoExportacao] = 34
+    [NotaCreditoIndustrial] = 35
+    [NotaCreditoRural] = 36
+    [NotaPromissoria] = 37
+    [NotaPromissoriaRural] = 38
+    [TriplicataMercantil] = 39
+    [TriplicataServico] = 40
+    [NotaSeguro] = 41
+    [Recibo] = 42
+    [Fatura] = 43
+    [NotaDebito] = 44
+    [ApoliceSeguro] = 45
+    [MensalidadeEscolar] = 46
+    [ParcelaConsorcio] = 47
+    [Cst10] = 48
+    [Cst20] = 49
+    [Cst30] = 50
+    [Cst40] = 51
+    [Cst50] = 52
+    [Cst60] = 53
+    [Cst70] = 54
+    [Cst90] = 55
+    [Csosn102] = 56
+    [Csosn103] = 57
+    [Csosn201] = 58
+    [Csosn202] = 59
+    [Csosn203] = 60
+    [Csosn300] = 61
+    [Csosn500] = 62
+    [Csosn900] = 63
+    [Cst00] = 64
+End Enum
+
+''' <summary>Rights of the current user on a record (AccessControl.GetRecordRights).</summary>
+Public Structure ValidationFlags
+    Public HasErrors As Boolean
+    Public IsLocked As Boolean
+    Public IsValid As Boolean
+    Public HasWarnings As Boolean
+End Structure
+
+''' <summary>Category numbers StatusCatalog lists (0 to 2).</summary>
+Public Enum CategoryCode
+    [All] = 0
+    [Supplier] = 1
+    [Customer] = 2
+End Enum
