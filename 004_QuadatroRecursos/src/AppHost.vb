@@ -491,12 +491,12 @@ Namespace My
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.MainForm
+            Me.MainForm = Global.Quadatro.Recursos.DatabaseLoginForm
         End Sub
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()> _
         Protected Overrides Sub OnCreateSplashScreen()
-            Me.SplashScreen = Global.SplashForm
+            Me.SplashScreen = Global.Quadatro.Recursos.SplashForm
         End Sub
     End Class
 End Namespace

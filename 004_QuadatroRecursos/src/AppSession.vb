@@ -2,7 +2,7 @@ Friend Module AppSession
 
 #Region "Variaveis Globais"
 
-    Public CurrentState As DocumentRecord
+    Public CurrentState As New DocumentRecord
     Public OutputMode As NORRARA.Visual.TiposSaida
 
 #Region "Informações Contexto do Programa"
@@ -18,6 +18,17 @@ Friend Module AppSession
     Public IsInitialized As Boolean
 
     Public ProgressPopup As NORRARA.Visual.PopUpProgress = Nothing
+
+    ''' <summary>The session's state, as the screens reach it (AppSession.Session).</summary>
+    Public ReadOnly Property Session As DocumentRecord
+        Get
+            Return CurrentState
+        End Get
+    End Property
+
+    Public Sub SetDatabase(ByVal database As NORRARA.Dados.BaseDadosX)
+        GetDatabase = database
+    End Sub
 
 #End Region
 
