@@ -1,6 +1,6 @@
 Imports NORRARA.Dados
 
-Public NotInheritable Class AccessProfile
+Partial Public NotInheritable Class AccessProfile
 
     Private _database As BaseDadosX = Nothing
     Private _moduleName As String = String.Empty

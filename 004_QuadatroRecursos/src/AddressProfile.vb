@@ -3,7 +3,7 @@
 ''' left in the fields, so they go stale after outside database changes until Reload is called
 ''' again.
 ''' </summary>
-<Security.SecuritySafeCritical> Public NotInheritable Class AddressProfile
+<Security.SecuritySafeCritical> Partial Public NotInheritable Class AddressProfile
 
     Private db As NORRARA.Dados.BaseDadosX
     Private enderecoService As EnderecoService

@@ -257,7 +257,7 @@ Friend Module AppSession
                 Dim response As String = String.Empty
 
                 If online Then
-                    response = Trim(NORRARA.Rede.HttpTCP.DownloadString("https://licencas.example/Dados/ValidacaoDados_Maquina.asp?Chave=" + CurrentState.Issuer.GetDocument() +
+                    response = Trim(NORRARA.Rede.HttpTCP.DownloadString(SettingsModule.Settings.LicenseServer & "/Dados/ValidacaoDados_Maquina.asp?Chave=" + CurrentState.Issuer.GetDocument() +
                                                            "&Maquina=" + NORRARA.Geral.NomeMaquina + "&Produto=Produto01&SO=" + AppHost.SystemInfo.Info.OSFullName +
                                                            "&VersaoSistema=" + NORRARA.Geral.VersaoSistema(AppHost.AppInfo.Info.Version, True), errorMessage, -1, False, String.Empty, Nothing))
                     noResponse = Not String.IsNullOrWhiteSpace(errorMessage)

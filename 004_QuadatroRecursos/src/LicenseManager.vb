@@ -7,7 +7,7 @@ Imports NORRARA.Rede.Mail
 Imports NORRARA
 Imports QUAVOTRA
 
-Public NotInheritable Class LicenseManager
+Partial Public NotInheritable Class LicenseManager
 
     Private Lic As BaseDadosX = Nothing
     Private Serial As AddressProfile = Nothing
@@ -124,7 +124,7 @@ Public NotInheritable Class LicenseManager
         Visual.Forms.Cursor(Cursors.WaitCursor, Nothing)
         Visual.Forms.DoEvents()
 
-        RespW = Trim(Rede.HttpTCP.DownloadString("http://203.0.113.10/DB/X/?App=GW&Sis=Quadatro&Obj=Quadatro&Opc=Validar" & "&Doc=" & Cnpj & "&Mq=" & Geral.NomeMaquina() & "&Vs=" & Geral.VersaoSistema(AppHost.AppInfo.Info.Version, True), Sql, -1, False, String.Empty, DicDados))
+        RespW = Trim(Rede.HttpTCP.DownloadString(SettingsModule.Settings.LicenseServer & "/DB/X/?App=GW&Sis=Quadatro&Obj=Quadatro&Opc=Validar" & "&Doc=" & Cnpj & "&Mq=" & Geral.NomeMaquina() & "&Vs=" & Geral.VersaoSistema(AppHost.AppInfo.Info.Version, True), Sql, -1, False, String.Empty, DicDados))
         Visual.Forms.Cursor(Nothing, Nothing)
 
         RSvrSql = Seguranca.Cripto.DesCriptoPadrao(XHtml.LerTagXml("Token", RespW, StringComparison.CurrentCultureIgnoreCase), TokenSegCal, False, True)

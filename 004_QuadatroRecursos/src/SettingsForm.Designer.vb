@@ -5,61 +5,8 @@ Partial NotInheritable Class SettingsForm
     Private _components As System.ComponentModel.IContainer
 
     Public HelpToolTip As System.Windows.Forms.ToolTip
-    Friend WithEvents _autoSaveCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _pathTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _titleLabel As System.Windows.Forms.Label
-    Friend WithEvents _subtitleLabel As System.Windows.Forms.Label
-    Friend WithEvents _generalGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _nameTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _hostTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _portTextBox As System.Windows.Forms.TextBox
     Friend WithEvents _userTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _passwordTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _databaseTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _driverComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _encodingComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _hostLabel As System.Windows.Forms.Label
-    Friend WithEvents _portLabel As System.Windows.Forms.Label
-    Friend WithEvents _userLabel As System.Windows.Forms.Label
-    Friend WithEvents _passwordLabel As System.Windows.Forms.Label
-    Friend WithEvents _connectionGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _timeoutTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _timeoutLabel As System.Windows.Forms.Label
-    Friend WithEvents _retryLabel As System.Windows.Forms.Label
-    Friend WithEvents _intervalLabel As System.Windows.Forms.Label
-    Friend WithEvents _sizeLabel As System.Windows.Forms.Label
-    Friend WithEvents _limitLabel As System.Windows.Forms.Label
-    Friend WithEvents _pageLabel As System.Windows.Forms.Label
-    Friend WithEvents _orderLabel As System.Windows.Forms.Label
-    Friend WithEvents _filterLabel As System.Windows.Forms.Label
-    Friend WithEvents _advancedGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _logTab As System.Windows.Forms.TabPage
-    Friend WithEvents _nameColumn As System.Windows.Forms.ColumnHeader
-    Friend WithEvents _valueColumn As System.Windows.Forms.ColumnHeader
-    Friend WithEvents _entriesList As System.Windows.Forms.ListView
-    Friend WithEvents _pluginsTab As System.Windows.Forms.TabPage
-    Friend WithEvents _browseButton As System.Windows.Forms.Button
-    Friend WithEvents _pluginPathTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _debugCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _verboseCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _logPathTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _clearLogButton As System.Windows.Forms.Button
-    Friend WithEvents _cacheCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _compressCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _applyButton As System.Windows.Forms.Button
-    Friend WithEvents _searchTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _iconList As System.Windows.Forms.ImageList
-    Friend WithEvents _searchLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceLabel As System.Windows.Forms.Label
-    Friend WithEvents _targetLabel As System.Windows.Forms.Label
     Friend WithEvents _versionLabel As System.Windows.Forms.Label
-    Friend WithEvents _mappingGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _mappingTab As System.Windows.Forms.TabPage
-    Friend WithEvents _mapCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _mapButton As System.Windows.Forms.Button
-    Friend WithEvents _syncCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _readOnlyCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _keyTextBox As System.Windows.Forms.TextBox
     Friend WithEvents _ignoreCheck As NORRARA.Visual.CheckBox
     Friend WithEvents _widthTextBox As NORRARA.Visual.TextBox
     Friend WithEvents _heightTextBox As NORRARA.Visual.TextBox
@@ -82,12 +29,10 @@ Partial NotInheritable Class SettingsForm
     Friend WithEvents _minLabel As System.Windows.Forms.Label
     Friend WithEvents _maxLabel As System.Windows.Forms.Label
     Friend WithEvents _dimensionsGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _gridTab As System.Windows.Forms.TabPage
     Friend WithEvents _dataGrid As NORRARA.Visual.FlexGrid
     Friend WithEvents _historyTab As System.Windows.Forms.TabPage
     Friend WithEvents _exportButton As System.Windows.Forms.Button
     Friend WithEvents _importButton As System.Windows.Forms.Button
-    Friend WithEvents _exportPathTextBox As System.Windows.Forms.TextBox
     Friend WithEvents _scheduleGroup As System.Windows.Forms.GroupBox
     Friend WithEvents _frequencyComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents _startTimeTextBox As System.Windows.Forms.TextBox
@@ -101,7 +46,6 @@ Partial NotInheritable Class SettingsForm
     Friend WithEvents _securityGroup As System.Windows.Forms.GroupBox
     Friend WithEvents _securityTab As System.Windows.Forms.TabPage
     Public WithEvents _mainTabs As System.Windows.Forms.TabControl
-    Friend WithEvents _okButton As System.Windows.Forms.Button
     Friend WithEvents _cancelButton As NORRARA.Visual.ButtonCancelar
     Friend WithEvents _notifyGroup As System.Windows.Forms.GroupBox
     Friend WithEvents _emailTextBox As NORRARA.Visual.TextBox
@@ -143,14 +87,12 @@ Partial NotInheritable Class SettingsForm
     Friend WithEvents _updateUrlLabel As System.Windows.Forms.Label
     Friend WithEvents _channelLabel As System.Windows.Forms.Label
     Friend WithEvents _channelComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _languageLabel As System.Windows.Forms.Label
     Friend WithEvents _changelogTextBox As System.Windows.Forms.TextBox
     Friend WithEvents _changelogLabel As System.Windows.Forms.Label
     Friend WithEvents _notesTextBox As NORRARA.Visual.TextBox
     Friend WithEvents _notesLabel As System.Windows.Forms.Label
     Friend WithEvents _buildLabel As System.Windows.Forms.Label
     Friend WithEvents _licenseLabel As System.Windows.Forms.Label
-    Friend WithEvents _languageComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents _encodingLabel As System.Windows.Forms.Label
     Friend WithEvents _fontComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents _fontLabel As System.Windows.Forms.Label

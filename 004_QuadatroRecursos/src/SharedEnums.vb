@@ -430,3 +430,13 @@ Public Enum CategoryCode
     [Supplier] = 1
     [Customer] = 2
 End Enum
+
+''' <summary>Level of a value (AppHelpers.LoadLatestDate) or state of an estimate.</summary>
+Public Enum ScratchData
+    RECNv0 = 0
+    RECNv1 = 1
+    RECNv2 = 2
+    Atual = 3
+    Estimado = 4
+    Inativacao = 5
+End Enum
