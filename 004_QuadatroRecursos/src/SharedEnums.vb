@@ -440,3 +440,10 @@ Public Enum ScratchData
     Estimado = 4
     Inativacao = 5
 End Enum
+
+''' <summary>State of a product as PriceRecalculator reads it (a number stored with the product).</summary>
+Public Enum RecordStatus
+    None = 0
+    Active = 1
+    Blocked = 2
+End Enum
