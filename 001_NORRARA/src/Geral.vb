@@ -39,6 +39,8 @@ Public NotInheritable Class Geral
         Falha
         Ok
         Erro
+        Leitura_Ok = Ok
+        ErroPadrao = Erro
     End Enum
 
     ''' <summary>
@@ -534,5 +536,15 @@ Public NotInheritable Class Geral
 
     Public Shared Function NomeMaquina() As String
         Return My.Computer.Name
+    End Function
+
+    ''' <summary>O mesmo que NomeMaquina.</summary>
+    Public Shared Function RetornaNomeMaquina() As String
+        Return NomeMaquina()
+    End Function
+
+    ''' <summary>O mesmo que VersaoSistema(InfoVersao, ModoReduzido).</summary>
+    Public Shared Function RetornaVersaoSistema(ByVal InfoVersao As System.Version, Optional ByVal ModoReduzido As Boolean = False) As String
+        Return VersaoSistema(InfoVersao, ModoReduzido)
     End Function
 End Class

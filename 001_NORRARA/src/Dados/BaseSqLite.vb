@@ -169,7 +169,7 @@ Public NotInheritable Class BaseSqLite
         Dim lt As New List(Of String)
         '
         Dim Rst As Recordset = Nothing
-        Dim SQL As String = "select lower(name) from sqlite_master where type='table' order by name"
+        Dim SQL As String = "select lower(name) from sqlite_master where type='index' order by name"
         Dim Err As String = String.Empty
         Dim SQLPos As String = String.Empty
         Dim Res As Integer = Me.TBExecutaSql(SQL, Rst, Err, SQLPos, Nothing, False)
@@ -580,7 +580,7 @@ Public NotInheritable Class BaseSqLite
         Try
             'apaga o resquicio de tabela ou view com este mesmo nome
             If ExisteView(NomeView) Then
-                Me.ApagaView(NomeView)
+                Me.ApagaView(NomeView, ErrosRetorno)
             End If
             '
             ErrosRetorno = String.Empty
