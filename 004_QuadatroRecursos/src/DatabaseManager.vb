@@ -442,7 +442,7 @@ Public NotInheritable Class DatabaseManager
             End With
         Next
     End Sub
-    Public Sub CreateTableAll(ByRef info As NORRARA.Dados.InfoTabela)
+    Public Sub CreateTableAll(ByRef info As NORRARA.Dados.ITabelas.InfoTabela)
         For z As Integer = 0 To basesDados.Count - 1
             basesDados(z).Conexao.DBCriaTabela(info, String.Empty)
         Next

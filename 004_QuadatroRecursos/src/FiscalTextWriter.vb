@@ -2089,19 +2089,6 @@ Partial Public NotInheritable Class FiscalTextWriter
         Public NetWeight As Double
         Public Notes As String
     End Structure
-    Public Structure Address
-        Public Street As String
-        Public StateRegistration As String
-        Public Complement As String
-        Public Neighborhood As String
-        Public ZipCode As String
-        Public CityCode As Integer
-        Public City As String
-        Public State As String
-        Public Country As String
-        Public CountryCode As Integer
-        Public Phone As String
-    End Structure
     Public Structure DiscountInfo
         Public Description As String
         Public Amount As Double

@@ -27,7 +27,7 @@ Partial Public NotInheritable Class SettingsForm
         Me.GetModeHintLabel().Visible = Me.GetReadOnlyCheck().Checked And Me.GetModeCheck().Checked
     End Sub
 
-    Private Sub UpdateSyncFieldVisibility(ByVal sender As Object, ByVal e As EventArgs) Handles _licenseTextBox.TextChangedTimer
+    Private Sub UpdateSyncFieldVisibility(Optional ByVal sender As Object = Nothing, Optional ByVal e As EventArgs = Nothing) Handles _licenseTextBox.TextChangedTimer
         ' Both sync and mode must be ticked; in every other case the sync hint and box are hidden,
         ' but the box keeps its text.
         If Me.GetSyncCheck().Checked And Me.GetModeCheck().Checked Then
