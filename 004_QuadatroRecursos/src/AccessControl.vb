@@ -385,9 +385,9 @@ Module AccessControl
         ByVal tableName As String, _
         ByVal description As String, _
         ByVal logType As NORRARA.Dados.TiposLog, _
-        ByVal details As String, _
-        ByRef tables As NORRARA.Dados.Tabelas, _
-        ByRef message As String) As Boolean
+        Optional ByVal details As String = "", _
+        Optional ByRef tables As NORRARA.Dados.Tabelas = Nothing, _
+        Optional ByRef message As String = "") As Boolean
 
         Dim entryId As String
         Dim written As Boolean

@@ -32,6 +32,14 @@ Partial Public NotInheritable Class AccessProfile
         Return SetSetting(section, name, value, updateCache, lowerCase)
     End Function
 
+    Public Function Setting(ByVal section As String, ByVal name As String, ByVal lowerCase As Boolean) As String
+        Return GetSetting(section, name, lowerCase)
+    End Function
+
+    Public Function Setting(ByVal section As String, ByVal name As String, ByVal value As String, ByVal updateCache As Boolean, ByVal lowerCase As Boolean) As Boolean
+        Return SetSetting(section, name, value, updateCache, lowerCase)
+    End Function
+
     Public Function ReadSetting(ByVal section As String, ByVal name As String, ByVal lowerCase As Boolean) As String
         Return GetSetting(section, name, lowerCase)
     End Function

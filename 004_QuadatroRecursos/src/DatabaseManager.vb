@@ -1,4 +1,4 @@
-Public NotInheritable Class DatabaseManager
+Partial Public NotInheritable Class DatabaseManager
     ''' <summary>
     ''' Mantem todas as Bases de Dados ativas
     ''' </summary>

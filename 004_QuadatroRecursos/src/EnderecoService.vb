@@ -9,6 +9,11 @@ Public NotInheritable Class EnderecoService
 	Public Enum TipoEntidade
 		Google = 0
 		VBLIBS_Cep = 1
+		' Kinds of entity the callers pass (the entity an address belongs to).
+		Filial = 2
+		FilialMatriz = 3
+		Item = 4
+		TodosSeguro = 5
 	End Enum
 
 	Public Enum TipoRegistro
@@ -18,6 +23,12 @@ Public NotInheritable Class EnderecoService
 		HgBrasil = 4
 		ApisBrasil = 5
 		BrasilAPI = 6
+		' Kinds of address the callers pass.
+		Principal = 7
+		Documento = 8
+		DocumentoCodigo = 9
+		DocumentoCodigoNumero = 10
+		Todos = 11
 	End Enum
 
 	Private BaseDados As NORRARA.Dados.BaseDadosX = Nothing

@@ -44,16 +44,16 @@ Public NotInheritable Class HtmlRecord
             If Trim(itemText) <> String.Empty Then
                 item = New RecordState
                 With item
-                    .Title(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276651479), itemText, False, "", False))
-                    .Width(NORRARA.Numeros.ValEx(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276485955), itemText, False, "", False), NORRARA.Numeros.TiposNumerosValEx.Padrao))
-                    .Height(NORRARA.Numeros.ValEx(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276485970), itemText, False, "", False), NORRARA.Numeros.TiposNumerosValEx.Padrao))
-                    .Label(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276378374), itemText, False, "", False))
-                    .Count(NORRARA.Numeros.ValInt(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276485981), itemText, False, "", False)))
-                    .Visible(NORRARA.Numeros.Val(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276489392), itemText, False, "", False)) = 1)
-                    .Enabled(NORRARA.Numeros.Val(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276489351), itemText, False, "", False)) = 1)
-                    .Required(NORRARA.Numeros.Val(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276489370), itemText, False, "", False)) = 1)
-                    .Kind(CType(NORRARA.Numeros.Val(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276489452), itemText, False, "", False)), RecordState.RecordKind))
-                    .Selected(NORRARA.Numeros.Val(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276489470), itemText, False, "", False)) = 1)
+                    .Title = NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276651479), itemText, False, "", False)
+                    .Width = NORRARA.Numeros.ValEx(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276485955), itemText, False, "", False), NORRARA.Numeros.TiposNumerosValEx.Padrao)
+                    .Height = NORRARA.Numeros.ValEx(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276485970), itemText, False, "", False), NORRARA.Numeros.TiposNumerosValEx.Padrao)
+                    .Label = NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276378374), itemText, False, "", False)
+                    .Count = NORRARA.Numeros.ValInt(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276485981), itemText, False, "", False))
+                    .Visible = NORRARA.Numeros.Val(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276489392), itemText, False, "", False)) = 1
+                    .Enabled = NORRARA.Numeros.Val(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276489351), itemText, False, "", False)) = 1
+                    .Required = NORRARA.Numeros.Val(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276489370), itemText, False, "", False)) = 1
+                    .Kind = CType(NORRARA.Numeros.Val(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276489452), itemText, False, "", False)), RecordState.RecordKind)
+                    .Selected = NORRARA.Numeros.Val(NORRARA.XHtml.LerTag(StringResources.GetCachedString(1276489470), itemText, False, "", False)) = 1
                 End With
                 Items.Add(item)
             End If
@@ -67,10 +67,10 @@ Public NotInheritable Class HtmlRecord
         ' items and index 5, the new item lands at position 2. A negative index throws.
         If Items.Count <= index Then
             Dim newItem As New RecordState
-            newItem.Title(text)
+            newItem.Title = text
             Items.Add(newItem)
         Else
-            Items(index).Title(text)
+            Items(index).Title = text
         End If
     End Sub
 

@@ -8,6 +8,10 @@ Partial Public Class MainForm
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
 
+    Public Sub UpdateWindowList(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
+        RefreshAndSelectWindow(caption, typeName, skipRefresh)
+    End Sub
+
     Public Sub Toggle(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub

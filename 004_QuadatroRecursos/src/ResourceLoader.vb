@@ -8,33 +8,33 @@ Public NotInheritable Class ResourceLoader
     Inherits ResLib
 
     Public Shared Function LoadResourceStream(Arquivo As String, ByRef TipoArquivo As String) As Stream
-        Return Recursos.RecBytes(Arquivo, TipoArquivo, Assembly.GetExecutingAssembly)
+        Return NORRARA.Recursos.RecBytes(Arquivo, TipoArquivo, Assembly.GetExecutingAssembly)
     End Function
 
     Public Shared Sub ExtractResourceFile(Arquivo As String, ByRef TipoArquivo As String)
-        Recursos.RecArquivo(Arquivo, TipoArquivo, Assembly.GetExecutingAssembly)
+        NORRARA.Recursos.RecArquivo(Arquivo, TipoArquivo, Assembly.GetExecutingAssembly)
     End Sub
 
     Public Shared Function LoadImage(Arquivo As String, NumPixel As Short) As Drawing.Image
         Dim im As Drawing.Image
-        im = Recursos.RecImagem(Arquivo, Assembly.GetExecutingAssembly, NumPixel)
+        im = NORRARA.Recursos.RecImagem(Arquivo, Assembly.GetExecutingAssembly, NumPixel)
         If im IsNot Nothing Then Return im
-        Return Recursos.RecImagem(Arquivo, Nothing, NumPixel)
+        Return NORRARA.Recursos.RecImagem(Arquivo, Nothing, NumPixel)
     End Function
 
     Public Shared Function LoadIcon(Arquivo As String, NumPixel As Short) As Drawing.Icon
         Dim ic As Drawing.Icon
-        ic = Recursos.RecIcone(Arquivo, Assembly.GetExecutingAssembly, NumPixel)
+        ic = NORRARA.Recursos.RecIcone(Arquivo, Assembly.GetExecutingAssembly, NumPixel)
         If ic IsNot Nothing Then Return ic
-        Return Recursos.RecIcone(Arquivo, Nothing, NumPixel)
+        Return NORRARA.Recursos.RecIcone(Arquivo, Nothing, NumPixel)
     End Function
 
     Public Shared Function LoadBytes(Arquivo As String) As Byte()
-        Return Recursos.RecDados(Arquivo, Assembly.GetExecutingAssembly)
+        Return NORRARA.Recursos.RecDados(Arquivo, Assembly.GetExecutingAssembly)
     End Function
 
     Public Shared Function LoadText(Arquivo As String, Segura As Boolean, CodWeb As Text.Encoding) As String
-        Return Recursos.RecTexto(Arquivo, Assembly.GetExecutingAssembly, Segura, CodWeb)
+        Return NORRARA.Recursos.RecTexto(Arquivo, Assembly.GetExecutingAssembly, Segura, CodWeb)
     End Function
 
     Public Shared Function LoadNumberedIcon(Num As Integer, NumPixel As Short) As Drawing.Icon
