@@ -24,6 +24,11 @@ Partial Public NotInheritable Class AccessProfile
         Return IsGranted(itemId)
     End Function
 
+    ''' <summary>Writes an entry to the event log (action, description, kind, detail).</summary>
+    Public Sub ghc(ByVal action As String, ByVal description As String, ByVal logType As NORRARA.Dados.TiposLog, ByVal detail As String)
+        LogEvent(action, description, logType, detail)
+    End Sub
+
     Public Function SubConfig(ByVal section As String, ByVal name As String, ByVal lowerCase As Boolean) As String
         Return GetSetting(section, name, lowerCase)
     End Function

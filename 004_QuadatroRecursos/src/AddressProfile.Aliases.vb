@@ -30,6 +30,10 @@ Partial Public NotInheritable Class AddressProfile
         Return GetAddressField(fieldName)
     End Function
 
+    Public Function adu(ByVal entity As String, ByVal key As String, ByVal value As String, ByVal updateCache As Boolean) As Boolean
+        Return SaveValue(entity, key, value, updateCache)
+    End Function
+
     Public Function Value(ByVal entity As String, ByVal key As String) As String
         Return GetStoredValue(entity, key)
     End Function

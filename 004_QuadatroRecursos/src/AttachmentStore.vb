@@ -436,5 +436,7 @@ Public NotInheritable Class AttachmentStore
 		ImagensTerceiros
 		ImagensMaquinas
 		FundosCertificados
+		' The company's logo is kept among the company's attachments.
+		ImagemLogo = Empresa
 	End Enum
 End Class

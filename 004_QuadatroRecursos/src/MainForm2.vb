@@ -191,7 +191,7 @@ Partial Public NotInheritable Class MainForm2
   End Sub
 
   Private Sub ExecuteDatabaseUpdate()
-    Dim records As Recordset, index As Integer, table As InfoTabela, errorText As String, code As Long
+    Dim records As Recordset, index As Integer, table As NORRARA.Dados.ITabelas.InfoTabela, errorText As String, code As Long
     SetControlsEnabled(False)
     ' Lets the disabled buttons repaint before the long synchronous work starts.
     Application.DoEvents()
@@ -358,7 +358,7 @@ Partial Public NotInheritable Class MainForm2
     ' action. SetControlsEnabled does not change Me.Enabled.
     If Not Me.Enabled Then Exit Sub
 
-    Dim tableIndex As Integer, viewIndex As Integer, total As Integer, tableError As String, viewError As String, table As InfoTabela, connection As BaseDados
+    Dim tableIndex As Integer, viewIndex As Integer, total As Integer, tableError As String, viewError As String, table As NORRARA.Dados.ITabelas.InfoTabela, connection As BaseDados
 
     SetControlsEnabled(False)
 

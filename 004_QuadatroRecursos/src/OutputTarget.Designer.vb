@@ -38,10 +38,8 @@ Partial Class OutputTarget
         '
         'ConfirmButton
         '
-        Me.ConfirmButton.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.ConfirmButton.Location = New System.Drawing.Point(316, 282)
         Me.ConfirmButton.Name = "ConfirmButton"
-        Me.ConfirmButton.Size = New System.Drawing.Size(75, 25)
         '
         'CloseDialogButton
         '

@@ -3,7 +3,7 @@ Imports NORRARA.Dados
 <System.Security.SecuritySafeCritical> _
 Public NotInheritable Class WorkingDays
     Public Shared Function HasRecordOnDate(ByVal data As Date, ByVal bancario As Boolean) As Boolean
-        Return AppSession.GetDatabase().TBRegistroExiste("Feriados", "dia = " & Day(data) & " and mes = " & Month(data) & " and ano = " & Year(data) & "", bancario, String.Empty)
+        Return AppSession.GetDatabase().TBRegistroExiste("Feriados", "dia = " & data.Day & " and mes = " & Month(data) & " and ano = " & Year(data) & "", bancario, String.Empty)
     End Function
 
     Public Shared Function GetRecordValues(ByVal data As Date, ByVal bancario As Boolean) As String
