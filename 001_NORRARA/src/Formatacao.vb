@@ -1474,6 +1474,12 @@ Public NotInheritable Class Formatacao
         MonthYear
         DataLonga
         DD_Slash_MM_Slash_YYYY = Brasil
+        ' Names 004 uses (added for 004): day/month/year, the SQL (year-month-day) forms, the long date.
+        DD_MM_YYYY = Brasil
+        FormatoSQL = Japones
+        FormatoDecimalSQL = Japones
+        AAAA_MM_DD = Japones
+        Completa = DataLonga
     End Enum
 
 End Class

@@ -8,6 +8,9 @@ Public NotInheritable Class Numeros
         ValExNumero = 0
         ValExMoeda = 1
         ValExPercentual = 2
+        ' Names 004 uses for the plain number (added for 004).
+        Padrao = ValExNumero
+        Normal = ValExNumero
     End Enum
 
     ''' <summary>

@@ -282,7 +282,7 @@ Public NotInheritable Class EnderecoService
 	''' <param name="UF">Sigla do estado.</param>
 	''' <param name="BuscarNaInternet">Marcar a opção para buscar na Internet o Código do IBGE.</param>
 	''' <param name="Mensar">Mensagem de erro da busca na Internet.</param>
-	Public Function GetCodigoIbgeByCidadeUf(ByVal Cidade As String, ByVal UF As String, ByVal BuscarNaInternet As Boolean, ByRef Mensar As String) As Integer
+	Public Function GetCodigoIbgeByCidadeUf(ByVal Cidade As String, ByVal UF As String, ByVal BuscarNaInternet As Boolean, Optional ByRef Mensar As String = "") As Integer
 		' Both values are trimmed and lowercased before any lookup. If either is empty, the result
 		' is 0 and nothing is queried. The local match on these lowercase values therefore depends
 		' on how the database compares case.

@@ -27,6 +27,8 @@ Namespace Dados
         WebDb = 6
         PostgreSQL = 7
         Firebird = 8
+        ' Name 004 uses for a local Access file (added for 004).
+        Local_MDB = Access
     End Enum
 
     ''' <summary>
@@ -65,6 +67,12 @@ Namespace Dados
         dbAutoIncrement = 13
         dbLong = dbInteger
         dbBoolean = dbInteger
+        ' Names 004 uses (added for 004).
+        tInteger = dbInteger
+        tFloat = dbDouble
+        tMoney = dbDouble
+        tDate = dbDate
+        tDateTime = dbDate
     End Enum
 
     Public Enum TiposLog
@@ -74,6 +82,8 @@ Namespace Dados
         Backup
         Seguranca
         Config
+        ' Name 004 uses (added for 004).
+        InsercaoRegistro = Gravar
     End Enum
 
     Public Enum TiposMov
@@ -81,6 +91,11 @@ Namespace Dados
         Anterior
         Proximo
         Ultimo
+        ' Names 004 uses (added for 004).
+        bteGComMovPrimeiroRegistro = Primeiro
+        bteGComMovRegistroAnterior = Anterior
+        bteGComMovProximoRegistro = Proximo
+        bteGComMovUltimoRegistro = Ultimo
     End Enum
 End Namespace
 
@@ -156,6 +171,9 @@ Namespace Visual
         HTML
         PDF
         XLS
+        ' Page orientations 004 gives the print preview (added for 004).
+        Portrait
+        Landscape
     End Enum
 
     Public Enum SituacaoConsultas
@@ -163,6 +181,9 @@ Namespace Visual
         Desatualizada = 1
         Pronta = 2
         Processando = 3
+        ' Names 004 uses (added for 004).
+        Consultada = Pronta
+        Consultando = Processando
     End Enum
 
     ''' <summary>
@@ -251,11 +272,18 @@ Namespace Visual
         Logico = Check
         TipoBool = Check
         Lista = Combo
+        ' Names 004 uses (added for 004).
+        dsBase = Texto
+        BooleanNumerico = Check
+        Perodo
     End Enum
 
     Public Enum TiposSaida
         Tela
         Impressora
+        ' Outputs 004 uses (added for 004).
+        PDF
+        Excel
     End Enum
 
     Public Enum enCalendarView

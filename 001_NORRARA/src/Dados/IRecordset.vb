@@ -344,6 +344,17 @@ Namespace Dados
             Return Me.ValueInteger(Me.FieldIndex(FieldName))
         End Function
 
+        ''' <summary>
+        ''' Converte o valor do campo em Boolean (added for 004): a booleana, o texto True ou um número diferente de zero.
+        ''' </summary>
+        Public Function ValueBoolean(ByVal FieldName As String) As Boolean
+            Dim v As Object = Me.Value(Me.FieldIndex(FieldName))
+            If v Is Nothing OrElse IsDBNull(v) Then Return False
+            If TypeOf v Is Boolean Then Return CBool(v)
+            Dim s As String = Trim(CStr(v))
+            Return s.Equals(Boolean.TrueString, StringComparison.OrdinalIgnoreCase) OrElse Numeros.Val(s) <> 0
+        End Function
+
 #End Region
 
 #Region "Get com índice Integer"

@@ -189,6 +189,16 @@ End Class
     Protected Overridable Sub MontaLista()
     End Sub
 
+    ''' <summary>
+    ''' Builds the lists again from MontaLista (added for 004: its maintenance window refreshes the
+    ''' list before creating the tables).
+    ''' </summary>
+    Public Sub Atualizar()
+        listaTabelas.Clear()
+        listaViews.Clear()
+        MontaLista()
+    End Sub
+
     Public Function DescreveCampo(ByVal NomeTabela As String, ByVal NomeCampo As String) As String
         For Each t As InfoTabela In listaTabelas
             If NomeTabela.Equals(t.Nome, StringComparison.CurrentCultureIgnoreCase) Then

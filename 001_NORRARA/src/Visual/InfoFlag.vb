@@ -21,6 +21,11 @@ Namespace Visual
             Vermelho = Red
             Cinza = Gray
             Novo = Gray
+            ' Names 004 uses (added for 004): saved/up to date green, out of date red, awaiting yellow.
+            Gravado = Green
+            Atualizado = Green
+            Desatualizado = Red
+            AguardandoConfirmacao = Yellow
             Amarelo = Yellow
             Atencao = Yellow
         End Enum
