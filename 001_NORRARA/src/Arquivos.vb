@@ -35,6 +35,22 @@ Public NotInheritable Class Arquivos
     End Sub
 
 #Region "Existência"
+    ''' <summary>
+    ''' True when the file exists and cannot be opened for exclusive use (added for 004).
+    ''' </summary>
+    Public Shared Function ArquivoEmUso(Arquivo As String) As Boolean
+        If String.IsNullOrEmpty(Arquivo) OrElse Not File.Exists(Arquivo) Then Return False
+        Try
+            Using f As New FileStream(Arquivo, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            End Using
+            Return False
+        Catch ex As IOException
+            Return True
+        Catch ex As UnauthorizedAccessException
+            Return True
+        End Try
+    End Function
+
     Public Shared Function ArquivoExiste(Arquivo As String, Optional ExibirErros As Boolean = False) As Boolean
         Try
             Return Not String.IsNullOrEmpty(Arquivo) AndAlso File.Exists(Arquivo)

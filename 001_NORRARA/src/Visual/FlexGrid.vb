@@ -15,6 +15,14 @@ Public Class FlexGrid
     ''' </summary>
     Public Event SelChange(ByVal Linha As Integer, ByVal Coluna As Integer)
 
+    ''' <summary>
+    ''' Ajusta ao conteúdo as linhas e/ou as colunas (added for 004).
+    ''' </summary>
+    Public Overloads Sub AutoResize(ByVal Linhas As Boolean, ByVal Colunas As Boolean)
+        If Linhas Then Me.AutoResizeRows(DataGridViewAutoSizeRowsMode.AllCells)
+        If Colunas Then Me.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
+    End Sub
+
     Private Sub FlexGrid_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.CurrentCellChanged
         If Me.CurrentCell Is Nothing Then
             RaiseEvent SelChange(-1, -1)

@@ -198,6 +198,21 @@ Public NotInheritable Class Forms
     ''' <param name="ComecarNaPosicao">Define em qual posição da lista a pesquisa será iniciada.</param>
     ''' <returns>Um objeto integer com o Index onde o String foi localizado. Retorna -1 ou 0 se o valor não for encontrado.</returns>
     ''' <remarks></remarks>
+    ''' <summary>
+    ''' Index of the item of a ComboBox or ListBox given as Object (added for 004: its search form
+    ''' keeps its choice lists in an Array); -1 for any other object.
+    ''' </summary>
+    Public Shared Function CallByName(ByVal Objeto As Object, ByVal DadosLocalizar As String, ByVal SomenteOsDoisPrimeirosCaracteres As Boolean) As Integer
+        If TypeOf Objeto Is Windows.Forms.ComboBox Then
+            Dim combo As Windows.Forms.ComboBox = DirectCast(Objeto, Windows.Forms.ComboBox)
+            Return LocalizaItemCombo(combo, DadosLocalizar, SomenteOsDoisPrimeirosCaracteres)
+        ElseIf TypeOf Objeto Is Windows.Forms.ListBox Then
+            Dim list As Windows.Forms.ListBox = DirectCast(Objeto, Windows.Forms.ListBox)
+            Return LocalizaItemCombo(list, DadosLocalizar, SomenteOsDoisPrimeirosCaracteres)
+        End If
+        Return -1
+    End Function
+
     Public Shared Function LocalizaItemCombo(ByRef ObjetoComboBox As Windows.Forms.ComboBox, ByVal DadosLocalizar As String, Optional ByVal SomenteOsDoisPrimeirosCaracteres As Boolean = True, Optional ByVal BuscarComoNumeroInteiro As Boolean = True, Optional ByVal ComecarNaPosicao As Integer = -1) As Integer
 
         Dim BoLocalizado As Boolean = False
