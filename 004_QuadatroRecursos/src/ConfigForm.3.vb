@@ -157,13 +157,13 @@ Partial Public NotInheritable Class ConfigForm
 	''' </summary>
 	Private Sub ProcessGridRow(ByVal Linha As Integer, ByVal Coluna As Integer)
 
-		If CStr(ResultsGrid.get_TextMatrix(ResultsGrid.Row, 0)) = GetCachedString(1275741280) Or CStr(ResultsGrid.get_TextMatrix(ResultsGrid.Row, 0)) = GetCachedString(1275741252) Then
+		If CStr(ResultsGrid.TextMatrix(ResultsGrid.Row, 0)) = GetCachedString(1275741280) Or CStr(ResultsGrid.TextMatrix(ResultsGrid.Row, 0)) = GetCachedString(1275741252) Then
 			RunRowAction(ResultsGrid.Row, ResultsGrid.Col, GetCachedString(1276646129))
-		ElseIf CStr(ResultsGrid.get_TextMatrix(ResultsGrid.Row, 0)) = GetCachedString(1275741610) Then
+		ElseIf CStr(ResultsGrid.TextMatrix(ResultsGrid.Row, 0)) = GetCachedString(1275741610) Then
 			RunRowAction(ResultsGrid.Row, ResultsGrid.Col, GetCachedString(1276646775))
-		ElseIf CStr(ResultsGrid.get_TextMatrix(ResultsGrid.Row, 0)) = GetCachedString(1276847158) Or CStr(ResultsGrid.get_TextMatrix(ResultsGrid.Row, 0)) = GetCachedString(1275740115) Then
+		ElseIf CStr(ResultsGrid.TextMatrix(ResultsGrid.Row, 0)) = GetCachedString(1276847158) Or CStr(ResultsGrid.TextMatrix(ResultsGrid.Row, 0)) = GetCachedString(1275740115) Then
 			RunRowAction(ResultsGrid.Row, ResultsGrid.Col, GetCachedString(1276638642))
-		ElseIf CStr(ResultsGrid.get_TextMatrix(ResultsGrid.Row, 0)) = GetCachedString(1275741630) Then
+		ElseIf CStr(ResultsGrid.TextMatrix(ResultsGrid.Row, 0)) = GetCachedString(1275741630) Then
 			RunRowAction(ResultsGrid.Row, ResultsGrid.Col, GetCachedString(1276646325))
 		End If
 
@@ -234,39 +234,39 @@ Partial Public NotInheritable Class ConfigForm
 
 		' A matching marker on the row itself returns here, so the other two values stay empty and
 		' 0 even when rows above hold them.
-		If CStr(ResultsGrid.get_TextMatrix(Linha, 0)) = GetCachedString(1276847158) Or CStr(ResultsGrid.get_TextMatrix(Linha, 0)) = GetCachedString(1275741630) Then
-			RefEnt = ResultsGrid.get_TextMatrix(Linha, 1)
+		If CStr(ResultsGrid.TextMatrix(Linha, 0)) = GetCachedString(1276847158) Or CStr(ResultsGrid.TextMatrix(Linha, 0)) = GetCachedString(1275741630) Then
+			RefEnt = ResultsGrid.TextMatrix(Linha, 1)
 			RefArm = String.Empty
 			NumFrm = 0
 			Exit Sub
 		Else
 			For x = Linha To 0 Step -1
-				If CStr(ResultsGrid.get_TextMatrix(x, 0)) = GetCachedString(1276847158) Or CStr(ResultsGrid.get_TextMatrix(x, 0)) = GetCachedString(1275741630) Then
-					RefEnt = ResultsGrid.get_TextMatrix(x, 1)
+				If CStr(ResultsGrid.TextMatrix(x, 0)) = GetCachedString(1276847158) Or CStr(ResultsGrid.TextMatrix(x, 0)) = GetCachedString(1275741630) Then
+					RefEnt = ResultsGrid.TextMatrix(x, 1)
 					Exit For
 				End If
 			Next x
 		End If
 
-		If CStr(ResultsGrid.get_TextMatrix(Linha, 0)) = GetCachedString(1275741610) Or CStr(ResultsGrid.get_TextMatrix(Linha, 0)) = GetCachedString(1275740115) Then
-			RefArm = ResultsGrid.get_TextMatrix(Linha, 1)
+		If CStr(ResultsGrid.TextMatrix(Linha, 0)) = GetCachedString(1275741610) Or CStr(ResultsGrid.TextMatrix(Linha, 0)) = GetCachedString(1275740115) Then
+			RefArm = ResultsGrid.TextMatrix(Linha, 1)
 		Else
 			For x = Linha To 0 Step -1
-				If CStr(ResultsGrid.get_TextMatrix(x, 0)) = GetCachedString(1275741610) Or CStr(ResultsGrid.get_TextMatrix(x, 0)) = GetCachedString(1275740115) Then
-					RefArm = ResultsGrid.get_TextMatrix(x, 1)
+				If CStr(ResultsGrid.TextMatrix(x, 0)) = GetCachedString(1275741610) Or CStr(ResultsGrid.TextMatrix(x, 0)) = GetCachedString(1275740115) Then
+					RefArm = ResultsGrid.TextMatrix(x, 1)
 					Exit For
 				End If
 			Next x
 		End If
 
-		If CStr(ResultsGrid.get_TextMatrix(Linha, 0)) = GetCachedString(1275741280) Or CStr(ResultsGrid.get_TextMatrix(Linha, 0)) = GetCachedString(1275741252) Then
+		If CStr(ResultsGrid.TextMatrix(Linha, 0)) = GetCachedString(1275741280) Or CStr(ResultsGrid.TextMatrix(Linha, 0)) = GetCachedString(1275741252) Then
 			' Val reads only the leading number, so "12abc" gives 12 and an empty cell gives 0.
-			NumFrm = CInt(Val(ResultsGrid.get_TextMatrix(Linha, 1)))
+			NumFrm = CInt(Val(ResultsGrid.TextMatrix(Linha, 1)))
 			Exit Sub
 		Else
 			For x = Linha To 0 Step -1
-				If CStr(ResultsGrid.get_TextMatrix(x, 0)) = GetCachedString(1275741280) Or CStr(ResultsGrid.get_TextMatrix(x, 0)) = GetCachedString(1275741252) Then
-					NumFrm = CInt(Val(ResultsGrid.get_TextMatrix(x, 1)))
+				If CStr(ResultsGrid.TextMatrix(x, 0)) = GetCachedString(1275741280) Or CStr(ResultsGrid.TextMatrix(x, 0)) = GetCachedString(1275741252) Then
+					NumFrm = CInt(Val(ResultsGrid.TextMatrix(x, 1)))
 					Exit Sub
 				End If
 			Next x
