@@ -86,19 +86,6 @@ Rotina:
     End Function
 
 
-    Public Shared Function IsFeatureEnabled3() As Boolean
-        Return AppSession.Session.FeatureFlags.IsModuleActive() AndAlso _
-               (Numeros.Val(AppSession.Session.FieldValues.GetValue(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276365611))) = 1)
-    End Function
-
-    Public Shared Function IsIniFlagEnabled() As Boolean
-        If Not IsFeatureEnabled3() OrElse Not AppSession.Session.FeatureFlags.IsIniOptionAllowed() Then
-            Return False
-        End If
-        Return Numeros.Val(ArquivosIni.LeINI(StringResources.GetCachedString(1277002508), _
-                                             StringResources.GetCachedString(1277002522), _
-                                             AppSession.Session.IniFilePath, True, String.Empty)) > 0
-    End Function
 
 #End Region
 

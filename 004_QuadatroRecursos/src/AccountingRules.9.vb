@@ -303,13 +303,6 @@ Partial Public NotInheritable Class AccountingRules
         Return {StringResources.GetCachedString(1276371309), StringResources.GetCachedString(1276371264), StringResources.GetCachedString(1276371281), StringResources.GetCachedString(1276374701), StringResources.GetCachedString(1276374664), StringResources.GetCachedString(1276374755), StringResources.GetCachedString(1276374783), StringResources.GetCachedString(1276374740), StringResources.GetCachedString(1276374573), StringResources.GetCachedString(1276374537), StringResources.GetCachedString(1276374628), StringResources.GetCachedString(1276374593), StringResources.GetCachedString(1276374952), StringResources.GetCachedString(1276374940), StringResources.GetCachedString(1276375001), StringResources.GetCachedString(1276889048)}
 
     End Function
-    Public Shared Function IsFeatureEnabled2() As Object
-
-        ' The Boolean result is returned as Object, and callers such as the If tests below convert
-        ' it back.
-        Return (AppSession.Session.FeatureFlags.IsActive(True, True) AndAlso NORRARA.Numeros.Val(AppSession.Session.FieldValues.Setting(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276374838))) = 1)
-
-    End Function
     Public Shared Function ReadStatusCode(ByRef pTabela As String) As FiscalTextWriter.PaymentMethod
 
         pTabela = AppSession.Session.FieldValues.Setting(StringResources.GetCachedString(1276652773), StringResources.GetCachedString(1276990369))

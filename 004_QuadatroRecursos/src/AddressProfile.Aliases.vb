@@ -34,6 +34,10 @@ Partial Public NotInheritable Class AddressProfile
         Return SaveValue(entity, key, value, updateCache)
     End Function
 
+    Public Function Setting(ByVal entity As String, ByVal key As String) As String
+        Return GetStoredValue(entity, key)
+    End Function
+
     Public Function Value(ByVal entity As String, ByVal key As String) As String
         Return GetStoredValue(entity, key)
     End Function

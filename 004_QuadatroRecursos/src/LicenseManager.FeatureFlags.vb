@@ -172,4 +172,16 @@ Partial Public NotInheritable Class LicenseManager
         Return Me.IsEditionAtLeastThree()
     End Function
 
+    Public Function IsActive(ByVal tarefa As Boolean, ByVal venda As Boolean) As Boolean
+        Return Me.CheckAccess(tarefa, venda)
+    End Function
+
+    Public Function IsModuleActive() As Boolean
+        Return Me.CheckDefaultAccess()
+    End Function
+
+    Public Function IsIniOptionAllowed() As Boolean
+        Return Me.AllowAccess(True)
+    End Function
+
 End Class
