@@ -72,6 +72,15 @@ Partial Friend NotInheritable Class AppHost
             My.Forms.AboutForm = value
         End Sub
 
+        ''' <summary>The print preview window.</summary>
+        Public Function GetPrintPreview() As PrintPreviewForm
+            Return My.Forms.PrintPreviewForm
+        End Function
+
+        Public Sub ReleasePrintPreview(ByVal value As PrintPreviewForm)
+            My.Forms.PrintPreviewForm = value
+        End Sub
+
         Public Function GetInstance() As MainForm
             Return My.Forms.MainForm
         End Function

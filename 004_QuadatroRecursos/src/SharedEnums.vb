@@ -447,3 +447,19 @@ Public Enum RecordStatus
     Active = 1
     Blocked = 2
 End Enum
+
+''' <summary>
+''' Debt situation of a record: BillingCalculator.CheckDebtStatus answers with the MGR_OS names,
+''' FormStateHelpers.SetAlertButtonIcon tests Normal/Anormal/Atrasado (on time = Normal,
+''' observation = Anormal, deadline adjustment with penalty = Atrasado; read from the names).
+''' </summary>
+Public Enum DebtState
+    Normal = 0
+    Anormal = 1
+    Atrasado = 2
+    MGR_OS_NoPrazo = Normal
+    MGR_OS_ObservacaoPrazo = Anormal
+    MGR_OS_AjustePrazoPenalidade = Atrasado
+    MGR_OS_AjustePrazoIncompleto = 3
+    MGR_OS_AjustePrazoContato = 4
+End Enum

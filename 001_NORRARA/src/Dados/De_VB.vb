@@ -184,6 +184,9 @@ Namespace Visual
         ' Names 004 uses (added for 004).
         Consultada = Pronta
         Consultando = Processando
+        Ativa = 4
+        Desativada = 5
+        Suspensa = 6
     End Enum
 
     ''' <summary>

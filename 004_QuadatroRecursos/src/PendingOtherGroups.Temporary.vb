@@ -1,0 +1,1319 @@
+' TEMPORARY (issue 7, group 1): classes and members of other groups that group 1 names, so that
+' group 1 and the start can be built before those groups come in. Each block says the group that
+' brings the real class; DELETE the block when that group's files come into the build. Members
+' only fail (NotSupportedException): they stand for code that is not in the build yet. Classes
+' marked 'no class in the sources' are named by the dispatcher but exist in no group.
+
+' --- AccountForm (group 3)
+Partial Public Class AccountForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- AddressForm (group 7)
+Partial Public Class AddressForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- BatchGenerationForm (group 8)
+Partial Public Class BatchGenerationForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- BatchProcessForm (group 8)
+Partial Public Class BatchProcessForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- CadastroForm (group 7)
+Partial Public Class CadastroForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- CalendarReportForm (group 6)
+Partial Public Class CalendarReportForm
+    Inherits System.Windows.Forms.Form
+    Public Function ListViewRadio(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CalendarReportForm.ListViewRadio: group 6 not in the build yet")
+    End Function
+    Public Function OnSearchClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CalendarReportForm.OnSearchClick: group 6 not in the build yet")
+    End Function
+End Class
+
+' --- CarReportForm (group 6)
+Partial Public Class CarReportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- CategoryLookupForm (group 4)
+Partial Public Class CategoryLookupForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- CertificadoFundoForm (group 2)
+Partial Public Class CertificadoFundoForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ClientRecordForm (group 7)
+Partial Public Class ClientRecordForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- CodeRegistrationForm (group 7)
+Partial Public Class CodeRegistrationForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConfigForm (group 1)
+Partial Public Class ConfigForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaColecaoForm (group 8)
+Partial Public Class ConsultaColecaoForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm (group 8)
+Partial Public Class ConsultaForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm10 (group 8)
+Partial Public Class ConsultaForm10
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm11 (group 8)
+Partial Public Class ConsultaForm11
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm2 (group 8)
+Partial Public Class ConsultaForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm3 (group 8)
+Partial Public Class ConsultaForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm4 (group 8)
+Partial Public Class ConsultaForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm5 (group 8)
+Partial Public Class ConsultaForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm6 (group 8)
+Partial Public Class ConsultaForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm7 (group 8)
+Partial Public Class ConsultaForm7
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm8 (group 8)
+Partial Public Class ConsultaForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm9 (group 8)
+Partial Public Class ConsultaForm9
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultationForm (group 8)
+Partial Public Class ConsultationForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ContractForm (group 3)
+Partial Public Class ContractForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ContractForm2 (group 3)
+Partial Public Class ContractForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- CustomerForm (group 7)
+Partial Public Class CustomerForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- CustomerForm2 (group 7)
+Partial Public Class CustomerForm2
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CodeBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- DataImportForm (group 8)
+Partial Public Class DataImportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- DataQueryForm (group 6)
+Partial Public Class DataQueryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- DocumentEntryForm (group 7)
+Partial Public Class DocumentEntryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- DocumentLinkForm (group 8)
+Partial Public Class DocumentLinkForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- DocumentSearchForm (group 8)
+Partial Public Class DocumentSearchForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- DriverListForm (no class in the sources)
+Partial Public Class DriverListForm
+    Inherits System.Windows.Forms.Form
+    Public Function CboTipo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DriverListForm.CboTipo: no class in the sources not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DriverListForm.Initialize: no class in the sources not in the build yet")
+    End Function
+    Public Function OnExecuteClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DriverListForm.OnExecuteClick: no class in the sources not in the build yet")
+    End Function
+    Public Function cboCategorias(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DriverListForm.cboCategorias: no class in the sources not in the build yet")
+    End Function
+    Public Function dtpFinal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DriverListForm.dtpFinal: no class in the sources not in the build yet")
+    End Function
+    Public Function dtpInicial(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DriverListForm.dtpInicial: no class in the sources not in the build yet")
+    End Function
+End Class
+
+' --- EanLabelForm (group 4)
+Partial Public Class EanLabelForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- EntryEditForm (group 7)
+Partial Public Class EntryEditForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- EntryForm (group 7)
+Partial Public Class EntryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- EntryForm2 (group 7)
+Partial Public Class EntryForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ExportForm (group 6)
+Partial Public Class ExportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ExportReportForm (group 6)
+Partial Public Class ExportReportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- FichaEditForm (no class in the sources)
+Partial Public Class FichaEditForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- GridEditForm (group 7)
+Partial Public Class GridEditForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- GridForm (group 8)
+Partial Public Class GridForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- HoraDecimalConverterForm (group 8)
+Partial Public Class HoraDecimalConverterForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ImportForm (group 8)
+Partial Public Class ImportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- InquiryForm (group 8)
+Partial Public Class InquiryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ItemEntryForm (group 4)
+Partial Public Class ItemEntryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ItemRegistrationForm (group 4)
+Partial Public Class ItemRegistrationForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ItemRegistrationForm2 (group 4)
+Partial Public Class ItemRegistrationForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ItemRegistrationForm3 (group 4)
+Partial Public Class ItemRegistrationForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ItemSearchForm (group 4)
+Partial Public Class ItemSearchForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ItemSelectionForm (group 4)
+Partial Public Class ItemSelectionForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ListViewerForm (no class in the sources)
+Partial Public Class ListViewerForm
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListViewerForm.Initialize: no class in the sources not in the build yet")
+    End Function
+    Public Function hnw(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListViewerForm.hnw: no class in the sources not in the build yet")
+    End Function
+End Class
+
+' --- LookupForm (group 8)
+Partial Public Class LookupForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- LookupForm2 (group 8)
+Partial Public Class LookupForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- LookupForm3 (group 8)
+Partial Public Class LookupForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- LookupForm4 (group 8)
+Partial Public Class LookupForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- LookupForm5 (group 8)
+Partial Public Class LookupForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- MovementEditForm (group 4)
+Partial Public Class MovementEditForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- MovementForm (group 4)
+Partial Public Class MovementForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- MovimentoForm (group 4)
+Partial Public Class MovimentoForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- PageEntryForm (group 7)
+Partial Public Class PageEntryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- PageQueryForm (group 6)
+Partial Public Class PageQueryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- PesquisaForm (group 8)
+Partial Public Class PesquisaForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- PrintPreviewForm (group 6)
+Partial Public Class PrintPreviewForm
+    Inherits System.Windows.Forms.Form
+    Public Function AddPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.AddPage: group 6 not in the build yet")
+    End Function
+    Public Function ClearPages(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.ClearPages: group 6 not in the build yet")
+    End Function
+    Public Function ConfigureSource(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.ConfigureSource: group 6 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.Initialize: group 6 not in the build yet")
+    End Function
+    Public Function UpdateNavigation(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.UpdateNavigation: group 6 not in the build yet")
+    End Function
+    Public Function _pageCount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
+    End Function
+End Class
+
+' --- PrintQueryForm (group 6)
+Partial Public Class PrintQueryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- PrintQueryForm2 (group 6)
+Partial Public Class PrintQueryForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- PrintSelectionForm (group 4)
+Partial Public Class PrintSelectionForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- PrinterSettingsForm (group 6)
+Partial Public Class PrinterSettingsForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ProductForm (group 4)
+Partial Public Class ProductForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm (group 6)
+Partial Public Class QueryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm10 (group 6)
+Partial Public Class QueryForm10
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm11 (group 6)
+Partial Public Class QueryForm11
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm12 (group 6)
+Partial Public Class QueryForm12
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm13 (group 6)
+Partial Public Class QueryForm13
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm14 (group 6)
+Partial Public Class QueryForm14
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm15 (group 6)
+Partial Public Class QueryForm15
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm16 (group 6)
+Partial Public Class QueryForm16
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm17 (group 6)
+Partial Public Class QueryForm17
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm18 (group 6)
+Partial Public Class QueryForm18
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm19 (group 6)
+Partial Public Class QueryForm19
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm2 (group 6)
+Partial Public Class QueryForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm20 (group 6)
+Partial Public Class QueryForm20
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm21 (group 6)
+Partial Public Class QueryForm21
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm22 (group 6)
+Partial Public Class QueryForm22
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm23 (group 6)
+Partial Public Class QueryForm23
+    Inherits System.Windows.Forms.Form
+    Public Function GetCustomerBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.GetCustomerBox: group 6 not in the build yet")
+    End Function
+    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.GetEndDatePicker: group 6 not in the build yet")
+    End Function
+    Public Function GetGroupCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.GetGroupCombo: group 6 not in the build yet")
+    End Function
+    Public Function GetPeriodCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.GetPeriodCombo: group 6 not in the build yet")
+    End Function
+    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.GetStartDatePicker: group 6 not in the build yet")
+    End Function
+    Public Function GetTypeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.GetTypeCombo: group 6 not in the build yet")
+    End Function
+    Public Function RunSelectedReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.RunSelectedReport: group 6 not in the build yet")
+    End Function
+End Class
+
+' --- QueryForm24 (no class in the sources)
+Partial Public Class QueryForm24
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm25 (no class in the sources)
+Partial Public Class QueryForm25
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm26 (no class in the sources)
+Partial Public Class QueryForm26
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm3 (group 6)
+Partial Public Class QueryForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm4 (group 6)
+Partial Public Class QueryForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm5 (group 6)
+Partial Public Class QueryForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm6 (group 6)
+Partial Public Class QueryForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm7 (group 6)
+Partial Public Class QueryForm7
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm8 (group 3)
+Partial Public Class QueryForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm9 (group 6)
+Partial Public Class QueryForm9
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryListForm (group 6)
+Partial Public Class QueryListForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryListForm2 (group 6)
+Partial Public Class QueryListForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryListForm3 (group 6)
+Partial Public Class QueryListForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryPreviewForm (group 6)
+Partial Public Class QueryPreviewForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryPrintForm (group 6)
+Partial Public Class QueryPrintForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RateCalculatorForm (group 3)
+Partial Public Class RateCalculatorForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm (group 7)
+Partial Public Class RecordEditForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm10 (group 7)
+Partial Public Class RecordEditForm10
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm11 (group 7)
+Partial Public Class RecordEditForm11
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm12 (group 7)
+Partial Public Class RecordEditForm12
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm13 (group 7)
+Partial Public Class RecordEditForm13
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm14 (group 7)
+Partial Public Class RecordEditForm14
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm15 (group 7)
+Partial Public Class RecordEditForm15
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm16 (group 7)
+Partial Public Class RecordEditForm16
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm17 (group 7)
+Partial Public Class RecordEditForm17
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm18 (group 7)
+Partial Public Class RecordEditForm18
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm19 (group 7)
+Partial Public Class RecordEditForm19
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm2 (group 7)
+Partial Public Class RecordEditForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm20 (no class in the sources)
+Partial Public Class RecordEditForm20
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm3 (group 7)
+Partial Public Class RecordEditForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm4 (group 7)
+Partial Public Class RecordEditForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm5 (group 7)
+Partial Public Class RecordEditForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm6 (group 7)
+Partial Public Class RecordEditForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm7 (group 7)
+Partial Public Class RecordEditForm7
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm8 (group 7)
+Partial Public Class RecordEditForm8
+    Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.CodeTextBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditForm9 (group 7)
+Partial Public Class RecordEditForm9
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditor (group 7)
+Partial Public Class RecordEditor
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditorForm (group 7)
+Partial Public Class RecordEditorForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditorForm10 (group 7)
+Partial Public Class RecordEditorForm10
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditorForm2 (group 7)
+Partial Public Class RecordEditorForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditorForm3 (group 7)
+Partial Public Class RecordEditorForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditorForm4 (group 7)
+Partial Public Class RecordEditorForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditorForm5 (group 7)
+Partial Public Class RecordEditorForm5
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditorForm6 (group 7)
+Partial Public Class RecordEditorForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditorForm7 (group 7)
+Partial Public Class RecordEditorForm7
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditorForm8 (group 7)
+Partial Public Class RecordEditorForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditorForm9 (group 7)
+Partial Public Class RecordEditorForm9
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEntryForm (group 7)
+Partial Public Class RecordEntryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEntryForm2 (group 7)
+Partial Public Class RecordEntryForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm (group 8)
+Partial Public Class RecordForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm10 (group 8)
+Partial Public Class RecordForm10
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm11 (group 8)
+Partial Public Class RecordForm11
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm12 (group 8)
+Partial Public Class RecordForm12
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm13 (group 8)
+Partial Public Class RecordForm13
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm14 (group 8)
+Partial Public Class RecordForm14
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm15 (group 8)
+Partial Public Class RecordForm15
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm16 (no class in the sources)
+Partial Public Class RecordForm16
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm2 (group 8)
+Partial Public Class RecordForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm3 (group 8)
+Partial Public Class RecordForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm4 (group 8)
+Partial Public Class RecordForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm5 (group 8)
+Partial Public Class RecordForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm6 (group 8)
+Partial Public Class RecordForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm7 (group 8)
+Partial Public Class RecordForm7
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm8 (group 8)
+Partial Public Class RecordForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm9 (group 8)
+Partial Public Class RecordForm9
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordImportForm (group 8)
+Partial Public Class RecordImportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm (group 8)
+Partial Public Class RecordMaintenanceForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm2 (group 8)
+Partial Public Class RecordMaintenanceForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm3 (group 8)
+Partial Public Class RecordMaintenanceForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm4 (group 8)
+Partial Public Class RecordMaintenanceForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm5 (group 8)
+Partial Public Class RecordMaintenanceForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm6 (group 8)
+Partial Public Class RecordMaintenanceForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm7 (group 8)
+Partial Public Class RecordMaintenanceForm7
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm8 (group 8)
+Partial Public Class RecordMaintenanceForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordPickerForm (group 8)
+Partial Public Class RecordPickerForm
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordPickerForm.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function LoadItems(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordPickerForm.LoadItems: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordSearchForm (group 8)
+Partial Public Class RecordSearchForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordSearchForm2 (group 8)
+Partial Public Class RecordSearchForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RegistryForm (group 7)
+Partial Public Class RegistryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportEngine (group 5)
+Partial Public Class ReportEngine
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportFilterForm (group 6)
+Partial Public Class ReportFilterForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportFilterForm2 (group 6)
+Partial Public Class ReportFilterForm2
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFilterForm2.Initialize: group 6 not in the build yet")
+    End Function
+    Public Function TypeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFilterForm2.TypeCombo: group 6 not in the build yet")
+    End Function
+End Class
+
+' --- ReportFilterForm3 (group 6)
+Partial Public Class ReportFilterForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportFilterForm4 (group 6)
+Partial Public Class ReportFilterForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportFilterForm5 (group 6)
+Partial Public Class ReportFilterForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportFilterForm6 (group 6)
+Partial Public Class ReportFilterForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportFilterForm7 (group 6)
+Partial Public Class ReportFilterForm7
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm (group 5)
+Partial Public Class ReportForm
+    Inherits System.Windows.Forms.Form
+    Public Function Prc_Carrega_Dados_Arquivo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.Prc_Carrega_Dados_Arquivo: group 5 not in the build yet")
+    End Function
+    Public Function cboOrdenado(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm.cboOrdenado: group 5 not in the build yet")
+    End Function
+    Public Function cboPesquisar(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.cboPesquisar: group 5 not in the build yet")
+    End Function
+    Public Function txtPesquisa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.txtPesquisa: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportForm2 (group 5)
+Partial Public Class ReportForm2
+    Inherits System.Windows.Forms.Form
+    Public Function CaseSensitiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.CaseSensitiveCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.Initialize: group 5 not in the build yet")
+    End Function
+    Public Function RefreshView(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.RefreshView: group 5 not in the build yet")
+    End Function
+    Public Function ReportCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.ReportCombo: group 5 not in the build yet")
+    End Function
+    Public Function SortOrderCombo(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm2.SortOrderCombo: group 5 not in the build yet")
+    End Function
+    Public Function StartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.StartDatePicker: group 5 not in the build yet")
+    End Function
+    Public Function StatusCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.StatusCombo: group 5 not in the build yet")
+    End Function
+    Public Function dtpPeriodoFinal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.dtpPeriodoFinal: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportForm3 (group 5)
+Partial Public Class ReportForm3
+    Inherits System.Windows.Forms.Form
+    Public Function GetCategoryComboBox(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm3.GetCategoryComboBox: group 5 not in the build yet")
+    End Function
+    Public Function RefreshLayout(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.RefreshLayout: group 5 not in the build yet")
+    End Function
+    Public Function ResetFilters(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.ResetFilters: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportForm4 (group 5)
+Partial Public Class ReportForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm5 (no class in the sources)
+Partial Public Class ReportForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm6 (group 5)
+Partial Public Class ReportForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm7 (group 5)
+Partial Public Class ReportForm7
+    Inherits System.Windows.Forms.Form
+    Public Function GetReportTypeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.GetReportTypeCombo: group 5 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.Initialize: group 5 not in the build yet")
+    End Function
+    Public Function RunReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.RunReport: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportForm8 (group 5)
+Partial Public Class ReportForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm9 (no class in the sources)
+Partial Public Class ReportForm9
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportGridForm (group 5)
+Partial Public Class ReportGridForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportGridForm2 (group 5)
+Partial Public Class ReportGridForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportQueryForm (group 6)
+Partial Public Class ReportQueryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportQueryForm2 (group 6)
+Partial Public Class ReportQueryForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportQueryForm3 (group 6)
+Partial Public Class ReportQueryForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportQueryForm4 (group 6)
+Partial Public Class ReportQueryForm4
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportQueryForm4.Initialize: group 6 not in the build yet")
+    End Function
+    Public Function RefreshQuery(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportQueryForm4.RefreshQuery: group 6 not in the build yet")
+    End Function
+    Public Function ReportTypeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportQueryForm4.ReportTypeCombo: group 6 not in the build yet")
+    End Function
+End Class
+
+' --- ReportQueryForm5 (group 6)
+Partial Public Class ReportQueryForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportSearchForm (group 6)
+Partial Public Class ReportSearchForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportSearchForm2 (group 6)
+Partial Public Class ReportSearchForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportSearchForm3 (group 6)
+Partial Public Class ReportSearchForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportSearchForm4 (group 4)
+Partial Public Class ReportSearchForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportSearchForm5 (group 6)
+Partial Public Class ReportSearchForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportSearchForm6 (group 6)
+Partial Public Class ReportSearchForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportSelectionForm (group 4)
+Partial Public Class ReportSelectionForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchDialog (group 8)
+Partial Public Class SearchDialog
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchForm (group 8)
+Partial Public Class SearchForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchForm2 (group 8)
+Partial Public Class SearchForm2
+    Inherits System.Windows.Forms.Form
+    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm2.GetEndDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetReportTypeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm2.GetReportTypeCombo: group 8 not in the build yet")
+    End Function
+    Public Function GetSituationCombo(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("SearchForm2.GetSituationCombo: group 8 not in the build yet")
+    End Function
+    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm2.GetStartDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm2.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function Search(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm2.Search: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- SearchForm3 (group 8)
+Partial Public Class SearchForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchForm4 (group 4)
+Partial Public Class SearchForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchForm5 (group 8)
+Partial Public Class SearchForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchReportForm (group 6)
+Partial Public Class SearchReportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchResultsForm (group 8)
+Partial Public Class SearchResultsForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SelectionForm (group 4)
+Partial Public Class SelectionForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- TimeEntryForm (group 7)
+Partial Public Class TimeEntryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- AccountingRules (group 3)
+Partial Public NotInheritable Class AccountingRules
+    Public Shared Function ApplyItemStatusChanges(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ApplyItemStatusChanges: group 3 not in the build yet")
+    End Function
+    Public Shared Function ApplyPendingChanges(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ApplyPendingChanges: group 3 not in the build yet")
+    End Function
+    Public Shared Function ApplyUnitStatusChanges(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ApplyUnitStatusChanges: group 3 not in the build yet")
+    End Function
+    Public Shared Function BuildNameListFromRecords(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.BuildNameListFromRecords: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetDefaultCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetDefaultCode: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetDefaultUnitCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetDefaultUnitCode: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetDefaultUnitName(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetDefaultUnitName: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsActiveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsActiveRecord: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadConfiguredLabelA(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelA: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadConfiguredLabelB(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelB: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadConfiguredLabelC(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelC: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadConfiguredLabelD(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelD: group 3 not in the build yet")
+    End Function
+    Public Shared Function RebuildEntryLog(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.RebuildEntryLog: group 3 not in the build yet")
+    End Function
+    Public Shared Function RunDataSync(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.RunDataSync: group 3 not in the build yet")
+    End Function
+End Class
+
+' --- BillingCalculator (group 3)
+Partial Public NotInheritable Class BillingCalculator
+    Public Shared Function CheckDebtStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.CheckDebtStatus: group 3 not in the build yet")
+    End Function
+End Class
+
+' --- InstallmentData (group 3)
+Partial Public NotInheritable Class InstallmentData
+    Public Shared Function GetConfiguredMonths(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetConfiguredMonths: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetMaxSequenceNumber(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetMaxSequenceNumber: group 3 not in the build yet")
+    End Function
+End Class
+
+' --- PriceRecalculator (group 4)
+Partial Public NotInheritable Class PriceRecalculator
+    Public Shared Function RecalculateAll(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PriceRecalculator.RecalculateAll: group 4 not in the build yet")
+    End Function
+    Public Shared Function RecalculateAllGroups(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PriceRecalculator.RecalculateAllGroups: group 4 not in the build yet")
+    End Function
+End Class
+
+' --- ReportHelper (group 5)
+Partial Friend Module ReportHelper
+    Public Function BuildPaddedQuantityText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildPaddedQuantityText: group 5 not in the build yet")
+    End Function
+    Public Function BuildPaddedUnitText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildPaddedUnitText: group 5 not in the build yet")
+    End Function
+    Public Function FinishPrintOutput(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FinishPrintOutput: group 5 not in the build yet")
+    End Function
+    Public Function FormatUnitCell(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatUnitCell: group 5 not in the build yet")
+    End Function
+    Public Function HasTextPrinterInstalled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.HasTextPrinterInstalled: group 5 not in the build yet")
+    End Function
+    Public Function ShowPrintOptions(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.ShowPrintOptions: group 5 not in the build yet")
+    End Function
+    Public Function ShowPrintPreview(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.ShowPrintPreview: group 5 not in the build yet")
+    End Function
+    Public Function ShowPrinterSetup(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.ShowPrinterSetup: group 5 not in the build yet")
+    End Function
+End Module
+
+' --- ReportBuilder2 (group 5)
+Partial Public NotInheritable Class ReportBuilder2
+    Inherits System.Windows.Forms.Form
+    Public Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+End Class
+
