@@ -386,6 +386,9 @@ Namespace Impressao
             ' Matches a Win32_Printer entry by name, trimmed and ignoring case, or the Windows
             ' default when printerName is "default". Returns the first match, or Nothing when none
             ' matches.
+            ' Under Mono, WMI (System.Management) throws NotImplementedException: the printers of
+            ' System.Drawing.Printing answer instead (added for 004, whose start asks the default printer).
+            Try
             Dim printerInfoSearch As New ManagementObjectSearcher("SELECT * FROM Win32_Printer")
             ' informações das impressoras
             If printerInfoSearch Is Nothing = False Then
@@ -418,6 +421,20 @@ Namespace Impressao
                     '/---------------------------------------------------
                 End If
             End If
+            Catch ex As NotImplementedException
+                Dim settings As New System.Drawing.Printing.PrinterSettings()
+                For Each installed As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
+                    settings.PrinterName = installed
+                    If LCase$(Trim$(installed)) = LCase$(Trim$(printerName)) OrElse
+                       (LCase$(Trim$(printerName)) = "default" AndAlso settings.IsDefaultPrinter) Then
+                        Dim sPrinterInfo As New PrinterInfo
+                        sPrinterInfo.Name = installed
+                        sPrinterInfo.DeviceName = installed
+                        sPrinterInfo.Port = String.Empty
+                        Return sPrinterInfo
+                    End If
+                Next
+            End Try
 
             Return Nothing
         End Function
