@@ -1481,6 +1481,12 @@ Public NotInheritable Class Formatacao
         FormatoAmericano = Japones
         ISO8601 = Japones
         dd_mm_aa = 6
+        ' Names 004 uses: day/month/year, the SQL (year-month-day) forms, the long date.
+        DD_MM_YYYY = Brasil
+        FormatoSQL = Japones
+        FormatoDecimalSQL = Japones
+        AAAA_MM_DD = Japones
+        Completa = DataLonga
     End Enum
 
 End Class

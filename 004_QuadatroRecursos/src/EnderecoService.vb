@@ -9,6 +9,11 @@ Public NotInheritable Class EnderecoService
 	Public Enum TipoEntidade
 		Google = 0
 		VBLIBS_Cep = 1
+		' Kinds of entity the callers pass (the entity an address belongs to).
+		Filial = 2
+		FilialMatriz = 3
+		Item = 4
+		TodosSeguro = 5
 	End Enum
 
 	Public Enum TipoRegistro
@@ -18,6 +23,12 @@ Public NotInheritable Class EnderecoService
 		HgBrasil = 4
 		ApisBrasil = 5
 		BrasilAPI = 6
+		' Kinds of address the callers pass.
+		Principal = 7
+		Documento = 8
+		DocumentoCodigo = 9
+		DocumentoCodigoNumero = 10
+		Todos = 11
 	End Enum
 
 	Private BaseDados As NORRARA.Dados.BaseDadosX = Nothing
@@ -271,7 +282,7 @@ Public NotInheritable Class EnderecoService
 	''' <param name="UF">Sigla do estado.</param>
 	''' <param name="BuscarNaInternet">Marcar a opção para buscar na Internet o Código do IBGE.</param>
 	''' <param name="Mensar">Mensagem de erro da busca na Internet.</param>
-	Public Function GetCodigoIbgeByCidadeUf(ByVal Cidade As String, ByVal UF As String, ByVal BuscarNaInternet As Boolean, ByRef Mensar As String) As Integer
+	Public Function GetCodigoIbgeByCidadeUf(ByVal Cidade As String, ByVal UF As String, ByVal BuscarNaInternet As Boolean, Optional ByRef Mensar As String = "") As Integer
 		' Both values are trimmed and lowercased before any lookup. If either is empty, the result
 		' is 0 and nothing is queried. The local match on these lowercase values therefore depends
 		' on how the database compares case.
