@@ -77,7 +77,7 @@ Partial Public NotInheritable Class FiscalTextWriter
         [Pending] = 6
     End Enum
 
-    Public Enum BarcodeKind
+    Public Enum ResponseEnvelope
         [None] = 0
     End Enum
 

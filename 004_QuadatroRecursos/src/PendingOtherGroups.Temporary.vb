@@ -50,11 +50,6 @@ Partial Public Class CategoryLookupForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- CertificadoFundoForm (group 2)
-Partial Public Class CertificadoFundoForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ClientRecordForm (group 7)
 Partial Public Class ClientRecordForm
     Inherits System.Windows.Forms.Form
@@ -1317,3 +1312,95 @@ Partial Public NotInheritable Class ReportBuilder2
     End Function
 End Class
 
+
+' --- ReportData (group 5)
+Partial Public Structure ReportData
+    Public Title As String
+    Public Reference As String
+    Public Notes As String
+    Public Amount As Double
+    Public Entries() As ShippingRate
+    Public Groups() As ReleaseInfo
+    Public Function FlattenRows(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportData.FlattenRows: group 5 not in the build yet")
+    End Function
+End Structure
+
+' --- AccessChecker2 (no class in the sources; named by groups 2, 3, 4, 6, 7 and 8: the fiscal
+' document store - loads/saves documents, company info, imports). Members fail until it is written.
+Partial Public Class AccessChecker2
+    Public Enum ImportMode
+        [Complete] = 0
+        [Standard] = 1
+        [Partial] = 2
+    End Enum
+    Public Function AddToPrintGroup(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.AddToPrintGroup: no class in the sources")
+    End Function
+    Public Function ApplyCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ApplyCode: no class in the sources")
+    End Function
+    Public Function ApplyText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ApplyText: no class in the sources")
+    End Function
+    Public Function CheckAccess(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckAccess: no class in the sources")
+    End Function
+    Public Function CheckDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckDocument: no class in the sources")
+    End Function
+    Public Function CheckInvoiceStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckInvoiceStatus: no class in the sources")
+    End Function
+    Public Function CheckRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckRecord: no class in the sources")
+    End Function
+    Public Function CollectPending(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CollectPending: no class in the sources")
+    End Function
+    Public Function ExportDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ExportDocument: no class in the sources")
+    End Function
+    Public Function ExportFiles(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ExportFiles: no class in the sources")
+    End Function
+    Public Function GetCompanyInfo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetCompanyInfo: no class in the sources")
+    End Function
+    Public Function GetRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetRecord: no class in the sources")
+    End Function
+    Public Function GetRegistrationInfo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetRegistrationInfo: no class in the sources")
+    End Function
+    Public Function GrDemandas(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GrDemandas: no class in the sources")
+    End Function
+    Public Function ImportData(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ImportData: no class in the sources")
+    End Function
+    Public Function irt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.irt: no class in the sources")
+    End Function
+    Public Function LoadDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.LoadDocument: no class in the sources")
+    End Function
+    Public Function LoadLoanRepayments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.LoadLoanRepayments: no class in the sources")
+    End Function
+    Public Function OpenDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.OpenDocument: no class in the sources")
+    End Function
+    Public Function ProcessRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ProcessRecord: no class in the sources")
+    End Function
+    Public Function ReadEventRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ReadEventRecord: no class in the sources")
+    End Function
+    Public Function SaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.SaveRecord: no class in the sources")
+    End Function
+    Public Function Synchronize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.Synchronize: no class in the sources")
+    End Function
+End Class
