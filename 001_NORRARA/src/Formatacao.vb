@@ -1486,6 +1486,7 @@ Public NotInheritable Class Formatacao
         FormatoSQL = Japones
         FormatoDecimalSQL = Japones
         AAAA_MM_DD = Japones
+        AnoMesDia = Japones
         Completa = DataLonga
     End Enum
 

@@ -11,6 +11,8 @@ Public NotInheritable Class Numeros
         ' Names 003 and 004 use for the plain number parsing.
         Padrao = ValExNumero
         Normal = ValExNumero
+        ' Name 004 uses (group 2, FiscalItemRules): plain number, sign or not.
+        ValExComOuSemSinal = ValExNumero
     End Enum
 
     ''' <summary>

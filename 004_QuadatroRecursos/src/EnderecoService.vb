@@ -14,6 +14,7 @@ Public NotInheritable Class EnderecoService
 		FilialMatriz = 3
 		Item = 4
 		TodosSeguro = 5
+		Empresa = 6
 	End Enum
 
 	Public Enum TipoRegistro

@@ -971,7 +971,7 @@ Partial Module FiscalItemRules
         End If
         columns &= StringResources.GetCachedString(1276380780)
         Dim version As Integer
-        Dim kind As Global.StatusCode
+        Dim kind As Global.Quadatro.Recursos.StatusCode
         Dim controlsOutputCost As Boolean
         If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276380759) & columns & StringResources.GetCachedString(1276381138) & SqlText(item) & StringResources.GetCachedString(1276645316), rst, String.Empty, True, String.Empty, False) <= 0 Then
             Return TipoItemFinalidade.Outros
@@ -980,13 +980,13 @@ Partial Module FiscalItemRules
         Else
             version = rst.ValueInteger(StringResources.GetCachedString(1277028531))
             ' The stored kind must fit a Short, or CShort throws an OverflowException.
-            kind = CType(CShort(rst.ValueInteger(StringResources.GetCachedString(1277022822))), Global.StatusCode)
+            kind = CType(CShort(rst.ValueInteger(StringResources.GetCachedString(1277022822))), Global.Quadatro.Recursos.StatusCode)
             controlsOutputCost = rst.ValueInteger(StringResources.GetCachedString(1276380326)) = 1
             rst = Nothing
             Select Case kind
-                Case Global.StatusCode.Imobilizado
+                Case Global.Quadatro.Recursos.StatusCode.Imobilizado
                     Return TipoItemFinalidade.Imobilizado
-                Case Global.StatusCode.Insumos
+                Case Global.Quadatro.Recursos.StatusCode.Insumos
                     ' Insumos items map version 2 to ProdutoIntermediario, 6 to OutrosInsumos and
                     ' 7 to MaterialUsoConsumo. Every other version gives MateriaPrima.
                     Select Case version
@@ -995,9 +995,9 @@ Partial Module FiscalItemRules
                         Case 7 : Return TipoItemFinalidade.MaterialUsoConsumo
                         Case Else : Return TipoItemFinalidade.MateriaPrima
                     End Select
-                Case Global.StatusCode.Outros
+                Case Global.Quadatro.Recursos.StatusCode.Outros
                     Return TipoItemFinalidade.Outros
-                Case Global.StatusCode.Compras, Global.StatusCode.Servicos
+                Case Global.Quadatro.Recursos.StatusCode.Compras, Global.Quadatro.Recursos.StatusCode.Servicos
                     Return TipoItemFinalidade.Servico
             End Select
             ' Kinds not listed above fall through to this version mapping. Versions 8 and 9 give

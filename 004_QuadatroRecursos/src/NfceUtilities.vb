@@ -353,7 +353,7 @@ Public NotInheritable Class NfceUtilities
         Dim mSeparador As String = StringResources.GetCachedString(1276851965)
         ' The access key is left-padded with zeros to 44 characters before it enters both the hash
         ' and the content.
-        Dim mChave As String = NORRARA.Formatacao.ImpZeros(pDocumento.Header.AccessKey.Value, 44, False, True, False)
+        Dim mChave As String = NORRARA.Formatacao.ImpZeros(pDocumento.Header.AccessKey, 44, False, True, False)
         Dim mVersao As String = StringResources.GetCachedString(1276649934)
         Dim mModelo As String = CStr(CInt(pDocumento.Header.ModelKind))
         ' Two decimals, passed through FormatNumberText so the decimal separator is the one its

@@ -728,6 +728,15 @@ Partial Public Class RecordEditorForm5
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: group 7 not in the build yet")
     End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.NewRecord: group 7 not in the build yet")
+    End Function
+    Public Function SearchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchBox: group 7 not in the build yet")
+    End Function
+    Public Function SortModeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm6 (group 7)
@@ -1247,6 +1256,15 @@ Partial Public NotInheritable Class AccountingRules
     Public Shared Function RunDataSync(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.RunDataSync: group 3 not in the build yet")
     End Function
+    Public Shared Function MapToLegacyCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.MapToLegacyCode: group 3 not in the build yet")
+    End Function
+    Public Shared Function MapFromLegacyCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.MapFromLegacyCode: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadStatusCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ReadStatusCode: group 3 not in the build yet")
+    End Function
 End Class
 
 ' --- BillingCalculator (group 3)
@@ -1302,6 +1320,18 @@ Partial Friend Module ReportHelper
     Public Function ShowPrinterSetup(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.ShowPrinterSetup: group 5 not in the build yet")
     End Function
+    Public Function FormatTwoDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatTwoDecimals: group 5 not in the build yet")
+    End Function
+    Public Function FormatTwoDecimalsMasked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatTwoDecimalsMasked: group 5 not in the build yet")
+    End Function
+    Public Function FormatFourDecimalsMasked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimalsMasked: group 5 not in the build yet")
+    End Function
+    Public Function FormatQuantityCell(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
+    End Function
 End Module
 
 ' --- ReportBuilder2 (group 5)
@@ -1309,6 +1339,9 @@ Partial Public NotInheritable Class ReportBuilder2
     Inherits System.Windows.Forms.Form
     Public Function BuildHtmlReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Function CreatePdfReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
     End Function
 End Class
 
@@ -1402,5 +1435,104 @@ Partial Public Class AccessChecker2
     End Function
     Public Function Synchronize(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccessChecker2.Synchronize: no class in the sources")
+    End Function
+End Class
+
+' --- InvoiceXmlReader (group 2, left out of the build: its pieces name fields FiscalTextWriter's
+' records don't declare, see notes g2). NfeGateway names it.
+Partial Public Class InvoiceXmlReader
+    Public Delegate Sub IndexedCallback(text As String, ByRef index As Integer)
+    Public Delegate Sub FieldCallback(name As String, value As String, ByRef index As Integer)
+    Public Sub New(ByVal documentKey As String)
+    End Sub
+    Public Function AddMessageReceived(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoiceXmlReader.AddMessageReceived: left out of the build (group 2)")
+    End Function
+    Public Function AddProgressChanged(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoiceXmlReader.AddProgressChanged: left out of the build (group 2)")
+    End Function
+    Public Function ParseResponse(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoiceXmlReader.ParseResponse: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- InvoicePdfReport (group 2, left out of the build: it names FiscalTextWriter's record fields
+' under obfuscated names the records don't declare, see notes g2). NfeGateway names it.
+Partial Public Class InvoicePdfReport
+    Public Sub New(ByRef gatewaySettings As NfeGateway.GatewaySettings)
+    End Sub
+    Public Function SetShowDetails(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoicePdfReport.SetShowDetails: left out of the build (group 2)")
+    End Function
+    Public Function Generate(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.Generate: left out of the build (group 2)")
+    End Function
+    Public Function GenerateFromTextFile(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.GenerateFromTextFile: left out of the build (group 2)")
+    End Function
+    Public Function GenerateFromFiles(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.GenerateFromFiles: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- BoletoBarcode (group 3; the NF-e access-key reader/builder that group 2 calls)
+Partial Public Class BoletoBarcode
+    Public Function BuildBarcode(ParamArray args() As Object) As String
+        Throw New NotSupportedException("BoletoBarcode.BuildBarcode: group 3 not in the build yet")
+    End Function
+    Public Function BuildPaymentLine(ParamArray args() As Object) As String
+        Throw New NotSupportedException("BoletoBarcode.BuildPaymentLine: group 3 not in the build yet")
+    End Function
+    Public Function ComputeBarcodeNumber(ParamArray args() As Object) As Integer
+        Throw New NotSupportedException("BoletoBarcode.ComputeBarcodeNumber: group 3 not in the build yet")
+    End Function
+    Public Function ComputeBarcodeNumberAlt(ParamArray args() As Object) As Integer
+        Throw New NotSupportedException("BoletoBarcode.ComputeBarcodeNumberAlt: group 3 not in the build yet")
+    End Function
+    Public Function ExtractAmount(ParamArray args() As Object) As Integer
+        Throw New NotSupportedException("BoletoBarcode.ExtractAmount: group 3 not in the build yet")
+    End Function
+    Public Function GetAgencyCode(ParamArray args() As Object) As String
+        Throw New NotSupportedException("BoletoBarcode.GetAgencyCode: group 3 not in the build yet")
+    End Function
+    Public Function GetBankPrefix(ParamArray args() As Object) As String
+        Throw New NotSupportedException("BoletoBarcode.GetBankPrefix: group 3 not in the build yet")
+    End Function
+    Public Function GetBarcodeType(ParamArray args() As Object) As BarcodeKind
+        Throw New NotSupportedException("BoletoBarcode.GetBarcodeType: group 3 not in the build yet")
+    End Function
+    Public Function GetOurNumber(ParamArray args() As Object) As String
+        Throw New NotSupportedException("BoletoBarcode.GetOurNumber: group 3 not in the build yet")
+    End Function
+    Public Function GetWalletCode(ParamArray args() As Object) As String
+        Throw New NotSupportedException("BoletoBarcode.GetWalletCode: group 3 not in the build yet")
+    End Function
+    Public Function IsPaymentSlip(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("BoletoBarcode.IsPaymentSlip: group 3 not in the build yet")
+    End Function
+    Public Function IsValidLine(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("BoletoBarcode.IsValidLine: group 3 not in the build yet")
+    End Function
+    Public Function ParseSlip(ParamArray args() As Object) As BarcodeKind
+        Throw New NotSupportedException("BoletoBarcode.ParseSlip: group 3 not in the build yet")
+    End Function
+End Class
+
+' --- NfseRemoteClient (group 2, left out of the build: it names FiscalTextWriter's record fields
+' under names the records don't declare, see notes g2). NfeGateway and NfseSubmitter name it.
+Partial Public Class NfseRemoteClient
+    Public Function SubmitSignedXml(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("NfseRemoteClient.SubmitSignedXml: left out of the build (group 2)")
+    End Function
+    Public Function ExchangeViaTempFile(ParamArray args() As Object) As String
+        Throw New NotSupportedException("NfseRemoteClient.ExchangeViaTempFile: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- CteEventClient (group 2, left out of the build: it calls EnviarDadosWS and
+' ConstantesDocFiscais, declared nowhere). NfeGateway names it.
+Partial Public Class CteEventClient
+    Public Function SendCteEvent(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("CteEventClient.SendCteEvent: left out of the build (group 2)")
     End Function
 End Class

@@ -234,6 +234,11 @@ Public Enum StatusCode
     [Cst74] = 44
     [Cst75] = 45
     [Cst98] = 46
+    [Imobilizado] = 47
+    [Insumos] = 48
+    [Outros] = 49
+    [Compras] = 50
+    [Servicos] = 51
 End Enum
 
 ''' <summary>Kind of a record.</summary>

@@ -10,6 +10,10 @@ Public NotInheritable Class XmlValidator
 	Public Enum ValidationMode
 		Br = 1
 		SF = 2
+		' Names the callers use (FiscalTextWriter, NfeGateway, NfeAuthorizationClient); not Br.
+		Padrao = 3
+		[Default] = 4
+		Submission = 5
 	End Enum
 
 	''' <summary>

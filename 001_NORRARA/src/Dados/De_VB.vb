@@ -96,6 +96,11 @@ Namespace Dados
         bteGComMovRegistroAnterior = Anterior
         bteGComMovProximoRegistro = Proximo
         bteGComMovUltimoRegistro = Ultimo
+        ' Names 004 uses (group 2, CertificadoFundoForm).
+        First = Primeiro
+        Previous = Anterior
+        [Next] = Proximo
+        Last = Ultimo
     End Enum
 End Namespace
 
@@ -289,6 +294,8 @@ Namespace Visual
         ' Outputs 004 uses (added for 004).
         PDF
         Excel
+        ' No output chosen (004 group 2, CertificadoFundoForm resets the mode to it).
+        Nenhuma
     End Enum
 
     Public Enum enCalendarView

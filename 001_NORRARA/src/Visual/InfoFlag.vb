@@ -28,6 +28,10 @@ Namespace Visual
             AguardandoConfirmacao = Yellow
             Amarelo = Yellow
             Atencao = Yellow
+            ' Names 004 uses (group 2, CertificadoFundoForm): saved, attention, gray (new/unchanged).
+            Normal = Green
+            Attention = Yellow
+            Read_Only = Gray
         End Enum
 
         ''' <summary>

@@ -1,0 +1,166 @@
+Partial Public NotInheritable Class FiscalTextWriter
+
+    ' Other names the program's files use for fields of these records. Each hands on to the field
+    ' that BuildDocumentText writes in that element of the NF-e (the element order of the layout
+    ' shows which field is which; see notes g2: several declared names don't say what a field holds).
+
+    Partial Public Structure InvoiceHeader
+        ''' <summary>cNF: written from Number (8 digits) by BuildDocumentText.</summary>
+        Public Property NumericCode As Integer
+            Get
+                Return Number
+            End Get
+            Set(value As Integer)
+                Number = value
+            End Set
+        End Property
+        ''' <summary>cDV: written from Purpose.</summary>
+        Public Property CheckDigit As Short
+            Get
+                Return Purpose
+            End Get
+            Set(value As Short)
+                Purpose = value
+            End Set
+        End Property
+        ''' <summary>tpEmis: written from Situation (Normal, Scan, SvcAn, SvcRs, ...).</summary>
+        Public Property EmissionType As Situation
+            Get
+                Return Situation
+            End Get
+            Set(value As Situation)
+                Situation = value
+            End Set
+        End Property
+        Public Property OutputType As OutputKind
+            Get
+                Return EmissionKind
+            End Get
+            Set(value As OutputKind)
+                EmissionKind = value
+            End Set
+        End Property
+        Public Property ModelKind As DocumentModelKind
+            Get
+                Return DocumentModel
+            End Get
+            Set(value As DocumentModelKind)
+                DocumentModel = value
+            End Set
+        End Property
+        Public Property Operation As OperationKind
+            Get
+                Return OperationType
+            End Get
+            Set(value As OperationKind)
+                OperationType = value
+            End Set
+        End Property
+        Public Property Issuance As IssuanceMode
+            Get
+                Return IssuanceKind
+            End Get
+            Set(value As IssuanceMode)
+                IssuanceKind = value
+            End Set
+        End Property
+        Public ReadOnly Property IsComplementary As Boolean
+            Get
+                Return OperationType = OperationKind.Complementary
+            End Get
+        End Property
+        Public ReadOnly Property IsAdjustment As Boolean
+            Get
+                Return OperationType = OperationKind.Ajuste OrElse OperationType = OperationKind.Adjustment
+            End Get
+        End Property
+        ''' <summary>The authorisation data (access key, protocol) kept in Identity.</summary>
+        Public Property Identification As Identity
+            Get
+                Return Identity
+            End Get
+            Set(value As Identity)
+                Identity = value
+            End Set
+        End Property
+        Public Property infProt As Identity
+            Get
+                Return Identity
+            End Get
+            Set(value As Identity)
+                Identity = value
+            End Set
+        End Property
+    End Structure
+
+    Partial Public Structure Identity
+        ''' <summary>The access key (NfeAuthorizationClient stores the key it builds in Issuer).</summary>
+        Public Property AccessKey As String
+            Get
+                Return Issuer
+            End Get
+            Set(value As String)
+                Issuer = value
+            End Set
+        End Property
+        Public Property chNFe As String
+            Get
+                Return Issuer
+            End Get
+            Set(value As String)
+                Issuer = value
+            End Set
+        End Property
+    End Structure
+
+    Partial Public Structure Party
+        ''' <summary>CNPJ/CPF: BuildDocumentText writes Name in the CNPJ or CPF element.</summary>
+        Public Property TaxId As String
+            Get
+                Return Name
+            End Get
+            Set(value As String)
+                Name = value
+            End Set
+        End Property
+        ''' <summary>IE: BuildDocumentText writes Complement in the IE element (or ISENTO).</summary>
+        Public Property StateRegistration As String
+            Get
+                Return Complement
+            End Get
+            Set(value As String)
+                Complement = value
+            End Set
+        End Property
+        Public ReadOnly Property IsSimplesNacional As Boolean
+            Get
+                Return TaxSituation = TaxSituationKind.SimplesNacional
+            End Get
+        End Property
+    End Structure
+
+    Partial Public Structure Address
+        ''' <summary>UF: BuildDocumentText writes City in the UF element.</summary>
+        Public Property Uf As String
+            Get
+                Return City
+            End Get
+            Set(value As String)
+                City = value
+            End Set
+        End Property
+    End Structure
+
+    Partial Public Structure Totals
+        ''' <summary>vNF: written from PaidTotal.</summary>
+        Public Property Total As Double
+            Get
+                Return PaidTotal
+            End Get
+            Set(value As Double)
+                PaidTotal = value
+            End Set
+        End Property
+    End Structure
+
+End Class
