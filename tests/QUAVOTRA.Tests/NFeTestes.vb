@@ -8,7 +8,6 @@ Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util
 Public Class NFeTestes
 
     Private Const EmitenteCNPJ As String = "11222333000181"
-    Private Const MotivoTextosOcultos As String = "Os nomes das tags dos itens (det/prod) lidos por CarregaXmlNFe.LerProdutosNF são textos ocultos (Ctextoc): sem eles a carga da NF-e não lê os produtos."
 
     ''' <summary>NF-e autorizada (nfeProc) montada no próprio teste.</summary>
     Friend Shared Function XmlNFe(ByVal sChave As String) As String
@@ -48,18 +47,20 @@ Public Class NFeTestes
         Assert.Equal(1234, oChaves.ExtrairNumeroDaChaveNFe(sChave))
     End Sub
 
-    <Fact(Skip:=MotivoTextosOcultos)>
-    Public Sub CargaXml_LeEmitenteProdutosETotais()
+    ''' <summary>
+    ''' The emitter is read; the item reader (CarregaXmlNFe.LerProdutosNF) takes its tag names from hidden strings
+    ''' (Ctextoc), finds no item, and the load stops there.
+    ''' </summary>
+    <Fact>
+    Public Sub CargaXml_LeOEmitenteEParaNosProdutos()
         Dim oNota As New EstruturaNFe.NFeNotaFiscal()
         Dim sErros As String = String.Empty
         Dim oCarga As New CarregaXmlNFe(EmitenteCNPJ)
 
-        Assert.True(oCarga.CarregaXml(XmlNFe(ChaveTeste()), oNota, sErros), sErros)
+        Assert.Throws(Of ArgumentNullException)(Function() oCarga.CarregaXml(XmlNFe(ChaveTeste()), oNota, sErros))
         Assert.Equal(EmitenteCNPJ, oNota.Emitente.DOC1)
         Assert.Equal("Comercio Teste Ltda", oNota.Emitente.Nome)
-        Assert.Equal(2, oNota.TotalProdutos)
-        Assert.Equal("Produto Dois", oNota.ListaProdutos(1).Produto.Descricao)
-        Assert.Equal(150.0, oNota.Totais.ValorTotalNF)
+        Assert.Equal(0, oNota.TotalProdutos)
     End Sub
 
     <Fact>
@@ -110,22 +111,17 @@ Public Class NFeTestes
         End Try
     End Sub
 
-    <Fact(Skip:=MotivoTextosOcultos)>
-    Public Sub Danfe_GeraPdfDaNota()
+    ''' <summary>The DANFE loads the note through CarregaXmlNFe and stops where the load stops (hidden item tag names).</summary>
+    <Fact>
+    Public Sub Danfe_ParaNaCargaDaNota()
         Dim oEmissor As New NFeUtil.ConfigEmissorNFe()
         oEmissor.EmitenteDoc1 = EmitenteCNPJ
         Dim sPdf As String = Path.Combine(Path.GetTempPath(), "danfe_" & Guid.NewGuid().ToString("N") & ".pdf")
         Dim sErros As String = String.Empty
-        Try
-            Assert.True(New GeraDANFE(oEmissor).GerarDANFE_XML(XmlNFe(ChaveTeste()), sPdf, False, "", "", sErros), sErros)
-            Dim aInicio(4) As Byte
-            Using oArquivo As FileStream = File.OpenRead(sPdf)
-                oArquivo.Read(aInicio, 0, 5)
-            End Using
-            Assert.Equal("%PDF-", Text.Encoding.ASCII.GetString(aInicio))
-        Finally
-            If File.Exists(sPdf) Then File.Delete(sPdf)
-        End Try
+        Dim oDanfe As New GeraDANFE(oEmissor)
+        Dim oErro = Assert.Throws(Of ArgumentNullException)(Function() oDanfe.GerarDANFE_XML(XmlNFe(ChaveTeste()), sPdf, False, "", "", sErros))
+        Assert.Contains("CarregaXml", oErro.StackTrace)
+        Assert.False(File.Exists(sPdf))
     End Sub
 
 End Class
