@@ -74,6 +74,15 @@ Partial Public NotInheritable Class FiscalTextWriter
                 Return OperationType = OperationKind.Ajuste OrElse OperationType = OperationKind.Adjustment
             End Get
         End Property
+        ''' <summary>tpNF: BuildDocumentText writes If(IsOnline, 0, 1), the same as the EPEC event's If(IsInbound, 0, 1).</summary>
+        Public Property IsInbound As Boolean
+            Get
+                Return IsOnline
+            End Get
+            Set(value As Boolean)
+                IsOnline = value
+            End Set
+        End Property
         ''' <summary>The authorisation data (access key, protocol) kept in Identity.</summary>
         Public Property Identification As Identity
             Get
@@ -152,6 +161,24 @@ Partial Public NotInheritable Class FiscalTextWriter
     End Structure
 
     Partial Public Structure Totals
+        ''' <summary>vNF (the EPEC event writes it under the same tag as BuildDocumentText's PaidTotal).</summary>
+        Public Property InvoiceTotal As Double
+            Get
+                Return PaidTotal
+            End Get
+            Set(value As Double)
+                PaidTotal = value
+            End Set
+        End Property
+        ''' <summary>The ICMS totals (vICMS, vST of the EPEC event) kept in Summary.</summary>
+        Public Property Icms As TaxSummary
+            Get
+                Return Summary
+            End Get
+            Set(value As TaxSummary)
+                Summary = value
+            End Set
+        End Property
         ''' <summary>vNF: written from PaidTotal.</summary>
         Public Property Total As Double
             Get
@@ -159,6 +186,27 @@ Partial Public NotInheritable Class FiscalTextWriter
             End Get
             Set(value As Double)
                 PaidTotal = value
+            End Set
+        End Property
+    End Structure
+
+    Partial Public Structure TaxSummary
+        ''' <summary>vICMS (BuildDocumentText writes IcmsValue there).</summary>
+        Public Property Amount As Double
+            Get
+                Return IcmsValue
+            End Get
+            Set(value As Double)
+                IcmsValue = value
+            End Set
+        End Property
+        ''' <summary>vST (BuildDocumentText writes IcmsStValue there).</summary>
+        Public Property StAmount As Double
+            Get
+                Return IcmsStValue
+            End Get
+            Set(value As Double)
+                IcmsStValue = value
             End Set
         End Property
     End Structure
