@@ -9,11 +9,6 @@ Partial Public Class AccountForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- AddressForm (group 7)
-Partial Public Class AddressForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- BatchGenerationForm (group 8)
 Partial Public Class BatchGenerationForm
     Inherits System.Windows.Forms.Form
@@ -21,11 +16,6 @@ End Class
 
 ' --- BatchProcessForm (group 8)
 Partial Public Class BatchProcessForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- CadastroForm (group 7)
-Partial Public Class CadastroForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -47,16 +37,6 @@ End Class
 
 ' --- CategoryLookupForm (group 4)
 Partial Public Class CategoryLookupForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ClientRecordForm (group 7)
-Partial Public Class ClientRecordForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- CodeRegistrationForm (group 7)
-Partial Public Class CodeRegistrationForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -140,19 +120,6 @@ Partial Public Class ContractForm2
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- CustomerForm (group 7)
-Partial Public Class CustomerForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- CustomerForm2 (group 7)
-Partial Public Class CustomerForm2
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.CodeBox: group 7 not in the build yet")
-    End Function
-End Class
-
 ' --- DataImportForm (group 8)
 Partial Public Class DataImportForm
     Inherits System.Windows.Forms.Form
@@ -160,11 +127,6 @@ End Class
 
 ' --- DataQueryForm (group 6)
 Partial Public Class DataQueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- DocumentEntryForm (group 7)
-Partial Public Class DocumentEntryForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -206,21 +168,6 @@ Partial Public Class EanLabelForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- EntryEditForm (group 7)
-Partial Public Class EntryEditForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- EntryForm (group 7)
-Partial Public Class EntryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- EntryForm2 (group 7)
-Partial Public Class EntryForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ExportForm (group 6)
 Partial Public Class ExportForm
     Inherits System.Windows.Forms.Form
@@ -233,11 +180,6 @@ End Class
 
 ' --- FichaEditForm (no class in the sources)
 Partial Public Class FichaEditForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- GridEditForm (group 7)
-Partial Public Class GridEditForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -339,11 +281,6 @@ End Class
 
 ' --- MovimentoForm (group 4)
 Partial Public Class MovimentoForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- PageEntryForm (group 7)
-Partial Public Class PageEntryForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -586,186 +523,8 @@ Partial Public Class RateCalculatorForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- RecordEditForm (group 7)
-Partial Public Class RecordEditForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm10 (group 7)
-Partial Public Class RecordEditForm10
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm11 (group 7)
-Partial Public Class RecordEditForm11
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm12 (group 7)
-Partial Public Class RecordEditForm12
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm13 (group 7)
-Partial Public Class RecordEditForm13
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm14 (group 7)
-Partial Public Class RecordEditForm14
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm15 (group 7)
-Partial Public Class RecordEditForm15
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm16 (group 7)
-Partial Public Class RecordEditForm16
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm17 (group 7)
-Partial Public Class RecordEditForm17
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm18 (group 7)
-Partial Public Class RecordEditForm18
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm19 (group 7)
-Partial Public Class RecordEditForm19
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm2 (group 7)
-Partial Public Class RecordEditForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- RecordEditForm20 (no class in the sources)
 Partial Public Class RecordEditForm20
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm3 (group 7)
-Partial Public Class RecordEditForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm4 (group 7)
-Partial Public Class RecordEditForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm5 (group 7)
-Partial Public Class RecordEditForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm6 (group 7)
-Partial Public Class RecordEditForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm7 (group 7)
-Partial Public Class RecordEditForm7
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm8 (group 7)
-Partial Public Class RecordEditForm8
-    Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm8.CodeTextBox: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEditForm9 (group 7)
-Partial Public Class RecordEditForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditor (group 7)
-Partial Public Class RecordEditor
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditorForm (group 7)
-Partial Public Class RecordEditorForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditorForm10 (group 7)
-Partial Public Class RecordEditorForm10
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditorForm2 (group 7)
-Partial Public Class RecordEditorForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditorForm3 (group 7)
-Partial Public Class RecordEditorForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditorForm4 (group 7)
-Partial Public Class RecordEditorForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditorForm5 (group 7)
-Partial Public Class RecordEditorForm5
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CodeBox: group 7 not in the build yet")
-    End Function
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: group 7 not in the build yet")
-    End Function
-    Public Function NewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.NewRecord: group 7 not in the build yet")
-    End Function
-    Public Function SearchBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.SearchBox: group 7 not in the build yet")
-    End Function
-    Public Function SortModeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEditorForm6 (group 7)
-Partial Public Class RecordEditorForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditorForm7 (group 7)
-Partial Public Class RecordEditorForm7
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditorForm8 (group 7)
-Partial Public Class RecordEditorForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditorForm9 (group 7)
-Partial Public Class RecordEditorForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEntryForm (group 7)
-Partial Public Class RecordEntryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEntryForm2 (group 7)
-Partial Public Class RecordEntryForm2
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -912,11 +671,6 @@ End Class
 
 ' --- RecordSearchForm2 (group 8)
 Partial Public Class RecordSearchForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RegistryForm (group 7)
-Partial Public Class RegistryForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1204,11 +958,6 @@ End Class
 
 ' --- SelectionForm (group 4)
 Partial Public Class SelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- TimeEntryForm (group 7)
-Partial Public Class TimeEntryForm
     Inherits System.Windows.Forms.Form
 End Class
 

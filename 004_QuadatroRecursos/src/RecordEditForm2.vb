@@ -16,85 +16,26 @@ Partial Public NotInheritable Class RecordEditForm2
     ''' Because these fields are WithEvents, Handles clauses attach to whatever control the field
     ''' currently holds. Assigning a new control to a field moves its handlers to that control.
     ''' </summary>
-    Friend WithEvents _activeCheckBox As NORRARA.Visual.CheckBox
     Friend WithEvents _generalGroupBox As GroupBox
     Friend WithEvents _codeTextBox As TextBox
     Friend WithEvents _descriptionTextBox As TextBox
     Friend WithEvents _codeLabel As Label
     Friend WithEvents _generalTabPage As TabPage
-    Friend WithEvents _statusComboBox As ComboBox
     Friend WithEvents _enabledCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _nameTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _aliasTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _startDatePicker As NORRARA.Visual.DatePicker
-    Friend WithEvents _endDatePicker As NORRARA.Visual.DatePicker
-    Friend WithEvents _issueDatePicker As NORRARA.Visual.DatePicker
-    Friend WithEvents _dueDatePicker As NORRARA.Visual.DatePicker
-    Friend WithEvents _referenceTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _nameLabel As Label
-    Friend WithEvents _aliasLabel As Label
-    Friend WithEvents _startDateLabel As Label
-    Friend WithEvents _endDateLabel As Label
-    Friend WithEvents _issueDateLabel As Label
-    Friend WithEvents _dueDateLabel As Label
     Friend WithEvents _referenceLabel As Label
-    Friend WithEvents _statusLabel As Label
     Friend WithEvents _addressGroupBox As GroupBox
-    Friend WithEvents _cityComboBox As ComboBox
     Friend WithEvents _streetTextBox As TextBox
-    Friend WithEvents _numberTextBox As NORRARA.Visual.TextBox
     Friend WithEvents _complementTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _neighborhoodTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _zipCodeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _phoneTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _birthDatePicker As NORRARA.Visual.DatePicker
-    Friend WithEvents _streetLabel As Label
-    Friend WithEvents _numberLabel As Label
-    Friend WithEvents _complementLabel As Label
-    Friend WithEvents _mapLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _neighborhoodLabel As Label
     Friend WithEvents _zipCodeLabel As Label
     Friend WithEvents _phoneLabel As Label
-    Friend WithEvents _cityLabel As Label
     Friend WithEvents _contactGroupBox As GroupBox
     Friend WithEvents _notesGroupBox As GroupBox
     Friend WithEvents _itemsTabPage As TabPage
-    Friend WithEvents _itemsGrid As NORRARA.Visual.FlexGrid
-    Friend WithEvents _searchTabPage As TabPage
-    Friend WithEvents _mainTabControl As TabControl
     Friend WithEvents _searchTextBox As TextBox
     Friend WithEvents _quickSearchButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _quickSearchTextBox As NORRARA.Visual.TextBox
     Friend WithEvents _searchGroupBox As GroupBox
-    Friend WithEvents _searchButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents _searchFilterTextBox As TextBox
     Friend WithEvents _filterSearchButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _filterTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _codeTextBox2 As NORRARA.Visual.TextBox
-    Friend WithEvents _quickSearchButton2 As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _noteTextBox As TextBox
-    Friend WithEvents _actionButton As Button
-    Friend WithEvents _lockButton As NORRARA.Visual.ButtonBloquear
-    Friend WithEvents _printPreviewButton As NORRARA.Visual.ButtonVisImpressao
-    Friend WithEvents _printButton As NORRARA.Visual.ButtonImprimir
-    Friend WithEvents _lastButton As NORRARA.Visual.ButtonUltimo
-    Friend WithEvents _nextButton As NORRARA.Visual.ButtonProximo
-    Friend WithEvents _previousButton As NORRARA.Visual.ButtonAnterior
-    Friend WithEvents _firstButton As NORRARA.Visual.ButtonPrimeiro
-    Friend WithEvents _deleteButton As NORRARA.Visual.ButtonExcluir
-    Friend WithEvents _newButton As NORRARA.Visual.ButtonNovo
-    Friend WithEvents _saveButton As NORRARA.Visual.ButtonGravar
-    Friend WithEvents _closeButton As NORRARA.Visual.ButtonFechar
-    Friend WithEvents _infoFlag As NORRARA.Visual.InfoFlag
-    Friend WithEvents _detailsGroup As GroupBox
-    Friend WithEvents _idTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _datePicker As DateTimePicker
-    Friend WithEvents _logoPictureBox As PictureBox
-    Friend WithEvents _recordDateLabel As Label
-    Friend WithEvents _helpLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _captionLabel As Label
-    Friend WithEvents _detailsLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _historyLinkLabel As NORRARA.Visual.LinkLabel
     Friend WithEvents LabelPrinterTextBox As NORRARA.Visual.TextBox
     Friend WithEvents SearchGroup As GroupBox
     Friend WithEvents ResultGrid As NORRARA.Visual.FlexGrid

@@ -19,15 +19,7 @@ Partial Public NotInheritable Class RecordEditForm3
 
 #Region " Propriedades "
 
-    '/// <summary>
-    '/// <para>Informa se a compra/venda foi efetuada.</para>
-    '/// </summary>
-    Public Function IsConfirmed() As Boolean
-
-        ' This stays False until SetConfirmed is called, the Boolean default.
-        Return _isBusy
-
-    End Function
+    ' IsConfirmed: the Public field of RecordEditForm3.vb (a second copy as a function over _isBusy stood here).
 
 #End Region
 

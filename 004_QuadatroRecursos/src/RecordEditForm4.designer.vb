@@ -42,8 +42,6 @@ Partial NotInheritable Class RecordEditForm4
     Friend WithEvents _contactBox As NORRARA.Visual.TextBox
     Friend WithEvents _firstLink As NORRARA.Visual.LinkLabel
     Friend WithEvents _secondLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _codeLabel As System.Windows.Forms.Label
-    Friend WithEvents _nameLabel As System.Windows.Forms.Label
     Friend WithEvents _typeLabel As System.Windows.Forms.Label
     Friend WithEvents _addressLabel As System.Windows.Forms.Label
     Friend WithEvents _cityLabel As System.Windows.Forms.Label
@@ -70,46 +68,10 @@ Partial NotInheritable Class RecordEditForm4
     Friend WithEvents _endDatePicker As System.Windows.Forms.DateTimePicker
     Friend WithEvents _dueDatePicker As System.Windows.Forms.DateTimePicker
     Friend WithEvents _closeButton As NORRARA.Visual.ButtonFechar
-    Friend WithEvents _saveButton As NORRARA.Visual.ButtonGravar
-    Friend WithEvents _newButton As NORRARA.Visual.ButtonNovo
-    Friend WithEvents _deleteButton As NORRARA.Visual.ButtonExcluir
-    Friend WithEvents _firstButton As NORRARA.Visual.ButtonPrimeiro
-    Friend WithEvents _previousButton As NORRARA.Visual.ButtonAnterior
-    Friend WithEvents _nextButton As NORRARA.Visual.ButtonProximo
-    Friend WithEvents _lastButton As NORRARA.Visual.ButtonUltimo
-    Friend WithEvents _printButton As NORRARA.Visual.ButtonImprimir
-    Friend WithEvents _printPreviewButton As NORRARA.Visual.ButtonVisImpressao
-    Friend WithEvents _lockButton As NORRARA.Visual.ButtonBloquear
-    Friend WithEvents _statusFlag As NORRARA.Visual.InfoFlag
-    Friend WithEvents _optionsGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _enableCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _inputBox As System.Windows.Forms.TextBox
-    Friend WithEvents _alertButton As NORRARA.Visual.ButtonAlerta
     Friend WithEvents _alertLabel As System.Windows.Forms.Label
     Friend WithEvents _nameLabel2 As System.Windows.Forms.Label
-    Friend WithEvents _dateLabel As System.Windows.Forms.Label
-    Friend WithEvents _helpLink As NORRARA.Visual.LinkLabel
     Friend WithEvents _ownerLabel As System.Windows.Forms.Label
-    Friend WithEvents _detailsLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _scopeLabel As System.Windows.Forms.Label
-    Friend WithEvents _noteLabel As System.Windows.Forms.Label
     Friend WithEvents _referenceLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _noteLabel2 As System.Windows.Forms.Label
-    Friend WithEvents _extraLabel As System.Windows.Forms.Label
-    Friend WithEvents _filterTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _extraGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _exportButton As System.Windows.Forms.Button
-    Friend WithEvents _exportPathBox As System.Windows.Forms.TextBox
-    Friend WithEvents _exportLabel As System.Windows.Forms.Label
-    Friend WithEvents _detailsTab As System.Windows.Forms.TabPage
-    Friend WithEvents _detailsGroup2 As System.Windows.Forms.GroupBox
-    Friend WithEvents _codeTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _quickSearchButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _descriptionTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _helpLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _categoryComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _captionLabel As System.Windows.Forms.Label
-    Friend WithEvents _cancelButton As System.Windows.Forms.Button
     Public IsDirty As Boolean
     Public IsLoaded As Boolean
     Private _discountRulesEnabled As Boolean

@@ -322,8 +322,9 @@ Partial Public NotInheritable Class RegistryForm
     ''' <summary>
     ''' A blank column 0 gets the first item of its list, so later Val checks read it as not type 1.
     ''' </summary>
-    Private Sub FlexGrid_RowsAdded(ByVal Row As Integer, ByVal End_Row As Integer) _
+    Private Sub FlexGrid_RowsAdded(ByVal sender As Object, ByVal e As DataGridViewRowsAddedEventArgs) _
         Handles ItemsGrid.RowsAdded
+        Dim Row As Integer = e.RowIndex
 
         ' Checa para ver se o Item de controle está vazio
         If ItemsGrid.IsReady AndAlso Trim(ItemsGrid.TextMatrix(Row, 0)) = String.Empty Then
