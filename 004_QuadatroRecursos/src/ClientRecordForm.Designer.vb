@@ -113,4 +113,61 @@ Partial Public NotInheritable Class ClientRecordForm
     Public CanEdit As Boolean
     Public CanDelete As Boolean
     Public CanPrint As Boolean
+
+    ' Controls and accessors the code uses that no designer declared (group 7).
+    Friend WithEvents CreditorCodeText As New NORRARA.Visual.TextBox
+    Friend WithEvents DetailDateBox As New NORRARA.Visual.TextBox
+    Friend WithEvents ExtraInfoLabel As New System.Windows.Forms.Label
+    Friend WithEvents ExtraInfoText As New NORRARA.Visual.TextBox
+    Friend WithEvents FilterTimerLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents HeaderInfoText As New NORRARA.Visual.TextBox
+    Friend WithEvents IdTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents KindList As New System.Windows.Forms.ListBox
+    Friend WithEvents LinkedCodeButton As New System.Windows.Forms.Button
+    Friend WithEvents LinkedCodeText As New NORRARA.Visual.TextBox
+    Friend WithEvents MovementKindText As New NORRARA.Visual.TextBox
+    Friend WithEvents OperationTypeText As New NORRARA.Visual.TextBox
+    Friend WithEvents OperatorLabel As New System.Windows.Forms.Label
+    Friend WithEvents OperatorText As New NORRARA.Visual.TextBox
+    Friend WithEvents PrimaryLinkLabel As New NORRARA.Visual.LinkLabel
+    Friend WithEvents QuaternaryLinkLabel As New NORRARA.Visual.LinkLabel
+    Friend WithEvents SearchFilterButton As New System.Windows.Forms.Button
+    Friend WithEvents SearchTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents SearchTextButton As New System.Windows.Forms.Button
+    Friend WithEvents SecondaryCodeText As New NORRARA.Visual.TextBox
+    Friend WithEvents SecondaryLinkLabel As New NORRARA.Visual.LinkLabel
+    Friend WithEvents TertiaryLinkLabel As New NORRARA.Visual.LinkLabel
+    Friend Function GetActionLinkLabel() As NORRARA.Visual.LinkLabel
+        Return ActionLinkLabel
+    End Function
+    Friend Function GetAdvancedQuickSearchButton() As NORRARA.Visual.ButtonPesqRapida
+        Return _AdvancedQuickSearchButton
+    End Function
+    Friend Function GetAutoSearchTextBox() As NORRARA.Visual.TextBox
+        Return _AutoSearchTextBox
+    End Function
+    Friend Function GetFilterTextBox() As NORRARA.Visual.TextBox
+        Return _FilterTextBox
+    End Function
+    Friend Function GetIdTextBox() As NORRARA.Visual.TextBox
+        Return IdTextBox
+    End Function
+    Friend Function GetLockButton() As NORRARA.Visual.ButtonBloquear
+        Return LockButton
+    End Function
+    Friend Function GetPrimaryLinkLabel() As NORRARA.Visual.LinkLabel
+        Return PrimaryLinkLabel
+    End Function
+    Friend Function GetQuaternaryLinkLabel() As NORRARA.Visual.LinkLabel
+        Return QuaternaryLinkLabel
+    End Function
+    Friend Function GetSearchTextBox() As NORRARA.Visual.TextBox
+        Return SearchTextBox
+    End Function
+    Friend Function GetSecondaryLinkLabel() As NORRARA.Visual.LinkLabel
+        Return SecondaryLinkLabel
+    End Function
+    Friend Function GetTertiaryLinkLabel() As NORRARA.Visual.LinkLabel
+        Return TertiaryLinkLabel
+    End Function
 End Class

@@ -1229,4 +1229,7 @@ Partial Class CustomerForm2
     Friend WithEvents IssuerLabel As Label
     Friend WithEvents Notes3Label As Label
     Friend WithEvents Notes3TextBox As TextBox
+
+    ' Controls and accessors the code uses that no designer declared (group 7).
+    Friend WithEvents CodeBox As New NORRARA.Visual.TextBox
 End Class

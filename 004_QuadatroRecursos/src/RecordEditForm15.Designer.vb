@@ -824,4 +824,7 @@ Partial Class RecordEditForm15
     Friend WithEvents DocumentLabel As System.Windows.Forms.Label
     Friend WithEvents StateBox As Global.NORRARA.Visual.TextBox
     Friend WithEvents StateLabel As System.Windows.Forms.Label
+
+    ' Controls and accessors the code uses that no designer declared (group 7).
+    Friend WithEvents GetReferenceEntryBox As New NORRARA.Visual.TextBox
 End Class

@@ -24,18 +24,12 @@ Partial Public NotInheritable Class RecordEditForm2
     Friend WithEvents _enabledCheckBox As NORRARA.Visual.CheckBox
     Friend WithEvents _referenceLabel As Label
     Friend WithEvents _addressGroupBox As GroupBox
-    Friend WithEvents _streetTextBox As TextBox
-    Friend WithEvents _complementTextBox As NORRARA.Visual.TextBox
     Friend WithEvents _zipCodeLabel As Label
     Friend WithEvents _phoneLabel As Label
     Friend WithEvents _contactGroupBox As GroupBox
     Friend WithEvents _notesGroupBox As GroupBox
     Friend WithEvents _itemsTabPage As TabPage
-    Friend WithEvents _searchTextBox As TextBox
-    Friend WithEvents _quickSearchButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents _searchGroupBox As GroupBox
-    Friend WithEvents _searchFilterTextBox As TextBox
-    Friend WithEvents _filterSearchButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents LabelPrinterTextBox As NORRARA.Visual.TextBox
     Friend WithEvents SearchGroup As GroupBox
     Friend WithEvents ResultGrid As NORRARA.Visual.FlexGrid

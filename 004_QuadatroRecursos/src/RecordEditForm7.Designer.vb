@@ -329,4 +329,9 @@ Partial Class RecordEditForm7
         Me.PerformLayout()
 
     End Sub
+
+    ' Controls and accessors the code uses that no designer declared (group 7).
+    Friend WithEvents CodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents CodigoTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents NotesTextBox As New NORRARA.Visual.TextBox
 End Class

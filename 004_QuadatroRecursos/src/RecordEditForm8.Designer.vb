@@ -619,4 +619,9 @@ Partial Class RecordEditForm8
         Me.PerformLayout()
 
     End Sub
+
+    ' Controls and accessors the code uses that no designer declared (group 7).
+    Friend WithEvents CodeEntryBox As New NORRARA.Visual.TextBox
+    Friend WithEvents GetCodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents GetReferenceCodeBox As New NORRARA.Visual.TextBox
 End Class

@@ -226,4 +226,145 @@ Partial Public NotInheritable Class RecordEditorForm5
     Friend AddressThree As NORRARA.Enderecos.DadosEndereco
     Private _hasAttachment As Boolean
     Private _initialized As Boolean
+
+    ' Controls and accessors the code uses that no designer declared (group 7).
+    Friend WithEvents ActiveRadioButton As New System.Windows.Forms.RadioButton
+    Friend WithEvents AmountBox As New NORRARA.Visual.TextBox
+    Friend WithEvents BlockedRadioButton As New System.Windows.Forms.RadioButton
+    Friend WithEvents ButtonPesqRapidaSlot17 As New NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents CheckBoxSlot35 As New NORRARA.Visual.CheckBox
+    Friend WithEvents CheckOptionE As New NORRARA.Visual.CheckBox
+    Friend WithEvents CityTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents CodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents ComboBoxSlot18 As New System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBoxSlot19 As New System.Windows.Forms.ComboBox
+    Friend WithEvents DateTimePickerSlot21 As New NORRARA.Visual.DatePicker
+    Friend WithEvents DescriptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents DescriptionTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents DetailGrid As New NORRARA.Visual.FlexGrid
+    Friend WithEvents DueDayBox As New NORRARA.Visual.TextBox
+    Friend WithEvents ExtraCodeBox As New NORRARA.Visual.TextBox
+    Friend WithEvents FileTypeLabel As New System.Windows.Forms.Label
+    Friend WithEvents GetCodeBox As New NORRARA.Visual.TextBox
+    Friend WithEvents GetCodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents GetDatabaseCodeBox As New NORRARA.Visual.TextBox
+    Friend WithEvents GetSupplierEntryBox As New NORRARA.Visual.TextBox
+    Friend WithEvents GridTabPage As New System.Windows.Forms.TabPage
+    Friend WithEvents HistoryTabPage As New System.Windows.Forms.TabPage
+    Friend WithEvents ImportLinkLabel As New NORRARA.Visual.LinkLabel
+    Friend WithEvents InactiveRadioButton As New System.Windows.Forms.RadioButton
+    Friend WithEvents KeyCodeBox As New NORRARA.Visual.TextBox
+    Friend WithEvents LinkLabelSlot06 As New NORRARA.Visual.LinkLabel
+    Friend WithEvents LinkLabelSlot29 As New NORRARA.Visual.LinkLabel
+    Friend WithEvents MSH As New NORRARA.Visual.FlexGrid
+    Friend WithEvents MainTabControl As New System.Windows.Forms.TabControl
+    Friend WithEvents NameText As New NORRARA.Visual.TextBox
+    Friend WithEvents NameTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents OptionalPanelsCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents OtherRadioButton As New System.Windows.Forms.RadioButton
+    Friend WithEvents ProjectClientBox As New NORRARA.Visual.TextBox
+    Friend WithEvents RecordIdBox As New NORRARA.Visual.TextBox
+    Friend WithEvents RecordKeyBox As New NORRARA.Visual.TextBox
+    Friend WithEvents RecordTabs As New System.Windows.Forms.TabControl
+    Friend WithEvents ReferenceDescriptionBox As New NORRARA.Visual.TextBox
+    Friend WithEvents RelatedGrid As New NORRARA.Visual.FlexGrid
+    Friend WithEvents RemarksBox As New NORRARA.Visual.TextBox
+    Friend WithEvents ReportLinkLabel As New NORRARA.Visual.LinkLabel
+    Friend WithEvents SearchBox As New NORRARA.Visual.TextBox
+    Friend WithEvents SearchTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents SecondContactTab As New System.Windows.Forms.TabPage
+    Friend WithEvents SecondDatePicker As New NORRARA.Visual.DatePicker
+    Friend WithEvents ShortNameBox As New NORRARA.Visual.TextBox
+    Friend WithEvents SortModeCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents StateTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents StatusLabel As New System.Windows.Forms.Label
+    Friend WithEvents TabControlPrincipal As New System.Windows.Forms.TabControl
+    Friend WithEvents TabPageSlot34 As New System.Windows.Forms.TabPage
+    Friend WithEvents TabPageSlot41 As New System.Windows.Forms.TabPage
+    Friend WithEvents TaxIdBox As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxSlot16 As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxSlot22 As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxSlot23 As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxSlot36 As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxSlot37 As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxSlot49 As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxSlot51 As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxSlot53 As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxSlot56 As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxSlot60 As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxSlot62 As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxSlot63 As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxSlot65 As New NORRARA.Visual.TextBox
+    Friend WithEvents chkelêtrica As New NORRARA.Visual.CheckBox
+    Friend WithEvents pnRelatorioEletrica As New System.Windows.Forms.GroupBox
+    Friend WithEvents txtF_IDTabelaPreco As New System.Windows.Forms.TextBox
+    Friend Function GetActiveRadioButton() As System.Windows.Forms.RadioButton
+        Return ActiveRadioButton
+    End Function
+    Friend Function GetAttachments() As NORRARA.Visual.Anexos
+        Return Attachments
+    End Function
+    Friend Function GetCheckActive() As NORRARA.Visual.CheckBox
+        Return CheckActive
+    End Function
+    Friend Function GetCheckOptionA() As System.Windows.Forms.CheckBox
+        Return CheckOptionA
+    End Function
+    Friend Function GetCheckOptionB() As System.Windows.Forms.CheckBox
+        Return CheckOptionB
+    End Function
+    Friend Function GetCheckOptionC() As System.Windows.Forms.CheckBox
+        Return CheckOptionC
+    End Function
+    Friend Function GetCheckOptionD() As System.Windows.Forms.CheckBox
+        Return CheckOptionD
+    End Function
+    Friend Function GetCityTextBox() As NORRARA.Visual.TextBox
+        Return CityTextBox
+    End Function
+    Friend Function GetComboKind() As System.Windows.Forms.ComboBox
+        Return ComboKind
+    End Function
+    Friend Function GetDescriptionLabel() As System.Windows.Forms.Label
+        Return DescriptionLabel
+    End Function
+    Friend Function GetDescriptionTextBox() As NORRARA.Visual.TextBox
+        Return DescriptionTextBox
+    End Function
+    Friend Function GetFileTypeLabel() As System.Windows.Forms.Label
+        Return FileTypeLabel
+    End Function
+    Friend Function GetGridTabPage() As System.Windows.Forms.TabPage
+        Return GridTabPage
+    End Function
+    Friend Function GetHistoryTabPage() As System.Windows.Forms.TabPage
+        Return HistoryTabPage
+    End Function
+    Friend Function GetImportLinkLabel() As NORRARA.Visual.LinkLabel
+        Return ImportLinkLabel
+    End Function
+    Friend Function GetInactiveRadioButton() As System.Windows.Forms.RadioButton
+        Return InactiveRadioButton
+    End Function
+    Friend Function GetInfoFlag() As NORRARA.Visual.InfoFlag
+        Return InfoFlag
+    End Function
+    Friend Function GetLockButton() As NORRARA.Visual.ButtonBloquear
+        Return _LockButton
+    End Function
+    Friend Function GetNameTextBox() As NORRARA.Visual.TextBox
+        Return NameTextBox
+    End Function
+    Friend Function GetNewButton() As NORRARA.Visual.ButtonNovo
+        Return _NewButton
+    End Function
+    Friend Function GetReportLinkLabel() As NORRARA.Visual.LinkLabel
+        Return ReportLinkLabel
+    End Function
+    Friend Function GetStateTextBox() As NORRARA.Visual.TextBox
+        Return StateTextBox
+    End Function
+    Friend Function GetStatusLabel() As System.Windows.Forms.Label
+        Return StatusLabel
+    End Function
 End Class

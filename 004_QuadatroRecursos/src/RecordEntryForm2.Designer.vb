@@ -751,4 +751,7 @@ Partial Class RecordEntryForm2
 
     End Sub
 
+
+    ' Controls and accessors the code uses that no designer declared (group 7).
+    Friend WithEvents GetCodeBox As New NORRARA.Visual.TextBox
 End Class
