@@ -155,7 +155,7 @@ Public NotInheritable Class CadastroForm
             EnderecoEntregaBox.Text = NORRARA.Enderecos.MontaEnderecoTelas(enderecoEntrega, String.Empty, String.Empty, False)
         End If
         dados = Nothing
-        AppHost.AppSession.klo(Nothing)
+        AppHost.AppSession.klo(CType(Nothing, ClientRecord))
     End Sub
 
     '
@@ -180,7 +180,7 @@ Public NotInheritable Class CadastroForm
             enderecoEntrega.CodigoIBGE = dados.vua()
         End If
         dados = Nothing
-        AppHost.AppSession.klo(Nothing)
+        AppHost.AppSession.klo(CType(Nothing, ClientRecord))
     End Sub
 
     '

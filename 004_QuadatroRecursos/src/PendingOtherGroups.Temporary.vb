@@ -7,6 +7,9 @@
 ' --- AccountForm (group 3)
 Partial Public Class AccountForm
     Inherits System.Windows.Forms.Form
+    Public Function GetFilterNameTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountForm.GetFilterNameTextBox: group 3 not in the build yet")
+    End Function
 End Class
 
 ' --- BatchGenerationForm (group 8)
@@ -38,11 +41,17 @@ End Class
 ' --- CategoryLookupForm (group 4)
 Partial Public Class CategoryLookupForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CategoryLookupForm.CodeTextBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- ConfigForm (group 1)
 Partial Public Class ConfigForm
     Inherits System.Windows.Forms.Form
+    Public Function NotesTimedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.NotesTimedTextBox: group 1 not in the build yet")
+    End Function
 End Class
 
 ' --- ConsultaColecaoForm (group 8)
@@ -68,6 +77,21 @@ End Class
 ' --- ConsultaForm2 (group 8)
 Partial Public Class ConsultaForm2
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConsultaForm2.GetCodeBox: group 8 not in the build yet")
+    End Function
+    Public Function GetDocumentBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConsultaForm2.GetDocumentBox: group 8 not in the build yet")
+    End Function
+    Public Function GetRadioClosed(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConsultaForm2.GetRadioClosed: group 8 not in the build yet")
+    End Function
+    Public Function Search(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConsultaForm2.Search: group 8 not in the build yet")
+    End Function
+    Public Function TabControlMenu(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConsultaForm2.TabControlMenu: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- ConsultaForm3 (group 8)
@@ -196,6 +220,12 @@ End Class
 ' --- ImportForm (group 8)
 Partial Public Class ImportForm
     Inherits System.Windows.Forms.Form
+    Public Function NewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ImportForm.NewButton: group 8 not in the build yet")
+    End Function
+    Public Function SearchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ImportForm.SearchBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- InquiryForm (group 8)
@@ -206,6 +236,12 @@ End Class
 ' --- ItemEntryForm (group 4)
 Partial Public Class ItemEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemEntryForm.CodeBox: group 4 not in the build yet")
+    End Function
+    Public Function ItemCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemEntryForm.ItemCodeBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- ItemRegistrationForm (group 4)
@@ -216,6 +252,9 @@ End Class
 ' --- ItemRegistrationForm2 (group 4)
 Partial Public Class ItemRegistrationForm2
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemRegistrationForm2.CodeTextBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- ItemRegistrationForm3 (group 4)
@@ -231,6 +270,18 @@ End Class
 ' --- ItemSelectionForm (group 4)
 Partial Public Class ItemSelectionForm
     Inherits System.Windows.Forms.Form
+    Public Function GetVisualTextBox01(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox01: group 4 not in the build yet")
+    End Function
+    Public Function GetVisualTextBox04(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox04: group 4 not in the build yet")
+    End Function
+    Public Function GetVisualTextBox05(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox05: group 4 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.LoadRecord: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- ListViewerForm (no class in the sources)
@@ -272,6 +323,9 @@ End Class
 ' --- MovementEditForm (group 4)
 Partial Public Class MovementEditForm
     Inherits System.Windows.Forms.Form
+    Public Function PrimaryCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("MovementEditForm.PrimaryCodeTextBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- MovementForm (group 4)
@@ -315,6 +369,12 @@ Partial Public Class PrintPreviewForm
     Public Function _pageCount(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
     End Function
+    Public Function CopyCount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
+    End Function
+    Public Function _documentTitle(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm._documentTitle: group 6 not in the build yet")
+    End Function
 End Class
 
 ' --- PrintQueryForm (group 6)
@@ -340,6 +400,9 @@ End Class
 ' --- ProductForm (group 4)
 Partial Public Class ProductForm
     Inherits System.Windows.Forms.Form
+    Public Function PhoneBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ProductForm.PhoneBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- QueryForm (group 6)
@@ -571,6 +634,9 @@ End Class
 ' --- RecordForm2 (group 8)
 Partial Public Class RecordForm2
     Inherits System.Windows.Forms.Form
+    Public Function RecordNumber(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm2.RecordNumber: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm3 (group 8)
@@ -581,6 +647,9 @@ End Class
 ' --- RecordForm4 (group 8)
 Partial Public Class RecordForm4
     Inherits System.Windows.Forms.Form
+    Public Function CodeField(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.CodeField: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm5 (group 8)
@@ -591,21 +660,81 @@ End Class
 ' --- RecordForm6 (group 8)
 Partial Public Class RecordForm6
     Inherits System.Windows.Forms.Form
+    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.LoadRecord: group 8 not in the build yet")
+    End Function
+    Public Function RunSearch(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.RunSearch: group 8 not in the build yet")
+    End Function
+    Public Function VerificaBase(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.VerificaBase: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm7 (group 8)
 Partial Public Class RecordForm7
     Inherits System.Windows.Forms.Form
+    Public Function Code(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm7.Code: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm8 (group 8)
 Partial Public Class RecordForm8
     Inherits System.Windows.Forms.Form
+    Public Function AddGridRow(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.AddGridRow: group 8 not in the build yet")
+    End Function
+    Public Function ClientBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ClientBox: group 8 not in the build yet")
+    End Function
+    Public Function ClientNameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ClientNameBox: group 8 not in the build yet")
+    End Function
+    Public Function DatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.DatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetSearchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.GetSearchBox: group 8 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function MainTabs(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.MainTabs: group 8 not in the build yet")
+    End Function
+    Public Function NotesBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.NotesBox: group 8 not in the build yet")
+    End Function
+    Public Function ObservationBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ObservationBox: group 8 not in the build yet")
+    End Function
+    Public Function OnNewClicked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.OnNewClicked: group 8 not in the build yet")
+    End Function
+    Public Function ProductBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ProductBox: group 8 not in the build yet")
+    End Function
+    Public Function RecalculateTotal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.RecalculateTotal: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm9 (group 8)
 Partial Public Class RecordForm9
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm9.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordImportForm (group 8)
@@ -621,16 +750,43 @@ End Class
 ' --- RecordMaintenanceForm2 (group 8)
 Partial Public Class RecordMaintenanceForm2
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm2.GetCodeTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm3 (group 8)
 Partial Public Class RecordMaintenanceForm3
     Inherits System.Windows.Forms.Form
+    Public Function BranchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.BranchBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.LoadRecord: group 8 not in the build yet")
+    End Function
+    Public Function NewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.NewButton: group 8 not in the build yet")
+    End Function
+    Public Function ResponsibleBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.ResponsibleBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm4 (group 8)
 Partial Public Class RecordMaintenanceForm4
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: group 8 not in the build yet")
+    End Function
+    Public Function SubCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.SubCodeTextBox: group 8 not in the build yet")
+    End Function
+    Public Function lblNome(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.lblNome: group 8 not in the build yet")
+    End Function
+    Public Function txtnumhcl(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.txtnumhcl: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm5 (group 8)
@@ -651,6 +807,12 @@ End Class
 ' --- RecordMaintenanceForm8 (group 8)
 Partial Public Class RecordMaintenanceForm8
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm8.CodeBox: group 8 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm8.GetCodeTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordPickerForm (group 8)
@@ -777,6 +939,15 @@ Partial Public Class ReportForm3
     End Function
     Public Function ResetFilters(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.ResetFilters: group 5 not in the build yet")
+    End Function
+    Public Function CategoryComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.CategoryComboBox: group 5 not in the build yet")
+    End Function
+    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5 not in the build yet")
+    End Function
+    Public Function MinValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.MinValueTextBox: group 5 not in the build yet")
     End Function
 End Class
 
@@ -939,6 +1110,15 @@ End Class
 ' --- SearchForm4 (group 4)
 Partial Public Class SearchForm4
     Inherits System.Windows.Forms.Form
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.LoadRecord: group 4 not in the build yet")
+    End Function
+    Public Function SearchKeyTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.SearchKeyTextBox: group 4 not in the build yet")
+    End Function
+    Public Function ValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.ValueTextBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- SearchForm5 (group 8)
@@ -959,6 +1139,72 @@ End Class
 ' --- SelectionForm (group 4)
 Partial Public Class SelectionForm
     Inherits System.Windows.Forms.Form
+    Public Function AddOrUpdateRow(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.AddOrUpdateRow: group 4 not in the build yet")
+    End Function
+    Public Function CityTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.CityTextBox: group 4 not in the build yet")
+    End Function
+    Public Function ComplementTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.ComplementTextBox: group 4 not in the build yet")
+    End Function
+    Public Function DistrictTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.DistrictTextBox: group 4 not in the build yet")
+    End Function
+    Public Function EditionCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.EditionCombo: group 4 not in the build yet")
+    End Function
+    Public Function EndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.EndDatePicker: group 4 not in the build yet")
+    End Function
+    Public Function FifthEditedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.FifthEditedTextBox: group 4 not in the build yet")
+    End Function
+    Public Function FilterComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.FilterComboBox: group 4 not in the build yet")
+    End Function
+    Public Function FourthEditedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.FourthEditedTextBox: group 4 not in the build yet")
+    End Function
+    Public Function GetComplementTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.GetComplementTextBox: group 4 not in the build yet")
+    End Function
+    Public Function GetReferenceTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.GetReferenceTextBox: group 4 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.Initialize: group 4 not in the build yet")
+    End Function
+    Public Function LoadCustomerData(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.LoadCustomerData: group 4 not in the build yet")
+    End Function
+    Public Function MainTabControl(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.MainTabControl: group 4 not in the build yet")
+    End Function
+    Public Function NewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.NewButton: group 4 not in the build yet")
+    End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.NewRecord: group 4 not in the build yet")
+    End Function
+    Public Function ReferenceTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.ReferenceTextBox: group 4 not in the build yet")
+    End Function
+    Public Function RefreshTotals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.RefreshTotals: group 4 not in the build yet")
+    End Function
+    Public Function SecondEditedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.SecondEditedTextBox: group 4 not in the build yet")
+    End Function
+    Public Function SeventeenthTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.SeventeenthTextBox: group 4 not in the build yet")
+    End Function
+    Public Function SixthEditedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.SixthEditedTextBox: group 4 not in the build yet")
+    End Function
+    Public Function ThirdEditedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.ThirdEditedTextBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- AccountingRules (group 3)
@@ -1014,12 +1260,120 @@ Partial Public NotInheritable Class AccountingRules
     Public Shared Function ReadStatusCode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.ReadStatusCode: group 3 not in the build yet")
     End Function
+    Public Shared Function CanAddQuantity(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.CanAddQuantity: group 3 not in the build yet")
+    End Function
+    Public Shared Function CheckStockAvailable(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.CheckStockAvailable: group 3 not in the build yet")
+    End Function
+    Public Shared Function CheckUserPermissions(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.CheckUserPermissions: group 3 not in the build yet")
+    End Function
+    Public Shared Function ConvertUnitValue(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ConvertUnitValue: group 3 not in the build yet")
+    End Function
+    Public Shared Function DeleteRecordByKey(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.DeleteRecordByKey: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetBalance(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetBalance: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetFallbackCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetFallbackCode: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetFieldNames(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetFieldNames: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetPeriodLabels(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetPeriodLabels: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetPriceValue(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetPriceValue: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetSourceTables(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetSourceTables: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsFourthFlagEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsFourthFlagEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsSettingThreeEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsSettingThreeEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsSettingTwoEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsSettingTwoEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function LoadSelectItems(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.LoadSelectItems: group 3 not in the build yet")
+    End Function
+    Public Shared Function LoadUpperCaseNames(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.LoadUpperCaseNames: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadConfigCount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ReadConfigCount: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadTableField(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ReadTableField: group 3 not in the build yet")
+    End Function
+    Public Shared Function RecordMatchesValues(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.RecordMatchesValues: group 3 not in the build yet")
+    End Function
+    Public Shared Function SendUnmatchedAlert(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.SendUnmatchedAlert: group 3 not in the build yet")
+    End Function
+    Public Shared Function ShowMessage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ShowMessage: group 3 not in the build yet")
+    End Function
+    Public Shared Function ValidateAndSaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ValidateAndSaveRecord: group 3 not in the build yet")
+    End Function
+    Public Shared Function ValidateQuantity(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ValidateQuantity: group 3 not in the build yet")
+    End Function
+    Public Shared Function ValidateRecordStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ValidateRecordStatus: group 3 not in the build yet")
+    End Function
+    Public Shared Function ValidateRecordStatusByTable(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ValidateRecordStatusByTable: group 3 not in the build yet")
+    End Function
+    Public Shared Function ValidateRecordWithKind(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ValidateRecordWithKind: group 3 not in the build yet")
+    End Function
 End Class
 
 ' --- BillingCalculator (group 3)
 Partial Public NotInheritable Class BillingCalculator
     Public Shared Function CheckDebtStatus(ParamArray args() As Object) As Object
         Throw New NotSupportedException("BillingCalculator.CheckDebtStatus: group 3 not in the build yet")
+    End Function
+    Public Shared Function CalculateLateCharges(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.CalculateLateCharges: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetNextAvailableCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.GetNextAvailableCode: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetPendingCount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.GetPendingCount: group 3 not in the build yet")
+    End Function
+    Public Shared Function LookupNumericValue(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.LookupNumericValue: group 3 not in the build yet")
+    End Function
+    Public Shared Function LookupValueByAmount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.LookupValueByAmount: group 3 not in the build yet")
+    End Function
+    Public Shared Function PostEntry(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.PostEntry: group 3 not in the build yet")
+    End Function
+    Public Shared Function PostFinancialEntry(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.PostFinancialEntry: group 3 not in the build yet")
+    End Function
+    Public Shared Function RegisterEntry(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.RegisterEntry: group 3 not in the build yet")
+    End Function
+    Public Shared Function UpdateSequence(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.UpdateSequence: group 3 not in the build yet")
+    End Function
+    Public Shared Function grj(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.grj: group 3 not in the build yet")
     End Function
 End Class
 
@@ -1030,6 +1384,87 @@ Partial Public NotInheritable Class InstallmentData
     End Function
     Public Shared Function GetMaxSequenceNumber(ParamArray args() As Object) As Object
         Throw New NotSupportedException("InstallmentData.GetMaxSequenceNumber: group 3 not in the build yet")
+    End Function
+    Public Enum ApprovalStatus
+        [Closed] = 0
+        [Required] = 1
+    End Enum
+    Public Shared Function BuildLedgerLine(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.BuildLedgerLine: group 3 not in the build yet")
+    End Function
+    Public Shared Function FindMatchingEntry(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.FindMatchingEntry: group 3 not in the build yet")
+    End Function
+    Public Shared Function FindStartPeriod(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.FindStartPeriod: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetApprovalStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetApprovalStatus: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetConfiguredCount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetConfiguredCount: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetConfiguredLimit(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetConfiguredLimit: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetFullFieldNames(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetFullFieldNames: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetPaymentMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetPaymentMode: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetPaymentModeFor(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetPaymentModeFor: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetShortFieldNames(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetShortFieldNames: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetSimpleStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetSimpleStatus: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsAllowedForMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.IsAllowedForMode: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsFlagOneEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.IsFlagOneEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsFlagThreeEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.IsFlagThreeEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsFlagTwoEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.IsFlagTwoEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function LookupIdByCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.LookupIdByCode: group 3 not in the build yet")
+    End Function
+    Public Shared Function LookupNameAndId(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.LookupNameAndId: group 3 not in the build yet")
+    End Function
+    Public Enum PaymentMode
+        [None] = 0
+        [BankAccount] = 1
+        [Cash] = 2
+        [Installments] = 3
+        [acabamento] = 4
+        [corte] = 5
+    End Enum
+    Public Shared Function ReadCodeAndAmount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.ReadCodeAndAmount: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadRecordField(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.ReadRecordField: group 3 not in the build yet")
+    End Function
+    Public Shared Function RecalculateLedgerTotal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.RecalculateLedgerTotal: group 3 not in the build yet")
+    End Function
+    Public Shared Function SaveConvertedDimensions(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.SaveConvertedDimensions: group 3 not in the build yet")
+    End Function
+    Public Shared Function SelectRecordId(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.SelectRecordId: group 3 not in the build yet")
+    End Function
+    Public Shared Function ValidateRecordName(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.ValidateRecordName: group 3 not in the build yet")
     End Function
 End Class
 
@@ -1091,6 +1526,99 @@ Partial Public NotInheritable Class ReportBuilder2
     End Function
     Public Function CreatePdfReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDetailedOrderReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDetailedOrderReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDetailedReceipt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDetailedReceipt: group 5 not in the build yet")
+    End Function
+    Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5 not in the build yet")
+    End Function
+    Public Function BuildOrderReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildOrderReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildPaginatedReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildPaginatedReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildPrintReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildPrintReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildReceipt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReceipt: group 5 not in the build yet")
+    End Function
+    Public Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReportHtml: group 5 not in the build yet")
+    End Function
+    Public Function BuildSummary(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildSummary: group 5 not in the build yet")
+    End Function
+    Public Function BuildTextReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildTextReport: group 5 not in the build yet")
+    End Function
+    Public Function PrintDocuments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
+    End Function
+    Public Function edh(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.edh: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDelimiterText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRuleText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
+    End Function
+    Public Shared Function FormatFourDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetLeftMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetPageLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetPrinterModel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetRightMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
+    End Function
+    Public Shared Function IsCompactPrint(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsCompactPrint: group 5 not in the build yet")
+    End Function
+    Public Shared Function SelectTextPrinter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDelimiterText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRuleText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
+    End Function
+    Public Shared Function FormatFourDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetLeftMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetPageLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetPrinterModel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetRightMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
+    End Function
+    Public Shared Function IsCompactPrint(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsCompactPrint: group 5 not in the build yet")
+    End Function
+    Public Shared Function SelectTextPrinter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
     End Function
 End Class
 
