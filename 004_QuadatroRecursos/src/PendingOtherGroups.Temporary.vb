@@ -1516,6 +1516,33 @@ Partial Friend Module ReportHelper
     Public Function FormatQuantityCell(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
     End Function
+    Public Function BuildDelimiterText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
+    End Function
+    Public Function BuildRuleText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
+    End Function
+    Public Function FormatFourDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
+    End Function
+    Public Function GetLeftMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
+    End Function
+    Public Function GetPageLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
+    End Function
+    Public Function GetPrinterModel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
+    End Function
+    Public Function GetRightMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
+    End Function
+    Public Function IsCompactPrint(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsCompactPrint: group 5 not in the build yet")
+    End Function
+    Public Function SelectTextPrinter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
+    End Function
 End Module
 
 ' --- ReportBuilder2 (group 5)
@@ -1565,60 +1592,6 @@ Partial Public NotInheritable Class ReportBuilder2
     End Function
     Public Function edh(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.edh: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildDelimiterText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildRuleText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
-    End Function
-    Public Shared Function FormatFourDecimals(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
-    End Function
-    Public Shared Function GetLeftMargin(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
-    End Function
-    Public Shared Function GetPageLines(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
-    End Function
-    Public Shared Function GetPrinterModel(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
-    End Function
-    Public Shared Function GetRightMargin(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
-    End Function
-    Public Shared Function IsCompactPrint(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.IsCompactPrint: group 5 not in the build yet")
-    End Function
-    Public Shared Function SelectTextPrinter(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildDelimiterText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildRuleText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
-    End Function
-    Public Shared Function FormatFourDecimals(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
-    End Function
-    Public Shared Function GetLeftMargin(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
-    End Function
-    Public Shared Function GetPageLines(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
-    End Function
-    Public Shared Function GetPrinterModel(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
-    End Function
-    Public Shared Function GetRightMargin(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
-    End Function
-    Public Shared Function IsCompactPrint(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.IsCompactPrint: group 5 not in the build yet")
-    End Function
-    Public Shared Function SelectTextPrinter(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
     End Function
 End Class
 
