@@ -70,4 +70,42 @@ Partial Public NotInheritable Class AddressProfile
         Return GetAddressLoader()
     End Function
 
+    ' Names group 7's editors use for the same address helper (SaveEndereco/LoadEndereco/DeleteEndereco).
+    Public Function GetAddressService() As EnderecoService
+        Return GetAddressLoader()
+    End Function
+
+    Public ReadOnly Property AddressService As EnderecoService
+        Get
+            Return GetAddressLoader()
+        End Get
+    End Property
+
+    Public ReadOnly Property Enderecos As EnderecoService
+        Get
+            Return GetAddressLoader()
+        End Get
+    End Property
+
+    ' (entity, key) reads of the stored values under group 7's names.
+    Public Function ReadSetting(ByVal entity As String, ByVal key As String) As String
+        Return GetStoredValue(entity, key)
+    End Function
+
+    Public Function PegarParametro(ByVal entity As String, ByVal key As String) As String
+        Return GetStoredValue(entity, key)
+    End Function
+
+    ' The list of countries (GetName/GetTradeName by code) and the label texts the editors read here
+    ' are kept by no class of the sources: they fail when used.
+    Public Function GetCountries() As Object
+        Throw New NotSupportedException("AddressProfile.GetCountries: no class of the sources holds the country list")
+    End Function
+
+    Public ReadOnly Property Labels As Object
+        Get
+            Throw New NotSupportedException("AddressProfile.Labels: no class of the sources holds these label texts")
+        End Get
+    End Property
+
 End Class

@@ -221,9 +221,9 @@ Partial Public NotInheritable Class RecordEditorForm5
     Friend WithEvents InnerBoxFour As NORRARA.Visual.TextBox
     Friend WithEvents InnerBoxFive As NORRARA.Visual.TextBox
     Friend WithEvents InnerLinkTwo As NORRARA.Visual.LinkLabel
-    Friend AddressOne As NORRARA.Enderecos.DadosEndereco
-    Friend AddressTwo As NORRARA.Enderecos.DadosEndereco
-    Friend AddressThree As NORRARA.Enderecos.DadosEndereco
+    Friend _addressOne As NORRARA.Enderecos.DadosEndereco
+    Friend _addressTwo As NORRARA.Enderecos.DadosEndereco
+    Friend _addressThree As NORRARA.Enderecos.DadosEndereco
     Private _hasAttachment As Boolean
     Private _initialized As Boolean
 
