@@ -1488,6 +1488,10 @@ Public NotInheritable Class Formatacao
         AAAA_MM_DD = Japones
         AnoMesDia = Japones
         Completa = DataLonga
+        ' Names 004 uses (group 7).
+        ddMMyyyy = Brasil
+        DiaMesAno = Brasil
+        Extenso = DataLonga
     End Enum
 
 End Class

@@ -13,6 +13,9 @@ Public NotInheritable Class Numeros
         Normal = ValExNumero
         ' Name 004 uses (group 2, FiscalItemRules): plain number, sign or not.
         ValExComOuSemSinal = ValExNumero
+        ' Names 004 uses (group 7): plain number parsing.
+        [Decimal] = ValExNumero
+        Duplo = ValExNumero
     End Enum
 
     ''' <summary>

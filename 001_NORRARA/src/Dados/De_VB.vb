@@ -84,6 +84,8 @@ Namespace Dados
         Config
         ' Name 004 uses (added for 004).
         InsercaoRegistro = Gravar
+        ' Name 004 uses (group 7).
+        Adicao = Gravar
     End Enum
 
     Public Enum TiposMov
@@ -101,6 +103,27 @@ Namespace Dados
         Previous = Anterior
         [Next] = Proximo
         Last = Ultimo
+        ' Names 004 uses (group 7, record editors) for the same four moves.
+        VaiPrimeiro = Primeiro
+        tmPrimeiro = Primeiro
+        tmFirst = Primeiro
+        MovInicio = Primeiro
+        Inicial = Primeiro
+        VaiAnterior = Anterior
+        tmAnterior = Anterior
+        tmPrevious = Anterior
+        MovAnterior = Anterior
+        VaiProximo = Proximo
+        tmProximo = Proximo
+        tmNext = Proximo
+        MovProximo = Proximo
+        Próximo = Proximo
+        VaiUltimo = Ultimo
+        tmUltimo = Ultimo
+        tmLast = Ultimo
+        MovFim = Ultimo
+        Final = Ultimo
+        Último = Ultimo
     End Enum
 End Namespace
 
@@ -181,6 +204,10 @@ Namespace Visual
         ' Page orientations 004 gives the print preview (added for 004).
         Portrait
         Landscape
+        ' Names 004 uses (group 7): quick / dot-matrix printing is the text mode, graphic printing the HTML one.
+        Rapida = Texto
+        ImpMatricial = Texto
+        Grafico = HTML
     End Enum
 
     Public Enum SituacaoConsultas
@@ -286,6 +313,23 @@ Namespace Visual
         dsBase = Texto
         BooleanNumerico = Check
         Perodo
+        ' Names 004 uses (group 7, record editors).
+        Codigo = Inteiros
+        IDProprio = Inteiros
+        Numero_SemLateralEsquerda = Inteiros
+        Inteiro64bits = Inteiros
+        NumDecimal = Decimais
+        Numeros2Decimal = Decimais
+        Numerico3 = Decimais
+        NumericoN = Decimais
+        Alfanumerico_Caixa_Alta = NumerosLetras
+        SeqAlfaNum = NumerosLetras
+        LogicoX = Check
+        Selecao = Combo
+        Tx = Texto
+        TextoEspecial = Texto
+        Maiusculas = Texto
+        Nenhum = Texto
     End Enum
 
     Public Enum TiposSaida
@@ -296,6 +340,10 @@ Namespace Visual
         Excel
         ' No output chosen (004 group 2, CertificadoFundoForm resets the mode to it).
         Nenhuma
+        ' Names 004 uses (group 7).
+        Visualizar = Tela
+        Video = Tela
+        vazio = Nenhuma
     End Enum
 
     Public Enum enCalendarView

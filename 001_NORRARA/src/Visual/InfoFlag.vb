@@ -32,6 +32,69 @@ Namespace Visual
             Normal = Green
             Attention = Yellow
             Read_Only = Gray
+            ' Names 004 uses (group 7, record editors). Each editor signals after saving
+            ' If(saved, A, If(IsGray, B, C)) and after deleting If(deleted, C, If(IsGray, B, A)):
+            ' A is the saved sign (green), B the new-record sign (gray), C the changed sign (red).
+            Aguardando = Gray
+            Alerta = Yellow
+            AllChecked = Green
+            Aviso = Gray
+            Bloqueado = Gray
+            Blue = Green
+            Cancelar = Gray
+            Changed = Red
+            Consulta = Green
+            CrossGreenOnRed = Gray
+            DadosEditados = Red
+            DadosInvalidos = Gray
+            DadosValidos = Green
+            Danger = Red
+            DataAltera = Red
+            DataInclu = Green
+            [Del] = Red
+            Desligado = Red
+            Disable = Gray
+            Disabled = Gray
+            [Down] = Red
+            Erro = Red
+            [ERROR] = Red
+            Existente = Green
+            ExitoOk = Red
+            Fail = Gray
+            Failed = Red
+            Falha = Red
+            Flag0 = Green
+            Flag1 = Red
+            flBlock = Gray
+            flError = Red
+            flOK = Green
+            INATIVO = Gray
+            Inexistente = Red
+            [Info] = Green
+            Ligado = Green
+            Limpo = Red
+            Locked = Green
+            MODIFIED = Red
+            Neg = Red
+            Nenhum = Green
+            New_ = Gray
+            [None] = Green
+            [Off] = Gray
+            ok = Green
+            Old = Green
+            [PARTIAL] = Gray
+            Passed = Green
+            Pos = Green
+            Processando = Gray
+            Refused = Red
+            Regular = Green
+            SAVED = Green
+            Success = Green
+            Sucesso = Green
+            [Up] = Green
+            Vazio = Green
+            Void = Gray
+            [Warning] = Red
         End Enum
 
         ''' <summary>
