@@ -66,7 +66,7 @@ Partial Public NotInheritable Class RecordEditForm2
             ' Single quotes are doubled before being placed inside the SQL text, and Val turns
             ' non-numeric QuickSearchTextBox text into 0. The recordset is read only when this
             ' call returns more than zero.
-            If AppSession.Database.TBExecutaSql(StringResources.GetCachedString(1277016559) & Val(QuickSearchTextBox.Text) & StringResources.GetCachedString(1277020897) & Replace(AliasTextBox.Text, "'", "''") & StringResources.GetCachedString(1277020868) & Replace(SourceTextBox.Text, "'", "''") & StringResources.GetCachedString(1277016349) & Replace(NumberTextBox.Text, "'", "''") & StringResources.GetCachedString(1277016443), rs, String.Empty, True, String.Empty, False) > 0 Then
+            If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1277016559) & Val(QuickSearchTextBox.Text) & StringResources.GetCachedString(1277020897) & Replace(AliasTextBox.Text, "'", "''") & StringResources.GetCachedString(1277020868) & Replace(SourceTextBox.Text, "'", "''") & StringResources.GetCachedString(1277016349) & Replace(NumberTextBox.Text, "'", "''") & StringResources.GetCachedString(1277016443), rs, String.Empty, True, String.Empty, False) > 0 Then
                 If Val(rs.Value(StringResources.GetCachedString(1276647699))) > 0 Then
                     HasExistingEntry = True
                 End If
@@ -184,7 +184,7 @@ Partial Public NotInheritable Class RecordEditForm2
             ' Outside read-only mode, the issue, due, kind, source and caption fields show only
             ' when this lookup yields exactly 1. An empty or non-numeric result gives 0, which
             ' hides and clears them.
-            If Val(AppSession.Database.TBLerCampoTabela(StringResources.GetCachedString(1277011024), StringResources.GetCachedString(1276765666), StringResources.GetCachedString(1276648071) & Replace(FilterTextBox.Text, "'", "''") & StringResources.GetCachedString(1276645316), False)) = 1 Then
+            If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277011024), StringResources.GetCachedString(1276765666), StringResources.GetCachedString(1276648071) & Replace(FilterTextBox.Text, "'", "''") & StringResources.GetCachedString(1276645316), False)) = 1 Then
                 IssueDateLabel.Visible = True
                 IssueDatePicker.Visible = True
                 DueDateLabel.Visible = True
@@ -283,7 +283,7 @@ Partial Public NotInheritable Class RecordEditForm2
         ' An empty phone returns False without querying. Otherwise the result is True only when no
         ' matching record exists for the phone and the QuickSearchTextBox number.
         If PhoneTextBox.Text <> String.Empty Then
-            ShouldCheckOption = Not AppSession.Database.TBRegistroExiste(StringResources.GetCachedString(1276646869), StringResources.GetCachedString(1277021001) & Replace(PhoneTextBox.Text, "'", "''") & StringResources.GetCachedString(1277021018) & ValBigInt(QuickSearchTextBox.Text), True, StringResources.GetCachedString(1276682617))
+            ShouldCheckOption = Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276646869), StringResources.GetCachedString(1277021001) & Replace(PhoneTextBox.Text, "'", "''") & StringResources.GetCachedString(1277021018) & ValBigInt(QuickSearchTextBox.Text), True, StringResources.GetCachedString(1276682617))
         End If
     End Function
 

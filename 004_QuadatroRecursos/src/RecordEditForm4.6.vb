@@ -75,7 +75,7 @@ Partial Public NotInheritable Class RecordEditForm4
         If CanSelect = False Then Exit Sub
         selector = New frmSelecionar
         selector.Hide()
-        If selector.PassarSQL(AppSession.Database, StringResources.GetCachedString(1276128928) & AppSession.Database.MontaCriteriosSql(fieldName & StringResources.GetCachedString(1276128883) & Val(IdTextBox.Text), True) & StringResources.GetCachedString(1276124954), False) = False Then
+        If selector.PassarSQL(AppSession.GetDatabase(), StringResources.GetCachedString(1276128928) & AppSession.GetDatabase().MontaCriteriosSql(fieldName & StringResources.GetCachedString(1276128883) & Val(IdTextBox.Text), True) & StringResources.GetCachedString(1276124954), False) = False Then
             Geral.MsgBox(StringResources.GetCachedString(1276122044) & title & StringResources.GetCachedString(1276641638), MsgBoxStyle.Exclamation, String.Empty)
             selector = Nothing
             Exit Sub
@@ -97,7 +97,7 @@ Partial Public NotInheritable Class RecordEditForm4
 
                 ' Each marked row is written as 1 when enabling and 0 when disabling. Single
                 ' quotes in the selected text are doubled before being placed in the criteria.
-                AppSession.Database.TBGravaRegistro( _
+                AppSession.GetDatabase().TBGravaRegistro( _
                         StringResources.GetCachedString(1276124438), _
                         New String() {StringResources.GetCachedString(1276122800)}, _
                         New Integer() {If(enable, 1, 0)}, _
@@ -114,7 +114,7 @@ Partial Public NotInheritable Class RecordEditForm4
         System.Windows.Forms.Application.DoEvents()
         LoadRecord()
 
-        AppSession.Database.TBGravaRegistro( _
+        AppSession.GetDatabase().TBGravaRegistro( _
             StringResources.GetCachedString(1276124616), _
             New String() {StringResources.GetCachedString(1276893796)}, _
             New Double() {ValEx(Me.TotalValueTextBox.Text, TiposNumerosValEx.Normal)}, _
@@ -135,7 +135,7 @@ ErrorHandler:
     End Sub
 
     Private Sub LoadFirstDescription(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.lblCliente1.Text = AppSession.Database.TBLerCampoTabela(StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276698553), StringResources.GetCachedString(1276644309) & Val(Me.txt_numero.Text), False)
+        Me.lblCliente1.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276698553), StringResources.GetCachedString(1276644309) & Val(Me.txt_numero.Text), False)
     End Sub
 
     Private Sub ApplyAlertButton()
@@ -144,7 +144,7 @@ ErrorHandler:
     End Sub
 
     Private Sub LoadSecondLabel(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.lblProduto.Text = AppSession.Database.TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276685597), StringResources.GetCachedString(1276644309) & Val(Me.DescriptionTextBox.Text), False)
+        Me.lblProduto.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276685597), StringResources.GetCachedString(1276644309) & Val(Me.DescriptionTextBox.Text), False)
     End Sub
 
     Private Sub OnFirstLookupClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -255,7 +255,7 @@ ErrorHandler:
             Case 0
                 ' The lookup table comes from the selected price-table type, so changing the combo
                 ' changes where descriptions and prices are read.
-                If AppSession.Database.TBExecutaSql(StringResources.GetCachedString(1276128860) & ResolveTypeLabel() & StringResources.GetCachedString(1276129160) & Replace(code, "'", "''") & StringResources.GetCachedString(1276645316), rs, String.Empty, True, String.Empty, False) > 0 Then
+                If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276128860) & ResolveTypeLabel() & StringResources.GetCachedString(1276129160) & Replace(code, "'", "''") & StringResources.GetCachedString(1276645316), rs, String.Empty, True, String.Empty, False) > 0 Then
                     Me.ItemsGrid.SetValue(row, 2, rs.Value(StringResources.GetCachedString(1276650351)))
                     Me.ItemsGrid.SetValue(row, 3, rs.Value(StringResources.GetCachedString(1276648922)))
                     Me.ItemsGrid.SetValue(row, 4, rs.Value(StringResources.GetCachedString(1276843879)))
@@ -263,7 +263,7 @@ ErrorHandler:
 
                     Me.ItemsGrid.SetValue(row, 13, StatusCatalog.StatusLabel(CType(Val(rs.Value(StringResources.GetCachedString(1276843665))), StatusCode)))
                     ReloadRowValues(CShort(row))
-                    If AppSession.Database.TBExecutaSql(StringResources.GetCachedString(1277137740) & Replace(code, "'", "''") & StringResources.GetCachedString(1276645067) & Val(Me.txt_cod_cliente.Text), customerRs, String.Empty, True, String.Empty, False) > 0 Then
+                    If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1277137740) & Replace(code, "'", "''") & StringResources.GetCachedString(1276645067) & Val(Me.txt_cod_cliente.Text), customerRs, String.Empty, True, String.Empty, False) > 0 Then
                         Me.ItemsGrid.SetValue(row, 12, customerRs.Value(StringResources.GetCachedString(1276645010)))
                     Else
                         Me.ItemsGrid.SetValue(row, 12, CType(String.Empty, Object))
@@ -288,7 +288,7 @@ ErrorHandler:
                 rs = Nothing
                 customerRs = Nothing
 
-                defaultValue = Trim(AppSession.Database.TBLerCampoTabela(StringResources.GetCachedString(1276879526), StringResources.GetCachedString(1276124438), StringResources.GetCachedString(1276823411) & Val(Me.IdTextBox.Text) & StringResources.GetCachedString(1276857679) & Replace(code, "'", "''") & StringResources.GetCachedString(1276645316), False))
+                defaultValue = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276879526), StringResources.GetCachedString(1276124438), StringResources.GetCachedString(1276823411) & Val(Me.IdTextBox.Text) & StringResources.GetCachedString(1276857679) & Replace(code, "'", "''") & StringResources.GetCachedString(1276645316), False))
                 If defaultValue = String.Empty Then defaultValue = StringResources.GetCachedString(1276824889)
                 Me.ItemsGrid.SetValue(row, 11, CType(defaultValue, Object))
 
@@ -397,15 +397,15 @@ ErrorHandler:
             ' negative customer price falls through to the price table, or to the table named by
             ' ResolveTypeLabel when no price table is selected.
             If useCustomerPrice = True Then
-                customerPrice = ValEx(AppSession.Database.TBLerCampoTabela(StringResources.GetCachedString(1277140681), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1276645115) & Replace(ItemsGrid.TextMatrix(rowIndex, 0), "'", "''") & StringResources.GetCachedString(1276645067) & customerCode, False), TiposNumerosValEx.Normal)
+                customerPrice = ValEx(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277140681), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1276645115) & Replace(ItemsGrid.TextMatrix(rowIndex, 0), "'", "''") & StringResources.GetCachedString(1276645067) & customerCode, False), TiposNumerosValEx.Normal)
                 If customerPrice <> 0 Then price = customerPrice
             End If
             If price <= 0 Then
                 If hasPriceTable = True Then
-                    price = ValEx(AppSession.Database.TBLerCampoTabela(StringResources.GetCachedString(1277095145), StringResources.GetCachedString(1276684451), StringResources.GetCachedString(1276645115) & Replace(ItemsGrid.TextMatrix(rowIndex, 0), "'", "''") & StringResources.GetCachedString(1276870915) & priceTable, False), TiposNumerosValEx.Normal)
+                    price = ValEx(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277095145), StringResources.GetCachedString(1276684451), StringResources.GetCachedString(1276645115) & Replace(ItemsGrid.TextMatrix(rowIndex, 0), "'", "''") & StringResources.GetCachedString(1276870915) & priceTable, False), TiposNumerosValEx.Normal)
                 Else
 
-                    price = ValEx(AppSession.Database.TBLerCampoTabela(tableName, StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & Replace(ItemsGrid.TextMatrix(rowIndex, 0), "'", "''") & StringResources.GetCachedString(1276645316), False), TiposNumerosValEx.Normal)
+                    price = ValEx(AppSession.GetDatabase().TBLerCampoTabela(tableName, StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & Replace(ItemsGrid.TextMatrix(rowIndex, 0), "'", "''") & StringResources.GetCachedString(1276645316), False), TiposNumerosValEx.Normal)
                 End If
             End If
             ' The price cell is written while IsDirty is True. IsDirty is cleared only around
@@ -432,7 +432,7 @@ ErrorHandler:
     End Sub
 
     Private Sub LoadThirdDescription(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Me.lblProduto1.Text = AppSession.Database.TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276682506), StringResources.GetCachedString(1276644309) & Val(Me.txt_componente.Text), False)
+        Me.lblProduto1.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276682506), StringResources.GetCachedString(1276644309) & Val(Me.txt_componente.Text), False)
     End Sub
 
     Private Sub SetRowReadOnlyState(ByVal row As Integer)

@@ -1,0 +1,56 @@
+Imports NORRARA.Dados
+
+''' <summary>
+''' AccessProfile names group 7's editors use (the profile is CurrentState.Logger), each handing on
+''' to AccessProfile's own member: Write/WriteLog = LogEvent; CurrentRole = GetAccessLevel;
+''' GetUserField = ReadValue; IsDenied/IsRestricted/TemRestricao(item) = the right is not granted;
+''' CurrentUserId/GetUserCode/GetUserKey = GetModuleName (the login the profile was loaded for, as
+''' vii/GetUserId in AccessProfile.Aliases.vb); IsPrivileged = the coordinator and master levels.
+''' </summary>
+Partial Public NotInheritable Class AccessProfile
+
+    Public Sub Write(ByVal action As String, ByVal description As String, ByVal logType As TiposLog, ByVal detail As String)
+        LogEvent(action, description, logType, detail)
+    End Sub
+
+    Public Sub WriteLog(ByVal action As String, ByVal description As String, ByVal logType As TiposLog, ByVal detail As String)
+        LogEvent(action, description, logType, detail)
+    End Sub
+
+    Public Function CurrentRole() As UserRole
+        Return GetAccessLevel()
+    End Function
+
+    Public Function GetUserField(ByVal fieldName As String) As String
+        Return ReadValue(fieldName)
+    End Function
+
+    Public Function IsDenied(ByVal itemId As Integer) As Boolean
+        Return Not IsGranted(itemId)
+    End Function
+
+    Public Function IsRestricted(ByVal itemId As Integer) As Boolean
+        Return Not IsGranted(itemId)
+    End Function
+
+    Public Function TemRestricao(ByVal itemId As Integer) As Boolean
+        Return Not IsGranted(itemId)
+    End Function
+
+    Public Function CurrentUserId() As String
+        Return GetModuleName()
+    End Function
+
+    Public Function GetUserCode() As String
+        Return GetModuleName()
+    End Function
+
+    Public Function GetUserKey() As String
+        Return GetModuleName()
+    End Function
+
+    Public Function IsPrivileged() As Boolean
+        Return GetAccessLevel() = UserRole.Coordenador OrElse GetAccessLevel() = UserRole.Mestre
+    End Function
+
+End Class
