@@ -1492,6 +1492,9 @@ Public NotInheritable Class Formatacao
         ddMMyyyy = Brasil
         DiaMesAno = Brasil
         Extenso = DataLonga
+        ' Formats 004 names (group 7) that match none above: values of their own (Formata_Data gives them its default).
+        DataHora = 7
+        Vetorial = 8
     End Enum
 
 End Class

@@ -471,4 +471,7 @@ Partial Class AddressForm
     Friend WithEvents lblCode As System.Windows.Forms.Label
     Friend WithEvents txtPrice As NORRARA.Visual.TextBox
     Friend WithEvents lblPrice As System.Windows.Forms.Label
+    ' Boxes other editors fill under these names (group 7).
+    Friend WithEvents FieldBox As New NORRARA.Visual.TextBox
+    Friend WithEvents NameBox As New NORRARA.Visual.TextBox
 End Class

@@ -1232,4 +1232,6 @@ Partial Class CustomerForm2
 
     ' Controls and accessors the code uses that no designer declared (group 7).
     Friend WithEvents CodeBox As New NORRARA.Visual.TextBox
+    ' Boxes other editors fill under these names (group 7).
+    Friend WithEvents Id As New NORRARA.Visual.TextBox
 End Class

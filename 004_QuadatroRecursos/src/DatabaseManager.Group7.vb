@@ -34,6 +34,10 @@ Partial Public NotInheritable Class DatabaseManager
         Throw Desconhecido("amy")
     End Sub
 
+    Public Sub AtualizarCodigo(Optional ByVal codigo As Integer = 0, Optional ByVal todos As Boolean = False)
+        Throw Desconhecido("AtualizarCodigo")
+    End Sub
+
     Public Sub RefreshList()
         Throw Desconhecido("RefreshList")
     End Sub

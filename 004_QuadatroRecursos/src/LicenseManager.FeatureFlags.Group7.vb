@@ -35,6 +35,10 @@ Partial Public NotInheritable Class LicenseManager
         Return CheckAccess(tarefa, venda)
     End Function
 
+    Public Function IsEnabled(ByVal tarefa As Boolean, ByVal venda As Boolean) As Boolean
+        Return CheckAccess(tarefa, venda)
+    End Function
+
     Public Function vvu() As String
         Return GetDocument()
     End Function

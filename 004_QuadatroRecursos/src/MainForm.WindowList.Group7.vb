@@ -73,6 +73,18 @@ Partial Public Class MainForm
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
 
+    Public Sub UpdatePanels(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
+        RefreshAndSelectWindow(caption, typeName, skipRefresh)
+    End Sub
+
+    Public Sub AtualizaListaJanelas(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
+        RefreshAndSelectWindow(caption, typeName, skipRefresh)
+    End Sub
+
+    Public Sub LogAccess(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
+        RefreshAndSelectWindow(caption, typeName, skipRefresh)
+    End Sub
+
     ''' <summary>
     ''' Four main-window actions RecordEditorForm5's menu calls as event handlers; which of the main
     ''' window's actions they are is not known (the menu texts are hidden strings), so they fail.

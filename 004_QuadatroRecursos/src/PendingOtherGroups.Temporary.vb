@@ -369,12 +369,22 @@ Partial Public Class PrintPreviewForm
     Public Function _pageCount(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
     End Function
-    Public Function CopyCount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
-    End Function
-    Public Function _documentTitle(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm._documentTitle: group 6 not in the build yet")
-    End Function
+    Public Property CopyCount As Object
+        Get
+            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
+        End Set
+    End Property
+    Public Property _documentTitle As Object
+        Get
+            Throw New NotSupportedException("PrintPreviewForm._documentTitle: group 6 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("PrintPreviewForm._documentTitle: group 6 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- PrintQueryForm (group 6)
@@ -1784,5 +1794,48 @@ End Class
 Partial Public Class CteEventClient
     Public Function SendCteEvent(ParamArray args() As Object) As Boolean
         Throw New NotSupportedException("CteEventClient.SendCteEvent: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- ListaConsulta (no class in the sources)
+Partial Public Class ListaConsulta
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListaConsulta.Initialize: no class in the sources")
+    End Function
+    Public Function PermiteSelecao(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListaConsulta.PermiteSelecao: no class in the sources")
+    End Function
+    Public Function DefineTitulo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListaConsulta.DefineTitulo: no class in the sources")
+    End Function
+    Public Function DefineFiltro(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListaConsulta.DefineFiltro: no class in the sources")
+    End Function
+    Public Function ExecutaConsulta(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListaConsulta.ExecutaConsulta: no class in the sources")
+    End Function
+End Class
+
+' --- DailySummaryForm (no class in the sources)
+Partial Public Class DailySummaryForm
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DailySummaryForm.Initialize: no class in the sources")
+    End Function
+    Public ReadOnly Property ReferenceDatePicker As Object
+        Get
+            Throw New NotSupportedException("DailySummaryForm.ReferenceDatePicker: no class in the sources")
+        End Get
+    End Property
+    Public Function LoadReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DailySummaryForm.LoadReport: no class in the sources")
+    End Function
+End Class
+
+' --- BankSlipLayout (group 3)
+Partial Public Class BankSlipLayout
+    Public Shared Function IsSpecialBankCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BankSlipLayout.IsSpecialBankCode: group 3 not in the build yet")
     End Function
 End Class

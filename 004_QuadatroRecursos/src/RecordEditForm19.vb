@@ -288,7 +288,7 @@ Public NotInheritable Class RecordEditForm19
     Private Sub Foi_Formatado(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
 
-        My.Forms.Principal.AtualizaListaJanelas(Text, Me.Name, False)
+        My.Forms.MainForm.AtualizaListaJanelas(Text, Me.Name, False)
 
         Initialize(False)
     End Sub
@@ -298,7 +298,7 @@ Public NotInheritable Class RecordEditForm19
     ''' do not survive closing.
     ''' </summary>
     Private Sub formulario_closed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        My.Forms.Principal.AtualizaListaJanelas(Text, Me.Name, False)
+        My.Forms.MainForm.AtualizaListaJanelas(Text, Me.Name, False)
 
         MyBase.Dispose()
     End Sub

@@ -102,8 +102,8 @@ Partial Public NotInheritable Class RecordEditForm2
             CaptionTextBox.Text = String.Empty
             ' The two branches swap which of these tabs is shown. The outgoing one is hidden
             ' before the other is shown at position 1.
-            Call OcultaTab(MainTabControl, InstallmentsTabPage)
-            Call ExibeTab(MainTabControl, CashTabPage, 1)
+            Call NORRARA.Visual.Forms.OcultaTab(MainTabControl, InstallmentsTabPage)
+            Call NORRARA.Visual.Forms.ExibeTab(MainTabControl, CashTabPage, 1)
             ' Títulos dos campos visualmente relacionados
             CityLabel.Text = StringResources.GetCachedString(1277020895)
             TitleLabel.Text = StringResources.GetCachedString(1277020731)
@@ -112,8 +112,8 @@ Partial Public NotInheritable Class RecordEditForm2
             EndDateLabel.Text = StringResources.GetCachedString(1277020773)
             EndDatePicker.ShowCheckBox = True
             EndDatePicker.CustomFormat = StringResources.GetCachedString(1277007637)
-            StatusComboBox.SelectedIndex = LocalizaItemCombo(StatusComboBox, CStr(6), True, True, -1)
-            CityComboBox.SelectedIndex = LocalizaItemCombo(CityComboBox, CStr(1), True, True, -1)
+            StatusComboBox.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(StatusComboBox, CStr(6), True, True, -1)
+            CityComboBox.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(CityComboBox, CStr(1), True, True, -1)
             ReceiptCheckBox.Visible = False
             ReceiptCheckBox.Checked = False
             AliasLabel.Visible = False
@@ -140,14 +140,14 @@ Partial Public NotInheritable Class RecordEditForm2
                 NeighborhoodTextBox.Text = String.Empty
                 ZipCodeTextBox.Visible = False
                 ZipCodeTextBox.Text = String.Empty
-                Call OcultaTab(MainTabControl, SearchTabPage)
+                Call NORRARA.Visual.Forms.OcultaTab(MainTabControl, SearchTabPage)
             Else
                 ComplementLabel.Visible = True
                 CityComboBox.Visible = True
                 MapLinkLabel.Visible = True
                 NeighborhoodTextBox.Visible = True
                 ZipCodeTextBox.Visible = True
-                Call ExibeTab(MainTabControl, SearchTabPage, 2)
+                Call NORRARA.Visual.Forms.ExibeTab(MainTabControl, SearchTabPage, 2)
             End If
 
             PictureBox.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1276646811), 0)
@@ -156,8 +156,8 @@ Partial Public NotInheritable Class RecordEditForm2
 
         Else
 
-            Call OcultaTab(MainTabControl, CashTabPage)
-            Call ExibeTab(MainTabControl, InstallmentsTabPage, 1)
+            Call NORRARA.Visual.Forms.OcultaTab(MainTabControl, CashTabPage)
+            Call NORRARA.Visual.Forms.ExibeTab(MainTabControl, InstallmentsTabPage, 1)
 
             ' Títulos dos campos visualmente relacionados
             CityLabel.Text = StringResources.GetCachedString(1277021145)
@@ -169,7 +169,7 @@ Partial Public NotInheritable Class RecordEditForm2
             EndDatePicker.CustomFormat = StringResources.GetCachedString(1277007637)
             Call MontaListaColecao(CityComboBox, InstallmentData.GetFullFieldNames(), False, StringResources.GetCachedString(1276644933))
             ' The list is rebuilt first, so this selection by value 1 applies to the new items.
-            CityComboBox.SelectedIndex = LocalizaItemCombo(CityComboBox, CStr(1), True, True, -1)
+            CityComboBox.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(CityComboBox, CStr(1), True, True, -1)
             ReceiptCheckBox.Visible = True
             AliasLabel.Visible = True
             ReferenceTextBox.Visible = True
@@ -179,7 +179,7 @@ Partial Public NotInheritable Class RecordEditForm2
             DueDayTextBox.Visible = True
             IssuerLabel.Text = StringResources.GetCachedString(1277020934)
             BirthDatePicker.CustomFormat = StringResources.GetCachedString(1276913301)
-            StatusComboBox.SelectedIndex = LocalizaItemCombo(StatusComboBox, CStr(1), True, True, -1)
+            StatusComboBox.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(StatusComboBox, CStr(1), True, True, -1)
 
             ' Outside read-only mode, the issue, due, kind, source and caption fields show only
             ' when this lookup yields exactly 1. An empty or non-numeric result gives 0, which
@@ -227,7 +227,7 @@ Partial Public NotInheritable Class RecordEditForm2
                 NeighborhoodTextBox.Text = String.Empty
                 ZipCodeTextBox.Visible = False
                 ZipCodeTextBox.Text = String.Empty
-                Call OcultaTab(MainTabControl, SearchTabPage)
+                Call NORRARA.Visual.Forms.OcultaTab(MainTabControl, SearchTabPage)
             Else
                 ComplementLabel.Visible = True
                 CityComboBox.Visible = True
@@ -236,7 +236,7 @@ Partial Public NotInheritable Class RecordEditForm2
                 MapLinkLabel.Visible = True
                 NeighborhoodTextBox.Visible = True
                 ZipCodeTextBox.Visible = True
-                Call ExibeTab(MainTabControl, SearchTabPage, 2)
+                Call NORRARA.Visual.Forms.ExibeTab(MainTabControl, SearchTabPage, 2)
             End If
 
             PictureBox.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1276646869), 0)

@@ -49,7 +49,6 @@ Partial Public NotInheritable Class RecordEditForm2
     Friend WithEvents DueDaysTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents EmailTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents EntryDateTextBox As New NORRARA.Visual.TextBox
-    Friend WithEvents ExibeTab As New System.Windows.Forms.TabPage
     Friend WithEvents ExitDateTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents FilterSearchButton As New NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents FinishingCheckBox As New NORRARA.Visual.CheckBox
@@ -61,7 +60,6 @@ Partial Public NotInheritable Class RecordEditForm2
     Friend WithEvents ItemCodeTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents ItemDescriptionTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents ItemSearchButton As New NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents LocalizaItemCombo As New System.Windows.Forms.ComboBox
     Friend WithEvents LocationTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents MarkedCheckBox As New NORRARA.Visual.CheckBox
     Friend WithEvents MeasureTextBox1 As New NORRARA.Visual.TextBox
@@ -72,7 +70,6 @@ Partial Public NotInheritable Class RecordEditForm2
     Friend WithEvents NotesTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents NoticeTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents ObservationTextBox As New NORRARA.Visual.TextBox
-    Friend WithEvents OcultaTab As New System.Windows.Forms.TabPage
     Friend WithEvents OverrideCheckBox As New NORRARA.Visual.CheckBox
     Friend WithEvents ParentCodeTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents PeriodEndDatePicker As New NORRARA.Visual.DatePicker

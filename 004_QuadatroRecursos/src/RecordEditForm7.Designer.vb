@@ -334,4 +334,6 @@ Partial Class RecordEditForm7
     Friend WithEvents CodeTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents CodigoTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents NotesTextBox As New NORRARA.Visual.TextBox
+    ' Boxes other editors fill under these names (group 7).
+    Friend WithEvents CodeField As New NORRARA.Visual.TextBox
 End Class

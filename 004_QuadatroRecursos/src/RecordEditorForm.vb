@@ -146,7 +146,7 @@ Public NotInheritable Class RecordEditorForm
 
     Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        Call My.Forms.UsageLogForm.LogAccess(Text, Me.Name, False)
+        Call My.Forms.MainForm.LogAccess(Text, Me.Name, False)
         Initialize(False)
 
         If AccountingRules.IsFeatureEnabled2() Then
@@ -178,7 +178,7 @@ Public NotInheritable Class RecordEditorForm
     End Sub
 
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Call My.Forms.UsageLogForm.LogAccess(Text, Me.Name, False)
+        Call My.Forms.MainForm.LogAccess(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -868,4 +868,7 @@ Partial Class RecordEditorForm3
 
     ' Controls and accessors the code uses that no designer declared (group 7).
     Friend WithEvents CodeTextBox As New NORRARA.Visual.TextBox
+    ' Boxes other editors fill under these names (group 7).
+    Friend WithEvents Id As New NORRARA.Visual.TextBox
+    Friend WithEvents CodeBox As New NORRARA.Visual.TextBox
 End Class

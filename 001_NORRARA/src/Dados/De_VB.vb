@@ -208,6 +208,16 @@ Namespace Visual
         Rapida = Texto
         ImpMatricial = Texto
         Grafico = HTML
+        ' Print modes 004 names (group 7) that match none above: values of their own, for the report helpers (004 group 5) to tell apart.
+        Impressora = 6
+        Visualizacao = 7
+        Visualizar = 8
+        ImpTela = 9
+        ImpNewPage = 10
+        ImpMV = 11
+        ComCusto = 12
+        SemCusto = 13
+        Normal = 14
     End Enum
 
     Public Enum SituacaoConsultas

@@ -1,0 +1,9 @@
+Partial Class ControlHandle
+
+    ' Boxes group 7's editors fill under these names after opening this form (declared as the use
+    ' shows; no designer of the sources declares them).
+    Friend WithEvents TB_CodigoPesq As New NORRARA.Visual.TextBox
+    Friend WithEvents NumberBox As New NORRARA.Visual.TextBox
+    Friend WithEvents CodeBox As New NORRARA.Visual.TextBox
+
+End Class
