@@ -437,6 +437,14 @@ Public NotInheritable Class Formatacao
     ''' <param name="Data">Data que será formatada.</param>
     ''' <param name="Tipo">Tipo de formatação a ser aplicada.</param>
     ''' <returns>Formatação solicitada.</returns>
+    ''' <summary>
+    ''' A stored date written in the given format (added for 004, whose record editors pass the
+    ''' field value as it comes from the recordset). Hands on to Formata_Data.
+    ''' </summary>
+    Public Shared Function DataExtenso(ByVal Data As Object, Optional ByVal Tipo As FormatoDatas = FormatoDatas.DataLonga) As String
+        Return Formata_Data(CDate(Data), Tipo)
+    End Function
+
     Public Shared Function Formata_Data(ByVal Data As Date, Optional ByVal Tipo As FormatoDatas = FormatoDatas.Padrao) As String
 
 		' Padrao and any value not listed fall to Case Else.

@@ -16,6 +16,8 @@ Public NotInheritable Class Numeros
         ' Names 004 uses (group 7): plain number parsing.
         [Decimal] = ValExNumero
         Duplo = ValExNumero
+        ' Name 004 uses (group 7, RecordEditForm15): plain number parsing.
+        CastForcado = ValExNumero
     End Enum
 
     ''' <summary>
@@ -371,6 +373,14 @@ Public NotInheritable Class Numeros
         Dim [Decimal] = ParteDecimal(ValorTruncar)
         If [Decimal].Length = 0 Then Return Sinal
         Return ValEx(Sinal & "." & Left([Decimal], CasasDecimais))
+    End Function
+
+    ''' <summary>
+    ''' The value cut (not rounded) to CasasDecimais places (added for 004: EntryForm2 shows a
+    ''' stored value cut to the two places it then formats). Hands on to TruncaValor.
+    ''' </summary>
+    Public Shared Function CortaAte(Valor As Object, Optional CasasDecimais As Integer = 2) As Double
+        Return TruncaValor(ValEx(CStr(Valor)), CasasDecimais)
     End Function
 
     Public Shared Function RaizCubica(Numero As Double, Optional Decimais As Integer = 4) As Double

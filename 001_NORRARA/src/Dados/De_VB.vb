@@ -340,6 +340,9 @@ Namespace Visual
         TextoEspecial = Texto
         Maiusculas = Texto
         Nenhum = Texto
+        ' Names 004 uses for code boxes (group 7, RecordEditorForm6/10): whole numbers.
+        tdOrdens = Inteiros
+        Tipo = Inteiros
     End Enum
 
     Public Enum TiposSaida
