@@ -383,6 +383,20 @@ Public NotInheritable Class Numeros
         Return TruncaValor(ValEx(CStr(Valor)), CasasDecimais)
     End Function
 
+    ''' <summary>
+    ''' ValEx as a Single (added for 004: the record editors read stored hours with it).
+    ''' </summary>
+    Public Shared Function ValExSng(Valor As Object) As Single
+        Return CSng(ValEx(CStr(Valor)))
+    End Function
+
+    ''' <summary>
+    ''' A stored value as money text (added for 004). Hands on to Formatacao.Formata_Moeda.
+    ''' </summary>
+    Public Shared Function Moeda(Valor As Object) As String
+        Return Formatacao.Formata_Moeda(ValEx(CStr(Valor)))
+    End Function
+
     Public Shared Function RaizCubica(Numero As Double, Optional Decimais As Integer = 4) As Double
         Return Numero ^ (1 / 3)
     End Function

@@ -74,12 +74,12 @@ Partial Public NotInheritable Class ClientRecordForm
     Friend WithEvents MainTabs As System.Windows.Forms.TabControl
     Friend WithEvents FilterGroup As System.Windows.Forms.GroupBox
     Friend WithEvents FilterSearchButton As Visual.ButtonPesqRapida
-    Friend WithEvents FilterCodeText As System.Windows.Forms.TextBox
+    Friend WithEvents FilterCodeText As NORRARA.Visual.TextBox
     Friend WithEvents FilterNameBox As Visual.TextBox
     Friend WithEvents FilterValueText As System.Windows.Forms.TextBox
     Friend WithEvents FilterQuickButton As Visual.ButtonPesqRapida
     Friend WithEvents FilterDateBox As Visual.TextBox
-    Friend WithEvents FilterTimerBox As Visual.TextBox
+    Friend WithEvents FilterTimerBox As NORRARA.Visual.TextBox
     Friend WithEvents ExtraSearchButton As Visual.ButtonPesqRapida
     Friend WithEvents ExtraText As System.Windows.Forms.TextBox
     Friend WithEvents AdvancedQuickSearchButton As Visual.ButtonPesqRapida

@@ -73,6 +73,10 @@ Partial Public Class MainForm
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
 
+    Public Sub RefreshWindowList(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
+        RefreshAndSelectWindow(caption, typeName, skipRefresh)
+    End Sub
+
     Public Sub UpdatePanels(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub

@@ -1839,3 +1839,137 @@ Partial Public Class BankSlipLayout
         Throw New NotSupportedException("BankSlipLayout.IsSpecialBankCode: group 3 not in the build yet")
     End Function
 End Class
+
+' --- RecordEditForm2 (group 7)
+Partial Public Class RecordEditForm2
+    Inherits System.Windows.Forms.Form
+    Public Function GetCityComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetCityComboBox: left out of the build (group 7)")
+    End Function
+    Public Function GetComplementTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetComplementTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetItemsGrid(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetItemsGrid: left out of the build (group 7)")
+    End Function
+    Public Function GetLockButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetLockButton: left out of the build (group 7)")
+    End Function
+    Public Function GetNeighborhoodTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetNeighborhoodTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetNonExactSearchOption(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetNonExactSearchOption: left out of the build (group 7)")
+    End Function
+    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetStreetTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetStreetTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetZipCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetZipCodeTextBox: left out of the build (group 7)")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.Initialize: left out of the build (group 7)")
+    End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.NewRecord: left out of the build (group 7)")
+    End Function
+    Public Function OnSaveClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.OnSaveClick: left out of the build (group 7)")
+    End Function
+    Public Property IsDirty As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm2.IsDirty: left out of the build (group 7)")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm2.IsDirty: left out of the build (group 7)")
+        End Set
+    End Property
+    Public Property IsBusy As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
+        End Set
+    End Property
+End Class
+
+' --- RecordEditForm3 (group 7)
+Partial Public Class RecordEditForm3
+    Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetCodeTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: left out of the build (group 7)")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.LoadRecord: left out of the build (group 7)")
+    End Function
+    Public Function ReferenceBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.ReferenceBox: left out of the build (group 7)")
+    End Function
+End Class
+
+' --- RecordEditForm4 (group 7)
+Partial Public Class RecordEditForm4
+    Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.GetCodeTextBox: left out of the build (group 7)")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.LoadRecord: left out of the build (group 7)")
+    End Function
+End Class
+
+' --- RecordEditorForm2 (group 7)
+Partial Public Class RecordEditorForm2
+    Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm2.CodeTextBox: left out of the build (group 7)")
+    End Function
+End Class
+
+' --- RecordEditorForm5 (group 7)
+Partial Public Class RecordEditorForm5
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CodeBox: left out of the build (group 7)")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: left out of the build (group 7)")
+    End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.NewRecord: left out of the build (group 7)")
+    End Function
+    Public Function SearchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchBox: left out of the build (group 7)")
+    End Function
+    Public Function SortModeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: left out of the build (group 7)")
+    End Function
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeBox: left out of the build (group 7)")
+    End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetDatabaseCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetDatabaseCodeBox: left out of the build (group 7)")
+    End Function
+    Public Function Id(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.Id: left out of the build (group 7)")
+    End Function
+    Public Function NameText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.NameText: left out of the build (group 7)")
+    End Function
+    Public Function TB_CodigoPesq(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.TB_CodigoPesq: left out of the build (group 7)")
+    End Function
+    Public Function Tex_Des(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.Tex_Des: left out of the build (group 7)")
+    End Function
+End Class

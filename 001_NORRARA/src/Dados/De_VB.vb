@@ -124,6 +124,15 @@ Namespace Dados
         MovFim = Ultimo
         Final = Ultimo
         Último = Ultimo
+        ' Kinds 004 passes under this type (group 7: stock movements, edit states) that are no record moves: values of their own.
+        movEntrada = 4
+        movSaida = 5
+        movUp = 6
+        movDown = 7
+        enuDefault = 8
+        enuInclusao = 9
+        enuEdicao = 10
+        enuExclusao = 11
     End Enum
 End Namespace
 
@@ -343,6 +352,9 @@ Namespace Visual
         ' Names 004 uses for code boxes (group 7, RecordEditorForm6/10): whole numbers.
         tdOrdens = Inteiros
         Tipo = Inteiros
+        ' Kinds 004 names (group 7) that match none above: values of their own.
+        TipoFormula = 11
+        Nota = 12
     End Enum
 
     Public Enum TiposSaida
@@ -357,6 +369,10 @@ Namespace Visual
         Visualizar = Tela
         Video = Tela
         vazio = Nenhuma
+        ' Outputs 004 names (group 7) that match none above: values of their own.
+        WordDoc = 5
+        Disp = 6
+        telaTotem = 7
     End Enum
 
     Public Enum enCalendarView
