@@ -462,9 +462,27 @@ Public NotInheritable Class Arquivos
         End Try
     End Function
 
-    ''' <summary>Lê um valor de arquivo INI (ArquivosIniApi.LeINI).</summary>
+    ''' <summary>
+    ''' Lê um valor de arquivo INI: o valor da chave na seção ([Secao], linhas Chave=Valor; nomes
+    ''' sem distinção de maiúsculas), ou vazio. (Mended for 004: it handed on to
+    ''' ArquivosIniApi.LeINI, which hands back to this function; both sides of the INI read ended
+    ''' in each other and nothing read the file.) ChaveCripto is applied by the callers.
+    ''' </summary>
     Public Shared Function LerINI(Secao As String, Chave As String, ArquivoIni As String, Optional ChaveCripto As String = "") As String
-        Return ArquivosIniApi.LeINI(Secao, Chave, ArquivoIni, False, ChaveCripto)
+        If String.IsNullOrEmpty(ArquivoIni) OrElse Not File.Exists(ArquivoIni) Then Return String.Empty
+        Dim naSecao As Boolean = False
+        For Each linha As String In File.ReadAllLines(ArquivoIni, New UTF8Encoding(False))
+            Dim t As String = linha.Trim()
+            If t.StartsWith("[") AndAlso t.EndsWith("]") Then
+                naSecao = String.Equals(t.Substring(1, t.Length - 2).Trim(), Secao, StringComparison.OrdinalIgnoreCase)
+            ElseIf naSecao Then
+                Dim p As Integer = t.IndexOf("="c)
+                If p > 0 AndAlso String.Equals(t.Substring(0, p).Trim(), Chave, StringComparison.OrdinalIgnoreCase) Then
+                    Return t.Substring(p + 1).Trim()
+                End If
+            End If
+        Next
+        Return String.Empty
     End Function
 #End Region
 
