@@ -538,14 +538,6 @@
         Dim Localizados As New List(Of Integer)
         If String.IsNullOrEmpty(PalavraProcurar) Then Return Localizados
 
-        ' An empty word is no word: nothing is found. (Added for 004: the SQL converters search
-        ' for words left empty, which matched every word boundary, and the loops that replace and
-        ' search again after each empty replacement never ended.)
-        If String.IsNullOrEmpty(PalavraProcurar) Then
-            If RetornarDetalhesLocalizados Then listaDetalhesLocalizados = New List(Of System.Text.RegularExpressions.Match)
-            Return Localizados
-        End If
-
         ' PalavraProcurar goes into the regex unescaped, so characters such as "." or "(" act as
         ' pattern syntax. Matching is always case-insensitive and culture-invariant. Regex.Matches
         ' returns non-overlapping matches.
