@@ -121,11 +121,11 @@ Partial Public NotInheritable Class LicenseManager
         Dim NomeEmp As String
         Dim Id As String
 
-        Visual.Forms.Cursor(Cursors.WaitCursor, Nothing)
-        Visual.Forms.DoEvents()
+        NORRARA.Visual.Forms.Cursor(Cursors.WaitCursor, Nothing)
+        NORRARA.Visual.Forms.DoEvents()
 
         RespW = Trim(Rede.HttpTCP.DownloadString(SettingsModule.Settings.LicenseServer & "/DB/X/?App=GW&Sis=Quadatro&Obj=Quadatro&Opc=Validar" & "&Doc=" & Cnpj & "&Mq=" & Geral.NomeMaquina() & "&Vs=" & Geral.VersaoSistema(AppHost.AppInfo.Info.Version, True), Sql, -1, False, String.Empty, DicDados))
-        Visual.Forms.Cursor(Nothing, Nothing)
+        NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
 
         RSvrSql = Seguranca.Cripto.DesCriptoPadrao(XHtml.LerTagXml("Token", RespW, StringComparison.CurrentCultureIgnoreCase), TokenSegCal, False, True)
         RDeTknSeg = DtAtiva.ToString("yyyy/MM/dd")
