@@ -15,22 +15,22 @@ Public NotInheritable Class AccessKeyBuilder
     Public Overrides Function GetSourceName() As String
         Return StringResources.GetCachedString(1275691953)
     End Function
-    Public Overrides Function TipoCNSA() As DocumentKind
+    Public Overrides Function SourceKind() As DocumentKind
         Return 33
     End Function
-    Public Overrides Function Replica_CPart() As Boolean
+    Public Overrides Function IsSecondaryOption() As Boolean
         Return False
     End Function
-    Public Overrides Function UsaCAR_ESPC() As Boolean
+    Public Overrides Function UseFastFilter() As Boolean
         Return True
     End Function
-    Public Overrides Function GetPadraoCNSA(Optional espaços As Boolean = False) As String
+    Public Overrides Function BuildSearchName(Optional espaços As Boolean = False) As String
         Return StringResources.GetCachedString(1275701011)
     End Function
-    Public Overrides Function GetPadraoCART() As String
+    Public Overrides Function DataSourceType() As String
         Return StringResources.GetCachedString(1276649934)
     End Function
-    Public Overrides Function CART_TX_COD_ESPC() As String
+    Public Overrides Function GroupLevel() As String
         Return StringResources.GetCachedString(1276648305)
     End Function
     Public Overrides Sub SaveEntry(chave As String, descricao As String, conta As String, agencia As String, sequencia As Integer, ativo As Boolean, campo1 As String, campo2 As String, campo3 As String)
@@ -200,7 +200,7 @@ Public NotInheritable Class AccessKeyBuilder
         End If
     End Function
     Protected Overrides Sub ReadRecordState(ByRef codigo As Short, ByRef nome As String, ByRef nomeAbreviado As String, ByRef versao As Short, ByRef especie As String, ByRef tipo As DocumentKind)
-        ' Must stay equal to the value returned by TipoCNSA.
+        ' Must stay equal to the value returned by SourceKind.
         tipo = 33
         codigo = 33
         nome = StringResources.GetCachedString(1276963670)

@@ -25,41 +25,29 @@ Public NotInheritable Class AccessKeyGenerator
 
     End Function
 
-    Public Overrides ReadOnly Property Kind As DocumentKind
-        Get
-            Return DocumentKind.Santander
-        End Get
-    End Property
+    Public Overrides Function SourceKind() As DocumentKind
+        Return DocumentKind.Santander
+    End Function
 
-    Public Overrides ReadOnly Property BankCode(Optional ByVal withDigit As Boolean = False) As String
-        Get
-            Return StringResources.GetCachedString(1276601643)
-        End Get
-    End Property
+    Public Overrides Function BuildSearchName(Optional ByVal withDigit As Boolean = False) As String
+        Return StringResources.GetCachedString(1276601643)
+    End Function
 
-    Public Overrides ReadOnly Property AcceptsWallet5 As Boolean
-        Get
-            Return True
-        End Get
-    End Property
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Return True
+    End Function
 
-    Public Overrides ReadOnly Property AcceptsWallet7 As Boolean
-        Get
-            Return False
-        End Get
-    End Property
+    Public Overrides Function UseFastFilter() As Boolean
+        Return False
+    End Function
 
-    Public Overrides ReadOnly Property Wallet5Code As String
-        Get
-            Return StringResources.GetCachedString(1276382147)
-        End Get
-    End Property
+    Public Overrides Function DataSourceType() As String
+        Return StringResources.GetCachedString(1276382147)
+    End Function
 
-    Public Overrides ReadOnly Property Wallet7Code As String
-        Get
-            Return StringResources.GetCachedString(1276382189)
-        End Get
-    End Property
+    Public Overrides Function GroupLevel() As String
+        Return StringResources.GetCachedString(1276382189)
+    End Function
 
     ''' <summary>
     ''' Trims the wallet code and document number. Each one longer than 2 characters loses its last

@@ -19,19 +19,19 @@ Public NotInheritable Class BankSlip
         Return StringResources.GetCachedString(1275685824)
     End Function
 
-    Public Overrides Function GetKind() As DocumentKind
+    Public Overrides Function SourceKind() As DocumentKind
         Return DocumentKind.Standard
     End Function
 
-    Public Overrides Function BankCode(Optional ByVal Com_Digito As Boolean = False) As String
+    Public Overrides Function BuildSearchName(Optional ByVal Com_Digito As Boolean = False) As String
         Return StringResources.GetCachedString(1276601643)
     End Function
 
-    Public Overrides Function GetLength() As String
+    Public Overrides Function DataSourceType() As String
         Return (30)
     End Function
 
-    Public Overrides Function GetSize() As String
+    Public Overrides Function GroupLevel() As String
         Return (20)
     End Function
 
@@ -39,7 +39,7 @@ Public NotInheritable Class BankSlip
         Return False
     End Function
 
-    Public Overrides Function IsPrimaryOption() As Boolean
+    Public Overrides Function UseFastFilter() As Boolean
         Return True
     End Function
 

@@ -16,27 +16,27 @@ Public NotInheritable Class BankSlip2
         Return StringResources.GetCachedString(1275685180)
     End Function
 
-    Public Overrides Function GetDocumentKind() As DocumentKind
+    Public Overrides Function SourceKind() As DocumentKind
         Return DocumentKind.Unibanco
     End Function
 
-    Public Overrides Function GetBankCode(Optional ByVal formatted As Boolean = False) As String
+    Public Overrides Function BuildSearchName(Optional ByVal formatted As Boolean = False) As String
         Return StringResources.GetCachedString(1275685150)
     End Function
 
-    Public Overrides Function GetLayoutName() As String
+    Public Overrides Function DataSourceType() As String
         Return StringResources.GetCachedString(1275685198)
     End Function
 
-    Public Overrides Function GetDocumentTitle() As String
+    Public Overrides Function GroupLevel() As String
         Return StringResources.GetCachedString(1275685204)
     End Function
 
-    Public Overrides Function Registrar() As Boolean
+    Public Overrides Function IsSecondaryOption() As Boolean
         Return True
     End Function
 
-    Public Overrides Function HasAlternateLayout() As Boolean
+    Public Overrides Function UseFastFilter() As Boolean
         Return False
     End Function
 

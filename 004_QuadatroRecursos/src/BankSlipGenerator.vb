@@ -19,27 +19,27 @@ Public NotInheritable Class BankSlipGenerator
         Return "IXBERA"
     End Function
 
-    Public Overrides Function GetKind() As DocumentKind
+    Public Overrides Function SourceKind() As DocumentKind
         Return DocumentKind.Bank237
     End Function
 
-    Public Overrides Function HasRemittanceFile() As Boolean
+    Public Overrides Function IsSecondaryOption() As Boolean
         Return False
     End Function
 
-    Public Overrides Function HasReturnFile() As Boolean
+    Public Overrides Function UseFastFilter() As Boolean
         Return True
     End Function
 
-    Public Overrides Function GetDescription(Optional ByVal blnAbreviado As Boolean = False) As String
+    Public Overrides Function BuildSearchName(Optional ByVal blnAbreviado As Boolean = False) As String
         Return StringResources.GetCachedString(1275685291)
     End Function
 
-    Public Overrides Function GetPrefix() As String
+    Public Overrides Function DataSourceType() As String
         Return StringResources.GetCachedString(1276382147)
     End Function
 
-    Public Overrides Function GetSuffix() As String
+    Public Overrides Function GroupLevel() As String
         Return StringResources.GetCachedString(1276382189)
     End Function
 

@@ -37,34 +37,34 @@ Public NotInheritable Class BankSlipLayout
         Return StringResources.GetCachedString(1275688499)
     End Function
 
-    Public Overrides Function CodigoCNAB() As DocumentKind
+    Public Overrides Function SourceKind() As DocumentKind
         Return DocumentKind.Itau
     End Function
 
-    Public Overrides Function NovoCodigoCarteira(Optional ByVal bImpressao As Boolean = False) As String
+    Public Overrides Function BuildSearchName(Optional ByVal bImpressao As Boolean = False) As String
 
         ' Printing uses a different wallet code from the one written to the file.
         If bImpressao Then
-            NovoCodigoCarteira = StringResources.GetCachedString(1275688455)
+            BuildSearchName = StringResources.GetCachedString(1275688455)
         Else
-            NovoCodigoCarteira = StringResources.GetCachedString(1275688538)
+            BuildSearchName = StringResources.GetCachedString(1275688538)
         End If
 
     End Function
 
-    Public Overrides Function NumeroDeDias() As String
+    Public Overrides Function DataSourceType() As String
         Return StringResources.GetCachedString(1276382147)
     End Function
 
-    Public Overrides Function NumeroDeDiasNaPosicao() As String
+    Public Overrides Function GroupLevel() As String
         Return StringResources.GetCachedString(1276382202)
     End Function
 
-    Public Overrides Function CarteiraHSBC_240() As Boolean
+    Public Overrides Function IsSecondaryOption() As Boolean
         Return True
     End Function
 
-    Public Overrides Function NumeroDeDiasNaPosicaoValido() As Boolean
+    Public Overrides Function UseFastFilter() As Boolean
         Return True
     End Function
 
@@ -328,7 +328,7 @@ Public NotInheritable Class BankSlipLayout
 
     Protected Overrides Sub ReadRecordState(ByRef shtCodigoBanco As Short, ByRef strRegistro As String, ByRef strEspacoUsoFebraban As String, ByRef shtVersaoLayoutLote As Short, ByRef strTipoOperacao As String, ByRef curSpace1 As DocumentKind)
         curSpace1 = DocumentKind.Itau
-        ' Fixed batch header values. Bank code 341 goes with DocumentKind.Itau, which CodigoCNAB
+        ' Fixed batch header values. Bank code 341 goes with DocumentKind.Itau, which SourceKind
         ' also returns.
         shtCodigoBanco = 341
         strRegistro = StringResources.GetCachedString(1276963670)

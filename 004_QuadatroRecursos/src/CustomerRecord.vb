@@ -8,8 +8,8 @@ Imports Microsoft.VisualBasic.CompilerServices
 ''' differs from what was set.
 ''' </summary>
 Public NotInheritable Class CustomerRecord
-    Public Event TipoAntesAlterar As FieldsChangedHandler
-    Public Event TipoAlterado As RecordChangedHandler
+    Public Event FieldsChanged As FieldsChangedHandler
+    Public Event RecordChanged As RecordChangedHandler
 
     Private _ParcelNumber As Integer
     Private _ParcelCount As Integer
@@ -378,7 +378,7 @@ Public NotInheritable Class CustomerRecord
     ''' </summary>
     Public Sub ClearRecord()
         _StatusMessage = StringResources.GetCachedString(1275682683)
-        RaiseEvent TipoAlterado(_Number, _Variant, _RegistrationCode, _Installments, _StatusMessage, _RecordKind)
+        RaiseEvent RecordChanged(_Number, _Variant, _RegistrationCode, _Installments, _StatusMessage, _RecordKind)
         _SearchName = StringResources.GetCachedString(1276601643)
         _BankName = StringResources.GetCachedString(1276851941)
         _Agency = StringResources.GetCachedString(1276967419)
@@ -436,7 +436,7 @@ Public NotInheritable Class CustomerRecord
     ''' it is at this moment.
     ''' </summary>
     Public Sub NotifyFieldsChanged(ByRef searchCode As String, ByRef description As String, ByRef extra As String)
-        RaiseEvent TipoAntesAlterar(searchCode, description, extra, _SourceKey)
+        RaiseEvent FieldsChanged(searchCode, description, extra, _SourceKey)
         _LastSearchCode = searchCode
         _LastAmount = Numeros.ValBigInt(CStr(_Sequencial))
     End Sub

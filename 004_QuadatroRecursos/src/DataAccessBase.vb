@@ -13,17 +13,29 @@ Partial Public MustInherit Class DataAccessBase 'This class must be inheritabled
     Public MustOverride Function GetSourceName() As String
 
     ''' <summary>
+    ''' What each bank's class tells about itself (its subclasses override these): the bank, its
+    ''' name or code (abbreviated or not), the file and batch layout versions written to the headers,
+    ''' and whether the fast writer is used (SwitchWriters).
+    ''' </summary>
+    Public MustOverride Function SourceKind() As DocumentKind
+    Public MustOverride Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+    Public MustOverride Function DataSourceType() As String
+    Public MustOverride Function GroupLevel() As String
+    Public MustOverride Function IsSecondaryOption() As Boolean
+    Public MustOverride Function UseFastFilter() As Boolean
+
+    ''' <summary>
     ''' These overrides are bound through Handles to whichever writer instance is current. While its
     ''' field is Nothing, they receive nothing.
     ''' </summary>
-    Protected MustOverride Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String) Handles FilterWindow.CodeResolving
-    Protected MustOverride Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String) Handles FilterWindow.FieldParsing
+    Protected MustOverride Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String) Handles FilterWindow.FieldParsing
+    Protected MustOverride Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String) Handles FilterWindow.CodeResolving
     Protected MustOverride Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double) Handles FilterWindow.LineFormatting
-    Protected MustOverride Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String) Handles FastFilterWindow.CodeLookup
-    Protected MustOverride Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String) Handles FastFilterWindow.FieldSplit
+    Protected MustOverride Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String) Handles FastFilterWindow.FieldSplit
+    Protected MustOverride Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String) Handles FastFilterWindow.CodeLookup
     Protected MustOverride Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double) Handles FastFilterWindow.FormatRequest
-    Protected MustOverride Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind) Handles PreviewDocument.FieldHandler
-    Protected MustOverride Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String) Handles PreviewDocument.TextHandler
+    Protected MustOverride Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind) Handles PreviewDocument.FieldTransform
+    Protected MustOverride Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String) Handles PreviewDocument.TextTransform
 
     ''' <summary>
     ''' The fast writer is chosen only when both the caller and UseFastFilter() agree. Every call

@@ -13,41 +13,29 @@ Public NotInheritable Class PaymentSlip
 		Return StringResources.GetCachedString(1275701178)
 	End Function
 
-	Public Overrides ReadOnly Property Kind As DocumentKind
-		Get
-			Return DocumentKind.Safra
-		End Get
-	End Property
+	Public Overrides Function SourceKind() As DocumentKind
+		Return DocumentKind.Safra
+	End Function
 
-	Public Overrides ReadOnly Property UsesAgreementCode As Boolean
-		Get
-			Return False
-		End Get
-	End Property
+	Public Overrides Function IsSecondaryOption() As Boolean
+		Return False
+	End Function
 
-	Public Overrides ReadOnly Property UsesCheckDigit As Boolean
-		Get
-			Return True
-		End Get
-	End Property
+	Public Overrides Function UseFastFilter() As Boolean
+		Return True
+	End Function
 
-	Public Overrides ReadOnly Property Title(Optional ByVal abbreviated As Boolean = False) As String
-		Get
-			Return StringResources.GetCachedString(1275701126)
-		End Get
-	End Property
+	Public Overrides Function BuildSearchName(Optional ByVal abbreviated As Boolean = False) As String
+		Return StringResources.GetCachedString(1275701126)
+	End Function
 
-	Public Overrides ReadOnly Property CollectionType As String
-		Get
-			Return StringResources.GetCachedString(1276649934)
-		End Get
-	End Property
+	Public Overrides Function DataSourceType() As String
+		Return StringResources.GetCachedString(1276649934)
+	End Function
 
-	Public Overrides ReadOnly Property WalletCode As String
-		Get
-			Return StringResources.GetCachedString(1276648305)
-		End Get
-	End Property
+	Public Overrides Function GroupLevel() As String
+		Return StringResources.GetCachedString(1276648305)
+	End Function
 
 	Public Overrides Sub SaveEntry(ByVal path As String, ByVal header As String, ByVal detail As String, ByVal trailer As String, ByVal count As Integer, ByVal append As Boolean, ByVal bankCode As String, ByVal agency As String, ByVal account As String)
 		MyBase.SaveEntry(path, header, detail, trailer, count, append, bankCode, agency, account)

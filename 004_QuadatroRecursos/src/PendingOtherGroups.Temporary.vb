@@ -4,11 +4,6 @@
 ' only fail (NotSupportedException): they stand for code that is not in the build yet. Classes
 ' marked 'no class in the sources' are named by the dispatcher but exist in no group.
 
-' --- AccountForm (group 3)
-Partial Public Class AccountForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- AddressForm (group 7)
 Partial Public Class AddressForm
     Inherits System.Windows.Forms.Form
@@ -132,16 +127,6 @@ End Class
 
 ' --- ConsultationForm (group 8)
 Partial Public Class ConsultationForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ContractForm (group 3)
-Partial Public Class ContractForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ContractForm2 (group 3)
-Partial Public Class ContractForm2
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -551,11 +536,6 @@ Partial Public Class QueryForm7
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- QueryForm8 (group 3)
-Partial Public Class QueryForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- QueryForm9 (group 6)
 Partial Public Class QueryForm9
     Inherits System.Windows.Forms.Form
@@ -583,11 +563,6 @@ End Class
 
 ' --- QueryPrintForm (group 6)
 Partial Public Class QueryPrintForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RateCalculatorForm (group 3)
-Partial Public Class RateCalculatorForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1208,69 +1183,6 @@ Partial Public Class TimeEntryForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- AccountingRules (group 3)
-Partial Public NotInheritable Class AccountingRules
-    Public Shared Function ApplyItemStatusChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyItemStatusChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function ApplyPendingChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyPendingChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function ApplyUnitStatusChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyUnitStatusChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function BuildNameListFromRecords(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.BuildNameListFromRecords: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultUnitCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultUnitCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultUnitName(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultUnitName: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsActiveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsActiveRecord: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelA(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelA: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelB(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelB: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelC(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelC: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelD(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelD: group 3 not in the build yet")
-    End Function
-    Public Shared Function RebuildEntryLog(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RebuildEntryLog: group 3 not in the build yet")
-    End Function
-    Public Shared Function RunDataSync(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RunDataSync: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- BillingCalculator (group 3)
-Partial Public NotInheritable Class BillingCalculator
-    Public Shared Function CheckDebtStatus(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.CheckDebtStatus: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- InstallmentData (group 3)
-Partial Public NotInheritable Class InstallmentData
-    Public Shared Function GetConfiguredMonths(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetConfiguredMonths: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetMaxSequenceNumber(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetMaxSequenceNumber: group 3 not in the build yet")
-    End Function
-End Class
-
 ' --- PriceRecalculator (group 4)
 Partial Public NotInheritable Class PriceRecalculator
     Public Shared Function RecalculateAll(ParamArray args() As Object) As Object
@@ -1317,3 +1229,192 @@ Partial Public NotInheritable Class ReportBuilder2
     End Function
 End Class
 
+' --- AccessKeyBuilder (group 2)
+Partial Public NotInheritable Class AccessKeyBuilder
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyBuilder.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyBuilder.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyBuilder.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- AccessKeyGenerator (group 2)
+Partial Public NotInheritable Class AccessKeyGenerator
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyGenerator.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyGenerator.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyGenerator.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- FiscalTextWriter (group 2): nested types group 3 names (AccountingRules.8/.9)
+Partial Public NotInheritable Class FiscalTextWriter
+    Public Structure Document
+        Public Totals As Object
+    End Structure
+    Public Enum PaymentMethod
+        [None] = 0
+    End Enum
+End Class
+
+' --- QuoteLine (group 4, SelectionForm.13.vb)
+Public Structure QuoteLine
+    Public IsActive As Boolean
+    Public Description As String
+    Public UnitPrice As Decimal
+    Public Discount As Decimal
+    Public Function GetSubtotal() As Decimal
+        Throw New NotSupportedException("QuoteLine.GetSubtotal: group 4 not in the build yet")
+    End Function
+End Structure
+
+' --- ReportExporter2 (group 5)
+Public NotInheritable Class ReportExporter2
+    Public Function FillComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.FillComboBox: group 5 not in the build yet")
+    End Function
+    Public Function FormatCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.FormatCode: group 5 not in the build yet")
+    End Function
+    Public Function GenerateReportFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.GenerateReportFile: group 5 not in the build yet")
+    End Function
+    Public Function ShowPopupAndCopy(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.ShowPopupAndCopy: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetLabelForCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.GetLabelForCode: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportFileWriter2 (group 5): events DataAccessBase handles (Public here; Private in ReportFileWriter2.vb)
+Public NotInheritable Class ReportFileWriter2
+    Public Event Configuring(ByRef sNomeBanco As String, ByRef iBanco As DocumentKind)
+    Public Event CodeResolving(ByVal sTexto As String, ByVal bTestaModalidade As Boolean, ByRef sRetorno As String)
+    Public Event LineFormatting(ByVal sCodigoBeneficiario As String, ByVal sNossoNumero As String, ByVal bTestaModalidade As Boolean, ByVal iCarteira As Short, ByRef sRetorno As String, ByVal sCarteira As String, ByVal sAgencia As String, ByVal sConta As String, ByVal dNumeroDocumento As Double)
+    Public Event FieldParsing(ByVal sLinha As String, ByVal sNossoNumero As String, ByRef sValor As String, ByRef sObservacao As String)
+    Public Function OpenFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.OpenFile: group 5 not in the build yet")
+    End Function
+    Public Function WriteHeader(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteHeader: group 5 not in the build yet")
+    End Function
+    Public Function WriteEntry(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteEntry: group 5 not in the build yet")
+    End Function
+    Public Function WriteItem(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteItem: group 5 not in the build yet")
+    End Function
+    Public Function WriteAddressRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteAddressRecord: group 5 not in the build yet")
+    End Function
+    Public Function WriteRemark(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteRemark: group 5 not in the build yet")
+    End Function
+    Public Function WriteSupplement(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteSupplement: group 5 not in the build yet")
+    End Function
+    Public Function WriteSummary(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteSummary: group 5 not in the build yet")
+    End Function
+    Public Function WriteFooter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteFooter: group 5 not in the build yet")
+    End Function
+    Public Function CloseFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.CloseFile: group 5 not in the build yet")
+    End Function
+    Public Function ReadFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.ReadFile: group 5 not in the build yet")
+    End Function
+    Public Function IsValidFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
+    End Function
+End Class

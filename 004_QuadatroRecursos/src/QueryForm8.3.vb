@@ -87,14 +87,14 @@ Partial Public NotInheritable Class QueryForm8
         FormStateHelpers.ApplyQueryStatusStyle(Me, CType(1, NORRARA.Visual.SituacaoConsultas))
         GetExportCheck.Checked = False
         GetExportCheck.Visible = False
-        _lookupCheckBox.Visible = False
+        LookupCheckBox.Visible = False
         GetActiveOnlyCheck.Visible = True
         GetPeriodLabel2.Visible = False
         GetNotesTextBox.Visible = False
         GetObservationTextBox.Visible = False
-        _allRadio.Visible = False
-        _inactiveRadio.Visible = False
-        _activeRadio.Visible = False
+        FirstRadioButton.Visible = False
+        ThirdRadioButton.Visible = False
+        SecondRadioButton.Visible = False
         GetRadioGroupLabel.Visible = False
         GetPeriodLabel2.Visible = False
         GetNotesTextBox.Visible = False
@@ -105,24 +105,24 @@ Partial Public NotInheritable Class QueryForm8
         UpdateDateRange(GetShowDetailsCheck, New EventArgs())
         GetShowDetailsCheck.Text = StringResources.GetCachedString(1277031088)
         ' Case 9 replaces this label text, so it is restored here for every other type.
-        _periodLabel2.Text = StringResources.GetCachedString(1277008879)
-        _periodLabel2.Visible = False
-        _endDatePicker.Visible = False
-        _endDatePicker2.Visible = False
+        PeriodLabel.Text = StringResources.GetCachedString(1277008879)
+        PeriodLabel.Visible = False
+        StartDatePicker.Visible = False
+        EndDatePicker.Visible = False
         ' Case 9 switches both pickers to a custom format. Without this reset, the custom format
         ' would stay after leaving type 9.
-        _endDatePicker.Format = DateTimePickerFormat.Short
-        _endDatePicker2.Format = DateTimePickerFormat.Short
-        _selectAllCheck.Visible = False
-        _includeCheckBox.Visible = False
-        _activeCheckBox.Visible = False
-        _orderComboBox.Visible = False
-        _filterLabel2.Visible = False
-        _fieldLabel.Visible = False
-        _groupComboBox.Visible = False
-        _criteriaLabel.Visible = False
-        _fieldComboBox.Visible = False
-        _hintLabel.Visible = False
+        StartDatePicker.Format = DateTimePickerFormat.Short
+        EndDatePicker.Format = DateTimePickerFormat.Short
+        SelectAllCheckBox.Visible = False
+        IncludeCheckBox.Visible = False
+        ActiveCheckBox.Visible = False
+        FilterComboBox.Visible = False
+        FilterLabel.Visible = False
+        FieldLabel.Visible = False
+        TypeComboBox.Visible = False
+        CriteriaLabel.Visible = False
+        FieldComboBox.Visible = False
+        HintLabel.Visible = False
         ' Val reads only a leading number, so non-numeric text counts as 0 and gets the type 0
         ' setup. Numbers outside 0 to 9 match no case and leave every optional control hidden.
         Select Case Val(GetStatusComboBox.Text)
@@ -133,12 +133,12 @@ Partial Public NotInheritable Class QueryForm8
                 GetResultsList.Items.Add(StringResources.GetCachedString(1277033519), StringResources.GetCachedString(1276825645), String.Empty)
                 GetResultsList.Items.Add(StringResources.GetCachedString(1277033487), StringResources.GetCachedString(1277031003), String.Empty)
                 GetResultsList.Items.Add(StringResources.GetCachedString(1277033579), StringResources.GetCachedString(1277033549), String.Empty)
-                _activeCheckBox.Visible = True
+                ActiveCheckBox.Visible = True
                 GetExportCheck.Visible = True
-                _lookupCheckBox.Visible = True
-                _includeCheckBox.Visible = True
-                _selectAllCheck.Visible = True
-                _selectAllCheck.Text = StringResources.GetCachedString(1277033912)
+                LookupCheckBox.Visible = True
+                IncludeCheckBox.Visible = True
+                SelectAllCheckBox.Visible = True
+                SelectAllCheckBox.Text = StringResources.GetCachedString(1277033912)
             Case 1
                 GetResultsList.Items.Add(StringResources.GetCachedString(1277033877), StringResources.GetCachedString(1277034260), String.Empty)
                 GetResultsList.Items.Add(StringResources.GetCachedString(1276910658), StringResources.GetCachedString(1277033658), String.Empty)
@@ -146,24 +146,24 @@ Partial Public NotInheritable Class QueryForm8
                 GetResultsList.Items.Add(StringResources.GetCachedString(1276909940), StringResources.GetCachedString(1276825645), String.Empty)
                 GetResultsList.Items.Add(StringResources.GetCachedString(1276909906), StringResources.GetCachedString(1277031003), String.Empty)
                 GetResultsList.Items.Add(StringResources.GetCachedString(1277033788), StringResources.GetCachedString(1277033549), String.Empty)
-                _selectAllCheck.Visible = True
-                _selectAllCheck.Text = StringResources.GetCachedString(1277031384)
+                SelectAllCheckBox.Visible = True
+                SelectAllCheckBox.Text = StringResources.GetCachedString(1277031384)
                 ' The box is only ever checked here, never cleared, so with any other setting it
                 ' keeps its earlier state.
                 If AppSession.Session.FeatureFlags.GetSetting() = StringResources.GetCachedString(1276653393) Then
-                    _selectAllCheck.Checked = True
+                    SelectAllCheckBox.Checked = True
                 End If
             Case 2
                 GetResultsList.Items.Add(StringResources.GetCachedString(1277033756), StringResources.GetCachedString(1277033846), String.Empty)
                 GetResultsList.Items.Add(StringResources.GetCachedString(1277033123), StringResources.GetCachedString(1277033141), String.Empty)
                 GetResultsList.Items.Add(StringResources.GetCachedString(1277033188), StringResources.GetCachedString(1277033214), String.Empty)
-                _orderComboBox.Visible = True
-                _filterLabel2.Visible = True
-                _fieldLabel.Visible = True
-                _groupComboBox.Visible = True
-                _criteriaLabel.Visible = True
-                _fieldComboBox.Visible = True
-                _hintLabel.Visible = True
+                FilterComboBox.Visible = True
+                FilterLabel.Visible = True
+                FieldLabel.Visible = True
+                TypeComboBox.Visible = True
+                CriteriaLabel.Visible = True
+                FieldComboBox.Visible = True
+                HintLabel.Visible = True
             ' Type 3 adds no report columns, so the list stays empty.
             Case 3
                 FormStateHelpers.ApplyQueryStatusStyle(Me, CType(0, NORRARA.Visual.SituacaoConsultas))
@@ -177,9 +177,9 @@ Partial Public NotInheritable Class QueryForm8
                 GetPeriodLabel2.Visible = True
                 GetNotesTextBox.Visible = True
                 GetObservationTextBox.Visible = True
-                _allRadio.Visible = True
-                _inactiveRadio.Visible = True
-                _activeRadio.Visible = True
+                FirstRadioButton.Visible = True
+                ThirdRadioButton.Visible = True
+                SecondRadioButton.Visible = True
                 GetRadioGroupLabel.Visible = True
                 ' Clear the check after hiding it and recompute, so the second start picker is
                 ' hidden as well.
@@ -208,22 +208,22 @@ Partial Public NotInheritable Class QueryForm8
                 GetResultsList.Items.Add(StringResources.GetCachedString(1276909940), StringResources.GetCachedString(1276825645), String.Empty)
                 GetResultsList.Items.Add(StringResources.GetCachedString(1276909906), StringResources.GetCachedString(1277031003), String.Empty)
                 GetResultsList.Items.Add(StringResources.GetCachedString(1277033788), StringResources.GetCachedString(1277033549), String.Empty)
-                _periodLabel2.Visible = True
-                _endDatePicker.Visible = True
-                _endDatePicker2.Visible = True
+                PeriodLabel.Visible = True
+                StartDatePicker.Visible = True
+                EndDatePicker.Visible = True
                 GetShowDetailsCheck.Visible = False
                 GetShowDetailsCheck.Checked = False
                 UpdateDateRange(GetShowDetailsCheck, New EventArgs())
-                _fieldLabel.Visible = True
-                _groupComboBox.Visible = True
-                _criteriaLabel.Visible = True
-                _fieldComboBox.Visible = True
-                _hintLabel.Visible = True
+                FieldLabel.Visible = True
+                TypeComboBox.Visible = True
+                CriteriaLabel.Visible = True
+                FieldComboBox.Visible = True
+                HintLabel.Visible = True
             ' Types 7 and 8 get the date range but no report columns.
             Case 7, 8
-                _periodLabel2.Visible = True
-                _endDatePicker.Visible = True
-                _endDatePicker2.Visible = True
+                PeriodLabel.Visible = True
+                StartDatePicker.Visible = True
+                EndDatePicker.Visible = True
                 GetShowDetailsCheck.Visible = False
                 GetShowDetailsCheck.Checked = False
                 UpdateDateRange(GetShowDetailsCheck, New EventArgs())
@@ -237,22 +237,22 @@ Partial Public NotInheritable Class QueryForm8
                 GetResultsList.Items.Add(StringResources.GetCachedString(1277033788), StringResources.GetCachedString(1277033549), String.Empty)
                 ' Type 9 is the only type that changes the period label and the picker format.
                 ' Both are reset at the top for the other types.
-                _periodLabel2.Text = StringResources.GetCachedString(1277033316)
-                _periodLabel2.Visible = True
-                _endDatePicker.Visible = True
-                _endDatePicker2.Visible = True
-                _endDatePicker.Format = DateTimePickerFormat.Custom
-                _endDatePicker.CustomFormat = StringResources.GetCachedString(1277007637)
-                _endDatePicker2.Format = DateTimePickerFormat.Custom
-                _endDatePicker2.CustomFormat = StringResources.GetCachedString(1277007637)
+                PeriodLabel.Text = StringResources.GetCachedString(1277033316)
+                PeriodLabel.Visible = True
+                StartDatePicker.Visible = True
+                EndDatePicker.Visible = True
+                StartDatePicker.Format = DateTimePickerFormat.Custom
+                StartDatePicker.CustomFormat = StringResources.GetCachedString(1277007637)
+                EndDatePicker.Format = DateTimePickerFormat.Custom
+                EndDatePicker.CustomFormat = StringResources.GetCachedString(1277007637)
                 GetShowDetailsCheck.Visible = False
                 GetShowDetailsCheck.Checked = False
                 UpdateDateRange(GetShowDetailsCheck, New EventArgs())
-                _fieldLabel.Visible = True
-                _groupComboBox.Visible = True
-                _criteriaLabel.Visible = True
-                _fieldComboBox.Visible = True
-                _hintLabel.Visible = True
+                FieldLabel.Visible = True
+                TypeComboBox.Visible = True
+                CriteriaLabel.Visible = True
+                FieldComboBox.Visible = True
+                HintLabel.Visible = True
         End Select
         ' Every column starts checked after the list is rebuilt.
         GetResultsList.CheckAll(True)

@@ -156,10 +156,6 @@ Partial Public NotInheritable Class QueryForm8
     ''' Only single quotes are doubled, so a value can sit inside a quoted SQL literal. Nothing else
     ''' is changed.
     ''' </summary>
-    Private Shared Function EscapeSqlText(ByVal value As String) As String
-        Return Replace(value, "'", "''")
-    End Function
-
     Private Sub PrintReport()
 
         Dim statusFilter As String

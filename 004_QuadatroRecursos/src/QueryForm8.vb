@@ -11,71 +11,8 @@ Partial Public NotInheritable Class QueryForm8
     Private _components As System.ComponentModel.IContainer
 
     Public HelpTooltip As System.Windows.Forms.ToolTip
-    ''' <summary>
-    ''' Assigning a different instance to a WithEvents field detaches its Handles handlers from the
-    ''' old object and attaches them to the new one.
-    ''' </summary>
-    Friend WithEvents _searchButton As System.Windows.Forms.Button
-    Friend WithEvents _activeOnlyCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _showDetailsCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _exportCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _codeTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _codeLookupButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _nameTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _descriptionTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _descriptionLookupButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _startCodeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _endCodeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _endLookupButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _filterTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _statusComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _statusColumn As System.Windows.Forms.ColumnHeader
-    Friend WithEvents _resultsList As NORRARA.Visual.ListView
-    Friend WithEvents _cityTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _stateTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _startDatePicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _observationTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _notesTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _resultsGrid As NORRARA.Visual.FlexGrid
-    Friend WithEvents _countLabel As System.Windows.Forms.Label
-    Friend WithEvents _viewButton As NORRARA.Visual.ButtonVisualizar
-    Friend WithEvents _queryButton As NORRARA.Visual.ButtonConsultar
-    Friend WithEvents _closeButton As NORRARA.Visual.ButtonFechar
-    Friend WithEvents _periodGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _periodLabel As System.Windows.Forms.Label
-    Friend WithEvents _clearLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _startLabel As System.Windows.Forms.Label
-    Friend WithEvents _endLabel As System.Windows.Forms.Label
-    Friend WithEvents _reportLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _helpLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _summaryLabel As System.Windows.Forms.Label
-    Friend WithEvents _filterLabel As System.Windows.Forms.Label
-    Friend WithEvents _endDatePicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _endDatePicker2 As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _periodLabel2 As System.Windows.Forms.Label
-    Friend WithEvents _selectAllCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _includeCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _activeCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _filterLabel2 As System.Windows.Forms.Label
-    Friend WithEvents _orderComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _optionsPanel As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents _groupComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _criteriaGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents _criteriaLabel As System.Windows.Forms.Label
-    Friend WithEvents _fieldComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _fieldLabel As System.Windows.Forms.Label
-    Friend WithEvents _layoutPanel As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents _hintLabel As System.Windows.Forms.Label
-    Friend WithEvents _printButton As System.Windows.Forms.Button
-    Friend WithEvents _lookupCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _codeTextBox2 As System.Windows.Forms.TextBox
-    Friend WithEvents _quickSearchButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _nameTextBox2 As NORRARA.Visual.TextBox
-    Friend WithEvents _helpLinkLabel2 As NORRARA.Visual.LinkLabel
-    Friend WithEvents _allRadio As RadioButton
-    Friend WithEvents _activeRadio As RadioButton
-    Friend WithEvents _inactiveRadio As RadioButton
-    Friend WithEvents _printMode As NORRARA.Visual.ModosImpressao
+    ' The controls are declared beside InitializeComponent, in QueryForm8.2.vb.
+    Friend _printMode As NORRARA.Visual.ModosImpressao
 
     ''' <summary>
     ''' Both flags start as False and the viewer starts as Nothing until code in this class sets
