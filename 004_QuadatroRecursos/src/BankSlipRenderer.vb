@@ -89,6 +89,15 @@ Partial Public NotInheritable Class BankSlipRenderer
   End Function
 
   ''' <summary>
+  ''' The PDF document being drawn (the drawing pieces reach it under this name).
+  ''' </summary>
+  Private ReadOnly Property PdfCreator() As PDFCreator
+    Get
+      Return PdfDocument
+    End Get
+  End Property
+
+  ''' <summary>
   ''' Indica a quantidade de registros impressos em cada página.
   ''' </summary>
   Public Function GetRowsPerPage() As Integer

@@ -7,7 +7,7 @@ Imports Microsoft.VisualBasic.CompilerServices
 ''' notice text. Several getters upper-case or trim on read, so callers may get back a value that
 ''' differs from what was set.
 ''' </summary>
-Public NotInheritable Class CustomerRecord
+Partial Public NotInheritable Class CustomerRecord
     Public Event FieldsChanged As FieldsChangedHandler
     Public Event RecordChanged As RecordChangedHandler
 
