@@ -30,6 +30,7 @@ Partial Public NotInheritable Class QueryForm8
     <System.Diagnostics.DebuggerNonUserCode()> _
     Public Sub New()
         InitializeComponent()
+        InitializeExtraControls()
     End Sub
 
     'Descartar substituições de formulário para limpar a lista de componentes.
