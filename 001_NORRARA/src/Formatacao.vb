@@ -432,6 +432,17 @@ Public NotInheritable Class Formatacao
     End Function
 
     ''' <summary>
+    ''' Formats a date read from a record set (a Date or its text); the name 004's finance screens
+    ''' use for Formata_Data.
+    ''' </summary>
+    Public Shared Function FormataData(ByVal Data As Object, Optional ByVal Tipo As FormatoDatas = FormatoDatas.Padrao) As String
+        If TypeOf Data Is Date Then
+            Return Formata_Data(CDate(Data), Tipo)
+        End If
+        Return Formata_Data(CStr(Data), Tipo)
+    End Function
+
+    ''' <summary>
     ''' Formata a data de acordo com cada tipo de formatação.
     ''' </summary>
     ''' <param name="Data">Data que será formatada.</param>
@@ -1487,6 +1498,10 @@ Public NotInheritable Class Formatacao
         FormatoDecimalSQL = Japones
         AAAA_MM_DD = Japones
         Completa = DataLonga
+        ' Names 004's finance screens use (group 3): day/month/year.
+        DDMMAAAA = Brasil
+        DD_MM_AAAA = Brasil
+        DiaMesAno = Brasil
     End Enum
 
 End Class

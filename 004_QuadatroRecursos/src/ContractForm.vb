@@ -1002,7 +1002,7 @@ Public NotInheritable Class ContractForm
         If NORRARA.Arquivos.DialogoAbrirArquivo(fileName, StringResources.GetCachedString(1276515986), "", StringResources.GetCachedString(1276516053)) Then
             If (Trim(fileName) <> "") Then
                 If NORRARA.Arquivos.ArquivoExiste(fileName, False) Then
-                    record.SourcePath = fileName
+                    record.FilePath = fileName
                     record.Code = CStr(Val(Me.MainCodeBox.Text))
                     record.Content = NORRARA.Arquivos.LerArquivoBinario(fileName, True, "", False)
                     record.Date = Today

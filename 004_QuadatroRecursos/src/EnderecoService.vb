@@ -14,6 +14,37 @@ Public NotInheritable Class EnderecoService
 		FilialMatriz = 3
 		Item = 4
 		TodosSeguro = 5
+		' More kinds the program names (added with group 3); values continue the sequence.
+		Avalista = 6
+		Cadastro = 7
+		Cliente = 8
+		COLECAO = 9
+		Conta = 10
+		Contato = 11
+		Contrato = 12
+		Empresa = 13
+		Fornecedor = 14
+		ListarVeiculos = 15
+		Municipio = 16
+		OrdemServico = 17
+		Paciente = 18
+		PedidoExhibition = 19
+		PedidoNotebook = 20
+		Pessoa = 21
+		Propriedade = 22
+		pteEntrega = 23
+		Quadatro = 24
+		Recurso = 25
+		SemDataInicioFim = 26
+		SemTitulo = 27
+		TabelaPreco = 28
+		tb_com_sttnat = 29
+		teTodosEnderecos = 30
+		Tipo1 = 31
+		Titulo = 32
+		todosWercsFC = 33
+		Usuario_ContaEmpresa = 34
+		VpVersao = 35
 	End Enum
 
 	Public Enum TipoRegistro
@@ -29,6 +60,35 @@ Public NotInheritable Class EnderecoService
 		DocumentoCodigo = 9
 		DocumentoCodigoNumero = 10
 		Todos = 11
+		' More kinds the program names (added with group 3); values continue the sequence.
+		Busca_Cod_User = 12
+		Cobranca = 13
+		Codigo = 14
+		Comercial = 15
+		Completo = 16
+		desc_operacao = 17
+		ecPrincipalEntrega = 18
+		Endereco = 19
+		Entrega = 20
+		Exercicio = 21
+		Filtro = 22
+		IDProduto = 23
+		IDTabelaPreco = 24
+		Natureza = 25
+		Nome = 26
+		Normal = 27
+		numero = 28
+		Placa = 29
+		Preco = 30
+		PREFIXO = 31
+		Residencial = 32
+		seAtivo = 33
+		semCodigo = 34
+		SemInicial = 35
+		Tabela = 36
+		Tipo1 = 37
+		VpRelease = 38
+		xfReal = 39
 	End Enum
 
 	Private BaseDados As NORRARA.Dados.BaseDadosX = Nothing

@@ -30,6 +30,8 @@ Partial Public NotInheritable Class LicenseCatalog
         SNCAC = 17
         PIS_COFINS = 18
         Operador = 18
+        ' Named by AccountingRules.SendUnmatchedAlert (group 3), no tree node: the next number.
+        CreditoCliente01 = 19
     End Enum
 
 End Class

@@ -274,6 +274,7 @@ Public Enum RecordKind
     [Cst52] = 33
     [Cst54] = 34
     [Cst55] = 35
+    [New] = 36
 End Enum
 
 ''' <summary>Kind of an entry or of a service-invoice provider.</summary>

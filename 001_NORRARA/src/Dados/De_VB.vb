@@ -84,6 +84,9 @@ Namespace Dados
         Config
         ' Name 004 uses (added for 004).
         InsercaoRegistro = Gravar
+        ' Names 004's finance files use (group 3).
+        Informacao = Outros
+        Complemento = Outros
     End Enum
 
     Public Enum TiposMov
@@ -96,6 +99,11 @@ Namespace Dados
         bteGComMovRegistroAnterior = Anterior
         bteGComMovProximoRegistro = Proximo
         bteGComMovUltimoRegistro = Ultimo
+        ' Names 004's finance screens use (group 3).
+        mvPrimeiro = Primeiro
+        mvAnterior = Anterior
+        mvProximo = Proximo
+        mvUltimo = Ultimo
     End Enum
 End Namespace
 
@@ -176,6 +184,10 @@ Namespace Visual
         ' Page orientations 004 gives the print preview (added for 004).
         Portrait
         Landscape
+        ' Layouts 004's finance reports ask for (group 3).
+        Lista
+        UmaTabelaPorPagina
+        UmaTabelaPorPessoa
     End Enum
 
     Public Enum SituacaoConsultas
@@ -281,6 +293,10 @@ Namespace Visual
         dsBase = Texto
         BooleanNumerico = Check
         Perodo
+        ' Names 004's finance screens use (group 3): a code column, a free column, a hidden one.
+        tdCodigo = Texto
+        Auto = Texto
+        Hide = Bloqueado
     End Enum
 
     Public Enum TiposSaida
@@ -289,6 +305,8 @@ Namespace Visual
         ' Outputs 004 uses (added for 004).
         PDF
         Excel
+        ' Name 004's finance screens use (group 3): the output shown on screen.
+        Visualizar = Tela
     End Enum
 
     Public Enum enCalendarView

@@ -426,6 +426,17 @@ Namespace Dados
     ''' </summary>
     ''' <returns>DataTable objeto com dados do Recordset gerado.</returns>
     ''' <remarks></remarks>
+    ''' <summary>
+    ''' Names of the record set's fields, in order (004's finance rules test whether a field exists).
+    ''' </summary>
+    Public Function GetFields() As String()
+      Dim names(iFieldCount - 1) As String
+      For i As Short = 0 To CShort(iFieldCount - 1)
+        names(i) = FieldName(i)
+      Next
+      Return names
+    End Function
+
     Public Function GetDataTable() As DataTable
       Dim rdt As DataTable
       rdt = New DataTable

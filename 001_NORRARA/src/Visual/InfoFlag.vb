@@ -28,6 +28,13 @@ Namespace Visual
             AguardandoConfirmacao = Yellow
             Amarelo = Yellow
             Atencao = Yellow
+            ' Names 004's finance screens use (group 3): changed and not saved red, saved or nothing
+            ' to save green, deleted back to new (gray).
+            NotSaved = Red
+            Modified = Red
+            Info = Green
+            NoData = Green
+            Deleted = Gray
         End Enum
 
         ''' <summary>
