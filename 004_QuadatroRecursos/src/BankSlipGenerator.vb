@@ -12,7 +12,7 @@ Public NotInheritable Class BankSlipGenerator
     Public Overrides Function GetFieldText(ByVal strOrigem As String, ByVal dtVenc As Integer) As String
         ' The first 6 characters of the source, a fixed string, today's day and month (two digits
         ' each), and dtVenc padded to 4 digits.
-        Return Left$(strOrigem, 6) & StringResources.GetCachedString(1275684938) & Formatacao.ImpZeros(CStr(Day(Today)), 2) & Formatacao.ImpZeros(CStr(Month(Today)), 2) & Formatacao.ImpZeros(CStr(dtVenc), 4)
+        Return Left$(strOrigem, 6) & StringResources.GetCachedString(1275684938) & Formatacao.ImpZeros(CStr(Microsoft.VisualBasic.Day(Today)), 2) & Formatacao.ImpZeros(CStr(Month(Today)), 2) & Formatacao.ImpZeros(CStr(dtVenc), 4)
     End Function
 
     Public Overrides Function GetSourceName() As String

@@ -664,7 +664,7 @@ Public NotInheritable Class ContractForm
 
     Public Sub OnItemLinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ItemLinkLabel.LinkClicked
         If FormStateHelpers.ShowOrActivateForm(My.Forms.ContractForm2, False, False, True, True, StringResources.GetCachedString(1276643712), DialogMode.View, System.Windows.Forms.DialogResult.None) Then
-            My.Forms.ContractForm2.CodeBox.Text = CStr(Val(Me.ContractCodeBox.Text))
+            My.Forms.ContractForm2.CodeTextBox.Text = CStr(Val(Me.ContractCodeBox.Text))
         End If
     End Sub
 

@@ -6,7 +6,7 @@ Public NotInheritable Class PaymentSlip
 	End Sub
 
 	Public Overrides Function GetFieldText(ByVal prefix As String, ByVal sequence As Integer) As String
-		Return Left(prefix, 6) & StringResources.GetCachedString(1275701165) & NORRARA.Formatacao.ImpZeros(CStr(Day(Today)), 2, False, True, False) & NORRARA.Formatacao.ImpZeros(CStr(Month(Today)), 2, False, True, False) & NORRARA.Formatacao.ImpZeros(CStr(sequence), 4, False, True, False)
+		Return Left(prefix, 6) & StringResources.GetCachedString(1275701165) & NORRARA.Formatacao.ImpZeros(CStr(Microsoft.VisualBasic.Day(Today)), 2, False, True, False) & NORRARA.Formatacao.ImpZeros(CStr(Month(Today)), 2, False, True, False) & NORRARA.Formatacao.ImpZeros(CStr(sequence), 4, False, True, False)
 	End Function
 
 	Public Overrides Function GetSourceName() As String

@@ -53,6 +53,12 @@ End Class
 ' --- ClientRecordForm (group 7)
 Partial Public Class ClientRecordForm
     Inherits System.Windows.Forms.Form
+    Public Function GetAutoSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.GetAutoSearchTextBox: group 7 not in the build yet")
+    End Function
+    Public Function FilterTimerBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.FilterTimerBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CodeRegistrationForm (group 7)
@@ -63,6 +69,9 @@ End Class
 ' --- ConfigForm (group 1)
 Partial Public Class ConfigForm
     Inherits System.Windows.Forms.Form
+    Public Function NotesTimedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.NotesTimedTextBox: group 1 not in the build yet")
+    End Function
 End Class
 
 ' --- ConsultaColecaoForm (group 8)
@@ -254,6 +263,12 @@ End Class
 ' --- ItemEntryForm (group 4)
 Partial Public Class ItemEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function ItemCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemEntryForm.ItemCodeBox: group 4 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemEntryForm.CodeBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- ItemRegistrationForm (group 4)
@@ -393,6 +408,12 @@ End Class
 ' --- ProductForm (group 4)
 Partial Public Class ProductForm
     Inherits System.Windows.Forms.Form
+    Public Function PhoneBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ProductForm.PhoneBox: group 4 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ProductForm.Initialize: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- QueryForm (group 6)
@@ -569,6 +590,9 @@ End Class
 ' --- RecordEditForm (group 7)
 Partial Public Class RecordEditForm
     Inherits System.Windows.Forms.Form
+    Public Function codeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm.codeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm10 (group 7)
@@ -579,6 +603,9 @@ End Class
 ' --- RecordEditForm11 (group 7)
 Partial Public Class RecordEditForm11
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm11.GetCodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm12 (group 7)
@@ -619,11 +646,17 @@ End Class
 ' --- RecordEditForm19 (group 7)
 Partial Public Class RecordEditForm19
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm19.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm2 (group 7)
 Partial Public Class RecordEditForm2
     Inherits System.Windows.Forms.Form
+    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm20 (no class in the sources)
@@ -654,6 +687,9 @@ End Class
 ' --- RecordEditForm7 (group 7)
 Partial Public Class RecordEditForm7
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm8 (group 7)
@@ -692,6 +728,9 @@ End Class
 ' --- RecordEditorForm3 (group 7)
 Partial Public Class RecordEditorForm3
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm3.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm4 (group 7)
@@ -708,11 +747,20 @@ Partial Public Class RecordEditorForm5
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: group 7 not in the build yet")
     End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CustomerCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm6 (group 7)
 Partial Public Class RecordEditorForm6
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm6.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm7 (group 7)
@@ -733,6 +781,9 @@ End Class
 ' --- RecordEntryForm (group 7)
 Partial Public Class RecordEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEntryForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEntryForm2 (group 7)
@@ -803,6 +854,52 @@ End Class
 ' --- RecordForm6 (group 8)
 Partial Public Class RecordForm6
     Inherits System.Windows.Forms.Form
+    Public Function SaveClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SaveClick: group 8 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetStartDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEndDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetEmailTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEmailTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetCodeTextBox2: group 8 not in the build yet")
+    End Function
+    Public Function CodigoEntidadeVinculo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.CodigoEntidadeVinculo: group 8 not in the build yet")
+    End Function
+    Public Property Saved As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Property IsProcessing As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- RecordForm7 (group 8)
@@ -1044,6 +1141,33 @@ End Class
 ' --- ReportGridForm2 (group 5)
 Partial Public Class ReportGridForm2
     Inherits System.Windows.Forms.Form
+    Public Function RunSearch(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.RunSearch: group 5 not in the build yet")
+    End Function
+    Public Function GetTextBoxCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetTextBoxCode: group 5 not in the build yet")
+    End Function
+    Public Function GetShowDetailsCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetShowDetailsCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetSelectAllCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetSelectAllCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function GetReferenceDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetReferenceDatePicker: group 5 not in the build yet")
+    End Function
+    Public Function GetIncludeCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetIncludeCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function GetExportCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetExportCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetActiveOnlyCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveOnlyCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetActiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveCheckBox: group 5 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportQueryForm (group 6)
@@ -1156,6 +1280,15 @@ End Class
 ' --- SearchForm4 (group 4)
 Partial Public Class SearchForm4
     Inherits System.Windows.Forms.Form
+    Public Function ValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.ValueTextBox: group 4 not in the build yet")
+    End Function
+    Public Function SearchKeyTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.SearchKeyTextBox: group 4 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.LoadRecord: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- SearchForm5 (group 8)
@@ -1219,6 +1352,42 @@ Partial Friend Module ReportHelper
     Public Function ShowPrinterSetup(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.ShowPrinterSetup: group 5 not in the build yet")
     End Function
+    Public Function SelectPrintMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
+    End Function
+    Public Function FormatTwoDecimalsMasked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatTwoDecimalsMasked: group 5 not in the build yet")
+    End Function
+    Public Function FormatTwoDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatTwoDecimals: group 5 not in the build yet")
+    End Function
+    Public Function BuildDelimiterText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
+    End Function
+    Public Function FormatFourDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
+    End Function
+    Public Function BuildReportHeader(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildReportHeader: group 5 not in the build yet")
+    End Function
+    Public Function LoadTextPrintDefault(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.LoadTextPrintDefault: group 5 not in the build yet")
+    End Function
+    Public Function GetUnitWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetUnitWidth: group 5 not in the build yet")
+    End Function
+    Public Function FormatQuantityCell(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
+    End Function
+    Public Function BuildCustomerBlock(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildCustomerBlock: group 5 not in the build yet")
+    End Function
+    Public Function BuildAddressBlock(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildAddressBlock: group 5 not in the build yet")
+    End Function
+    Public Structure ReportHeader
+        Public Value As Object
+    End Structure
 End Module
 
 ' --- ReportBuilder2 (group 5)
@@ -1343,6 +1512,9 @@ Partial Public NotInheritable Class FiscalTextWriter
     Public Enum PaymentMethod
         [None] = 0
     End Enum
+    Public Structure CompanyInfo
+        Public Document As String
+    End Structure
 End Class
 
 ' --- QuoteLine (group 4, SelectionForm.13.vb)
@@ -1416,5 +1588,45 @@ Public NotInheritable Class ReportFileWriter2
     End Function
     Public Function IsValidFile(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- FiscalItemRules (group 2): members group 3 names
+Partial Public NotInheritable Class FiscalItemRules
+    Public Shared Function IsFeatureEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.IsFeatureEnabled: group 2 not in the build yet")
+    End Function
+    Public Shared Function IsSubModeEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.IsSubModeEnabled: group 2 not in the build yet")
+    End Function
+    Public Shared Function ResolveItemPurpose(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.ResolveItemPurpose: group 2 not in the build yet")
+    End Function
+    Public Shared Function ResolveDefaultValue(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.ResolveDefaultValue: group 2 not in the build yet")
+    End Function
+    Public Shared Function LookupKind(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.LookupKind: group 2 not in the build yet")
+    End Function
+    Public Shared Function ComputeEntryTotal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.ComputeEntryTotal: group 2 not in the build yet")
+    End Function
+    Public Enum ItemKind
+        [None] = 0
+        Especial
+    End Enum
+End Class
+
+' --- NfceUtilities (group 2)
+Partial Public NotInheritable Class NfceUtilities
+    Public Shared Function ParseUfCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("NfceUtilities.ParseUfCode: group 2 not in the build yet")
+    End Function
+End Class
+
+' --- AccessChecker2 (no class in the sources; named by groups 3, 4, 7, 8)
+Partial Public NotInheritable Class AccessChecker2
+    Public Function irt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.irt: no class in the sources")
     End Function
 End Class

@@ -400,7 +400,7 @@ Partial Public NotInheritable Class QueryForm8
       Dim WoResultado As DialogResult = DialogResult.None
       ' Copies the start code box, only when the form was shown or activated.
       If FormStateHelpers.ShowOrActivateForm(My.Forms.AccountForm, False, False, True, True, StringResources.GetCachedString(1276646888), CType(0, DialogMode), WoResultado) Then
-         My.Forms.AccountForm.CodeTextBox.Text = GetStartCodeTextBox().Text
+         My.Forms.AccountForm.tbClientesEnderecosDoc.Text = GetStartCodeTextBox().Text
       End If
    End Sub
 

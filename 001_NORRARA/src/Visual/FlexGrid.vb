@@ -358,8 +358,9 @@ Public Class FlexGrid
     ''' <summary>
     ''' O grid em HTML (ToStringHTML).
     ''' </summary>
-    Public Function ExportHtml(Optional ByVal GridTitle As String = "", Optional ByVal GridObs As String = "", Optional ByVal IncludeRowHeader As Boolean = True, Optional ByVal IncludeColHeader As Boolean = True, Optional ByVal IncludeCheckCols As Boolean = False, Optional ByVal GridTopHeader As String = "-1", Optional ByVal iFontePadraoPt As Short = 8, Optional ByVal ColsToIgnore As String = "", Optional ByVal GridFooter As String = "", Optional ByVal ContentAfterGrid As String = "", Optional ByVal HideInvisibleColumn As Boolean = False, Optional ByVal IgnoreProgressBar As Boolean = False) As String
-        Return Me.ToStringHTML(GridTitle, GridObs, IncludeRowHeader, IncludeColHeader, IncludeCheckCols, GridTopHeader, iFontePadraoPt, ColsToIgnore, GridFooter, ContentAfterGrid, HideInvisibleColumn, IgnoreProgressBar)
+    Public Function ExportHtml(Optional ByVal GridTitle As String = "", Optional ByVal GridObs As String = "", Optional ByVal IncludeRowHeader As Boolean = True, Optional ByVal IncludeColHeader As Boolean = True, Optional ByVal IncludeCheckCols As Boolean = False, Optional ByVal GridTopHeader As String = "-1", Optional ByVal iFontePadraoPt As Short = 8, Optional ByVal ColsToIgnore As String = "", Optional ByVal GridFooter As String = "", Optional ByVal ContentAfterGrid As String = "", Optional ByVal HideInvisibleColumn As Boolean = False, Optional ByVal IgnoreProgressBar As Boolean = False, Optional ByVal ExtraContent As String = "") As String
+        ' ExtraContent: 004's callers pass a 13th text (always empty there); it follows the grid.
+        Return Me.ToStringHTML(GridTitle, GridObs, IncludeRowHeader, IncludeColHeader, IncludeCheckCols, GridTopHeader, iFontePadraoPt, ColsToIgnore, GridFooter, ContentAfterGrid, HideInvisibleColumn, IgnoreProgressBar) & ExtraContent
     End Function
 
     ''' <summary>
