@@ -1497,6 +1497,7 @@ Public NotInheritable Class Formatacao
         FormatoSQL = Japones
         FormatoDecimalSQL = Japones
         AAAA_MM_DD = Japones
+        AnoMesDia = Japones
         Completa = DataLonga
         ' Names 004's finance screens use (group 3): day/month/year.
         DDMMAAAA = Brasil

@@ -14,15 +14,15 @@ Public NotInheritable Class EnderecoService
 		FilialMatriz = 3
 		Item = 4
 		TodosSeguro = 5
+		Empresa = 6
 		' More kinds the program names (added with group 3); values continue the sequence.
-		Avalista = 6
-		Cadastro = 7
-		Cliente = 8
-		COLECAO = 9
-		Conta = 10
-		Contato = 11
-		Contrato = 12
-		Empresa = 13
+		Avalista = 7
+		Cadastro = 8
+		Cliente = 9
+		COLECAO = 10
+		Conta = 11
+		Contato = 12
+		Contrato = 13
 		Fornecedor = 14
 		ListarVeiculos = 15
 		Municipio = 16

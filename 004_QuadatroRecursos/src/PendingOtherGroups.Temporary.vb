@@ -45,11 +45,6 @@ Partial Public Class CategoryLookupForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- CertificadoFundoForm (group 2)
-Partial Public Class CertificadoFundoForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ClientRecordForm (group 7)
 Partial Public Class ClientRecordForm
     Inherits System.Windows.Forms.Form
@@ -747,6 +742,15 @@ Partial Public Class RecordEditorForm5
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: group 7 not in the build yet")
     End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.NewRecord: group 7 not in the build yet")
+    End Function
+    Public Function SearchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchBox: group 7 not in the build yet")
+    End Function
+    Public Function SortModeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: group 7 not in the build yet")
+    End Function
     Public Function GetCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: group 7 not in the build yet")
     End Function
@@ -1352,14 +1356,20 @@ Partial Friend Module ReportHelper
     Public Function ShowPrinterSetup(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.ShowPrinterSetup: group 5 not in the build yet")
     End Function
-    Public Function SelectPrintMode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
+    Public Function FormatTwoDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatTwoDecimals: group 5 not in the build yet")
     End Function
     Public Function FormatTwoDecimalsMasked(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.FormatTwoDecimalsMasked: group 5 not in the build yet")
     End Function
-    Public Function FormatTwoDecimals(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatTwoDecimals: group 5 not in the build yet")
+    Public Function FormatFourDecimalsMasked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimalsMasked: group 5 not in the build yet")
+    End Function
+    Public Function FormatQuantityCell(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
+    End Function
+    Public Function SelectPrintMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
     End Function
     Public Function BuildDelimiterText(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
@@ -1375,9 +1385,6 @@ Partial Friend Module ReportHelper
     End Function
     Public Function GetUnitWidth(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.GetUnitWidth: group 5 not in the build yet")
-    End Function
-    Public Function FormatQuantityCell(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
     End Function
     Public Function BuildCustomerBlock(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.BuildCustomerBlock: group 5 not in the build yet")
@@ -1396,8 +1403,159 @@ Partial Public NotInheritable Class ReportBuilder2
     Public Function BuildHtmlReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5 not in the build yet")
     End Function
+    Public Function CreatePdfReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
+    End Function
 End Class
 
+
+' --- ReportData (group 5)
+Partial Public Structure ReportData
+    Public Title As String
+    Public Reference As String
+    Public Notes As String
+    Public Amount As Double
+    Public Entries() As ShippingRate
+    Public Groups() As ReleaseInfo
+    Public Function FlattenRows(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportData.FlattenRows: group 5 not in the build yet")
+    End Function
+End Structure
+
+' --- AccessChecker2 (no class in the sources; named by groups 2, 3, 4, 6, 7 and 8: the fiscal
+' document store - loads/saves documents, company info, imports). Members fail until it is written.
+Partial Public Class AccessChecker2
+    Public Enum ImportMode
+        [Complete] = 0
+        [Standard] = 1
+        [Partial] = 2
+    End Enum
+    Public Function AddToPrintGroup(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.AddToPrintGroup: no class in the sources")
+    End Function
+    Public Function ApplyCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ApplyCode: no class in the sources")
+    End Function
+    Public Function ApplyText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ApplyText: no class in the sources")
+    End Function
+    Public Function CheckAccess(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckAccess: no class in the sources")
+    End Function
+    Public Function CheckDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckDocument: no class in the sources")
+    End Function
+    Public Function CheckInvoiceStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckInvoiceStatus: no class in the sources")
+    End Function
+    Public Function CheckRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckRecord: no class in the sources")
+    End Function
+    Public Function CollectPending(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CollectPending: no class in the sources")
+    End Function
+    Public Function ExportDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ExportDocument: no class in the sources")
+    End Function
+    Public Function ExportFiles(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ExportFiles: no class in the sources")
+    End Function
+    Public Function GetCompanyInfo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetCompanyInfo: no class in the sources")
+    End Function
+    Public Function GetRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetRecord: no class in the sources")
+    End Function
+    Public Function GetRegistrationInfo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetRegistrationInfo: no class in the sources")
+    End Function
+    Public Function GrDemandas(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GrDemandas: no class in the sources")
+    End Function
+    Public Function ImportData(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ImportData: no class in the sources")
+    End Function
+    Public Function irt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.irt: no class in the sources")
+    End Function
+    Public Function LoadDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.LoadDocument: no class in the sources")
+    End Function
+    Public Function LoadLoanRepayments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.LoadLoanRepayments: no class in the sources")
+    End Function
+    Public Function OpenDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.OpenDocument: no class in the sources")
+    End Function
+    Public Function ProcessRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ProcessRecord: no class in the sources")
+    End Function
+    Public Function ReadEventRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ReadEventRecord: no class in the sources")
+    End Function
+    Public Function SaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.SaveRecord: no class in the sources")
+    End Function
+    Public Function Synchronize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.Synchronize: no class in the sources")
+    End Function
+End Class
+
+' --- InvoiceXmlReader (group 2, left out of the build: its pieces name fields FiscalTextWriter's
+' records don't declare, see notes g2). NfeGateway names it.
+Partial Public Class InvoiceXmlReader
+    Public Delegate Sub IndexedCallback(text As String, ByRef index As Integer)
+    Public Delegate Sub FieldCallback(name As String, value As String, ByRef index As Integer)
+    Public Sub New(ByVal documentKey As String)
+    End Sub
+    Public Function AddMessageReceived(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoiceXmlReader.AddMessageReceived: left out of the build (group 2)")
+    End Function
+    Public Function AddProgressChanged(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoiceXmlReader.AddProgressChanged: left out of the build (group 2)")
+    End Function
+    Public Function ParseResponse(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoiceXmlReader.ParseResponse: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- InvoicePdfReport (group 2, left out of the build: it names FiscalTextWriter's record fields
+' under obfuscated names the records don't declare, see notes g2). NfeGateway names it.
+Partial Public Class InvoicePdfReport
+    Public Sub New(ByRef gatewaySettings As NfeGateway.GatewaySettings)
+    End Sub
+    Public Function SetShowDetails(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoicePdfReport.SetShowDetails: left out of the build (group 2)")
+    End Function
+    Public Function Generate(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.Generate: left out of the build (group 2)")
+    End Function
+    Public Function GenerateFromTextFile(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.GenerateFromTextFile: left out of the build (group 2)")
+    End Function
+    Public Function GenerateFromFiles(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.GenerateFromFiles: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- NfseRemoteClient (group 2, left out of the build: it names FiscalTextWriter's record fields
+' under names the records don't declare, see notes g2). NfeGateway and NfseSubmitter name it.
+Partial Public Class NfseRemoteClient
+    Public Function SubmitSignedXml(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("NfseRemoteClient.SubmitSignedXml: left out of the build (group 2)")
+    End Function
+    Public Function ExchangeViaTempFile(ParamArray args() As Object) As String
+        Throw New NotSupportedException("NfseRemoteClient.ExchangeViaTempFile: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- CteEventClient (group 2, left out of the build: it calls EnviarDadosWS and
+' ConstantesDocFiscais, declared nowhere). NfeGateway names it.
+Partial Public Class CteEventClient
+    Public Function SendCteEvent(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("CteEventClient.SendCteEvent: left out of the build (group 2)")
+    End Function
+End Class
 ' --- AccessKeyBuilder (group 2)
 Partial Public NotInheritable Class AccessKeyBuilder
     Inherits DataAccessBase
@@ -1504,19 +1662,6 @@ Partial Public NotInheritable Class AccessKeyGenerator
     End Sub
 End Class
 
-' --- FiscalTextWriter (group 2): nested types group 3 names (AccountingRules.8/.9)
-Partial Public NotInheritable Class FiscalTextWriter
-    Public Structure Document
-        Public Totals As Object
-    End Structure
-    Public Enum PaymentMethod
-        [None] = 0
-    End Enum
-    Public Structure CompanyInfo
-        Public Document As String
-    End Structure
-End Class
-
 ' --- QuoteLine (group 4, SelectionForm.13.vb)
 Public Structure QuoteLine
     Public IsActive As Boolean
@@ -1588,45 +1733,5 @@ Public NotInheritable Class ReportFileWriter2
     End Function
     Public Function IsValidFile(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- FiscalItemRules (group 2): members group 3 names
-Partial Public NotInheritable Class FiscalItemRules
-    Public Shared Function IsFeatureEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.IsFeatureEnabled: group 2 not in the build yet")
-    End Function
-    Public Shared Function IsSubModeEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.IsSubModeEnabled: group 2 not in the build yet")
-    End Function
-    Public Shared Function ResolveItemPurpose(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.ResolveItemPurpose: group 2 not in the build yet")
-    End Function
-    Public Shared Function ResolveDefaultValue(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.ResolveDefaultValue: group 2 not in the build yet")
-    End Function
-    Public Shared Function LookupKind(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.LookupKind: group 2 not in the build yet")
-    End Function
-    Public Shared Function ComputeEntryTotal(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.ComputeEntryTotal: group 2 not in the build yet")
-    End Function
-    Public Enum ItemKind
-        [None] = 0
-        Especial
-    End Enum
-End Class
-
-' --- NfceUtilities (group 2)
-Partial Public NotInheritable Class NfceUtilities
-    Public Shared Function ParseUfCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("NfceUtilities.ParseUfCode: group 2 not in the build yet")
-    End Function
-End Class
-
-' --- AccessChecker2 (no class in the sources; named by groups 3, 4, 7, 8)
-Partial Public NotInheritable Class AccessChecker2
-    Public Function irt(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.irt: no class in the sources")
     End Function
 End Class

@@ -33,12 +33,7 @@ Public Enum ErrorSource
     DebitoTarifas
 End Enum
 
-''' <summary>Kind of a scanned barcode (BoletoBarcode returns numbers such as 55..98 through CType).</summary>
-Public Enum BarcodeKind
-    [None] = 0
-    Custom
-    ServiceInvoice
-End Enum
+' BarcodeKind (BoletoBarcode's result) is declared with group 2's kinds (SharedEnums.Group2.vb).
 
 ''' <summary>Adjustment mode of a financial entry (BillingCalculator and its callers).</summary>
 Public Enum ChoiceMode

@@ -104,6 +104,11 @@ Namespace Dados
         mvAnterior = Anterior
         mvProximo = Proximo
         mvUltimo = Ultimo
+        ' Names 004 uses (group 2, CertificadoFundoForm).
+        First = Primeiro
+        Previous = Anterior
+        [Next] = Proximo
+        Last = Ultimo
     End Enum
 End Namespace
 
@@ -307,6 +312,8 @@ Namespace Visual
         Excel
         ' Name 004's finance screens use (group 3): the output shown on screen.
         Visualizar = Tela
+        ' No output chosen (004 group 2, CertificadoFundoForm resets the mode to it).
+        Nenhuma
     End Enum
 
     Public Enum enCalendarView

@@ -35,6 +35,10 @@ Namespace Visual
             Info = Green
             NoData = Green
             Deleted = Gray
+            ' Names 004 uses (group 2, CertificadoFundoForm): saved, attention, gray (new/unchanged).
+            Normal = Green
+            Attention = Yellow
+            Read_Only = Gray
         End Enum
 
         ''' <summary>
