@@ -4,11 +4,6 @@
 ' only fail (NotSupportedException): they stand for code that is not in the build yet. Classes
 ' marked 'no class in the sources' are named by the dispatcher but exist in no group.
 
-' --- AccountForm (group 3)
-Partial Public Class AccountForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- AddressForm (group 7)
 Partial Public Class AddressForm
     Inherits System.Windows.Forms.Form
@@ -53,6 +48,12 @@ End Class
 ' --- ClientRecordForm (group 7)
 Partial Public Class ClientRecordForm
     Inherits System.Windows.Forms.Form
+    Public Function GetAutoSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.GetAutoSearchTextBox: group 7 not in the build yet")
+    End Function
+    Public Function FilterTimerBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.FilterTimerBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CodeRegistrationForm (group 7)
@@ -63,6 +64,9 @@ End Class
 ' --- ConfigForm (group 1)
 Partial Public Class ConfigForm
     Inherits System.Windows.Forms.Form
+    Public Function NotesTimedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.NotesTimedTextBox: group 1 not in the build yet")
+    End Function
 End Class
 
 ' --- ConsultaColecaoForm (group 8)
@@ -127,16 +131,6 @@ End Class
 
 ' --- ConsultationForm (group 8)
 Partial Public Class ConsultationForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ContractForm (group 3)
-Partial Public Class ContractForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ContractForm2 (group 3)
-Partial Public Class ContractForm2
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -264,6 +258,12 @@ End Class
 ' --- ItemEntryForm (group 4)
 Partial Public Class ItemEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function ItemCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemEntryForm.ItemCodeBox: group 4 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemEntryForm.CodeBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- ItemRegistrationForm (group 4)
@@ -403,6 +403,12 @@ End Class
 ' --- ProductForm (group 4)
 Partial Public Class ProductForm
     Inherits System.Windows.Forms.Form
+    Public Function PhoneBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ProductForm.PhoneBox: group 4 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ProductForm.Initialize: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- QueryForm (group 6)
@@ -546,11 +552,6 @@ Partial Public Class QueryForm7
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- QueryForm8 (group 3)
-Partial Public Class QueryForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- QueryForm9 (group 6)
 Partial Public Class QueryForm9
     Inherits System.Windows.Forms.Form
@@ -581,14 +582,12 @@ Partial Public Class QueryPrintForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- RateCalculatorForm (group 3)
-Partial Public Class RateCalculatorForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- RecordEditForm (group 7)
 Partial Public Class RecordEditForm
     Inherits System.Windows.Forms.Form
+    Public Function codeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm.codeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm10 (group 7)
@@ -599,6 +598,9 @@ End Class
 ' --- RecordEditForm11 (group 7)
 Partial Public Class RecordEditForm11
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm11.GetCodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm12 (group 7)
@@ -639,11 +641,17 @@ End Class
 ' --- RecordEditForm19 (group 7)
 Partial Public Class RecordEditForm19
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm19.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm2 (group 7)
 Partial Public Class RecordEditForm2
     Inherits System.Windows.Forms.Form
+    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm20 (no class in the sources)
@@ -674,6 +682,9 @@ End Class
 ' --- RecordEditForm7 (group 7)
 Partial Public Class RecordEditForm7
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm8 (group 7)
@@ -712,6 +723,9 @@ End Class
 ' --- RecordEditorForm3 (group 7)
 Partial Public Class RecordEditorForm3
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm3.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm4 (group 7)
@@ -737,11 +751,20 @@ Partial Public Class RecordEditorForm5
     Public Function SortModeCombo(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: group 7 not in the build yet")
     End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CustomerCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm6 (group 7)
 Partial Public Class RecordEditorForm6
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm6.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm7 (group 7)
@@ -762,6 +785,9 @@ End Class
 ' --- RecordEntryForm (group 7)
 Partial Public Class RecordEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEntryForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEntryForm2 (group 7)
@@ -832,6 +858,52 @@ End Class
 ' --- RecordForm6 (group 8)
 Partial Public Class RecordForm6
     Inherits System.Windows.Forms.Form
+    Public Function SaveClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SaveClick: group 8 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetStartDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEndDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetEmailTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEmailTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetCodeTextBox2: group 8 not in the build yet")
+    End Function
+    Public Function CodigoEntidadeVinculo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.CodigoEntidadeVinculo: group 8 not in the build yet")
+    End Function
+    Public Property Saved As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Property IsProcessing As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- RecordForm7 (group 8)
@@ -1073,6 +1145,33 @@ End Class
 ' --- ReportGridForm2 (group 5)
 Partial Public Class ReportGridForm2
     Inherits System.Windows.Forms.Form
+    Public Function RunSearch(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.RunSearch: group 5 not in the build yet")
+    End Function
+    Public Function GetTextBoxCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetTextBoxCode: group 5 not in the build yet")
+    End Function
+    Public Function GetShowDetailsCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetShowDetailsCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetSelectAllCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetSelectAllCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function GetReferenceDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetReferenceDatePicker: group 5 not in the build yet")
+    End Function
+    Public Function GetIncludeCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetIncludeCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function GetExportCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetExportCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetActiveOnlyCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveOnlyCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetActiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveCheckBox: group 5 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportQueryForm (group 6)
@@ -1185,6 +1284,15 @@ End Class
 ' --- SearchForm4 (group 4)
 Partial Public Class SearchForm4
     Inherits System.Windows.Forms.Form
+    Public Function ValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.ValueTextBox: group 4 not in the build yet")
+    End Function
+    Public Function SearchKeyTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.SearchKeyTextBox: group 4 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.LoadRecord: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- SearchForm5 (group 8)
@@ -1210,78 +1318,6 @@ End Class
 ' --- TimeEntryForm (group 7)
 Partial Public Class TimeEntryForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- AccountingRules (group 3)
-Partial Public NotInheritable Class AccountingRules
-    Public Shared Function ApplyItemStatusChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyItemStatusChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function ApplyPendingChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyPendingChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function ApplyUnitStatusChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyUnitStatusChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function BuildNameListFromRecords(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.BuildNameListFromRecords: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultUnitCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultUnitCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultUnitName(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultUnitName: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsActiveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsActiveRecord: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelA(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelA: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelB(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelB: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelC(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelC: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelD(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelD: group 3 not in the build yet")
-    End Function
-    Public Shared Function RebuildEntryLog(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RebuildEntryLog: group 3 not in the build yet")
-    End Function
-    Public Shared Function RunDataSync(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RunDataSync: group 3 not in the build yet")
-    End Function
-    Public Shared Function MapToLegacyCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.MapToLegacyCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function MapFromLegacyCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.MapFromLegacyCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadStatusCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadStatusCode: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- BillingCalculator (group 3)
-Partial Public NotInheritable Class BillingCalculator
-    Public Shared Function CheckDebtStatus(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.CheckDebtStatus: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- InstallmentData (group 3)
-Partial Public NotInheritable Class InstallmentData
-    Public Shared Function GetConfiguredMonths(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetConfiguredMonths: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetMaxSequenceNumber(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetMaxSequenceNumber: group 3 not in the build yet")
-    End Function
 End Class
 
 ' --- PriceRecalculator (group 4)
@@ -1332,6 +1368,33 @@ Partial Friend Module ReportHelper
     Public Function FormatQuantityCell(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
     End Function
+    Public Function SelectPrintMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
+    End Function
+    Public Function BuildDelimiterText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
+    End Function
+    Public Function FormatFourDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
+    End Function
+    Public Function BuildReportHeader(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildReportHeader: group 5 not in the build yet")
+    End Function
+    Public Function LoadTextPrintDefault(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.LoadTextPrintDefault: group 5 not in the build yet")
+    End Function
+    Public Function GetUnitWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetUnitWidth: group 5 not in the build yet")
+    End Function
+    Public Function BuildCustomerBlock(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildCustomerBlock: group 5 not in the build yet")
+    End Function
+    Public Function BuildAddressBlock(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildAddressBlock: group 5 not in the build yet")
+    End Function
+    Public Structure ReportHeader
+        Public Value As Object
+    End Structure
 End Module
 
 ' --- ReportBuilder2 (group 5)
@@ -1475,49 +1538,6 @@ Partial Public Class InvoicePdfReport
     End Function
 End Class
 
-' --- BoletoBarcode (group 3; the NF-e access-key reader/builder that group 2 calls)
-Partial Public Class BoletoBarcode
-    Public Function BuildBarcode(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.BuildBarcode: group 3 not in the build yet")
-    End Function
-    Public Function BuildPaymentLine(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.BuildPaymentLine: group 3 not in the build yet")
-    End Function
-    Public Function ComputeBarcodeNumber(ParamArray args() As Object) As Integer
-        Throw New NotSupportedException("BoletoBarcode.ComputeBarcodeNumber: group 3 not in the build yet")
-    End Function
-    Public Function ComputeBarcodeNumberAlt(ParamArray args() As Object) As Integer
-        Throw New NotSupportedException("BoletoBarcode.ComputeBarcodeNumberAlt: group 3 not in the build yet")
-    End Function
-    Public Function ExtractAmount(ParamArray args() As Object) As Integer
-        Throw New NotSupportedException("BoletoBarcode.ExtractAmount: group 3 not in the build yet")
-    End Function
-    Public Function GetAgencyCode(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.GetAgencyCode: group 3 not in the build yet")
-    End Function
-    Public Function GetBankPrefix(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.GetBankPrefix: group 3 not in the build yet")
-    End Function
-    Public Function GetBarcodeType(ParamArray args() As Object) As BarcodeKind
-        Throw New NotSupportedException("BoletoBarcode.GetBarcodeType: group 3 not in the build yet")
-    End Function
-    Public Function GetOurNumber(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.GetOurNumber: group 3 not in the build yet")
-    End Function
-    Public Function GetWalletCode(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.GetWalletCode: group 3 not in the build yet")
-    End Function
-    Public Function IsPaymentSlip(ParamArray args() As Object) As Boolean
-        Throw New NotSupportedException("BoletoBarcode.IsPaymentSlip: group 3 not in the build yet")
-    End Function
-    Public Function IsValidLine(ParamArray args() As Object) As Boolean
-        Throw New NotSupportedException("BoletoBarcode.IsValidLine: group 3 not in the build yet")
-    End Function
-    Public Function ParseSlip(ParamArray args() As Object) As BarcodeKind
-        Throw New NotSupportedException("BoletoBarcode.ParseSlip: group 3 not in the build yet")
-    End Function
-End Class
-
 ' --- NfseRemoteClient (group 2, left out of the build: it names FiscalTextWriter's record fields
 ' under names the records don't declare, see notes g2). NfeGateway and NfseSubmitter name it.
 Partial Public Class NfseRemoteClient
@@ -1534,5 +1554,184 @@ End Class
 Partial Public Class CteEventClient
     Public Function SendCteEvent(ParamArray args() As Object) As Boolean
         Throw New NotSupportedException("CteEventClient.SendCteEvent: left out of the build (group 2)")
+    End Function
+End Class
+' --- AccessKeyBuilder (group 2)
+Partial Public NotInheritable Class AccessKeyBuilder
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyBuilder.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyBuilder.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyBuilder.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- AccessKeyGenerator (group 2)
+Partial Public NotInheritable Class AccessKeyGenerator
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyGenerator.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyGenerator.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyGenerator.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- QuoteLine (group 4, SelectionForm.13.vb)
+Public Structure QuoteLine
+    Public IsActive As Boolean
+    Public Description As String
+    Public UnitPrice As Decimal
+    Public Discount As Decimal
+    Public Function GetSubtotal() As Decimal
+        Throw New NotSupportedException("QuoteLine.GetSubtotal: group 4 not in the build yet")
+    End Function
+End Structure
+
+' --- ReportExporter2 (group 5)
+Public NotInheritable Class ReportExporter2
+    Public Function FillComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.FillComboBox: group 5 not in the build yet")
+    End Function
+    Public Function FormatCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.FormatCode: group 5 not in the build yet")
+    End Function
+    Public Function GenerateReportFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.GenerateReportFile: group 5 not in the build yet")
+    End Function
+    Public Function ShowPopupAndCopy(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.ShowPopupAndCopy: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetLabelForCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.GetLabelForCode: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportFileWriter2 (group 5): events DataAccessBase handles (Public here; Private in ReportFileWriter2.vb)
+Public NotInheritable Class ReportFileWriter2
+    Public Event Configuring(ByRef sNomeBanco As String, ByRef iBanco As DocumentKind)
+    Public Event CodeResolving(ByVal sTexto As String, ByVal bTestaModalidade As Boolean, ByRef sRetorno As String)
+    Public Event LineFormatting(ByVal sCodigoBeneficiario As String, ByVal sNossoNumero As String, ByVal bTestaModalidade As Boolean, ByVal iCarteira As Short, ByRef sRetorno As String, ByVal sCarteira As String, ByVal sAgencia As String, ByVal sConta As String, ByVal dNumeroDocumento As Double)
+    Public Event FieldParsing(ByVal sLinha As String, ByVal sNossoNumero As String, ByRef sValor As String, ByRef sObservacao As String)
+    Public Function OpenFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.OpenFile: group 5 not in the build yet")
+    End Function
+    Public Function WriteHeader(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteHeader: group 5 not in the build yet")
+    End Function
+    Public Function WriteEntry(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteEntry: group 5 not in the build yet")
+    End Function
+    Public Function WriteItem(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteItem: group 5 not in the build yet")
+    End Function
+    Public Function WriteAddressRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteAddressRecord: group 5 not in the build yet")
+    End Function
+    Public Function WriteRemark(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteRemark: group 5 not in the build yet")
+    End Function
+    Public Function WriteSupplement(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteSupplement: group 5 not in the build yet")
+    End Function
+    Public Function WriteSummary(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteSummary: group 5 not in the build yet")
+    End Function
+    Public Function WriteFooter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteFooter: group 5 not in the build yet")
+    End Function
+    Public Function CloseFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.CloseFile: group 5 not in the build yet")
+    End Function
+    Public Function ReadFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.ReadFile: group 5 not in the build yet")
+    End Function
+    Public Function IsValidFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
     End Function
 End Class
