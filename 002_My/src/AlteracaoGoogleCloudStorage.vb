@@ -6,7 +6,7 @@ Imports Google.Cloud.Storage.V1
 ''' <summary>
 ''' Informações do destino de armazenamento na nuvem
 ''' </summary>
-Public Structure StorageTarget
+Partial Public Structure StorageTarget
 
     ''' <summary>
     ''' Identificação numérica
@@ -223,7 +223,7 @@ Public NotInheritable Class CloudUploader
 
             End If
 
-            Dim storage As StorageClient = StorageClient.Create(credencial)
+            Dim storage As StorageClient = New StorageClientBuilder With {.Credential = credencial, .BaseUri = If(String.IsNullOrWhiteSpace(My.Settings.EnderecoArmazenamentoNuvem), Nothing, My.Settings.EnderecoArmazenamentoNuvem)}.Build()
 
             'Tenta abrir o servidor do Google Bucket
             If EmModoDesenvolvimento Then

@@ -1,4 +1,5 @@
-Partial Friend NotInheritable Class AppStartup
+Namespace My
+Partial Friend NotInheritable Class MyApplication
     Inherits Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
 
     <System.Diagnostics.DebuggerStepThrough()>
@@ -14,6 +15,7 @@ Partial Friend NotInheritable Class AppStartup
 
     <System.Diagnostics.DebuggerStepThrough()>
     Protected Overrides Sub OnCreateMainForm()
-        Me.MainForm = My.Forms.FrmPrincipal
+        Me.MainForm = My.Forms.SplashForm
     End Sub
 End Class
+End Namespace

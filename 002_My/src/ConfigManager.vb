@@ -244,7 +244,7 @@ Partial Public NotInheritable Class ConfigManager
         Public Value As String
     End Structure
 
-    Public Structure FileStamp
+    Partial Public Structure FileStamp
         Public Path As String
         Public Stamp As Date
     End Structure

@@ -70,9 +70,9 @@ Friend Module SyncEntry
             End If
 
             ' Only the interactive path shows the main form.
-            My.Forms.FormPrincipal.Show()
-            My.Forms.FormPrincipal.BringToFront()
-            My.Forms.FormPrincipal.Focus()
+            My.Forms.MainForm.Show()
+            My.Forms.MainForm.BringToFront()
+            My.Forms.MainForm.Focus()
 
 
         End If
@@ -230,7 +230,7 @@ Friend Module SyncEntry
         Dim Bkp As New BackupJob
         ' The progress popup exists only in interactive mode. Unattended runs pass Nothing and
         ' show no progress.
-        Dim PopUp As NORRARA.Visual.PopUpProgress = If(MostraErro, New NORRARA.Visual.PopUpProgress(My.Forms.FormPrincipal), Nothing)
+        Dim PopUp As NORRARA.Visual.PopUpProgress = If(MostraErro, New NORRARA.Visual.PopUpProgress(My.Forms.MainForm), Nothing)
         Dim Resultado As Boolean = Bkp.BackupAndNotify(Id, String.Empty, PopUp, LogSync, Att)
         PopUp = Nothing
         Return Resultado
@@ -238,7 +238,7 @@ Friend Module SyncEntry
 
     Private Function SincronizarDW(ByVal Id As Integer, ByVal MostraErro As Boolean, ByRef LogSync As System.Text.StringBuilder, ByRef Att As Boolean) As Boolean
         Dim Sinc As New DatabaseSync
-        Dim PopUp As NORRARA.Visual.PopUpProgress = If(MostraErro, New NORRARA.Visual.PopUpProgress(My.Forms.FormPrincipal), Nothing)
+        Dim PopUp As NORRARA.Visual.PopUpProgress = If(MostraErro, New NORRARA.Visual.PopUpProgress(My.Forms.MainForm), Nothing)
         Dim Resultado As Boolean = Sinc.SyncAllTables(Id, PopUp, LogSync, Att)
         PopUp = Nothing
         Return Resultado
@@ -362,6 +362,7 @@ End Class
 ''' Exposes My.Settings.Default as Settings.
 ''' </summary>
 <Global.Microsoft.VisualBasic.HideModuleName(), Global.System.Diagnostics.DebuggerNonUserCode()>
+Namespace My
 Friend Module SettingsHolder
 
     <Global.System.ComponentModel.Design.HelpKeyword("My.Settings"), Global.System.Diagnostics.CodeAnalysis.SuppressMessageAttribute("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _
@@ -371,3 +372,4 @@ Friend Module SettingsHolder
         End Get
     End Property
 End Module
+End Namespace

@@ -5,7 +5,7 @@ Imports NORRARA.Dados
 ''' Counts as active only when Enabled is set and Value holds non-blank text, so an enabled but
 ''' empty value is treated as off.
 ''' </summary>
-Public Structure OptionalValue
+Partial Public Structure OptionalValue
     Public Enabled As Boolean
     Public Value As String
 

@@ -20,13 +20,13 @@ Partial Friend Class MainForm
 #End Region
 
 	Private Sub ClientesBut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RegisterItem.Click
-		Call My.Forms.RegisterForm.Initialize(True)
-		Call My.Forms.RegisterForm.ShowDialog(Me)
+		Call My.Forms.SmtpSettingsForm.Initialize(True)
+		Call My.Forms.SmtpSettingsForm.ShowDialog(Me)
 	End Sub
 
 	Private Sub IntegrantesBut_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ActivateItem.Click
-		Call My.Forms.ActivationForm.Initialize(True)
-		Call My.Forms.ActivationForm.ShowDialog(Me)
+		Call My.Forms.CredentialsForm.Initialize(True)
+		Call My.Forms.CredentialsForm.ShowDialog(Me)
 	End Sub
 
 	Public Sub OpenSupportSite(ByVal sender As Object, ByVal e As System.EventArgs) Handles SupportItem.Click

@@ -1,0 +1,72 @@
+''' <summary>
+''' Registra o horário de execução automática de um agendamento: uma linha no formato do cron
+''' ("MM HH * * * mono programa.exe N") gravada em &lt;dados comuns&gt;\Agenda\N.cron, que o
+''' agendador do sistema executa (o programa roda o agendamento N e termina).
+''' </summary>
+Public NotInheritable Class ConfigWriter
+
+    Public Shared Function PastaAgenda() As String
+        Return IO.Path.Combine(SyncEntry.GetCommonDataPath(), "Agenda")
+    End Function
+
+    Public Shared Function ArquivoAgenda(ByVal id As Integer) As String
+        Return IO.Path.Combine(PastaAgenda(), id.ToString() & ".cron")
+    End Function
+
+    ''' <summary>
+    ''' Lê o registro atual do agendamento (em agenda) e o retira; Salvar grava o novo.
+    ''' </summary>
+    Public Function Ler_parms(ByVal id As Integer, ByRef agenda As String, ByVal filtro As String) As Boolean
+        agenda = String.Empty
+        Dim arq As String = ArquivoAgenda(id)
+        Try
+            If IO.File.Exists(arq) Then
+                agenda = IO.File.ReadAllText(arq).Trim()
+                IO.File.Delete(arq)
+            End If
+            Return True
+        Catch ex As Exception
+            agenda = ex.Message
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Grava o horário (texto "HH:MM" guardado em JsonCredentials) do agendamento.
+    ''' </summary>
+    Public Function Salvar(ByVal alvo As StorageTarget, ByRef agenda As String, ByRef erro As String, ByVal substituir As Boolean) As Boolean
+        agenda = String.Empty
+        Dim hora As Date
+        If alvo.Number <= 0 Then
+            erro = "Agendamento sem número."
+            Return False
+        End If
+        If Not Date.TryParseExact(Trim(alvo.JsonCredentials), "HH:mm", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, hora) Then
+            erro = "Horário inválido: " & alvo.JsonCredentials
+            Return False
+        End If
+        Dim arq As String = ArquivoAgenda(alvo.Number)
+        If IO.File.Exists(arq) AndAlso Not substituir Then
+            erro = "Agendamento já registrado."
+            Return False
+        End If
+        Try
+            agenda = hora.Minute & " " & hora.Hour & " * * * mono """ & GetType(ConfigWriter).Assembly.Location & """ " & alvo.Number
+            IO.Directory.CreateDirectory(PastaAgenda())
+            IO.File.WriteAllText(arq, agenda & vbLf)
+            Return True
+        Catch ex As Exception
+            erro = ex.Message
+            Return False
+        End Try
+    End Function
+
+    Public Function bt(ByVal id As Integer, ByRef agenda As String, ByVal filtro As String) As Boolean
+        Return Ler_parms(id, agenda, filtro)
+    End Function
+
+    Public Function bt(ByVal alvo As StorageTarget, ByRef agenda As String, ByRef erro As String, ByVal substituir As Boolean) As Boolean
+        Return Salvar(alvo, agenda, erro, substituir)
+    End Function
+
+End Class

@@ -1,0 +1,31 @@
+''' <summary>
+''' Textos da tela de perfil (ProfileForm). Cada texto tem o próprio nome como valor.
+''' </summary>
+Public Module NORRARA_lang
+    Public Const icon_HelpLinkMsgBox As String = "icon_HelpLinkMsgBox"
+    Public Const icon_sistema As String = "icon_sistema"
+    Public Const nf_Dialogo_Selecione_Config_DB As String = "nf_Dialogo_Selecione_Config_DB"
+    Public Const nf_Dialogo_Selecione_Mapa_Banco As String = "nf_Dialogo_Selecione_Mapa_Banco"
+    Public Const nf_Dialogo_Selecione_Pasta As String = "nf_Dialogo_Selecione_Pasta"
+    Public Const nf_Dialogo_Selecione_arquivo As String = "nf_Dialogo_Selecione_arquivo"
+    Public Const nf_Salva_7zipError1 As String = "nf_Salva_7zipError1"
+    Public Const nf_Salva_ErroCopia_Existe As String = "nf_Salva_ErroCopia_Existe"
+    Public Const nf_Salva_ErroCopia_Nome As String = "nf_Salva_ErroCopia_Nome"
+    Public Const nf_Salva_ErroCopia_Pasta As String = "nf_Salva_ErroCopia_Pasta"
+    Public Const nf_Salva_Erro_Arquivo_BD_Inexistente As String = "nf_Salva_Erro_Arquivo_BD_Inexistente"
+    Public Const nf_Salva_Erro_Pasta_Inexistente As String = "nf_Salva_Erro_Pasta_Inexistente"
+    Public Const nf_Salva_Erro_QtdDestinos As String = "nf_Salva_Erro_QtdDestinos"
+    Public Const nf_Salva_Erro_QtdDestinos_p2 As String = "nf_Salva_Erro_QtdDestinos_p2"
+    Public Const nf_Salva_Erro_RespSql As String = "nf_Salva_Erro_RespSql"
+    Public Const nf_Salva_Key_BancoIdSel As String = "nf_Salva_Key_BancoIdSel"
+    Public Const nf_Salva_Key_Customizados As String = "nf_Salva_Key_Customizados"
+    Public Const nf_Salva_Text_ConectarServidor As String = "nf_Salva_Text_ConectarServidor"
+    Public Const nf_Salva_Text_ListaPastaDestino As String = "nf_Salva_Text_ListaPastaDestino"
+    Public Const nf_Salva_Text_SelectDir As String = "nf_Salva_Text_SelectDir"
+    Public Const nf_Salva_Text_SelectHora As String = "nf_Salva_Text_SelectHora"
+    Public Const nf_Salva_Text_Titulo As String = "nf_Salva_Text_Titulo"
+    Public Const nf_Salva_Text_Titulo2 As String = "nf_Salva_Text_Titulo2"
+    Public Const nf_Salva_ZipError1 As String = "nf_Salva_ZipError1"
+    Public Const nf_Salva_ZipError2 As String = "nf_Salva_ZipError2"
+    Public Const sys_PastaDestino As String = "sys_PastaDestino"
+End Module
