@@ -358,11 +358,11 @@ Public NotInheritable Class SchemaUpdater
 
 End Class
 
+Namespace My
 ''' <summary>
 ''' Exposes My.Settings.Default as Settings.
 ''' </summary>
 <Global.Microsoft.VisualBasic.HideModuleName(), Global.System.Diagnostics.DebuggerNonUserCode()>
-Namespace My
 Friend Module SettingsHolder
 
     <Global.System.ComponentModel.Design.HelpKeyword("My.Settings"), Global.System.Diagnostics.CodeAnalysis.SuppressMessageAttribute("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _

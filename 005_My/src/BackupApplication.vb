@@ -1,4 +1,5 @@
-Partial Friend NotInheritable Class BackupApplication
+Namespace My
+Partial Friend NotInheritable Class MyApplication
   Inherits Global.Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
 
   Public Sub New()
@@ -12,7 +13,8 @@ Partial Friend NotInheritable Class BackupApplication
   End Sub
 
   Protected Overrides Sub OnCreateMainForm()
-    Me.MainForm = My.Forms.ma
+    Me.MainForm = My.Forms.MainForm
   End Sub
 
 End Class
+End Namespace

@@ -13,7 +13,7 @@ Public NotInheritable Class BackupSettings
     ''' <summary>
     ''' Result of GetIniInfo: the path text from the info file and that file's write time.
     ''' </summary>
-    Structure FileStamp
+    Partial Structure FileStamp
 
 #Region "Propriedades"
         Dim Content As String
@@ -172,6 +172,11 @@ Public NotInheritable Class BackupSettings
         Desligar = 0
         Suspender = 1
         Hibernar = 2
+        Winzip = 0
+        Rar = 1
+        Winrar = 1
+        n7zip = 2
+        SevenZIP = 2
     End Enum
 
     Public Function GetMode() As BackupMode
@@ -254,6 +259,11 @@ Public NotInheritable Class BackupSettings
         Diretorio
         Arquivo
         ListaArquivos
+        Pasta = Diretorio
+        Direzio = Diretorio
+        DirezioIntervalo = Arquivo
+        FTP = ListaArquivos
+        Banco_de_Dados = ListaArquivos
     End Enum
 
     Public Function GetPathKind(ByVal caminho As String) As PathKind

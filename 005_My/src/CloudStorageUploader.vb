@@ -133,7 +133,7 @@ Public NotInheritable Class CloudStorageUploader
             End If
 
             'Criando as credenciais para enviar arquivos para o Cloud Storage
-            Dim _sc As Google.Cloud.Storage.V1.StorageClient = Google.Cloud.Storage.V1.StorageClient.Create(KeysParaCredencial(key.CredentialJson), Nothing)
+            Dim _sc As Google.Cloud.Storage.V1.StorageClient = New Google.Cloud.Storage.V1.StorageClientBuilder With {.Credential = KeysParaCredencial(key.CredentialJson), .BaseUri = If(String.IsNullOrWhiteSpace(SettingsProvider.GetSettings().EnderecoArmazenamentoNuvem), Nothing, SettingsProvider.GetSettings().EnderecoArmazenamentoNuvem)}.Build()
 
             'Cria o bloco de leitura do arquivo.
             Dim _bloco As New BlocosArquivo(origem)

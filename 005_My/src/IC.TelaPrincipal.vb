@@ -23,9 +23,9 @@ Partial Friend NotInheritable Class MainForm
         End
     End Sub
     Private Sub ShowSettings(sender As System.Object, e As System.EventArgs) Handles SettingsItem.Click
-        My.Forms.SettingsForm.PrepareForm()
-        My.Forms.SettingsForm.LoadValues()
-        My.Forms.SettingsForm.ShowDialog(Me)
+        My.Forms.SmtpSettingsForm.PopulateOptions()
+        My.Forms.SmtpSettingsForm.FillFromSettings()
+        My.Forms.SmtpSettingsForm.ShowDialog(Me)
     End Sub
     Private Sub ShowTools(sender As System.Object, e As System.EventArgs) Handles ToolsItem.Click
         My.Forms.ToolsForm.PrepareForm()
@@ -151,9 +151,9 @@ Partial Friend NotInheritable Class MainForm
     End Function
 
     Private Sub ConfigureSlot(slot As System.Byte)
-        My.Forms.TaskForm.Initialize(False)
-        My.Forms.TaskForm.ShowTask(slot)
-        My.Forms.TaskForm.ShowDialog(Me)
+        My.Forms.SettingsForm.Initialize(False)
+        My.Forms.SettingsForm.ShowProfile(slot)
+        My.Forms.SettingsForm.ShowDialog(Me)
         ' The task dialog may activate or rename the task, so the menu texts and enabled states
         ' are rebuilt afterwards.
         Call Me.RefreshMenuState()

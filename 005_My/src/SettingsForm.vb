@@ -109,11 +109,11 @@ Partial Friend NotInheritable Class SettingsForm
             ' adding a new entry.
             If ProfileTree.SelectedNode Is Nothing OrElse ProfileTree.SelectedNode.ImageKey <> "FolderMix_24x24.ico" Then pistaEmPasta = False
         End If
-        My.Forms.ConnectionSettingsForm.IrPara()
-        My.Forms.ConnectionSettingsForm.AddOrEditar(If(pistaEmPasta, Trim(CStr(ProfileTree.SelectedNode.Tag)), String.Empty))
+        My.Forms.ConnectionSettingsForm.LimpaCampos()
+        My.Forms.ConnectionSettingsForm.CarregaString(If(pistaEmPasta, Trim(CStr(ProfileTree.SelectedNode.Tag)), String.Empty))
         My.Forms.ConnectionSettingsForm.Text = "Configuração de " & If(pistaEmPasta, "Sub-Pasta em pasta já existente em servidor FTP", "Escolha a origem do ponto de backup")
         If My.Forms.ConnectionSettingsForm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            Dim pistaFTP As String = My.Forms.ConnectionSettingsForm.GetPisataConfiguracaoFicheiro()
+            Dim pistaFTP As String = My.Forms.ConnectionSettingsForm.RetornaString()
             ' When adding, the new node is selected first so the lines below fill it; when
             ' editing, they overwrite the selected node.
             If Not pistaEmPasta Then ProfileTree.SelectedNode = ProfileTree.Nodes("Origens").Nodes.Add(String.Empty, String.Empty, "FolderMix_24x24.ico", "FolderMix_24x24.ico")

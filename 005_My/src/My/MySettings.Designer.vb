@@ -42,5 +42,18 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        ' Endereço do armazenamento na nuvem (em branco: o do Google); aponta para o servidor local em testes.
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property EnderecoArmazenamentoNuvem() As String
+            Get
+                Return CType(Me("EnderecoArmazenamentoNuvem"),String)
+            End Get
+            Set
+                Me("EnderecoArmazenamentoNuvem") = value
+            End Set
+        End Property
     End Class
 End Namespace
