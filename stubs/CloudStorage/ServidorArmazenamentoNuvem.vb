@@ -130,7 +130,13 @@ Public NotInheritable Class ServidorArmazenamentoNuvem
 
     Private Shared Function LerCorpo(ByVal ctx As HttpListenerContext) As Byte()
         Using ms As New MemoryStream
-            ctx.Request.InputStream.CopyTo(ms)
+            If String.Equals(ctx.Request.Headers("Content-Encoding"), "gzip", StringComparison.OrdinalIgnoreCase) Then
+                Using gz As New Compression.GZipStream(ctx.Request.InputStream, Compression.CompressionMode.Decompress)
+                    gz.CopyTo(ms)
+                End Using
+            Else
+                ctx.Request.InputStream.CopyTo(ms)
+            End If
             Return ms.ToArray()
         End Using
     End Function
@@ -255,7 +261,7 @@ Public NotInheritable Class ServidorArmazenamentoNuvem
 
     Private Shared Function Metadados(ByVal bucket As String, ByVal nome As String, ByVal dados As Byte()) As String
         Dim md5 As String
-        Using h = Security.Cryptography.MD5.Create()
+        Using h = Global.System.Security.Cryptography.MD5.Create()
             md5 = Convert.ToBase64String(h.ComputeHash(dados))
         End Using
         Dim c As UInteger = Crc32c(dados)
