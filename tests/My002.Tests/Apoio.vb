@@ -1,0 +1,32 @@
+''' <summary>
+''' Pastas temporárias e o [Fact] dos testes que precisam do servidor SMTP local.
+''' </summary>
+Friend Module Apoio
+
+    Friend Function PastaTemp() As String
+        Dim p As String = IO.Path.Combine(IO.Path.GetTempPath(), "my002_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(p)
+        Return p
+    End Function
+
+    ''' <summary>Base SQLite nova e aberta, como a de configurações do programa.</summary>
+    Friend Function BaseSqLiteNova(ByVal pasta As String) As NORRARA.Dados.BaseDados
+        Dim arq As String = IO.Path.Combine(pasta, "config.db")
+        Dim erro As String = String.Empty
+        Dim db As New NORRARA.Dados.BaseSqLite()
+        Assert.True(db.DBCriaBaseDados(arq, erro), erro)
+        Assert.True(db.DBAbrir(String.Empty, arq, String.Empty, String.Empty, 720, erro, True, String.Empty, True), erro)
+        Return db
+    End Function
+
+End Module
+
+''' <summary>
+''' Teste que envia e-mail ao servidor SMTP local em 127.0.0.1:2525 (só com TEST_SMTP=1).
+''' </summary>
+Public NotInheritable Class SmtpFactAttribute
+    Inherits Xunit.FactAttribute
+    Public Sub New()
+        If Environment.GetEnvironmentVariable("TEST_SMTP") <> "1" Then Skip = "Precisa do servidor SMTP local (TEST_SMTP=1)."
+    End Sub
+End Class
