@@ -37,7 +37,7 @@ Public NotInheritable Class ConnectionParser
 
 #Region "Chave"
 
-    Private Shared Function Texto(ByVal obj As JObject, ByVal nome As String) As String
+    Private Shared Function LerCampo(ByVal obj As JObject, ByVal nome As String) As String
         Dim tk As JToken = obj(nome)
         If tk Is Nothing OrElse tk.Type = JTokenType.Null Then Return String.Empty
         If tk.Type = JTokenType.Object OrElse tk.Type = JTokenType.Array Then Return tk.ToString(Newtonsoft.Json.Formatting.None)
@@ -51,11 +51,11 @@ Public NotInheritable Class ConnectionParser
         Try
             Dim obj As JObject = JObject.Parse(texto.Trim())
             info.Json = texto.Trim()
-            info.AccessToken = Texto(obj, "access_token")
-            info.Expires_in = Texto(obj, "expires_in")
-            info.Endereco = Texto(obj, "endereco")
-            info.DadosBucket = Texto(obj, "bucket")
-            info.ConteudoChave = Texto(obj, "chave")
+            info.AccessToken = LerCampo(obj, "access_token")
+            info.Expires_in = LerCampo(obj, "expires_in")
+            info.Endereco = LerCampo(obj, "endereco")
+            info.DadosBucket = LerCampo(obj, "bucket")
+            info.ConteudoChave = LerCampo(obj, "chave")
             info.IsEnabled = info.AccessToken.Length > 0 OrElse info.ConteudoChave.Length > 0
         Catch
             info.IsEnabled = False
