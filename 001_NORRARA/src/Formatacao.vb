@@ -1474,6 +1474,10 @@ Public NotInheritable Class Formatacao
         MonthYear
         DataLonga
         DD_Slash_MM_Slash_YYYY = Brasil
+        ' Nomes usados por 002/005.
+        ddmmyyyy = Brasil
+        BR_Numerico = Brasil
+        Personalizado_06 = Japones
     End Enum
 
 End Class

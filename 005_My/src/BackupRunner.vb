@@ -62,7 +62,7 @@ Public NotInheritable Class BackupRunner
     ' The report is emailed only when IsEncrypted() holds and the stored SMTP access loads and
     ' checks out. The body carries the whole log.
     If settings.IsEncrypted() Then
-      Dim smtpAccess As Tuple(Of Boolean, NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP, String) = BackupSettings.LoadSmtpAccess()
+      Dim smtpAccess As Tuple(Of Boolean, NORRARA.Rede.Mail.AcessoSMTP, String) = BackupSettings.LoadSmtpAccess()
       If smtpAccess.Item1 AndAlso smtpAccess.Item2.SmtpOk() Then
         errorMessage = String.Empty
         ' The extra subject text is added only when the archive failed or errors were logged.
@@ -163,7 +163,7 @@ Public NotInheritable Class BackupRunner
               hasErrors = True
             End If
           Case BackupSettings.PathKind.Banco_de_Dados
-            Dim database As NORRARA.Dados.InfoBaseDados = slot.nc()
+            Dim database As NORRARA.Dados.InfoDB = slot.nc()
             ' Slashes in the server name become dashes so the dump stays a single file inside the
             ' temp folder. The name also carries the database, type, date and time.
             Dim dumpPath As String = String.Concat(tempFolder, database.Servidor.Replace("\"c, "-"c).Replace("/"c, "-"c), StringResolver.Lookup(1702740057), database.BaseDados, StringResolver.Lookup(1702740057), database.Tipo.ToString(), StringResolver.Lookup(1702740057), NORRARA.Formatacao.Formata_Data(Now.Date, NORRARA.Formatacao.FormatoDatas.Personalizado_06).Replace("/"c, "-"c), StringResolver.Lookup(1702741093), System.DateTime.Now.ToShortTimeString().Replace(StringResolver.Lookup(1702740065), String.Empty))
@@ -173,8 +173,8 @@ Public NotInheritable Class BackupRunner
             Select Case database.Tipo
               Case NORRARA.Dados.TiposBaseDados.PostgreSQL
                 ' A failure to set folder access is only logged, and the dump is still attempted.
-                If Not NORRARA.Arquivos.LiberarAcessoPasta(NORRARA.Arquivos.RetornaPastaTemp(StringResolver.Lookup(1702740386)), StringResolver.Lookup(1702740073) & database.GetInstancia(), dbError) Then
-                  Logger.hn(String.Concat(prefix, StringResolver.Lookup(1702740097), dbError, StringResolver.Lookup(1702740157), NORRARA.Arquivos.RetornaPastaTemp(StringResolver.Lookup(1702740386)), StringResolver.Lookup(1702740164), database.GetInstancia(), StringResolver.Lookup(1702740195)), log, String.Empty)
+                If Not NORRARA.Arquivos.LiberarAcessoPasta(NORRARA.Arquivos.RetornaPastaTemp(StringResolver.Lookup(1702740386)), StringResolver.Lookup(1702740073) & database.Instancia, dbError) Then
+                  Logger.hn(String.Concat(prefix, StringResolver.Lookup(1702740097), dbError, StringResolver.Lookup(1702740157), NORRARA.Arquivos.RetornaPastaTemp(StringResolver.Lookup(1702740386)), StringResolver.Lookup(1702740164), database.Instancia, StringResolver.Lookup(1702740195)), log, String.Empty)
                   hasErrors = True
                 End If
                 Dim scriptOutput As String = String.Empty

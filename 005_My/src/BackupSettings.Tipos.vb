@@ -27,13 +27,13 @@ Partial Public NotInheritable Class BackupSettings
         End Function
 
         ''' <summary>Conexão de base de dados guardada em XML no caminho.</summary>
-        Public Function GetDatabase() As NORRARA.Dados.InfoBaseDados
-            Dim info As NORRARA.Dados.InfoBaseDados = Nothing
+        Public Function GetDatabase() As NORRARA.Dados.InfoDB
+            Dim info As NORRARA.Dados.InfoDB = Nothing
             info.FromXml(GetPath())
             Return info
         End Function
 
-        Public Function nc() As NORRARA.Dados.InfoBaseDados
+        Public Function nc() As NORRARA.Dados.InfoDB
             Return GetDatabase()
         End Function
 

@@ -355,11 +355,11 @@ Public NotInheritable Class BackupSettings
     End Function
 
     Public Shared Function LoadSmtpAccess() As Tuple(Of Boolean,
-        NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP,
+        NORRARA.Rede.Mail.AcessoSMTP,
         String)
 
         Dim conteudo As String = Arquivos.LerArquivoTexto(GetPrimaryIniPath)
-        Dim acesso As New NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP
+        Dim acesso As New NORRARA.Rede.Mail.AcessoSMTP
         Dim habilitado As Boolean = False, complemento As String = String.Empty
 
         ' An empty file gives a disabled result with default access and empty extra text.
@@ -376,13 +376,13 @@ Public NotInheritable Class BackupSettings
         End If
 
         Return New Tuple(Of Boolean,
-            NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP,
+            NORRARA.Rede.Mail.AcessoSMTP,
             String)(habilitado, acesso, complemento)
 
     End Function
 
     Public Shared Function SaveSmtpAccess(ByVal habilitado As Boolean,
-                              ByVal acesso As NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP,
+                              ByVal acesso As NORRARA.Rede.Mail.AcessoSMTP,
                               ByVal complemento As String,
                               ByRef erro As String) As Boolean
 

@@ -12,7 +12,7 @@ Public Class ConnectionSettingsForm
     ''' </summary>
     Function RetornaString() As String
 
-        Dim X As NORRARA.Dados.InfoBaseDados
+        Dim X As NORRARA.Dados.InfoDB
 
         With X
 
@@ -35,8 +35,8 @@ Public Class ConnectionSettingsForm
     End Function
 
     Sub CarregaString(Campo As String)
-        Dim X As New NORRARA.Dados.InfoBaseDados
-        X.LoadFromXml(Campo)
+        Dim X As New NORRARA.Dados.InfoDB
+        X.FromXml(Campo)
         Me.cmbTipoBaseDados.SelectedIndex = NORRARA.Visual.WinForms.Base.LocalizaItemCombo(Me.cmbTipoBaseDados, CStr(X.Tipo), True, True, -1)
         Me.TextServidor.Text = X.Servidor
         Me.TextBaseDados.Text = X.BaseDados
@@ -44,7 +44,7 @@ Public Class ConnectionSettingsForm
         Me.TextCodigoSQL.Text = X.Senha
     End Sub
 
-    Sub CarregaString(ByRef Dados As NORRARA.Dados.InfoBaseDados)
+    Sub CarregaString(ByRef Dados As NORRARA.Dados.InfoDB)
         Me.cmbTipoBaseDados.SelectedIndex = NORRARA.Visual.WinForms.Base.LocalizaItemCombo(Me.cmbTipoBaseDados, CStr(Dados.Tipo), True, True, -1)
         Me.TextServidor.Text = Dados.Servidor
         Me.TextBaseDados.Text = Dados.BaseDados
@@ -70,7 +70,7 @@ Public Class ConnectionSettingsForm
         Dim strMsgErro As String = String.Empty
         ' bCriarSeNecessario is True, so a successful test can also create the data structure, as
         ' Label11 tells the user.
-        If X.DBAbrir(itens, usuario, senha, bCriarSeNecessario, strFicheiroLogs, strClientName, CType(typSGBD, NORRARA.Dados.TiposBaseDados), useBD2, useNettrans, strAppName, etem, strMsgErro, True) = True Then
+        If X.DBAbrir(itens, usuario, senha, bCriarSeNecessario, strFicheiroLogs, strClientName, CType(typSGBD, NORRARA.Dados.TiposBaseDados), useBD2, useNettrans, strAppName, etem, strMsgErro) = True Then
             MsgBox("Ligação Efetuada com Sucesso!", MsgBoxStyle.Information, String.Empty)
         Else
             MsgBox("Existem Problemas na Ligação!", MsgBoxStyle.Exclamation, String.Empty)
@@ -157,7 +157,7 @@ Public Class ConnectionSettingsForm
         OLLE.AddMenu("Limpar", "Limpar", False, False, True, True, Nothing)
         OLLE.AddMenu("Fechar", "Fechar", False, False, True, True, Nothing)
 
-        Dim Lista() As NORRARA.Dados.InfoBaseDados
+        Dim Lista() As NORRARA.Dados.InfoDB
 
         Lista = New DatabaseLoader().LoadDatabases()
 
@@ -165,7 +165,7 @@ Public Class ConnectionSettingsForm
             OLLE.AddMenu("Ligações", String.Empty, False, False, True, True, Nothing)
 
             Dim nIndiceX As Int32 = 1
-            Dim X As NORRARA.Dados.InfoBaseDados
+            Dim X As NORRARA.Dados.InfoDB
 
             For Each X In Lista
                 ' Only PostgreSQL connections are listed, which matches the one type the combo

@@ -1,12 +1,12 @@
 Option Compare Text
 
 Public NotInheritable Class DatabaseLoader
-    Public Function LoadDatabases() As NORRARA.Dados.InfoBaseDados()
+    Public Function LoadDatabases() As NORRARA.Dados.InfoDB()
         Dim Arq_end As String = NORRARA.Arquivos.RetornaPastaMeusDocumentos + StringResolver.Lookup(1702743774)
 
-        If Not NORRARA.Arquivos.ArquivoExiste(Arq_end, False) Then Return New NORRARA.Dados.InfoBaseDados() {}
+        If Not NORRARA.Arquivos.ArquivoExiste(Arq_end, False) Then Return New NORRARA.Dados.InfoDB() {}
 
-        Dim _Lst As New List(Of NORRARA.Dados.InfoBaseDados)
+        Dim _Lst As New List(Of NORRARA.Dados.InfoDB)
 
         Dim Secao As String = String.Empty
 
@@ -27,7 +27,7 @@ Public NotInheritable Class DatabaseLoader
                 End If
 
 
-                Dim tItem As New NORRARA.Dados.InfoBaseDados()
+                Dim tItem As New NORRARA.Dados.InfoDB()
                 tItem.BaseDados = t_BaseDados
 
                 tItem.Tipo = CType(CShort(NORRARA.Numeros.ValInt(NORRARA.ArquivosIniApi.LeINI(Secao, StringResolver.Lookup(1702742366), Arq_end, True, String.Empty))), NORRARA.Dados.TiposBaseDados)
@@ -43,7 +43,7 @@ Public NotInheritable Class DatabaseLoader
         Return _Lst.ToArray
     End Function
 
-    Public Function ExecuteDatabaseScript(ByVal IBD As NORRARA.Dados.InfoBaseDados, ByRef Script As String,
+    Public Function ExecuteDatabaseScript(ByVal IBD As NORRARA.Dados.InfoDB, ByRef Script As String,
                                           ByVal RemoverSenhaDoRetorno As Boolean,
                                           ByRef ErroBaixo As String,
                                           ByRef ErroAlto As String,

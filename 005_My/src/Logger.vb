@@ -75,7 +75,7 @@ Public NotInheritable Class Logger
     ''' Envia o e-mail ao endereço da conta SMTP, com cópia para os endereços em copiaPara.
     ''' Devolve True quando enviado; o erro vem em erro.
     ''' </summary>
-    Public Shared Function SendEmail(ByVal acesso As NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP, ByVal assunto As String, ByVal corpo As String, ByRef erro As String, ByVal copiaPara As String) As Boolean
+    Public Shared Function SendEmail(ByVal acesso As NORRARA.Rede.Mail.AcessoSMTP, ByVal assunto As String, ByVal corpo As String, ByRef erro As String, ByVal copiaPara As String) As Boolean
         erro = String.Empty
         Dim cliente As New NORRARA.Rede.Mail.SmtpClientSSL()
         Return cliente.EnviarEmailSmtp(acesso.Servidor, acesso.Email, acesso.Senha, acesso.Email, assunto, corpo, Nothing, erro,
@@ -83,7 +83,7 @@ Public NotInheritable Class Logger
                                        String.Empty, If(acesso.LoginSMTP, String.Empty), Net.Mail.DeliveryNotificationOptions.None, acesso.GerarMessageId)
     End Function
 
-    Public Shared Function hm(ByVal acesso As NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP, ByVal assunto As String, ByVal corpo As String, ByRef erro As String, ByVal copiaPara As String) As Boolean
+    Public Shared Function hm(ByVal acesso As NORRARA.Rede.Mail.AcessoSMTP, ByVal assunto As String, ByVal corpo As String, ByRef erro As String, ByVal copiaPara As String) As Boolean
         Return SendEmail(acesso, assunto, corpo, erro, copiaPara)
     End Function
 

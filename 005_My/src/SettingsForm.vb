@@ -32,12 +32,12 @@ Partial Friend NotInheritable Class SettingsForm
         'Backup para servidor FTP
         Menu.AddMenu("Servidor de Ficheiros", "FolderMix_24x24.ico", False, False, True, True, Nothing)
         Dim Retorno As String
-        Dim lista As InfoBaseDados() = (New DatabaseLoader).LoadDatabases()
+        Dim lista As InfoDB() = (New DatabaseLoader).LoadDatabases()
         If Not (lista Is Nothing) AndAlso lista.Length > 0 Then
             'Separador
             Menu.AddMenu(separadorStr, String.Empty, False, False, True, True, Nothing)
             Dim i As Integer = 1
-            For Each item As InfoBaseDados In lista
+            For Each item As InfoDB In lista
                 If item.Tipo = Dados.TiposBaseDados.Ficheiro Then Menu.AddMenu(item.BaseDados, "&" & i, False, False, True, True, Nothing)
                 ' The counter advances for every database, listed or not, so the number after "&"
                 ' stays the 1-based position in lista used when the choice comes back.
@@ -117,8 +117,8 @@ Partial Friend NotInheritable Class SettingsForm
             ' When adding, the new node is selected first so the lines below fill it; when
             ' editing, they overwrite the selected node.
             If Not pistaEmPasta Then ProfileTree.SelectedNode = ProfileTree.Nodes("Origens").Nodes.Add(String.Empty, String.Empty, "FolderMix_24x24.ico", "FolderMix_24x24.ico")
-            Dim Item As New InfoBaseDados
-            Item.LoadFromXml(pistaFTP)
+            Dim Item As New InfoDB
+            Item.FromXml(pistaFTP)
             ' Same label format LoadProfile builds, so edited and reloaded entries look alike.
             ProfileTree.SelectedNode.Text = Item.Tipo.ToString & ": " & Item.Servidor & ": " & Item.BaseDados
             Item = Nothing
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class SettingsForm
             CompactCheck.Font = New Drawing.Font(MailCheck.Font, Drawing.FontStyle.Strikeout)
         End If
         registo = Nothing
-        Dim acesso As Tuple(Of Boolean, NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP, String) = BackupSettings.LoadSmtpAccess()
+        Dim acesso As Tuple(Of Boolean, NORRARA.Rede.Mail.AcessoSMTP, String) = BackupSettings.LoadSmtpAccess()
         If acesso.Item1 AndAlso acesso.Item2.SmtpOk() Then
             SmtpCheck.Font = MailCheck.Font
         Else
@@ -275,7 +275,7 @@ Partial Friend NotInheritable Class SettingsForm
                         ' otherwise unchanged.
                         Path = AdDirSep(CopiarObj.GetPath(), False, String.Empty, False)
                     Case BackupSettings.PathKind.FTP
-                        Dim vlObj As InfoBaseDados = CopiarObj.GetDatabase()
+                        Dim vlObj As InfoDB = CopiarObj.GetDatabase()
                         Text = vlObj.Tipo.ToString & ": " & vlObj.Servidor & ": " & vlObj.BaseDados
                         vlObj = Nothing
                         imagen = "FolderMix_24x24.ico"

@@ -60,7 +60,7 @@ Public NotInheritable Class SmtpSettingsForm
     End Sub
 
     ''' Coleta os dados do Form e devolve como Parametro de Email
-    Private Function Get_ParametrosDeEmail() As SmtpClientSSL.AcessoSMTP
+    Private Function Get_ParametrosDeEmail() As AcessoSMTP
         '
         Dim UsarSSL As TriState = TriState.UseDefault
         ' The text is compared in lower case. Any other item text, including the one at index 0,
@@ -73,7 +73,7 @@ Public NotInheritable Class SmtpSettingsForm
                 UsarSSL = TriState.False
         End Select
         '
-        Return New SmtpClientSSL.AcessoSMTP With {
+        Return New AcessoSMTP With {
             .Servidor = ServerTextBox.Text,
             .Porta = ValInt(PortComboBox.Text),
             .Email = EmailTextBox.Text,

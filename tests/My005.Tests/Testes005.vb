@@ -119,7 +119,7 @@ Public Class Testes005
     ' 5. E-mail de teste e relatório ao servidor SMTP local; a conta fica gravada cifrada.
     <SmtpFact>
     Public Sub Email_TesteEnviado()
-        Dim conta As New NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP With {.Servidor = "127.0.0.1", .Porta = 2525, .Email = "backup@teste.local",
+        Dim conta As New NORRARA.Rede.Mail.AcessoSMTP With {.Servidor = "127.0.0.1", .Porta = 2525, .Email = "backup@teste.local",
                                                                           .Senha = String.Empty, .LoginSMTP = String.Empty, .UsarSSL = TriState.False}
         Dim msg As String = String.Empty
         Assert.True(Logger.SendEmail(conta, "Teste", "Corpo", msg, String.Empty), msg)
@@ -129,7 +129,7 @@ Public Class Testes005
     ' 5. Configuração de e-mail gravada cifrada e lida de volta.
     <Fact>
     Public Sub ConfiguracaoEmail_GravadaELida()
-        Dim conta As New NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP With {.Servidor = "smtp.teste.local", .Porta = 2525, .Email = "backup@teste.local"}
+        Dim conta As New NORRARA.Rede.Mail.AcessoSMTP With {.Servidor = "smtp.teste.local", .Porta = 2525, .Email = "backup@teste.local"}
         Dim erro As String = String.Empty
         Assert.True(BackupSettings.SaveSmtpAccess(True, conta, "copia@teste.local", erro), erro)
         Dim lida = BackupSettings.LoadSmtpAccess()

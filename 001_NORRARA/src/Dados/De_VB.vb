@@ -47,6 +47,8 @@ Namespace Dados
         MSSQLServer = SqlServer
         Postgres = PostgreSQL
         Firebird_FB = Firebird
+        ' Base em arquivo (nome usado por 005).
+        Ficheiro = Access
     End Enum
 
     ''' <summary>

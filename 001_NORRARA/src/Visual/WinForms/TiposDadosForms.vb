@@ -32,6 +32,9 @@ Namespace Visual.WinForms
         FFAlfanumerico = vNumeros_e_Letras
         TBData = vDatas
         FFCombo = vEstiloCombo
+        ' Nomes usados por 005.
+        Nome_Directorio = vTextoLivre
+        Data_Time_Minutos = vHoras
     End Enum
 
 End Namespace
