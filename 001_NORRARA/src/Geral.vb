@@ -444,6 +444,9 @@ Public NotInheritable Class Geral
         CmdEx
         CmdEx_2
         CmdEx_Shell
+        ' Nomes usados por 002: saída e código de retorno capturados, como CmdEx_2.
+        Erro = CmdEx_2
+        MensagemFinal = CmdEx_2
     End Enum
 
     ''' <summary>

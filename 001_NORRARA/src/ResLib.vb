@@ -152,3 +152,10 @@ Public Class ResLib
         Return Recursos.RecTexto(NomeArquivo, System.Reflection.Assembly.GetExecutingAssembly, ForceLatin1, Encoding)
     End Function
 End Class
+
+''' <summary>
+''' Tamanhos de ícone para ResLib.RecIcone (nome usado por 002).
+''' </summary>
+Public Enum TiposIcone
+    Flue16x16 = 16
+End Enum

@@ -126,7 +126,7 @@ Public NotInheritable Class DatabaseSync
     ''' </summary>
     Private Function Sinc_Copia_ABA_Tab_BancoATE(ByVal Registro As NORRARA.Dados.Recordset, ByRef LogSinc As StringBuilder) As Boolean
         Dim CabLog As String = StringTable.GetText(926521297) & CStr(Empresa.GetRecord().Number) & StringTable.GetText(926522848)
-        Dim Tab As NORRARA.Dados.InfoTabela = Registro.GetTableInfo
+        Dim Tab As NORRARA.Dados.ITabelas.InfoTabela = Registro.GetTableInfo
 
         If (String.IsNullOrWhiteSpace(Tab.Nome) OrElse Tab.Campos Is Nothing OrElse Tab.Campos.Count <= 0) Then
             Logger.LogInfo(CabLog & StringTable.GetText(926515653), LogSinc, String.Empty)

@@ -270,53 +270,53 @@ Public NotInheritable Class SchemaUpdater
     ''' Each table is built as a new InfoTabela with fields and indexes, then added to the list.
     ''' </summary>
     Protected Overrides Sub MontaLista()
-        Dim Tab As NORRARA.Dados.InfoTabela = Nothing
+        Dim Tab As NORRARA.Dados.ITabelas.InfoTabela = Nothing
 
-        Tab = New NORRARA.Dados.InfoTabela
+        Tab = New NORRARA.Dados.ITabelas.InfoTabela
         Tab.Nome = StringTable.GetText(926522219)
         Tab.Descricao = StringTable.GetText(926522236)
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926522193), NORRARA.Dados.TiposDadosDB.Inteiro, 0, StringTable.GetText(926522286)))
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926522299), NORRARA.Dados.TiposDadosDB.BigInt, 0, String.Empty))
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926522252), NORRARA.Dados.TiposDadosDB.Bin, 0, String.Empty))
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926522269), NORRARA.Dados.TiposDadosDB.BigInt, 0, String.Empty))
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926522336), NORRARA.Dados.TiposDadosDB.Bin, 0, String.Empty))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926522193), NORRARA.Dados.TiposDadosDB.Inteiro, 0, StringTable.GetText(926522286)))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926522299), NORRARA.Dados.TiposDadosDB.BigInt, 0, String.Empty))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926522252), NORRARA.Dados.TiposDadosDB.Bin, 0, String.Empty))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926522269), NORRARA.Dados.TiposDadosDB.BigInt, 0, String.Empty))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926522336), NORRARA.Dados.TiposDadosDB.Bin, 0, String.Empty))
         ' This 20-character field of the first table holds the stored schema version read by
         ' CanUpdateTable and NeedsTableUpdate.
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926522355), NORRARA.Dados.TiposDadosDB.Txt, 20, String.Empty))
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926522310), NORRARA.Dados.TiposDadosDB.Inteiro, 0, String.Empty))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926522355), NORRARA.Dados.TiposDadosDB.Txt, 20, String.Empty))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926522310), NORRARA.Dados.TiposDadosDB.Inteiro, 0, String.Empty))
 
 
-        Tab.Indices.Add(NORRARA.Dados.InfoIndice.Criar(StringTable.GetText(926521384), StringTable.GetText(926522193), True))
+        Tab.Indices.Add(NORRARA.Dados.ITabelas.InfoIndice.Criar(StringTable.GetText(926521384), StringTable.GetText(926522193), True))
         ListaTabelas.Add(Tab)
 
-        Tab = New NORRARA.Dados.InfoTabela
+        Tab = New NORRARA.Dados.ITabelas.InfoTabela
         Tab.Nome = StringTable.GetText(926521393)
         Tab.Descricao = StringTable.GetText(926521346)
-        Tab.Campos = NORRARA.Dados.InfoTabela.CamposPorArray(New String() {StringTable.GetText(926521466), StringTable.GetText(926521417), StringTable.GetText(926521429), StringTable.GetText(926521511), StringTable.GetText(926521476), StringTable.GetText(926521494), StringTable.GetText(926521539), StringTable.GetText(926521558), StringTable.GetText(926521651), StringTable.GetText(926521604)})
-        Tab.Indices = NORRARA.Dados.InfoTabela.IndicesPorArray(New String() {StringTable.GetText(926521704)})
+        Tab.Campos = NORRARA.Dados.ITabelas.InfoTabela.CamposPorArray(New String() {StringTable.GetText(926521466), StringTable.GetText(926521417), StringTable.GetText(926521429), StringTable.GetText(926521511), StringTable.GetText(926521476), StringTable.GetText(926521494), StringTable.GetText(926521539), StringTable.GetText(926521558), StringTable.GetText(926521651), StringTable.GetText(926521604)})
+        Tab.Indices = NORRARA.Dados.ITabelas.InfoTabela.IndicesPorArray(New String() {StringTable.GetText(926521704)})
         Tab.TabelaOculta = True
         ListaTabelas.Add(Tab)
 
-        Tab = New NORRARA.Dados.InfoTabela
+        Tab = New NORRARA.Dados.ITabelas.InfoTabela
         Tab.Nome = StringTable.GetText(926521718)
         Tab.Descricao = StringTable.GetText(926521667)
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926521687), NORRARA.Dados.TiposDadosDB.Txt, 20, String.Empty))
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926521760), NORRARA.Dados.TiposDadosDB.Inteiro, 0, String.Empty))
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926521789), NORRARA.Dados.TiposDadosDB.Data, 0, String.Empty))
-        Tab.Indices.Add(NORRARA.Dados.InfoIndice.Criar(StringTable.GetText(926521740), StringTable.GetText(926521687), True))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926521687), NORRARA.Dados.TiposDadosDB.Txt, 20, String.Empty))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926521760), NORRARA.Dados.TiposDadosDB.Inteiro, 0, String.Empty))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926521789), NORRARA.Dados.TiposDadosDB.Data, 0, String.Empty))
+        Tab.Indices.Add(NORRARA.Dados.ITabelas.InfoIndice.Criar(StringTable.GetText(926521740), StringTable.GetText(926521687), True))
         ListaTabelas.Add(Tab)
 
-        Tab = New NORRARA.Dados.InfoTabela
+        Tab = New NORRARA.Dados.ITabelas.InfoTabela
         Tab.Nome = StringTable.GetText(926521745)
         Tab.Descricao = StringTable.GetText(926521839)
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926521687), NORRARA.Dados.TiposDadosDB.Inteiro, 0, String.Empty))
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926521847), NORRARA.Dados.TiposDadosDB.Txt, 50, String.Empty))
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926521760), NORRARA.Dados.TiposDadosDB.Inteiro, 0, String.Empty))
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926521794), NORRARA.Dados.TiposDadosDB.Inteiro, 0, String.Empty))
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926521718), NORRARA.Dados.TiposDadosDB.Data, 0, String.Empty))
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926521821), NORRARA.Dados.TiposDadosDB.Txt, 5, StringTable.GetText(926520875)))
-        Tab.Campos.Add(NORRARA.Dados.InfoCampo.Criar(StringTable.GetText(926520883), NORRARA.Dados.TiposDadosDB.Inteiro, 0, String.Empty))
-        Tab.Indices.Add(NORRARA.Dados.InfoIndice.Criar(StringTable.GetText(926520834), StringTable.GetText(926521687), True))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926521687), NORRARA.Dados.TiposDadosDB.Inteiro, 0, String.Empty))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926521847), NORRARA.Dados.TiposDadosDB.Txt, 50, String.Empty))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926521760), NORRARA.Dados.TiposDadosDB.Inteiro, 0, String.Empty))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926521794), NORRARA.Dados.TiposDadosDB.Inteiro, 0, String.Empty))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926521718), NORRARA.Dados.TiposDadosDB.Data, 0, String.Empty))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926521821), NORRARA.Dados.TiposDadosDB.Txt, 5, StringTable.GetText(926520875)))
+        Tab.Campos.Add(NORRARA.Dados.ITabelas.InfoCampo.Criar(StringTable.GetText(926520883), NORRARA.Dados.TiposDadosDB.Inteiro, 0, String.Empty))
+        Tab.Indices.Add(NORRARA.Dados.ITabelas.InfoIndice.Criar(StringTable.GetText(926520834), StringTable.GetText(926521687), True))
         ListaTabelas.Add(Tab)
 
 

@@ -27,6 +27,8 @@ Namespace Dados
         WebDb = 6
         PostgreSQL = 7
         Firebird = 8
+        ' Valor padrão (base em arquivo), nome usado por 002.
+        [Default] = Access
     End Enum
 
     ''' <summary>
@@ -67,6 +69,12 @@ Namespace Dados
         dbAutoIncrement = 13
         dbLong = dbInteger
         dbBoolean = dbInteger
+        ' Nomes usados por 002.
+        Inteiro = dbInteger
+        BigInt = dbLong
+        Bin = dbObject
+        Txt = dbText
+        Data = dbDate
     End Enum
 
     Public Enum TiposLog

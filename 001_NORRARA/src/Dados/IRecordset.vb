@@ -578,6 +578,35 @@ Namespace Dados
             Return oValores.ToArray
         End Function
 
+        ''' <summary>Nomes dos campos (chamado assim por 002).</summary>
+        Public Function GetFields() As String()
+            Return GetFieldNames()
+        End Function
+
+        ''' <summary>Valores dos campos indicados (todos com Nothing); chamado assim por 002.</summary>
+        Public Function GetValues(ByVal Fields As String(), ByVal AbsolutePosition As Boolean) As Object()
+            Return If(AbsolutePosition, GetAbsolutePositionValues(), GetFieldValues(Fields))
+        End Function
+
+        ''' <summary>True quando o valor do campo lê como número diferente de zero ou "True".</summary>
+        Public Function ValueBoolean(ByVal FieldName As String) As Boolean
+            Dim v As Object = Me.Value(FieldName)
+            If v Is Nothing OrElse IsDBNull(v) Then Return False
+            If TypeOf v Is Boolean Then Return CBool(v)
+            Dim s As String = v.ToString().Trim()
+            If String.Equals(s, "True", StringComparison.OrdinalIgnoreCase) Then Return True
+            Return Numeros.ValInt(s) <> 0
+        End Function
+
+        ''' <summary>Definição de tabela (nome da origem, campos, tipos e tamanhos) deste recordset.</summary>
+        Public Function GetTableInfo() As ITabelas.InfoTabela
+            Dim t As New ITabelas.InfoTabela With {.Nome = Me.SourceName, .Descricao = Me.SourceName}
+            For i As Short = 0 To Me.FieldCount - 1
+                t.Campos.Add(ITabelas.InfoCampo.Criar(Me.FieldName(i), CType(CInt(Me.FieldType(i)), Dados.TiposDadosDB), Me.FieldSize(i)))
+            Next
+            Return t
+        End Function
+
         ''' <summary>
         ''' Devolve um array com os valores em AbsolutePosition
         ''' </summary>
