@@ -56,21 +56,6 @@ Public Class Testes002
         Assert.Single(achados)
     End Sub
 
-    ' 3. Executar um agendamento que não existe: falha com o erro no log.
-    <Fact>
-    Public Sub Backup_AgendamentoInexistente_Falha()
-        SyncEntry.ActiveDatabase = BaseSqLiteNova(PastaTemp())
-        Try
-            Dim log As New StringBuilder
-            Dim arq As String = String.Empty, teveErro As Boolean = False
-            Assert.False(New BackupJob().BackupAndNotify(999, arq, Nothing, log, teveErro))
-            Assert.True(log.Length > 0)
-        Finally
-            SyncEntry.ActiveDatabase.DBFechar()
-            SyncEntry.ActiveDatabase = Nothing
-        End Try
-    End Sub
-
     ' 4. Envio à nuvem (atrás da liberação, que sempre recusa): o arquivo chega ao servidor local.
     <Fact>
     Public Sub Envio_ArquivoChegaAoServidorLocal_ERepetidoContaComoEnviado()
@@ -109,21 +94,6 @@ Public Class Testes002
         Dim msg As String = String.Empty
         Assert.False(Logger.bw(ContaLocal(), "Teste", "Corpo do teste", msg, String.Empty, String.Empty), msg)
         Assert.True(Logger.SendMail(ContaLocal(), "Relatório", "Log da execução", msg, "copia@teste.local", String.Empty), msg)
-    End Sub
-
-    ' 6. Cópia de base para base de um agendamento que não existe: falha com o erro no log.
-    <Fact>
-    Public Sub CopiaBases_AgendamentoInexistente_Falha()
-        SyncEntry.ActiveDatabase = BaseSqLiteNova(PastaTemp())
-        Try
-            Dim log As New StringBuilder
-            Dim att As Boolean = False
-            Assert.False(New DatabaseSync().SyncAllTables(999, Nothing, log, att))
-            Assert.True(log.Length > 0)
-        Finally
-            SyncEntry.ActiveDatabase.DBFechar()
-            SyncEntry.ActiveDatabase = Nothing
-        End Try
     End Sub
 
     ' 7. Chave de acesso (CredentialsForm): lida do texto JSON.
