@@ -458,6 +458,9 @@ Public NotInheritable Class Formatacao
 			Case FormatoDatas.MonthYear
 				Return ImpZeros(Data.Month.ToString, 2) & "/" & Data.Year
 
+			Case FormatoDatas.dd_mm_aa
+				Return ImpZeros(Data.Day.ToString, 2) & "/" & ImpZeros(Data.Month.ToString, 2) & "/" & ImpZeros(Right(Data.Year.ToString, 2), 2)
+
             Case FormatoDatas.DataLonga
                 Return Data.ToString(StringLookup.nw(-1217753006)) & " de " & Data.Year
 
@@ -1478,6 +1481,16 @@ Public NotInheritable Class Formatacao
         ddmmyyyy = Brasil
         BR_Numerico = Brasil
         Personalizado_06 = Japones
+        ' Names 003 uses: year-month-day (as in the NF-e XML) and day/month/two-digit year.
+        FormatoAmericano = Japones
+        ISO8601 = Japones
+        dd_mm_aa = 6
+        ' Names 004 uses: day/month/year, the SQL (year-month-day) forms, the long date.
+        DD_MM_YYYY = Brasil
+        FormatoSQL = Japones
+        FormatoDecimalSQL = Japones
+        AAAA_MM_DD = Japones
+        Completa = DataLonga
     End Enum
 
 End Class

@@ -8,6 +8,9 @@ Public NotInheritable Class Numeros
         ValExNumero = 0
         ValExMoeda = 1
         ValExPercentual = 2
+        ' Names 003 and 004 use for the plain number parsing.
+        Padrao = ValExNumero
+        Normal = ValExNumero
     End Enum
 
     ''' <summary>

@@ -2,7 +2,7 @@ Friend Module AppSession
 
 #Region "Variaveis Globais"
 
-    Public CurrentState As DocumentRecord
+    Public CurrentState As New DocumentRecord
     Public OutputMode As NORRARA.Visual.TiposSaida
 
 #Region "Informações Contexto do Programa"
@@ -18,6 +18,17 @@ Friend Module AppSession
     Public IsInitialized As Boolean
 
     Public ProgressPopup As NORRARA.Visual.PopUpProgress = Nothing
+
+    ''' <summary>The session's state, as the screens reach it (AppSession.Session).</summary>
+    Public ReadOnly Property Session As DocumentRecord
+        Get
+            Return CurrentState
+        End Get
+    End Property
+
+    Public Sub SetDatabase(ByVal database As NORRARA.Dados.BaseDadosX)
+        GetDatabase = database
+    End Sub
 
 #End Region
 
@@ -246,7 +257,7 @@ Friend Module AppSession
                 Dim response As String = String.Empty
 
                 If online Then
-                    response = Trim(NORRARA.Rede.HttpTCP.DownloadString("https://licencas.example/Dados/ValidacaoDados_Maquina.asp?Chave=" + CurrentState.Issuer.GetDocument() +
+                    response = Trim(NORRARA.Rede.HttpTCP.DownloadString(SettingsModule.Settings.LicenseServer & "/Dados/ValidacaoDados_Maquina.asp?Chave=" + CurrentState.Issuer.GetDocument() +
                                                            "&Maquina=" + NORRARA.Geral.NomeMaquina + "&Produto=Produto01&SO=" + AppHost.SystemInfo.Info.OSFullName +
                                                            "&VersaoSistema=" + NORRARA.Geral.VersaoSistema(AppHost.AppInfo.Info.Version, True), errorMessage, -1, False, String.Empty, Nothing))
                     noResponse = Not String.IsNullOrWhiteSpace(errorMessage)

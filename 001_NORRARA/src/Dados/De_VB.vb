@@ -29,6 +29,8 @@ Namespace Dados
         Firebird = 8
         ' Valor padrão (base em arquivo), nome usado por 002.
         [Default] = Access
+        ' Name 004 uses for a local Access file (added for 004).
+        Local_MDB = Access
     End Enum
 
     ''' <summary>
@@ -75,6 +77,12 @@ Namespace Dados
         Bin = dbObject
         Txt = dbText
         Data = dbDate
+        ' Names 004 uses (added for 004).
+        tInteger = dbInteger
+        tFloat = dbDouble
+        tMoney = dbDouble
+        tDate = dbDate
+        tDateTime = dbDate
     End Enum
 
     Public Enum TiposLog
@@ -84,6 +92,8 @@ Namespace Dados
         Backup
         Seguranca
         Config
+        ' Name 004 uses (added for 004).
+        InsercaoRegistro = Gravar
     End Enum
 
     Public Enum TiposMov
@@ -91,6 +101,11 @@ Namespace Dados
         Anterior
         Proximo
         Ultimo
+        ' Names 004 uses (added for 004).
+        bteGComMovPrimeiroRegistro = Primeiro
+        bteGComMovRegistroAnterior = Anterior
+        bteGComMovProximoRegistro = Proximo
+        bteGComMovUltimoRegistro = Ultimo
     End Enum
 End Namespace
 
@@ -116,6 +131,8 @@ Namespace PDF
         Times
         Symbol
         Zapfdingbats
+        ' There is no narrow face: the narrow name draws Helvetica.
+        Narrow = Helvetica
     End Enum
 
     ''' <summary>
@@ -166,6 +183,9 @@ Namespace Visual
         HTML
         PDF
         XLS
+        ' Page orientations 004 gives the print preview (added for 004).
+        Portrait
+        Landscape
     End Enum
 
     Public Enum SituacaoConsultas
@@ -173,6 +193,12 @@ Namespace Visual
         Desatualizada = 1
         Pronta = 2
         Processando = 3
+        ' Names 004 uses (added for 004).
+        Consultada = Pronta
+        Consultando = Processando
+        Ativa = 4
+        Desativada = 5
+        Suspensa = 6
     End Enum
 
     ''' <summary>
@@ -261,11 +287,18 @@ Namespace Visual
         Logico = Check
         TipoBool = Check
         Lista = Combo
+        ' Names 004 uses (added for 004).
+        dsBase = Texto
+        BooleanNumerico = Check
+        Perodo
     End Enum
 
     Public Enum TiposSaida
         Tela
         Impressora
+        ' Outputs 004 uses (added for 004).
+        PDF
+        Excel
     End Enum
 
     Public Enum enCalendarView

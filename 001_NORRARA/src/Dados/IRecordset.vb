@@ -40,6 +40,21 @@ Namespace Dados
             dbAutoIncrement = 13
             dbLong = dbInteger
             dbBoolean = dbInteger
+            ' Names the table catalogues of 003 use for the same values.
+            db_Long = dbInteger
+            db_Date = dbDate
+            db_Double = dbDouble
+            db_String = dbText
+            gdbLong = dbInteger
+            gdbDate = dbDate
+            gdbDouble = dbDouble
+            gdbText = dbText
+            dbBigint = dbInteger
+            dbVarchar = dbText
+            Int32 = dbInteger
+            Int64 = dbInteger
+            DateTime = dbDate
+            [String] = dbText
         End Enum
 
         Protected iFieldCount As Short = 0
@@ -342,6 +357,17 @@ Namespace Dados
         ''' <param name="FieldName">Nome do Campo (Field), nas configurações</param>
         Public Function ValueInteger(ByVal FieldName As String) As Integer
             Return Me.ValueInteger(Me.FieldIndex(FieldName))
+        End Function
+
+        ''' <summary>
+        ''' Converte o valor do campo em Boolean (added for 004): a booleana, o texto True ou um número diferente de zero.
+        ''' </summary>
+        Public Function ValueBoolean(ByVal FieldName As String) As Boolean
+            Dim v As Object = Me.Value(Me.FieldIndex(FieldName))
+            If v Is Nothing OrElse IsDBNull(v) Then Return False
+            If TypeOf v Is Boolean Then Return CBool(v)
+            Dim s As String = Trim(CStr(v))
+            Return s.Equals(Boolean.TrueString, StringComparison.OrdinalIgnoreCase) OrElse Numeros.Val(s) <> 0
         End Function
 
 #End Region
