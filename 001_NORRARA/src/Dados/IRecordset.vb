@@ -614,16 +614,6 @@ Namespace Dados
             Return If(AbsolutePosition, GetAbsolutePositionValues(), GetFieldValues(Fields))
         End Function
 
-        ''' <summary>True quando o valor do campo lê como número diferente de zero ou "True".</summary>
-        Public Function ValueBoolean(ByVal FieldName As String) As Boolean
-            Dim v As Object = Me.Value(FieldName)
-            If v Is Nothing OrElse IsDBNull(v) Then Return False
-            If TypeOf v Is Boolean Then Return CBool(v)
-            Dim s As String = v.ToString().Trim()
-            If String.Equals(s, "True", StringComparison.OrdinalIgnoreCase) Then Return True
-            Return Numeros.ValInt(s) <> 0
-        End Function
-
         ''' <summary>Definição de tabela (nome da origem, campos, tipos e tamanhos) deste recordset.</summary>
         Public Function GetTableInfo() As ITabelas.InfoTabela
             Dim t As New ITabelas.InfoTabela With {.Nome = Me.SourceName, .Descricao = Me.SourceName}
