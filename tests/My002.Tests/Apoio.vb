@@ -9,6 +9,16 @@ Friend Module Apoio
         Return p
     End Function
 
+    ''' <summary>Base SQLite nova e aberta, como a de configurações do programa.</summary>
+    Friend Function BaseSqLiteNova(ByVal pasta As String) As NORRARA.Dados.BaseDados
+        Dim arq As String = IO.Path.Combine(pasta, "config.db")
+        Dim erro As String = String.Empty
+        Dim db As New NORRARA.Dados.BaseSqLite()
+        Xunit.Assert.True(db.DBCriaBaseDados(arq, erro), erro)
+        Xunit.Assert.True(db.DBAbrir(String.Empty, arq, String.Empty, String.Empty, 720, erro, True, String.Empty, True), erro)
+        Return db
+    End Function
+
 End Module
 
 ''' <summary>

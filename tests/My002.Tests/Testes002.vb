@@ -56,6 +56,38 @@ Public Class Testes002
         Assert.Single(achados)
     End Sub
 
+    ' 3. Executar um agendamento cujo registro não pode ser lido: falha com o erro no log.
+    '    (Com os textos ocultos em marcador, o SQL do repositório não é válido: este é o caminho
+    '    que toda execução segue hoje.)
+    <Fact>
+    Public Sub Backup_AgendamentoIlegivel_Falha()
+        SyncEntry.ActiveDatabase = BaseSqLiteNova(PastaTemp())
+        Try
+            Dim log As New StringBuilder
+            Dim arq As String = String.Empty, teveErro As Boolean = False
+            Assert.False(New BackupJob().BackupAndNotify(999, arq, Nothing, log, teveErro))
+            Assert.True(log.Length > 0)
+        Finally
+            SyncEntry.ActiveDatabase.DBFechar()
+            SyncEntry.ActiveDatabase = Nothing
+        End Try
+    End Sub
+
+    ' 6. Cópia de base para base de um agendamento que não pode ser lido: falha com o erro no log.
+    <Fact>
+    Public Sub CopiaBases_AgendamentoIlegivel_Falha()
+        SyncEntry.ActiveDatabase = BaseSqLiteNova(PastaTemp())
+        Try
+            Dim log As New StringBuilder
+            Dim att As Boolean = False
+            Assert.False(New DatabaseSync().SyncAllTables(999, Nothing, log, att))
+            Assert.True(log.Length > 0)
+        Finally
+            SyncEntry.ActiveDatabase.DBFechar()
+            SyncEntry.ActiveDatabase = Nothing
+        End Try
+    End Sub
+
     ' 4. Envio à nuvem (atrás da liberação, que sempre recusa): o arquivo chega ao servidor local.
     <Fact>
     Public Sub Envio_ArquivoChegaAoServidorLocal_ERepetidoContaComoEnviado()
