@@ -36,6 +36,38 @@ Public Class Testes005
         Assert.Equal(String.Empty, New BackupSettings(5).GetName())
     End Sub
 
+    ' 1. Configurar o ponto pela tela (SettingsForm, como o menu do programa a abre): grava e relê.
+    <Fact>
+    Public Sub ConfigurarPonto_PelaTela()
+        Dim pasta As String = PastaTemp()
+        BackupSettings.DeleteSlotFiles(1)
+        Dim f As New SettingsForm
+        f.Initialize(False)
+        f.ShowProfile(1)
+        f.Show()
+        Try
+            f.NameTextBox.Text = "mensal"
+            f.DirectoryTextBox.Text = pasta
+            f.NoCompressionRadio.Checked = True
+            f.ScheduleComboBox.SelectedIndex = 5
+            f.ProfileTree.Nodes("Origens").Nodes.Add(String.Empty, pasta, "Base_Icon.ico", "Base_Icon.ico").Tag = pasta
+            f.SaveButton.PerformClick()
+        Finally
+            f.Dispose()
+        End Try
+        Dim lido As New BackupSettings(1)
+        Assert.Equal("MENSAL", lido.GetName())
+        Assert.Equal("01H00", lido.GetDestination())
+        Assert.Equal(BackupSettings.PathKind.Direzio, lido.LoadSlot(0).Kind)
+        Dim g As New SettingsForm
+        g.Initialize(False)
+        g.ShowProfile(1)
+        Assert.Equal("MENSAL", g.NameTextBox.Text)
+        Assert.Equal(2, g.ProfileTree.GetNodeCount(True))
+        g.Dispose()
+        BackupSettings.DeleteSlotFiles(1)
+    End Sub
+
     ' 1. Horário do ponto registrado para o agendador do sistema; ponto fora de 1 a 5 recusado.
     <Fact>
     Public Sub Agenda_RegistraPontoERecusaForaDaFaixa()
