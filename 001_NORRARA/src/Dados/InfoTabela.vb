@@ -144,7 +144,7 @@ Partial Class ITabelas
                 Dim Partes() As String = cp.ToLower.Split(";"c)
                 ReDim Preserve Partes(3)
 
-                result.Add(InfoIndice.Criar(Partes(0), Partes(1), Partes(2).Trim.ToUpper.Equals("P")))
+                result.Add(InfoIndice.Criar(Partes(0), Partes(1), If(Partes(2), String.Empty).Trim.ToUpper.Equals("P")))
 
             Next
 
