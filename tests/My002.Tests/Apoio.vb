@@ -19,10 +19,16 @@ Friend Module Apoio
         Return db
     End Function
 
+    ''' <summary>Porta do servidor SMTP local (SMTP_PORT, 2525 sem ela).</summary>
+    Friend Function PortaSmtp() As Integer
+        Dim p As Integer
+        Return If(Integer.TryParse(Environment.GetEnvironmentVariable("SMTP_PORT"), p), p, 2525)
+    End Function
+
 End Module
 
 ''' <summary>
-''' Teste que envia e-mail ao servidor SMTP local em 127.0.0.1:2525 (só com TEST_SMTP=1).
+''' Teste que envia e-mail ao servidor SMTP local em 127.0.0.1 (porta SMTP_PORT, 2525 sem ela; só com TEST_SMTP=1).
 ''' </summary>
 Public NotInheritable Class SmtpFactAttribute
     Inherits Xunit.FactAttribute

@@ -9,7 +9,7 @@ Imports NORRARA.Rede.Mail
 Public Class Testes002
 
     Private Shared Function ContaLocal() As AcessoSMTP
-        Return New AcessoSMTP With {.Servidor = "127.0.0.1", .Porta = 2525, .Email = "backup@teste.local", .Senha = String.Empty,
+        Return New AcessoSMTP With {.Servidor = "127.0.0.1", .Porta = PortaSmtp(), .Email = "backup@teste.local", .Senha = String.Empty,
                                     .LoginSMTP = String.Empty, .UsarSSL = TriState.False}
     End Function
 

@@ -151,7 +151,7 @@ Public Class Testes005
     ' 5. E-mail de teste e relatório ao servidor SMTP local; a conta fica gravada cifrada.
     <SmtpFact>
     Public Sub Email_TesteEnviado()
-        Dim conta As New NORRARA.Rede.Mail.AcessoSMTP With {.Servidor = "127.0.0.1", .Porta = 2525, .Email = "backup@teste.local",
+        Dim conta As New NORRARA.Rede.Mail.AcessoSMTP With {.Servidor = "127.0.0.1", .Porta = PortaSmtp(), .Email = "backup@teste.local",
                                                                           .Senha = String.Empty, .LoginSMTP = String.Empty, .UsarSSL = TriState.False}
         Dim msg As String = String.Empty
         Assert.True(Logger.SendEmail(conta, "Teste", "Corpo", msg, String.Empty), msg)
