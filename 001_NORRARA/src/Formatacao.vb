@@ -1488,6 +1488,10 @@ Public NotInheritable Class Formatacao
         MonthYear
         DataLonga
         DD_Slash_MM_Slash_YYYY = Brasil
+        ' Nomes usados por 002/005.
+        ddmmyyyy = Brasil
+        BR_Numerico = Brasil
+        Personalizado_06 = Japones
         ' Names 003 uses: year-month-day (as in the NF-e XML) and day/month/two-digit year.
         FormatoAmericano = Japones
         ISO8601 = Japones

@@ -27,6 +27,8 @@ Namespace Dados
         WebDb = 6
         PostgreSQL = 7
         Firebird = 8
+        ' Valor padrão (base em arquivo), nome usado por 002.
+        [Default] = Access
         ' Name 004 uses for a local Access file (added for 004).
         Local_MDB = Access
     End Enum
@@ -49,6 +51,8 @@ Namespace Dados
         MSSQLServer = SqlServer
         Postgres = PostgreSQL
         Firebird_FB = Firebird
+        ' Base em arquivo (nome usado por 005).
+        Ficheiro = Access
     End Enum
 
     ''' <summary>
@@ -67,6 +71,12 @@ Namespace Dados
         dbAutoIncrement = 13
         dbLong = dbInteger
         dbBoolean = dbInteger
+        ' Nomes usados por 002.
+        Inteiro = dbInteger
+        BigInt = dbLong
+        Bin = dbObject
+        Txt = dbText
+        Data = dbDate
         ' Names 004 uses (added for 004).
         tInteger = dbInteger
         tFloat = dbDouble
