@@ -30,12 +30,15 @@ Public Class Group2Tests
         Dim erros As String = ""
         Assert.True(db.DBAbrir(arquivo, "", "", False, "", "", NORRARA.Dados.TiposDB.SqLite, False, True, "Latin1", False, erros), erros)
         AppSession.SetDatabase(db)
+        ' The company's stored values, as the login loads them (the boxes the load shows are closed).
+        Caixas(Sub() AppSession.CurrentState.FieldValues = New AddressProfile(db))
         Return arquivo
     End Function
 
     Private Shared Sub FecharSessao(arquivo As String)
         AppSession.GetDatabase.DBFechar()
         AppSession.SetDatabase(Nothing)
+        AppSession.CurrentState.FieldValues = Nothing
         Try : File.Delete(arquivo) : Catch : End Try
     End Sub
 
@@ -100,7 +103,7 @@ Public Class Group2Tests
     End Function
 
     <Fact>
-    Public Sub NotaFiscal_XmlDaVenda_ParaNoPagamentoPadraoDoGrupo3()
+    Public Sub NotaFiscal_XmlDaVenda_ParaNaConferenciaDoXml()
         Dim sessao As String = AbrirSessao()
         Try
             Dim doc As FiscalTextWriter.Document = Venda()
@@ -108,17 +111,11 @@ Public Class Group2Tests
             Dim xml As String = Nothing
             Dim falha As Exception = Record.Exception(Sub() xml = FiscalTextWriter.BuildDocumentText(doc, erro, "4.00"))
             saida.WriteLine("falha: " & If(falha Is Nothing, "-", falha.GetType().Name & ": " & falha.Message) & " / erro: " & erro)
-            If TypeOf falha Is NotSupportedException Then
-                ' The header, parties and items are written; the payment block asks AccountingRules
-                ' (group 3, not in the build yet) for the default payment code.
-                Assert.Contains("AccountingRules.ReadStatusCode", falha.Message)
-            Else
-                ' With group 3 in: the element names are hidden strings, so the text is no XML and
-                ' the well-formedness check turns it down.
-                Assert.Null(falha)
-                Assert.Equal(String.Empty, xml)
-                Assert.False(String.IsNullOrEmpty(erro))
-            End If
+            ' The element names are hidden strings, so the text is no XML and the well-formedness check
+            ' turns it down.
+            Assert.Null(falha)
+            Assert.Equal(String.Empty, xml)
+            Assert.False(String.IsNullOrEmpty(erro))
         Finally
             FecharSessao(sessao)
         End Try

@@ -37,31 +37,6 @@ Public Class Group3Tests
         Try : File.Delete(arquivo) : Catch : End Try
     End Sub
 
-    ''' <summary>
-    ''' Runs the action while a timer closes every window the program opens (its message boxes are
-    ''' modal: their loop runs the timer) and returns the texts those windows showed.
-    ''' </summary>
-    Private Shared Function Caixas(acao As Action) As List(Of String)
-        Dim vistas As New List(Of String)
-        Using relogio As New Timer() With {.Interval = 100}
-            AddHandler relogio.Tick,
-                Sub()
-                    For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                        Dim texto As String = janela.Text
-                        For Each c As Control In janela.Controls
-                            texto &= " | " & c.Text
-                        Next
-                        vistas.Add(texto)
-                        janela.Close()
-                    Next
-                End Sub
-            relogio.Start()
-            acao()
-            relogio.Stop()
-        End Using
-        Return vistas
-    End Function
-
     ''' <summary>Modulo 11 with weights 2..9 from the right, remainders 0 and 1 giving 0 (BoletoBarcode's rule).</summary>
     Private Shared Function Modulo11(corpo As String) As Integer
         Dim soma As Integer = 0, peso As Integer = 2
