@@ -432,6 +432,17 @@ Public NotInheritable Class Formatacao
     End Function
 
     ''' <summary>
+    ''' Formats a date read from a record set (a Date or its text); the name 004's finance screens
+    ''' use for Formata_Data.
+    ''' </summary>
+    Public Shared Function FormataData(ByVal Data As Object, Optional ByVal Tipo As FormatoDatas = FormatoDatas.Padrao) As String
+        If TypeOf Data Is Date Then
+            Return Formata_Data(CDate(Data), Tipo)
+        End If
+        Return Formata_Data(CStr(Data), Tipo)
+    End Function
+
+    ''' <summary>
     ''' Formata a data de acordo com cada tipo de formatação.
     ''' </summary>
     ''' <param name="Data">Data que será formatada.</param>
@@ -1485,6 +1496,10 @@ Public NotInheritable Class Formatacao
         MonthYear
         DataLonga
         DD_Slash_MM_Slash_YYYY = Brasil
+        ' Nomes usados por 002/005.
+        ddmmyyyy = Brasil
+        BR_Numerico = Brasil
+        Personalizado_06 = Japones
         ' Names 003 uses: year-month-day (as in the NF-e XML) and day/month/two-digit year.
         FormatoAmericano = Japones
         ISO8601 = Japones
@@ -1496,9 +1511,11 @@ Public NotInheritable Class Formatacao
         AAAA_MM_DD = Japones
         AnoMesDia = Japones
         Completa = DataLonga
-        ' Names 004 uses (group 7).
-        ddMMyyyy = Brasil
+        ' Names 004's finance screens use (group 3): day/month/year.
+        DDMMAAAA = Brasil
+        DD_MM_AAAA = Brasil
         DiaMesAno = Brasil
+        ' Names 004 uses (group 7).
         Extenso = DataLonga
         ' Formats 004 names (group 7) that match none above: values of their own (Formata_Data gives them its default).
         DataHora = 7

@@ -9,10 +9,6 @@ Imports NORRARA.Dados
 ''' </summary>
 Partial Public NotInheritable Class AccessProfile
 
-    Public Sub Write(ByVal action As String, ByVal description As String, ByVal logType As TiposLog, ByVal detail As String)
-        LogEvent(action, description, logType, detail)
-    End Sub
-
     Public Sub WriteLog(ByVal action As String, ByVal description As String, ByVal logType As TiposLog, ByVal detail As String)
         LogEvent(action, description, logType, detail)
     End Sub

@@ -240,9 +240,9 @@ Partial Public NotInheritable Class AccountingRules
                 If text.Contains(placeholder) Then
                     Select Case placeholder
                         Case StringResources.GetCachedString(1276369160)
-                            text = text.Replace(placeholder, NORRARA.Formatacao.Formata_Numeros(document.Totals.Values.FirstValue, 2, False, String.Empty))
+                            text = text.Replace(placeholder, NORRARA.Formatacao.Formata_Numeros(document.Totals.Reform.CbsTotal, 2, False, String.Empty))
                         Case StringResources.GetCachedString(1276369273)
-                            text = text.Replace(placeholder, NORRARA.Formatacao.Formata_Numeros(document.Totals.Values.SecondValue, 2, False, String.Empty))
+                            text = text.Replace(placeholder, NORRARA.Formatacao.Formata_Numeros(document.Totals.Reform.IbsTotal, 2, False, String.Empty))
                     End Select
                 End If
             Next

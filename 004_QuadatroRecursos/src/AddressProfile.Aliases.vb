@@ -71,10 +71,6 @@ Partial Public NotInheritable Class AddressProfile
     End Function
 
     ' Names group 7's editors use for the same address helper (SaveEndereco/LoadEndereco/DeleteEndereco).
-    Public Function GetAddressService() As EnderecoService
-        Return GetAddressLoader()
-    End Function
-
     Public ReadOnly Property AddressService As EnderecoService
         Get
             Return GetAddressLoader()
@@ -88,10 +84,6 @@ Partial Public NotInheritable Class AddressProfile
     End Property
 
     ' (entity, key) reads of the stored values under group 7's names.
-    Public Function ReadSetting(ByVal entity As String, ByVal key As String) As String
-        Return GetStoredValue(entity, key)
-    End Function
-
     Public Function PegarParametro(ByVal entity As String, ByVal key As String) As String
         Return GetStoredValue(entity, key)
     End Function

@@ -124,15 +124,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property ProductForm As ProductForm
-            Get
-                Return My.Forms.ProductForm
-            End Get
-            Set(value As ProductForm)
-                My.Forms.ProductForm = value
-            End Set
-        End Property
-
         Public Property RecordEditForm10 As RecordEditForm10
             Get
                 Return My.Forms.RecordEditForm10
@@ -187,15 +178,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property RecordEditorForm5 As RecordEditorForm5
-            Get
-                Return My.Forms.RecordEditorForm5
-            End Get
-            Set(value As RecordEditorForm5)
-                My.Forms.RecordEditorForm5 = value
-            End Set
-        End Property
-
         Public Property RecordEditorForm6 As RecordEditorForm6
             Get
                 Return My.Forms.RecordEditorForm6
@@ -229,15 +211,6 @@ Partial Friend NotInheritable Class AppHost
             End Get
             Set(value As RecordMaintenanceForm4)
                 My.Forms.RecordMaintenanceForm4 = value
-            End Set
-        End Property
-
-        Public Property ScreenTracker As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-            Set(value As MainForm)
-                My.Forms.MainForm = value
             End Set
         End Property
 

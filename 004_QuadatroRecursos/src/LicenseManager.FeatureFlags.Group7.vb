@@ -19,10 +19,6 @@ Partial Public NotInheritable Class LicenseManager
         Return CheckAccess(tarefa, venda)
     End Function
 
-    Public Function IsModuleEnabled(ByVal tarefa As Boolean, ByVal venda As Boolean) As Boolean
-        Return CheckAccess(tarefa, venda)
-    End Function
-
     Public Function HasExtendedAccess(ByVal tarefa As Boolean, ByVal venda As Boolean) As Boolean
         Return CheckAccess(tarefa, venda)
     End Function
@@ -37,10 +33,6 @@ Partial Public NotInheritable Class LicenseManager
 
     Public Function IsEnabled(ByVal tarefa As Boolean, ByVal venda As Boolean) As Boolean
         Return CheckAccess(tarefa, venda)
-    End Function
-
-    Public Function vvu() As String
-        Return GetDocument()
     End Function
 
     Public Function IsAdvanced() As Boolean
@@ -65,10 +57,6 @@ Partial Public NotInheritable Class LicenseManager
 
     Public Function VendaPDV() As Boolean
         Return HasNFCe()
-    End Function
-
-    Public Function GetMode() As String
-        Return GetEditionName()
     End Function
 
     Public Function UsesSalesRepresentatives() As Boolean

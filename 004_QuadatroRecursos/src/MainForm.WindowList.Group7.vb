@@ -5,10 +5,6 @@ Partial Public Class MainForm
     ''' rebuild its list of open windows (caption, form name, skip refresh); they hand on to
     ''' RefreshAndSelectWindow like gpe and Toggle.
     ''' </summary>
-    Public Sub Register(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
-        RefreshAndSelectWindow(caption, typeName, skipRefresh)
-    End Sub
-
     Public Overloads Sub Refresh(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub

@@ -6,48 +6,36 @@ Public NotInheritable Class PaymentSlip
 	End Sub
 
 	Public Overrides Function GetFieldText(ByVal prefix As String, ByVal sequence As Integer) As String
-		Return Left(prefix, 6) & StringResources.GetCachedString(1275701165) & NORRARA.Formatacao.ImpZeros(CStr(Day(Today)), 2, False, True, False) & NORRARA.Formatacao.ImpZeros(CStr(Month(Today)), 2, False, True, False) & NORRARA.Formatacao.ImpZeros(CStr(sequence), 4, False, True, False)
+		Return Left(prefix, 6) & StringResources.GetCachedString(1275701165) & NORRARA.Formatacao.ImpZeros(CStr(Microsoft.VisualBasic.Day(Today)), 2, False, True, False) & NORRARA.Formatacao.ImpZeros(CStr(Month(Today)), 2, False, True, False) & NORRARA.Formatacao.ImpZeros(CStr(sequence), 4, False, True, False)
 	End Function
 
 	Public Overrides Function GetSourceName() As String
 		Return StringResources.GetCachedString(1275701178)
 	End Function
 
-	Public Overrides ReadOnly Property Kind As DocumentKind
-		Get
-			Return DocumentKind.Safra
-		End Get
-	End Property
+	Public Overrides Function SourceKind() As DocumentKind
+		Return DocumentKind.Safra
+	End Function
 
-	Public Overrides ReadOnly Property UsesAgreementCode As Boolean
-		Get
-			Return False
-		End Get
-	End Property
+	Public Overrides Function IsSecondaryOption() As Boolean
+		Return False
+	End Function
 
-	Public Overrides ReadOnly Property UsesCheckDigit As Boolean
-		Get
-			Return True
-		End Get
-	End Property
+	Public Overrides Function UseFastFilter() As Boolean
+		Return True
+	End Function
 
-	Public Overrides ReadOnly Property Title(Optional ByVal abbreviated As Boolean = False) As String
-		Get
-			Return StringResources.GetCachedString(1275701126)
-		End Get
-	End Property
+	Public Overrides Function BuildSearchName(Optional ByVal abbreviated As Boolean = False) As String
+		Return StringResources.GetCachedString(1275701126)
+	End Function
 
-	Public Overrides ReadOnly Property CollectionType As String
-		Get
-			Return StringResources.GetCachedString(1276649934)
-		End Get
-	End Property
+	Public Overrides Function DataSourceType() As String
+		Return StringResources.GetCachedString(1276649934)
+	End Function
 
-	Public Overrides ReadOnly Property WalletCode As String
-		Get
-			Return StringResources.GetCachedString(1276648305)
-		End Get
-	End Property
+	Public Overrides Function GroupLevel() As String
+		Return StringResources.GetCachedString(1276648305)
+	End Function
 
 	Public Overrides Sub SaveEntry(ByVal path As String, ByVal header As String, ByVal detail As String, ByVal trailer As String, ByVal count As Integer, ByVal append As Boolean, ByVal bankCode As String, ByVal agency As String, ByVal account As String)
 		MyBase.SaveEntry(path, header, detail, trailer, count, append, bankCode, agency, account)

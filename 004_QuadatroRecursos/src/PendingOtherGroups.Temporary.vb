@@ -4,14 +4,6 @@
 ' only fail (NotSupportedException): they stand for code that is not in the build yet. Classes
 ' marked 'no class in the sources' are named by the dispatcher but exist in no group.
 
-' --- AccountForm (group 3)
-Partial Public Class AccountForm
-    Inherits System.Windows.Forms.Form
-    Public Function GetFilterNameTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountForm.GetFilterNameTextBox: group 3 not in the build yet")
-    End Function
-End Class
-
 ' --- BatchGenerationForm (group 8)
 Partial Public Class BatchGenerationForm
     Inherits System.Windows.Forms.Form
@@ -41,7 +33,7 @@ End Class
 ' --- CategoryLookupForm (group 4)
 Partial Public Class CategoryLookupForm
     Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
+Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("CategoryLookupForm.CodeTextBox: group 4 not in the build yet")
     End Function
 End Class
@@ -77,19 +69,19 @@ End Class
 ' --- ConsultaForm2 (group 8)
 Partial Public Class ConsultaForm2
     Inherits System.Windows.Forms.Form
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
+Public Function GetCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ConsultaForm2.GetCodeBox: group 8 not in the build yet")
     End Function
-    Public Function GetDocumentBox(ParamArray args() As Object) As Object
+Public Function GetDocumentBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ConsultaForm2.GetDocumentBox: group 8 not in the build yet")
     End Function
-    Public Function GetRadioClosed(ParamArray args() As Object) As Object
+Public Function GetRadioClosed(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ConsultaForm2.GetRadioClosed: group 8 not in the build yet")
     End Function
-    Public Function Search(ParamArray args() As Object) As Object
+Public Function Search(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ConsultaForm2.Search: group 8 not in the build yet")
     End Function
-    Public Function TabControlMenu(ParamArray args() As Object) As Object
+Public Function TabControlMenu(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ConsultaForm2.TabControlMenu: group 8 not in the build yet")
     End Function
 End Class
@@ -131,16 +123,6 @@ End Class
 
 ' --- ConsultationForm (group 8)
 Partial Public Class ConsultationForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ContractForm (group 3)
-Partial Public Class ContractForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ContractForm2 (group 3)
-Partial Public Class ContractForm2
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -220,10 +202,10 @@ End Class
 ' --- ImportForm (group 8)
 Partial Public Class ImportForm
     Inherits System.Windows.Forms.Form
-    Public Function NewButton(ParamArray args() As Object) As Object
+Public Function NewButton(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ImportForm.NewButton: group 8 not in the build yet")
     End Function
-    Public Function SearchBox(ParamArray args() As Object) As Object
+Public Function SearchBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ImportForm.SearchBox: group 8 not in the build yet")
     End Function
 End Class
@@ -236,11 +218,11 @@ End Class
 ' --- ItemEntryForm (group 4)
 Partial Public Class ItemEntryForm
     Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemEntryForm.CodeBox: group 4 not in the build yet")
-    End Function
     Public Function ItemCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ItemEntryForm.ItemCodeBox: group 4 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemEntryForm.CodeBox: group 4 not in the build yet")
     End Function
 End Class
 
@@ -252,7 +234,7 @@ End Class
 ' --- ItemRegistrationForm2 (group 4)
 Partial Public Class ItemRegistrationForm2
     Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
+Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ItemRegistrationForm2.CodeTextBox: group 4 not in the build yet")
     End Function
 End Class
@@ -270,16 +252,16 @@ End Class
 ' --- ItemSelectionForm (group 4)
 Partial Public Class ItemSelectionForm
     Inherits System.Windows.Forms.Form
-    Public Function GetVisualTextBox01(ParamArray args() As Object) As Object
+Public Function GetVisualTextBox01(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox01: group 4 not in the build yet")
     End Function
-    Public Function GetVisualTextBox04(ParamArray args() As Object) As Object
+Public Function GetVisualTextBox04(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox04: group 4 not in the build yet")
     End Function
-    Public Function GetVisualTextBox05(ParamArray args() As Object) As Object
+Public Function GetVisualTextBox05(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox05: group 4 not in the build yet")
     End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
+Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ItemSelectionForm.LoadRecord: group 4 not in the build yet")
     End Function
 End Class
@@ -323,7 +305,7 @@ End Class
 ' --- MovementEditForm (group 4)
 Partial Public Class MovementEditForm
     Inherits System.Windows.Forms.Form
-    Public Function PrimaryCodeTextBox(ParamArray args() As Object) As Object
+Public Function PrimaryCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("MovementEditForm.PrimaryCodeTextBox: group 4 not in the build yet")
     End Function
 End Class
@@ -369,7 +351,7 @@ Partial Public Class PrintPreviewForm
     Public Function _pageCount(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
     End Function
-    Public Property CopyCount As Object
+Public Property CopyCount As Object
         Get
             Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
         End Get
@@ -377,7 +359,7 @@ Partial Public Class PrintPreviewForm
             Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
         End Set
     End Property
-    Public Property _documentTitle As Object
+Public Property _documentTitle As Object
         Get
             Throw New NotSupportedException("PrintPreviewForm._documentTitle: group 6 not in the build yet")
         End Get
@@ -412,6 +394,9 @@ Partial Public Class ProductForm
     Inherits System.Windows.Forms.Form
     Public Function PhoneBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ProductForm.PhoneBox: group 4 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ProductForm.Initialize: group 4 not in the build yet")
     End Function
 End Class
 
@@ -556,11 +541,6 @@ Partial Public Class QueryForm7
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- QueryForm8 (group 3)
-Partial Public Class QueryForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- QueryForm9 (group 6)
 Partial Public Class QueryForm9
     Inherits System.Windows.Forms.Form
@@ -591,9 +571,61 @@ Partial Public Class QueryPrintForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- RateCalculatorForm (group 3)
-Partial Public Class RateCalculatorForm
+' --- RecordEditForm2 (group 7)
+Partial Public Class RecordEditForm2
     Inherits System.Windows.Forms.Form
+    Public Function GetCityComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetCityComboBox: left out of the build (group 7)")
+    End Function
+    Public Function GetComplementTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetComplementTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetItemsGrid(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetItemsGrid: left out of the build (group 7)")
+    End Function
+    Public Function GetLockButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetLockButton: left out of the build (group 7)")
+    End Function
+    Public Function GetNeighborhoodTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetNeighborhoodTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetNonExactSearchOption(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetNonExactSearchOption: left out of the build (group 7)")
+    End Function
+    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetStreetTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetStreetTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetZipCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetZipCodeTextBox: left out of the build (group 7)")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.Initialize: left out of the build (group 7)")
+    End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.NewRecord: left out of the build (group 7)")
+    End Function
+    Public Function OnSaveClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.OnSaveClick: left out of the build (group 7)")
+    End Function
+    Public Property IsDirty As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm2.IsDirty: left out of the build (group 7)")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm2.IsDirty: left out of the build (group 7)")
+        End Set
+    End Property
+    Public Property IsBusy As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
+        End Set
+    End Property
 End Class
 
 ' --- RecordEditForm20 (no class in the sources)
@@ -601,6 +633,85 @@ Partial Public Class RecordEditForm20
     Inherits System.Windows.Forms.Form
 End Class
 
+' --- RecordEditForm3 (group 7)
+Partial Public Class RecordEditForm3
+    Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetCodeTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: left out of the build (group 7)")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.LoadRecord: left out of the build (group 7)")
+    End Function
+    Public Function ReferenceBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.ReferenceBox: left out of the build (group 7)")
+    End Function
+End Class
+
+' --- RecordEditForm4 (group 7)
+Partial Public Class RecordEditForm4
+    Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.GetCodeTextBox: left out of the build (group 7)")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.LoadRecord: left out of the build (group 7)")
+    End Function
+End Class
+
+' --- RecordEditorForm2 (group 7)
+Partial Public Class RecordEditorForm2
+    Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm2.CodeTextBox: left out of the build (group 7)")
+    End Function
+End Class
+
+' --- RecordEditorForm5 (group 7)
+Partial Public Class RecordEditorForm5
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CodeBox: left out of the build (group 7)")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: left out of the build (group 7)")
+    End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.NewRecord: left out of the build (group 7)")
+    End Function
+    Public Function SearchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchBox: left out of the build (group 7)")
+    End Function
+    Public Function SortModeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: left out of the build (group 7)")
+    End Function
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeBox: left out of the build (group 7)")
+    End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetDatabaseCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetDatabaseCodeBox: left out of the build (group 7)")
+    End Function
+    Public Function Id(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.Id: left out of the build (group 7)")
+    End Function
+    Public Function NameText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.NameText: left out of the build (group 7)")
+    End Function
+    Public Function TB_CodigoPesq(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.TB_CodigoPesq: left out of the build (group 7)")
+    End Function
+    Public Function Tex_Des(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.Tex_Des: left out of the build (group 7)")
+    End Function
+    Public Function CustomerCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: left out of the build (group 7)")
+    End Function
+End Class
 ' --- RecordForm (group 8)
 Partial Public Class RecordForm
     Inherits System.Windows.Forms.Form
@@ -644,7 +755,7 @@ End Class
 ' --- RecordForm2 (group 8)
 Partial Public Class RecordForm2
     Inherits System.Windows.Forms.Form
-    Public Function RecordNumber(ParamArray args() As Object) As Object
+Public Function RecordNumber(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm2.RecordNumber: group 8 not in the build yet")
     End Function
 End Class
@@ -657,7 +768,7 @@ End Class
 ' --- RecordForm4 (group 8)
 Partial Public Class RecordForm4
     Inherits System.Windows.Forms.Form
-    Public Function CodeField(ParamArray args() As Object) As Object
+Public Function CodeField(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm4.CodeField: group 8 not in the build yet")
     End Function
 End Class
@@ -670,22 +781,59 @@ End Class
 ' --- RecordForm6 (group 8)
 Partial Public Class RecordForm6
     Inherits System.Windows.Forms.Form
-    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
+    Public Function SaveClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SaveClick: group 8 not in the build yet")
     End Function
-    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetStartDatePicker: group 8 not in the build yet")
     End Function
     Public Function GetSearchTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
     End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
+    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEndDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetEmailTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEmailTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetCodeTextBox2: group 8 not in the build yet")
+    End Function
+    Public Function CodigoEntidadeVinculo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.CodigoEntidadeVinculo: group 8 not in the build yet")
+    End Function
+    Public Property Saved As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Property IsProcessing As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Set
+    End Property
+Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.LoadRecord: group 8 not in the build yet")
     End Function
-    Public Function RunSearch(ParamArray args() As Object) As Object
+Public Function RunSearch(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.RunSearch: group 8 not in the build yet")
     End Function
-    Public Function VerificaBase(ParamArray args() As Object) As Object
+Public Function VerificaBase(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.VerificaBase: group 8 not in the build yet")
     End Function
 End Class
@@ -693,7 +841,7 @@ End Class
 ' --- RecordForm7 (group 8)
 Partial Public Class RecordForm7
     Inherits System.Windows.Forms.Form
-    Public Function Code(ParamArray args() As Object) As Object
+Public Function Code(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm7.Code: group 8 not in the build yet")
     End Function
 End Class
@@ -701,40 +849,40 @@ End Class
 ' --- RecordForm8 (group 8)
 Partial Public Class RecordForm8
     Inherits System.Windows.Forms.Form
-    Public Function AddGridRow(ParamArray args() As Object) As Object
+Public Function AddGridRow(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.AddGridRow: group 8 not in the build yet")
     End Function
-    Public Function ClientBox(ParamArray args() As Object) As Object
+Public Function ClientBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.ClientBox: group 8 not in the build yet")
     End Function
-    Public Function ClientNameBox(ParamArray args() As Object) As Object
+Public Function ClientNameBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.ClientNameBox: group 8 not in the build yet")
     End Function
-    Public Function DatePicker(ParamArray args() As Object) As Object
+Public Function DatePicker(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.DatePicker: group 8 not in the build yet")
     End Function
-    Public Function GetSearchBox(ParamArray args() As Object) As Object
+Public Function GetSearchBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.GetSearchBox: group 8 not in the build yet")
     End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
+Public Function Initialize(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.Initialize: group 8 not in the build yet")
     End Function
-    Public Function MainTabs(ParamArray args() As Object) As Object
+Public Function MainTabs(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.MainTabs: group 8 not in the build yet")
     End Function
-    Public Function NotesBox(ParamArray args() As Object) As Object
+Public Function NotesBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.NotesBox: group 8 not in the build yet")
     End Function
-    Public Function ObservationBox(ParamArray args() As Object) As Object
+Public Function ObservationBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.ObservationBox: group 8 not in the build yet")
     End Function
-    Public Function OnNewClicked(ParamArray args() As Object) As Object
+Public Function OnNewClicked(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.OnNewClicked: group 8 not in the build yet")
     End Function
-    Public Function ProductBox(ParamArray args() As Object) As Object
+Public Function ProductBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.ProductBox: group 8 not in the build yet")
     End Function
-    Public Function RecalculateTotal(ParamArray args() As Object) As Object
+Public Function RecalculateTotal(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.RecalculateTotal: group 8 not in the build yet")
     End Function
 End Class
@@ -742,7 +890,7 @@ End Class
 ' --- RecordForm9 (group 8)
 Partial Public Class RecordForm9
     Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
+Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm9.CodeBox: group 8 not in the build yet")
     End Function
 End Class
@@ -760,7 +908,7 @@ End Class
 ' --- RecordMaintenanceForm2 (group 8)
 Partial Public Class RecordMaintenanceForm2
     Inherits System.Windows.Forms.Form
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+Public Function GetCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm2.GetCodeTextBox: group 8 not in the build yet")
     End Function
 End Class
@@ -768,16 +916,16 @@ End Class
 ' --- RecordMaintenanceForm3 (group 8)
 Partial Public Class RecordMaintenanceForm3
     Inherits System.Windows.Forms.Form
-    Public Function BranchBox(ParamArray args() As Object) As Object
+Public Function BranchBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm3.BranchBox: group 8 not in the build yet")
     End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
+Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm3.LoadRecord: group 8 not in the build yet")
     End Function
-    Public Function NewButton(ParamArray args() As Object) As Object
+Public Function NewButton(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm3.NewButton: group 8 not in the build yet")
     End Function
-    Public Function ResponsibleBox(ParamArray args() As Object) As Object
+Public Function ResponsibleBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm3.ResponsibleBox: group 8 not in the build yet")
     End Function
 End Class
@@ -785,16 +933,16 @@ End Class
 ' --- RecordMaintenanceForm4 (group 8)
 Partial Public Class RecordMaintenanceForm4
     Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
+Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: group 8 not in the build yet")
     End Function
-    Public Function SubCodeTextBox(ParamArray args() As Object) As Object
+Public Function SubCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm4.SubCodeTextBox: group 8 not in the build yet")
     End Function
-    Public Function lblNome(ParamArray args() As Object) As Object
+Public Function lblNome(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm4.lblNome: group 8 not in the build yet")
     End Function
-    Public Function txtnumhcl(ParamArray args() As Object) As Object
+Public Function txtnumhcl(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm4.txtnumhcl: group 8 not in the build yet")
     End Function
 End Class
@@ -817,10 +965,10 @@ End Class
 ' --- RecordMaintenanceForm8 (group 8)
 Partial Public Class RecordMaintenanceForm8
     Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
+Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm8.CodeBox: group 8 not in the build yet")
     End Function
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+Public Function GetCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm8.GetCodeTextBox: group 8 not in the build yet")
     End Function
 End Class
@@ -950,13 +1098,13 @@ Partial Public Class ReportForm3
     Public Function ResetFilters(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.ResetFilters: group 5 not in the build yet")
     End Function
-    Public Function CategoryComboBox(ParamArray args() As Object) As Object
+Public Function CategoryComboBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.CategoryComboBox: group 5 not in the build yet")
     End Function
-    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
+Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5 not in the build yet")
     End Function
-    Public Function MinValueTextBox(ParamArray args() As Object) As Object
+Public Function MinValueTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.MinValueTextBox: group 5 not in the build yet")
     End Function
 End Class
@@ -1008,6 +1156,33 @@ End Class
 ' --- ReportGridForm2 (group 5)
 Partial Public Class ReportGridForm2
     Inherits System.Windows.Forms.Form
+    Public Function RunSearch(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.RunSearch: group 5 not in the build yet")
+    End Function
+    Public Function GetTextBoxCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetTextBoxCode: group 5 not in the build yet")
+    End Function
+    Public Function GetShowDetailsCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetShowDetailsCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetSelectAllCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetSelectAllCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function GetReferenceDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetReferenceDatePicker: group 5 not in the build yet")
+    End Function
+    Public Function GetIncludeCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetIncludeCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function GetExportCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetExportCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetActiveOnlyCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveOnlyCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetActiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveCheckBox: group 5 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportQueryForm (group 6)
@@ -1120,14 +1295,14 @@ End Class
 ' --- SearchForm4 (group 4)
 Partial Public Class SearchForm4
     Inherits System.Windows.Forms.Form
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.LoadRecord: group 4 not in the build yet")
+    Public Function ValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.ValueTextBox: group 4 not in the build yet")
     End Function
     Public Function SearchKeyTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SearchForm4.SearchKeyTextBox: group 4 not in the build yet")
     End Function
-    Public Function ValueTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.ValueTextBox: group 4 not in the build yet")
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.LoadRecord: group 4 not in the build yet")
     End Function
 End Class
 
@@ -1149,332 +1324,71 @@ End Class
 ' --- SelectionForm (group 4)
 Partial Public Class SelectionForm
     Inherits System.Windows.Forms.Form
-    Public Function AddOrUpdateRow(ParamArray args() As Object) As Object
+Public Function AddOrUpdateRow(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.AddOrUpdateRow: group 4 not in the build yet")
     End Function
-    Public Function CityTextBox(ParamArray args() As Object) As Object
+Public Function CityTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.CityTextBox: group 4 not in the build yet")
     End Function
-    Public Function ComplementTextBox(ParamArray args() As Object) As Object
+Public Function ComplementTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.ComplementTextBox: group 4 not in the build yet")
     End Function
-    Public Function DistrictTextBox(ParamArray args() As Object) As Object
+Public Function DistrictTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.DistrictTextBox: group 4 not in the build yet")
     End Function
-    Public Function EditionCombo(ParamArray args() As Object) As Object
+Public Function EditionCombo(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.EditionCombo: group 4 not in the build yet")
     End Function
-    Public Function EndDatePicker(ParamArray args() As Object) As Object
+Public Function EndDatePicker(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.EndDatePicker: group 4 not in the build yet")
     End Function
-    Public Function FifthEditedTextBox(ParamArray args() As Object) As Object
+Public Function FifthEditedTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.FifthEditedTextBox: group 4 not in the build yet")
     End Function
-    Public Function FilterComboBox(ParamArray args() As Object) As Object
+Public Function FilterComboBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.FilterComboBox: group 4 not in the build yet")
     End Function
-    Public Function FourthEditedTextBox(ParamArray args() As Object) As Object
+Public Function FourthEditedTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.FourthEditedTextBox: group 4 not in the build yet")
     End Function
-    Public Function GetComplementTextBox(ParamArray args() As Object) As Object
+Public Function GetComplementTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.GetComplementTextBox: group 4 not in the build yet")
     End Function
-    Public Function GetReferenceTextBox(ParamArray args() As Object) As Object
+Public Function GetReferenceTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.GetReferenceTextBox: group 4 not in the build yet")
     End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
+Public Function Initialize(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.Initialize: group 4 not in the build yet")
     End Function
-    Public Function LoadCustomerData(ParamArray args() As Object) As Object
+Public Function LoadCustomerData(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.LoadCustomerData: group 4 not in the build yet")
     End Function
-    Public Function MainTabControl(ParamArray args() As Object) As Object
+Public Function MainTabControl(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.MainTabControl: group 4 not in the build yet")
     End Function
-    Public Function NewButton(ParamArray args() As Object) As Object
+Public Function NewButton(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.NewButton: group 4 not in the build yet")
     End Function
-    Public Function NewRecord(ParamArray args() As Object) As Object
+Public Function NewRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.NewRecord: group 4 not in the build yet")
     End Function
-    Public Function ReferenceTextBox(ParamArray args() As Object) As Object
+Public Function ReferenceTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.ReferenceTextBox: group 4 not in the build yet")
     End Function
-    Public Function RefreshTotals(ParamArray args() As Object) As Object
+Public Function RefreshTotals(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.RefreshTotals: group 4 not in the build yet")
     End Function
-    Public Function SecondEditedTextBox(ParamArray args() As Object) As Object
+Public Function SecondEditedTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.SecondEditedTextBox: group 4 not in the build yet")
     End Function
-    Public Function SeventeenthTextBox(ParamArray args() As Object) As Object
+Public Function SeventeenthTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.SeventeenthTextBox: group 4 not in the build yet")
     End Function
-    Public Function SixthEditedTextBox(ParamArray args() As Object) As Object
+Public Function SixthEditedTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.SixthEditedTextBox: group 4 not in the build yet")
     End Function
-    Public Function ThirdEditedTextBox(ParamArray args() As Object) As Object
+Public Function ThirdEditedTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SelectionForm.ThirdEditedTextBox: group 4 not in the build yet")
-    End Function
-End Class
-
-' --- AccountingRules (group 3)
-Partial Public NotInheritable Class AccountingRules
-    Public Shared Function ApplyItemStatusChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyItemStatusChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function ApplyPendingChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyPendingChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function ApplyUnitStatusChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyUnitStatusChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function BuildNameListFromRecords(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.BuildNameListFromRecords: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultUnitCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultUnitCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultUnitName(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultUnitName: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsActiveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsActiveRecord: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelA(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelA: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelB(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelB: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelC(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelC: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelD(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelD: group 3 not in the build yet")
-    End Function
-    Public Shared Function RebuildEntryLog(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RebuildEntryLog: group 3 not in the build yet")
-    End Function
-    Public Shared Function RunDataSync(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RunDataSync: group 3 not in the build yet")
-    End Function
-    Public Shared Function MapToLegacyCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.MapToLegacyCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function MapFromLegacyCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.MapFromLegacyCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadStatusCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadStatusCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function CanAddQuantity(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.CanAddQuantity: group 3 not in the build yet")
-    End Function
-    Public Shared Function CheckStockAvailable(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.CheckStockAvailable: group 3 not in the build yet")
-    End Function
-    Public Shared Function CheckUserPermissions(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.CheckUserPermissions: group 3 not in the build yet")
-    End Function
-    Public Shared Function ConvertUnitValue(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ConvertUnitValue: group 3 not in the build yet")
-    End Function
-    Public Shared Function DeleteRecordByKey(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.DeleteRecordByKey: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetBalance(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetBalance: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetFallbackCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetFallbackCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetFieldNames(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetFieldNames: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetPeriodLabels(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetPeriodLabels: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetPriceValue(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetPriceValue: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetSourceTables(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetSourceTables: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsFourthFlagEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsFourthFlagEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsSettingThreeEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsSettingThreeEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsSettingTwoEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsSettingTwoEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function LoadSelectItems(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.LoadSelectItems: group 3 not in the build yet")
-    End Function
-    Public Shared Function LoadUpperCaseNames(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.LoadUpperCaseNames: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfigCount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfigCount: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadTableField(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadTableField: group 3 not in the build yet")
-    End Function
-    Public Shared Function RecordMatchesValues(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RecordMatchesValues: group 3 not in the build yet")
-    End Function
-    Public Shared Function SendUnmatchedAlert(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.SendUnmatchedAlert: group 3 not in the build yet")
-    End Function
-    Public Shared Function ShowMessage(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ShowMessage: group 3 not in the build yet")
-    End Function
-    Public Shared Function ValidateAndSaveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ValidateAndSaveRecord: group 3 not in the build yet")
-    End Function
-    Public Shared Function ValidateQuantity(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ValidateQuantity: group 3 not in the build yet")
-    End Function
-    Public Shared Function ValidateRecordStatus(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ValidateRecordStatus: group 3 not in the build yet")
-    End Function
-    Public Shared Function ValidateRecordStatusByTable(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ValidateRecordStatusByTable: group 3 not in the build yet")
-    End Function
-    Public Shared Function ValidateRecordWithKind(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ValidateRecordWithKind: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- BillingCalculator (group 3)
-Partial Public NotInheritable Class BillingCalculator
-    Public Shared Function CheckDebtStatus(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.CheckDebtStatus: group 3 not in the build yet")
-    End Function
-    Public Shared Function CalculateLateCharges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.CalculateLateCharges: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetNextAvailableCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.GetNextAvailableCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetPendingCount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.GetPendingCount: group 3 not in the build yet")
-    End Function
-    Public Shared Function LookupNumericValue(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.LookupNumericValue: group 3 not in the build yet")
-    End Function
-    Public Shared Function LookupValueByAmount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.LookupValueByAmount: group 3 not in the build yet")
-    End Function
-    Public Shared Function PostEntry(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.PostEntry: group 3 not in the build yet")
-    End Function
-    Public Shared Function PostFinancialEntry(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.PostFinancialEntry: group 3 not in the build yet")
-    End Function
-    Public Shared Function RegisterEntry(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.RegisterEntry: group 3 not in the build yet")
-    End Function
-    Public Shared Function UpdateSequence(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.UpdateSequence: group 3 not in the build yet")
-    End Function
-    Public Shared Function grj(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.grj: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- InstallmentData (group 3)
-Partial Public NotInheritable Class InstallmentData
-    Public Shared Function GetConfiguredMonths(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetConfiguredMonths: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetMaxSequenceNumber(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetMaxSequenceNumber: group 3 not in the build yet")
-    End Function
-    Public Enum ApprovalStatus
-        [Closed] = 0
-        [Required] = 1
-    End Enum
-    Public Shared Function BuildLedgerLine(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.BuildLedgerLine: group 3 not in the build yet")
-    End Function
-    Public Shared Function FindMatchingEntry(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.FindMatchingEntry: group 3 not in the build yet")
-    End Function
-    Public Shared Function FindStartPeriod(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.FindStartPeriod: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetApprovalStatus(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetApprovalStatus: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetConfiguredCount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetConfiguredCount: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetConfiguredLimit(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetConfiguredLimit: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetFullFieldNames(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetFullFieldNames: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetPaymentMode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetPaymentMode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetPaymentModeFor(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetPaymentModeFor: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetShortFieldNames(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetShortFieldNames: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetSimpleStatus(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetSimpleStatus: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsAllowedForMode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.IsAllowedForMode: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsFlagOneEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.IsFlagOneEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsFlagThreeEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.IsFlagThreeEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsFlagTwoEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.IsFlagTwoEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function LookupIdByCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.LookupIdByCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function LookupNameAndId(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.LookupNameAndId: group 3 not in the build yet")
-    End Function
-    Public Enum PaymentMode
-        [None] = 0
-        [BankAccount] = 1
-        [Cash] = 2
-        [Installments] = 3
-        [acabamento] = 4
-        [corte] = 5
-    End Enum
-    Public Shared Function ReadCodeAndAmount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.ReadCodeAndAmount: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadRecordField(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.ReadRecordField: group 3 not in the build yet")
-    End Function
-    Public Shared Function RecalculateLedgerTotal(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.RecalculateLedgerTotal: group 3 not in the build yet")
-    End Function
-    Public Shared Function SaveConvertedDimensions(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.SaveConvertedDimensions: group 3 not in the build yet")
-    End Function
-    Public Shared Function SelectRecordId(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.SelectRecordId: group 3 not in the build yet")
-    End Function
-    Public Shared Function ValidateRecordName(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.ValidateRecordName: group 3 not in the build yet")
     End Function
 End Class
 
@@ -1526,31 +1440,52 @@ Partial Friend Module ReportHelper
     Public Function FormatQuantityCell(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
     End Function
+    Public Function SelectPrintMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
+    End Function
     Public Function BuildDelimiterText(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
-    End Function
-    Public Function BuildRuleText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
     End Function
     Public Function FormatFourDecimals(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
     End Function
-    Public Function GetLeftMargin(ParamArray args() As Object) As Object
+    Public Function BuildReportHeader(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildReportHeader: group 5 not in the build yet")
+    End Function
+    Public Function LoadTextPrintDefault(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.LoadTextPrintDefault: group 5 not in the build yet")
+    End Function
+    Public Function GetUnitWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetUnitWidth: group 5 not in the build yet")
+    End Function
+    Public Function BuildCustomerBlock(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildCustomerBlock: group 5 not in the build yet")
+    End Function
+    Public Function BuildAddressBlock(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildAddressBlock: group 5 not in the build yet")
+    End Function
+    Public Structure ReportHeader
+        Public Value As Object
+    End Structure
+Public Function BuildRuleText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
+    End Function
+Public Function GetLeftMargin(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
     End Function
-    Public Function GetPageLines(ParamArray args() As Object) As Object
+Public Function GetPageLines(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
     End Function
-    Public Function GetPrinterModel(ParamArray args() As Object) As Object
+Public Function GetPrinterModel(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
     End Function
-    Public Function GetRightMargin(ParamArray args() As Object) As Object
+Public Function GetRightMargin(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
     End Function
-    Public Function IsCompactPrint(ParamArray args() As Object) As Object
+Public Function IsCompactPrint(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.IsCompactPrint: group 5 not in the build yet")
     End Function
-    Public Function SelectTextPrinter(ParamArray args() As Object) As Object
+Public Function SelectTextPrinter(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
     End Function
 End Module
@@ -1564,43 +1499,43 @@ Partial Public NotInheritable Class ReportBuilder2
     Public Function CreatePdfReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
     End Function
-    Public Function BuildDetailedOrderReport(ParamArray args() As Object) As Object
+Public Function BuildDetailedOrderReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildDetailedOrderReport: group 5 not in the build yet")
     End Function
-    Public Function BuildDetailedReceipt(ParamArray args() As Object) As Object
+Public Function BuildDetailedReceipt(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildDetailedReceipt: group 5 not in the build yet")
     End Function
-    Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
+Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5 not in the build yet")
     End Function
-    Public Function BuildOrderReport(ParamArray args() As Object) As Object
+Public Function BuildOrderReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildOrderReport: group 5 not in the build yet")
     End Function
-    Public Function BuildPaginatedReport(ParamArray args() As Object) As Object
+Public Function BuildPaginatedReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildPaginatedReport: group 5 not in the build yet")
     End Function
-    Public Function BuildPrintReport(ParamArray args() As Object) As Object
+Public Function BuildPrintReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildPrintReport: group 5 not in the build yet")
     End Function
-    Public Function BuildReceipt(ParamArray args() As Object) As Object
+Public Function BuildReceipt(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildReceipt: group 5 not in the build yet")
     End Function
-    Public Function BuildReport(ParamArray args() As Object) As Object
+Public Function BuildReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildReport: group 5 not in the build yet")
     End Function
-    Public Function BuildReportHtml(ParamArray args() As Object) As Object
+Public Function BuildReportHtml(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildReportHtml: group 5 not in the build yet")
     End Function
-    Public Function BuildSummary(ParamArray args() As Object) As Object
+Public Function BuildSummary(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildSummary: group 5 not in the build yet")
     End Function
-    Public Function BuildTextReport(ParamArray args() As Object) As Object
+Public Function BuildTextReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildTextReport: group 5 not in the build yet")
     End Function
-    Public Function PrintDocuments(ParamArray args() As Object) As Object
+Public Function PrintDocuments(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
     End Function
-    Public Function edh(ParamArray args() As Object) As Object
+Public Function edh(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.edh: group 5 not in the build yet")
     End Function
 End Class
@@ -1735,49 +1670,6 @@ Partial Public Class InvoicePdfReport
     End Function
 End Class
 
-' --- BoletoBarcode (group 3; the NF-e access-key reader/builder that group 2 calls)
-Partial Public Class BoletoBarcode
-    Public Function BuildBarcode(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.BuildBarcode: group 3 not in the build yet")
-    End Function
-    Public Function BuildPaymentLine(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.BuildPaymentLine: group 3 not in the build yet")
-    End Function
-    Public Function ComputeBarcodeNumber(ParamArray args() As Object) As Integer
-        Throw New NotSupportedException("BoletoBarcode.ComputeBarcodeNumber: group 3 not in the build yet")
-    End Function
-    Public Function ComputeBarcodeNumberAlt(ParamArray args() As Object) As Integer
-        Throw New NotSupportedException("BoletoBarcode.ComputeBarcodeNumberAlt: group 3 not in the build yet")
-    End Function
-    Public Function ExtractAmount(ParamArray args() As Object) As Integer
-        Throw New NotSupportedException("BoletoBarcode.ExtractAmount: group 3 not in the build yet")
-    End Function
-    Public Function GetAgencyCode(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.GetAgencyCode: group 3 not in the build yet")
-    End Function
-    Public Function GetBankPrefix(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.GetBankPrefix: group 3 not in the build yet")
-    End Function
-    Public Function GetBarcodeType(ParamArray args() As Object) As BarcodeKind
-        Throw New NotSupportedException("BoletoBarcode.GetBarcodeType: group 3 not in the build yet")
-    End Function
-    Public Function GetOurNumber(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.GetOurNumber: group 3 not in the build yet")
-    End Function
-    Public Function GetWalletCode(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.GetWalletCode: group 3 not in the build yet")
-    End Function
-    Public Function IsPaymentSlip(ParamArray args() As Object) As Boolean
-        Throw New NotSupportedException("BoletoBarcode.IsPaymentSlip: group 3 not in the build yet")
-    End Function
-    Public Function IsValidLine(ParamArray args() As Object) As Boolean
-        Throw New NotSupportedException("BoletoBarcode.IsValidLine: group 3 not in the build yet")
-    End Function
-    Public Function ParseSlip(ParamArray args() As Object) As BarcodeKind
-        Throw New NotSupportedException("BoletoBarcode.ParseSlip: group 3 not in the build yet")
-    End Function
-End Class
-
 ' --- NfseRemoteClient (group 2, left out of the build: it names FiscalTextWriter's record fields
 ' under names the records don't declare, see notes g2). NfeGateway and NfseSubmitter name it.
 Partial Public Class NfseRemoteClient
@@ -1796,7 +1688,185 @@ Partial Public Class CteEventClient
         Throw New NotSupportedException("CteEventClient.SendCteEvent: left out of the build (group 2)")
     End Function
 End Class
+' --- AccessKeyBuilder (group 2)
+Partial Public NotInheritable Class AccessKeyBuilder
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyBuilder.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyBuilder.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyBuilder.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
 
+' --- AccessKeyGenerator (group 2)
+Partial Public NotInheritable Class AccessKeyGenerator
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyGenerator.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyGenerator.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyGenerator.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- QuoteLine (group 4, SelectionForm.13.vb)
+Public Structure QuoteLine
+    Public IsActive As Boolean
+    Public Description As String
+    Public UnitPrice As Decimal
+    Public Discount As Decimal
+    Public Function GetSubtotal() As Decimal
+        Throw New NotSupportedException("QuoteLine.GetSubtotal: group 4 not in the build yet")
+    End Function
+End Structure
+
+' --- ReportExporter2 (group 5)
+Public NotInheritable Class ReportExporter2
+    Public Function FillComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.FillComboBox: group 5 not in the build yet")
+    End Function
+    Public Function FormatCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.FormatCode: group 5 not in the build yet")
+    End Function
+    Public Function GenerateReportFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.GenerateReportFile: group 5 not in the build yet")
+    End Function
+    Public Function ShowPopupAndCopy(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.ShowPopupAndCopy: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetLabelForCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.GetLabelForCode: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportFileWriter2 (group 5): events DataAccessBase handles (Public here; Private in ReportFileWriter2.vb)
+Public NotInheritable Class ReportFileWriter2
+    Public Event Configuring(ByRef sNomeBanco As String, ByRef iBanco As DocumentKind)
+    Public Event CodeResolving(ByVal sTexto As String, ByVal bTestaModalidade As Boolean, ByRef sRetorno As String)
+    Public Event LineFormatting(ByVal sCodigoBeneficiario As String, ByVal sNossoNumero As String, ByVal bTestaModalidade As Boolean, ByVal iCarteira As Short, ByRef sRetorno As String, ByVal sCarteira As String, ByVal sAgencia As String, ByVal sConta As String, ByVal dNumeroDocumento As Double)
+    Public Event FieldParsing(ByVal sLinha As String, ByVal sNossoNumero As String, ByRef sValor As String, ByRef sObservacao As String)
+    Public Function OpenFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.OpenFile: group 5 not in the build yet")
+    End Function
+    Public Function WriteHeader(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteHeader: group 5 not in the build yet")
+    End Function
+    Public Function WriteEntry(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteEntry: group 5 not in the build yet")
+    End Function
+    Public Function WriteItem(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteItem: group 5 not in the build yet")
+    End Function
+    Public Function WriteAddressRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteAddressRecord: group 5 not in the build yet")
+    End Function
+    Public Function WriteRemark(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteRemark: group 5 not in the build yet")
+    End Function
+    Public Function WriteSupplement(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteSupplement: group 5 not in the build yet")
+    End Function
+    Public Function WriteSummary(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteSummary: group 5 not in the build yet")
+    End Function
+    Public Function WriteFooter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteFooter: group 5 not in the build yet")
+    End Function
+    Public Function CloseFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.CloseFile: group 5 not in the build yet")
+    End Function
+    Public Function ReadFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.ReadFile: group 5 not in the build yet")
+    End Function
+    Public Function IsValidFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
+    End Function
+End Class
 ' --- ListaConsulta (no class in the sources)
 Partial Public Class ListaConsulta
     Inherits System.Windows.Forms.Form
@@ -1833,143 +1903,3 @@ Partial Public Class DailySummaryForm
     End Function
 End Class
 
-' --- BankSlipLayout (group 3)
-Partial Public Class BankSlipLayout
-    Public Shared Function IsSpecialBankCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BankSlipLayout.IsSpecialBankCode: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEditForm2 (group 7)
-Partial Public Class RecordEditForm2
-    Inherits System.Windows.Forms.Form
-    Public Function GetCityComboBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetCityComboBox: left out of the build (group 7)")
-    End Function
-    Public Function GetComplementTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetComplementTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetItemsGrid(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetItemsGrid: left out of the build (group 7)")
-    End Function
-    Public Function GetLockButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetLockButton: left out of the build (group 7)")
-    End Function
-    Public Function GetNeighborhoodTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetNeighborhoodTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetNonExactSearchOption(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetNonExactSearchOption: left out of the build (group 7)")
-    End Function
-    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetStreetTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetStreetTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetZipCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetZipCodeTextBox: left out of the build (group 7)")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.Initialize: left out of the build (group 7)")
-    End Function
-    Public Function NewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.NewRecord: left out of the build (group 7)")
-    End Function
-    Public Function OnSaveClick(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.OnSaveClick: left out of the build (group 7)")
-    End Function
-    Public Property IsDirty As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm2.IsDirty: left out of the build (group 7)")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm2.IsDirty: left out of the build (group 7)")
-        End Set
-    End Property
-    Public Property IsBusy As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
-        End Set
-    End Property
-End Class
-
-' --- RecordEditForm3 (group 7)
-Partial Public Class RecordEditForm3
-    Inherits System.Windows.Forms.Form
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetCodeTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: left out of the build (group 7)")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.LoadRecord: left out of the build (group 7)")
-    End Function
-    Public Function ReferenceBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.ReferenceBox: left out of the build (group 7)")
-    End Function
-End Class
-
-' --- RecordEditForm4 (group 7)
-Partial Public Class RecordEditForm4
-    Inherits System.Windows.Forms.Form
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm4.GetCodeTextBox: left out of the build (group 7)")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm4.LoadRecord: left out of the build (group 7)")
-    End Function
-End Class
-
-' --- RecordEditorForm2 (group 7)
-Partial Public Class RecordEditorForm2
-    Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm2.CodeTextBox: left out of the build (group 7)")
-    End Function
-End Class
-
-' --- RecordEditorForm5 (group 7)
-Partial Public Class RecordEditorForm5
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CodeBox: left out of the build (group 7)")
-    End Function
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: left out of the build (group 7)")
-    End Function
-    Public Function NewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.NewRecord: left out of the build (group 7)")
-    End Function
-    Public Function SearchBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.SearchBox: left out of the build (group 7)")
-    End Function
-    Public Function SortModeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: left out of the build (group 7)")
-    End Function
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetCodeBox: left out of the build (group 7)")
-    End Function
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetDatabaseCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetDatabaseCodeBox: left out of the build (group 7)")
-    End Function
-    Public Function Id(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.Id: left out of the build (group 7)")
-    End Function
-    Public Function NameText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.NameText: left out of the build (group 7)")
-    End Function
-    Public Function TB_CodigoPesq(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.TB_CodigoPesq: left out of the build (group 7)")
-    End Function
-    Public Function Tex_Des(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.Tex_Des: left out of the build (group 7)")
-    End Function
-End Class

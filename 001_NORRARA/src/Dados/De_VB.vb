@@ -27,6 +27,8 @@ Namespace Dados
         WebDb = 6
         PostgreSQL = 7
         Firebird = 8
+        ' Valor padrão (base em arquivo), nome usado por 002.
+        [Default] = Access
         ' Name 004 uses for a local Access file (added for 004).
         Local_MDB = Access
     End Enum
@@ -49,6 +51,8 @@ Namespace Dados
         MSSQLServer = SqlServer
         Postgres = PostgreSQL
         Firebird_FB = Firebird
+        ' Base em arquivo (nome usado por 005).
+        Ficheiro = Access
     End Enum
 
     ''' <summary>
@@ -67,6 +71,12 @@ Namespace Dados
         dbAutoIncrement = 13
         dbLong = dbInteger
         dbBoolean = dbInteger
+        ' Nomes usados por 002.
+        Inteiro = dbInteger
+        BigInt = dbLong
+        Bin = dbObject
+        Txt = dbText
+        Data = dbDate
         ' Names 004 uses (added for 004).
         tInteger = dbInteger
         tFloat = dbDouble
@@ -84,6 +94,9 @@ Namespace Dados
         Config
         ' Name 004 uses (added for 004).
         InsercaoRegistro = Gravar
+        ' Names 004's finance files use (group 3).
+        Informacao = Outros
+        Complemento = Outros
         ' Name 004 uses (group 7).
         Adicao = Gravar
     End Enum
@@ -98,6 +111,11 @@ Namespace Dados
         bteGComMovRegistroAnterior = Anterior
         bteGComMovProximoRegistro = Proximo
         bteGComMovUltimoRegistro = Ultimo
+        ' Names 004's finance screens use (group 3).
+        mvPrimeiro = Primeiro
+        mvAnterior = Anterior
+        mvProximo = Proximo
+        mvUltimo = Ultimo
         ' Names 004 uses (group 2, CertificadoFundoForm).
         First = Primeiro
         Previous = Anterior
@@ -213,20 +231,24 @@ Namespace Visual
         ' Page orientations 004 gives the print preview (added for 004).
         Portrait
         Landscape
+        ' Layouts 004's finance reports ask for (group 3).
+        Lista
+        UmaTabelaPorPagina
+        UmaTabelaPorPessoa
         ' Names 004 uses (group 7): quick / dot-matrix printing is the text mode, graphic printing the HTML one.
         Rapida = Texto
         ImpMatricial = Texto
         Grafico = HTML
         ' Print modes 004 names (group 7) that match none above: values of their own, for the report helpers (004 group 5) to tell apart.
-        Impressora = 6
-        Visualizacao = 7
-        Visualizar = 8
-        ImpTela = 9
-        ImpNewPage = 10
-        ImpMV = 11
-        ComCusto = 12
-        SemCusto = 13
-        Normal = 14
+        Impressora = 9
+        Visualizacao = 10
+        Visualizar = 11
+        ImpTela = 12
+        ImpNewPage = 13
+        ImpMV = 14
+        ComCusto = 15
+        SemCusto = 16
+        Normal = 17
     End Enum
 
     Public Enum SituacaoConsultas
@@ -332,6 +354,10 @@ Namespace Visual
         dsBase = Texto
         BooleanNumerico = Check
         Perodo
+        ' Names 004's finance screens use (group 3): a code column, a free column, a hidden one.
+        tdCodigo = Texto
+        Auto = Texto
+        Hide = Bloqueado
         ' Names 004 uses (group 7, record editors).
         Codigo = Inteiros
         IDProprio = Inteiros
@@ -363,10 +389,11 @@ Namespace Visual
         ' Outputs 004 uses (added for 004).
         PDF
         Excel
+        ' Name 004's finance screens use (group 3): the output shown on screen.
+        Visualizar = Tela
         ' No output chosen (004 group 2, CertificadoFundoForm resets the mode to it).
         Nenhuma
         ' Names 004 uses (group 7).
-        Visualizar = Tela
         Video = Tela
         vazio = Nenhuma
         ' Outputs 004 names (group 7) that match none above: values of their own.
