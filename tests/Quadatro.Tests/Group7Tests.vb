@@ -1,0 +1,146 @@
+Imports Quadatro.Recursos
+
+''' <summary>
+''' 004 group 7 (record editors and registers), through the program's own classes. The tests begin
+''' behind the licence check (its stand-in always refuses and the dispatcher then stops at the
+''' edition message): they set up what the login would have set (the session's SQLite database made
+''' here, the user's profile, the stored values, the licence manager) and open each editor the way
+''' the dispatcher does (FormStateHelpers.ShowOrActivateForm). Table and field names are hidden
+''' strings (StringResources placeholders), so a save or read reaches the database with a "#key"
+''' name and fails there; each test shows how far the job got.
+''' </summary>
+Public Class Group7Tests
+
+    Private ReadOnly saida As Abstractions.ITestOutputHelper
+
+    Public Sub New(saida As Abstractions.ITestOutputHelper)
+        Me.saida = saida
+    End Sub
+
+    ''' <summary>The session as the login leaves it, on a new SQLite database.</summary>
+    Private Shared Function AbrirSessao() As String
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+        Dim arquivo As String = Path.Combine(Path.GetTempPath(), "g7-" & Guid.NewGuid().ToString("N") & ".db")
+        Dim erro As String = String.Empty
+        Assert.True(New NORRARA.Dados.BaseSqLite().DBCriaBaseDados(arquivo, erro), erro)
+        Dim db As New NORRARA.Dados.BaseDadosX()
+        Assert.True(db.DBAbrir(arquivo, String.Empty, String.Empty, False, String.Empty, String.Empty, NORRARA.Dados.TiposDB.SqLite, False, False, "Quadatro", False, String.Empty))
+        AppSession.SetDatabase(db)
+        AppSession.CurrentState.Logger = New AccessProfile(db, "teste", UserRole.Mestre)
+        AppSession.CurrentState.FieldValues = New AddressProfile(db)
+        AppSession.CurrentState.Issuer = New LicenseManager(db, AppSession.CurrentState.Status)
+        Return arquivo
+    End Function
+
+    Private Shared Sub FecharSessao(arquivo As String)
+        For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToArray()
+            Try : f.Close() : f.Dispose() : Catch : End Try
+        Next
+        AppSession.GetDatabase.DBFechar()
+        AppSession.SetDatabase(Nothing)
+        Try : File.Delete(arquivo) : Catch : End Try
+    End Sub
+
+    ''' <summary>
+    ''' Closes the message boxes the code opens while it runs (a timer of the same thread ticks in
+    ''' the box's modal loop) and keeps their texts.
+    ''' </summary>
+    Private NotInheritable Class FechaCaixas
+        Implements IDisposable
+        Private ReadOnly _timer As New System.Windows.Forms.Timer With {.Interval = 50}
+        Public ReadOnly Textos As New List(Of String)
+        ''' <summary>Exceptions a handler of the screens let go (WinForms would show its error dialog).</summary>
+        Public ReadOnly Erros As New List(Of Exception)
+        Public Sub New()
+            AddHandler _timer.Tick, AddressOf Fechar
+            AddHandler System.Windows.Forms.Application.ThreadException, AddressOf Anotar
+            _timer.Start()
+        End Sub
+        Private Sub Anotar(sender As Object, e As Threading.ThreadExceptionEventArgs)
+            Erros.Add(e.Exception)
+        End Sub
+        Private Sub Fechar(sender As Object, e As EventArgs)
+            For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToArray()
+                If f.GetType().Name.Contains("MessageBox") Then
+                    Textos.Add(String.Join(" ", Campos(f)))
+                    f.Close()
+                ElseIf f.Modal Then
+                    ' A dialog the code opens on its own (a lookup, a report): noted and closed.
+                    Textos.Add("[" & f.GetType().Name & "]")
+                    f.Close()
+                End If
+            Next
+        End Sub
+        Private Shared Function Campos(f As System.Windows.Forms.Form) As IEnumerable(Of String)
+            Dim l As New List(Of String)
+            If Not String.IsNullOrEmpty(f.Text) Then l.Add(f.Text)
+            For Each c In f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                If c.FieldType Is GetType(String) Then
+                    Dim t As String = CStr(c.GetValue(f))
+                    If Not String.IsNullOrEmpty(t) Then l.Add(t)
+                End If
+            Next
+            Return l
+        End Function
+        Public Sub Dispose() Implements IDisposable.Dispose
+            RemoveHandler System.Windows.Forms.Application.ThreadException, AddressOf Anotar
+            _timer.Stop()
+            _timer.Dispose()
+        End Sub
+    End Class
+
+    Public Shared ReadOnly Property Editores As IEnumerable(Of Object())
+        Get
+            Return {"AddressForm", "AddressSearchForm", "CadastroForm", "ClientRecord", "ClientRecordForm", "CodeRegistrationForm",
+                    "CustomerForm", "CustomerForm2", "DateEntryForm", "DocumentEntryForm", "EntryEditForm", "EntryForm", "EntryForm2",
+                    "GridEditForm", "PageEntryForm", "RecordEditForm", "RecordEditForm5", "RecordEditForm6", "RecordEditForm7",
+                    "RecordEditForm8", "RecordEditForm9", "RecordEditForm10", "RecordEditForm11", "RecordEditForm12", "RecordEditForm13",
+                    "RecordEditForm14", "RecordEditForm15", "RecordEditForm16", "RecordEditForm17", "RecordEditForm18", "RecordEditForm19",
+                    "RecordEditor", "RecordEditorForm", "RecordEditorForm3", "RecordEditorForm4", "RecordEditorForm6", "RecordEditorForm7",
+                    "RecordEditorForm8", "RecordEditorForm9", "RecordEditorForm10", "RecordEntryForm", "RecordEntryForm2", "RegistryForm",
+                    "TimeEntryForm"}.Select(Function(n) New Object() {n})
+        End Get
+    End Property
+
+    <Theory>
+    <MemberData(NameOf(Editores))>
+    Public Sub Editor_AbrePeloDespacho(nome As String)
+        File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), nome & " sessao" & vbLf)
+        Using caixas As New FechaCaixas
+            Dim sessao As String = AbrirSessao()
+            File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), nome & " sessao ok" & vbLf)
+            Try
+                Dim tipo As Type = GetType(AppSession).Assembly.GetType("Quadatro.Recursos." & nome, True)
+                Dim tela As System.Windows.Forms.Form = Nothing
+                Dim falha As Exception = Record.Exception(Sub() tela = CType(Activator.CreateInstance(tipo), System.Windows.Forms.Form))
+                saida.WriteLine(nome & " criar: " & If(falha Is Nothing, "ok", falha.ToString()))
+                File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), nome & " criar: " & If(falha Is Nothing, "ok", falha.GetType().Name & " " & falha.Message) & vbLf)
+                Assert.Null(falha)
+                File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), nome & " abrindo" & vbLf)
+                Dim resultado As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
+                Dim aberta As Boolean
+                falha = Record.Exception(Sub() aberta = FormStateHelpers.ShowOrActivateForm(tela, False, False, False, False, String.Empty, DialogMode.None, resultado))
+                File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), nome & " abrir: " & If(falha Is Nothing, "ok " & aberta, falha.GetType().Name & " " & falha.Message) & " / erros: " & String.Join(" | ", caixas.Erros.Select(Function(x) x.GetType().Name & " " & x.Message)) & vbLf)
+                saida.WriteLine(nome & " abrir: " & If(falha Is Nothing, "ok " & aberta, falha.ToString()) & " / caixas: " & String.Join(" | ", caixas.Textos) & " / erros: " & String.Join(" | ", caixas.Erros.Select(Function(x) x.GetType().Name & " " & x.Message)))
+            Finally
+                FecharSessao(sessao)
+            End Try
+        End Using
+    End Sub
+
+
+    <Fact>
+    Public Sub Diag_JanelaPrincipal()
+        Dim d As String = Path.Combine(Path.GetTempPath(), "g7diag.txt")
+        Using caixas As New FechaCaixas
+            Dim sessao As String = AbrirSessao()
+            File.AppendAllText(d, "diag: sessao" & vbLf)
+            Dim j As MainForm = AppHost.AppSession.MainWindow
+            File.AppendAllText(d, "diag: main criada" & vbLf)
+            j.gpe("x", "y", False)
+            File.AppendAllText(d, "diag: gpe ok " & String.Join("|", caixas.Textos) & vbLf)
+            FecharSessao(sessao)
+        End Using
+    End Sub
+
+End Class
