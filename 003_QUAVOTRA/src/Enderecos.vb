@@ -1,7 +1,7 @@
 <System.Security.SecuritySafeCritical>
-Public NotInheritable Class Enderecos
+Partial Public NotInheritable Class Enderecos
 
-    Public Structure DadosEndereco
+    Partial Public Structure DadosEndereco
 
         Public Rua As String
         Public Cidade As String

@@ -114,7 +114,7 @@ Public Class Group7Tests
                 Dim tela As System.Windows.Forms.Form = Nothing
                 Dim falha As Exception = Record.Exception(Sub() tela = CType(Activator.CreateInstance(tipo), System.Windows.Forms.Form))
                 saida.WriteLine(nome & " criar: " & If(falha Is Nothing, "ok", falha.ToString()))
-                File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), nome & " criar: " & If(falha Is Nothing, "ok", falha.GetType().Name & " " & falha.Message) & vbLf)
+                File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), nome & " criar: " & If(falha Is Nothing, "ok", falha.ToString()) & vbLf)
                 Assert.Null(falha)
                 File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), nome & " abrindo" & vbLf)
                 Dim resultado As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
@@ -129,17 +129,70 @@ Public Class Group7Tests
     End Sub
 
 
+
+
+    Private Shared Function Executar(sql As String) As String
+        Dim rs As NORRARA.Dados.Recordset = Nothing
+        Dim erro As String = String.Empty
+        AppSession.GetDatabase().TBExecutaSql(sql, rs, erro, False, String.Empty, False)
+        Return erro
+    End Function
+
+    ''' <summary>The address table the address helpers read and write with their own (plain) SQL.</summary>
+    Private Shared Sub CriarEndLocID()
+        Executar("CREATE TABLE EndLocID (IdEstado REAL PRIMARY KEY, Logradouro TEXT, Bairro TEXT, Cidade TEXT, CEP TEXT, Estado TEXT, Pais TEXT, Obs TEXT, Numero TEXT, Complemento TEXT, CodIBGE INTEGER)")
+    End Sub
+
+    Private Shared Sub Anotar(texto As String)
+        File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), texto & vbLf)
+    End Sub
+
     <Fact>
-    Public Sub Diag_JanelaPrincipal()
-        Dim d As String = Path.Combine(Path.GetTempPath(), "g7diag.txt")
+    Public Sub Enderecos_GravarLerApagar_PeloServicoDoCadastro()
         Using caixas As New FechaCaixas
             Dim sessao As String = AbrirSessao()
-            File.AppendAllText(d, "diag: sessao" & vbLf)
-            Dim j As MainForm = AppHost.AppSession.MainWindow
-            File.AppendAllText(d, "diag: main criada" & vbLf)
-            j.gpe("x", "y", False)
-            File.AppendAllText(d, "diag: gpe ok " & String.Join("|", caixas.Textos) & vbLf)
-            FecharSessao(sessao)
+            Try
+                CriarEndLocID()
+                Dim servico As EnderecoService = AppSession.Session.FieldValues.GetAddressService()
+                ' The address of customer 7 as QUAVOTRA's address record (joined with NORRARA's).
+                Dim endereco As New QUAVOTRA.Enderecos.DadosEndereco With {.Rua = "Rua das Flores", .Numero = "10", .Bairro = "Centro", .Cidade = "Campinas", .UF = "SP", .Pais = "BR", .CEP = "13010000", .CodigoIBGE = 3509502}
+                Dim gravou As Boolean
+                Dim falha As Exception = Record.Exception(Sub() gravou = servico.SaveEndereco(EnderecoService.TipoEntidade.Cliente, 7, endereco, EnderecoService.TipoRegistro.Principal))
+                Anotar("gravar: " & If(falha Is Nothing, gravou.ToString(), falha.Message) & " / " & String.Join(" | ", caixas.Textos))
+                Dim chave As Double = EnderecoService.GetCodigoNumerico(7, EnderecoService.TipoEntidade.Cliente, EnderecoService.TipoRegistro.Principal)
+                Executar("INSERT INTO EndLocID (IdEstado, Logradouro, Bairro, Cidade, CEP, Estado, Pais, Obs, Numero, Complemento, CodIBGE) VALUES (" & chave & ", 'Rua das Flores', 'Centro', 'Campinas', '13010000', 'sp', 'br', 'x', '10', 'y', 3509502)")
+                Dim lido As QUAVOTRA.Enderecos.DadosEndereco = servico.LoadEndereco(EnderecoService.TipoEntidade.Cliente, 7, EnderecoService.TipoRegistro.Principal)
+                Anotar("ler: " & lido.Rua & "/" & lido.UF & "/" & lido.CodigoIBGE)
+                Dim apagou As Boolean = servico.DeleteEndereco(EnderecoService.TipoEntidade.Cliente, 7, EnderecoService.TipoRegistro.Principal)
+                Dim depois As NORRARA.Enderecos.DadosEndereco = servico.LoadEndereco(EnderecoService.TipoEntidade.Cliente, 7, EnderecoService.TipoRegistro.Principal)
+                Anotar("apagar: " & apagou & " depois: [" & depois.Rua & "] / " & String.Join(" | ", caixas.Textos))
+            Finally
+                FecharSessao(sessao)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CadastroDeFuncionario_GravarLerApagar()
+        Using caixas As New FechaCaixas
+            Dim sessao As String = AbrirSessao()
+            Try
+                CriarEndLocID()
+                Dim tela As CustomerForm2 = AppHost.AppSession.CustomerForm2
+                Dim resultado As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
+                FormStateHelpers.ShowOrActivateForm(tela, False, False, False, False, String.Empty, DialogMode.None, resultado)
+                caixas.Textos.Clear() : caixas.Erros.Clear()
+                tela.CodeTextBox.Text = "7"
+                Anotar("cf2 ler: " & String.Join(" | ", caixas.Textos) & " / erros " & String.Join(" | ", caixas.Erros.Select(Function(x) x.Message)))
+                caixas.Textos.Clear() : caixas.Erros.Clear()
+                tela.SaveButton.PerformClick()
+                Anotar("cf2 gravar: " & String.Join(" | ", caixas.Textos) & " / erros " & String.Join(" | ", caixas.Erros.Select(Function(x) x.Message)))
+                caixas.Textos.Clear() : caixas.Erros.Clear()
+                tela.DeleteButton.PerformClick()
+                Anotar("cf2 apagar: " & String.Join(" | ", caixas.Textos) & " / erros " & String.Join(" | ", caixas.Erros.Select(Function(x) x.Message)))
+            Finally
+                FecharSessao(sessao)
+            End Try
         End Using
     End Sub
 

@@ -135,7 +135,7 @@ Public Class CampoVariavel
             Return dtIni.Value.ToString("dd/MM/yyyy")
         End Get
         Set(ByVal value As String)
-            If IsDate(value) Then dtIni.Value = CDate(value)
+            If IsDate(value) Then dtIni.Value = If(CDate(value) > dtIni.MaxDate, dtIni.MaxDate, If(CDate(value) < dtIni.MinDate, dtIni.MinDate, CDate(value)))
         End Set
     End Property
 
@@ -147,7 +147,7 @@ Public Class CampoVariavel
             Return dtFim.Value.ToString("dd/MM/yyyy")
         End Get
         Set(ByVal value As String)
-            If IsDate(value) Then dtFim.Value = CDate(value)
+            If IsDate(value) Then dtFim.Value = If(CDate(value) > dtFim.MaxDate, dtFim.MaxDate, If(CDate(value) < dtFim.MinDate, dtFim.MinDate, CDate(value)))
         End Set
     End Property
 
