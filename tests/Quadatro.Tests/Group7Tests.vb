@@ -105,23 +105,24 @@ Public Class Group7Tests
     <Theory>
     <MemberData(NameOf(Editores))>
     Public Sub Editor_AbrePeloDespacho(nome As String)
-        File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), nome & " sessao" & vbLf)
         Using caixas As New FechaCaixas
             Dim sessao As String = AbrirSessao()
-            File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), nome & " sessao ok" & vbLf)
             Try
                 Dim tipo As Type = GetType(AppSession).Assembly.GetType("Quadatro.Recursos." & nome, True)
                 Dim tela As System.Windows.Forms.Form = Nothing
                 Dim falha As Exception = Record.Exception(Sub() tela = CType(Activator.CreateInstance(tipo), System.Windows.Forms.Form))
                 saida.WriteLine(nome & " criar: " & If(falha Is Nothing, "ok", falha.ToString()))
-                File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), nome & " criar: " & If(falha Is Nothing, "ok", falha.ToString()) & vbLf)
                 Assert.Null(falha)
-                File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), nome & " abrindo" & vbLf)
                 Dim resultado As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
                 Dim aberta As Boolean
                 falha = Record.Exception(Sub() aberta = FormStateHelpers.ShowOrActivateForm(tela, False, False, False, False, String.Empty, DialogMode.None, resultado))
-                File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), nome & " abrir: " & If(falha Is Nothing, "ok " & aberta, falha.GetType().Name & " " & falha.Message) & " / erros: " & String.Join(" | ", caixas.Erros.Select(Function(x) x.GetType().Name & " " & x.Message)) & vbLf)
                 saida.WriteLine(nome & " abrir: " & If(falha Is Nothing, "ok " & aberta, falha.ToString()) & " / caixas: " & String.Join(" | ", caixas.Textos) & " / erros: " & String.Join(" | ", caixas.Erros.Select(Function(x) x.GetType().Name & " " & x.Message)))
+                ' The editor is shown. What its load handler then does stops at hidden strings (SQL
+                ' with "#key" names, error boxes) or at classes of other groups not in the build
+                ' (NotSupportedException from their placeholders); the output lists them.
+                Assert.Null(falha)
+                Assert.True(aberta)
+                Assert.True(tela.Visible)
             Finally
                 FecharSessao(sessao)
             End Try
@@ -143,8 +144,8 @@ Public Class Group7Tests
         Executar("CREATE TABLE EndLocID (IdEstado REAL PRIMARY KEY, Logradouro TEXT, Bairro TEXT, Cidade TEXT, CEP TEXT, Estado TEXT, Pais TEXT, Obs TEXT, Numero TEXT, Complemento TEXT, CodIBGE INTEGER)")
     End Sub
 
-    Private Shared Sub Anotar(texto As String)
-        File.AppendAllText(Path.Combine(Path.GetTempPath(), "g7diag.txt"), texto & vbLf)
+    Private Sub Anotar(texto As String)
+        saida.WriteLine(texto)
     End Sub
 
     <Fact>
@@ -159,13 +160,27 @@ Public Class Group7Tests
                 Dim gravou As Boolean
                 Dim falha As Exception = Record.Exception(Sub() gravou = servico.SaveEndereco(EnderecoService.TipoEntidade.Cliente, 7, endereco, EnderecoService.TipoRegistro.Principal))
                 Anotar("gravar: " & If(falha Is Nothing, gravou.ToString(), falha.Message) & " / " & String.Join(" | ", caixas.Textos))
+                ' SaveEndereco writes its key under a hidden field name (#1276644844): the row is refused.
+                Assert.Null(falha)
+                Assert.False(gravou)
                 Dim chave As Double = EnderecoService.GetCodigoNumerico(7, EnderecoService.TipoEntidade.Cliente, EnderecoService.TipoRegistro.Principal)
                 Executar("INSERT INTO EndLocID (IdEstado, Logradouro, Bairro, Cidade, CEP, Estado, Pais, Obs, Numero, Complemento, CodIBGE) VALUES (" & chave & ", 'Rua das Flores', 'Centro', 'Campinas', '13010000', 'sp', 'br', 'x', '10', 'y', 3509502)")
                 Dim lido As QUAVOTRA.Enderecos.DadosEndereco = servico.LoadEndereco(EnderecoService.TipoEntidade.Cliente, 7, EnderecoService.TipoRegistro.Principal)
                 Anotar("ler: " & lido.Rua & "/" & lido.UF & "/" & lido.CodigoIBGE)
+                ' LoadEndereco's SQL is plain: the row comes back (state and country upper-cased)
+                ' into 003's address record through the join with 001's.
+                Assert.Equal("Rua das Flores", lido.Rua)
+                Assert.Equal("SP", lido.UF)
+                Assert.Equal("BR", lido.Pais)
+                Assert.Equal(3509502, lido.CodigoIBGE)
                 Dim apagou As Boolean = servico.DeleteEndereco(EnderecoService.TipoEntidade.Cliente, 7, EnderecoService.TipoRegistro.Principal)
                 Dim depois As NORRARA.Enderecos.DadosEndereco = servico.LoadEndereco(EnderecoService.TipoEntidade.Cliente, 7, EnderecoService.TipoRegistro.Principal)
                 Anotar("apagar: " & apagou & " depois: [" & depois.Rua & "] / " & String.Join(" | ", caixas.Textos))
+                ' DeleteEndereco hands a plain condition to 001's TBApagaRegistro, whose own SQL words
+                ' are hidden strings (StringLookup.nw): it finds no row to delete and reports success,
+                ' and the row stays.
+                Assert.True(apagou)
+                Assert.Equal("Rua das Flores", depois.Rua)
             Finally
                 FecharSessao(sessao)
             End Try
@@ -184,12 +199,79 @@ Public Class Group7Tests
                 caixas.Textos.Clear() : caixas.Erros.Clear()
                 tela.CodeTextBox.Text = "7"
                 Anotar("cf2 ler: " & String.Join(" | ", caixas.Textos) & " / erros " & String.Join(" | ", caixas.Erros.Select(Function(x) x.Message)))
+                ' Reading the record (CodeTextBox_TextChanged) sends SQL built from hidden strings.
+                Assert.Contains(caixas.Textos, Function(t) t.Contains("#"))
                 caixas.Textos.Clear() : caixas.Erros.Clear()
                 tela.SaveButton.PerformClick()
                 Anotar("cf2 gravar: " & String.Join(" | ", caixas.Textos) & " / erros " & String.Join(" | ", caixas.Erros.Select(Function(x) x.Message)))
+                ' Saving asks AccessControl.CheckAccess, which with no licence restored (edition 0)
+                ' refuses with the edition message.
+                Assert.Contains(caixas.Textos, Function(t) t.Contains(StringResources.GetCachedString(1276683099)))
                 caixas.Textos.Clear() : caixas.Erros.Clear()
                 tela.DeleteButton.PerformClick()
                 Anotar("cf2 apagar: " & String.Join(" | ", caixas.Textos) & " / erros " & String.Join(" | ", caixas.Erros.Select(Function(x) x.Message)))
+                Assert.Contains(caixas.Textos, Function(t) t.Contains(StringResources.GetCachedString(1276683099)))
+            Finally
+                FecharSessao(sessao)
+            End Try
+        End Using
+    End Sub
+
+
+    <Fact>
+    Public Sub DialogoDeEndereco_CarregaEditaDevolve()
+        Using caixas As New FechaCaixas
+            Dim sessao As String = AbrirSessao()
+            Try
+                ' The editors open it as AppHost.AppSession.vru / AddressEditor / My.Forms.ClientRecord.
+                Dim dialogo As ClientRecord = AppHost.AppSession.vru()
+                dialogo.Initialize(False)
+                dialogo.kzl("Rua A", "1", "ap 2", "Centro", "Campinas", "13010000", "SP", "", "", 3509502, "Endereço de cobrança")
+                Assert.Equal("BR", dialogo.Pais)
+                Assert.False(dialogo.vtz())
+                dialogo.Show()
+                dialogo.RuaBox.Text = "Rua B"
+                dialogo.OkButton.PerformClick()
+                Assert.True(dialogo.Confirmado)
+                Assert.Equal("Rua B", dialogo.vub())
+                Assert.Equal("Rua B", dialogo.Street)
+                Assert.Equal(3509502, dialogo.CodigoIBGE)
+                Assert.Equal("Endereço de cobrança", dialogo.Text)
+            Finally
+                FecharSessao(sessao)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FichaDeCliente_GravarNovoApagar_ParamNaLicenca()
+        Using caixas As New FechaCaixas
+            Dim sessao As String = AbrirSessao()
+            Try
+                Dim tela As New ClientRecordForm()
+                Dim resultado As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
+                ' Mono's DataGridView may fail while it lays out the grid (ArgumentOutOfRange in
+                ' AutoResizeColumns); the form is shown all the same.
+                Dim falha As Exception = Record.Exception(Sub() FormStateHelpers.ShowOrActivateForm(tela, False, False, False, False, String.Empty, DialogMode.None, resultado))
+                Anotar("crf abrir: " & If(falha Is Nothing, "ok", falha.GetType().Name))
+                Assert.True(tela.Visible)
+                ' The buttons are wired by the InitializeComponent written for this form.
+                ' Delete asks AccessControl.CheckAccess, which refuses (no licence: edition 0) with a
+                ' message box; NORRARA.Geral.MsgBox first refreshes the open grids, and Mono's
+                ' DataGridView may fail laying out this form's grid (ArgumentOutOfRange in
+                ' AutoResizeColumns): either way the job stops before the database.
+                caixas.Textos.Clear() : caixas.Erros.Clear()
+                Dim erro As Exception = Record.Exception(Sub() tela.DeleteButton.PerformClick())
+                Anotar("crf apagar: " & String.Join(" | ", caixas.Textos) & " / " & If(erro Is Nothing, "-", erro.GetType().Name))
+                Assert.True(caixas.Textos.Any(Function(t) t.Contains(StringResources.GetCachedString(1276683099))) OrElse
+                            (TypeOf erro Is ArgumentOutOfRangeException AndAlso erro.StackTrace.Contains("NORRARA.Geral.MsgBox")))
+                ' Save (SaveButton -> OnRefreshClick -> SaveRecord) asks the same check without a
+                ' message: refused, it returns before any field is read or written.
+                caixas.Textos.Clear() : caixas.Erros.Clear()
+                erro = Record.Exception(Sub() tela.SaveButton.PerformClick())
+                Anotar("crf gravar: " & String.Join(" | ", caixas.Textos) & " / " & If(erro Is Nothing, "-", erro.GetType().Name))
+                Assert.Null(erro)
+                Assert.Empty(caixas.Textos)
             Finally
                 FecharSessao(sessao)
             End Try
