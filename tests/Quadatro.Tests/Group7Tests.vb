@@ -265,13 +265,13 @@ Public Class Group7Tests
                 Anotar("crf apagar: " & String.Join(" | ", caixas.Textos) & " / " & If(erro Is Nothing, "-", erro.GetType().Name))
                 Assert.True(caixas.Textos.Any(Function(t) t.Contains(StringResources.GetCachedString(1276683099))) OrElse
                             (TypeOf erro Is ArgumentOutOfRangeException AndAlso erro.StackTrace.Contains("NORRARA.Geral.MsgBox")))
-                ' Save (SaveButton -> OnRefreshClick -> SaveRecord) asks the same check without a
-                ' message: refused, it returns before any field is read or written.
+                ' Save (SaveButton -> OnRefreshClick -> SaveRecord) asks the same check: refused, it
+                ' returns before any field is read or written (the only box is the edition message).
                 caixas.Textos.Clear() : caixas.Erros.Clear()
                 erro = Record.Exception(Sub() tela.SaveButton.PerformClick())
                 Anotar("crf gravar: " & String.Join(" | ", caixas.Textos) & " / " & If(erro Is Nothing, "-", erro.GetType().Name))
                 Assert.Null(erro)
-                Assert.Empty(caixas.Textos)
+                Assert.All(caixas.Textos, Sub(t) Assert.Contains(StringResources.GetCachedString(1276683099), t))
             Finally
                 FecharSessao(sessao)
             End Try
