@@ -36,11 +36,11 @@ Partial NotInheritable Class ItemSelectionForm
         RecalculateTotals()
     End Sub
 
-    Private Sub ItemsGrid_ButtonClick(sender As Object, e As EventArgs) Handles ItemsGrid.ButtonClick
+    Private Sub ItemsGrid_ButtonClick() Handles ItemsGrid.ButtonClick
         RecalculateTotals()
     End Sub
 
-    Private Sub ItemsGrid_MenuClick(sender As Object, e As EventArgs) Handles ItemsGrid.MenuClick
+    Private Sub ItemsGrid_MenuClick() Handles ItemsGrid.MenuClick
         RecalculateTotals()
     End Sub
 

@@ -45,11 +45,6 @@ Partial Public Class CarReportForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- CategoryLookupForm (group 4)
-Partial Public Class CategoryLookupForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- CertificadoFundoForm (group 2)
 Partial Public Class CertificadoFundoForm
     Inherits System.Windows.Forms.Form
@@ -206,11 +201,6 @@ Partial Public Class DriverListForm
     End Function
 End Class
 
-' --- EanLabelForm (group 4)
-Partial Public Class EanLabelForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- EntryEditForm (group 7)
 Partial Public Class EntryEditForm
     Inherits System.Windows.Forms.Form
@@ -266,36 +256,6 @@ Partial Public Class InquiryForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ItemEntryForm (group 4)
-Partial Public Class ItemEntryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemRegistrationForm (group 4)
-Partial Public Class ItemRegistrationForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemRegistrationForm2 (group 4)
-Partial Public Class ItemRegistrationForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemRegistrationForm3 (group 4)
-Partial Public Class ItemRegistrationForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemSearchForm (group 4)
-Partial Public Class ItemSearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemSelectionForm (group 4)
-Partial Public Class ItemSelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ListViewerForm (no class in the sources)
 Partial Public Class ListViewerForm
     Inherits System.Windows.Forms.Form
@@ -329,21 +289,6 @@ End Class
 
 ' --- LookupForm5 (group 8)
 Partial Public Class LookupForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- MovementEditForm (group 4)
-Partial Public Class MovementEditForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- MovementForm (group 4)
-Partial Public Class MovementForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- MovimentoForm (group 4)
-Partial Public Class MovimentoForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -395,18 +340,8 @@ Partial Public Class PrintQueryForm2
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- PrintSelectionForm (group 4)
-Partial Public Class PrintSelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- PrinterSettingsForm (group 6)
 Partial Public Class PrinterSettingsForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ProductForm (group 4)
-Partial Public Class ProductForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1120,11 +1055,6 @@ Partial Public Class ReportSearchForm3
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportSearchForm4 (group 4)
-Partial Public Class ReportSearchForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportSearchForm5 (group 6)
 Partial Public Class ReportSearchForm5
     Inherits System.Windows.Forms.Form
@@ -1132,11 +1062,6 @@ End Class
 
 ' --- ReportSearchForm6 (group 6)
 Partial Public Class ReportSearchForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSelectionForm (group 4)
-Partial Public Class ReportSelectionForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1178,11 +1103,6 @@ Partial Public Class SearchForm3
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- SearchForm4 (group 4)
-Partial Public Class SearchForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- SearchForm5 (group 8)
 Partial Public Class SearchForm5
     Inherits System.Windows.Forms.Form
@@ -1195,11 +1115,6 @@ End Class
 
 ' --- SearchResultsForm (group 8)
 Partial Public Class SearchResultsForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SelectionForm (group 4)
-Partial Public Class SelectionForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1271,16 +1186,6 @@ Partial Public NotInheritable Class InstallmentData
     End Function
 End Class
 
-' --- PriceRecalculator (group 4)
-Partial Public NotInheritable Class PriceRecalculator
-    Public Shared Function RecalculateAll(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.RecalculateAll: group 4 not in the build yet")
-    End Function
-    Public Shared Function RecalculateAllGroups(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.RecalculateAllGroups: group 4 not in the build yet")
-    End Function
-End Class
-
 ' --- ReportHelper (group 5)
 Partial Friend Module ReportHelper
     Public Function BuildPaddedQuantityText(ParamArray args() As Object) As Object
@@ -1317,3 +1222,38 @@ Partial Public NotInheritable Class ReportBuilder2
     End Function
 End Class
 
+
+' --- FiscalTextWriter record types named by group 4 (group 2)
+Partial Public NotInheritable Class FiscalTextWriter
+    Public Structure CompanyInfo
+        Public Name As String
+        Public Code As Integer
+        Public Address As String
+        Public Serial As String
+        Public Document As String
+        Public Phone As String
+        Public Email As String
+        Public Website As String
+        Public Complement As String
+        Public City As String
+        Public IsActive As Boolean
+        Public IsTest As Boolean
+    End Structure
+    Public Enum ImportType
+        ImportacaoContaPropria = 1
+    End Enum
+    Public Enum TransportMode
+        Maritima = 1
+    End Enum
+End Class
+
+' --- FiscalItemRules record types named by group 4 (group 2)
+Partial Friend Module FiscalItemRules
+    Public Structure RecordRequest
+        Public IsNew As Boolean
+        Public ItemCode As String
+        Public Category As String
+        Public Sequence As Integer
+        Public Value As Double
+    End Structure
+End Module

@@ -4,12 +4,6 @@ Partial Public NotInheritable Class SelectionForm
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Set in Initialize from a parameter read as a number. When it is True, the column added with
-    ''' it becomes editable, since it is passed as the fourth SetCol argument.
-    ''' </summary>
-    Private CanEditPrice As Boolean
-
-    ''' <summary>
     ''' The four navigation handlers differ only in the direction passed to MoveRecord.
     ''' </summary>
     Private Sub FirstRecord_Click(ByVal sender As Object, ByVal e As System.EventArgs)

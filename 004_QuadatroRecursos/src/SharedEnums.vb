@@ -463,3 +463,28 @@ Public Enum DebtState
     MGR_OS_AjustePrazoIncompleto = 3
     MGR_OS_AjustePrazoContato = 4
 End Enum
+
+''' <summary>
+''' What a selection screen does with the marked rows. SelectionForm's menu names the same four
+''' actions Primary..Quaternary that RunSelectionAction names by their job (joined by the hidden
+''' keys: the menu keys pair Primary/Tertiary and Secondary/Quaternary as the title keys pair
+''' the quotation and the purchase-order actions). RecordMaintenanceForm3 names its own members.
+''' </summary>
+Public Enum ActionKind
+    ImportQuotation = 0
+    ImportPurchaseOrder = 1
+    ReleaseQuotation = 2
+    ReleasePurchaseOrder = 3
+    Primary = ImportQuotation
+    Secondary = ImportPurchaseOrder
+    Tertiary = ReleaseQuotation
+    Quaternary = ReleasePurchaseOrder
+    Current = 4
+    Batch = 5
+    Compose = 6
+    List = 7
+    Recebimento = 8
+    Reforma = 9
+    Equipamento = 10
+    PedidoConserto = 11
+End Enum
