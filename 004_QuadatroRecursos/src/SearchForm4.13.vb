@@ -28,15 +28,15 @@ Partial Public NotInheritable Class SearchForm4
             ' notes code equals the entered code; otherwise a second query filters on both codes.
             If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276685597),
                                    StringResources.GetCachedString(1276671940),
-                                   StringResources.GetCachedString(1276644309) & Val(get_NotesTextBox.Text),
+                                   StringResources.GetCachedString(1276644309) & Val(NotesTextBox.Text),
                                    False)) = Val(VisualTextBox1.Text) Then
                 RelatedNameTextBox.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277100764),
                                    StringResources.GetCachedString(1276671940),
-                                   StringResources.GetCachedString(1276644309) & Val(get_NotesTextBox.Text),
+                                   StringResources.GetCachedString(1276644309) & Val(NotesTextBox.Text),
                                    False)
             Else
                 Dim relatedDb As BaseDadosX = AppSession.GetDatabase()
-                Dim relatedSql As String = StringResources.GetCachedString(1277136758) & Val(VisualTextBox1.Text) & StringResources.GetCachedString(1277136017) & Val(get_NotesTextBox.Text) & StringResources.GetCachedString(1277136106)
+                Dim relatedSql As String = StringResources.GetCachedString(1277136758) & Val(VisualTextBox1.Text) & StringResources.GetCachedString(1277136017) & Val(NotesTextBox.Text) & StringResources.GetCachedString(1277136106)
                 errorText = String.Empty
                 ' No match from the second query blanks the related name rather than leaving a
                 ' previous one.
@@ -76,9 +76,9 @@ Partial Public NotInheritable Class SearchForm4
     Private Sub UpdateCountryName(sender As Object, e As EventArgs)
         ' Single quotes in the country code are doubled before the code is joined into the filter
         ' text.
-        get_CountryTextBox.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214),
+        CountryTextBox.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214),
                                                                StringResources.GetCachedString(1276938390),
-                                                               StringResources.GetCachedString(1276648071) & Replace(CountryCodeTextBox.Text, "'", "''") & StringResources.GetCachedString(1276938435) & Enderecos.ProcessaSiglaPais(get_PhoneTextBox.Tag) & StringResources.GetCachedString(1276645316),
+                                                               StringResources.GetCachedString(1276648071) & Replace(CountryCodeTextBox.Text, "'", "''") & StringResources.GetCachedString(1276938435) & Enderecos.ProcessaSiglaPais(PhoneTextBox.Tag) & StringResources.GetCachedString(1276645316),
                                                                False)
     End Sub
 

@@ -112,16 +112,16 @@ Partial Public NotInheritable Class SearchForm4
 
         End If
 
-        wEhCalculoST = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276979161), StringResources.GetCachedString(1276712464), String.Concat(StringResources.GetCachedString(1276648071), OperationCodeBox.Text, StringResources.GetCachedString(1277086302), CStr(Val(get_AmountTextBox.Text))), False)) = 1.0
-        wDescRateadoIcms = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276979161), StringResources.GetCachedString(1276712464), String.Concat(StringResources.GetCachedString(1276648071), OperationCodeBox.Text, StringResources.GetCachedString(1277086302), CStr(Val(get_AmountTextBox.Text))), False)) = 2.0
+        wEhCalculoST = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276979161), StringResources.GetCachedString(1276712464), String.Concat(StringResources.GetCachedString(1276648071), OperationCodeBox.Text, StringResources.GetCachedString(1277086302), CStr(Val(AmountTextBox.Text))), False)) = 1.0
+        wDescRateadoIcms = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276979161), StringResources.GetCachedString(1276712464), String.Concat(StringResources.GetCachedString(1276648071), OperationCodeBox.Text, StringResources.GetCachedString(1277086302), CStr(Val(AmountTextBox.Text))), False)) = 2.0
 
-        wUsaDescontoSub = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086588), StringResources.GetCachedString(1276712464), String.Concat(StringResources.GetCachedString(1276648071), OperationCodeBox.Text, StringResources.GetCachedString(1277086302), CStr(Val(get_AmountTextBox.Text))), False)) = 1.0
+        wUsaDescontoSub = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086588), StringResources.GetCachedString(1276712464), String.Concat(StringResources.GetCachedString(1276648071), OperationCodeBox.Text, StringResources.GetCachedString(1277086302), CStr(Val(AmountTextBox.Text))), False)) = 1.0
 
-        wTtPercCfop = EN.Numeros.ValEx(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276979173), StringResources.GetCachedString(1276712464), String.Concat(StringResources.GetCachedString(1276648071), OperationCodeBox.Text, StringResources.GetCachedString(1277086302), CStr(Val(get_AmountTextBox.Text))), False), EN.Numeros.TiposNumerosValEx.Nenhum)
-        wPercRef = EN.Numeros.ValEx(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276979099), StringResources.GetCachedString(1276712464), String.Concat(StringResources.GetCachedString(1276648071), OperationCodeBox.Text, StringResources.GetCachedString(1277086302), CStr(Val(get_AmountTextBox.Text))), False), EN.Numeros.TiposNumerosValEx.Nenhum)
-        wTtCFOP = Not (Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277135919), StringResources.GetCachedString(1276712464), String.Concat(StringResources.GetCachedString(1276648071), OperationCodeBox.Text, StringResources.GetCachedString(1277086302), CStr(Val(get_AmountTextBox.Text))), False)) = 0.0)
+        wTtPercCfop = EN.Numeros.ValEx(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276979173), StringResources.GetCachedString(1276712464), String.Concat(StringResources.GetCachedString(1276648071), OperationCodeBox.Text, StringResources.GetCachedString(1277086302), CStr(Val(AmountTextBox.Text))), False), EN.Numeros.TiposNumerosValEx.Nenhum)
+        wPercRef = EN.Numeros.ValEx(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276979099), StringResources.GetCachedString(1276712464), String.Concat(StringResources.GetCachedString(1276648071), OperationCodeBox.Text, StringResources.GetCachedString(1277086302), CStr(Val(AmountTextBox.Text))), False), EN.Numeros.TiposNumerosValEx.Nenhum)
+        wTtCFOP = Not (Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277135919), StringResources.GetCachedString(1276712464), String.Concat(StringResources.GetCachedString(1276648071), OperationCodeBox.Text, StringResources.GetCachedString(1277086302), CStr(Val(AmountTextBox.Text))), False)) = 0.0)
 
-        wCalculaMarkup = AccountingRules.ResolveFlagValue(OperationCodeBox.Text, CInt(Val(get_AmountTextBox.Text)), False)
+        wCalculaMarkup = AccountingRules.ResolveFlagValue(OperationCodeBox.Text, CInt(Val(AmountTextBox.Text)), False)
 
         _recalcEnabled = False
 

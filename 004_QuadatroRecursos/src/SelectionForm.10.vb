@@ -39,7 +39,7 @@ Partial Public NotInheritable Class SelectionForm
         ' Entries are added only while AllowEdit is True. It is switched off again before the
         ' refresh and recalculation.
         frm.AllowEdit = True
-        frm.get_NotesTextBox().Text = GetComplementTextBox().Text
+        frm.NotesTextBox.Text = GetComplementTextBox().Text
         frm.cbDivTipoImovel.SelectedIndex = GetFilterComboBox().SelectedIndex
         frm.ComboPeriod.SelectedIndex = GetEditionCombo().SelectedIndex
         frm.VisualTextBox13.Text = txtTotCotaGeral.Text

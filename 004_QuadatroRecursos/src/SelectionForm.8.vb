@@ -144,9 +144,9 @@ Partial Public NotInheritable Class SelectionForm
             currentRow = MainGrid.Row
             If AccessControl.CheckAccess(StringResources.GetCachedString(1276646610), StringResources.GetCachedString(1276644140), 0, True, String.Empty, False) Then
                 My.Forms.SearchForm4.Initialize(False)
-                My.Forms.SearchForm4.get_SearchKeyTextBox.Text = UCase$(Trim$(MainGrid.TextMatrix(currentRow, 2)))
+                My.Forms.SearchForm4.SearchKeyTextBox.Text = UCase$(Trim$(MainGrid.TextMatrix(currentRow, 2)))
 
-                My.Forms.SearchForm4.get_ValueTextBox.Text = Val(MainGrid.TextMatrix(currentRow, 1))
+                My.Forms.SearchForm4.ValueTextBox.Text = Val(MainGrid.TextMatrix(currentRow, 1))
 
                 ' Both keys must be set before LoadRecord, which looks the record up by them.
                 My.Forms.SearchForm4.LoadRecord()
