@@ -88,7 +88,7 @@ Partial Public NotInheritable Class ItemSelectionForm
     ''' can assign them.
     ''' </summary>
     Private RecordData As ValueSet
-    Private RecordService As FiscalTextWriter.CompanyInfo
+    Private RecordService As Object
     ''' <summary>
     ''' The explicit False matches the default that the other flags rely on. Field initializers run
     ''' before the constructor body, so changing this value changes what every new instance holds

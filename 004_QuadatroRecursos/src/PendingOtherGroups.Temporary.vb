@@ -7,11 +7,20 @@
 ' --- AccountForm (group 3)
 Partial Public Class AccountForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountForm.CodeBox: group 3 not in the build yet")
+    End Function
 End Class
 
 ' --- AddressForm (group 7)
 Partial Public Class AddressForm
     Inherits System.Windows.Forms.Form
+    Public Function CountryCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CountryNameTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryNameTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- BatchGenerationForm (group 8)
@@ -63,6 +72,24 @@ End Class
 ' --- ConfigForm (group 1)
 Partial Public Class ConfigForm
     Inherits System.Windows.Forms.Form
+    Public Function NotesTimedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.NotesTimedTextBox: group 1 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.Initialize: group 1 not in the build yet")
+    End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.NewRecord: group 1 not in the build yet")
+    End Function
+    Public Function TimedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.TimedTextBox: group 1 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.CodeTextBox: group 1 not in the build yet")
+    End Function
+    Public Function AddGridRow(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.AddGridRow: group 1 not in the build yet")
+    End Function
 End Class
 
 ' --- ConsultaColecaoForm (group 8)
@@ -133,6 +160,9 @@ End Class
 ' --- ContractForm (group 3)
 Partial Public Class ContractForm
     Inherits System.Windows.Forms.Form
+    Public Function tn_Busca(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ContractForm.tn_Busca: group 3 not in the build yet")
+    End Function
 End Class
 
 ' --- ContractForm2 (group 3)
@@ -143,6 +173,9 @@ End Class
 ' --- CustomerForm (group 7)
 Partial Public Class CustomerForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CustomerForm2 (group 7)
@@ -150,6 +183,9 @@ Partial Public Class CustomerForm2
     Inherits System.Windows.Forms.Form
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("CustomerForm2.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CodeTextBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -295,6 +331,9 @@ End Class
 ' --- PageEntryForm (group 7)
 Partial Public Class PageEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- PageQueryForm (group 6)
@@ -569,6 +608,9 @@ End Class
 ' --- RecordEditForm17 (group 7)
 Partial Public Class RecordEditForm17
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm17.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm18 (group 7)
@@ -579,11 +621,23 @@ End Class
 ' --- RecordEditForm19 (group 7)
 Partial Public Class RecordEditForm19
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm19.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm2 (group 7)
 Partial Public Class RecordEditForm2
     Inherits System.Windows.Forms.Form
+    Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetNewButton: group 7 not in the build yet")
+    End Function
+    Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.ItemCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm20 (no class in the sources)
@@ -594,6 +648,21 @@ End Class
 ' --- RecordEditForm3 (group 7)
 Partial Public Class RecordEditForm3
     Inherits System.Windows.Forms.Form
+    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.QuantityBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.LoadRecord: group 7 not in the build yet")
+    End Function
+    Public Function SetLoading(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SetLoading: group 7 not in the build yet")
+    End Function
+    Public Function GetQuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetQuantityBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm4 (group 7)
@@ -614,6 +683,12 @@ End Class
 ' --- RecordEditForm7 (group 7)
 Partial Public Class RecordEditForm7
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function LinkedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.LinkedTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm8 (group 7)
@@ -621,6 +696,9 @@ Partial Public Class RecordEditForm8
     Inherits System.Windows.Forms.Form
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm8.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.SearchCodeBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -632,6 +710,9 @@ End Class
 ' --- RecordEditor (group 7)
 Partial Public Class RecordEditor
     Inherits System.Windows.Forms.Form
+    Public Function PrimaryCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditor.PrimaryCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm (group 7)
@@ -642,11 +723,17 @@ End Class
 ' --- RecordEditorForm10 (group 7)
 Partial Public Class RecordEditorForm10
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm10.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm2 (group 7)
 Partial Public Class RecordEditorForm2
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm2.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm3 (group 7)
@@ -667,6 +754,15 @@ Partial Public Class RecordEditorForm5
     End Function
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetNewButton: group 7 not in the build yet")
+    End Function
+    Public Function MainTabControl(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
     End Function
 End Class
 
@@ -693,6 +789,9 @@ End Class
 ' --- RecordEntryForm (group 7)
 Partial Public Class RecordEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEntryForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEntryForm2 (group 7)
@@ -708,11 +807,26 @@ End Class
 ' --- RecordForm10 (group 8)
 Partial Public Class RecordForm10
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.CodeTextBox: group 8 not in the build yet")
+    End Function
+    Public Function NumberTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.NumberTextBox: group 8 not in the build yet")
+    End Function
+    Public Function PeriodTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.PeriodTextBox: group 8 not in the build yet")
+    End Function
+    Public Function SearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.SearchTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm11 (group 8)
 Partial Public Class RecordForm11
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm11.CodeTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm12 (group 8)
@@ -753,6 +867,9 @@ End Class
 ' --- RecordForm4 (group 8)
 Partial Public Class RecordForm4
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm5 (group 8)
@@ -773,11 +890,23 @@ End Class
 ' --- RecordForm8 (group 8)
 Partial Public Class RecordForm8
     Inherits System.Windows.Forms.Form
+    Public Function SelectItemsByCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.SelectItemsByCode: group 8 not in the build yet")
+    End Function
+    Public Function ProductBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ProductBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.LoadRecord: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm9 (group 8)
 Partial Public Class RecordForm9
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm9.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordImportForm (group 8)
@@ -803,6 +932,18 @@ End Class
 ' --- RecordMaintenanceForm4 (group 8)
 Partial Public Class RecordMaintenanceForm4
     Inherits System.Windows.Forms.Form
+    Public Function ProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.ProductCodeBox: group 8 not in the build yet")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.QuantityBox: group 8 not in the build yet")
+    End Function
+    Public Function DescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.DescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm5 (group 8)
@@ -849,6 +990,9 @@ End Class
 ' --- RegistryForm (group 7)
 Partial Public Class RegistryForm
     Inherits System.Windows.Forms.Form
+    Public Function GetKeyBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RegistryForm.GetKeyBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportEngine (group 5)
@@ -954,6 +1098,9 @@ Partial Public Class ReportForm3
     End Function
     Public Function ResetFilters(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.ResetFilters: group 5 not in the build yet")
+    End Function
+    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5 not in the build yet")
     End Function
 End Class
 
@@ -1167,12 +1314,213 @@ Partial Public NotInheritable Class AccountingRules
     Public Shared Function RunDataSync(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.RunDataSync: group 3 not in the build yet")
     End Function
+    Public Shared Function GetOrCreateCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetOrCreateCode: group 3 not in the build yet")
+    End Function
+    Public Shared Function ValidateStatusCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ValidateStatusCode: group 3 not in the build yet")
+    End Function
+    Public Shared Function ValidateRecordStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ValidateRecordStatus: group 3 not in the build yet")
+    End Function
+    Public Shared Function ResolveFlagValue(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ResolveFlagValue: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetUnitPrice(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetUnitPrice: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetRelatedCodes(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetRelatedCodes: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsFlagEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsFlagEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function HasEnabledFlag(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.HasEnabledFlag: group 3 not in the build yet")
+    End Function
+    Public Shared Function ProcessLevelEntries(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ProcessLevelEntries: group 3 not in the build yet")
+    End Function
+    Public Shared Function DeleteRecordByKey(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.DeleteRecordByKey: group 3 not in the build yet")
+    End Function
+    Public Shared Function RemoveRecordEntries(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.RemoveRecordEntries: group 3 not in the build yet")
+    End Function
+    Public Shared Function DeleteRecords(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.DeleteRecords: group 3 not in the build yet")
+    End Function
+    Public Shared Function ShowMessage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ShowMessage: group 3 not in the build yet")
+    End Function
+    Public Shared Function ApplyStatusFlag(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ApplyStatusFlag: group 3 not in the build yet")
+    End Function
+    Public Shared Function ConvertUnitValue(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ConvertUnitValue: group 3 not in the build yet")
+    End Function
+    Public Shared Function AreUnitsDifferent(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.AreUnitsDifferent: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsNameInDefaultList(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsNameInDefaultList: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsSecondFlagEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsSecondFlagEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function ValidateAndSaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ValidateAndSaveRecord: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsFlagMissing(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsFlagMissing: group 3 not in the build yet")
+    End Function
+    Public Shared Function SyncRecordValues(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.SyncRecordValues: group 3 not in the build yet")
+    End Function
+    Public Shared Function AllocateQuantities(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.AllocateQuantities: group 3 not in the build yet")
+    End Function
+    Public Shared Function ValidateRecordWithKind(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ValidateRecordWithKind: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetSourceTables(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetSourceTables: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsThirdFlagEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsThirdFlagEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function BuildValueList(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.BuildValueList: group 3 not in the build yet")
+    End Function
+    Public Shared Function CheckStockAvailable(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.CheckStockAvailable: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsRecordActive(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsRecordActive: group 3 not in the build yet")
+    End Function
+    Public Shared Function HasElevatedAccess(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.HasElevatedAccess: group 3 not in the build yet")
+    End Function
+    Public Shared Function ResolveFlag(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ResolveFlag: group 3 not in the build yet")
+    End Function
+    Public Shared Function ComputeLotCost(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ComputeLotCost: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetRecordValue(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetRecordValue: group 3 not in the build yet")
+    End Function
+    Public Shared Function LoadValueWithDate(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.LoadValueWithDate: group 3 not in the build yet")
+    End Function
+    Public Shared Function LoadItemsByGroup(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.LoadItemsByGroup: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetBalance(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetBalance: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsSettingThreeEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsSettingThreeEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadConfigCount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ReadConfigCount: group 3 not in the build yet")
+    End Function
+    Public Shared Function BuildItemCodes(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.BuildItemCodes: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsFeatureEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsFeatureEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function SumEntryTotals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.SumEntryTotals: group 3 not in the build yet")
+    End Function
+    Public Shared Function CalculatePercentage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.CalculatePercentage: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsFirstFlagEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsFirstFlagEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function ParseLine(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ParseLine: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadStoredAmount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ReadStoredAmount: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsOptionEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsOptionEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadStatusCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ReadStatusCode: group 3 not in the build yet")
+    End Function
+    Public Shared Function RemoveEntryWithDependents(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.RemoveEntryWithDependents: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsEntryMissing(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsEntryMissing: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetFieldNames(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetFieldNames: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetProductLevel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetProductLevel: group 3 not in the build yet")
+    End Function
+    Public Shared Function ProcessDatedItems(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ProcessDatedItems: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetPriceValue(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetPriceValue: group 3 not in the build yet")
+    End Function
+    Public Shared Function ApplyChangesForChildren(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ApplyChangesForChildren: group 3 not in the build yet")
+    End Function
+    Public Shared Function SetStateOne(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.SetStateOne: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsSettingFourEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsSettingFourEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsWithinLimit(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsWithinLimit: group 3 not in the build yet")
+    End Function
+    Public Shared Function CheckUserPermissions(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.CheckUserPermissions: group 3 not in the build yet")
+    End Function
+    Public Shared Function ValidateRecordStatusByTable(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ValidateRecordStatusByTable: group 3 not in the build yet")
+    End Function
+    Public Shared Function ValidateQuantity(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ValidateQuantity: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsSettingTwoEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsSettingTwoEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function RecordMatchesValues(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.RecordMatchesValues: group 3 not in the build yet")
+    End Function
+    Public Shared Function SendUnmatchedAlert(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.SendUnmatchedAlert: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsSettingOneEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.IsSettingOneEnabled: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadTableField(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ReadTableField: group 3 not in the build yet")
+    End Function
+    Public Shared Function MapToLegacyCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.MapToLegacyCode: group 3 not in the build yet")
+    End Function
 End Class
 
 ' --- BillingCalculator (group 3)
 Partial Public NotInheritable Class BillingCalculator
     Public Shared Function CheckDebtStatus(ParamArray args() As Object) As Object
         Throw New NotSupportedException("BillingCalculator.CheckDebtStatus: group 3 not in the build yet")
+    End Function
+    Public Shared Function LoadSelectionList(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.LoadSelectionList: group 3 not in the build yet")
+    End Function
+    Public Shared Function GenerateInstallmentSchedule(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.GenerateInstallmentSchedule: group 3 not in the build yet")
     End Function
 End Class
 
@@ -1183,6 +1531,48 @@ Partial Public NotInheritable Class InstallmentData
     End Function
     Public Shared Function GetMaxSequenceNumber(ParamArray args() As Object) As Object
         Throw New NotSupportedException("InstallmentData.GetMaxSequenceNumber: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetPaymentModeFor(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetPaymentModeFor: group 3 not in the build yet")
+    End Function
+    Public Shared Function FindLabelForNumber(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.FindLabelForNumber: group 3 not in the build yet")
+    End Function
+    Public Shared Function BuildInstallmentSchedule(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.BuildInstallmentSchedule: group 3 not in the build yet")
+    End Function
+    Public Shared Function LookupIdByCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.LookupIdByCode: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetApprovalStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetApprovalStatus: group 3 not in the build yet")
+    End Function
+    Public Shared Function ApprovalStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.ApprovalStatus: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadRecordField(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.ReadRecordField: group 3 not in the build yet")
+    End Function
+    Public Shared Function ReadCodeAndAmount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.ReadCodeAndAmount: group 3 not in the build yet")
+    End Function
+    Public Shared Function SelectRecordId(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.SelectRecordId: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetConfiguredLimit(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetConfiguredLimit: group 3 not in the build yet")
+    End Function
+    Public Shared Function PaymentMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.PaymentMode: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetConfiguredCount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetConfiguredCount: group 3 not in the build yet")
+    End Function
+    Public Shared Function IsAllowedForMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.IsAllowedForMode: group 3 not in the build yet")
+    End Function
+    Public Shared Function GetPaymentMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetPaymentMode: group 3 not in the build yet")
     End Function
 End Class
 
@@ -1212,6 +1602,51 @@ Partial Friend Module ReportHelper
     Public Function ShowPrinterSetup(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.ShowPrinterSetup: group 5 not in the build yet")
     End Function
+    Public Function FormatTwoDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatTwoDecimals: group 5 not in the build yet")
+    End Function
+    Public Function FormatQuantityCell(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
+    End Function
+    Public Function SelectPrintMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
+    End Function
+    Public Function GetQuantityWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetQuantityWidth: group 5 not in the build yet")
+    End Function
+    Public Function FormatTwoDecimalsMasked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatTwoDecimalsMasked: group 5 not in the build yet")
+    End Function
+    Public Function FormatFourDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
+    End Function
+    Public Function BuildDelimiterText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
+    End Function
+    Public Function BuildRuleText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
+    End Function
+    Public Function IsCompactPrint(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsCompactPrint: group 5 not in the build yet")
+    End Function
+    Public Function GetPageLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
+    End Function
+    Public Function GetLeftMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
+    End Function
+    Public Function GetRightMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
+    End Function
+    Public Function GetPrinterModel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
+    End Function
+    Public Function SelectTextPrinter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
+    End Function
+    Public Function FormatFourDecimalsMasked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimalsMasked: group 5 not in the build yet")
+    End Function
 End Module
 
 ' --- ReportBuilder2 (group 5)
@@ -1220,10 +1655,28 @@ Partial Public NotInheritable Class ReportBuilder2
     Public Function BuildHtmlReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5 not in the build yet")
     End Function
+    Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5 not in the build yet")
+    End Function
+    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildRecordReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildRecordReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDocumentText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentText: group 5 not in the build yet")
+    End Function
+    Public Function PrintDocuments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
+    End Function
 End Class
 
 
-' --- FiscalTextWriter record types named by group 4 (group 2)
+' --- FiscalTextWriter (group 2; record types group 4 names)
 Partial Public NotInheritable Class FiscalTextWriter
     Public Structure CompanyInfo
         Public Name As String
@@ -1247,13 +1700,100 @@ Partial Public NotInheritable Class FiscalTextWriter
     End Enum
 End Class
 
-' --- FiscalItemRules record types named by group 4 (group 2)
+' --- FiscalItemRules (group 2)
 Partial Friend Module FiscalItemRules
     Public Structure RecordRequest
         Public IsNew As Boolean
         Public ItemCode As String
         Public Category As String
         Public Sequence As Integer
+        Public HasFlagA As Boolean
+        Public HasFlagB As Boolean
+        Public Kind As Integer
+        Public FlagC As Boolean
+        Public IsValid As Boolean
         Public Value As Double
+        Public Spare As Integer
     End Structure
+    Public Function HasRoundingAdjustment(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.HasRoundingAdjustment: group 2 not in the build yet")
+    End Function
+    Public Function IsFeatureEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.IsFeatureEnabled: group 2 not in the build yet")
+    End Function
+    Public Function IsSubModeEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.IsSubModeEnabled: group 2 not in the build yet")
+    End Function
+    Public Function LoadRecordDetails(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.LoadRecordDetails: group 2 not in the build yet")
+    End Function
+    Public Function ResolveLotQuantity(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.ResolveLotQuantity: group 2 not in the build yet")
+    End Function
+    Public Function BuildDocumentNumber(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.BuildDocumentNumber: group 2 not in the build yet")
+    End Function
+    Public Function ApplyOverrideValue(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.ApplyOverrideValue: group 2 not in the build yet")
+    End Function
+    Public Function ResolveDefaultValue(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.ResolveDefaultValue: group 2 not in the build yet")
+    End Function
+    Public Function GetCodeDescription(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.GetCodeDescription: group 2 not in the build yet")
+    End Function
+    Public Function ParseCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.ParseCode: group 2 not in the build yet")
+    End Function
+    Public Function GetPreviousBalance(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.GetPreviousBalance: group 2 not in the build yet")
+    End Function
+    Public Function GetKindDescription(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.GetKindDescription: group 2 not in the build yet")
+    End Function
+    Public Function ResolveRecordKind(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.ResolveRecordKind: group 2 not in the build yet")
+    End Function
+    Public Function LookupKind(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.LookupKind: group 2 not in the build yet")
+    End Function
+    Public Function IsCodeAvailable(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.IsCodeAvailable: group 2 not in the build yet")
+    End Function
+    Public Function DocumentCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.DocumentCode: group 2 not in the build yet")
+    End Function
+    Public Function RecordKind(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.RecordKind: group 2 not in the build yet")
+    End Function
+    Public Function GetFieldValue(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.GetFieldValue: group 2 not in the build yet")
+    End Function
+    Public Function GetRoundedAmount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.GetRoundedAmount: group 2 not in the build yet")
+    End Function
+    Public Function GetPurposeLabels(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.GetPurposeLabels: group 2 not in the build yet")
+    End Function
+    Public Function GetStatusDescription(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.GetStatusDescription: group 2 not in the build yet")
+    End Function
+    Public Function IsTertiaryFlagSet(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.IsTertiaryFlagSet: group 2 not in the build yet")
+    End Function
+    Public Function GetGlobalValue(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.GetGlobalValue: group 2 not in the build yet")
+    End Function
+    Public Function HasPendingAdjustment(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.HasPendingAdjustment: group 2 not in the build yet")
+    End Function
+    Public Function GetSecondaryStatusDescription(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.GetSecondaryStatusDescription: group 2 not in the build yet")
+    End Function
+    Public Function ComputeEntryTotal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.ComputeEntryTotal: group 2 not in the build yet")
+    End Function
+    Public Function StartsWithFiscalPrefix(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalItemRules.StartsWithFiscalPrefix: group 2 not in the build yet")
+    End Function
 End Module
