@@ -432,6 +432,14 @@ Public NotInheritable Class Formatacao
     End Function
 
     ''' <summary>
+    ''' O número com separador de milhar ("pontos") e as decimais dadas (004: Formatacao.F_Pontos,
+    ''' added for 004); entrega a Formata_Numeros.
+    ''' </summary>
+    Public Shared Function F_Pontos(ByVal Numero As Double, Optional ByVal Decimais As Integer = 2) As String
+        Return Formata_Numeros(Numero, Decimais, True)
+    End Function
+
+    ''' <summary>
     ''' Formata a data de acordo com cada tipo de formatação.
     ''' </summary>
     ''' <param name="Data">Data que será formatada.</param>
@@ -1487,6 +1495,8 @@ Public NotInheritable Class Formatacao
         FormatoDecimalSQL = Japones
         AAAA_MM_DD = Japones
         Completa = DataLonga
+        ' Name 004's stock screens (group 4) use.
+        ddMMyyyy = Brasil
     End Enum
 
 End Class

@@ -11,6 +11,12 @@ Public NotInheritable Class Numeros
         ' Names 003 and 004 use for the plain number parsing.
         Padrao = ValExNumero
         Normal = ValExNumero
+        ' Names 004's stock screens (group 4) use: plain number, money.
+        Nenhum = ValExNumero
+        ConverterVirgulaEmPonto = ValExNumero
+        teDDFW_GetValDouble = ValExNumero
+        DecimalFinanceiro = ValExMoeda
+        Valor = ValExMoeda
     End Enum
 
     ''' <summary>
@@ -27,6 +33,21 @@ Public NotInheritable Class Numeros
         Else
             Return ValEx(Numero, TiposNumerosValEx.ValExNumero)
         End If
+    End Function
+
+    ''' <summary>
+    ''' O número de um valor lido do banco (004: Numeros.valor / CDblEx, added for 004): números passam
+    ''' como estão, Nothing e DBNull dão 0, texto passa por Val.
+    ''' </summary>
+    Public Shared Function Valor(Numero As Object) As Double
+        If Numero Is Nothing OrElse IsDBNull(Numero) Then Return 0
+        If TypeOf Numero Is String Then Return Val(CStr(Numero))
+        If IsNumeric(Numero) AndAlso Not TypeOf Numero Is Boolean Then Return CDbl(Numero)
+        Return Val(CStr(Numero))
+    End Function
+
+    Public Shared Function CDblEx(Numero As Object) As Double
+        Return Valor(Numero)
     End Function
 
     ''' <summary>

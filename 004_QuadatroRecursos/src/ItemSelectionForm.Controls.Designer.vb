@@ -128,6 +128,7 @@ Partial Public Class ItemSelectionForm
     Friend WithEvents _linkLabel4 As NORRARA.Visual.LinkLabel
     Friend WithEvents _captionLabel13 As System.Windows.Forms.Label
     Friend WithEvents _captionLabel14 As System.Windows.Forms.Label
+    Friend WithEvents _updating As NORRARA.Visual.TextBox
     Friend WithEvents _grossTotalInput As NORRARA.Visual.TextBox
     Friend WithEvents _deductionTotalInput As NORRARA.Visual.TextBox
     Friend WithEvents _alternateTotal As NORRARA.Visual.TextBox
@@ -155,7 +156,6 @@ Partial Public Class ItemSelectionForm
     Friend WithEvents _typeCodeInput As NORRARA.Visual.TextBox
     Friend WithEvents _lookupCodeInput As NORRARA.Visual.TextBox
     Friend WithEvents _lookupNameInput As NORRARA.Visual.TextBox
-    Friend WithEvents _amountInput As System.Windows.Forms.TextBox
     Friend WithEvents _totalInput As NORRARA.Visual.TextBox
     Friend WithEvents _firstTextBox As NORRARA.Visual.TextBox
     Friend WithEvents _secondTextBox As NORRARA.Visual.TextBox
@@ -187,7 +187,6 @@ Partial Public Class ItemSelectionForm
     Friend WithEvents _accountingLabel As System.Windows.Forms.Label
     Friend WithEvents _sourceTableCombo As System.Windows.Forms.ComboBox
     Friend WithEvents _auxGrid As NORRARA.Visual.FlexGrid
-    Friend WithEvents _referenceInput As System.Windows.Forms.TextBox
     Friend WithEvents _extraInputSeven As NORRARA.Visual.TextBox
     Friend WithEvents _regionTextBox As NORRARA.Visual.TextBox
     Friend WithEvents _descriptionBox As NORRARA.Visual.TextBox
@@ -1706,6 +1705,10 @@ Partial Public Class ItemSelectionForm
         _captionLabel14 = value
     End Sub
 
+    Friend Sub SetUpdating(ByVal value As NORRARA.Visual.TextBox)
+        _updating = value
+    End Sub
+
     Friend Function GetGrossTotalInput() As NORRARA.Visual.TextBox
         Return _grossTotalInput
     End Function
@@ -1932,7 +1935,7 @@ Partial Public Class ItemSelectionForm
     End Function
 
     Friend Function GetAmountInput() As System.Windows.Forms.TextBox
-        Return _amountInput
+        Return TextBox23
     End Function
 
     Friend Function GetTotalInput() As NORRARA.Visual.TextBox
@@ -2503,12 +2506,12 @@ Partial Public Class ItemSelectionForm
         End Set
     End Property
 
-    Friend Property ReferenceInput() As System.Windows.Forms.TextBox
+    Friend Property ReferenceInput() As NORRARA.Visual.TextBox
         Get
-            Return _referenceInput
+            Return VisualTextBox11
         End Get
-        Set(ByVal value As System.Windows.Forms.TextBox)
-            _referenceInput = value
+        Set(ByVal value As NORRARA.Visual.TextBox)
+            VisualTextBox11 = value
         End Set
     End Property
 
@@ -2550,10 +2553,10 @@ Partial Public Class ItemSelectionForm
 
     Friend Property AmountInput() As System.Windows.Forms.TextBox
         Get
-            Return _amountInput
+            Return TextBox23
         End Get
         Set(ByVal value As System.Windows.Forms.TextBox)
-            _amountInput = value
+            TextBox23 = value
         End Set
     End Property
 

@@ -21,6 +21,48 @@ Partial Public Class AddressForm
     Public Function CountryNameTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AddressForm.CountryNameTextBox: group 7 not in the build yet")
     End Function
+    Public Function TextBoxCodigo1(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.TextBoxCodigo1: group 7 not in the build yet")
+    End Function
+    Public Function TextBoxCodigo2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.TextBoxCodigo2: group 7 not in the build yet")
+    End Function
+    Public Function LoadAddress(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.LoadAddress: group 7 not in the build yet")
+    End Function
+    Public Function Confirmed(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Confirmed: group 7 not in the build yet")
+    End Function
+    Public Function Street(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Street: group 7 not in the build yet")
+    End Function
+    Public Function Number(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Number: group 7 not in the build yet")
+    End Function
+    Public Function Complement(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Complement: group 7 not in the build yet")
+    End Function
+    Public Function District(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.District: group 7 not in the build yet")
+    End Function
+    Public Function City(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.City: group 7 not in the build yet")
+    End Function
+    Public Function PostalCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.PostalCode: group 7 not in the build yet")
+    End Function
+    Public Function State(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.State: group 7 not in the build yet")
+    End Function
+    Public Function Country(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Country: group 7 not in the build yet")
+    End Function
+    Public Function Notes(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Notes: group 7 not in the build yet")
+    End Function
+    Public Function IbgeCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.IbgeCode: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- BatchGenerationForm (group 8)
@@ -334,6 +376,9 @@ Partial Public Class PageEntryForm
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PageEntryForm.CodeBox: group 7 not in the build yet")
     End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.Initialize: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- PageQueryForm (group 6)
@@ -366,6 +411,9 @@ Partial Public Class PrintPreviewForm
     End Function
     Public Function _pageCount(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
+    End Function
+    Public Function CopyCount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
     End Function
 End Class
 
@@ -668,6 +716,12 @@ End Class
 ' --- RecordEditForm4 (group 7)
 Partial Public Class RecordEditForm4
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.LoadRecord: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm5 (group 7)
@@ -688,6 +742,9 @@ Partial Public Class RecordEditForm7
     End Function
     Public Function LinkedTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm7.LinkedTextBox: group 7 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.GetCodeTextBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -764,6 +821,9 @@ Partial Public Class RecordEditorForm5
     Public Function MainTabControl(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
     End Function
+    Public Function TelefoneProdutor(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm6 (group 7)
@@ -784,6 +844,9 @@ End Class
 ' --- RecordEditorForm9 (group 7)
 Partial Public Class RecordEditorForm9
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm9.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEntryForm (group 7)
@@ -832,11 +895,17 @@ End Class
 ' --- RecordForm12 (group 8)
 Partial Public Class RecordForm12
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm12.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm13 (group 8)
 Partial Public Class RecordForm13
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm13.GetCodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm14 (group 8)
@@ -870,6 +939,9 @@ Partial Public Class RecordForm4
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm4.CodeBox: group 8 not in the build yet")
     End Function
+    Public Function __nfad5cf1e597943a3e0dc8b94(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.__nfad5cf1e597943a3e0dc8b94: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm5 (group 8)
@@ -880,6 +952,21 @@ End Class
 ' --- RecordForm6 (group 8)
 Partial Public Class RecordForm6
     Inherits System.Windows.Forms.Form
+    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function RecalculateInstallments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.RecalculateInstallments: group 8 not in the build yet")
+    End Function
+    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
+    End Function
+    Public Function IniciaVistoria(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.IniciaVistoria: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm7 (group 8)
@@ -927,6 +1014,12 @@ End Class
 ' --- RecordMaintenanceForm3 (group 8)
 Partial Public Class RecordMaintenanceForm3
     Inherits System.Windows.Forms.Form
+    Public Function BranchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.BranchBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.LoadRecord: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm4 (group 8)
@@ -943,6 +1036,12 @@ Partial Public Class RecordMaintenanceForm4
     End Function
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: group 8 not in the build yet")
+    End Function
+    Public Function TextBoxPessoa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxPessoa: group 8 not in the build yet")
+    End Function
+    Public Function TextBoxParticipacao(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxParticipacao: group 8 not in the build yet")
     End Function
 End Class
 

@@ -4,7 +4,6 @@
 Partial Public Class ProductForm
 
     Friend WithEvents _operationBox As NORRARA.Visual.TextBox
-    Friend WithEvents _estruturaCarrocas As NORRARA.Visual.TextBox
     Friend WithEvents _surchargeCheck As NORRARA.Visual.CheckBox
     Friend WithEvents _rangeLabel As System.Windows.Forms.Label
     Friend WithEvents _promotionCheck As NORRARA.Visual.CheckBox
@@ -56,15 +55,6 @@ Partial Public Class ProductForm
     Friend Function GetThirdLink() As NORRARA.Visual.LinkLabel
         Return ThirdLink
     End Function
-
-    Friend Property EstruturaCarrocas() As NORRARA.Visual.TextBox
-        Get
-            Return _estruturaCarrocas
-        End Get
-        Set(ByVal value As NORRARA.Visual.TextBox)
-            _estruturaCarrocas = value
-        End Set
-    End Property
 
     Friend Function GetTabPage35() As System.Windows.Forms.TabPage
         Return TabPage35

@@ -3,6 +3,7 @@
 ' (creation order = order of the designer's property blocks).
 Partial Public Class SearchForm4
 
+    Friend WithEvents _dtDataV As NORRARA.Visual.TextBox
     Friend WithEvents _originTextBox As NORRARA.Visual.TextBox
     Friend WithEvents _autoFillCheckBox As NORRARA.Visual.CheckBox
     Friend WithEvents _codeSelector As NORRARA.Visual.TextBox
@@ -76,11 +77,7 @@ Partial Public Class SearchForm4
     Friend WithEvents _itemsCheckBox As NORRARA.Visual.CheckBox
     Friend WithEvents _documentTypeTextBox As NORRARA.Visual.TextBox
     Friend WithEvents _compactCodeBox As NORRARA.Visual.TextBox
-    Friend WithEvents _accessChecker2 As NORRARA.Visual.TextBox
-    Friend WithEvents _documentState As NORRARA.Visual.TextBox
     Friend WithEvents _pn_Acao As NORRARA.Visual.TextBox
-    Friend WithEvents _periodKind As NORRARA.Visual.TextBox
-    Friend WithEvents _groupKind As NORRARA.Visual.TextBox
     Friend WithEvents _extraChargeTextBox As NORRARA.Visual.TextBox
     Friend WithEvents _freightTextBox As NORRARA.Visual.TextBox
     Friend WithEvents _operationTextBox As NORRARA.Visual.TextBox
@@ -114,7 +111,6 @@ Partial Public Class SearchForm4
     Friend WithEvents _useDateCheckBox As NORRARA.Visual.CheckBox
     Friend WithEvents _comboKind As System.Windows.Forms.ComboBox
     Friend WithEvents _comboDateType As System.Windows.Forms.ComboBox
-    Friend WithEvents _positionSaver As NORRARA.Visual.TextBox
     Friend WithEvents _valueLookupButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents _supportLink As NORRARA.Visual.LinkLabel
     Friend WithEvents _notesLookupButton As NORRARA.Visual.ButtonPesqRapida
@@ -139,6 +135,15 @@ Partial Public Class SearchForm4
     Friend WithEvents _compactLimitBox As NORRARA.Visual.TextBox
     Friend WithEvents _typeCombo As System.Windows.Forms.ComboBox
     Friend WithEvents _tbValorPgtoTerceiros As NORRARA.Visual.TextBox
+
+    Friend Property dtDataV() As NORRARA.Visual.TextBox
+        Get
+            Return _dtDataV
+        End Get
+        Set(ByVal value As NORRARA.Visual.TextBox)
+            _dtDataV = value
+        End Set
+    End Property
 
     Friend Property OriginTextBox() As NORRARA.Visual.TextBox
         Get
@@ -797,48 +802,12 @@ Partial Public Class SearchForm4
         End Set
     End Property
 
-    Friend Property AccessChecker2() As NORRARA.Visual.TextBox
-        Get
-            Return _accessChecker2
-        End Get
-        Set(ByVal value As NORRARA.Visual.TextBox)
-            _accessChecker2 = value
-        End Set
-    End Property
-
-    Friend Property DocumentState() As NORRARA.Visual.TextBox
-        Get
-            Return _documentState
-        End Get
-        Set(ByVal value As NORRARA.Visual.TextBox)
-            _documentState = value
-        End Set
-    End Property
-
     Friend Property pn_Acao() As NORRARA.Visual.TextBox
         Get
             Return _pn_Acao
         End Get
         Set(ByVal value As NORRARA.Visual.TextBox)
             _pn_Acao = value
-        End Set
-    End Property
-
-    Friend Property PeriodKind() As NORRARA.Visual.TextBox
-        Get
-            Return _periodKind
-        End Get
-        Set(ByVal value As NORRARA.Visual.TextBox)
-            _periodKind = value
-        End Set
-    End Property
-
-    Friend Property GroupKind() As NORRARA.Visual.TextBox
-        Get
-            Return _groupKind
-        End Get
-        Set(ByVal value As NORRARA.Visual.TextBox)
-            _groupKind = value
         End Set
     End Property
 
@@ -1136,15 +1105,6 @@ Partial Public Class SearchForm4
         End Get
         Set(ByVal value As System.Windows.Forms.ComboBox)
             _comboDateType = value
-        End Set
-    End Property
-
-    Friend Property PositionSaver() As NORRARA.Visual.TextBox
-        Get
-            Return _positionSaver
-        End Get
-        Set(ByVal value As NORRARA.Visual.TextBox)
-            _positionSaver = value
         End Set
     End Property
 

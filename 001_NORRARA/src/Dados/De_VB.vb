@@ -84,6 +84,9 @@ Namespace Dados
         Config
         ' Name 004 uses (added for 004).
         InsercaoRegistro = Gravar
+        ' Names 004's stock screens (group 4) use.
+        Alteracao = Gravar
+        Informacao = Outros
     End Enum
 
     Public Enum TiposMov
@@ -96,6 +99,22 @@ Namespace Dados
         bteGComMovRegistroAnterior = Anterior
         bteGComMovProximoRegistro = Proximo
         bteGComMovUltimoRegistro = Ultimo
+        ' Names 004's stock screens (group 4) use: navigation, and the kinds of a stock movement.
+        PrimeiroReg = Primeiro
+        eMovPrimeiro = Primeiro
+        eMovAnterior = Anterior
+        eMovProximo = Proximo
+        UltimoReg = Ultimo
+        eMovUltimo = Ultimo
+        [Último] = Ultimo
+        EhInclusao = 4
+        EhAlteracao = 5
+        EhExclusao = 6
+        EhInativacao = 7
+        MovEntrada = 8
+        MovSaida = 9
+        MovTrfEnv = 10
+        MovTrfRec = 11
     End Enum
 End Namespace
 
@@ -176,6 +195,16 @@ Namespace Visual
         ' Page orientations 004 gives the print preview (added for 004).
         Portrait
         Landscape
+        ' Names 004's stock screens (group 4) use (other versions' vocabulary; Cancelado = no mode chosen).
+        Cancelado = Nenhum
+        Manual = 6
+        Automatico = 7
+        Grafico = 8
+        enNormal = 9
+        enReceita = 10
+        Tela = 11
+        Imprimir = 12
+        Visualizar = 13
     End Enum
 
     Public Enum SituacaoConsultas
@@ -189,6 +218,11 @@ Namespace Visual
         Ativa = 4
         Desativada = 5
         Suspensa = 6
+        ' Names 004's stock screens (group 4) use.
+        NaoConsultado = NaoTem
+        Pendente = Desatualizada
+        Consultado = Pronta
+        Atualizada = Pronta
     End Enum
 
     ''' <summary>
@@ -281,6 +315,21 @@ Namespace Visual
         dsBase = Texto
         BooleanNumerico = Check
         Perodo
+        ' Names 004's stock screens (group 4) use.
+        Caracter2 = Texto
+        CaractereTexto = Texto
+        Memo = Texto
+        Combo2 = Combo
+        Alfa = NumerosLetras
+        ValorMonetario = Decimais
+        Decimal2E = Decimais
+        DataHora = Datas
+        Codigo = 11
+        Maiusculas = 12
+        eOracleNro = 13
+        Coringa = 14
+        MesAno = 15
+        Automatico = 16
     End Enum
 
     Public Enum TiposSaida
@@ -289,6 +338,18 @@ Namespace Visual
         ' Outputs 004 uses (added for 004).
         PDF
         Excel
+        ' Names 004's stock screens (group 4) use.
+        Video = Tela
+        SaidaTela = Tela
+        Preview = Tela
+        enParaImpressora = Impressora
+        Imprimir = Impressora
+        Impressao = Impressora
+        Impres = Impressora
+        enParaArquivo = 4
+        SaidaFormulario = 5
+        Grade = 6
+        Indefinido = 7
     End Enum
 
     Public Enum enCalendarView

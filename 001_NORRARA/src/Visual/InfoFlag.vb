@@ -28,6 +28,36 @@ Namespace Visual
             AguardandoConfirmacao = Yellow
             Amarelo = Yellow
             Atencao = Yellow
+            ' Names 004's stock screens (group 4) use: saved/ok green, changed/error red, new/empty gray, warning yellow.
+            Saved = Green
+            eFlagOK = Green
+            sucesso = Green
+            Complete = Green
+            Normal = Green
+            Nomal = Green
+            Unsaved = Red
+            Change = Red
+            Alterado = Red
+            eFlagError = Red
+            Falha = Red
+            Fail = Red
+            Invalido = Red
+            cancelado = Red
+            Insert = Gray
+            NovoCodigo = Gray
+            eFlagGray = Gray
+            None = Gray
+            Clear = Gray
+            Disabled = Gray
+            Inativo = Gray
+            ifFormVazio = Gray
+            Desconhecido = Gray
+            Warning = Yellow
+            Action = Yellow
+            pertoAutomatico = Yellow
+            ParteFile = Yellow
+            CampoPrincipal = Yellow
+            Blue = Yellow
         End Enum
 
         ''' <summary>
