@@ -444,6 +444,8 @@ Public NotInheritable Class Geral
         CmdEx
         CmdEx_2
         CmdEx_Shell
+        ' Name 004's stock screens use (group 4): run without showing the console window.
+        Oculto = CmdEx
     End Enum
 
     ''' <summary>

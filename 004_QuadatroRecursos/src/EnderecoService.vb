@@ -14,6 +14,12 @@ Public NotInheritable Class EnderecoService
 		FilialMatriz = 3
 		Item = 4
 		TodosSeguro = 5
+		' Kinds group 4's screens pass (stock, products, item selection).
+		Cliente = 6
+		Contato = 7
+		Propriedade = 8
+		OrdemServico = 9
+		COLECAO = 10
 	End Enum
 
 	Public Enum TipoRegistro
@@ -29,6 +35,10 @@ Public NotInheritable Class EnderecoService
 		DocumentoCodigo = 9
 		DocumentoCodigoNumero = 10
 		Todos = 11
+		' Kinds group 4's screens pass.
+		Completo = 12
+		Entrega = 13
+		PREFIXO = 14
 	End Enum
 
 	Private BaseDados As NORRARA.Dados.BaseDadosX = Nothing

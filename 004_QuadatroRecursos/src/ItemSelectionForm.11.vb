@@ -195,7 +195,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         Dim bExiste As Boolean = AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276698553), StringResources.GetCachedString(1276644309) & Val(RecordCodeInput.Text), True, StringResources.GetCachedString(1276682617))
 
         ClearButton.Enabled = bExiste
-        CancelButton.Enabled = bExiste Or (Val(RecordCodeInput.Text) = 0)
+        GetCancelButton().Enabled = bExiste Or (Val(RecordCodeInput.Text) = 0)
         TypeCombo.Enabled = (Not bExiste) And (Val(RecordCodeInput.Text) = 0)
         WarningLabel.Enabled = (Not bExiste) And (Val(RecordCodeInput.Text) = 0)
 

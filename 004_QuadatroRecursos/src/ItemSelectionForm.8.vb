@@ -57,7 +57,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         ' A result above zero means the record exists, and the fields are filled from it.
         ' Otherwise the fields are cleared for a new entry. Quotes in VisualTextBox04 are doubled,
         ' and the numeric keys go through Val, so text that is not a number becomes 0.
-        If AppSession.Database.TBExecutaSql(StringResources.GetCachedString(1277161438) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & Replace(VisualTextBox04.Text, "'", "''") & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), src, errorText, True, String.Empty, False) > 0 Then
+        If AppSession.GetDatabase.TBExecutaSql(StringResources.GetCachedString(1277161438) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & Replace(VisualTextBox04.Text, "'", "''") & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), src, errorText, True, String.Empty, False) > 0 Then
             ' When a record is found, this box must end unchecked. If it already is, ApplyEditMode
             ' is called directly instead.
             If OnlyOpenCheckBox.Checked = True Then
@@ -157,11 +157,11 @@ Partial Public NotInheritable Class ItemSelectionForm
                 If nameFilter = String.Empty Then
                     rates = Nothing
                     rateText = String.Empty
-                    database = AppSession.Database
+                    database = AppSession.GetDatabase
                     ' The rate comes from the row whose key matches VisualTextBox04 and
                     ' VisualTextBox01, and whose date is compared with this period's date,
                     ' converted by CDataDB.
-                    sql = StringResources.GetCachedString(1277161237) & Replace(VisualTextBox04.Text, "'", "''") & StringResources.GetCachedString(1277160648) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277160506) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277160548) & AppSession.Database.CDataDB(src.ValueDate(StringResources.GetCachedString(1276728960) & rowText), True)
+                    sql = StringResources.GetCachedString(1277161237) & Replace(VisualTextBox04.Text, "'", "''") & StringResources.GetCachedString(1277160648) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277160506) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277160548) & AppSession.GetDatabase.CDataDB(src.ValueDate(StringResources.GetCachedString(1276728960) & rowText), True)
                     errorText = String.Empty
                     If database.TBExecutaSql(sql, rates, errorText, True, String.Empty, False) > 0 Then
                         rateText = rates.ValueStr(StringResources.GetCachedString(1276650624))
@@ -241,9 +241,9 @@ Partial Public NotInheritable Class ItemSelectionForm
             VisualTextBox02.Text = String.Empty
             ' VisualTextBox03 and VisualTextBox02 are prefilled only when the key is non-zero and
             ' the table returns a non-blank value for it. Otherwise they stay empty.
-            If Val(VisualTextBox01.Text) <> 0 AndAlso Trim(AppSession.Database.TBLerCampoTabela(StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & Val(VisualTextBox01.Text), False)) <> String.Empty Then
-                VisualTextBox03.Text = AppSession.Database.TBLerCampoTabela(StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & Val(VisualTextBox01.Text), False)
-                VisualTextBox02.Text = AppSession.Database.TBLerCampoTabela(StringResources.GetCachedString(1276979125), StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & Val(VisualTextBox01.Text), False)
+            If Val(VisualTextBox01.Text) <> 0 AndAlso Trim(AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & Val(VisualTextBox01.Text), False)) <> String.Empty Then
+                VisualTextBox03.Text = AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & Val(VisualTextBox01.Text), False)
+                VisualTextBox02.Text = AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1276979125), StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & Val(VisualTextBox01.Text), False)
             End If
             ExtraInputSix.Text = String.Empty
             DetailTextBox10.Text = String.Empty
@@ -275,14 +275,14 @@ Partial Public NotInheritable Class ItemSelectionForm
         LinkedRecordCheckBox.Enabled = flagEnabled
         ' With the flag off, a checked box is kept only if a matching row still exists.
         If flagEnabled = False AndAlso LinkedRecordCheckBox.Checked = True Then
-            If AppSession.Database.TBRegistroExiste(StringResources.GetCachedString(1276743249), StringResources.GetCachedString(1276870961) & Replace(VisualTextBox04.Text, "'", "''") & StringResources.GetCachedString(1276870915) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277136017) & Val(VisualTextBox01.Text), True, StringResources.GetCachedString(1276682617)) = False Then
+            If AppSession.GetDatabase.TBRegistroExiste(StringResources.GetCachedString(1276743249), StringResources.GetCachedString(1276870961) & Replace(VisualTextBox04.Text, "'", "''") & StringResources.GetCachedString(1276870915) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277136017) & Val(VisualTextBox01.Text), True, StringResources.GetCachedString(1276682617)) = False Then
                 LinkedRecordCheckBox.Checked = False
             End If
         End If
         'Proprietários
         Grid01.AutoRedraw = False
         ' Redraw is suspended while the owners grid is filled and restored after the row loop.
-        Grid01.AddSql(AppSession.Database, StringResources.GetCachedString(1277134045) & 2 & StringResources.GetCachedString(1276775857) & 2 & StringResources.GetCachedString(1277160525) & 1 & StringResources.GetCachedString(1276775857) & 1 & StringResources.GetCachedString(1277133840) & 0 & StringResources.GetCachedString(1277160873) & 1 & StringResources.GetCachedString(1277134145) & 2 & StringResources.GetCachedString(1277160068) & 1 & StringResources.GetCachedString(1277134145) & 2 & StringResources.GetCachedString(1277160011) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277079172) & Replace(VisualTextBox04.Text, "'", "''") & StringResources.GetCachedString(1277157150) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277108371), False, True, False)
+        Grid01.AddSql(AppSession.GetDatabase, StringResources.GetCachedString(1277134045) & 2 & StringResources.GetCachedString(1276775857) & 2 & StringResources.GetCachedString(1277160525) & 1 & StringResources.GetCachedString(1276775857) & 1 & StringResources.GetCachedString(1277133840) & 0 & StringResources.GetCachedString(1277160873) & 1 & StringResources.GetCachedString(1277134145) & 2 & StringResources.GetCachedString(1277160068) & 1 & StringResources.GetCachedString(1277134145) & 2 & StringResources.GetCachedString(1277160011) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277079172) & Replace(VisualTextBox04.Text, "'", "''") & StringResources.GetCachedString(1277157150) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277108371), False, True, False)
         FormStateHelpers.FillGridColumnFromField(Grid01, CInt(Val(VisualTextBox01.Text)), 13, 2)
         For index = 0 To CInt(Grid01.Rows) - 1
             ' Column 17 arrives as a numeric code and is replaced by its description, so after
@@ -296,7 +296,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         Grid01.AutoRedraw = True
         'Pessoas sobre as quais foi operada substituicao tributaria
         SubstitutionGrid.AutoRedraw = False
-        SubstitutionGrid.AddSql(AppSession.Database, StringResources.GetCachedString(1277160296) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277079172) & Replace(VisualTextBox04.Text, "'", "''") & StringResources.GetCachedString(1277157150) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277159561), False, True, False)
+        SubstitutionGrid.AddSql(AppSession.GetDatabase, StringResources.GetCachedString(1277160296) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277079172) & Replace(VisualTextBox04.Text, "'", "''") & StringResources.GetCachedString(1277157150) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277159561), False, True, False)
         SubstitutionGrid.AutoRedraw = True
         ' Totals are computed only after both grids are filled.
         RecalculateTotals()

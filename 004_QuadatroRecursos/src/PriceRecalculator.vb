@@ -1053,7 +1053,7 @@ Partial Public NotInheritable Class PriceRecalculator
         Public Groups As List(Of Group)
     End Structure
 
-    Public Structure SalesSummary
+    Partial Public Structure SalesSummary
         Public Code As String
         Public Days As Integer
         Public AverageRatio As Double

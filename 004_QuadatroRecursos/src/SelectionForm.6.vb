@@ -993,7 +993,7 @@ Partial Public NotInheritable Class SelectionForm
 
             ' The maximum is twice the row count; for example, 5 rows give 10.
             If showProgress Then _
-                AppSession.ProgressOverlay.Show(GetResultsGrid.Rows * 2, String.Empty, String.Empty, True, True)
+                AppSession.ProgressPopup.Show(GetResultsGrid.Rows * 2, String.Empty, String.Empty, True, True)
 
             ' Called with True before the items are deleted and with False after they are
             ' rewritten. The two calls bracket the item rewrite and should stay paired around it.
@@ -1068,9 +1068,9 @@ Partial Public NotInheritable Class SelectionForm
                                                    + StringResources.GetCachedString(1276146095) + itemCode + StringResources.GetCachedString(1276146108) + (i + 1).ToString + StringResources.GetCachedString(1276146059) + ReportHelper.FormatQuantityCell(GetResultsGrid.TextMatrix(i, 7), String.Empty, True), TiposLog.Informacao, logMessage)
 
                 If showProgress Then _
-                    AppSession.ProgressOverlay.Update(-1, String.Empty, False)
+                    AppSession.ProgressPopup.Update(-1, String.Empty, False)
             Next
-            If showProgress Then AppSession.ProgressOverlay.Hide(True)
+            If showProgress Then AppSession.ProgressPopup.Hide(True)
 
             ' Closes the pair opened before the item delete.
             AccountingRules.ApplyChangesForChildren(CInt(Val(GetReferenceTextBox.Text)), False)

@@ -422,6 +422,26 @@ Public Structure ValidationFlags
     Public IsLocked As Boolean
     Public IsValid As Boolean
     Public HasWarnings As Boolean
+
+    ' Names the delete and edit checks use (group 4): the record-level rights GetRecordRights clears
+    ' when the user has no rights row for the record (IsValid, HasErrors).
+    Public ReadOnly Property Allowed As Boolean
+        Get
+            Return IsValid
+        End Get
+    End Property
+
+    Public ReadOnly Property CanDelete As Boolean
+        Get
+            Return IsValid
+        End Get
+    End Property
+
+    Public ReadOnly Property CanEdit As Boolean
+        Get
+            Return HasErrors
+        End Get
+    End Property
 End Structure
 
 ''' <summary>Category numbers StatusCatalog lists (0 to 2).</summary>

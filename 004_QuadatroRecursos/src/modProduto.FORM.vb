@@ -89,7 +89,7 @@ Partial Public NotInheritable Class ProductForm
                 TextBox48.Text = ReportHelper.FormatQuantityCell(record.Value(StringResources.GetCachedString(1277140728)), String.Empty, False)
                 ' TextBox48 is read-only only while PriceRecalculator reports Blocked for the
                 ' current code. The clear branch makes it editable again.
-                TextBox48.ReadOnly = PriceRecalculator.GetStatus(PhoneBox.Text) = PriceRecalculator.RecordStatus.Blocked
+                TextBox48.ReadOnly = PriceRecalculator.GetStatus(PhoneBox.Text) = RecordStatus.Blocked
                 NotesBox.Text = ReportHelper.FormatUnitCell(record.Value(StringResources.GetCachedString(1277148570)), String.Empty, True)
                 WidthBox.Text = ReportHelper.FormatQuantityCell(record.Value(StringResources.GetCachedString(1276343470)), String.Empty, True)
                 ' This reads the text already formatted at 74, so it must stay after that line.
