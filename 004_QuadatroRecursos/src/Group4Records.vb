@@ -198,3 +198,9 @@ Public Structure AddressInfo
     Public SecondaryValue As String
     Public TertiaryValue As String
 End Structure
+
+''' <summary>State of a document sent to the tax authority, as SearchForm4 tests it.</summary>
+Public Enum DocumentState
+    ProntaOk = 0
+    ErroFila = 1
+End Enum

@@ -1661,9 +1661,6 @@ Partial Public NotInheritable Class InstallmentData
     Public Shared Function GetConfiguredLimit(ParamArray args() As Object) As Object
         Throw New NotSupportedException("InstallmentData.GetConfiguredLimit: group 3 not in the build yet")
     End Function
-    Public Shared Function PaymentMode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.PaymentMode: group 3 not in the build yet")
-    End Function
     Public Shared Function GetConfiguredCount(ParamArray args() As Object) As Object
         Throw New NotSupportedException("InstallmentData.GetConfiguredCount: group 3 not in the build yet")
     End Function
@@ -1673,6 +1670,14 @@ Partial Public NotInheritable Class InstallmentData
     Public Shared Function GetPaymentMode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("InstallmentData.GetPaymentMode: group 3 not in the build yet")
     End Function
+    Public Enum PaymentMode
+        Cash = 0
+        Installments = 1
+        Interno = 2
+        Externo = 3
+        Receita = 4
+        Despesa = 5
+    End Enum
 End Class
 
 ' --- ReportHelper (group 5)
@@ -1801,6 +1806,44 @@ End Class
 
 ' --- FiscalItemRules (group 2)
 Partial Friend Module FiscalItemRules
+    Public Enum DocumentCode
+        Standard = 0
+        Cst00 = 1
+        Cst41 = 2
+        Csosn400 = 3
+        Exempt = 4
+        ExemptRetained = 5
+    End Enum
+    Public Enum StatusCode
+        None = 0
+    End Enum
+    Public Enum SecondaryStatusCode
+        None = 0
+    End Enum
+    Public Enum RecordKind
+        Exempt = 0
+        Cst53 = 1
+    End Enum
+    Public Structure ItemRecord
+        Public RecordId As Integer
+        Public Found As Boolean
+        Public HasExtended As Boolean
+        Public ExtendedFlag As Boolean
+        Public ExtendedAmount As Double
+        Public HasAmount As Boolean
+        Public Amount As Double
+        Public HasCode As Boolean
+        Public Code As DocumentCode
+        Public HasSubValue As Boolean
+        Public SubValue As Double
+        Public CodeDecimal As Double
+        Public HasAltValue As Boolean
+        Public AltValue As Double
+        Public HasThirdValue As Boolean
+        Public ThirdValue As Double
+        Public IsActive As Boolean
+        Public Note As String
+    End Structure
     Public Structure RecordRequest
         Public IsNew As Boolean
         Public ItemCode As String
@@ -1859,12 +1902,6 @@ Partial Friend Module FiscalItemRules
     Public Function IsCodeAvailable(ParamArray args() As Object) As Object
         Throw New NotSupportedException("FiscalItemRules.IsCodeAvailable: group 2 not in the build yet")
     End Function
-    Public Function DocumentCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.DocumentCode: group 2 not in the build yet")
-    End Function
-    Public Function RecordKind(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.RecordKind: group 2 not in the build yet")
-    End Function
     Public Function GetFieldValue(ParamArray args() As Object) As Object
         Throw New NotSupportedException("FiscalItemRules.GetFieldValue: group 2 not in the build yet")
     End Function
@@ -1896,3 +1933,194 @@ Partial Friend Module FiscalItemRules
         Throw New NotSupportedException("FiscalItemRules.StartsWithFiscalPrefix: group 2 not in the build yet")
     End Function
 End Module
+
+' --- AccessChecker2 (no class in the sources; named by groups 2, 3, 4, 8)
+Partial Public Class AccessChecker2
+    Public Enum ImportMode
+        Standard = 0
+        Complete = 1
+        [Partial] = 2
+    End Enum
+    Public Shared Function CheckAccess(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckAccess: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function CheckInvoiceStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckInvoiceStatus: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function ProcessRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ProcessRecord: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function LoadLoanRepayments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.LoadLoanRepayments: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function GetCompanyInfo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetCompanyInfo: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function ExportDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ExportDocument: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function OpenDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.OpenDocument: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function ReadEventRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ReadEventRecord: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function AddToPrintGroup(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.AddToPrintGroup: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function irt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.irt: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function ApplyCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ApplyCode: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function CheckRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckRecord: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function GetRegistrationInfo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetRegistrationInfo: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function CheckDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckDocument: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function Synchronize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.Synchronize: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function ImportData(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ImportData: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function ExportFiles(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ExportFiles: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function CollectPending(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CollectPending: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+    Public Shared Function ApplyText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ApplyText: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    End Function
+End Class
+
+' --- InstallmentPlan (group 3; no class in the sources)
+Partial Public Class InstallmentPlan
+    Public Shared Function SetStartDate(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentPlan.SetStartDate: group 3; no class in the sources not in the build yet")
+    End Function
+    Public Shared Function SetTotal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentPlan.SetTotal: group 3; no class in the sources not in the build yet")
+    End Function
+    Public Shared Function BuildSchedule(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentPlan.BuildSchedule: group 3; no class in the sources not in the build yet")
+    End Function
+    Public Shared Function GetInstallment(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentPlan.GetInstallment: group 3; no class in the sources not in the build yet")
+    End Function
+    Public Shared Function SetCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentPlan.SetCode: group 3; no class in the sources not in the build yet")
+    End Function
+    Public Shared Function ExistsInRegistry(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentPlan.ExistsInRegistry: group 3; no class in the sources not in the build yet")
+    End Function
+    Public Shared Function InstallmentCount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentPlan.InstallmentCount: group 3; no class in the sources not in the build yet")
+    End Function
+    Public Shared Function CountItems(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentPlan.CountItems: group 3; no class in the sources not in the build yet")
+    End Function
+End Class
+
+' --- DayCalendar (no class in the sources; named by groups 4, 5, 7)
+Partial Public Class DayCalendar
+    Public Shared Function PrintReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
+    End Function
+End Class
+
+' --- PriceQuote (no class in the sources; named by groups 3, 4, 7)
+Partial Public Class PriceQuote
+    Public Code As String
+    Public Name As String
+    Public Price As Double
+    Public Discount As Double
+End Class
+
+' --- LookupKey (no class in the sources; named by groups 3, 4, 5, 8)
+Partial Public Class LookupKey
+    Public Id As Integer
+    Public Label As String
+End Class
+
+' --- ReportBuilder3 (group 5)
+Partial Public Class ReportBuilder3
+    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildTextReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildTextReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildListingHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildListingHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRecordHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildRecordHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRecordPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildRecordPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildStatementPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildStatementPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDetailedPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildDetailedPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildReceiptHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildReceiptHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildHtmlReport2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport2: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportBuilder (group 5)
+Partial Public Class ReportBuilder
+    Public Shared Function BuildReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildPagedHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildPagedHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDetailedReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildDetailedReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildSummaryReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildSummaryReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildPaginatedReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildPaginatedReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildReport: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- NfeGateway (group 2)
+Partial Public Class NfeGateway
+    Public Shared Function FetchResult(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("NfeGateway.FetchResult: group 2 not in the build yet")
+    End Function
+End Class
+
+' --- FiscalNoteService (group 2)
+Partial Public Class FiscalNoteService
+    Public Shared Function ImportXmlFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalNoteService.ImportXmlFile: group 2 not in the build yet")
+    End Function
+    Public Shared Function ReadTableInt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalNoteService.ReadTableInt: group 2 not in the build yet")
+    End Function
+    Public Shared Function ReadTableIntWithFallback(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FiscalNoteService.ReadTableIntWithFallback: group 2 not in the build yet")
+    End Function
+End Class
