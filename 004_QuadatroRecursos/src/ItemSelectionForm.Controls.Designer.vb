@@ -131,8 +131,6 @@ Partial Public Class ItemSelectionForm
     Friend WithEvents _updating As NORRARA.Visual.TextBox
     Friend WithEvents _grossTotalInput As NORRARA.Visual.TextBox
     Friend WithEvents _deductionTotalInput As NORRARA.Visual.TextBox
-    Friend WithEvents _alternateTotal As NORRARA.Visual.TextBox
-    Friend WithEvents _adjustedTotal As NORRARA.Visual.TextBox
     Friend WithEvents _recordCodeInput As NORRARA.Visual.TextBox
     Friend WithEvents _detailsGroup As System.Windows.Forms.GroupBox
     Friend WithEvents _scheduleIdTextBox As NORRARA.Visual.TextBox
@@ -161,8 +159,6 @@ Partial Public Class ItemSelectionForm
     Friend WithEvents _secondTextBox As NORRARA.Visual.TextBox
     Friend WithEvents _requiredCodeInput As NORRARA.Visual.TextBox
     Friend WithEvents _requiredCodeLabel As System.Windows.Forms.Label
-    Friend WithEvents _distributedDiscount As NORRARA.Visual.TextBox
-    Friend WithEvents _manualDiscount As NORRARA.Visual.TextBox
     Friend WithEvents _textBox8AB As NORRARA.Visual.TextBox
     Friend WithEvents _orderFlagCheckBox As NORRARA.Visual.CheckBox
     Friend WithEvents _txtCodSup As NORRARA.Visual.TextBox
@@ -1717,14 +1713,6 @@ Partial Public Class ItemSelectionForm
         Return _deductionTotalInput
     End Function
 
-    Friend Function GetAlternateTotal() As NORRARA.Visual.TextBox
-        Return _alternateTotal
-    End Function
-
-    Friend Function GetAdjustedTotal() As NORRARA.Visual.TextBox
-        Return _adjustedTotal
-    End Function
-
     Friend Function GetRecordCodeInput() As NORRARA.Visual.TextBox
         Return _recordCodeInput
     End Function
@@ -2011,14 +1999,6 @@ Partial Public Class ItemSelectionForm
             _statusCombo = value
         End Set
     End Property
-
-    Friend Function GetDistributedDiscount() As NORRARA.Visual.TextBox
-        Return _distributedDiscount
-    End Function
-
-    Friend Function GetManualDiscount() As NORRARA.Visual.TextBox
-        Return _manualDiscount
-    End Function
 
     Friend Property TextBox8AB() As NORRARA.Visual.TextBox
         Get

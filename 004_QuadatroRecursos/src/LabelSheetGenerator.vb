@@ -28,59 +28,59 @@ Partial Public NotInheritable Class LabelSheetGenerator
         If fileName.Length = 0 Then
             fileName = Arquivos.RetornaNovoArquivoTemp("etq_produtos", "pdf", False, String.Empty)
         End If
-        Dim titleFont As PDF.FontVariant
-        Dim headerFont As PDF.FontVariant
-        Dim textFont As PDF.FontVariant
+        Dim titleFont As NORRARA.PDF.FontVariant
+        Dim headerFont As NORRARA.PDF.FontVariant
+        Dim textFont As NORRARA.PDF.FontVariant
         If square Then
-            titleFont = New PDF.FontVariant() With {
-                .Name = PDF.FontName.Helvetica,
+            titleFont = New NORRARA.PDF.FontVariant() With {
+                .Name = NORRARA.PDF.FontName.Helvetica,
                 .Size = 6
             }
-            headerFont = New PDF.FontVariant() With {
-                .Name = PDF.FontName.Helvetica,
+            headerFont = New NORRARA.PDF.FontVariant() With {
+                .Name = NORRARA.PDF.FontName.Helvetica,
                 .Size = 6
             }
-            textFont = New PDF.FontVariant() With {
-                .Name = PDF.FontName.Helvetica,
+            textFont = New NORRARA.PDF.FontVariant() With {
+                .Name = NORRARA.PDF.FontName.Helvetica,
                 .Size = 7
             }
         ElseIf compact Then
-            titleFont = New PDF.FontVariant() With {
-                .Name = PDF.FontName.Helvetica,
+            titleFont = New NORRARA.PDF.FontVariant() With {
+                .Name = NORRARA.PDF.FontName.Helvetica,
                 .Size = 8
             }
-            headerFont = New PDF.FontVariant() With {
-                .Name = PDF.FontName.Helvetica,
+            headerFont = New NORRARA.PDF.FontVariant() With {
+                .Name = NORRARA.PDF.FontName.Helvetica,
                 .Size = 6
             }
-            textFont = New PDF.FontVariant() With {
-                .Name = PDF.FontName.Helvetica,
+            textFont = New NORRARA.PDF.FontVariant() With {
+                .Name = NORRARA.PDF.FontName.Helvetica,
                 .Size = 8
             }
         Else
-            titleFont = New PDF.FontVariant() With {
-                .Name = PDF.FontName.Helvetica,
+            titleFont = New NORRARA.PDF.FontVariant() With {
+                .Name = NORRARA.PDF.FontName.Helvetica,
                 .Size = 11
             }
-            headerFont = New PDF.FontVariant() With {
-                .Name = PDF.FontName.Helvetica,
+            headerFont = New NORRARA.PDF.FontVariant() With {
+                .Name = NORRARA.PDF.FontName.Helvetica,
                 .Size = 8
             }
-            textFont = New PDF.FontVariant() With {
-                .Name = PDF.FontName.Helvetica,
+            textFont = New NORRARA.PDF.FontVariant() With {
+                .Name = NORRARA.PDF.FontName.Helvetica,
                 .Size = 11
             }
         End If
         Dim textColor As System.Drawing.Color = Drawing.Color.Black
         Dim lineWidth As Single = If(compact, 0.5, 1.5)
-        Dim pdf As PDF.PDFCreatorSync
+        Dim pdf As NORRARA.PDF.PDFCreatorSync
         ' The compact page is 80 wide. Its height is 80 only when rotated. The square layout
         ' replaces this with 62 by 62 just below.
         Dim pageSize As SizeF = If(compact, New SizeF(80.0F, If(rotated, 80, 0)), New SizeF(0.0F, 0.0F))
         If square Then
             pageSize = New SizeF(62.0F, 62.0F)
         End If
-        pdf = New PDF.PDFCreatorSync(pageSize)
+        pdf = New NORRARA.PDF.PDFCreatorSync(pageSize)
         ' An empty or missing list is replaced by one blank item, so one empty label is still
         ' printed. Because items is ByRef, the caller's list is replaced as well.
         If items Is Nothing OrElse items.Count = 0 Then
