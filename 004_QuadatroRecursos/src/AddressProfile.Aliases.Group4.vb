@@ -41,8 +41,9 @@ Partial Public NotInheritable Class AddressProfile
         Return New CountryTable
     End Function
 
-    Public Function vcs() As CountryTable
-        Return New CountryTable
+    ''' <summary>The address loader (SelectionForm: LoadEndereco, GetCidadeUfPais).</summary>
+    Public Function vcs() As EnderecoService
+        Return GetAddressLoader()
     End Function
 
     Public Function GetCodeTable() As CountryTable

@@ -38,13 +38,12 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        ''' <summary>Puts back the instance ShowOrActivateForm worked on (ProductForm's links).</summary>
-        Public Sub SetForm(ByVal value As RecordForm12)
-            My.Forms.RecordForm12 = value
-        End Sub
-
-        Public Sub SetForm(ByVal value As ItemEntryForm)
-            My.Forms.ItemEntryForm = value
+        ''' <summary>Puts back into its My.Forms slot (the property named as its class) the instance
+        ''' ShowOrActivateForm worked on (the product screens' links).</summary>
+        Public Sub SetForm(ByVal value As System.Windows.Forms.Form)
+            If value Is Nothing Then Return
+            Dim slot As Reflection.PropertyInfo = My.Forms.GetType().GetProperty(value.GetType().Name)
+            If slot IsNot Nothing AndAlso slot.CanWrite Then slot.SetValue(My.Forms, value, Nothing)
         End Sub
 
         Public Property RecordForm6() As RecordForm6

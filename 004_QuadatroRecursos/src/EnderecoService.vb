@@ -20,6 +20,8 @@ Public NotInheritable Class EnderecoService
 		Propriedade = 8
 		OrdemServico = 9
 		COLECAO = 10
+		teTodosEnderecos = 11
+		pteEntrega = 12
 	End Enum
 
 	Public Enum TipoRegistro
@@ -39,6 +41,8 @@ Public NotInheritable Class EnderecoService
 		Completo = 12
 		Entrega = 13
 		PREFIXO = 14
+		ecPrincipalEntrega = 15
+		seAtivo = 16
 	End Enum
 
 	Private BaseDados As NORRARA.Dados.BaseDadosX = Nothing

@@ -46,7 +46,7 @@ Partial Class ItemSelectionForm
         Me.SetMarkedCheckBox(New NORRARA.Visual.CheckBox())
         Me.SetDetailGrid(New NORRARA.Visual.FlexGrid())
         Me.SetGridCaptionLabel(New System.Windows.Forms.Label())
-        Me.SetAmountInput(New System.Windows.Forms.TextBox())
+        Me.SetAmountInput(New NORRARA.Visual.TextBox())
         Me.SetLookupButton08(New NORRARA.Visual.ButtonPesqRapida())
         Me.SetSearchCodeInput(New NORRARA.Visual.TextBox())
         Me.SetSectorLink(New NORRARA.Visual.LinkLabel())

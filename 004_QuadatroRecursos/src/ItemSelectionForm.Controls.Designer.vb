@@ -465,7 +465,7 @@ Partial Public Class ItemSelectionForm
         Return TextBox23
     End Function
 
-    Friend Sub SetAmountInput(ByVal value As System.Windows.Forms.TextBox)
+    Friend Sub SetAmountInput(ByVal value As NORRARA.Visual.TextBox)
         TextBox23 = value
     End Sub
 

@@ -412,9 +412,14 @@ Partial Public Class PrintPreviewForm
     Public Function _pageCount(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
     End Function
-    Public Function CopyCount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
-    End Function
+    Public Property CopyCount As Object
+        Get
+            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- PrintQueryForm (group 6)
@@ -1419,7 +1424,7 @@ Partial Public NotInheritable Class AccountingRules
     Public Shared Function ValidateStatusCode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.ValidateStatusCode: group 3 not in the build yet")
     End Function
-    Public Shared Function ValidateRecordStatus(ParamArray args() As Object) As Object
+    Public Shared Function ValidateRecordStatus(Optional a0 As Object = Nothing, Optional a1 As Object = Nothing, Optional a2 As Object = Nothing, Optional a3 As Object = Nothing, Optional a4 As Object = Nothing, Optional a5 As Object = Nothing, Optional a6 As Object = Nothing, Optional a7 As Object = Nothing, Optional a8 As Object = Nothing, Optional a9 As Object = Nothing, Optional a10 As Object = Nothing, Optional a11 As Object = Nothing) As Object
         Throw New NotSupportedException("AccountingRules.ValidateRecordStatus: group 3 not in the build yet")
     End Function
     Public Shared Function ResolveFlagValue(ParamArray args() As Object) As Object
@@ -1479,7 +1484,7 @@ Partial Public NotInheritable Class AccountingRules
     Public Shared Function AllocateQuantities(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.AllocateQuantities: group 3 not in the build yet")
     End Function
-    Public Shared Function ValidateRecordWithKind(ParamArray args() As Object) As Object
+    Public Shared Function ValidateRecordWithKind(Optional a0 As Object = Nothing, Optional a1 As Object = Nothing, Optional a2 As Object = Nothing, Optional a3 As Object = Nothing, Optional a4 As Object = Nothing, Optional a5 As Object = Nothing, Optional a6 As Object = Nothing, Optional a7 As Object = Nothing, Optional a8 As Object = Nothing, Optional a9 As Object = Nothing, Optional a10 As Object = Nothing, Optional a11 As Object = Nothing) As Object
         Throw New NotSupportedException("AccountingRules.ValidateRecordWithKind: group 3 not in the build yet")
     End Function
     Public Shared Function GetSourceTables(ParamArray args() As Object) As Object

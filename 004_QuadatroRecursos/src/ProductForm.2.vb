@@ -82,7 +82,7 @@ Partial Public NotInheritable Class ProductForm
 
         FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646352), lookupTarget, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
 
-        CodeBox(CType(lookupTarget, NORRARA.Visual.TextBox))
+        NoteBox = CType(lookupTarget, NORRARA.Visual.TextBox)
     End Sub
 
     Private Sub SelectFileForSecondField(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -272,7 +272,7 @@ Partial Public NotInheritable Class ProductForm
                 tc = GetMainTabs()
                 tp = DetailsTab()
                 Visual.Forms.ExibeTab(tc, tp, 1)
-                DetailsTab(tp)
+                DetailsTab = tp
                 SetMainTabs(tc)
 
                 ' Showing the details tab at position 1 shifts every later tab one place, so tabs
@@ -286,7 +286,7 @@ Partial Public NotInheritable Class ProductForm
                 tc = GetMainTabs()
                 tp = DetailsTab()
                 Visual.Forms.OcultaTab(tc, tp)
-                DetailsTab(tp)
+                DetailsTab = tp
                 SetMainTabs(tc)
 
                 exibePrimeira = False

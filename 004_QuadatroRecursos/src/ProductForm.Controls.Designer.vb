@@ -329,7 +329,7 @@ Partial Public Class ProductForm
         Return CheckBox43
     End Function
 
-    Friend Function GetDescriptionBox() As System.Windows.Forms.TextBox
+    Friend Function GetDescriptionBox() As NORRARA.Visual.TextBox
         Return DescriptionBox
     End Function
 

@@ -18,7 +18,7 @@ Partial Public NotInheritable Class ProductForm
     Public HintTips As System.Windows.Forms.ToolTip
     Friend WithEvents CodeBox As System.Windows.Forms.TextBox
     Friend WithEvents CodeLookupButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents DescriptionBox As System.Windows.Forms.TextBox
+    Friend WithEvents DescriptionBox As NORRARA.Visual.TextBox
     Friend WithEvents DescriptionLookupButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents StatusCombo As System.Windows.Forms.ComboBox
     Friend WithEvents ActiveCheck As NORRARA.Visual.CheckBox
@@ -187,7 +187,7 @@ Partial Public NotInheritable Class ProductForm
     Friend WithEvents ExtraLabel As System.Windows.Forms.Label
     Friend WithEvents ReferenceCodeLabel As System.Windows.Forms.Label
     Friend WithEvents ReferenceCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents ReferenceBox As System.Windows.Forms.TextBox
+    Friend WithEvents ReferenceBox As NORRARA.Visual.TextBox
     Friend WithEvents QuickSearchButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents FilterBox As NORRARA.Visual.TextBox
     Friend WithEvents ClearFilterLink As NORRARA.Visual.LinkLabel

@@ -444,7 +444,7 @@ Partial Public NotInheritable Class SearchForm4
       ' The Tag keeps the processed country code, and the Text shows its display value. The
       ' empty-record branch does the same with a fixed code.
       PhoneTextBox.Tag = NORRARA.Enderecos.ProcessaSiglaPais(CStr(wRs.Value(StringResources.GetCachedString(1276647684))))
-      PhoneTextBox.Text = AppSession.Session.FieldValues.vcs().sjt(CStr(PhoneTextBox.Tag))
+      PhoneTextBox.Text = AppSession.Session.FieldValues.GetCountries().GetName(CStr(PhoneTextBox.Tag))
 
       VisualTextBox3.Text = CStr(wRs.Value(StringResources.GetCachedString(1276682506)))
       SearchTextBox.Text = CStr(wRs.Value(StringResources.GetCachedString(1277136498)))
@@ -521,7 +521,7 @@ Partial Public NotInheritable Class SearchForm4
       ZipTextBox.Text = String.Empty
       ContactTextBox.Text = String.Empty
       PhoneTextBox.Tag = StringResources.GetCachedString(1276939086)
-      PhoneTextBox.Text = AppSession.Session.FieldValues.vcs().sjt(CStr(PhoneTextBox.Tag))
+      PhoneTextBox.Text = AppSession.Session.FieldValues.GetCountries().GetName(CStr(PhoneTextBox.Tag))
       VisualTextBox3.Text = String.Empty
       CheckBoxDetails.Checked = False
       FooterCheck.Visible = False

@@ -30,7 +30,7 @@ Partial Class SearchForm4
     Friend WithEvents DocumentTextBox As System.Windows.Forms.TextBox
     Friend WithEvents RegisterTextBox As System.Windows.Forms.TextBox
     Friend WithEvents ContactTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents SearchTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents SearchTextBox As NORRARA.Visual.TextBox
     Friend WithEvents KeyTextBox As NORRARA.Visual.TextBox
 
     Friend WithEvents KeyLabel As System.Windows.Forms.Label
@@ -59,7 +59,7 @@ Partial Class SearchForm4
     Friend WithEvents SearchKeyTextBox As NORRARA.Visual.TextBox
     Friend WithEvents FilterTextBox As System.Windows.Forms.TextBox
     Friend WithEvents QuickSearchTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents LookupTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents LookupTextBox As NORRARA.Visual.TextBox
     Friend WithEvents LookupButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents FindButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents ValueTextBox As NORRARA.Visual.TextBox

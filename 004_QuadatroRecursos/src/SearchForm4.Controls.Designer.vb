@@ -3,7 +3,16 @@
 ' (creation order = order of the designer's property blocks).
 Partial Public Class SearchForm4
 
-    Friend WithEvents _dtDataV As NORRARA.Visual.TextBox
+    Friend WithEvents _subjectTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents _cbDivTipoImovel As System.Windows.Forms.ComboBox
+    Friend WithEvents _txtDivTotCotaCaixaDagua As NORRARA.Visual.TextBox
+    Friend WithEvents _ibgeCodeTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents _additionalTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents _priceTableComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents _serviceTypeTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents _filterComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents _codeLookupTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents _dtDataV As System.Windows.Forms.DateTimePicker
     Friend WithEvents _originTextBox As NORRARA.Visual.TextBox
     Friend WithEvents _autoFillCheckBox As NORRARA.Visual.CheckBox
     Friend WithEvents _codeSelector As NORRARA.Visual.TextBox
@@ -136,11 +145,92 @@ Partial Public Class SearchForm4
     Friend WithEvents _typeCombo As System.Windows.Forms.ComboBox
     Friend WithEvents _tbValorPgtoTerceiros As NORRARA.Visual.TextBox
 
-    Friend Property dtDataV() As NORRARA.Visual.TextBox
+    Friend Property SubjectTextBox() As NORRARA.Visual.TextBox
+        Get
+            Return _subjectTextBox
+        End Get
+        Set(ByVal value As NORRARA.Visual.TextBox)
+            _subjectTextBox = value
+        End Set
+    End Property
+
+    Friend Property cbDivTipoImovel() As System.Windows.Forms.ComboBox
+        Get
+            Return _cbDivTipoImovel
+        End Get
+        Set(ByVal value As System.Windows.Forms.ComboBox)
+            _cbDivTipoImovel = value
+        End Set
+    End Property
+
+    Friend Property txtDivTotCotaCaixaDagua() As NORRARA.Visual.TextBox
+        Get
+            Return _txtDivTotCotaCaixaDagua
+        End Get
+        Set(ByVal value As NORRARA.Visual.TextBox)
+            _txtDivTotCotaCaixaDagua = value
+        End Set
+    End Property
+
+    Friend Property IbgeCodeTextBox() As NORRARA.Visual.TextBox
+        Get
+            Return _ibgeCodeTextBox
+        End Get
+        Set(ByVal value As NORRARA.Visual.TextBox)
+            _ibgeCodeTextBox = value
+        End Set
+    End Property
+
+    Friend Property AdditionalTextBox() As NORRARA.Visual.TextBox
+        Get
+            Return _additionalTextBox
+        End Get
+        Set(ByVal value As NORRARA.Visual.TextBox)
+            _additionalTextBox = value
+        End Set
+    End Property
+
+    Friend Property PriceTableComboBox() As System.Windows.Forms.ComboBox
+        Get
+            Return _priceTableComboBox
+        End Get
+        Set(ByVal value As System.Windows.Forms.ComboBox)
+            _priceTableComboBox = value
+        End Set
+    End Property
+
+    Friend Property ServiceTypeTextBox() As NORRARA.Visual.TextBox
+        Get
+            Return _serviceTypeTextBox
+        End Get
+        Set(ByVal value As NORRARA.Visual.TextBox)
+            _serviceTypeTextBox = value
+        End Set
+    End Property
+
+    Friend Property FilterComboBox() As System.Windows.Forms.ComboBox
+        Get
+            Return _filterComboBox
+        End Get
+        Set(ByVal value As System.Windows.Forms.ComboBox)
+            _filterComboBox = value
+        End Set
+    End Property
+
+    Friend Property CodeLookupTextBox() As NORRARA.Visual.TextBox
+        Get
+            Return _codeLookupTextBox
+        End Get
+        Set(ByVal value As NORRARA.Visual.TextBox)
+            _codeLookupTextBox = value
+        End Set
+    End Property
+
+    Friend Property dtDataV() As System.Windows.Forms.DateTimePicker
         Get
             Return _dtDataV
         End Get
-        Set(ByVal value As NORRARA.Visual.TextBox)
+        Set(ByVal value As System.Windows.Forms.DateTimePicker)
             _dtDataV = value
         End Set
     End Property
