@@ -71,6 +71,11 @@ Partial Public NotInheritable Class AccessProfile
         Return GetAccessLevel()
     End Function
 
+    ''' <summary>A user setting read as ReadValue(section, name, lowerCase).</summary>
+    Public Function ReadValue(ByVal section As String, ByVal name As String, ByVal lowerCase As Boolean) As String
+        Return GetSetting(section, name, lowerCase)
+    End Function
+
     Public Function GetDefaultValue(ByVal fieldName As String) As String
         Return ReadValue(fieldName)
     End Function

@@ -128,10 +128,13 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.ItemEntryForm
         End Function
 
-        Public ReadOnly Property RecordPickerForm() As Object
+        Public Property RecordPickerForm() As Object
             Get
                 Throw New NotSupportedException("AppHost.AppSession.RecordPickerForm: no class in the sources answers to this name")
             End Get
+            Set(ByVal value As Object)
+                ' No instance is kept for this name, so there is nothing to release.
+            End Set
         End Property
 
         Public Property RecordEditorForm9() As RecordEditorForm9

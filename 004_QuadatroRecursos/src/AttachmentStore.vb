@@ -438,5 +438,8 @@ Public NotInheritable Class AttachmentStore
 		FundosCertificados
 		' The company's logo is kept among the company's attachments.
 		ImagemLogo = Empresa
+		' ProductForm's image panel (group 4) names the product images so; the same panel's other calls
+		' pass ImagensProdutos.
+		VerificacaoVencimentoPlanoTratamentoUnidadeMedida = ImagensProdutos
 	End Enum
 End Class

@@ -79,6 +79,9 @@ Partial Public NotInheritable Class FiscalTextWriter
 
     Public Enum BarcodeKind
         [None] = 0
+        ' Kinds ItemSelectionForm tests (group 4).
+        Custom = 1
+        ServiceInvoice = 2
     End Enum
 
     Public Enum ReportKind

@@ -76,7 +76,7 @@ Public NotInheritable Class ItemSearchForm
                     If FormStateHelpers.ShowOrActivateForm(My.Forms.ControlHandle, False, False, True, True, StringResources.GetCachedString(1276643783), DialogMode.None, DialogResult.None) Then
                         ' The code is read from column 0 of the grid's current row, not from the
                         ' rowIndex argument.
-                        My.Forms.ControlHandle.SearchCodeBox.Text = ResultsGrid.TextMatrix(ResultsGrid.Row, 0)
+                        My.Forms.ControlHandle.LookupCodeTextBox.Text = ResultsGrid.TextMatrix(ResultsGrid.Row, 0)
                     End If
                 Case Else
                     FormStateHelpers.ShowOrActivateForm(My.Forms.ControlHandle, False, False, True, True, StringResources.GetCachedString(1276643783), DialogMode.None, DialogResult.None)

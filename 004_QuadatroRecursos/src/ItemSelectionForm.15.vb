@@ -391,7 +391,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         End If
         '
         'Retorna
-        Return Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086658), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & Replace(headerCode, "'", "''") & StringResources.GetCachedString(1277086302) & headerNumber, False)) = 5 OrElse RecordService.LoadCertificate() = BarcodeKind.ServiceInvoice
+        Return Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086658), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & Replace(headerCode, "'", "''") & StringResources.GetCachedString(1277086302) & headerNumber, False)) = 5 OrElse RecordService.LoadCertificate() = FiscalTextWriter.BarcodeKind.ServiceInvoice
         '
     End Function
 

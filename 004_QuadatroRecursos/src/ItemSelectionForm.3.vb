@@ -256,7 +256,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                     ' loop can then still visit them once they are gone from the table.
                     If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1277156243) & CStr(Val(GetVisualTextBox05().Text)) & StringResources.GetCachedString(1276871736) & EscapeSqlText(GetVisualTextBox04().Text) & StringResources.GetCachedString(1276645067) & CStr(Val(GetVisualTextBox01().Text)), records, String.Empty, True, String.Empty, False) > 0 Then
                         AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276746470), StringResources.GetCachedString(1276823411) & CStr(Val(GetVisualTextBox05().Text)) & StringResources.GetCachedString(1276871736) & EscapeSqlText(GetVisualTextBox04().Text) & StringResources.GetCachedString(1276645067) & CStr(Val(GetVisualTextBox01().Text)), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
-                        Dim recordRef As RecordReference
+                        Dim recordRef As PriceRecalculator.RecordReference
                         Do While Not records.EOF
                             recordRef = PriceRecalculator.ResolveRecord(records.ValueStr(StringResources.GetCachedString(1277156304)), records.ValueStr(StringResources.GetCachedString(1277156317)), records.ValueInteger(StringResources.GetCachedString(1277156143)), records.ValueStr(StringResources.GetCachedString(1277156158)))
                             ' Only references that still resolve are recalculated, and missing

@@ -412,7 +412,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                             End If
                         End If
                     Next
-                    If Not ItemEspecial AndAlso RecordService.GetBarcodeKind() = BarcodeKind.Custom Then
+                    If Not ItemEspecial AndAlso RecordService.GetBarcodeKind() = FiscalTextWriter.BarcodeKind.Custom Then
                         ItemEspecial = True
                     End If
                     If DetailGrid.HasDuplicate(New Integer() {0, 1, 2, 3}, StringResources.GetCachedString(1277158365), Nothing) Then

@@ -128,7 +128,6 @@ Partial Public Class ItemSelectionForm
     Friend WithEvents _linkLabel4 As NORRARA.Visual.LinkLabel
     Friend WithEvents _captionLabel13 As System.Windows.Forms.Label
     Friend WithEvents _captionLabel14 As System.Windows.Forms.Label
-    Friend WithEvents _updating As NORRARA.Visual.TextBox
     Friend WithEvents _grossTotalInput As NORRARA.Visual.TextBox
     Friend WithEvents _deductionTotalInput As NORRARA.Visual.TextBox
     Friend WithEvents _recordCodeInput As NORRARA.Visual.TextBox
@@ -461,7 +460,7 @@ Partial Public Class ItemSelectionForm
         _gridCaptionLabel = value
     End Sub
 
-    Friend Function GetTextBox23() As System.Windows.Forms.TextBox
+    Friend Function GetTextBox23() As NORRARA.Visual.TextBox
         Return TextBox23
     End Function
 
@@ -1701,10 +1700,6 @@ Partial Public Class ItemSelectionForm
         _captionLabel14 = value
     End Sub
 
-    Friend Sub SetUpdating(ByVal value As NORRARA.Visual.TextBox)
-        _updating = value
-    End Sub
-
     Friend Function GetGrossTotalInput() As NORRARA.Visual.TextBox
         Return _grossTotalInput
     End Function
@@ -1922,7 +1917,7 @@ Partial Public Class ItemSelectionForm
         Return _lookupNameInput
     End Function
 
-    Friend Function GetAmountInput() As System.Windows.Forms.TextBox
+    Friend Function GetAmountInput() As NORRARA.Visual.TextBox
         Return TextBox23
     End Function
 
@@ -2531,11 +2526,11 @@ Partial Public Class ItemSelectionForm
         End Set
     End Property
 
-    Friend Property AmountInput() As System.Windows.Forms.TextBox
+    Friend Property AmountInput() As NORRARA.Visual.TextBox
         Get
             Return TextBox23
         End Get
-        Set(ByVal value As System.Windows.Forms.TextBox)
+        Set(ByVal value As NORRARA.Visual.TextBox)
             TextBox23 = value
         End Set
     End Property

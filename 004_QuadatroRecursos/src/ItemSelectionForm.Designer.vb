@@ -2,7 +2,7 @@ Partial Public NotInheritable Class ItemSelectionForm
     Inherits System.Windows.Forms.Form
 #Region "Windows Form Designer generated code"
     Friend WithEvents LookupButton07 As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents TextBox23 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox23 As NORRARA.Visual.TextBox
     Friend WithEvents DatePicker02 As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label01 As System.Windows.Forms.Label
     Friend WithEvents Label02 As System.Windows.Forms.Label

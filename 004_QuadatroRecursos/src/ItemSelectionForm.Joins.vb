@@ -38,6 +38,13 @@ Partial Public NotInheritable Class ItemSelectionForm
         ApplySelection()
     End Sub
 
+    ''' <summary>Other screens fill this one's key fields between SetUpdating(True) and
+    ''' SetUpdating(False): while updating, the change handlers (which run only when _isLoading is
+    ''' True) stay quiet.</summary>
+    Public Sub SetUpdating(ByVal updating As Boolean)
+        _isLoading = Not updating
+    End Sub
+
     ''' <summary>Set while a status change recalculates the points (ItemSelectionForm.6); nothing
     ''' reads it.</summary>
     Private DisparandoPontos As Boolean

@@ -991,6 +991,16 @@ Partial Public Class RecordForm8
     Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.LoadRecord: group 8 not in the build yet")
     End Function
+    Public Structure ItemRecord
+        Public Code As String
+        Public Description As String
+        Public Unit As String
+        Public Price As Double
+        Public Total As Double
+        Public Quantity As Integer
+        Public Position As Integer
+        Public Value As String
+    End Structure
 End Class
 
 ' --- RecordForm9 (group 8)
@@ -1589,7 +1599,7 @@ Partial Public NotInheritable Class AccountingRules
     Public Shared Function CheckUserPermissions(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.CheckUserPermissions: group 3 not in the build yet")
     End Function
-    Public Shared Function ValidateRecordStatusByTable(ParamArray args() As Object) As Object
+    Public Shared Function ValidateRecordStatusByTable(Optional a0 As Object = Nothing, Optional a1 As Object = Nothing, Optional a2 As Object = Nothing, Optional a3 As Object = Nothing, Optional a4 As Object = Nothing, Optional a5 As Object = Nothing, Optional a6 As Object = Nothing, Optional a7 As Object = Nothing, Optional a8 As Object = Nothing, Optional a9 As Object = Nothing, Optional a10 As Object = Nothing, Optional a11 As Object = Nothing) As Object
         Throw New NotSupportedException("AccountingRules.ValidateRecordStatusByTable: group 3 not in the build yet")
     End Function
     Public Shared Function ValidateQuantity(ParamArray args() As Object) As Object
@@ -1613,6 +1623,14 @@ Partial Public NotInheritable Class AccountingRules
     Public Shared Function MapToLegacyCode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.MapToLegacyCode: group 3 not in the build yet")
     End Function
+    Public Structure ParsedRecord
+        Public Code As Integer
+        Public Level As Integer
+        Public Name As String
+        Public Description As String
+        Public Value As String
+        Public Unit As String
+    End Structure
 End Class
 
 ' --- BillingCalculator (group 3)
@@ -1807,6 +1825,44 @@ Partial Public NotInheritable Class FiscalTextWriter
     Public Enum TransportMode
         Maritima = 1
     End Enum
+    ' The NF-e records as group 4's XML import reads them (ItemSelectionForm.14, SearchForm4.25): that
+    ' code names members (Header.Products, Header.Authorization, Extras.References ...) that
+    ' FiscalTextWriter.vb's records do not have, so the placeholders are late-bound.
+    Public Class Document
+            Public IsModel57 As Object
+        Public Receiver As Object
+        Public Extras As Object
+        Public Sender As Object
+        Public TransportInfo As Object
+        Public Header As Object
+        Public ItemCount As Object
+        Public Entries As Object
+        Public GetModelName As Object
+        Public Totals As Object
+        Public GetModelKind As Object
+        Public PaymentSummary As Object
+        Public LastEvent As Object
+End Class
+    Public Class Product
+            Public Code As Object
+        Public Lot As Object
+        Public Unit As Object
+        Public Quantity As Object
+End Class
+    Public Class ReferenceDocument
+            Public Model As Object
+        Public AccessKey As Object
+        Public Protocol As Object
+        Public Sequence As Object
+End Class
+    Public Class EventRecord
+            Public Correcao As Object
+        Public Sequencial As Object
+        Public DescricaoEvento As Object
+        Public Data As Object
+        Public Hora As Object
+        Public Protocolo As Object
+End Class
 End Class
 
 ' --- FiscalItemRules (group 2)
@@ -2115,6 +2171,8 @@ Partial Public Class NfeGateway
     Public Shared Function FetchResult(ParamArray args() As Object) As Object
         Throw New NotSupportedException("NfeGateway.FetchResult: group 2 not in the build yet")
     End Function
+    Public Sub New(ParamArray args() As Object)
+    End Sub
 End Class
 
 ' --- FiscalNoteService (group 2)
@@ -2122,10 +2180,48 @@ Partial Public Class FiscalNoteService
     Public Shared Function ImportXmlFile(ParamArray args() As Object) As Object
         Throw New NotSupportedException("FiscalNoteService.ImportXmlFile: group 2 not in the build yet")
     End Function
-    Public Shared Function ReadTableInt(ParamArray args() As Object) As Object
+    ' Callbacks the XML import hands to NfeGateway.FetchResult (InvoiceXmlReader delegates).
+    Public Shared Sub ReadTableInt(ByVal text As String, ByRef index As Integer)
         Throw New NotSupportedException("FiscalNoteService.ReadTableInt: group 2 not in the build yet")
-    End Function
-    Public Shared Function ReadTableIntWithFallback(ParamArray args() As Object) As Object
+    End Sub
+    Public Shared Sub ReadTableInt(ByVal name As String, ByVal value As String, ByRef index As Integer)
+        Throw New NotSupportedException("FiscalNoteService.ReadTableInt: group 2 not in the build yet")
+    End Sub
+    Public Shared Sub ReadTableIntWithFallback(ByVal name As String, ByVal value As String, ByRef index As Integer)
         Throw New NotSupportedException("FiscalNoteService.ReadTableIntWithFallback: group 2 not in the build yet")
+    End Sub
+    Public Shared Sub ConcatMatchingValues(ByVal text As String, ByRef index As Integer)
+        Throw New NotSupportedException("FiscalNoteService.ConcatMatchingValues: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- InvoiceXmlReader (group 2)
+Partial Public Class InvoiceXmlReader
+    Public Delegate Sub IndexedCallback(text As String, ByRef index As Integer)
+    Public Delegate Sub FieldCallback(name As String, value As String, ByRef index As Integer)
+End Class
+
+' --- NfceUtilities (group 2)
+Partial Public NotInheritable Class NfceUtilities
+    Public Shared Function IsContingencyCandidate(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("NfceUtilities.IsContingencyCandidate: group 2 not in the build yet")
+    End Function
+    Public Shared Function GetUfName(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("NfceUtilities.GetUfName: group 2 not in the build yet")
     End Function
 End Class
+
+' --- GroupKind (group 3; declared nowhere: BillingCalculator and SearchForm4 name it)
+Public Enum GroupKind
+    General = 0
+    QL_Matriz = 1
+    QL_SP = 2
+End Enum
+
+' --- PeriodKind (group 3; declared nowhere: BillingCalculator and SearchForm4 name it)
+Public Enum PeriodKind
+    Current = 0
+    [Next] = 1
+    MD_MesCorrente = 2
+    MES_Mensal = 3
+End Enum

@@ -15,6 +15,11 @@ Partial Public NotInheritable Class PriceRecalculator
         Public Function IsValid() As Boolean
             Return Id > 0
         End Function
+
+        ''' <summary>ItemSelectionForm's name for the same test.</summary>
+        Public Function Exists() As Boolean
+            Return IsValid()
+        End Function
     End Structure
 
     Partial Public Structure Group

@@ -333,7 +333,7 @@ Partial Public Class ProductForm
         Return DescriptionBox
     End Function
 
-    Friend Function GetCodeBox() As System.Windows.Forms.TextBox
+    Friend Function GetCodeBox() As NORRARA.Visual.TextBox
         Return CodeBox
     End Function
 

@@ -16,7 +16,7 @@ Partial Public NotInheritable Class ProductForm
 
     Private _components As System.ComponentModel.IContainer
     Public HintTips As System.Windows.Forms.ToolTip
-    Friend WithEvents CodeBox As System.Windows.Forms.TextBox
+    Friend WithEvents CodeBox As NORRARA.Visual.TextBox
     Friend WithEvents CodeLookupButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents DescriptionBox As NORRARA.Visual.TextBox
     Friend WithEvents DescriptionLookupButton As NORRARA.Visual.ButtonPesqRapida

@@ -256,7 +256,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                     My.Forms.SearchForm4.SubjectTextBox.Text = Me.GetVisualTextBox03.Text
                     My.Forms.SearchForm4.AmountTextBox.Text = Me.GetVisualTextBox02.Text
                     My.Forms.SearchForm4.GridColumns.ClearRows()
-                    My.Forms.SearchForm4.NameTextBox.Text = Trim(My.Forms.SearchForm4.NameTextBox.Text & StringResources.GetCachedString(1277157198) & Val(Me.GetVisualTextBox05.Text) & StringResources.GetCachedString(1277069867) & NORRARA.Formatacao.Formata_Data(Me.GetDatePicker01.Value, 3) & StringResources.GetCachedString(1276641373))
+                    My.Forms.SearchForm4.NameTextBox.Text = Trim(My.Forms.SearchForm4.NameTextBox.Text & StringResources.GetCachedString(1277157198) & Val(Me.GetVisualTextBox05.Text) & StringResources.GetCachedString(1277069867) & NORRARA.Formatacao.Formata_Data(Me.GetDatePicker01.Value, CType(3, NORRARA.Formatacao.FormatoDatas)) & StringResources.GetCachedString(1276641373))
                     ' VisualCheckBox2 stays unchecked while the lines are added and is checked
                     ' again only after the loop. Keep the loop between the two.
                     My.Forms.SearchForm4.VisualCheckBox2.Checked = False

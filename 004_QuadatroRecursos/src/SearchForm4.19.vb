@@ -166,7 +166,7 @@ Partial Public NotInheritable Class SearchForm4
         End If
     End Sub
 
-    Private Sub OnCellValueChanged(ByVal linha As Integer, ByVal col As Integer, ByVal entreOCodigoDesejado As Boolean)
+    Private Sub OnCellValueChanged(ByVal linha As Integer, ByVal col As Integer, Optional ByVal entreOCodigoDesejado As Boolean = False)
         If linha >= 0 Then
 
             ResultGrid.IsReady = False

@@ -141,7 +141,7 @@ Partial Public NotInheritable Class SearchForm4
             ' If today's day of the month has already reached the chosen day, the first due date
             ' moves a month ahead. For example, on the 15th with day 10, row 0 falls in the month
             ' after DatePicker.
-            If Day(Today) >= Val(dayText) Then startNextMonth = True
+            If Microsoft.VisualBasic.DateAndTime.Day(Today) >= Val(dayText) Then startNextMonth = True
         End If
 
         ' Executa

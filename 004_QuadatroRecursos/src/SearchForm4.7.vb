@@ -25,7 +25,7 @@ Partial Public NotInheritable Class SearchForm4
         ' before OnNewRecordClick, so that call is the first one made with it False.
         SuppressRefresh = True
 
-        PositionSaver.Start(New Control() {SearchKeyTextBox, ValueTextBox})
+        StatusFlag.Start(New Control() {SearchKeyTextBox, ValueTextBox})
 
         PrintButton.PermiteImprimir(True)
         PrintPreviewButton.PermiteImprimir(True)

@@ -47,6 +47,7 @@ Namespace Visual
             NovoCodigo = Gray
             eFlagGray = Gray
             None = Gray
+            Nenhum = Gray
             Clear = Gray
             Disabled = Gray
             Inativo = Gray
@@ -65,6 +66,14 @@ Namespace Visual
         ''' </summary>
         Public Sub Signal(ByVal Flag As Flags)
             Me.AlteraSinal(CType(Flag, Visual.WinForms.ImageSinal.enSinais))
+        End Sub
+
+        ''' <summary>
+        ''' Mostra o sinal de registro gravado (verde): a chamada sem sinal que 004 faz depois de
+        ''' carregar um registro (added for 004).
+        ''' </summary>
+        Public Sub Signal()
+            Me.Signal(Flags.Green)
         End Sub
 
         ''' <summary>
