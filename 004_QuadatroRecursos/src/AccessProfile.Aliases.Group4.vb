@@ -6,10 +6,6 @@
 ''' </summary>
 Partial Public NotInheritable Class AccessProfile
 
-    Public Sub Write(ByVal action As String, ByVal description As String, Optional ByVal logType As NORRARA.Dados.TiposLog = NORRARA.Dados.TiposLog.Outros, Optional ByVal detail As String = "")
-        LogEvent(action, description, logType, detail)
-    End Sub
-
     Public Sub WriteLog(ByVal action As String, ByVal description As String, Optional ByVal logType As NORRARA.Dados.TiposLog = NORRARA.Dados.TiposLog.Outros, Optional ByVal detail As String = "")
         LogEvent(action, description, logType, detail)
     End Sub
@@ -56,10 +52,6 @@ Partial Public NotInheritable Class AccessProfile
 
     ''' <summary>Whether the user's level is a privileged one (vik/IsAdministrator).</summary>
     Public Function vik() As Boolean
-        Return IsFullAccess()
-    End Function
-
-    Public Function IsAdministrator() As Boolean
         Return IsFullAccess()
     End Function
 

@@ -4,10 +4,6 @@
 ''' </summary>
 Partial Public NotInheritable Class AddressProfile
 
-    Public Function ReadSetting(ByVal entity As String, ByVal key As String) As String
-        Return GetStoredValue(entity, key)
-    End Function
-
     Public Function ReadParameter(ByVal entity As String, ByVal key As String) As String
         Return GetStoredValue(entity, key)
     End Function
@@ -24,10 +20,6 @@ Partial Public NotInheritable Class AddressProfile
         Return GetImageBuilder()
     End Function
 
-    Public Function GetAddressService() As EnderecoService
-        Return GetAddressLoader()
-    End Function
-
     ''' <summary>The table of country names the address screens show beside a country code.</summary>
     Public Function GetCountryList() As CountryTable
         Return New CountryTable
@@ -39,11 +31,6 @@ Partial Public NotInheritable Class AddressProfile
 
     Public Function Countries() As CountryTable
         Return New CountryTable
-    End Function
-
-    ''' <summary>The address loader (SelectionForm: LoadEndereco, GetCidadeUfPais).</summary>
-    Public Function vcs() As EnderecoService
-        Return GetAddressLoader()
     End Function
 
     Public Function GetCodeTable() As CountryTable

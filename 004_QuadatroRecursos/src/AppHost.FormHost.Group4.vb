@@ -55,15 +55,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property ProductForm() As ProductForm
-            Get
-                Return My.Forms.ProductForm
-            End Get
-            Set(ByVal value As ProductForm)
-                My.Forms.ProductForm = value
-            End Set
-        End Property
-
         Public ReadOnly Property vmy() As Object
             Get
                 Throw New NotSupportedException("AppHost.AppSession.vmy: no class in the sources answers to this name")
@@ -115,15 +106,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property PrintPreviewForm() As PrintPreviewForm
-            Get
-                Return My.Forms.PrintPreviewForm
-            End Get
-            Set(ByVal value As PrintPreviewForm)
-                My.Forms.PrintPreviewForm = value
-            End Set
-        End Property
-
         Public Function GetItemEntryForm() As ItemEntryForm
             Return My.Forms.ItemEntryForm
         End Function
@@ -165,15 +147,6 @@ Partial Friend NotInheritable Class AppHost
             End Get
             Set(ByVal value As RecordMaintenanceForm3)
                 My.Forms.RecordMaintenanceForm3 = value
-            End Set
-        End Property
-
-        Public Property ItemEntryForm() As ItemEntryForm
-            Get
-                Return My.Forms.ItemEntryForm
-            End Get
-            Set(ByVal value As ItemEntryForm)
-                My.Forms.ItemEntryForm = value
             End Set
         End Property
 
@@ -231,15 +204,6 @@ Partial Friend NotInheritable Class AppHost
             End Get
             Set(ByVal value As RecordForm13)
                 My.Forms.RecordForm13 = value
-            End Set
-        End Property
-
-        Public Property RecordEditorForm5() As RecordEditorForm5
-            Get
-                Return My.Forms.RecordEditorForm5
-            End Get
-            Set(ByVal value As RecordEditorForm5)
-                My.Forms.RecordEditorForm5 = value
             End Set
         End Property
 

@@ -287,7 +287,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         For index = 0 To CInt(Grid01.Rows) - 1
             ' Column 17 arrives as a numeric code and is replaced by its description, so after
             ' this loop it holds text, not a code.
-            Grid01.SetValue(index, 17, FiscalItemRules.GetCodeDescription(CType(Val(Grid01.TextMatrix(index, 17)), FiscalItemRules.DocumentCode)))
+            Grid01.SetValue(index, 17, FiscalItemRules.GetCodeDescription(CType(Val(Grid01.TextMatrix(index, 17)), DocumentCode)))
             RefreshRowState(index)
             ' The row number passed is index + 1, matching the 1-based numbering used for the gain
             ' periods.

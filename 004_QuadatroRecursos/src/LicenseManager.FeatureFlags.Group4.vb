@@ -13,10 +13,6 @@ Partial Public NotInheritable Class LicenseManager
         Return Me.CheckAccessLevel(tarefa, venda)
     End Function
 
-    Public Function IsModuleEnabled(ByVal tarefa As Boolean, ByVal venda As Boolean) As Boolean
-        Return Me.CheckAccessLevel(tarefa, venda)
-    End Function
-
     Public Function IsContactControlEnabled(ByVal tarefa As Boolean, ByVal venda As Boolean) As Boolean
         Return Me.CheckAccessLevel(tarefa, venda)
     End Function
@@ -155,10 +151,6 @@ Partial Public NotInheritable Class LicenseManager
     End Function
 
     ''' <summary>A printer model name and a print layout code: no member of the licence holds them.</summary>
-    Public Function vvu() As String
-        Throw New NotSupportedException("FeatureFlags.vvu: no member of the licence answers to this name")
-    End Function
-
     Public Function GetPrintLayoutCode() As String
         Throw New NotSupportedException("FeatureFlags.GetPrintLayoutCode: no member of the licence answers to this name")
     End Function

@@ -24,10 +24,6 @@ Partial Public Class MainForm
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
 
-    Public Sub Register(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
-        RefreshAndSelectWindow(caption, typeName, skipRefresh)
-    End Sub
-
     Public Sub RefreshWindowMenu(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub

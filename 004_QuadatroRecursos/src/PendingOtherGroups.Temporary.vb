@@ -4,28 +4,20 @@
 ' only fail (NotSupportedException): they stand for code that is not in the build yet. Classes
 ' marked 'no class in the sources' are named by the dispatcher but exist in no group.
 
-' --- AccountForm (group 3)
-Partial Public Class AccountForm
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountForm.CodeBox: group 3 not in the build yet")
-    End Function
-End Class
-
 ' --- AddressForm (group 7)
 Partial Public Class AddressForm
     Inherits System.Windows.Forms.Form
-    Public Function CountryCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.CountryCodeTextBox: group 7 not in the build yet")
-    End Function
-    Public Function CountryNameTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.CountryNameTextBox: group 7 not in the build yet")
-    End Function
     Public Function TextBoxCodigo1(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AddressForm.TextBoxCodigo1: group 7 not in the build yet")
     End Function
     Public Function TextBoxCodigo2(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AddressForm.TextBoxCodigo2: group 7 not in the build yet")
+    End Function
+    Public Function CountryCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CountryNameTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryNameTextBox: group 7 not in the build yet")
     End Function
     Public Function LoadAddress(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AddressForm.LoadAddress: group 7 not in the build yet")
@@ -96,14 +88,15 @@ Partial Public Class CarReportForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- CertificadoFundoForm (group 2)
-Partial Public Class CertificadoFundoForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ClientRecordForm (group 7)
 Partial Public Class ClientRecordForm
     Inherits System.Windows.Forms.Form
+    Public Function GetAutoSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.GetAutoSearchTextBox: group 7 not in the build yet")
+    End Function
+    Public Function FilterTimerBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.FilterTimerBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CodeRegistrationForm (group 7)
@@ -196,19 +189,6 @@ End Class
 
 ' --- ConsultationForm (group 8)
 Partial Public Class ConsultationForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ContractForm (group 3)
-Partial Public Class ContractForm
-    Inherits System.Windows.Forms.Form
-    Public Function tn_Busca(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ContractForm.tn_Busca: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- ContractForm2 (group 3)
-Partial Public Class ContractForm2
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -373,11 +353,11 @@ End Class
 ' --- PageEntryForm (group 7)
 Partial Public Class PageEntryForm
     Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PageEntryForm.CodeBox: group 7 not in the build yet")
-    End Function
     Public Function Initialize(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PageEntryForm.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.CodeBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -578,11 +558,6 @@ Partial Public Class QueryForm7
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- QueryForm8 (group 3)
-Partial Public Class QueryForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- QueryForm9 (group 6)
 Partial Public Class QueryForm9
     Inherits System.Windows.Forms.Form
@@ -613,14 +588,12 @@ Partial Public Class QueryPrintForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- RateCalculatorForm (group 3)
-Partial Public Class RateCalculatorForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- RecordEditForm (group 7)
 Partial Public Class RecordEditForm
     Inherits System.Windows.Forms.Form
+    Public Function codeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm.codeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm10 (group 7)
@@ -631,6 +604,9 @@ End Class
 ' --- RecordEditForm11 (group 7)
 Partial Public Class RecordEditForm11
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm11.GetCodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm12 (group 7)
@@ -682,14 +658,14 @@ End Class
 ' --- RecordEditForm2 (group 7)
 Partial Public Class RecordEditForm2
     Inherits System.Windows.Forms.Form
+    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: group 7 not in the build yet")
+    End Function
     Public Function GetNewButton(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm2.GetNewButton: group 7 not in the build yet")
     End Function
     Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm2.ItemCodeTextBox: group 7 not in the build yet")
-    End Function
-    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -742,14 +718,17 @@ End Class
 ' --- RecordEditForm7 (group 7)
 Partial Public Class RecordEditForm7
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.GetCodeTextBox: group 7 not in the build yet")
+    End Function
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm7.CodeTextBox: group 7 not in the build yet")
     End Function
     Public Function LinkedTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm7.LinkedTextBox: group 7 not in the build yet")
-    End Function
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm7.GetCodeTextBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -801,6 +780,9 @@ End Class
 ' --- RecordEditorForm3 (group 7)
 Partial Public Class RecordEditorForm3
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm3.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm4 (group 7)
@@ -817,8 +799,26 @@ Partial Public Class RecordEditorForm5
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: group 7 not in the build yet")
     End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.NewRecord: group 7 not in the build yet")
+    End Function
+    Public Function SearchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchBox: group 7 not in the build yet")
+    End Function
+    Public Function SortModeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: group 7 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CustomerCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: group 7 not in the build yet")
+    End Function
     Public Function SearchCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.SearchCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function TelefoneProdutor(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
     End Function
     Public Function GetNewButton(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.GetNewButton: group 7 not in the build yet")
@@ -826,14 +826,14 @@ Partial Public Class RecordEditorForm5
     Public Function MainTabControl(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
     End Function
-    Public Function TelefoneProdutor(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
-    End Function
 End Class
 
 ' --- RecordEditorForm6 (group 7)
 Partial Public Class RecordEditorForm6
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm6.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm7 (group 7)
@@ -941,11 +941,11 @@ End Class
 ' --- RecordForm4 (group 8)
 Partial Public Class RecordForm4
     Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm4.CodeBox: group 8 not in the build yet")
-    End Function
     Public Function __nfad5cf1e597943a3e0dc8b94(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm4.__nfad5cf1e597943a3e0dc8b94: group 8 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.CodeBox: group 8 not in the build yet")
     End Function
 End Class
 
@@ -957,17 +957,54 @@ End Class
 ' --- RecordForm6 (group 8)
 Partial Public Class RecordForm6
     Inherits System.Windows.Forms.Form
+    Public Function SaveClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SaveClick: group 8 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetStartDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
+    End Function
     Public Function GetNotesTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEndDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetEmailTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEmailTextBox: group 8 not in the build yet")
     End Function
     Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
     End Function
+    Public Function GetCodeTextBox2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetCodeTextBox2: group 8 not in the build yet")
+    End Function
+    Public Function CodigoEntidadeVinculo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.CodigoEntidadeVinculo: group 8 not in the build yet")
+    End Function
+    Public Property Saved As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Property IsProcessing As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Set
+    End Property
     Public Function RecalculateInstallments(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.RecalculateInstallments: group 8 not in the build yet")
-    End Function
-    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
     End Function
     Public Function IniciaVistoria(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.IniciaVistoria: group 8 not in the build yet")
@@ -982,15 +1019,6 @@ End Class
 ' --- RecordForm8 (group 8)
 Partial Public Class RecordForm8
     Inherits System.Windows.Forms.Form
-    Public Function SelectItemsByCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.SelectItemsByCode: group 8 not in the build yet")
-    End Function
-    Public Function ProductBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.ProductBox: group 8 not in the build yet")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.LoadRecord: group 8 not in the build yet")
-    End Function
     Public Structure ItemRecord
         Public Code As String
         Public Description As String
@@ -1001,6 +1029,15 @@ Partial Public Class RecordForm8
         Public Position As Integer
         Public Value As String
     End Structure
+    Public Function SelectItemsByCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.SelectItemsByCode: group 8 not in the build yet")
+    End Function
+    Public Function ProductBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ProductBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.LoadRecord: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm9 (group 8)
@@ -1040,6 +1077,12 @@ End Class
 ' --- RecordMaintenanceForm4 (group 8)
 Partial Public Class RecordMaintenanceForm4
     Inherits System.Windows.Forms.Form
+    Public Function TextBoxPessoa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxPessoa: group 8 not in the build yet")
+    End Function
+    Public Function TextBoxParticipacao(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxParticipacao: group 8 not in the build yet")
+    End Function
     Public Function ProductCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm4.ProductCodeBox: group 8 not in the build yet")
     End Function
@@ -1051,12 +1094,6 @@ Partial Public Class RecordMaintenanceForm4
     End Function
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: group 8 not in the build yet")
-    End Function
-    Public Function TextBoxPessoa(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxPessoa: group 8 not in the build yet")
-    End Function
-    Public Function TextBoxParticipacao(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxParticipacao: group 8 not in the build yet")
     End Function
 End Class
 
@@ -1265,6 +1302,33 @@ End Class
 ' --- ReportGridForm2 (group 5)
 Partial Public Class ReportGridForm2
     Inherits System.Windows.Forms.Form
+    Public Function RunSearch(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.RunSearch: group 5 not in the build yet")
+    End Function
+    Public Function GetTextBoxCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetTextBoxCode: group 5 not in the build yet")
+    End Function
+    Public Function GetShowDetailsCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetShowDetailsCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetSelectAllCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetSelectAllCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function GetReferenceDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetReferenceDatePicker: group 5 not in the build yet")
+    End Function
+    Public Function GetIncludeCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetIncludeCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function GetExportCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetExportCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetActiveOnlyCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveOnlyCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetActiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveCheckBox: group 5 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportQueryForm (group 6)
@@ -1384,325 +1448,6 @@ Partial Public Class TimeEntryForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- AccountingRules (group 3)
-Partial Public NotInheritable Class AccountingRules
-    Public Shared Function ApplyItemStatusChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyItemStatusChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function ApplyPendingChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyPendingChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function ApplyUnitStatusChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyUnitStatusChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function BuildNameListFromRecords(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.BuildNameListFromRecords: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultUnitCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultUnitCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultUnitName(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultUnitName: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsActiveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsActiveRecord: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelA(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelA: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelB(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelB: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelC(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelC: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelD(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelD: group 3 not in the build yet")
-    End Function
-    Public Shared Function RebuildEntryLog(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RebuildEntryLog: group 3 not in the build yet")
-    End Function
-    Public Shared Function RunDataSync(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RunDataSync: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetOrCreateCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetOrCreateCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function ValidateStatusCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ValidateStatusCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function ValidateRecordStatus(Optional a0 As Object = Nothing, Optional a1 As Object = Nothing, Optional a2 As Object = Nothing, Optional a3 As Object = Nothing, Optional a4 As Object = Nothing, Optional a5 As Object = Nothing, Optional a6 As Object = Nothing, Optional a7 As Object = Nothing, Optional a8 As Object = Nothing, Optional a9 As Object = Nothing, Optional a10 As Object = Nothing, Optional a11 As Object = Nothing) As Object
-        Throw New NotSupportedException("AccountingRules.ValidateRecordStatus: group 3 not in the build yet")
-    End Function
-    Public Shared Function ResolveFlagValue(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ResolveFlagValue: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetUnitPrice(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetUnitPrice: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetRelatedCodes(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetRelatedCodes: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsFlagEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsFlagEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function HasEnabledFlag(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.HasEnabledFlag: group 3 not in the build yet")
-    End Function
-    Public Shared Function ProcessLevelEntries(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ProcessLevelEntries: group 3 not in the build yet")
-    End Function
-    Public Shared Function DeleteRecordByKey(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.DeleteRecordByKey: group 3 not in the build yet")
-    End Function
-    Public Shared Function RemoveRecordEntries(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RemoveRecordEntries: group 3 not in the build yet")
-    End Function
-    Public Shared Function DeleteRecords(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.DeleteRecords: group 3 not in the build yet")
-    End Function
-    Public Shared Function ShowMessage(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ShowMessage: group 3 not in the build yet")
-    End Function
-    Public Shared Function ApplyStatusFlag(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyStatusFlag: group 3 not in the build yet")
-    End Function
-    Public Shared Function ConvertUnitValue(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ConvertUnitValue: group 3 not in the build yet")
-    End Function
-    Public Shared Function AreUnitsDifferent(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.AreUnitsDifferent: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsNameInDefaultList(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsNameInDefaultList: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsSecondFlagEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsSecondFlagEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function ValidateAndSaveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ValidateAndSaveRecord: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsFlagMissing(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsFlagMissing: group 3 not in the build yet")
-    End Function
-    Public Shared Function SyncRecordValues(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.SyncRecordValues: group 3 not in the build yet")
-    End Function
-    Public Shared Function AllocateQuantities(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.AllocateQuantities: group 3 not in the build yet")
-    End Function
-    Public Shared Function ValidateRecordWithKind(Optional a0 As Object = Nothing, Optional a1 As Object = Nothing, Optional a2 As Object = Nothing, Optional a3 As Object = Nothing, Optional a4 As Object = Nothing, Optional a5 As Object = Nothing, Optional a6 As Object = Nothing, Optional a7 As Object = Nothing, Optional a8 As Object = Nothing, Optional a9 As Object = Nothing, Optional a10 As Object = Nothing, Optional a11 As Object = Nothing) As Object
-        Throw New NotSupportedException("AccountingRules.ValidateRecordWithKind: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetSourceTables(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetSourceTables: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsThirdFlagEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsThirdFlagEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function BuildValueList(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.BuildValueList: group 3 not in the build yet")
-    End Function
-    Public Shared Function CheckStockAvailable(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.CheckStockAvailable: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsRecordActive(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsRecordActive: group 3 not in the build yet")
-    End Function
-    Public Shared Function HasElevatedAccess(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.HasElevatedAccess: group 3 not in the build yet")
-    End Function
-    Public Shared Function ResolveFlag(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ResolveFlag: group 3 not in the build yet")
-    End Function
-    Public Shared Function ComputeLotCost(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ComputeLotCost: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetRecordValue(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetRecordValue: group 3 not in the build yet")
-    End Function
-    Public Shared Function LoadValueWithDate(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.LoadValueWithDate: group 3 not in the build yet")
-    End Function
-    Public Shared Function LoadItemsByGroup(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.LoadItemsByGroup: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetBalance(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetBalance: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsSettingThreeEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsSettingThreeEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfigCount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfigCount: group 3 not in the build yet")
-    End Function
-    Public Shared Function BuildItemCodes(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.BuildItemCodes: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsFeatureEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsFeatureEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function SumEntryTotals(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.SumEntryTotals: group 3 not in the build yet")
-    End Function
-    Public Shared Function CalculatePercentage(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.CalculatePercentage: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsFirstFlagEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsFirstFlagEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function ParseLine(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ParseLine: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadStoredAmount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadStoredAmount: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsOptionEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsOptionEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadStatusCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadStatusCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function RemoveEntryWithDependents(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RemoveEntryWithDependents: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsEntryMissing(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsEntryMissing: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetFieldNames(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetFieldNames: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetProductLevel(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetProductLevel: group 3 not in the build yet")
-    End Function
-    Public Shared Function ProcessDatedItems(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ProcessDatedItems: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetPriceValue(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetPriceValue: group 3 not in the build yet")
-    End Function
-    Public Shared Function ApplyChangesForChildren(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyChangesForChildren: group 3 not in the build yet")
-    End Function
-    Public Shared Function SetStateOne(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.SetStateOne: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsSettingFourEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsSettingFourEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsWithinLimit(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsWithinLimit: group 3 not in the build yet")
-    End Function
-    Public Shared Function CheckUserPermissions(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.CheckUserPermissions: group 3 not in the build yet")
-    End Function
-    Public Shared Function ValidateRecordStatusByTable(Optional a0 As Object = Nothing, Optional a1 As Object = Nothing, Optional a2 As Object = Nothing, Optional a3 As Object = Nothing, Optional a4 As Object = Nothing, Optional a5 As Object = Nothing, Optional a6 As Object = Nothing, Optional a7 As Object = Nothing, Optional a8 As Object = Nothing, Optional a9 As Object = Nothing, Optional a10 As Object = Nothing, Optional a11 As Object = Nothing) As Object
-        Throw New NotSupportedException("AccountingRules.ValidateRecordStatusByTable: group 3 not in the build yet")
-    End Function
-    Public Shared Function ValidateQuantity(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ValidateQuantity: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsSettingTwoEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsSettingTwoEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function RecordMatchesValues(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RecordMatchesValues: group 3 not in the build yet")
-    End Function
-    Public Shared Function SendUnmatchedAlert(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.SendUnmatchedAlert: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsSettingOneEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsSettingOneEnabled: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadTableField(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadTableField: group 3 not in the build yet")
-    End Function
-    Public Shared Function MapToLegacyCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.MapToLegacyCode: group 3 not in the build yet")
-    End Function
-    Public Structure ParsedRecord
-        Public Code As Integer
-        Public Level As Integer
-        Public Name As String
-        Public Description As String
-        Public Value As String
-        Public Unit As String
-    End Structure
-End Class
-
-' --- BillingCalculator (group 3)
-Partial Public NotInheritable Class BillingCalculator
-    Public Shared Function CheckDebtStatus(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.CheckDebtStatus: group 3 not in the build yet")
-    End Function
-    Public Shared Function LoadSelectionList(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.LoadSelectionList: group 3 not in the build yet")
-    End Function
-    Public Shared Function GenerateInstallmentSchedule(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.GenerateInstallmentSchedule: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- InstallmentData (group 3)
-Partial Public NotInheritable Class InstallmentData
-    Public Shared Function GetConfiguredMonths(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetConfiguredMonths: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetMaxSequenceNumber(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetMaxSequenceNumber: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetPaymentModeFor(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetPaymentModeFor: group 3 not in the build yet")
-    End Function
-    Public Shared Function FindLabelForNumber(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.FindLabelForNumber: group 3 not in the build yet")
-    End Function
-    Public Shared Function BuildInstallmentSchedule(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.BuildInstallmentSchedule: group 3 not in the build yet")
-    End Function
-    Public Shared Function LookupIdByCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.LookupIdByCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetApprovalStatus(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetApprovalStatus: group 3 not in the build yet")
-    End Function
-    Public Shared Function ApprovalStatus(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.ApprovalStatus: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadRecordField(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.ReadRecordField: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadCodeAndAmount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.ReadCodeAndAmount: group 3 not in the build yet")
-    End Function
-    Public Shared Function SelectRecordId(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.SelectRecordId: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetConfiguredLimit(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetConfiguredLimit: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetConfiguredCount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetConfiguredCount: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsAllowedForMode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.IsAllowedForMode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetPaymentMode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetPaymentMode: group 3 not in the build yet")
-    End Function
-    Public Enum PaymentMode
-        Cash = 0
-        Installments = 1
-        Interno = 2
-        Externo = 3
-        Receita = 4
-        Despesa = 5
-    End Enum
-End Class
-
 ' --- ReportHelper (group 5)
 Partial Friend Module ReportHelper
     Public Function BuildPaddedQuantityText(ParamArray args() As Object) As Object
@@ -1732,23 +1477,44 @@ Partial Friend Module ReportHelper
     Public Function FormatTwoDecimals(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.FormatTwoDecimals: group 5 not in the build yet")
     End Function
+    Public Function FormatTwoDecimalsMasked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatTwoDecimalsMasked: group 5 not in the build yet")
+    End Function
+    Public Function FormatFourDecimalsMasked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimalsMasked: group 5 not in the build yet")
+    End Function
     Public Function FormatQuantityCell(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
     End Function
     Public Function SelectPrintMode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
     End Function
-    Public Function GetQuantityWidth(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetQuantityWidth: group 5 not in the build yet")
-    End Function
-    Public Function FormatTwoDecimalsMasked(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatTwoDecimalsMasked: group 5 not in the build yet")
+    Public Function BuildDelimiterText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
     End Function
     Public Function FormatFourDecimals(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
     End Function
-    Public Function BuildDelimiterText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
+    Public Function BuildReportHeader(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildReportHeader: group 5 not in the build yet")
+    End Function
+    Public Function LoadTextPrintDefault(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.LoadTextPrintDefault: group 5 not in the build yet")
+    End Function
+    Public Function GetUnitWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetUnitWidth: group 5 not in the build yet")
+    End Function
+    Public Function BuildCustomerBlock(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildCustomerBlock: group 5 not in the build yet")
+    End Function
+    Public Function BuildAddressBlock(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildAddressBlock: group 5 not in the build yet")
+    End Function
+    Public Structure ReportHeader
+        Public Value As Object
+    End Structure
+    Public Function GetQuantityWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetQuantityWidth: group 5 not in the build yet")
     End Function
     Public Function BuildRuleText(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
@@ -1771,9 +1537,6 @@ Partial Friend Module ReportHelper
     Public Function SelectTextPrinter(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
     End Function
-    Public Function FormatFourDecimalsMasked(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatFourDecimalsMasked: group 5 not in the build yet")
-    End Function
 End Module
 
 ' --- ReportBuilder2 (group 5)
@@ -1781,6 +1544,9 @@ Partial Public NotInheritable Class ReportBuilder2
     Inherits System.Windows.Forms.Form
     Public Function BuildHtmlReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Function CreatePdfReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
     End Function
     Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5 not in the build yet")
@@ -1803,311 +1569,345 @@ Partial Public NotInheritable Class ReportBuilder2
 End Class
 
 
-' --- FiscalTextWriter (group 2; record types group 4 names)
-Partial Public NotInheritable Class FiscalTextWriter
-    Public Structure CompanyInfo
-        Public Name As String
-        Public Code As Integer
-        Public Address As String
-        Public Serial As String
-        Public Document As String
-        Public Phone As String
-        Public Email As String
-        Public Website As String
-        Public Complement As String
-        Public City As String
-        Public IsActive As Boolean
-        Public IsTest As Boolean
-    End Structure
-    Public Enum ImportType
-        ImportacaoContaPropria = 1
-    End Enum
-    Public Enum TransportMode
-        Maritima = 1
-    End Enum
-    ' The NF-e records as group 4's XML import reads them (ItemSelectionForm.14, SearchForm4.25): that
-    ' code names members (Header.Products, Header.Authorization, Extras.References ...) that
-    ' FiscalTextWriter.vb's records do not have, so the placeholders are late-bound.
-    Public Class Document
-            Public IsModel57 As Object
-        Public Receiver As Object
-        Public Extras As Object
-        Public Sender As Object
-        Public TransportInfo As Object
-        Public Header As Object
-        Public ItemCount As Object
-        Public Entries As Object
-        Public GetModelName As Object
-        Public Totals As Object
-        Public GetModelKind As Object
-        Public PaymentSummary As Object
-        Public LastEvent As Object
-End Class
-    Public Class Product
-            Public Code As Object
-        Public Lot As Object
-        Public Unit As Object
-        Public Quantity As Object
-End Class
-    Public Class ReferenceDocument
-            Public Model As Object
-        Public AccessKey As Object
-        Public Protocol As Object
-        Public Sequence As Object
-End Class
-    Public Class EventRecord
-            Public Correcao As Object
-        Public Sequencial As Object
-        Public DescricaoEvento As Object
-        Public Data As Object
-        Public Hora As Object
-        Public Protocolo As Object
-End Class
-End Class
+' --- ReportData (group 5)
+Partial Public Structure ReportData
+    Public Title As String
+    Public Reference As String
+    Public Notes As String
+    Public Amount As Double
+    Public Entries() As ShippingRate
+    Public Groups() As ReleaseInfo
+    Public Function FlattenRows(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportData.FlattenRows: group 5 not in the build yet")
+    End Function
+End Structure
 
-' --- FiscalItemRules (group 2)
-Partial Friend Module FiscalItemRules
-    Public Enum DocumentCode
-        Standard = 0
-        Cst00 = 1
-        Cst41 = 2
-        Csosn400 = 3
-        Exempt = 4
-        ExemptRetained = 5
-    End Enum
-    Public Enum StatusCode
-        None = 0
-    End Enum
-    Public Enum SecondaryStatusCode
-        None = 0
-    End Enum
-    Public Enum RecordKind
-        Exempt = 0
-        Cst53 = 1
-    End Enum
-    Public Structure ItemRecord
-        Public RecordId As Integer
-        Public Found As Boolean
-        Public HasExtended As Boolean
-        Public ExtendedFlag As Boolean
-        Public ExtendedAmount As Double
-        Public HasAmount As Boolean
-        Public Amount As Double
-        Public HasCode As Boolean
-        Public Code As DocumentCode
-        Public HasSubValue As Boolean
-        Public SubValue As Double
-        Public CodeDecimal As Double
-        Public HasAltValue As Boolean
-        Public AltValue As Double
-        Public HasThirdValue As Boolean
-        Public ThirdValue As Double
-        Public IsActive As Boolean
-        Public Note As String
-    End Structure
-    Public Structure RecordRequest
-        Public IsNew As Boolean
-        Public ItemCode As String
-        Public Category As String
-        Public Sequence As Integer
-        Public HasFlagA As Boolean
-        Public HasFlagB As Boolean
-        Public Kind As Integer
-        Public FlagC As Boolean
-        Public IsValid As Boolean
-        Public Value As Double
-        Public Spare As Integer
-    End Structure
-    Public Function HasRoundingAdjustment(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.HasRoundingAdjustment: group 2 not in the build yet")
-    End Function
-    Public Function IsFeatureEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.IsFeatureEnabled: group 2 not in the build yet")
-    End Function
-    Public Function IsSubModeEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.IsSubModeEnabled: group 2 not in the build yet")
-    End Function
-    Public Function LoadRecordDetails(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.LoadRecordDetails: group 2 not in the build yet")
-    End Function
-    Public Function ResolveLotQuantity(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.ResolveLotQuantity: group 2 not in the build yet")
-    End Function
-    Public Function BuildDocumentNumber(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.BuildDocumentNumber: group 2 not in the build yet")
-    End Function
-    Public Function ApplyOverrideValue(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.ApplyOverrideValue: group 2 not in the build yet")
-    End Function
-    Public Function ResolveDefaultValue(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.ResolveDefaultValue: group 2 not in the build yet")
-    End Function
-    Public Function GetCodeDescription(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.GetCodeDescription: group 2 not in the build yet")
-    End Function
-    Public Function ParseCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.ParseCode: group 2 not in the build yet")
-    End Function
-    Public Function GetPreviousBalance(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.GetPreviousBalance: group 2 not in the build yet")
-    End Function
-    Public Function GetKindDescription(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.GetKindDescription: group 2 not in the build yet")
-    End Function
-    Public Function ResolveRecordKind(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.ResolveRecordKind: group 2 not in the build yet")
-    End Function
-    Public Function LookupKind(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.LookupKind: group 2 not in the build yet")
-    End Function
-    Public Function IsCodeAvailable(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.IsCodeAvailable: group 2 not in the build yet")
-    End Function
-    Public Function GetFieldValue(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.GetFieldValue: group 2 not in the build yet")
-    End Function
-    Public Function GetRoundedAmount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.GetRoundedAmount: group 2 not in the build yet")
-    End Function
-    Public Function GetPurposeLabels(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.GetPurposeLabels: group 2 not in the build yet")
-    End Function
-    Public Function GetStatusDescription(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.GetStatusDescription: group 2 not in the build yet")
-    End Function
-    Public Function IsTertiaryFlagSet(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.IsTertiaryFlagSet: group 2 not in the build yet")
-    End Function
-    Public Function GetGlobalValue(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.GetGlobalValue: group 2 not in the build yet")
-    End Function
-    Public Function HasPendingAdjustment(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.HasPendingAdjustment: group 2 not in the build yet")
-    End Function
-    Public Function GetSecondaryStatusDescription(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.GetSecondaryStatusDescription: group 2 not in the build yet")
-    End Function
-    Public Function ComputeEntryTotal(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.ComputeEntryTotal: group 2 not in the build yet")
-    End Function
-    Public Function StartsWithFiscalPrefix(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalItemRules.StartsWithFiscalPrefix: group 2 not in the build yet")
-    End Function
-End Module
-
-' --- AccessChecker2 (no class in the sources; named by groups 2, 3, 4, 8)
+' --- AccessChecker2 (no class in the sources; named by groups 2, 3, 4, 6, 7 and 8: the fiscal
+' document store - loads/saves documents, company info, imports). Members fail until it is written.
 Partial Public Class AccessChecker2
     Public Enum ImportMode
-        Standard = 0
-        Complete = 1
+        [Complete] = 0
+        [Standard] = 1
         [Partial] = 2
     End Enum
-    Public Shared Function CheckAccess(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.CheckAccess: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function AddToPrintGroup(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.AddToPrintGroup: no class in the sources")
     End Function
-    Public Shared Function CheckInvoiceStatus(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.CheckInvoiceStatus: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function ApplyCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ApplyCode: no class in the sources")
     End Function
-    Public Shared Function ProcessRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.ProcessRecord: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function ApplyText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ApplyText: no class in the sources")
     End Function
-    Public Shared Function LoadLoanRepayments(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.LoadLoanRepayments: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function CheckAccess(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckAccess: no class in the sources")
     End Function
-    Public Shared Function GetCompanyInfo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.GetCompanyInfo: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function CheckDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckDocument: no class in the sources")
     End Function
-    Public Shared Function ExportDocument(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.ExportDocument: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function CheckInvoiceStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckInvoiceStatus: no class in the sources")
     End Function
-    Public Shared Function OpenDocument(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.OpenDocument: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function CheckRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckRecord: no class in the sources")
     End Function
-    Public Shared Function ReadEventRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.ReadEventRecord: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function CollectPending(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CollectPending: no class in the sources")
     End Function
-    Public Shared Function AddToPrintGroup(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.AddToPrintGroup: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function ExportDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ExportDocument: no class in the sources")
     End Function
-    Public Shared Function irt(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.irt: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function ExportFiles(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ExportFiles: no class in the sources")
     End Function
-    Public Shared Function ApplyCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.ApplyCode: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function GetCompanyInfo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetCompanyInfo: no class in the sources")
     End Function
-    Public Shared Function CheckRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.CheckRecord: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function GetRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetRecord: no class in the sources")
     End Function
-    Public Shared Function GetRegistrationInfo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.GetRegistrationInfo: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function GetRegistrationInfo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetRegistrationInfo: no class in the sources")
     End Function
-    Public Shared Function CheckDocument(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.CheckDocument: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function GrDemandas(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GrDemandas: no class in the sources")
     End Function
-    Public Shared Function Synchronize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.Synchronize: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function ImportData(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ImportData: no class in the sources")
     End Function
-    Public Shared Function ImportData(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.ImportData: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function irt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.irt: no class in the sources")
     End Function
-    Public Shared Function ExportFiles(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.ExportFiles: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function LoadDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.LoadDocument: no class in the sources")
     End Function
-    Public Shared Function CollectPending(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.CollectPending: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function LoadLoanRepayments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.LoadLoanRepayments: no class in the sources")
     End Function
-    Public Shared Function ApplyText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccessChecker2.ApplyText: no class in the sources; named by groups 2, 3, 4, 8 not in the build yet")
+    Public Function OpenDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.OpenDocument: no class in the sources")
     End Function
-End Class
-
-' --- InstallmentPlan (group 3; no class in the sources)
-Partial Public Class InstallmentPlan
-    Public Shared Function SetStartDate(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentPlan.SetStartDate: group 3; no class in the sources not in the build yet")
+    Public Function ProcessRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ProcessRecord: no class in the sources")
     End Function
-    Public Shared Function SetTotal(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentPlan.SetTotal: group 3; no class in the sources not in the build yet")
+    Public Function ReadEventRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ReadEventRecord: no class in the sources")
     End Function
-    Public Shared Function BuildSchedule(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentPlan.BuildSchedule: group 3; no class in the sources not in the build yet")
+    Public Function SaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.SaveRecord: no class in the sources")
     End Function
-    Public Shared Function GetInstallment(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentPlan.GetInstallment: group 3; no class in the sources not in the build yet")
-    End Function
-    Public Shared Function SetCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentPlan.SetCode: group 3; no class in the sources not in the build yet")
-    End Function
-    Public Shared Function ExistsInRegistry(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentPlan.ExistsInRegistry: group 3; no class in the sources not in the build yet")
-    End Function
-    Public Shared Function InstallmentCount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentPlan.InstallmentCount: group 3; no class in the sources not in the build yet")
-    End Function
-    Public Shared Function CountItems(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentPlan.CountItems: group 3; no class in the sources not in the build yet")
+    Public Function Synchronize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.Synchronize: no class in the sources")
     End Function
 End Class
 
-' --- DayCalendar (no class in the sources; named by groups 4, 5, 7)
-Partial Public Class DayCalendar
-    Public Shared Function PrintReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
+' --- InvoiceXmlReader (group 2, left out of the build: its pieces name fields FiscalTextWriter's
+' records don't declare, see notes g2). NfeGateway names it.
+Partial Public Class InvoiceXmlReader
+    Public Delegate Sub IndexedCallback(text As String, ByRef index As Integer)
+    Public Delegate Sub FieldCallback(name As String, value As String, ByRef index As Integer)
+    Public Sub New(ByVal documentKey As String)
+    End Sub
+    Public Function AddMessageReceived(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoiceXmlReader.AddMessageReceived: left out of the build (group 2)")
+    End Function
+    Public Function AddProgressChanged(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoiceXmlReader.AddProgressChanged: left out of the build (group 2)")
+    End Function
+    Public Function ParseResponse(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoiceXmlReader.ParseResponse: left out of the build (group 2)")
     End Function
 End Class
 
-' --- PriceQuote (no class in the sources; named by groups 3, 4, 7)
-Partial Public Class PriceQuote
-    Public Code As String
-    Public Name As String
-    Public Price As Double
-    Public Discount As Double
+' --- InvoicePdfReport (group 2, left out of the build: it names FiscalTextWriter's record fields
+' under obfuscated names the records don't declare, see notes g2). NfeGateway names it.
+Partial Public Class InvoicePdfReport
+    Public Sub New(ByRef gatewaySettings As NfeGateway.GatewaySettings)
+    End Sub
+    Public Function SetShowDetails(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoicePdfReport.SetShowDetails: left out of the build (group 2)")
+    End Function
+    Public Function Generate(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.Generate: left out of the build (group 2)")
+    End Function
+    Public Function GenerateFromTextFile(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.GenerateFromTextFile: left out of the build (group 2)")
+    End Function
+    Public Function GenerateFromFiles(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.GenerateFromFiles: left out of the build (group 2)")
+    End Function
 End Class
 
-' --- LookupKey (no class in the sources; named by groups 3, 4, 5, 8)
-Partial Public Class LookupKey
-    Public Id As Integer
-    Public Label As String
+' --- NfseRemoteClient (group 2, left out of the build: it names FiscalTextWriter's record fields
+' under names the records don't declare, see notes g2). NfeGateway and NfseSubmitter name it.
+Partial Public Class NfseRemoteClient
+    Public Function SubmitSignedXml(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("NfseRemoteClient.SubmitSignedXml: left out of the build (group 2)")
+    End Function
+    Public Function ExchangeViaTempFile(ParamArray args() As Object) As String
+        Throw New NotSupportedException("NfseRemoteClient.ExchangeViaTempFile: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- CteEventClient (group 2, left out of the build: it calls EnviarDadosWS and
+' ConstantesDocFiscais, declared nowhere). NfeGateway names it.
+Partial Public Class CteEventClient
+    Public Function SendCteEvent(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("CteEventClient.SendCteEvent: left out of the build (group 2)")
+    End Function
+End Class
+' --- AccessKeyBuilder (group 2)
+Partial Public NotInheritable Class AccessKeyBuilder
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyBuilder.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyBuilder.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyBuilder.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- AccessKeyGenerator (group 2)
+Partial Public NotInheritable Class AccessKeyGenerator
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyGenerator.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyGenerator.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyGenerator.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- ReportExporter2 (group 5)
+Public NotInheritable Class ReportExporter2
+    Public Function FillComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.FillComboBox: group 5 not in the build yet")
+    End Function
+    Public Function FormatCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.FormatCode: group 5 not in the build yet")
+    End Function
+    Public Function GenerateReportFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.GenerateReportFile: group 5 not in the build yet")
+    End Function
+    Public Function ShowPopupAndCopy(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.ShowPopupAndCopy: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetLabelForCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.GetLabelForCode: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportFileWriter2 (group 5): events DataAccessBase handles (Public here; Private in ReportFileWriter2.vb)
+Public NotInheritable Class ReportFileWriter2
+    Public Event Configuring(ByRef sNomeBanco As String, ByRef iBanco As DocumentKind)
+    Public Event CodeResolving(ByVal sTexto As String, ByVal bTestaModalidade As Boolean, ByRef sRetorno As String)
+    Public Event LineFormatting(ByVal sCodigoBeneficiario As String, ByVal sNossoNumero As String, ByVal bTestaModalidade As Boolean, ByVal iCarteira As Short, ByRef sRetorno As String, ByVal sCarteira As String, ByVal sAgencia As String, ByVal sConta As String, ByVal dNumeroDocumento As Double)
+    Public Event FieldParsing(ByVal sLinha As String, ByVal sNossoNumero As String, ByRef sValor As String, ByRef sObservacao As String)
+    Public Function OpenFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.OpenFile: group 5 not in the build yet")
+    End Function
+    Public Function WriteHeader(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteHeader: group 5 not in the build yet")
+    End Function
+    Public Function WriteEntry(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteEntry: group 5 not in the build yet")
+    End Function
+    Public Function WriteItem(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteItem: group 5 not in the build yet")
+    End Function
+    Public Function WriteAddressRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteAddressRecord: group 5 not in the build yet")
+    End Function
+    Public Function WriteRemark(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteRemark: group 5 not in the build yet")
+    End Function
+    Public Function WriteSupplement(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteSupplement: group 5 not in the build yet")
+    End Function
+    Public Function WriteSummary(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteSummary: group 5 not in the build yet")
+    End Function
+    Public Function WriteFooter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteFooter: group 5 not in the build yet")
+    End Function
+    Public Function CloseFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.CloseFile: group 5 not in the build yet")
+    End Function
+    Public Function ReadFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.ReadFile: group 5 not in the build yet")
+    End Function
+    Public Function IsValidFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
+Partial Public NotInheritable Class AccountForm
+    Public ReadOnly Property CodeBox As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("AccountForm.CodeBox: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- ContractForm: a member group 4 names (group 3; SearchForm4.21 types a contract number into tn_Busca)
+Partial Public NotInheritable Class ContractForm
+    Public ReadOnly Property tn_Busca As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("ContractForm.tn_Busca: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- FiscalNoteService: a member group 4 names (group 2; FiscalNoteService.6.vb, which holds ImportXmlFile, is left out)
+Partial Public NotInheritable Class FiscalNoteService
+    Public Function ImportXmlFile(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("FiscalNoteService.ImportXmlFile: FiscalNoteService.6.vb is not in the build yet")
+    End Function
 End Class
 
 ' --- ReportBuilder3 (group 5)
@@ -2166,62 +1966,9 @@ Partial Public Class ReportBuilder
     End Function
 End Class
 
-' --- NfeGateway (group 2)
-Partial Public Class NfeGateway
-    Public Shared Function FetchResult(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("NfeGateway.FetchResult: group 2 not in the build yet")
-    End Function
-    Public Sub New(ParamArray args() As Object)
-    End Sub
-End Class
-
-' --- FiscalNoteService (group 2)
-Partial Public Class FiscalNoteService
-    Public Shared Function ImportXmlFile(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("FiscalNoteService.ImportXmlFile: group 2 not in the build yet")
-    End Function
-    ' Callbacks the XML import hands to NfeGateway.FetchResult (InvoiceXmlReader delegates).
-    Public Shared Sub ReadTableInt(ByVal text As String, ByRef index As Integer)
-        Throw New NotSupportedException("FiscalNoteService.ReadTableInt: group 2 not in the build yet")
-    End Sub
-    Public Shared Sub ReadTableInt(ByVal name As String, ByVal value As String, ByRef index As Integer)
-        Throw New NotSupportedException("FiscalNoteService.ReadTableInt: group 2 not in the build yet")
-    End Sub
-    Public Shared Sub ReadTableIntWithFallback(ByVal name As String, ByVal value As String, ByRef index As Integer)
-        Throw New NotSupportedException("FiscalNoteService.ReadTableIntWithFallback: group 2 not in the build yet")
-    End Sub
-    Public Shared Sub ConcatMatchingValues(ByVal text As String, ByRef index As Integer)
-        Throw New NotSupportedException("FiscalNoteService.ConcatMatchingValues: group 2 not in the build yet")
-    End Sub
-End Class
-
-' --- InvoiceXmlReader (group 2)
-Partial Public Class InvoiceXmlReader
-    Public Delegate Sub IndexedCallback(text As String, ByRef index As Integer)
-    Public Delegate Sub FieldCallback(name As String, value As String, ByRef index As Integer)
-End Class
-
-' --- NfceUtilities (group 2)
-Partial Public NotInheritable Class NfceUtilities
-    Public Shared Function IsContingencyCandidate(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("NfceUtilities.IsContingencyCandidate: group 2 not in the build yet")
-    End Function
-    Public Shared Function GetUfName(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("NfceUtilities.GetUfName: group 2 not in the build yet")
+' --- DayCalendar (no class in the sources; named by groups 4, 5, 7)
+Partial Public Class DayCalendar
+    Public Shared Function PrintReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
     End Function
 End Class
-
-' --- GroupKind (group 3; declared nowhere: BillingCalculator and SearchForm4 name it)
-Public Enum GroupKind
-    General = 0
-    QL_Matriz = 1
-    QL_SP = 2
-End Enum
-
-' --- PeriodKind (group 3; declared nowhere: BillingCalculator and SearchForm4 name it)
-Public Enum PeriodKind
-    Current = 0
-    [Next] = 1
-    MD_MesCorrente = 2
-    MES_Mensal = 3
-End Enum

@@ -75,7 +75,7 @@ Partial Public NotInheritable Class SelectionForm
 
             ' No message is raised at this point. On failure, only the focus moves and the save
             ' stops.
-            If Not AccountingRules.ValidateRecordStatus(CInt(Val(GetCityTextBox.Text)), False, True, , StringResources.GetCachedString(1276825204)) Then
+            If Not AccountingRules.ValidateRecordStatus(CInt(Val(GetCityTextBox.Text)), False, True, TriState.UseDefault, StringResources.GetCachedString(1276825204)) Then
                 Forms.Foco(GetCityTextBox)
                 Exit Sub
             End If
@@ -131,7 +131,7 @@ Partial Public NotInheritable Class SelectionForm
 
             ' On failure, tab 1 is selected only when it is visible, and then the focus moves to
             ' the field.
-            If Not AccountingRules.ValidateRecordWithKind(CInt(Val(GetDistrictTextBox.Text)), False, True, , StringResources.GetCachedString(1277115851),
+            If Not AccountingRules.ValidateRecordWithKind(CInt(Val(GetDistrictTextBox.Text)), False, True, TriState.UseDefault, StringResources.GetCachedString(1277115851),
                                                           FiscalTextWriter.ModalityKind.Nenhum, OutputKind.OrdemServico) Then
                 'Seleciona o Tab Serviço
                 If MainTabControl.TabPages(1).Visible Then MainTabControl.SelectedIndex = 1
@@ -174,7 +174,7 @@ Partial Public NotInheritable Class SelectionForm
 
             ' As with the other validators, any message comes from the call itself; this code only
             ' moves the focus and stops.
-            If Not AccountingRules.ValidateRecordStatusByTable(CInt(Val(GetCompanyTextBox.Text)), False, True, , StringResources.GetCachedString(1276908546)) Then
+            If Not AccountingRules.ValidateRecordStatusByTable(CInt(Val(GetCompanyTextBox.Text)), False, True, TriState.UseDefault, StringResources.GetCachedString(1276908546)) Then
                 Forms.Foco(GetCompanyTextBox)
                 Exit Sub
             End If

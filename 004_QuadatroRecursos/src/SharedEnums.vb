@@ -234,6 +234,11 @@ Public Enum StatusCode
     [Cst74] = 44
     [Cst75] = 45
     [Cst98] = 46
+    [Imobilizado] = 47
+    [Insumos] = 48
+    [Outros] = 49
+    [Compras] = 50
+    [Servicos] = 51
 End Enum
 
 ''' <summary>Kind of a record.</summary>
@@ -274,6 +279,9 @@ Public Enum RecordKind
     [Cst52] = 33
     [Cst54] = 34
     [Cst55] = 35
+    [New] = 36
+    ' Name group 4's item screens use.
+    Exempt = 37
 End Enum
 
 ''' <summary>Kind of an entry or of a service-invoice provider.</summary>
@@ -414,6 +422,10 @@ Public Enum DocumentCode
     [Csosn500] = 62
     [Csosn900] = 63
     [Cst00] = 64
+    ' Names group 4's item screens use (tax situation of an item).
+    Standard = 65
+    Exempt = 66
+    ExemptRetained = 67
 End Enum
 
 ''' <summary>Rights of the current user on a record (AccessControl.GetRecordRights).</summary>

@@ -27,6 +27,8 @@ Namespace Dados
         WebDb = 6
         PostgreSQL = 7
         Firebird = 8
+        ' Valor padrão (base em arquivo), nome usado por 002.
+        [Default] = Access
         ' Name 004 uses for a local Access file (added for 004).
         Local_MDB = Access
     End Enum
@@ -49,6 +51,8 @@ Namespace Dados
         MSSQLServer = SqlServer
         Postgres = PostgreSQL
         Firebird_FB = Firebird
+        ' Base em arquivo (nome usado por 005).
+        Ficheiro = Access
     End Enum
 
     ''' <summary>
@@ -67,6 +71,12 @@ Namespace Dados
         dbAutoIncrement = 13
         dbLong = dbInteger
         dbBoolean = dbInteger
+        ' Nomes usados por 002.
+        Inteiro = dbInteger
+        BigInt = dbLong
+        Bin = dbObject
+        Txt = dbText
+        Data = dbDate
         ' Names 004 uses (added for 004).
         tInteger = dbInteger
         tFloat = dbDouble
@@ -84,9 +94,11 @@ Namespace Dados
         Config
         ' Name 004 uses (added for 004).
         InsercaoRegistro = Gravar
+        ' Names 004's finance files use (group 3).
+        Informacao = Outros
+        Complemento = Outros
         ' Names 004's stock screens (group 4) use.
         Alteracao = Gravar
-        Informacao = Outros
     End Enum
 
     Public Enum TiposMov
@@ -99,6 +111,16 @@ Namespace Dados
         bteGComMovRegistroAnterior = Anterior
         bteGComMovProximoRegistro = Proximo
         bteGComMovUltimoRegistro = Ultimo
+        ' Names 004's finance screens use (group 3).
+        mvPrimeiro = Primeiro
+        mvAnterior = Anterior
+        mvProximo = Proximo
+        mvUltimo = Ultimo
+        ' Names 004 uses (group 2, CertificadoFundoForm).
+        First = Primeiro
+        Previous = Anterior
+        [Next] = Proximo
+        Last = Ultimo
         ' Names 004's stock screens (group 4) use: navigation, and the kinds of a stock movement.
         PrimeiroReg = Primeiro
         eMovPrimeiro = Primeiro
@@ -195,16 +217,20 @@ Namespace Visual
         ' Page orientations 004 gives the print preview (added for 004).
         Portrait
         Landscape
+        ' Layouts 004's finance reports ask for (group 3).
+        Lista
+        UmaTabelaPorPagina
+        UmaTabelaPorPessoa
         ' Names 004's stock screens (group 4) use (other versions' vocabulary; Cancelado = no mode chosen).
         Cancelado = Nenhum
-        Manual = 6
-        Automatico = 7
-        Grafico = 8
-        enNormal = 9
-        enReceita = 10
-        Tela = 11
-        Imprimir = 12
-        Visualizar = 13
+        Manual = 9
+        Automatico = 10
+        Grafico = 11
+        enNormal = 12
+        enReceita = 13
+        Tela = 14
+        Imprimir = 15
+        Visualizar = 16
     End Enum
 
     Public Enum SituacaoConsultas
@@ -315,6 +341,10 @@ Namespace Visual
         dsBase = Texto
         BooleanNumerico = Check
         Perodo
+        ' Names 004's finance screens use (group 3): a code column, a free column, a hidden one.
+        tdCodigo = Texto
+        Auto = Texto
+        Hide = Bloqueado
         ' Names 004's stock screens (group 4) use.
         Caracter2 = Texto
         CaractereTexto = Texto
@@ -338,6 +368,10 @@ Namespace Visual
         ' Outputs 004 uses (added for 004).
         PDF
         Excel
+        ' Name 004's finance screens use (group 3): the output shown on screen.
+        Visualizar = Tela
+        ' No output chosen (004 group 2, CertificadoFundoForm resets the mode to it).
+        Nenhuma
         ' Names 004's stock screens (group 4) use.
         Video = Tela
         SaidaTela = Tela
