@@ -1,216 +1,218 @@
 ' Controls and accessors of ItemSelectionForm that its code names and no designer declared (group 4).
+' Controls no designer creates are created here (not placed on the form), so the code that
+' reads them finds a control.
 ' Accessor pairs: each Set/Get name the designer uses is joined to the control it creates
 ' (creation order = order of the designer's property blocks).
 Partial Public Class ItemSelectionForm
 
-    Friend WithEvents _activeCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _searchButton As System.Windows.Forms.Button
-    Friend WithEvents _clearButton As System.Windows.Forms.Button
-    Friend WithEvents _cancelButton As System.Windows.Forms.Button
-    Friend WithEvents _onlyOpenCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _secondRangeButton As System.Windows.Forms.Button
-    Friend WithEvents _firstRangeButton As System.Windows.Forms.Button
-    Friend WithEvents _extraButton As System.Windows.Forms.Button
-    Friend WithEvents _mainTabControl As System.Windows.Forms.TabControl
-    Friend WithEvents _searchTab As System.Windows.Forms.TabPage
-    Friend WithEvents _filterGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _markedCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _detailGrid As NORRARA.Visual.FlexGrid
-    Friend WithEvents _gridCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _sectorLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _categoryCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents _categoryLabel As System.Windows.Forms.Label
-    Friend WithEvents _subtitleLabel As System.Windows.Forms.Label
-    Friend WithEvents _helpLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _contactLabel As System.Windows.Forms.Label
-    Friend WithEvents _codeCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _descriptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _statusLabel As System.Windows.Forms.Label
-    Friend WithEvents _dateLabel As System.Windows.Forms.Label
-    Friend WithEvents _codeLabel As System.Windows.Forms.Label
-    Friend WithEvents _nameLabel As System.Windows.Forms.Label
-    Friend WithEvents _addressLabel As System.Windows.Forms.Label
-    Friend WithEvents _rateLabel As System.Windows.Forms.Label
-    Friend WithEvents _emailLabel As System.Windows.Forms.Label
-    Friend WithEvents _cityLabel As System.Windows.Forms.Label
-    Friend WithEvents _stateLabel As System.Windows.Forms.Label
-    Friend WithEvents _supportLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _sectorLabel As System.Windows.Forms.Label
-    Friend WithEvents _quantityLabel As System.Windows.Forms.Label
-    Friend WithEvents _termsLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _notesTab As System.Windows.Forms.TabPage
-    Friend WithEvents _notesLayout As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents _secondNotesGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _secondNotesInput As System.Windows.Forms.TextBox
-    Friend WithEvents _secondNotesLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _firstNotesGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _firstNotesInput As System.Windows.Forms.TextBox
-    Friend WithEvents _firstNotesLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _dataTab As System.Windows.Forms.TabPage
-    Friend WithEvents _inactiveCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _exactMatchCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _codeInput As System.Windows.Forms.TextBox
-    Friend WithEvents _filterInput As NORRARA.Visual.TextBox
-    Friend WithEvents _nameInput As NORRARA.Visual.TextBox
-    Friend WithEvents _quickFindButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _searchCodeInput As System.Windows.Forms.TextBox
-    Friend WithEvents _typeCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents _valueInput As NORRARA.Visual.TextBox
-    Friend WithEvents _delayedSearchInput As NORRARA.Visual.TextBox
-    Friend WithEvents _delayedFilterInput As NORRARA.Visual.TextBox
-    Friend WithEvents _delayedCodeInput As NORRARA.Visual.TextBox
-    Friend WithEvents _extraInputOne As NORRARA.Visual.TextBox
-    Friend WithEvents _extraInputTwo As NORRARA.Visual.TextBox
-    Friend WithEvents _extraInputThree As NORRARA.Visual.TextBox
-    Friend WithEvents _extraInputFour As NORRARA.Visual.TextBox
-    Friend WithEvents _extraInputFive As NORRARA.Visual.TextBox
-    Friend WithEvents _extraInputSix As NORRARA.Visual.TextBox
-    Friend WithEvents _extraTextSeven As System.Windows.Forms.TextBox
-    Friend WithEvents _statusCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents _notesInput As NORRARA.Visual.TextBox
-    Friend WithEvents _buttonsGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _resultGrid As NORRARA.Visual.FlexGrid
-    Friend WithEvents _recordCountLabel As System.Windows.Forms.Label
-    Friend WithEvents _pageLabel As System.Windows.Forms.Label
-    Friend WithEvents _nameCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _emptyHintLabel As System.Windows.Forms.Label
-    Friend WithEvents _manualLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _warningLabel As System.Windows.Forms.Label
-    Friend WithEvents _footerLabel As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel2 As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel3 As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel4 As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel5 As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel6 As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel7 As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel8 As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel9 As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel10 As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel11 As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel12 As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel13 As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel14 As System.Windows.Forms.Label
-    Friend WithEvents _infoLabel15 As System.Windows.Forms.Label
-    Friend WithEvents _resultGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _actionTab As System.Windows.Forms.TabPage
-    Friend WithEvents _actionGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _activeCheckBox2 As NORRARA.Visual.CheckBox
-    Friend WithEvents _inputTextBox1 As System.Windows.Forms.TextBox
-    Friend WithEvents _inputTextBox2 As System.Windows.Forms.TextBox
-    Friend WithEvents _inputTextBox3 As System.Windows.Forms.TextBox
-    Friend WithEvents _inputTextBox4 As System.Windows.Forms.TextBox
-    Friend WithEvents _inputTextBox5 As System.Windows.Forms.TextBox
-    Friend WithEvents _inputTextBox6 As System.Windows.Forms.TextBox
-    Friend WithEvents _inputTextBox7 As System.Windows.Forms.TextBox
-    Friend WithEvents _inputTextBox8 As System.Windows.Forms.TextBox
-    Friend WithEvents _inputTextBox9 As System.Windows.Forms.TextBox
-    Friend WithEvents _inputTextBox10 As System.Windows.Forms.TextBox
-    Friend WithEvents _inputTextBox11 As System.Windows.Forms.TextBox
-    Friend WithEvents _inputTextBox12 As System.Windows.Forms.TextBox
-    Friend WithEvents _captionLabel1 As System.Windows.Forms.Label
-    Friend WithEvents _captionLabel2 As System.Windows.Forms.Label
-    Friend WithEvents _captionLabel3 As System.Windows.Forms.Label
-    Friend WithEvents _captionLabel4 As System.Windows.Forms.Label
-    Friend WithEvents _captionLabel5 As System.Windows.Forms.Label
-    Friend WithEvents _linkLabel1 As NORRARA.Visual.LinkLabel
-    Friend WithEvents _captionLabel6 As System.Windows.Forms.Label
-    Friend WithEvents _captionLabel7 As System.Windows.Forms.Label
-    Friend WithEvents _captionLabel8 As System.Windows.Forms.Label
-    Friend WithEvents _captionLabel9 As System.Windows.Forms.Label
-    Friend WithEvents _captionLabel10 As System.Windows.Forms.Label
-    Friend WithEvents _datePicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _titleLabel As System.Windows.Forms.Label
-    Friend WithEvents _alertGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _captionLabel11 As System.Windows.Forms.Label
-    Friend WithEvents _linkLabel2 As NORRARA.Visual.LinkLabel
-    Friend WithEvents _captionLabel12 As System.Windows.Forms.Label
-    Friend WithEvents _linkLabel3 As NORRARA.Visual.LinkLabel
-    Friend WithEvents _linkLabel4 As NORRARA.Visual.LinkLabel
-    Friend WithEvents _captionLabel13 As System.Windows.Forms.Label
-    Friend WithEvents _captionLabel14 As System.Windows.Forms.Label
-    Friend WithEvents _grossTotalInput As NORRARA.Visual.TextBox
-    Friend WithEvents _deductionTotalInput As NORRARA.Visual.TextBox
-    Friend WithEvents _recordCodeInput As NORRARA.Visual.TextBox
-    Friend WithEvents _detailsGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _scheduleIdTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _notesTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _referenceTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _referenceGrid As NORRARA.Visual.FlexGrid
-    Friend WithEvents _carrierNameTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _vehiclePlateTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _vehicleStateTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _speciesTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _volumesTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _numberingTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _freightModeCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents _netWeightTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _ipiBaseTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _stTotalTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _paymentNoteTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _authorizationStatusTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _protocolTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _operationModeInput As NORRARA.Visual.TextBox
-    Friend WithEvents _typeCodeInput As NORRARA.Visual.TextBox
-    Friend WithEvents _lookupCodeInput As NORRARA.Visual.TextBox
-    Friend WithEvents _lookupNameInput As NORRARA.Visual.TextBox
-    Friend WithEvents _totalInput As NORRARA.Visual.TextBox
-    Friend WithEvents _firstTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _secondTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _requiredCodeInput As NORRARA.Visual.TextBox
-    Friend WithEvents _requiredCodeLabel As System.Windows.Forms.Label
-    Friend WithEvents _textBox8AB As NORRARA.Visual.TextBox
-    Friend WithEvents _orderFlagCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _txtCodSup As NORRARA.Visual.TextBox
-    Friend WithEvents _auxField01 As NORRARA.Visual.TextBox
-    Friend WithEvents _auxField02 As NORRARA.Visual.TextBox
-    Friend WithEvents _auxField03 As NORRARA.Visual.TextBox
-    Friend WithEvents _auxField04 As NORRARA.Visual.TextBox
-    Friend WithEvents _auxField05 As NORRARA.Visual.TextBox
-    Friend WithEvents _auxField06 As NORRARA.Visual.TextBox
-    Friend WithEvents _auxField07 As NORRARA.Visual.TextBox
-    Friend WithEvents _auxField08 As NORRARA.Visual.TextBox
-    Friend WithEvents _auxField09 As NORRARA.Visual.TextBox
-    Friend WithEvents _auxField10 As NORRARA.Visual.TextBox
-    Friend WithEvents _auxField11 As NORRARA.Visual.TextBox
-    Friend WithEvents _auxField12 As NORRARA.Visual.TextBox
-    Friend WithEvents _groupBox9 As System.Windows.Forms.GroupBox
-    Friend WithEvents _iconPicture1 As System.Windows.Forms.PictureBox
-    Friend WithEvents _iconPicture2 As System.Windows.Forms.PictureBox
-    Friend WithEvents _accountingLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _accountingInput As NORRARA.Visual.TextBox
-    Friend WithEvents _accountingLookupButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _accountingLabel As System.Windows.Forms.Label
-    Friend WithEvents _sourceTableCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents _auxGrid As NORRARA.Visual.FlexGrid
-    Friend WithEvents _extraInputSeven As NORRARA.Visual.TextBox
-    Friend WithEvents _regionTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _descriptionBox As NORRARA.Visual.TextBox
-    Friend WithEvents _amountBox As NORRARA.Visual.TextBox
-    Friend WithEvents _detailTextBox3 As NORRARA.Visual.TextBox
-    Friend WithEvents _defaultCodeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _secondaryCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents _detailTextBox4 As NORRARA.Visual.TextBox
-    Friend WithEvents _detailTextBox5 As NORRARA.Visual.TextBox
-    Friend WithEvents _detailTextBox6 As NORRARA.Visual.TextBox
-    Friend WithEvents _detailTextBox7 As NORRARA.Visual.TextBox
-    Friend WithEvents _detailTextBox8 As NORRARA.Visual.TextBox
-    Friend WithEvents _detailTextBox9 As NORRARA.Visual.TextBox
-    Friend WithEvents _minutesTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _detailTextBox10 As NORRARA.Visual.TextBox
-    Friend WithEvents _linkedRecordCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _detailTextBox1 As NORRARA.Visual.TextBox
-    Friend WithEvents _detailTextBox2 As NORRARA.Visual.TextBox
-    Friend WithEvents _codeDescriptionTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _substitutionGrid As NORRARA.Visual.FlexGrid
-    Friend WithEvents _loadingPanel As System.Windows.Forms.Panel
-    Friend WithEvents _contactCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _contactCodeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _contactNameTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _contactAddressTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _contactCountryTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _numericTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _sequenceTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _statusTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents _activeCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _searchButton As New System.Windows.Forms.Button
+    Friend WithEvents _clearButton As New System.Windows.Forms.Button
+    Friend WithEvents _cancelButton As New System.Windows.Forms.Button
+    Friend WithEvents _onlyOpenCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _secondRangeButton As New System.Windows.Forms.Button
+    Friend WithEvents _firstRangeButton As New System.Windows.Forms.Button
+    Friend WithEvents _extraButton As New System.Windows.Forms.Button
+    Friend WithEvents _mainTabControl As New System.Windows.Forms.TabControl
+    Friend WithEvents _searchTab As New System.Windows.Forms.TabPage
+    Friend WithEvents _filterGroup As New System.Windows.Forms.GroupBox
+    Friend WithEvents _markedCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _detailGrid As New NORRARA.Visual.FlexGrid
+    Friend WithEvents _gridCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _sectorLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _categoryCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents _categoryLabel As New System.Windows.Forms.Label
+    Friend WithEvents _subtitleLabel As New System.Windows.Forms.Label
+    Friend WithEvents _helpLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _contactLabel As New System.Windows.Forms.Label
+    Friend WithEvents _codeCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _descriptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _statusLabel As New System.Windows.Forms.Label
+    Friend WithEvents _dateLabel As New System.Windows.Forms.Label
+    Friend WithEvents _codeLabel As New System.Windows.Forms.Label
+    Friend WithEvents _nameLabel As New System.Windows.Forms.Label
+    Friend WithEvents _addressLabel As New System.Windows.Forms.Label
+    Friend WithEvents _rateLabel As New System.Windows.Forms.Label
+    Friend WithEvents _emailLabel As New System.Windows.Forms.Label
+    Friend WithEvents _cityLabel As New System.Windows.Forms.Label
+    Friend WithEvents _stateLabel As New System.Windows.Forms.Label
+    Friend WithEvents _supportLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _sectorLabel As New System.Windows.Forms.Label
+    Friend WithEvents _quantityLabel As New System.Windows.Forms.Label
+    Friend WithEvents _termsLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _notesTab As New System.Windows.Forms.TabPage
+    Friend WithEvents _notesLayout As New System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents _secondNotesGroup As New System.Windows.Forms.GroupBox
+    Friend WithEvents _secondNotesInput As New System.Windows.Forms.TextBox
+    Friend WithEvents _secondNotesLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _firstNotesGroup As New System.Windows.Forms.GroupBox
+    Friend WithEvents _firstNotesInput As New System.Windows.Forms.TextBox
+    Friend WithEvents _firstNotesLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _dataTab As New System.Windows.Forms.TabPage
+    Friend WithEvents _inactiveCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _exactMatchCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _codeInput As New System.Windows.Forms.TextBox
+    Friend WithEvents _filterInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _nameInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _quickFindButton As New NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _searchCodeInput As New System.Windows.Forms.TextBox
+    Friend WithEvents _typeCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents _valueInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _delayedSearchInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _delayedFilterInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _delayedCodeInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraInputOne As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraInputTwo As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraInputThree As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraInputFour As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraInputFive As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraInputSix As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraTextSeven As New System.Windows.Forms.TextBox
+    Friend WithEvents _statusCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents _notesInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _buttonsGroup As New System.Windows.Forms.GroupBox
+    Friend WithEvents _resultGrid As New NORRARA.Visual.FlexGrid
+    Friend WithEvents _recordCountLabel As New System.Windows.Forms.Label
+    Friend WithEvents _pageLabel As New System.Windows.Forms.Label
+    Friend WithEvents _nameCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _emptyHintLabel As New System.Windows.Forms.Label
+    Friend WithEvents _manualLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _warningLabel As New System.Windows.Forms.Label
+    Friend WithEvents _footerLabel As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel2 As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel3 As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel4 As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel5 As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel6 As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel7 As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel8 As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel9 As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel10 As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel11 As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel12 As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel13 As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel14 As New System.Windows.Forms.Label
+    Friend WithEvents _infoLabel15 As New System.Windows.Forms.Label
+    Friend WithEvents _resultGroup As New System.Windows.Forms.GroupBox
+    Friend WithEvents _actionTab As New System.Windows.Forms.TabPage
+    Friend WithEvents _actionGroup As New System.Windows.Forms.GroupBox
+    Friend WithEvents _activeCheckBox2 As New NORRARA.Visual.CheckBox
+    Friend WithEvents _inputTextBox1 As New System.Windows.Forms.TextBox
+    Friend WithEvents _inputTextBox2 As New System.Windows.Forms.TextBox
+    Friend WithEvents _inputTextBox3 As New System.Windows.Forms.TextBox
+    Friend WithEvents _inputTextBox4 As New System.Windows.Forms.TextBox
+    Friend WithEvents _inputTextBox5 As New System.Windows.Forms.TextBox
+    Friend WithEvents _inputTextBox6 As New System.Windows.Forms.TextBox
+    Friend WithEvents _inputTextBox7 As New System.Windows.Forms.TextBox
+    Friend WithEvents _inputTextBox8 As New System.Windows.Forms.TextBox
+    Friend WithEvents _inputTextBox9 As New System.Windows.Forms.TextBox
+    Friend WithEvents _inputTextBox10 As New System.Windows.Forms.TextBox
+    Friend WithEvents _inputTextBox11 As New System.Windows.Forms.TextBox
+    Friend WithEvents _inputTextBox12 As New System.Windows.Forms.TextBox
+    Friend WithEvents _captionLabel1 As New System.Windows.Forms.Label
+    Friend WithEvents _captionLabel2 As New System.Windows.Forms.Label
+    Friend WithEvents _captionLabel3 As New System.Windows.Forms.Label
+    Friend WithEvents _captionLabel4 As New System.Windows.Forms.Label
+    Friend WithEvents _captionLabel5 As New System.Windows.Forms.Label
+    Friend WithEvents _linkLabel1 As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _captionLabel6 As New System.Windows.Forms.Label
+    Friend WithEvents _captionLabel7 As New System.Windows.Forms.Label
+    Friend WithEvents _captionLabel8 As New System.Windows.Forms.Label
+    Friend WithEvents _captionLabel9 As New System.Windows.Forms.Label
+    Friend WithEvents _captionLabel10 As New System.Windows.Forms.Label
+    Friend WithEvents _datePicker As New System.Windows.Forms.DateTimePicker
+    Friend WithEvents _titleLabel As New System.Windows.Forms.Label
+    Friend WithEvents _alertGroup As New System.Windows.Forms.GroupBox
+    Friend WithEvents _captionLabel11 As New System.Windows.Forms.Label
+    Friend WithEvents _linkLabel2 As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _captionLabel12 As New System.Windows.Forms.Label
+    Friend WithEvents _linkLabel3 As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _linkLabel4 As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _captionLabel13 As New System.Windows.Forms.Label
+    Friend WithEvents _captionLabel14 As New System.Windows.Forms.Label
+    Friend WithEvents _grossTotalInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _deductionTotalInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _recordCodeInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _detailsGroup As New System.Windows.Forms.GroupBox
+    Friend WithEvents _scheduleIdTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _notesTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _referenceTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _referenceGrid As New NORRARA.Visual.FlexGrid
+    Friend WithEvents _carrierNameTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _vehiclePlateTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _vehicleStateTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _speciesTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _volumesTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _numberingTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _freightModeCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents _netWeightTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _ipiBaseTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _stTotalTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _paymentNoteTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _authorizationStatusTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _protocolTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _operationModeInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _typeCodeInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _lookupCodeInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _lookupNameInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _totalInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _firstTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _secondTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _requiredCodeInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _requiredCodeLabel As New System.Windows.Forms.Label
+    Friend WithEvents _textBox8AB As New NORRARA.Visual.TextBox
+    Friend WithEvents _orderFlagCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _txtCodSup As New NORRARA.Visual.TextBox
+    Friend WithEvents _auxField01 As New NORRARA.Visual.TextBox
+    Friend WithEvents _auxField02 As New NORRARA.Visual.TextBox
+    Friend WithEvents _auxField03 As New NORRARA.Visual.TextBox
+    Friend WithEvents _auxField04 As New NORRARA.Visual.TextBox
+    Friend WithEvents _auxField05 As New NORRARA.Visual.TextBox
+    Friend WithEvents _auxField06 As New NORRARA.Visual.TextBox
+    Friend WithEvents _auxField07 As New NORRARA.Visual.TextBox
+    Friend WithEvents _auxField08 As New NORRARA.Visual.TextBox
+    Friend WithEvents _auxField09 As New NORRARA.Visual.TextBox
+    Friend WithEvents _auxField10 As New NORRARA.Visual.TextBox
+    Friend WithEvents _auxField11 As New NORRARA.Visual.TextBox
+    Friend WithEvents _auxField12 As New NORRARA.Visual.TextBox
+    Friend WithEvents _groupBox9 As New System.Windows.Forms.GroupBox
+    Friend WithEvents _iconPicture1 As New System.Windows.Forms.PictureBox
+    Friend WithEvents _iconPicture2 As New System.Windows.Forms.PictureBox
+    Friend WithEvents _accountingLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _accountingInput As New NORRARA.Visual.TextBox
+    Friend WithEvents _accountingLookupButton As New NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _accountingLabel As New System.Windows.Forms.Label
+    Friend WithEvents _sourceTableCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents _auxGrid As New NORRARA.Visual.FlexGrid
+    Friend WithEvents _extraInputSeven As New NORRARA.Visual.TextBox
+    Friend WithEvents _regionTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _descriptionBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _amountBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _detailTextBox3 As New NORRARA.Visual.TextBox
+    Friend WithEvents _defaultCodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _secondaryCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents _detailTextBox4 As New NORRARA.Visual.TextBox
+    Friend WithEvents _detailTextBox5 As New NORRARA.Visual.TextBox
+    Friend WithEvents _detailTextBox6 As New NORRARA.Visual.TextBox
+    Friend WithEvents _detailTextBox7 As New NORRARA.Visual.TextBox
+    Friend WithEvents _detailTextBox8 As New NORRARA.Visual.TextBox
+    Friend WithEvents _detailTextBox9 As New NORRARA.Visual.TextBox
+    Friend WithEvents _minutesTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _detailTextBox10 As New NORRARA.Visual.TextBox
+    Friend WithEvents _linkedRecordCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _detailTextBox1 As New NORRARA.Visual.TextBox
+    Friend WithEvents _detailTextBox2 As New NORRARA.Visual.TextBox
+    Friend WithEvents _codeDescriptionTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _substitutionGrid As New NORRARA.Visual.FlexGrid
+    Friend WithEvents _loadingPanel As New System.Windows.Forms.Panel
+    Friend WithEvents _contactCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _contactCodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _contactNameTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _contactAddressTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _contactCountryTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _numericTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _sequenceTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _statusTextBox As New NORRARA.Visual.TextBox
 
     Friend Function GetActiveCheckBox() As NORRARA.Visual.CheckBox
         Return _activeCheckBox

@@ -36,7 +36,7 @@ Partial Class MovementForm
         Me.LockButton = New NORRARA.Visual.ButtonBloquear()
         Me.StatusFlag = New NORRARA.Visual.InfoFlag()
         Me.NotesBox = New System.Windows.Forms.TextBox()
-        Me.DescriptionBox = New System.Windows.Forms.TextBox()
+        Me.DescriptionBox = New NORRARA.Visual.TextBox()
         Me.HintLabel = New System.Windows.Forms.Label()
         Me.MonthLabel = New System.Windows.Forms.Label()
         Me.NotesLabel = New System.Windows.Forms.Label()
@@ -299,7 +299,7 @@ Partial Class MovementForm
     Friend WithEvents StatusFlag As NORRARA.Visual.InfoFlag
     Friend WithEvents ButtonPanel As System.Windows.Forms.GroupBox
     Friend WithEvents NotesBox As System.Windows.Forms.TextBox
-    Friend WithEvents DescriptionBox As System.Windows.Forms.TextBox
+    Friend WithEvents DescriptionBox As NORRARA.Visual.TextBox
     Friend WithEvents HintLabel As System.Windows.Forms.Label
     Friend WithEvents MonthLabel As System.Windows.Forms.Label
     Friend WithEvents NotesLabel As System.Windows.Forms.Label

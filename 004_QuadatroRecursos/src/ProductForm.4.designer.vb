@@ -129,9 +129,9 @@ Partial Public NotInheritable Class ProductForm
         Me.OwnerLink = New System.Windows.Forms.LinkLabel
         Me.SupplierLink = New NORRARA.Visual.LinkLabel
         Me.HelpButton = New System.Windows.Forms.Button
-        Me.CodeBox = New System.Windows.Forms.TextBox
+        Me.CodeBox = New NORRARA.Visual.TextBox
         Me.CodeLookupButton = New NORRARA.Visual.ButtonPesqRapida
-        Me.DescriptionBox = New System.Windows.Forms.TextBox
+        Me.DescriptionBox = New NORRARA.Visual.TextBox
         Me.DescriptionLookupButton = New NORRARA.Visual.ButtonPesqRapida
         Me.StatusCombo = New System.Windows.Forms.ComboBox
         Me.ActiveCheck = New NORRARA.Visual.CheckBox
@@ -150,7 +150,7 @@ Partial Public NotInheritable Class ProductForm
         Me.EmailBox = New System.Windows.Forms.TextBox
         Me.DetailsTab = New System.Windows.Forms.TabPage
         Me.ContactGroup = New System.Windows.Forms.GroupBox
-        Me.OwnerBox = New System.Windows.Forms.TextBox
+        Me.OwnerBox = New NORRARA.Visual.TextBox
         Me.StatusCombo2 = New System.Windows.Forms.ComboBox
         Me.StatusLabel = New System.Windows.Forms.Label
         Me.StatusBox = New System.Windows.Forms.TextBox

@@ -1,36 +1,38 @@
 ' Controls and accessors of ProductForm that its code names and no designer declared (group 4).
+' Controls no designer creates are created here (not placed on the form), so the code that
+' reads them finds a control.
 ' Accessor pairs: each Set/Get name the designer uses is joined to the control it creates
 ' (creation order = order of the designer's property blocks).
 Partial Public Class ProductForm
 
-    Friend WithEvents _operationBox As NORRARA.Visual.TextBox
-    Friend WithEvents _surchargeCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _rangeLabel As System.Windows.Forms.Label
-    Friend WithEvents _promotionCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _terminalCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _subgroupCodeBox As NORRARA.Visual.TextBox
-    Friend WithEvents _marginBox As NORRARA.Visual.TextBox
-    Friend WithEvents _stockLevelBox As NORRARA.Visual.TextBox
-    Friend WithEvents _dailyControlCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _descriptionLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _complementBox As NORRARA.Visual.TextBox
-    Friend WithEvents _secondaryCodeBox As NORRARA.Visual.TextBox
-    Friend WithEvents _noteLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _extraInfoBox As NORRARA.Visual.TextBox
-    Friend WithEvents _imageViewButton As System.Windows.Forms.Button
-    Friend WithEvents _allImagesLabel As System.Windows.Forms.Label
-    Friend WithEvents _baseTotalBox As NORRARA.Visual.TextBox
-    Friend WithEvents _primaryOptionCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _weightPricingCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _costBox As NORRARA.Visual.TextBox
-    Friend WithEvents _sequenceBox As NORRARA.Visual.TextBox
-    Friend WithEvents _stockCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _printCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _familyCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents _orderMultipleBox As NORRARA.Visual.TextBox
-    Friend WithEvents _widthBox As NORRARA.Visual.TextBox
-    Friend WithEvents _weightCostBox As NORRARA.Visual.TextBox
-    Friend WithEvents _weightPriceBox As NORRARA.Visual.TextBox
+    Friend WithEvents _operationBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _surchargeCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _rangeLabel As New System.Windows.Forms.Label
+    Friend WithEvents _promotionCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _terminalCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _subgroupCodeBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _marginBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _stockLevelBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _dailyControlCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _descriptionLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _complementBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _secondaryCodeBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _noteLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _extraInfoBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _imageViewButton As New System.Windows.Forms.Button
+    Friend WithEvents _allImagesLabel As New System.Windows.Forms.Label
+    Friend WithEvents _baseTotalBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _primaryOptionCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _weightPricingCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _costBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _sequenceBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _stockCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _printCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _familyCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents _orderMultipleBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _widthBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _weightCostBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _weightPriceBox As New NORRARA.Visual.TextBox
 
     Friend Function GetCheckBox58() As NORRARA.Visual.CheckBox
         Return CheckBox58

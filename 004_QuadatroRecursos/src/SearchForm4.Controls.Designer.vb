@@ -1,149 +1,151 @@
 ' Controls and accessors of SearchForm4 that its code names and no designer declared (group 4).
+' Controls no designer creates are created here (not placed on the form), so the code that
+' reads them finds a control.
 ' Accessor pairs: each Set/Get name the designer uses is joined to the control it creates
 ' (creation order = order of the designer's property blocks).
 Partial Public Class SearchForm4
 
-    Friend WithEvents _subjectTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _cbDivTipoImovel As System.Windows.Forms.ComboBox
-    Friend WithEvents _txtDivTotCotaCaixaDagua As NORRARA.Visual.TextBox
-    Friend WithEvents _ibgeCodeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _additionalTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _priceTableComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _serviceTypeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _filterComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _codeLookupTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _dtDataV As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _originTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _autoFillCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _codeSelector As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox1 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox2 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox3 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox4 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox5 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox6 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox7 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox8 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox9 As NORRARA.Visual.TextBox
-    Friend WithEvents _freightTypeCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents _deliveryDatePicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _fieldTextBox10 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox11 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox19 As NORRARA.Visual.TextBox
-    Friend WithEvents _panelToggleCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _fieldTextBox12 As NORRARA.Visual.TextBox
-    Friend WithEvents _optionCheck1 As NORRARA.Visual.CheckBox
-    Friend WithEvents _blankEntryCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _dateEnabledCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _nameTextBox2 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox13 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox14 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox15 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox16 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox17 As NORRARA.Visual.TextBox
-    Friend WithEvents _fieldTextBox18 As NORRARA.Visual.TextBox
-    Friend WithEvents _seriesCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents _seriesCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _kindTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _clearControlButton As System.Windows.Forms.Button
-    Friend WithEvents _typeIcon As System.Windows.Forms.PictureBox
-    Friend WithEvents _subTypeCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents _subTypeLabel As System.Windows.Forms.Label
-    Friend WithEvents _disabledTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _districtTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _statusTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _accountTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _kindLabel As System.Windows.Forms.Label
-    Friend WithEvents _personTypeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _registrationTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _relatedNameTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _operationCodeBox As NORRARA.Visual.TextBox
-    Friend WithEvents _promoMarkupBox As NORRARA.Visual.TextBox
-    Friend WithEvents _surchargeCodeBox As NORRARA.Visual.TextBox
-    Friend WithEvents _extraChargeBox As NORRARA.Visual.TextBox
-    Friend WithEvents _otherDiscountsBox As NORRARA.Visual.TextBox
-    Friend WithEvents _discountTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _cashTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _targetCodeBox As NORRARA.Visual.TextBox
-    Friend WithEvents _planTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _scheduleCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _groupCodeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _categoryTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _typeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _ckCalculosImportacao As NORRARA.Visual.CheckBox
-    Friend WithEvents _cbPrecoCompra As System.Windows.Forms.ComboBox
-    Friend WithEvents _txtNumeroDI As NORRARA.Visual.TextBox
-    Friend WithEvents _stateCodeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _operationTypeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _checkBoxSales As NORRARA.Visual.CheckBox
-    Friend WithEvents _checkBoxCosts As NORRARA.Visual.CheckBox
-    Friend WithEvents _checkBoxTaxes As NORRARA.Visual.CheckBox
-    Friend WithEvents _checkBoxStock As NORRARA.Visual.CheckBox
-    Friend WithEvents _checkBoxBalance As NORRARA.Visual.CheckBox
-    Friend WithEvents _checkBoxDate As NORRARA.Visual.CheckBox
-    Friend WithEvents _branchTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _parentKeyTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _itemsCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _documentTypeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _compactCodeBox As NORRARA.Visual.TextBox
-    Friend WithEvents _pn_Acao As NORRARA.Visual.TextBox
-    Friend WithEvents _extraChargeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _freightTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _operationTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _calculateButton As System.Windows.Forms.Button
-    Friend WithEvents _discountCodeBox As NORRARA.Visual.TextBox
-    Friend WithEvents _discountValueBox As NORRARA.Visual.TextBox
-    Friend WithEvents _labelOrder As NORRARA.Visual.TextBox
-    Friend WithEvents _linkModeCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _cityNameTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _stateTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _postalCodeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _receiverNameTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _cfopTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _transportTextBox1 As NORRARA.Visual.TextBox
-    Friend WithEvents _carrierDocumentTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _transportTextBox2 As NORRARA.Visual.TextBox
-    Friend WithEvents _transportTextBox3 As NORRARA.Visual.TextBox
-    Friend WithEvents _transportTextBox4 As NORRARA.Visual.TextBox
-    Friend WithEvents _otherCostsTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _icmsTaxTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _invoiceNumberTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _cboFormPag As NORRARA.Visual.TextBox
-    Friend WithEvents _chkDivTot As NORRARA.Visual.CheckBox
-    Friend WithEvents _reserveCodeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _closedCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _baseCodeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _commentsTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _extraPercentTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _dateKeyTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _sequenceTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _useDateCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _comboKind As System.Windows.Forms.ComboBox
-    Friend WithEvents _comboDateType As System.Windows.Forms.ComboBox
-    Friend WithEvents _valueLookupButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _supportLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _notesLookupButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _searchClearLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _extraValueTextBox1 As NORRARA.Visual.TextBox
-    Friend WithEvents _extraValueTextBox2 As NORRARA.Visual.TextBox
-    Friend WithEvents _extraValueTextBox3 As NORRARA.Visual.TextBox
-    Friend WithEvents _extraValueTextBox4 As NORRARA.Visual.TextBox
-    Friend WithEvents _browseButton As System.Windows.Forms.Button
-    Friend WithEvents _browseTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _codeLookupButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _salesColumnsCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _costColumnsCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _balanceColumnsCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents _countryNameTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _keepValueCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _tbValorPAGO As NORRARA.Visual.TextBox
-    Friend WithEvents _tbNFiscalControle As NORRARA.Visual.TextBox
-    Friend WithEvents _tbNFiscalCPFCNPJ As NORRARA.Visual.TextBox
-    Friend WithEvents _lbSelecionarPF As NORRARA.Visual.TextBox
-    Friend WithEvents _cbNotaFiscal As NORRARA.Visual.CheckBox
-    Friend WithEvents _compactLimitBox As NORRARA.Visual.TextBox
-    Friend WithEvents _typeCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents _tbValorPgtoTerceiros As NORRARA.Visual.TextBox
+    Friend WithEvents _subjectTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _cbDivTipoImovel As New System.Windows.Forms.ComboBox
+    Friend WithEvents _txtDivTotCotaCaixaDagua As New NORRARA.Visual.TextBox
+    Friend WithEvents _ibgeCodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _additionalTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _priceTableComboBox As New System.Windows.Forms.ComboBox
+    Friend WithEvents _serviceTypeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _filterComboBox As New System.Windows.Forms.ComboBox
+    Friend WithEvents _codeLookupTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _dtDataV As New System.Windows.Forms.DateTimePicker
+    Friend WithEvents _originTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _autoFillCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _codeSelector As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox1 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox2 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox3 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox4 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox5 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox6 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox7 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox8 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox9 As New NORRARA.Visual.TextBox
+    Friend WithEvents _freightTypeCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents _deliveryDatePicker As New System.Windows.Forms.DateTimePicker
+    Friend WithEvents _fieldTextBox10 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox11 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox19 As New NORRARA.Visual.TextBox
+    Friend WithEvents _panelToggleCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _fieldTextBox12 As New NORRARA.Visual.TextBox
+    Friend WithEvents _optionCheck1 As New NORRARA.Visual.CheckBox
+    Friend WithEvents _blankEntryCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _dateEnabledCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _nameTextBox2 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox13 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox14 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox15 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox16 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox17 As New NORRARA.Visual.TextBox
+    Friend WithEvents _fieldTextBox18 As New NORRARA.Visual.TextBox
+    Friend WithEvents _seriesCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents _seriesCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _kindTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _clearControlButton As New System.Windows.Forms.Button
+    Friend WithEvents _typeIcon As New System.Windows.Forms.PictureBox
+    Friend WithEvents _subTypeCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents _subTypeLabel As New System.Windows.Forms.Label
+    Friend WithEvents _disabledTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _districtTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _statusTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _accountTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _kindLabel As New System.Windows.Forms.Label
+    Friend WithEvents _personTypeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _registrationTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _relatedNameTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _operationCodeBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _promoMarkupBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _surchargeCodeBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraChargeBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _otherDiscountsBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _discountTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _cashTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _targetCodeBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _planTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _scheduleCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _groupCodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _categoryTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _typeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _ckCalculosImportacao As New NORRARA.Visual.CheckBox
+    Friend WithEvents _cbPrecoCompra As New System.Windows.Forms.ComboBox
+    Friend WithEvents _txtNumeroDI As New NORRARA.Visual.TextBox
+    Friend WithEvents _stateCodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _operationTypeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _checkBoxSales As New NORRARA.Visual.CheckBox
+    Friend WithEvents _checkBoxCosts As New NORRARA.Visual.CheckBox
+    Friend WithEvents _checkBoxTaxes As New NORRARA.Visual.CheckBox
+    Friend WithEvents _checkBoxStock As New NORRARA.Visual.CheckBox
+    Friend WithEvents _checkBoxBalance As New NORRARA.Visual.CheckBox
+    Friend WithEvents _checkBoxDate As New NORRARA.Visual.CheckBox
+    Friend WithEvents _branchTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _parentKeyTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _itemsCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _documentTypeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _compactCodeBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _pn_Acao As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraChargeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _freightTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _operationTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _calculateButton As New System.Windows.Forms.Button
+    Friend WithEvents _discountCodeBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _discountValueBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _labelOrder As New NORRARA.Visual.TextBox
+    Friend WithEvents _linkModeCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _cityNameTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _stateTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _postalCodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _receiverNameTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _cfopTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _transportTextBox1 As New NORRARA.Visual.TextBox
+    Friend WithEvents _carrierDocumentTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _transportTextBox2 As New NORRARA.Visual.TextBox
+    Friend WithEvents _transportTextBox3 As New NORRARA.Visual.TextBox
+    Friend WithEvents _transportTextBox4 As New NORRARA.Visual.TextBox
+    Friend WithEvents _otherCostsTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _icmsTaxTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _invoiceNumberTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _cboFormPag As New NORRARA.Visual.TextBox
+    Friend WithEvents _chkDivTot As New NORRARA.Visual.CheckBox
+    Friend WithEvents _reserveCodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _closedCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _baseCodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _commentsTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraPercentTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _dateKeyTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _sequenceTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _useDateCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _comboKind As New System.Windows.Forms.ComboBox
+    Friend WithEvents _comboDateType As New System.Windows.Forms.ComboBox
+    Friend WithEvents _valueLookupButton As New NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _supportLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _notesLookupButton As New NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _searchClearLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _extraValueTextBox1 As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraValueTextBox2 As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraValueTextBox3 As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraValueTextBox4 As New NORRARA.Visual.TextBox
+    Friend WithEvents _browseButton As New System.Windows.Forms.Button
+    Friend WithEvents _browseTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _codeLookupButton As New NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _salesColumnsCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _costColumnsCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _balanceColumnsCheck As New NORRARA.Visual.CheckBox
+    Friend WithEvents _countryNameTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _keepValueCheckBox As New NORRARA.Visual.CheckBox
+    Friend WithEvents _tbValorPAGO As New NORRARA.Visual.TextBox
+    Friend WithEvents _tbNFiscalControle As New NORRARA.Visual.TextBox
+    Friend WithEvents _tbNFiscalCPFCNPJ As New NORRARA.Visual.TextBox
+    Friend WithEvents _lbSelecionarPF As New NORRARA.Visual.TextBox
+    Friend WithEvents _cbNotaFiscal As New NORRARA.Visual.CheckBox
+    Friend WithEvents _compactLimitBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _typeCombo As New System.Windows.Forms.ComboBox
+    Friend WithEvents _tbValorPgtoTerceiros As New NORRARA.Visual.TextBox
 
     Friend Property SubjectTextBox() As NORRARA.Visual.TextBox
         Get

@@ -1,165 +1,167 @@
 ' Controls and accessors of SelectionForm that its code names and no designer declared (group 4).
+' Controls no designer creates are created here (not placed on the form), so the code that
+' reads them finds a control.
 ' Accessor pairs: each Set/Get name the designer uses is joined to the control it creates
 ' (creation order = order of the designer's property blocks).
 Partial Public Class SelectionForm
 
-    Friend WithEvents _secondTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _actionButton As System.Windows.Forms.Button
-    Friend WithEvents _thirteenthLabel As System.Windows.Forms.Label
-    Friend WithEvents _fourteenthLabel As System.Windows.Forms.Label
-    Friend WithEvents _fifteenthLabel As System.Windows.Forms.Label
-    Friend WithEvents _secondSearchButton As System.Windows.Forms.Button
-    Friend WithEvents _searchButton As System.Windows.Forms.Button
-    Friend WithEvents _fourthActionButton As System.Windows.Forms.Button
-    Friend WithEvents _fromDatePicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _gridTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents _statusLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _remarksTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _valueTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _quickSearchButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _nameTextBox3 As System.Windows.Forms.TextBox
-    Friend WithEvents _noteLabel As System.Windows.Forms.Label
-    Friend WithEvents _identifierTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _infoTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _codeCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _summaryTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents _detailsGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents _quickSearchBox As NORRARA.Visual.TextBox
-    Friend WithEvents _detailDescriptionTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _thirdTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _fourthEditedTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _secondEditedTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _secondActionButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _fourthTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _thirdEditedTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _sixthEditedTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _fifthEditedTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _fifthTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _sixthTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _seventhTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _eighthTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _ninthTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _tenthTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _seventhEditedTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _twelfthEditedTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _eleventhTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _mainGrid As NORRARA.Visual.FlexGrid
-    Friend WithEvents _firstEditedTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _firstLabel As System.Windows.Forms.Label
-    Friend WithEvents _secondLabel As System.Windows.Forms.Label
-    Friend WithEvents _thirdLabel As System.Windows.Forms.Label
-    Friend WithEvents _fourthLabel As System.Windows.Forms.Label
-    Friend WithEvents _fifthLabel As System.Windows.Forms.Label
-    Friend WithEvents _sixthLabel As System.Windows.Forms.Label
-    Friend WithEvents _seventhLabel As System.Windows.Forms.Label
-    Friend WithEvents _eighthLabel As System.Windows.Forms.Label
-    Friend WithEvents _ninthLabel As System.Windows.Forms.Label
-    Friend WithEvents _tenthLabel As System.Windows.Forms.Label
-    Friend WithEvents _eleventhLabel As System.Windows.Forms.Label
-    Friend WithEvents _twelfthLabel As System.Windows.Forms.Label
-    Friend WithEvents _sixteenthLabel As System.Windows.Forms.Label
-    Friend WithEvents _secondTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents _seventeenthTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _notesTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents _thirdTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents _secondGrid As NORRARA.Visual.FlexGrid
-    Friend WithEvents _footerGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents _blockButton As NORRARA.Visual.ButtonBloquear
-    Friend WithEvents _titleLabel As System.Windows.Forms.Label
-    Friend WithEvents _fourthLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _secondHeaderLabel As System.Windows.Forms.Label
-    Friend WithEvents _thirdLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _thirdHeaderLabel As System.Windows.Forms.Label
-    Friend WithEvents _headerLabel As System.Windows.Forms.Label
-    Friend WithEvents _remarksLabel As System.Windows.Forms.Label
-    Friend WithEvents _contractTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _txtTotTxCaixaDagua As NORRARA.Visual.TextBox
-    Friend WithEvents _txtTotCotaGeral As NORRARA.Visual.TextBox
-    Friend WithEvents _txtTotPercentual As NORRARA.Visual.TextBox
-    Friend WithEvents _perVariavel As NORRARA.Visual.TextBox
-    Friend WithEvents _taxTotalTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _detailTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _regimeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _thirdInputBox As NORRARA.Visual.TextBox
-    Friend WithEvents _detailGrid As NORRARA.Visual.FlexGrid
-    Friend WithEvents _fourthInputBox As NORRARA.Visual.TextBox
-    Friend WithEvents _thirdLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _fourthCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _fifthCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _sixthCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _seventhCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _fourthLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _eighthCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _ninthCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _tenthCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _eleventhCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _twelfthCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _thirteenthCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _fourteenthCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _fifteenthCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _sixteenthCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _fifthTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents _resultsTab As System.Windows.Forms.TabPage
-    Friend WithEvents _sixthTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents _fifthLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _firstCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _secondCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _thirdCaptionLabel As System.Windows.Forms.Label
-    Friend WithEvents _extraActionButton As System.Windows.Forms.Button
-    Friend WithEvents _codeInputBox As NORRARA.Visual.TextBox
-    Friend WithEvents _lookupResultTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _numberInputBox As NORRARA.Visual.TextBox
-    Friend WithEvents _secondLink As NORRARA.Visual.LinkLabel
-    Friend WithEvents _headerTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _secondHeaderTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _thirdHeaderTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _secondLookupResultTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _thirdLookupResultTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _identifierInputBox As NORRARA.Visual.TextBox
-    Friend WithEvents _fourthTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents _summaryGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents _fourthLookupButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _emailInputBox As NORRARA.Visual.TextBox
-    Friend WithEvents _websiteInputBox As NORRARA.Visual.TextBox
-    Friend WithEvents _fifthLookupButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _contactInputBox As NORRARA.Visual.TextBox
-    Friend WithEvents _infoInputBox As NORRARA.Visual.TextBox
-    Friend WithEvents _detailDescriptionInputBox As NORRARA.Visual.TextBox
-    Friend WithEvents _secondInputBox As NORRARA.Visual.TextBox
-    Friend WithEvents _txtTipo As NORRARA.Visual.TextBox
-    Friend WithEvents _btnInserirPropriedade As NORRARA.Visual.TextBox
-    Friend WithEvents _quantityTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _stateTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _additionalTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _alternateTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _descriptionTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _companyTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _itemsTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents _expectedDatePicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _modelTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _partsValueTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _defectTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _servicesValueTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _discountTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _freightTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _weightTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _firstAmountTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _secondAmountTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _thirdAmountTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _extraTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _remarksLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _imageButton As System.Windows.Forms.PictureBox
-    Friend WithEvents _serviceCodeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _phoneTypeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _discountValueTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _unitTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _rateTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _shortNameTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _amountTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _regionTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _userCodeTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _userNameTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents ___neecc064bfab6c6950027c123 As NORRARA.Visual.TextBox
+    Friend WithEvents _secondTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _actionButton As New System.Windows.Forms.Button
+    Friend WithEvents _thirteenthLabel As New System.Windows.Forms.Label
+    Friend WithEvents _fourteenthLabel As New System.Windows.Forms.Label
+    Friend WithEvents _fifteenthLabel As New System.Windows.Forms.Label
+    Friend WithEvents _secondSearchButton As New System.Windows.Forms.Button
+    Friend WithEvents _searchButton As New System.Windows.Forms.Button
+    Friend WithEvents _fourthActionButton As New System.Windows.Forms.Button
+    Friend WithEvents _fromDatePicker As New System.Windows.Forms.DateTimePicker
+    Friend WithEvents _gridTabPage As New System.Windows.Forms.TabPage
+    Friend WithEvents _statusLinkLabel As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _remarksTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _valueTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _quickSearchButton As New NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _nameTextBox3 As New System.Windows.Forms.TextBox
+    Friend WithEvents _noteLabel As New System.Windows.Forms.Label
+    Friend WithEvents _identifierTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _infoTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _codeCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _summaryTabPage As New System.Windows.Forms.TabPage
+    Friend WithEvents _detailsGroupBox As New System.Windows.Forms.GroupBox
+    Friend WithEvents _quickSearchBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _detailDescriptionTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _thirdTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _fourthEditedTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _secondEditedTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _secondActionButton As New NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _fourthTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _thirdEditedTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _sixthEditedTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _fifthEditedTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _fifthTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _sixthTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _seventhTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _eighthTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _ninthTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _tenthTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _seventhEditedTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _twelfthEditedTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _eleventhTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _mainGrid As New NORRARA.Visual.FlexGrid
+    Friend WithEvents _firstEditedTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _firstLabel As New System.Windows.Forms.Label
+    Friend WithEvents _secondLabel As New System.Windows.Forms.Label
+    Friend WithEvents _thirdLabel As New System.Windows.Forms.Label
+    Friend WithEvents _fourthLabel As New System.Windows.Forms.Label
+    Friend WithEvents _fifthLabel As New System.Windows.Forms.Label
+    Friend WithEvents _sixthLabel As New System.Windows.Forms.Label
+    Friend WithEvents _seventhLabel As New System.Windows.Forms.Label
+    Friend WithEvents _eighthLabel As New System.Windows.Forms.Label
+    Friend WithEvents _ninthLabel As New System.Windows.Forms.Label
+    Friend WithEvents _tenthLabel As New System.Windows.Forms.Label
+    Friend WithEvents _eleventhLabel As New System.Windows.Forms.Label
+    Friend WithEvents _twelfthLabel As New System.Windows.Forms.Label
+    Friend WithEvents _sixteenthLabel As New System.Windows.Forms.Label
+    Friend WithEvents _secondTabPage As New System.Windows.Forms.TabPage
+    Friend WithEvents _seventeenthTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _notesTabPage As New System.Windows.Forms.TabPage
+    Friend WithEvents _thirdTabPage As New System.Windows.Forms.TabPage
+    Friend WithEvents _secondGrid As New NORRARA.Visual.FlexGrid
+    Friend WithEvents _footerGroupBox As New System.Windows.Forms.GroupBox
+    Friend WithEvents _blockButton As New NORRARA.Visual.ButtonBloquear
+    Friend WithEvents _titleLabel As New System.Windows.Forms.Label
+    Friend WithEvents _fourthLinkLabel As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _secondHeaderLabel As New System.Windows.Forms.Label
+    Friend WithEvents _thirdLinkLabel As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _thirdHeaderLabel As New System.Windows.Forms.Label
+    Friend WithEvents _headerLabel As New System.Windows.Forms.Label
+    Friend WithEvents _remarksLabel As New System.Windows.Forms.Label
+    Friend WithEvents _contractTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _txtTotTxCaixaDagua As New NORRARA.Visual.TextBox
+    Friend WithEvents _txtTotCotaGeral As New NORRARA.Visual.TextBox
+    Friend WithEvents _txtTotPercentual As New NORRARA.Visual.TextBox
+    Friend WithEvents _perVariavel As New NORRARA.Visual.TextBox
+    Friend WithEvents _taxTotalTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _detailTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _regimeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _thirdInputBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _detailGrid As New NORRARA.Visual.FlexGrid
+    Friend WithEvents _fourthInputBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _thirdLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _fourthCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _fifthCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _sixthCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _seventhCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _fourthLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _eighthCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _ninthCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _tenthCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _eleventhCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _twelfthCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _thirteenthCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _fourteenthCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _fifteenthCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _sixteenthCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _fifthTabPage As New System.Windows.Forms.TabPage
+    Friend WithEvents _resultsTab As New System.Windows.Forms.TabPage
+    Friend WithEvents _sixthTabPage As New System.Windows.Forms.TabPage
+    Friend WithEvents _fifthLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _firstCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _secondCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _thirdCaptionLabel As New System.Windows.Forms.Label
+    Friend WithEvents _extraActionButton As New System.Windows.Forms.Button
+    Friend WithEvents _codeInputBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _lookupResultTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _numberInputBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _secondLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _headerTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _secondHeaderTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _thirdHeaderTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _secondLookupResultTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _thirdLookupResultTextBox As New System.Windows.Forms.TextBox
+    Friend WithEvents _identifierInputBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _fourthTabPage As New System.Windows.Forms.TabPage
+    Friend WithEvents _summaryGroupBox As New System.Windows.Forms.GroupBox
+    Friend WithEvents _fourthLookupButton As New NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _emailInputBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _websiteInputBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _fifthLookupButton As New NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents _contactInputBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _infoInputBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _detailDescriptionInputBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _secondInputBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _txtTipo As New NORRARA.Visual.TextBox
+    Friend WithEvents _btnInserirPropriedade As New NORRARA.Visual.TextBox
+    Friend WithEvents _quantityTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _stateTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _additionalTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _alternateTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _descriptionTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _companyTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _itemsTabPage As New System.Windows.Forms.TabPage
+    Friend WithEvents _expectedDatePicker As New System.Windows.Forms.DateTimePicker
+    Friend WithEvents _modelTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _partsValueTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _defectTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _servicesValueTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _discountTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _freightTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _weightTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _firstAmountTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _secondAmountTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _thirdAmountTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _extraTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _remarksLinkLabel As New NORRARA.Visual.LinkLabel
+    Friend WithEvents _imageButton As New System.Windows.Forms.PictureBox
+    Friend WithEvents _serviceCodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _phoneTypeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _discountValueTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _unitTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _rateTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _shortNameTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _amountTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _regionTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _userCodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents _userNameTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents ___neecc064bfab6c6950027c123 As New NORRARA.Visual.TextBox
 
     Friend Function GetZipLabel() As System.Windows.Forms.Label
         Return _zipLabel

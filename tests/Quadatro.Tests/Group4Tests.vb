@@ -1,0 +1,216 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Quadatro.Recursos
+
+''' <summary>
+''' 004 group 4 (stock, products and item selection), through the program's own classes. The
+''' tests begin behind the licence check (its stand-in always refuses): they set up what the login
+''' would have set (the session's database, a SQLite file made here, the company's stored values,
+''' the licence object with no licence restored and the user's profile). Where a hidden string
+''' (StringResources placeholder) stops a job, the test shows how far it got; the message boxes the
+''' program shows on the way are closed and kept (Caixas).
+''' </summary>
+Public Class Group4Tests
+
+    Private ReadOnly saida As Abstractions.ITestOutputHelper
+
+    Public Sub New(saida As Abstractions.ITestOutputHelper)
+        Me.saida = saida
+    End Sub
+
+    ''' <summary>The session as the login leaves it (database, stored values, licence, profile).</summary>
+    Private Shared Function AbrirSessao() As String
+        Dim arquivo As String = Path.Combine(Path.GetTempPath(), "g4-" & Guid.NewGuid().ToString("N") & ".db")
+        Dim db As New NORRARA.Dados.BaseDadosX()
+        Dim erros As String = ""
+        Assert.True(db.DBAbrir(arquivo, "", "", False, "", "", NORRARA.Dados.TiposDB.SqLite, False, True, "Latin1", False, erros), erros)
+        AppSession.SetDatabase(db)
+        Caixas(Sub()
+                   AppSession.CurrentState.FieldValues = New AddressProfile(db)
+                   AppSession.CurrentState.Issuer = New LicenseManager(db, AppSession.CurrentState.FieldValues)
+                   AppSession.CurrentState.Logger = New AccessProfile(db, "g4", UserRole.Dba)
+               End Sub)
+        Return arquivo
+    End Function
+
+    Private Shared Sub FecharSessao(arquivo As String)
+        AppSession.GetDatabase.DBFechar()
+        AppSession.SetDatabase(Nothing)
+        AppSession.CurrentState.FieldValues = Nothing
+        AppSession.CurrentState.Issuer = Nothing
+        AppSession.CurrentState.Logger = Nothing
+        Try : File.Delete(arquivo) : Catch : End Try
+    End Sub
+
+    ''' <summary>
+    ''' The licence the login restores, with the edition the catalog asks for the given screen
+    ''' (LicenseCatalog's entry of that name): the state RestoreLicence leaves after a licence of
+    ''' that edition was restored (the licence server's stand-in refuses every activation).
+    ''' </summary>
+    Private Shared Function Licenciar(chave As Integer) As NORRARA.Licencas.Lorrania.EdicoesQuadatro
+        Dim nome As String = StringResources.GetCachedString(chave)
+        Dim edicao As NORRARA.Licencas.Lorrania.EdicoesQuadatro = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Nenhuma
+        Dim catalogo As New LicenseCatalog()
+        Dim lista As FieldInfo = GetType(LicenseCatalog).GetField("_aplicacoes", BindingFlags.NonPublic Or BindingFlags.Instance)
+        For grupo As LicenseCatalog.ModuleKind = LicenseCatalog.ModuleKind.Serie To LicenseCatalog.ModuleKind.Financas - 1
+            Caixas(Sub() catalogo.Load(grupo, False))
+            Dim itens As IEnumerable = CType(lista.GetValue(catalogo), IEnumerable)
+            If itens Is Nothing Then Continue For
+            For Each item As Object In itens
+                If CStr(item.GetType().GetField("Name", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(item)) = nome Then
+                    edicao = CType(item.GetType().GetField("Edition", BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(item), NORRARA.Licencas.Lorrania.EdicoesQuadatro)
+                End If
+            Next
+        Next
+        Dim campo As FieldInfo = GetType(LicenseManager).GetField("BDL", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim licenca As NORRARA.Licencas.Lorrania.LicencasQuadatro = CType(campo.GetValue(AppSession.CurrentState.Issuer), NORRARA.Licencas.Lorrania.LicencasQuadatro)
+        licenca.Versao_Sistema = edicao
+        campo.SetValue(AppSession.CurrentState.Issuer, licenca)
+        Return edicao
+    End Function
+
+    Private Sub Mostra(vistas As List(Of String))
+        For Each v In vistas : saida.WriteLine("box: " & v) : Next
+    End Sub
+
+    ''' <summary>Runs a member of the program (also a private one) and gives back what it raised.</summary>
+    Private Shared Function Chama(alvo As Object, nome As String, ParamArray args() As Object) As Exception
+        Dim tipo As Type = If(TypeOf alvo Is Type, CType(alvo, Type), alvo.GetType())
+        Dim metodo As MethodInfo = tipo.GetMethods(BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static).First(Function(m) m.Name = nome AndAlso m.GetParameters().Length = args.Length)
+        Try
+            metodo.Invoke(If(TypeOf alvo Is Type, Nothing, alvo), args)
+            Return Nothing
+        Catch ex As TargetInvocationException
+            Return ex.InnerException
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Print labels to a file: LabelSheetGenerator lays the product's labels out on a PDF page
+    ''' (one per package in PerPackage mode).
+    ''' </summary>
+    <Fact>
+    Public Sub LabelSheetGenerator_ImprimeEtiquetasNumPdf()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim itens As New List(Of LabelSheetGenerator.LabelItem) From {
+                New LabelSheetGenerator.LabelItem With {.Code = "P001", .Description = "Parafuso 6mm", .Unit = "UN", .Quantity = 25, .PackSize = 10, .PartNumber = "PN-1", .Batch = "L1"},
+                New LabelSheetGenerator.LabelItem With {.Code = "P002", .Description = "Porca 6mm", .Unit = "UN", .Quantity = 5, .PackSize = 0}}
+            Dim pdf As String = Path.Combine(Path.GetTempPath(), "g4-etiquetas-" & Guid.NewGuid().ToString("N") & ".pdf")
+            Dim gerador As New LabelSheetGenerator("Empresa Teste")
+            Dim feito As Boolean = False
+            Mostra(Caixas(Sub() feito = gerador.GenerateLabels(10, "Produto", 1, "REF", "CAT", "Marca", "Modelo", "Azul", "M", "", itens, pdf, LabelSheetGenerator.LabelMode.PerPackage, False, False)))
+            saida.WriteLine("pdf " & pdf & " done " & feito)
+            Assert.True(feito)
+            Assert.True(File.Exists(pdf))
+            Assert.True(New FileInfo(pdf).Length > 500)
+            Try : File.Delete(pdf) : Catch : End Try
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>Open ProductForm and save a product.</summary>
+    <Fact>
+    Public Sub ProductForm_AbreEGravaUmProduto()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            saida.WriteLine("licensed edition " & Licenciar(1276646325).ToString())
+            Dim tela As ProductForm = Nothing
+            Dim erro As Exception = Nothing
+            Mostra(Caixas(Sub()
+                              tela = New ProductForm()
+                              erro = Chama(tela, "Initialize", False)
+                          End Sub))
+            saida.WriteLine("initialize: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message & erro.StackTrace))
+            tela.PhoneBox.Text = "P001"
+            tela.ZipBox.Text = "Parafuso 6mm"
+            tela.NoteBox.Text = "UN"
+            Mostra(Caixas(Sub() erro = Chama(tela, "ValidateAndSave", tela, EventArgs.Empty)))
+            saida.WriteLine("save: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message & erro.StackTrace))
+            tela.Dispose()
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>Search a product (ItemSearchForm: the query is built from the typed criteria).</summary>
+    <Fact>
+    Public Sub ItemSearchForm_PesquisaUmProduto()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim tela As ItemSearchForm = Nothing
+            Dim erro As Exception = Nothing
+            Mostra(Caixas(Sub()
+                              tela = New ItemSearchForm()
+                              erro = Chama(tela, "Initialize", False)
+                          End Sub))
+            saida.WriteLine("initialize: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message & erro.StackTrace))
+            tela.SearchTextBox.Text = "Parafuso"
+            Mostra(Caixas(Sub() erro = Chama(tela, "MontaRelatorio", False)))
+            saida.WriteLine("search: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message & erro.StackTrace))
+            Dim tela4 As SearchForm4 = Nothing
+            Mostra(Caixas(Sub()
+                              tela4 = New SearchForm4()
+                          End Sub))
+            saida.WriteLine("SearchForm4 built: " & (tela4 IsNot Nothing))
+            tela.Dispose()
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>Record a stock movement (MovementForm's save).</summary>
+    <Fact>
+    Public Sub MovementForm_GravaUmMovimento()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            saida.WriteLine("licensed edition " & Licenciar(1276644162).ToString())
+            Dim tela As MovementForm = Nothing
+            Dim erro As Exception = Nothing
+            Mostra(Caixas(Sub()
+                              tela = New MovementForm()
+                              erro = Chama(tela, "Initialize", False)
+                          End Sub))
+            saida.WriteLine("initialize: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message & erro.StackTrace))
+            tela.DescriptionBox.Text = "Entrada de estoque"
+            Mostra(Caixas(Sub() erro = Chama(tela, "SaveButton_Click", tela, EventArgs.Empty)))
+            saida.WriteLine("save: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message & erro.StackTrace))
+            tela.Dispose()
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>Recalculate prices (PriceRecalculator).</summary>
+    <Fact>
+    Public Sub PriceRecalculator_RecalculaPrecos()
+        Dim grupo As New PriceRecalculator.Group With {.Items = New List(Of PriceRecalculator.ItemLine) From {
+            New PriceRecalculator.ItemLine With {.Quantity = 2, .Amount = 10},
+            New PriceRecalculator.ItemLine With {.Quantity = 1, .Amount = 30}}}
+        Assert.Equal(40, grupo.CalculateItemAmount(grupo.Items(0), 100))
+        Assert.Equal(60, grupo.CalculateItemAmount(grupo.Items(1), 100))
+        Assert.Equal(75, New PriceRecalculator.GroupCollection().CalculateGroupAmount(grupo, 1.5))
+        Assert.Equal(12.5, New PriceRecalculator.PriceInfo With {.ComputedValue = 12.5, .Surcharge = 3}.CalculateFinalValue())
+        Assert.Equal(3, New PriceRecalculator.PriceInfo With {.ComputedValue = 12.5, .Surcharge = 3, .IsPromoted = True}.CalculateFinalValue())
+
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim mensagem As String = ""
+            Dim info As PriceRecalculator.PriceInfo = Nothing
+            Dim valor As Double = 0
+            Dim erro As Exception = Nothing
+            Mostra(Caixas(Sub()
+                              Try
+                                  valor = PriceRecalculator.CalculateItemValue("P001", mensagem, 1, info)
+                              Catch ex As Exception
+                                  erro = ex
+                              End Try
+                          End Sub))
+            saida.WriteLine("value " & valor & " message " & mensagem & If(erro Is Nothing, "", " error " & erro.ToString()))
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+End Class
