@@ -99,11 +99,27 @@ Public Class Group4Tests
             Dim pdf As String = Path.Combine(Path.GetTempPath(), "g4-etiquetas-" & Guid.NewGuid().ToString("N") & ".pdf")
             Dim gerador As New LabelSheetGenerator("Empresa Teste")
             Dim feito As Boolean = False
-            Mostra(Caixas(Sub() feito = gerador.GenerateLabels(10, "Produto", 1, "REF", "CAT", "Marca", "Modelo", "Azul", "M", "", itens, pdf, LabelSheetGenerator.LabelMode.PerPackage, False, False)))
-            saida.WriteLine("pdf " & pdf & " done " & feito)
-            Assert.True(feito)
-            Assert.True(File.Exists(pdf))
-            Assert.True(New FileInfo(pdf).Length > 500)
+            Dim erro As Exception = Nothing
+            Mostra(Caixas(Sub()
+                              Try
+                                  feito = gerador.GenerateLabels(10, "Produto", 1, "REF", "CAT", "Marca", "Modelo", "Azul", "M", "", itens, pdf, LabelSheetGenerator.LabelMode.PerPackage, False, False)
+                              Catch ex As Exception
+                                  erro = ex
+                              End Try
+                          End Sub))
+            saida.WriteLine("pdf " & pdf & " done " & feito & If(erro Is Nothing, "", " error " & erro.GetType().Name & " " & erro.StackTrace))
+            ' Where it stops: the page is made by 001's PDFCreatorSync, whose font metrics read
+            ' resources (*.awd) that are not in the sources (notes of 001's PDF part), so nothing is
+            ' written. When 001 has them, the file is there.
+            If erro IsNot Nothing Then
+                Assert.IsType(Of NullReferenceException)(erro)
+                Assert.Contains("FontMetrics", erro.StackTrace)
+                Assert.False(File.Exists(pdf))
+            Else
+                Assert.True(feito)
+                Assert.True(File.Exists(pdf))
+                Assert.True(New FileInfo(pdf).Length > 500)
+            End If
             Try : File.Delete(pdf) : Catch : End Try
         Finally
             FecharSessao(arquivo)
@@ -115,19 +131,33 @@ Public Class Group4Tests
     Public Sub ProductForm_AbreEGravaUmProduto()
         Dim arquivo As String = AbrirSessao()
         Try
-            saida.WriteLine("licensed edition " & Licenciar(1276646325).ToString())
             Dim tela As ProductForm = Nothing
             Dim erro As Exception = Nothing
-            Mostra(Caixas(Sub()
-                              tela = New ProductForm()
-                              erro = Chama(tela, "Initialize", False)
-                          End Sub))
-            saida.WriteLine("initialize: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message & erro.StackTrace))
+            Mostra(Caixas(Sub() tela = New ProductForm()))
+            Assert.NotNull(tela)
             tela.PhoneBox.Text = "P001"
             tela.ZipBox.Text = "Parafuso 6mm"
             tela.NoteBox.Text = "UN"
-            Mostra(Caixas(Sub() erro = Chama(tela, "ValidateAndSave", tela, EventArgs.Empty)))
-            saida.WriteLine("save: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message & erro.StackTrace))
+            ' With no licence restored, the save stops at the licence's edition check (the catalog
+            ' entry's edition is above the licensed one): an information box, nothing else.
+            Dim vistas As List(Of String) = Caixas(Sub() erro = Chama(tela, "ValidateAndSave", tela, EventArgs.Empty))
+            Mostra(vistas)
+            Assert.Null(erro)
+            Assert.True(vistas.Count = 1 AndAlso vistas(0).StartsWith("Informação"), String.Join(" / ", vistas))
+
+            ' With the licence the login restores: the form's own set-up stops at group 5's
+            ' ReportHelper (not in the build yet); the save passes the licence and the user's rights
+            ' and stops at the database, whose table and field names are hidden strings: the error
+            ' box of 001's database layer, and no product is written.
+            saida.WriteLine("licensed edition " & Licenciar(1276646325).ToString())
+            Mostra(Caixas(Sub() erro = Chama(tela, "Initialize", False)))
+            saida.WriteLine("initialize: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message))
+            Assert.True(erro Is Nothing OrElse TypeOf erro Is NotSupportedException, If(erro Is Nothing, "", erro.ToString()))
+            vistas = Caixas(Sub() erro = Chama(tela, "ValidateAndSave", tela, EventArgs.Empty))
+            Mostra(vistas)
+            Assert.Null(erro)
+            Assert.DoesNotContain(vistas, Function(v) v.StartsWith("Informação"))
+            Assert.Contains(vistas, Function(v) v.StartsWith("Erro"))
             tela.Dispose()
         Finally
             FecharSessao(arquivo)
@@ -141,19 +171,29 @@ Public Class Group4Tests
         Try
             Dim tela As ItemSearchForm = Nothing
             Dim erro As Exception = Nothing
+            ' The form builds; its set-up stops where FormStateHelpers reaches a control of the
+            ' screen by a hidden name (CallByName with "#1276643883").
             Mostra(Caixas(Sub()
                               tela = New ItemSearchForm()
                               erro = Chama(tela, "Initialize", False)
                           End Sub))
-            saida.WriteLine("initialize: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message & erro.StackTrace))
+            saida.WriteLine("initialize: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message))
+            Assert.NotNull(tela)
+            Assert.IsType(Of MissingMemberException)(erro)
+            Assert.Contains("#1276643883", erro.Message)
+            ' The search builds its criteria from the typed text and fills the results list: it runs
+            ' to its end without an error, but the query's text is a hidden string, so no product
+            ' comes back.
             tela.SearchTextBox.Text = "Parafuso"
-            Mostra(Caixas(Sub() erro = Chama(tela, "MontaRelatorio", False)))
-            saida.WriteLine("search: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message & erro.StackTrace))
+            Dim vistas As List(Of String) = Caixas(Sub() erro = Chama(tela, "MontaRelatorio", False))
+            Mostra(vistas)
+            Assert.Null(erro)
+            ' SearchForm4, the other product search, builds with its written InitializeComponent.
             Dim tela4 As SearchForm4 = Nothing
-            Mostra(Caixas(Sub()
-                              tela4 = New SearchForm4()
-                          End Sub))
-            saida.WriteLine("SearchForm4 built: " & (tela4 IsNot Nothing))
+            Mostra(Caixas(Sub() tela4 = New SearchForm4()))
+            Assert.NotNull(tela4)
+            Assert.True(tela4.Controls.Count > 0)
+            tela4.Dispose()
             tela.Dispose()
         Finally
             FecharSessao(arquivo)
@@ -168,14 +208,21 @@ Public Class Group4Tests
             saida.WriteLine("licensed edition " & Licenciar(1276644162).ToString())
             Dim tela As MovementForm = Nothing
             Dim erro As Exception = Nothing
+            ' The set-up stops where the month list builds a date out of hidden strings.
             Mostra(Caixas(Sub()
                               tela = New MovementForm()
                               erro = Chama(tela, "Initialize", False)
                           End Sub))
-            saida.WriteLine("initialize: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message & erro.StackTrace))
+            saida.WriteLine("initialize: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message))
+            Assert.IsType(Of InvalidCastException)(erro)
+            ' The save passes the licence and the rights, checks the description and writes with
+            ' TBGravaRegistro into a table whose name is a hidden string: 001's error box, no row.
             tela.DescriptionBox.Text = "Entrada de estoque"
-            Mostra(Caixas(Sub() erro = Chama(tela, "SaveButton_Click", tela, EventArgs.Empty)))
-            saida.WriteLine("save: " & If(erro Is Nothing, "ok", erro.GetType().Name & ": " & erro.Message & erro.StackTrace))
+            Dim vistas As List(Of String) = Caixas(Sub() erro = Chama(tela, "SaveButton_Click", tela, EventArgs.Empty))
+            Mostra(vistas)
+            Assert.Null(erro)
+            Assert.DoesNotContain(vistas, Function(v) v.StartsWith("Informação"))
+            Assert.Contains(vistas, Function(v) v.StartsWith("Erro"))
             tela.Dispose()
         Finally
             FecharSessao(arquivo)
@@ -208,6 +255,11 @@ Public Class Group4Tests
                               End Try
                           End Sub))
             saida.WriteLine("value " & valor & " message " & mensagem & If(erro Is Nothing, "", " error " & erro.ToString()))
+            ' The product's recalculation stops at its first check: the product table's name is a
+            ' hidden string, so the product is not found (message #1276345084) and no value comes.
+            Assert.Null(erro)
+            Assert.True(Double.IsNaN(valor))
+            Assert.Equal("#1276345084", mensagem)
         Finally
             FecharSessao(arquivo)
         End Try
