@@ -1,8 +1,8 @@
 ' SearchForm4 had designer declarations but no InitializeComponent (group 4): this one creates
 ' every control the declarations and the code name, puts the tab pages in the main tab control
 ' and the other controls in a scrolling panel on the first page, and wires the handlers whose
-' control the code shows (save, new, search, key preview). The original layout is not in the
-' sources.
+' control the code shows (keys, save, new, print, the search box's lookup). The original layout is
+' not in the sources; the other handlers of the pieces stay unwired (notes/g4.md).
 Partial Public Class SearchForm4
 
     <System.Diagnostics.DebuggerStepThrough()>
@@ -1761,6 +1761,14 @@ Partial Public Class SearchForm4
         fieldsPanel.Controls.Add(Me.labelHour)
         fieldsPanel.Controls.Add(Me.labelMinute)
         fieldsPanel.Controls.Add(Me.labelSeparator)
+        ' Handlers whose control the code shows (the form's keys, the grid's keys, the toolbar's
+        ' save/new/print, the search box's lookup button as Configura pairs them).
+        AddHandler Me.KeyDown, AddressOf Me.OnFormKeyDown
+        AddHandler Me.GridColumns.KeyDown, AddressOf Me.OnGridKeyDown
+        AddHandler Me.SaveButton.Click, AddressOf Me.SaveButtonClick
+        AddHandler Me.NewButton.Click, AddressOf Me.OnNewRecordClick
+        AddHandler Me.PrintButton.Click, AddressOf Me.OnPrintDirectClick
+        AddHandler Me.FastSearchButton.Click, AddressOf Me.OnSearchClick
         Me.KeyPreview = True
         Me.ClientSize = New System.Drawing.Size(900, 600)
         Me.Name = "SearchForm4"
