@@ -79,9 +79,6 @@ Partial Public NotInheritable Class FiscalTextWriter
 
     Public Enum ResponseEnvelope
         [None] = 0
-        ' Kinds ItemSelectionForm tests (group 4).
-        Custom = 1
-        ServiceInvoice = 2
     End Enum
 
     Public Enum ReportKind
