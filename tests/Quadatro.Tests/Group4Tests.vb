@@ -94,8 +94,8 @@ Public Class Group4Tests
         Dim arquivo As String = AbrirSessao()
         Try
             Dim itens As New List(Of LabelSheetGenerator.LabelItem) From {
-                New LabelSheetGenerator.LabelItem With {.Code = "P001", .Description = "Parafuso 6mm", .Unit = "UN", .Quantity = 25, .PackSize = 10, .PartNumber = "PN-1", .Batch = "L1"},
-                New LabelSheetGenerator.LabelItem With {.Code = "P002", .Description = "Porca 6mm", .Unit = "UN", .Quantity = 5, .PackSize = 0}}
+                New LabelSheetGenerator.LabelItem With {.Code = "P0001", .Description = "Parafuso 6mm", .Unit = "UN", .Quantity = 25, .PackSize = 10, .PartNumber = "PN-1", .Batch = "L1"},
+                New LabelSheetGenerator.LabelItem With {.Code = "P0002", .Description = "Porca 6mm", .Unit = "UN", .Quantity = 5, .PackSize = 0}}
             Dim pdf As String = Path.Combine(Path.GetTempPath(), "g4-etiquetas-" & Guid.NewGuid().ToString("N") & ".pdf")
             Dim gerador As New LabelSheetGenerator("Empresa Teste")
             Dim feito As Boolean = False
@@ -108,18 +108,11 @@ Public Class Group4Tests
                               End Try
                           End Sub))
             saida.WriteLine("pdf " & pdf & " done " & feito & If(erro Is Nothing, "", " error " & erro.GetType().Name & " " & erro.StackTrace))
-            ' Where it stops: the page is made by 001's PDFCreatorSync, whose font metrics read
-            ' resources (*.awd) that are not in the sources (notes of 001's PDF part), so nothing is
-            ' written. When 001 has them, the file is there.
-            If erro IsNot Nothing Then
-                Assert.IsType(Of NullReferenceException)(erro)
-                Assert.Contains("FontMetrics", erro.StackTrace)
-                Assert.False(File.Exists(pdf))
-            Else
-                Assert.True(feito)
-                Assert.True(File.Exists(pdf))
-                Assert.True(New FileInfo(pdf).Length > 500)
-            End If
+            ' The codes have an even number of digits, as the labels' Interleaved 2 of 5 bar code needs.
+            Assert.Null(erro)
+            Assert.True(feito)
+            Assert.True(File.Exists(pdf))
+            Assert.True(New FileInfo(pdf).Length > 500)
             Try : File.Delete(pdf) : Catch : End Try
         Finally
             FecharSessao(arquivo)
