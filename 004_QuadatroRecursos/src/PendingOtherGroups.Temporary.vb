@@ -4,14 +4,57 @@
 ' only fail (NotSupportedException): they stand for code that is not in the build yet. Classes
 ' marked 'no class in the sources' are named by the dispatcher but exist in no group.
 
-' --- AccountForm (group 3)
-Partial Public Class AccountForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- AddressForm (group 7)
 Partial Public Class AddressForm
     Inherits System.Windows.Forms.Form
+    Public Function TextBoxCodigo1(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.TextBoxCodigo1: group 7 not in the build yet")
+    End Function
+    Public Function TextBoxCodigo2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.TextBoxCodigo2: group 7 not in the build yet")
+    End Function
+    Public Function CountryCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CountryNameTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryNameTextBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadAddress(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.LoadAddress: group 7 not in the build yet")
+    End Function
+    Public Function Confirmed(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Confirmed: group 7 not in the build yet")
+    End Function
+    Public Function Street(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Street: group 7 not in the build yet")
+    End Function
+    Public Function Number(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Number: group 7 not in the build yet")
+    End Function
+    Public Function Complement(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Complement: group 7 not in the build yet")
+    End Function
+    Public Function District(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.District: group 7 not in the build yet")
+    End Function
+    Public Function City(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.City: group 7 not in the build yet")
+    End Function
+    Public Function PostalCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.PostalCode: group 7 not in the build yet")
+    End Function
+    Public Function State(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.State: group 7 not in the build yet")
+    End Function
+    Public Function Country(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Country: group 7 not in the build yet")
+    End Function
+    Public Function Notes(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Notes: group 7 not in the build yet")
+    End Function
+    Public Function IbgeCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.IbgeCode: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- BatchGenerationForm (group 8)
@@ -45,19 +88,15 @@ Partial Public Class CarReportForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- CategoryLookupForm (group 4)
-Partial Public Class CategoryLookupForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- CertificadoFundoForm (group 2)
-Partial Public Class CertificadoFundoForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ClientRecordForm (group 7)
 Partial Public Class ClientRecordForm
     Inherits System.Windows.Forms.Form
+    Public Function GetAutoSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.GetAutoSearchTextBox: group 7 not in the build yet")
+    End Function
+    Public Function FilterTimerBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.FilterTimerBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CodeRegistrationForm (group 7)
@@ -68,6 +107,24 @@ End Class
 ' --- ConfigForm (group 1)
 Partial Public Class ConfigForm
     Inherits System.Windows.Forms.Form
+    Public Function NotesTimedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.NotesTimedTextBox: group 1 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.Initialize: group 1 not in the build yet")
+    End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.NewRecord: group 1 not in the build yet")
+    End Function
+    Public Function TimedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.TimedTextBox: group 1 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.CodeTextBox: group 1 not in the build yet")
+    End Function
+    Public Function AddGridRow(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.AddGridRow: group 1 not in the build yet")
+    End Function
 End Class
 
 ' --- ConsultaColecaoForm (group 8)
@@ -135,19 +192,12 @@ Partial Public Class ConsultationForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ContractForm (group 3)
-Partial Public Class ContractForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ContractForm2 (group 3)
-Partial Public Class ContractForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- CustomerForm (group 7)
 Partial Public Class CustomerForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CustomerForm2 (group 7)
@@ -155,6 +205,9 @@ Partial Public Class CustomerForm2
     Inherits System.Windows.Forms.Form
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("CustomerForm2.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CodeTextBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -204,11 +257,6 @@ Partial Public Class DriverListForm
     Public Function dtpInicial(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DriverListForm.dtpInicial: no class in the sources not in the build yet")
     End Function
-End Class
-
-' --- EanLabelForm (group 4)
-Partial Public Class EanLabelForm
-    Inherits System.Windows.Forms.Form
 End Class
 
 ' --- EntryEditForm (group 7)
@@ -266,36 +314,6 @@ Partial Public Class InquiryForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ItemEntryForm (group 4)
-Partial Public Class ItemEntryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemRegistrationForm (group 4)
-Partial Public Class ItemRegistrationForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemRegistrationForm2 (group 4)
-Partial Public Class ItemRegistrationForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemRegistrationForm3 (group 4)
-Partial Public Class ItemRegistrationForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemSearchForm (group 4)
-Partial Public Class ItemSearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemSelectionForm (group 4)
-Partial Public Class ItemSelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ListViewerForm (no class in the sources)
 Partial Public Class ListViewerForm
     Inherits System.Windows.Forms.Form
@@ -332,24 +350,15 @@ Partial Public Class LookupForm5
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- MovementEditForm (group 4)
-Partial Public Class MovementEditForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- MovementForm (group 4)
-Partial Public Class MovementForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- MovimentoForm (group 4)
-Partial Public Class MovimentoForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- PageEntryForm (group 7)
 Partial Public Class PageEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- PageQueryForm (group 6)
@@ -383,6 +392,14 @@ Partial Public Class PrintPreviewForm
     Public Function _pageCount(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
     End Function
+    Public Property CopyCount As Object
+        Get
+            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- PrintQueryForm (group 6)
@@ -395,18 +412,8 @@ Partial Public Class PrintQueryForm2
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- PrintSelectionForm (group 4)
-Partial Public Class PrintSelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- PrinterSettingsForm (group 6)
 Partial Public Class PrinterSettingsForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ProductForm (group 4)
-Partial Public Class ProductForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -551,11 +558,6 @@ Partial Public Class QueryForm7
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- QueryForm8 (group 3)
-Partial Public Class QueryForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- QueryForm9 (group 6)
 Partial Public Class QueryForm9
     Inherits System.Windows.Forms.Form
@@ -586,14 +588,12 @@ Partial Public Class QueryPrintForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- RateCalculatorForm (group 3)
-Partial Public Class RateCalculatorForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- RecordEditForm (group 7)
 Partial Public Class RecordEditForm
     Inherits System.Windows.Forms.Form
+    Public Function codeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm.codeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm10 (group 7)
@@ -604,6 +604,9 @@ End Class
 ' --- RecordEditForm11 (group 7)
 Partial Public Class RecordEditForm11
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm11.GetCodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm12 (group 7)
@@ -634,6 +637,9 @@ End Class
 ' --- RecordEditForm17 (group 7)
 Partial Public Class RecordEditForm17
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm17.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm18 (group 7)
@@ -644,11 +650,23 @@ End Class
 ' --- RecordEditForm19 (group 7)
 Partial Public Class RecordEditForm19
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm19.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm2 (group 7)
 Partial Public Class RecordEditForm2
     Inherits System.Windows.Forms.Form
+    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: group 7 not in the build yet")
+    End Function
+    Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetNewButton: group 7 not in the build yet")
+    End Function
+    Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.ItemCodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm20 (no class in the sources)
@@ -659,11 +677,32 @@ End Class
 ' --- RecordEditForm3 (group 7)
 Partial Public Class RecordEditForm3
     Inherits System.Windows.Forms.Form
+    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.QuantityBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.LoadRecord: group 7 not in the build yet")
+    End Function
+    Public Function SetLoading(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SetLoading: group 7 not in the build yet")
+    End Function
+    Public Function GetQuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetQuantityBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm4 (group 7)
 Partial Public Class RecordEditForm4
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.LoadRecord: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm5 (group 7)
@@ -679,6 +718,18 @@ End Class
 ' --- RecordEditForm7 (group 7)
 Partial Public Class RecordEditForm7
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.GetCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function LinkedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.LinkedTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm8 (group 7)
@@ -686,6 +737,9 @@ Partial Public Class RecordEditForm8
     Inherits System.Windows.Forms.Form
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm8.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.SearchCodeBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -697,6 +751,9 @@ End Class
 ' --- RecordEditor (group 7)
 Partial Public Class RecordEditor
     Inherits System.Windows.Forms.Form
+    Public Function PrimaryCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditor.PrimaryCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm (group 7)
@@ -707,16 +764,25 @@ End Class
 ' --- RecordEditorForm10 (group 7)
 Partial Public Class RecordEditorForm10
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm10.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm2 (group 7)
 Partial Public Class RecordEditorForm2
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm2.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm3 (group 7)
 Partial Public Class RecordEditorForm3
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm3.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm4 (group 7)
@@ -733,11 +799,41 @@ Partial Public Class RecordEditorForm5
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: group 7 not in the build yet")
     End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.NewRecord: group 7 not in the build yet")
+    End Function
+    Public Function SearchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchBox: group 7 not in the build yet")
+    End Function
+    Public Function SortModeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: group 7 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CustomerCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function TelefoneProdutor(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
+    End Function
+    Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetNewButton: group 7 not in the build yet")
+    End Function
+    Public Function MainTabControl(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm6 (group 7)
 Partial Public Class RecordEditorForm6
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm6.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm7 (group 7)
@@ -753,11 +849,17 @@ End Class
 ' --- RecordEditorForm9 (group 7)
 Partial Public Class RecordEditorForm9
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm9.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEntryForm (group 7)
 Partial Public Class RecordEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEntryForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEntryForm2 (group 7)
@@ -773,21 +875,42 @@ End Class
 ' --- RecordForm10 (group 8)
 Partial Public Class RecordForm10
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.CodeTextBox: group 8 not in the build yet")
+    End Function
+    Public Function NumberTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.NumberTextBox: group 8 not in the build yet")
+    End Function
+    Public Function PeriodTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.PeriodTextBox: group 8 not in the build yet")
+    End Function
+    Public Function SearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.SearchTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm11 (group 8)
 Partial Public Class RecordForm11
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm11.CodeTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm12 (group 8)
 Partial Public Class RecordForm12
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm12.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm13 (group 8)
 Partial Public Class RecordForm13
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm13.GetCodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm14 (group 8)
@@ -818,6 +941,12 @@ End Class
 ' --- RecordForm4 (group 8)
 Partial Public Class RecordForm4
     Inherits System.Windows.Forms.Form
+    Public Function __nfad5cf1e597943a3e0dc8b94(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.__nfad5cf1e597943a3e0dc8b94: group 8 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm5 (group 8)
@@ -828,6 +957,58 @@ End Class
 ' --- RecordForm6 (group 8)
 Partial Public Class RecordForm6
     Inherits System.Windows.Forms.Form
+    Public Function SaveClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SaveClick: group 8 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetStartDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEndDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetEmailTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEmailTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetCodeTextBox2: group 8 not in the build yet")
+    End Function
+    Public Function CodigoEntidadeVinculo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.CodigoEntidadeVinculo: group 8 not in the build yet")
+    End Function
+    Public Property Saved As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Property IsProcessing As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Function RecalculateInstallments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.RecalculateInstallments: group 8 not in the build yet")
+    End Function
+    Public Function IniciaVistoria(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.IniciaVistoria: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm7 (group 8)
@@ -838,11 +1019,33 @@ End Class
 ' --- RecordForm8 (group 8)
 Partial Public Class RecordForm8
     Inherits System.Windows.Forms.Form
+    Public Structure ItemRecord
+        Public Code As String
+        Public Description As String
+        Public Unit As String
+        Public Price As Double
+        Public Total As Double
+        Public Quantity As Integer
+        Public Position As Integer
+        Public Value As String
+    End Structure
+    Public Function SelectItemsByCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.SelectItemsByCode: group 8 not in the build yet")
+    End Function
+    Public Function ProductBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ProductBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.LoadRecord: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm9 (group 8)
 Partial Public Class RecordForm9
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm9.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordImportForm (group 8)
@@ -863,11 +1066,35 @@ End Class
 ' --- RecordMaintenanceForm3 (group 8)
 Partial Public Class RecordMaintenanceForm3
     Inherits System.Windows.Forms.Form
+    Public Function BranchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.BranchBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.LoadRecord: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm4 (group 8)
 Partial Public Class RecordMaintenanceForm4
     Inherits System.Windows.Forms.Form
+    Public Function TextBoxPessoa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxPessoa: group 8 not in the build yet")
+    End Function
+    Public Function TextBoxParticipacao(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxParticipacao: group 8 not in the build yet")
+    End Function
+    Public Function ProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.ProductCodeBox: group 8 not in the build yet")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.QuantityBox: group 8 not in the build yet")
+    End Function
+    Public Function DescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.DescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm5 (group 8)
@@ -914,6 +1141,9 @@ End Class
 ' --- RegistryForm (group 7)
 Partial Public Class RegistryForm
     Inherits System.Windows.Forms.Form
+    Public Function GetKeyBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RegistryForm.GetKeyBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportEngine (group 5)
@@ -1020,6 +1250,9 @@ Partial Public Class ReportForm3
     Public Function ResetFilters(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.ResetFilters: group 5 not in the build yet")
     End Function
+    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportForm4 (group 5)
@@ -1069,6 +1302,33 @@ End Class
 ' --- ReportGridForm2 (group 5)
 Partial Public Class ReportGridForm2
     Inherits System.Windows.Forms.Form
+    Public Function RunSearch(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.RunSearch: group 5 not in the build yet")
+    End Function
+    Public Function GetTextBoxCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetTextBoxCode: group 5 not in the build yet")
+    End Function
+    Public Function GetShowDetailsCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetShowDetailsCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetSelectAllCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetSelectAllCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function GetReferenceDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetReferenceDatePicker: group 5 not in the build yet")
+    End Function
+    Public Function GetIncludeCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetIncludeCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function GetExportCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetExportCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetActiveOnlyCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveOnlyCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetActiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveCheckBox: group 5 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportQueryForm (group 6)
@@ -1120,11 +1380,6 @@ Partial Public Class ReportSearchForm3
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportSearchForm4 (group 4)
-Partial Public Class ReportSearchForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportSearchForm5 (group 6)
 Partial Public Class ReportSearchForm5
     Inherits System.Windows.Forms.Form
@@ -1132,11 +1387,6 @@ End Class
 
 ' --- ReportSearchForm6 (group 6)
 Partial Public Class ReportSearchForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSelectionForm (group 4)
-Partial Public Class ReportSelectionForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1178,11 +1428,6 @@ Partial Public Class SearchForm3
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- SearchForm4 (group 4)
-Partial Public Class SearchForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- SearchForm5 (group 8)
 Partial Public Class SearchForm5
     Inherits System.Windows.Forms.Form
@@ -1198,87 +1443,9 @@ Partial Public Class SearchResultsForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- SelectionForm (group 4)
-Partial Public Class SelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- TimeEntryForm (group 7)
 Partial Public Class TimeEntryForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- AccountingRules (group 3)
-Partial Public NotInheritable Class AccountingRules
-    Public Shared Function ApplyItemStatusChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyItemStatusChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function ApplyPendingChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyPendingChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function ApplyUnitStatusChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyUnitStatusChanges: group 3 not in the build yet")
-    End Function
-    Public Shared Function BuildNameListFromRecords(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.BuildNameListFromRecords: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultUnitCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultUnitCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetDefaultUnitName(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultUnitName: group 3 not in the build yet")
-    End Function
-    Public Shared Function IsActiveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsActiveRecord: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelA(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelA: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelB(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelB: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelC(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelC: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelD(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelD: group 3 not in the build yet")
-    End Function
-    Public Shared Function RebuildEntryLog(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RebuildEntryLog: group 3 not in the build yet")
-    End Function
-    Public Shared Function RunDataSync(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RunDataSync: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- BillingCalculator (group 3)
-Partial Public NotInheritable Class BillingCalculator
-    Public Shared Function CheckDebtStatus(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.CheckDebtStatus: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- InstallmentData (group 3)
-Partial Public NotInheritable Class InstallmentData
-    Public Shared Function GetConfiguredMonths(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetConfiguredMonths: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetMaxSequenceNumber(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetMaxSequenceNumber: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- PriceRecalculator (group 4)
-Partial Public NotInheritable Class PriceRecalculator
-    Public Shared Function RecalculateAll(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.RecalculateAll: group 4 not in the build yet")
-    End Function
-    Public Shared Function RecalculateAllGroups(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.RecalculateAllGroups: group 4 not in the build yet")
-    End Function
 End Class
 
 ' --- ReportHelper (group 5)
@@ -1307,6 +1474,69 @@ Partial Friend Module ReportHelper
     Public Function ShowPrinterSetup(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.ShowPrinterSetup: group 5 not in the build yet")
     End Function
+    Public Function FormatTwoDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatTwoDecimals: group 5 not in the build yet")
+    End Function
+    Public Function FormatTwoDecimalsMasked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatTwoDecimalsMasked: group 5 not in the build yet")
+    End Function
+    Public Function FormatFourDecimalsMasked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimalsMasked: group 5 not in the build yet")
+    End Function
+    Public Function FormatQuantityCell(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
+    End Function
+    Public Function SelectPrintMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
+    End Function
+    Public Function BuildDelimiterText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
+    End Function
+    Public Function FormatFourDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
+    End Function
+    Public Function BuildReportHeader(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildReportHeader: group 5 not in the build yet")
+    End Function
+    Public Function LoadTextPrintDefault(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.LoadTextPrintDefault: group 5 not in the build yet")
+    End Function
+    Public Function GetUnitWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetUnitWidth: group 5 not in the build yet")
+    End Function
+    Public Function BuildCustomerBlock(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildCustomerBlock: group 5 not in the build yet")
+    End Function
+    Public Function BuildAddressBlock(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildAddressBlock: group 5 not in the build yet")
+    End Function
+    Public Structure ReportHeader
+        Public Value As Object
+    End Structure
+    Public Function GetQuantityWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetQuantityWidth: group 5 not in the build yet")
+    End Function
+    Public Function BuildRuleText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
+    End Function
+    Public Function IsCompactPrint(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsCompactPrint: group 5 not in the build yet")
+    End Function
+    Public Function GetPageLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
+    End Function
+    Public Function GetLeftMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
+    End Function
+    Public Function GetRightMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
+    End Function
+    Public Function GetPrinterModel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
+    End Function
+    Public Function SelectTextPrinter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
+    End Function
 End Module
 
 ' --- ReportBuilder2 (group 5)
@@ -1315,5 +1545,430 @@ Partial Public NotInheritable Class ReportBuilder2
     Public Function BuildHtmlReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5 not in the build yet")
     End Function
+    Public Function CreatePdfReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5 not in the build yet")
+    End Function
+    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildRecordReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildRecordReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDocumentText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentText: group 5 not in the build yet")
+    End Function
+    Public Function PrintDocuments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
+    End Function
 End Class
 
+
+' --- ReportData (group 5)
+Partial Public Structure ReportData
+    Public Title As String
+    Public Reference As String
+    Public Notes As String
+    Public Amount As Double
+    Public Entries() As ShippingRate
+    Public Groups() As ReleaseInfo
+    Public Function FlattenRows(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportData.FlattenRows: group 5 not in the build yet")
+    End Function
+End Structure
+
+' --- AccessChecker2 (no class in the sources; named by groups 2, 3, 4, 6, 7 and 8: the fiscal
+' document store - loads/saves documents, company info, imports). Members fail until it is written.
+Partial Public Class AccessChecker2
+    Public Enum ImportMode
+        [Complete] = 0
+        [Standard] = 1
+        [Partial] = 2
+    End Enum
+    Public Function AddToPrintGroup(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.AddToPrintGroup: no class in the sources")
+    End Function
+    Public Function ApplyCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ApplyCode: no class in the sources")
+    End Function
+    Public Function ApplyText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ApplyText: no class in the sources")
+    End Function
+    Public Function CheckAccess(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckAccess: no class in the sources")
+    End Function
+    Public Function CheckDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckDocument: no class in the sources")
+    End Function
+    Public Function CheckInvoiceStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckInvoiceStatus: no class in the sources")
+    End Function
+    Public Function CheckRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckRecord: no class in the sources")
+    End Function
+    Public Function CollectPending(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CollectPending: no class in the sources")
+    End Function
+    Public Function ExportDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ExportDocument: no class in the sources")
+    End Function
+    Public Function ExportFiles(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ExportFiles: no class in the sources")
+    End Function
+    Public Function GetCompanyInfo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetCompanyInfo: no class in the sources")
+    End Function
+    Public Function GetRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetRecord: no class in the sources")
+    End Function
+    Public Function GetRegistrationInfo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetRegistrationInfo: no class in the sources")
+    End Function
+    Public Function GrDemandas(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GrDemandas: no class in the sources")
+    End Function
+    Public Function ImportData(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ImportData: no class in the sources")
+    End Function
+    Public Function irt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.irt: no class in the sources")
+    End Function
+    Public Function LoadDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.LoadDocument: no class in the sources")
+    End Function
+    Public Function LoadLoanRepayments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.LoadLoanRepayments: no class in the sources")
+    End Function
+    Public Function OpenDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.OpenDocument: no class in the sources")
+    End Function
+    Public Function ProcessRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ProcessRecord: no class in the sources")
+    End Function
+    Public Function ReadEventRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ReadEventRecord: no class in the sources")
+    End Function
+    Public Function SaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.SaveRecord: no class in the sources")
+    End Function
+    Public Function Synchronize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.Synchronize: no class in the sources")
+    End Function
+End Class
+
+' --- InvoiceXmlReader (group 2, left out of the build: its pieces name fields FiscalTextWriter's
+' records don't declare, see notes g2). NfeGateway names it.
+Partial Public Class InvoiceXmlReader
+    Public Delegate Sub IndexedCallback(text As String, ByRef index As Integer)
+    Public Delegate Sub FieldCallback(name As String, value As String, ByRef index As Integer)
+    Public Sub New(ByVal documentKey As String)
+    End Sub
+    Public Function AddMessageReceived(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoiceXmlReader.AddMessageReceived: left out of the build (group 2)")
+    End Function
+    Public Function AddProgressChanged(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoiceXmlReader.AddProgressChanged: left out of the build (group 2)")
+    End Function
+    Public Function ParseResponse(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoiceXmlReader.ParseResponse: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- InvoicePdfReport (group 2, left out of the build: it names FiscalTextWriter's record fields
+' under obfuscated names the records don't declare, see notes g2). NfeGateway names it.
+Partial Public Class InvoicePdfReport
+    Public Sub New(ByRef gatewaySettings As NfeGateway.GatewaySettings)
+    End Sub
+    Public Function SetShowDetails(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoicePdfReport.SetShowDetails: left out of the build (group 2)")
+    End Function
+    Public Function Generate(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.Generate: left out of the build (group 2)")
+    End Function
+    Public Function GenerateFromTextFile(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.GenerateFromTextFile: left out of the build (group 2)")
+    End Function
+    Public Function GenerateFromFiles(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.GenerateFromFiles: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- NfseRemoteClient (group 2, left out of the build: it names FiscalTextWriter's record fields
+' under names the records don't declare, see notes g2). NfeGateway and NfseSubmitter name it.
+Partial Public Class NfseRemoteClient
+    Public Function SubmitSignedXml(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("NfseRemoteClient.SubmitSignedXml: left out of the build (group 2)")
+    End Function
+    Public Function ExchangeViaTempFile(ParamArray args() As Object) As String
+        Throw New NotSupportedException("NfseRemoteClient.ExchangeViaTempFile: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- CteEventClient (group 2, left out of the build: it calls EnviarDadosWS and
+' ConstantesDocFiscais, declared nowhere). NfeGateway names it.
+Partial Public Class CteEventClient
+    Public Function SendCteEvent(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("CteEventClient.SendCteEvent: left out of the build (group 2)")
+    End Function
+End Class
+' --- AccessKeyBuilder (group 2)
+Partial Public NotInheritable Class AccessKeyBuilder
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyBuilder.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyBuilder.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyBuilder.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- AccessKeyGenerator (group 2)
+Partial Public NotInheritable Class AccessKeyGenerator
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyGenerator.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyGenerator.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyGenerator.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- ReportExporter2 (group 5)
+Public NotInheritable Class ReportExporter2
+    Public Function FillComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.FillComboBox: group 5 not in the build yet")
+    End Function
+    Public Function FormatCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.FormatCode: group 5 not in the build yet")
+    End Function
+    Public Function GenerateReportFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.GenerateReportFile: group 5 not in the build yet")
+    End Function
+    Public Function ShowPopupAndCopy(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.ShowPopupAndCopy: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetLabelForCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.GetLabelForCode: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportFileWriter2 (group 5): events DataAccessBase handles (Public here; Private in ReportFileWriter2.vb)
+Public NotInheritable Class ReportFileWriter2
+    Public Event Configuring(ByRef sNomeBanco As String, ByRef iBanco As DocumentKind)
+    Public Event CodeResolving(ByVal sTexto As String, ByVal bTestaModalidade As Boolean, ByRef sRetorno As String)
+    Public Event LineFormatting(ByVal sCodigoBeneficiario As String, ByVal sNossoNumero As String, ByVal bTestaModalidade As Boolean, ByVal iCarteira As Short, ByRef sRetorno As String, ByVal sCarteira As String, ByVal sAgencia As String, ByVal sConta As String, ByVal dNumeroDocumento As Double)
+    Public Event FieldParsing(ByVal sLinha As String, ByVal sNossoNumero As String, ByRef sValor As String, ByRef sObservacao As String)
+    Public Function OpenFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.OpenFile: group 5 not in the build yet")
+    End Function
+    Public Function WriteHeader(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteHeader: group 5 not in the build yet")
+    End Function
+    Public Function WriteEntry(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteEntry: group 5 not in the build yet")
+    End Function
+    Public Function WriteItem(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteItem: group 5 not in the build yet")
+    End Function
+    Public Function WriteAddressRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteAddressRecord: group 5 not in the build yet")
+    End Function
+    Public Function WriteRemark(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteRemark: group 5 not in the build yet")
+    End Function
+    Public Function WriteSupplement(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteSupplement: group 5 not in the build yet")
+    End Function
+    Public Function WriteSummary(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteSummary: group 5 not in the build yet")
+    End Function
+    Public Function WriteFooter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteFooter: group 5 not in the build yet")
+    End Function
+    Public Function CloseFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.CloseFile: group 5 not in the build yet")
+    End Function
+    Public Function ReadFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.ReadFile: group 5 not in the build yet")
+    End Function
+    Public Function IsValidFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
+Partial Public NotInheritable Class AccountForm
+    Public ReadOnly Property CodeBox As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("AccountForm.CodeBox: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- ContractForm: a member group 4 names (group 3; SearchForm4.21 types a contract number into tn_Busca)
+Partial Public NotInheritable Class ContractForm
+    Public ReadOnly Property tn_Busca As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("ContractForm.tn_Busca: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- FiscalNoteService: a member group 4 names (group 2; FiscalNoteService.6.vb, which holds ImportXmlFile, is left out)
+Partial Public NotInheritable Class FiscalNoteService
+    Public Function ImportXmlFile(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("FiscalNoteService.ImportXmlFile: FiscalNoteService.6.vb is not in the build yet")
+    End Function
+End Class
+
+' --- ReportBuilder3 (group 5)
+Partial Public Class ReportBuilder3
+    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildTextReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildTextReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildListingHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildListingHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRecordHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildRecordHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRecordPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildRecordPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildStatementPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildStatementPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDetailedPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildDetailedPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildReceiptHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildReceiptHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildHtmlReport2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport2: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportBuilder (group 5)
+Partial Public Class ReportBuilder
+    Public Shared Function BuildReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildPagedHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildPagedHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDetailedReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildDetailedReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildSummaryReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildSummaryReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildPaginatedReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildPaginatedReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildReport: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- DayCalendar (no class in the sources; named by groups 4, 5, 7)
+Partial Public Class DayCalendar
+    Public Shared Function PrintReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
+    End Function
+End Class

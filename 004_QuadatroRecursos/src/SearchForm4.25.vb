@@ -17,7 +17,7 @@ Partial Public NotInheritable Class SearchForm4
             lookupValue = String.Empty
             fileText = NORRARA.Arquivos.LerArquivoTexto(filePath, True, Nothing, readInfo, True)
             Dim gateway As New NfeGateway(AppSession.Session.FieldValues.GetValue(StringResources.GetCachedString(1276893536)), String.Empty, String.Empty, String.Empty, 4, 4)
-            Dim import As FiscalTextWriter.Document = gateway.FetchResult(fileText, errorMessage, False, New InvoiceXmlReader.IndexedCallback(AddressOf FiscalNoteService.ConcatMatchingValues), New InvoiceXmlReader.FieldCallback(AddressOf FiscalNoteService.ReadTableInt))
+            Dim import As Object = gateway.FetchResult(fileText, errorMessage, False, New InvoiceXmlReader.IndexedCallback(AddressOf FiscalNoteService.ReadTableInt), New InvoiceXmlReader.FieldCallback(AddressOf FiscalNoteService.ReadTableIntWithFallback))
             ' A positive number is the only success test. With no number and no error text, the
             ' method ends without any message.
             If import.Header.Number > 0 Then
@@ -205,7 +205,7 @@ Partial Public NotInheritable Class SearchForm4
                         ' Column 19 joins the origin digit and the tax situation. The description
                         ' is looked up from the tax situation's numeric value alone.
                         GridColumns.SetValue(row, 19, CStr(import.Entries(i).Tax.Origin) & import.Entries(i).Tax.TaxSituation)
-                        GridColumns.SetValue(row, 20, FiscalItemRules.GetCodeDescription(CType(CInt(Val(import.Entries(i).Tax.TaxSituation)), FiscalItemRules.DocumentCode)))
+                        GridColumns.SetValue(row, 20, FiscalItemRules.GetCodeDescription(CType(CInt(Val(import.Entries(i).Tax.TaxSituation)), DocumentCode)))
                         GridColumns.SetValue(row, 22, import.Entries(i).Tax.IcmsValue)
                         GridColumns.SetValue(row, 25, import.Entries(i).Tax.IcmsReduction)
                         GridColumns.SetValue(row, 21, import.Entries(i).Tax.IcmsBase)
@@ -241,14 +241,14 @@ Partial Public NotInheritable Class SearchForm4
                 FilterTextBox.Text = String.Empty
                 If import.Header.Products IsNot Nothing Then
                     If import.Header.Products.Length > 0 Then
-                        For Each product As FiscalTextWriter.Product In import.Header.Products
+                        For Each product As Object In import.Header.Products
                             FilterTextBox.Text = Trim(product.Code)
                         Next
                     End If
                 End If
                 If import.Extras.References IsNot Nothing Then
                     If import.Extras.References.Length > 0 Then
-                        For Each reference As FiscalTextWriter.ReferenceDocument In import.Extras.References
+                        For Each reference As Object In import.Extras.References
                             FilterTextBox.Text = Trim(reference.Model)
                         Next
                     End If

@@ -75,7 +75,7 @@ Partial Public NotInheritable Class SelectionForm
 
             ' No message is raised at this point. On failure, only the focus moves and the save
             ' stops.
-            If Not AccountingRules.ValidateRecordStatus(CInt(Val(GetCityTextBox.Text)), False, True, , StringResources.GetCachedString(1276825204)) Then
+            If Not AccountingRules.ValidateRecordStatus(CInt(Val(GetCityTextBox.Text)), False, True, TriState.UseDefault, StringResources.GetCachedString(1276825204)) Then
                 Forms.Foco(GetCityTextBox)
                 Exit Sub
             End If
@@ -131,7 +131,7 @@ Partial Public NotInheritable Class SelectionForm
 
             ' On failure, tab 1 is selected only when it is visible, and then the focus moves to
             ' the field.
-            If Not AccountingRules.ValidateRecordWithKind(CInt(Val(GetDistrictTextBox.Text)), False, True, , StringResources.GetCachedString(1277115851),
+            If Not AccountingRules.ValidateRecordWithKind(CInt(Val(GetDistrictTextBox.Text)), False, True, TriState.UseDefault, StringResources.GetCachedString(1277115851),
                                                           FiscalTextWriter.ModalityKind.Nenhum, OutputKind.OrdemServico) Then
                 'Seleciona o Tab Serviço
                 If MainTabControl.TabPages(1).Visible Then MainTabControl.SelectedIndex = 1
@@ -174,7 +174,7 @@ Partial Public NotInheritable Class SelectionForm
 
             ' As with the other validators, any message comes from the call itself; this code only
             ' moves the focus and stops.
-            If Not AccountingRules.ValidateRecordStatusByTable(CInt(Val(GetCompanyTextBox.Text)), False, True, , StringResources.GetCachedString(1276908546)) Then
+            If Not AccountingRules.ValidateRecordStatusByTable(CInt(Val(GetCompanyTextBox.Text)), False, True, TriState.UseDefault, StringResources.GetCachedString(1276908546)) Then
                 Forms.Foco(GetCompanyTextBox)
                 Exit Sub
             End If
@@ -993,7 +993,7 @@ Partial Public NotInheritable Class SelectionForm
 
             ' The maximum is twice the row count; for example, 5 rows give 10.
             If showProgress Then _
-                AppSession.ProgressOverlay.Show(GetResultsGrid.Rows * 2, String.Empty, String.Empty, True, True)
+                AppSession.ProgressPopup.Show(GetResultsGrid.Rows * 2, String.Empty, String.Empty, True, True)
 
             ' Called with True before the items are deleted and with False after they are
             ' rewritten. The two calls bracket the item rewrite and should stay paired around it.
@@ -1068,9 +1068,9 @@ Partial Public NotInheritable Class SelectionForm
                                                    + StringResources.GetCachedString(1276146095) + itemCode + StringResources.GetCachedString(1276146108) + (i + 1).ToString + StringResources.GetCachedString(1276146059) + ReportHelper.FormatQuantityCell(GetResultsGrid.TextMatrix(i, 7), String.Empty, True), TiposLog.Informacao, logMessage)
 
                 If showProgress Then _
-                    AppSession.ProgressOverlay.Update(-1, String.Empty, False)
+                    AppSession.ProgressPopup.Update(-1, String.Empty, False)
             Next
-            If showProgress Then AppSession.ProgressOverlay.Hide(True)
+            If showProgress Then AppSession.ProgressPopup.Hide(True)
 
             ' Closes the pair opened before the item delete.
             AccountingRules.ApplyChangesForChildren(CInt(Val(GetReferenceTextBox.Text)), False)

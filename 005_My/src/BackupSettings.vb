@@ -13,7 +13,7 @@ Public NotInheritable Class BackupSettings
     ''' <summary>
     ''' Result of GetIniInfo: the path text from the info file and that file's write time.
     ''' </summary>
-    Structure FileStamp
+    Partial Structure FileStamp
 
 #Region "Propriedades"
         Dim Content As String
@@ -172,6 +172,11 @@ Public NotInheritable Class BackupSettings
         Desligar = 0
         Suspender = 1
         Hibernar = 2
+        Winzip = 0
+        Rar = 1
+        Winrar = 1
+        n7zip = 2
+        SevenZIP = 2
     End Enum
 
     Public Function GetMode() As BackupMode
@@ -254,6 +259,11 @@ Public NotInheritable Class BackupSettings
         Diretorio
         Arquivo
         ListaArquivos
+        Pasta = Diretorio
+        Direzio = Diretorio
+        DirezioIntervalo = Arquivo
+        FTP = ListaArquivos
+        Banco_de_Dados = ListaArquivos
     End Enum
 
     Public Function GetPathKind(ByVal caminho As String) As PathKind
@@ -345,11 +355,11 @@ Public NotInheritable Class BackupSettings
     End Function
 
     Public Shared Function LoadSmtpAccess() As Tuple(Of Boolean,
-        NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP,
+        NORRARA.Rede.Mail.AcessoSMTP,
         String)
 
         Dim conteudo As String = Arquivos.LerArquivoTexto(GetPrimaryIniPath)
-        Dim acesso As New NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP
+        Dim acesso As New NORRARA.Rede.Mail.AcessoSMTP
         Dim habilitado As Boolean = False, complemento As String = String.Empty
 
         ' An empty file gives a disabled result with default access and empty extra text.
@@ -366,13 +376,13 @@ Public NotInheritable Class BackupSettings
         End If
 
         Return New Tuple(Of Boolean,
-            NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP,
+            NORRARA.Rede.Mail.AcessoSMTP,
             String)(habilitado, acesso, complemento)
 
     End Function
 
     Public Shared Function SaveSmtpAccess(ByVal habilitado As Boolean,
-                              ByVal acesso As NORRARA.Rede.Mail.SmtpClientSSL.AcessoSMTP,
+                              ByVal acesso As NORRARA.Rede.Mail.AcessoSMTP,
                               ByVal complemento As String,
                               ByRef erro As String) As Boolean
 

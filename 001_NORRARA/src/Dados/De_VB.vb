@@ -27,6 +27,8 @@ Namespace Dados
         WebDb = 6
         PostgreSQL = 7
         Firebird = 8
+        ' Valor padrão (base em arquivo), nome usado por 002.
+        [Default] = Access
         ' Name 004 uses for a local Access file (added for 004).
         Local_MDB = Access
     End Enum
@@ -49,6 +51,8 @@ Namespace Dados
         MSSQLServer = SqlServer
         Postgres = PostgreSQL
         Firebird_FB = Firebird
+        ' Base em arquivo (nome usado por 005).
+        Ficheiro = Access
     End Enum
 
     ''' <summary>
@@ -67,6 +71,12 @@ Namespace Dados
         dbAutoIncrement = 13
         dbLong = dbInteger
         dbBoolean = dbInteger
+        ' Nomes usados por 002.
+        Inteiro = dbInteger
+        BigInt = dbLong
+        Bin = dbObject
+        Txt = dbText
+        Data = dbDate
         ' Names 004 uses (added for 004).
         tInteger = dbInteger
         tFloat = dbDouble
@@ -84,6 +94,11 @@ Namespace Dados
         Config
         ' Name 004 uses (added for 004).
         InsercaoRegistro = Gravar
+        ' Names 004's finance files use (group 3).
+        Informacao = Outros
+        Complemento = Outros
+        ' Names 004's stock screens (group 4) use.
+        Alteracao = Gravar
     End Enum
 
     Public Enum TiposMov
@@ -96,6 +111,32 @@ Namespace Dados
         bteGComMovRegistroAnterior = Anterior
         bteGComMovProximoRegistro = Proximo
         bteGComMovUltimoRegistro = Ultimo
+        ' Names 004's finance screens use (group 3).
+        mvPrimeiro = Primeiro
+        mvAnterior = Anterior
+        mvProximo = Proximo
+        mvUltimo = Ultimo
+        ' Names 004 uses (group 2, CertificadoFundoForm).
+        First = Primeiro
+        Previous = Anterior
+        [Next] = Proximo
+        Last = Ultimo
+        ' Names 004's stock screens (group 4) use: navigation, and the kinds of a stock movement.
+        PrimeiroReg = Primeiro
+        eMovPrimeiro = Primeiro
+        eMovAnterior = Anterior
+        eMovProximo = Proximo
+        UltimoReg = Ultimo
+        eMovUltimo = Ultimo
+        [Último] = Ultimo
+        EhInclusao = 4
+        EhAlteracao = 5
+        EhExclusao = 6
+        EhInativacao = 7
+        MovEntrada = 8
+        MovSaida = 9
+        MovTrfEnv = 10
+        MovTrfRec = 11
     End Enum
 End Namespace
 
@@ -176,6 +217,20 @@ Namespace Visual
         ' Page orientations 004 gives the print preview (added for 004).
         Portrait
         Landscape
+        ' Layouts 004's finance reports ask for (group 3).
+        Lista
+        UmaTabelaPorPagina
+        UmaTabelaPorPessoa
+        ' Names 004's stock screens (group 4) use (other versions' vocabulary; Cancelado = no mode chosen).
+        Cancelado = Nenhum
+        Manual = 9
+        Automatico = 10
+        Grafico = 11
+        enNormal = 12
+        enReceita = 13
+        Tela = 14
+        Imprimir = 15
+        Visualizar = 16
     End Enum
 
     Public Enum SituacaoConsultas
@@ -189,6 +244,11 @@ Namespace Visual
         Ativa = 4
         Desativada = 5
         Suspensa = 6
+        ' Names 004's stock screens (group 4) use.
+        NaoConsultado = NaoTem
+        Pendente = Desatualizada
+        Consultado = Pronta
+        Atualizada = Pronta
     End Enum
 
     ''' <summary>
@@ -281,6 +341,25 @@ Namespace Visual
         dsBase = Texto
         BooleanNumerico = Check
         Perodo
+        ' Names 004's finance screens use (group 3): a code column, a free column, a hidden one.
+        tdCodigo = Texto
+        Auto = Texto
+        Hide = Bloqueado
+        ' Names 004's stock screens (group 4) use.
+        Caracter2 = Texto
+        CaractereTexto = Texto
+        Memo = Texto
+        Combo2 = Combo
+        Alfa = NumerosLetras
+        ValorMonetario = Decimais
+        Decimal2E = Decimais
+        DataHora = Datas
+        Codigo = 11
+        Maiusculas = 12
+        eOracleNro = 13
+        Coringa = 14
+        MesAno = 15
+        Automatico = 16
     End Enum
 
     Public Enum TiposSaida
@@ -289,6 +368,22 @@ Namespace Visual
         ' Outputs 004 uses (added for 004).
         PDF
         Excel
+        ' Name 004's finance screens use (group 3): the output shown on screen.
+        Visualizar = Tela
+        ' No output chosen (004 group 2, CertificadoFundoForm resets the mode to it).
+        Nenhuma
+        ' Names 004's stock screens (group 4) use.
+        Video = Tela
+        SaidaTela = Tela
+        Preview = Tela
+        enParaImpressora = Impressora
+        Imprimir = Impressora
+        Impressao = Impressora
+        Impres = Impressora
+        enParaArquivo = 4
+        SaidaFormulario = 5
+        Grade = 6
+        Indefinido = 7
     End Enum
 
     Public Enum enCalendarView
