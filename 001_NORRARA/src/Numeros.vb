@@ -48,6 +48,15 @@ Public NotInheritable Class Numeros
         Return Val(CStr(Numero))
     End Function
 
+    ''' <summary>Names 004 uses for Valor (added for 004).</summary>
+    Public Shared Function ValorDecimal(Numero As Object) As Double
+        Return Valor(Numero)
+    End Function
+
+    Public Shared Function VntoDecode(Numero As Object) As Double
+        Return Valor(Numero)
+    End Function
+
     Public Shared Function CDblEx(Numero As Object) As Double
         Return Valor(Numero)
     End Function

@@ -81,6 +81,12 @@ Partial Friend NotInheritable Class AppHost
             My.Forms.PrintPreviewForm = value
         End Sub
 
+        Public ReadOnly Property RegistryForm As RegistryForm
+            Get
+                Return My.Forms.RegistryForm
+            End Get
+        End Property
+
         Public Function GetInstance() As MainForm
             Return My.Forms.MainForm
         End Function

@@ -14,4 +14,23 @@ Partial Class ConfigForm
     Friend WithEvents GetHintLabel As System.Windows.Forms.Label
     Friend WithEvents GetInfoLabel As System.Windows.Forms.Label
 
+    ' Controls the code uses that no designer creates (kept off the form).
+    Friend WithEvents PlannedMethodCheckBox As New System.Windows.Forms.CheckBox
+    Friend WithEvents PlannedMethodButton As New System.Windows.Forms.Button
+    Friend WithEvents SuspendLoadCheckBox As New System.Windows.Forms.CheckBox
+
+    ''' <summary>The tab control whose first page holds the items grid (validation shows that page).</summary>
+    Friend ReadOnly Property SourceComboBox As System.Windows.Forms.TabControl
+        Get
+            Return Me.MainTabControl
+        End Get
+    End Property
+
+    ''' <summary>The quick-search button beside the name box (same row on the form).</summary>
+    Friend ReadOnly Property QuickSearchTerms As NORRARA.Visual.ButtonPesqRapida
+        Get
+            Return Me.QuickSearchCity
+        End Get
+    End Property
+
 End Class

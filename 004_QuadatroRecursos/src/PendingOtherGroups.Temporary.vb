@@ -97,34 +97,29 @@ Partial Public Class ClientRecordForm
     Public Function FilterTimerBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ClientRecordForm.FilterTimerBox: group 7 not in the build yet")
     End Function
+    Public Function SearchTypeList(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.SearchTypeList: group 7 not in the build yet")
+    End Function
+    Public Function SearchFilterBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.SearchFilterBox: group 7 not in the build yet")
+    End Function
+    Public Function ResetForNewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.ResetForNewRecord: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function FilterNameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.FilterNameBox: group 7 not in the build yet")
+    End Function
+    Public Function DetailDescriptionBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.DetailDescriptionBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CodeRegistrationForm (group 7)
 Partial Public Class CodeRegistrationForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConfigForm (group 1)
-Partial Public Class ConfigForm
-    Inherits System.Windows.Forms.Form
-    Public Function NotesTimedTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConfigForm.NotesTimedTextBox: group 1 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConfigForm.Initialize: group 1 not in the build yet")
-    End Function
-    Public Function NewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConfigForm.NewRecord: group 1 not in the build yet")
-    End Function
-    Public Function TimedTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConfigForm.TimedTextBox: group 1 not in the build yet")
-    End Function
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConfigForm.CodeTextBox: group 1 not in the build yet")
-    End Function
-    Public Function AddGridRow(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConfigForm.AddGridRow: group 1 not in the build yet")
-    End Function
 End Class
 
 ' --- ConsultaColecaoForm (group 8)
@@ -208,6 +203,9 @@ Partial Public Class CustomerForm2
     End Function
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("CustomerForm2.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function NumberTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.NumberTextBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -826,6 +824,9 @@ Partial Public Class RecordEditorForm5
     Public Function MainTabControl(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
     End Function
+    Public Function ReferenceTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.ReferenceTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm6 (group 7)
@@ -946,6 +947,9 @@ Partial Public Class RecordForm4
     End Function
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm4.CodeBox: group 8 not in the build yet")
+    End Function
+    Public Function NewIdTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.NewIdTextBox: group 8 not in the build yet")
     End Function
 End Class
 
@@ -1565,6 +1569,12 @@ Partial Public NotInheritable Class ReportBuilder2
     End Function
     Public Function PrintDocuments(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
+    End Function
+    Public Function BuildReport2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReport2: group 5 not in the build yet")
+    End Function
+    Public Function BuildDetailedReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDetailedReport: group 5 not in the build yet")
     End Function
 End Class
 

@@ -360,6 +360,8 @@ Namespace Visual
         Coringa = 14
         MesAno = 15
         Automatico = 16
+        ' Name 004's ConfigForm (group 1) gives its code boxes (taken as text).
+        CodigoAuxiliar = Texto
     End Enum
 
     Public Enum TiposSaida
@@ -384,6 +386,8 @@ Namespace Visual
         SaidaFormulario = 5
         Grade = 6
         Indefinido = 7
+        ' Name 004's ConfigForm (group 1) gives the output of its report (taken as the screen).
+        maizena = Tela
     End Enum
 
     Public Enum enCalendarView

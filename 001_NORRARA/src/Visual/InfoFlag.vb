@@ -69,6 +69,10 @@ Namespace Visual
             ParteFile = Yellow
             CampoPrincipal = Yellow
             Blue = Yellow
+            ' Names 004's ConfigForm (group 1) uses: expanded yes green, no red, blinking (gray state) yellow.
+            Yes = Green
+            No = Red
+            Blink = Yellow
         End Enum
 
         ''' <summary>
