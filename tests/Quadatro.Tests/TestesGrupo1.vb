@@ -102,4 +102,16 @@ Public Class TestesGrupo1
         End Using
     End Sub
 
+    <Fact>
+    Public Sub EsquemaDoBanco_EdicaoZero_SoAsTabelasBase()
+        Using fecha As New FechaMensagens
+            AbrirSessao(UserRole.Mestre)
+            Dim db = AppSession.GetDatabase()
+            ' What RunLoginLoop builds after a restored licence, here for edition 0.
+            Dim esquema As New DatabaseSchema(AppSession.Session.FeatureFlags.GetEdition(), db.Info.Tipo, db.CarLike, db.CarData)
+            Assert.Equal(30, esquema.TotalTabelas)
+            Assert.Equal(2, esquema.TotalViews)
+        End Using
+    End Sub
+
 End Class
