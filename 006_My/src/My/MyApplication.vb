@@ -13,11 +13,8 @@ Namespace My
         End Sub
 
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = My.Forms.frmPrincipal
-        End Sub
-
-        Protected Overrides Sub OnCreateSplashScreen()
-            Me.SplashScreen = My.Forms.frmSplash
+            ' LoginForm opens the database and shows MainForm after a good login.
+            Me.MainForm = My.Forms.LoginForm
         End Sub
     End Class
 End Namespace
