@@ -13,7 +13,7 @@ Partial Public NotInheritable Class AboutBox
         '
         Icon = QUAVOTRA.ResLib.AppResLib.RecIcone("frmConfig")
         '
-        Call My.Forms.frmWindowList.UpdateWindowList(Text, Name, False)
+        Call My.Forms.MainForm.UpdateWindowList(Text, Name, False)
         '
         Call Initialize(False)
         '
@@ -24,7 +24,7 @@ Partial Public NotInheritable Class AboutBox
     ByVal e As System.Windows.Forms.FormClosedEventArgs) _
     Handles MyBase.FormClosed
         '
-        Call My.Forms.frmWindowList.UpdateWindowList(Text, Name, False)
+        Call My.Forms.MainForm.UpdateWindowList(Text, Name, False)
         '
         MyBase.Dispose()
         '

@@ -8,6 +8,7 @@ Friend Module AppRuntime
     ''Configuração antes tela principal
     Public OutputKind As QUAVOTRA.Visual.TiposSaida
     Public Config As SessionState
+    Public ReadOnly Paths As New RuntimePaths
     Public ProgressScreen As NORRARA.Visual.WinForms.TelaProgresso = Nothing
     Public StarSeparator As Char
     Public HashSeparator As Char
@@ -131,9 +132,9 @@ Friend Module AppRuntime
             If Config.IsLocked Then
                 My.Forms.MainForm.ContentPanel.Visible = False
             End If
-            ' The check uses the name "TelaPrincipal". Setting My.Forms.MainForm to Nothing clears
+            ' Setting My.Forms.MainForm to Nothing clears
             ' the default instance.
-            If FormHelpers.IsFormOpen("TelaPrincipal") Then
+            If FormHelpers.IsFormOpen("MainForm") Then
                 My.Forms.MainForm.Dispose()
                 My.Forms.MainForm = Nothing
             End If

@@ -80,12 +80,12 @@ Partial Public NotInheritable Class ConsultaForm2
 
     Private Sub RepConsCliente_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Icon = AppResLib.RecIcone(ResourceStrings.Lookup(735056216))
-        My.Forms.FModGeral.FAjustaMod(Me.Text, Me.Name, False)
+        My.Forms.MainForm.RefreshFormList(Me.Text, Me.Name, False)
         Initialize(False)
     End Sub
 
     Private Sub FFormFechando(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        My.Forms.FModGeral.FAjustaMod(Me.Text, Me.Name, False)
+        My.Forms.MainForm.RefreshFormList(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

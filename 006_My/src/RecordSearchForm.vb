@@ -60,18 +60,18 @@ Partial Public NotInheritable Class RecordSearchForm
 
 
     Private Sub FormConsulta_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        My.Forms.CBF.FrmSetActivo(Me.Text, Me.Name, False)
+        My.Forms.MainForm.RefreshFormList(Me.Text, Me.Name, False)
     End Sub
 
     Private Sub FormConsulta_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Icon = QUAVOTRA.ResLib.AppResLib.RecIcone("Icon_Vendedores")
         NORRARA.Visual.WinForms.Base.PosicionaFormPadrao(Me, Nothing)
-        Call My.Forms.CBF.FrmSetActivo(Me.Text, Me.Name, False)
+        Call My.Forms.MainForm.RefreshFormList(Me.Text, Me.Name, False)
         Call Initialize(False)
     End Sub
 
     Private Sub Form_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Call My.Forms.CBF.FrmSetActivo(Me.Text, Me.Name, False)
+        Call My.Forms.MainForm.RefreshFormList(Me.Text, Me.Name, False)
         Me.Dispose()
     End Sub
 

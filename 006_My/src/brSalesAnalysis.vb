@@ -37,7 +37,7 @@ Partial NotInheritable Class brSalesAnalysis
         Me.Icon = QUAVOTRA.ResLib.AppResLib.RecIcone("prog_cadastro")
 
         'Adiciona o form no Controle de Janelas
-        My.Forms.frmPrincipal.ControlaJanelas(Me.Text, Me.Name, False)
+        My.Forms.MainForm.RefreshFormList(Me.Text, Me.Name, False)
 
         'Inicializa as variáveis de comboBox no formulario
         Initialize(False)
@@ -47,7 +47,7 @@ Partial NotInheritable Class brSalesAnalysis
     Private Sub brSalesAnalysis_Lado_FormClosed(ByVal pSender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
         'Descarrega o form do Controle de Janelas
-        My.Forms.frmPrincipal.ControlaJanelas(Me.Text, Me.Name, False)
+        My.Forms.MainForm.RefreshFormList(Me.Text, Me.Name, False)
 
         'Libera memória
         MyBase.Dispose()

@@ -1,7 +1,5 @@
 #Region "Imports"
 
-Imports DSBici.Licenc
-Imports NORRARA._DSGeral
 Imports NORRARA.Licencas.Lorrania
 
 #End Region
@@ -28,7 +26,7 @@ End Interface
 ''' A structure: assigning or passing it copies every field, so edits to a copy, including its
 ''' nested User, never reach the original.
 ''' </summary>
-Public Structure SessionState
+Partial Public Structure SessionState
 
     Public Connection As ResellerLicense
     Public User As UserInfo
