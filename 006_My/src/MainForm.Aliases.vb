@@ -8,6 +8,8 @@ Partial Public NotInheritable Class MainForm
 
     Public Sub New()
         InitializeComponent()
+        ' The separator before ViewGroupsItem in the Exibir menu.
+        ViewMenuSeparator = ToolStripSeparator40
         WireEvents()
     End Sub
 
