@@ -14,7 +14,7 @@ Module LicenseManager
             ListaParan.Add(New KeyValuePair(Of String, String)("pwd", NORRARA.Seguranca.Hash.HashSHA1(Senha, True)))
 
             Dim strConexao As String = If((AppRuntime.Config.goInfo.GetDocumentId() Is Nothing OrElse AppRuntime.Config.goInfo.GetDocumentId().Length = 0), "-", AppRuntime.Config.goInfo.GetDocumentId())
-            Dim URL As String = "http://auth.example/AuthCheck.asp?LOGIN=" & strConexao & "&MACHINE=" & NORRARA.Geral.RetornaNomeMaquina() & "&SISTEMA=REP_VENDAS_DOTNET&VERSAO=" & NORRARA.Geral.RetornaVersaoSistema(My.Application.Info.Version, True)
+            Dim URL As String = My.Settings.ServidorLicenca & "?LOGIN=" & strConexao & "&MACHINE=" & NORRARA.Geral.RetornaNomeMaquina() & "&SISTEMA=REP_VENDAS_DOTNET&VERSAO=" & NORRARA.Geral.RetornaVersaoSistema(My.Application.Info.Version, True)
             Dim vErro As String = String.Empty
             Dim ResultadoLogin As String = Trim(NORRARA.Rede.HttpTCP.DownloadString(URL, vErro, -1, False, String.Empty, ListaParan))
             If ResultadoLogin <> String.Empty Then

@@ -54,5 +54,14 @@ Namespace My
                 Me("ForcarRegistroLicenca") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8006/AuthCheck.asp")>  _
+        Public ReadOnly Property ServidorLicenca() As String
+            Get
+                Return CType(Me("ServidorLicenca"),String)
+            End Get
+        End Property
     End Class
 End Namespace
