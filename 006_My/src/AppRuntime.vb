@@ -94,7 +94,7 @@ Friend Module AppRuntime
     ''' set. Each value is read, then the whole access object is written back.
     ''' </summary>
     Public Sub ConfigureMail()
-        Dim AcessoEmails As NORRARA.Rede.Mail.SendMail.AcessoEmails = Config.Connection.GetEmailAccess()
+        Dim AcessoEmails As NORRARA.Rede.Mail.AcessoEmails = Config.Connection.GetEmailAccess()
         AcessoEmails.SMTP = Config.Branch.ReadSecondaryText(ResourceStrings.Lookup(735080006), True)
         AcessoEmails.Email = Config.Branch.ReadSecondaryText(ResourceStrings.Lookup(735079986), True)
         AcessoEmails.Senha = Config.Branch.ReadSecondaryText(ResourceStrings.Lookup(735079969), True)

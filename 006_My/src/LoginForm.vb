@@ -3,7 +3,7 @@ Imports NORRARA
 Imports NORRARA.Dados
 Imports NORRARA.Licencas.Lorrania
 Imports NORRARA.Visual.WinForms
-Imports ms = QUAVOTRA.ResLib.AppResLib
+Imports AppRes = QUAVOTRA.ResLib.AppResLib
 
 Partial Friend NotInheritable Class LoginForm
     Inherits System.Windows.Forms.Form
@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class LoginForm
     Private Sub ServerComboBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ServerComboBox.SelectedIndexChanged
         Try
             Dim strUserName As String = String.Empty
-            Dim infBase As InfoBaseDados
+            Dim infBase As InfoDB
             Dim rst As Recordset
             Dim dbAux As BaseDadosX
             If ServerComboBox.Items.Count > 0 AndAlso ServerComboBox.SelectedItem IsNot Nothing AndAlso LCase(Trim(CStr(ServerComboBox.SelectedItem.ToString))) = "outras" Then
@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class LoginForm
         End If
 
         Dim tabelaLicencas As UserLicenceTable
-        Dim infBase As InfoBaseDados
+        Dim infBase As InfoDB
         Dim intAuxDiasLiberados As Long
 
         If Trim(UserTextBox.Text) = String.Empty Then
@@ -471,17 +471,17 @@ Partial Friend NotInheritable Class LoginForm
 
         Dim il_bsilsImagens As ImageList = IconImageList
 
-        ms.ImagensUsuarios(il_bsilsImagens, 32, True)
+        AppRes.ImagensUsuarios(il_bsilsImagens, 32, True)
 
         IconImageList = il_bsilsImagens
 
         DatabaseList.LargeImageList = IconImageList
         DatabaseList.SmallImageList = IconImageList
 
-        Me.Icon = ms.RecIcone(My.Resources.ProtocoloForms)
-        SettingsButton.Image = ms.RecIcone(My.Resources.ProtocoloIcones).ToBitmap
+        Me.Icon = AppRes.RecIcone(My.Resources.ProtocoloForms)
+        SettingsButton.Image = AppRes.RecIcone(My.Resources.ProtocoloIcones).ToBitmap
 
-        LogoPictureBox.Image = ms.RecImagem(My.Resources.ProtocoloImagens)
+        LogoPictureBox.Image = AppRes.RecImagem(My.Resources.ProtocoloImagens)
 
         TitleLabel.Text = My.Application.Info.Title
         Dim versaoApp As Version = My.Application.Info.Version
@@ -501,12 +501,12 @@ Partial Friend NotInheritable Class LoginForm
             strChavePadrao = ArquivosIniApi.LeINI("Empresa" & CStr(iContadorAux), "008_CNPJ", AppRuntime.Config.IniFilePath, True, String.Empty)
 
             If strChavePadrao <> String.Empty Then
-                ServerComboBox.Items.Add(New NORRARA.Visual.WinForms.ImageComboBox.ImageComboBoxItem(CStr(iContadorAux) & " - " & strChavePadrao, ms.RecIcone(My.Resources.ProtocoloIcones).ToBitmap, String.Empty, String.Empty))
+                ServerComboBox.Items.Add(New NORRARA.Visual.WinForms.ImageComboBox.ImageComboBoxItem(CStr(iContadorAux) & " - " & strChavePadrao, AppRes.RecIcone(My.Resources.ProtocoloIcones).ToBitmap, String.Empty, String.Empty))
             End If
         Next
         ' The "Outras..." search item is added only when there are more than 10 entries.
         If ServerComboBox.Items.Count > 10 Then
-            Dim i As New NORRARA.Visual.WinForms.ImageComboBox.ImageComboBoxItem("Outras...", ms.RecImagem(My.Resources.ImageMais), String.Empty, "outras")
+            Dim i As New NORRARA.Visual.WinForms.ImageComboBox.ImageComboBoxItem("Outras...", AppRes.RecImagem(My.Resources.ImageMais), String.Empty, "outras")
             ServerComboBox.Items.Add(i)
         End If
         ServerComboBox.Enabled = True
@@ -571,12 +571,12 @@ Partial Friend NotInheritable Class LoginForm
 
     End Sub
 
-    Private Function InfoBaseDadosArquivoApp() As InfoBaseDados
+    Private Function InfoBaseDadosArquivoApp() As InfoDB
 
         ' Requires a selected item. The section name is "Empresa" plus its numeric Value.
         Dim strCapaAux As String = "Empresa" & Val(ServerComboBox.SelectedItem.Value)
 
-        Dim infBase As New InfoBaseDados
+        Dim infBase As New InfoDB
 
         infBase.BaseDados = ArquivosIniApi.LeINI(strCapaAux, "BADNome", AppRuntime.Config.IniFilePath, True, String.Empty)
 

@@ -4,7 +4,7 @@ Imports Microsoft.Win32
 
 Module LicenseManager
 
-    Friend Function ValidateLicense(ByVal Login As String, ByVal Senha As String, ByRef Info As NORRARA.Dados.InfoBaseDados, ByRef TipoUsuario As NORRARA.Licencas.Lorrania.TiposUsuarios, ByRef MsgErro As String) As Boolean
+    Friend Function ValidateLicense(ByVal Login As String, ByVal Senha As String, ByRef Info As NORRARA.Dados.InfoDB, ByRef TipoUsuario As NORRARA.Licencas.Lorrania.TiposUsuarios, ByRef MsgErro As String) As Boolean
 
         'Verifica se o login do representante é válido
         If Login = "RepPublicoVendas" OrElse Login.Contains("JCARVALHO") OrElse Login.Contains("MFPS") OrElse Login.Contains("SERGIO") Then

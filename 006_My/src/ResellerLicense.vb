@@ -8,7 +8,7 @@ Public NotInheritable Class ResellerLicense
 
     Private f_Revenda As Lorrania.LicencasRepVendas         'Dados da Revenda
     Private f_DataExpira As Date
-    Private f_AccEmails As Rede.Mail.SendMail.AcessoEmails
+    Private f_AccEmails As Rede.Mail.AcessoEmails
     Private f_Supor As NORRARA.Licencas.Suporte
 
     Public Function GetReseller() As Revendas
@@ -27,11 +27,11 @@ Public NotInheritable Class ResellerLicense
         Return f_DataExpira
     End Function
 
-    Public Function GetEmailAccess() As Rede.Mail.SendMail.AcessoEmails
+    Public Function GetEmailAccess() As Rede.Mail.AcessoEmails
         Return f_AccEmails
     End Function
 
-    Public Sub SetEmailAccess(ByVal Value As Rede.Mail.SendMail.AcessoEmails)
+    Public Sub SetEmailAccess(ByVal Value As Rede.Mail.AcessoEmails)
         f_AccEmails = Value
     End Sub
 

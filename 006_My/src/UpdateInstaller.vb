@@ -7,13 +7,13 @@ Public NotInheritable Class UpdateInstaller
 #Region "Variaveis Locais"
     Private versaoControle As Long
     Private Verificar As LicenseStore = Nothing
-    Private InfoBase As Dados.InfoBaseDados = Nothing
+    Private InfoBase As Dados.InfoDB = Nothing
     Private Progresso As TelaProgresso = Nothing
 #End Region
 
 
 #Region "Construtores"
-    Public Sub New(ByRef VerArquivos As LicenseStore, ByRef INFBasSel As Dados.InfoBaseDados, ByRef TelProg As TelaProgresso)
+    Public Sub New(ByRef VerArquivos As LicenseStore, ByRef INFBasSel As Dados.InfoDB, ByRef TelProg As TelaProgresso)
         Verificar = VerArquivos
         InfoBase = INFBasSel
         Progresso = TelProg
