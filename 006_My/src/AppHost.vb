@@ -98,3 +98,10 @@ Friend Module AppHost
         End Sub
     End Class
 End Module
+
+''' <summary>Screens report their opening and closing to the main window's open-window list under this name.</summary>
+Friend Module GerenciadorHelp
+    Public Sub ExibirHelp(ByVal formText As String, ByVal formType As String, ByVal keepList As Boolean)
+        My.Forms.MainForm.RefreshFormList(formText, formType, keepList)
+    End Sub
+End Module

@@ -86,6 +86,12 @@ Partial Public Structure SessionState
         End Get
     End Property
 
+    Public ReadOnly Property goUsuario As SessionUser
+        Get
+            Return AppRuntime.Paths.Session
+        End Get
+    End Property
+
     Public ReadOnly Property Selection As SelectionState
         Get
             Return AppRuntime.Paths.Selection
@@ -210,6 +216,12 @@ Public NotInheritable Class SessionUser
     Public ReadOnly Property Code As String
         Get
             Return CStr(UsuarioId)
+        End Get
+    End Property
+
+    Public ReadOnly Property uid As String
+        Get
+            Return Code
         End Get
     End Property
 

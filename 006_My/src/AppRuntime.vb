@@ -161,7 +161,7 @@ Friend Module AppRuntime
     ''' Writes each database event through LicenseManager with an empty final argument. Re-setting
     ''' the same instance afterwards leaves a single handler attached.
     ''' </summary>
-    Private Sub Handle_LogEventos(ByVal TabelaProprietaria As String, ByVal Campo As String, ByVal TipoEvento As NORRARA.Dados.BaseDadosX.TiposLogEventos, ByVal Mensagem As String)
+    Private Sub Handle_LogEventos(ByRef BaseDados As NORRARA.Dados.BaseDados, ByVal TabelaProprietaria As String, ByVal Mensagem As String, ByVal TipoEvento As NORRARA.Dados.TiposLog, ByVal Campo As String)
         Dim Conexao As NORRARA.Dados.BaseDadosX = GetDatabase()
         LicenseManager.WriteLogEntry(Conexao, TabelaProprietaria, Campo, TipoEvento, Mensagem, String.Empty)
         SetDatabase(Conexao)

@@ -8,7 +8,7 @@ Imports NORRARA.Dados
 Imports NORRARA.Geral
 Imports NORRARA.Licencas
 Imports NORRARA.Visual.WinForms
-Imports NORRARA.Visual.WinForms.Telas
+Imports NORRARA.Visual.Telas
 
 ''' <summary>
 ''' Database maintenance screen. Long operations disable either the buttons or the whole form, and a

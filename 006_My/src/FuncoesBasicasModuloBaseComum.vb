@@ -5,6 +5,9 @@
 ''' </summary>
 Friend Module FuncoesBasicasModuloBaseComum
 
+    ''' <summary>Marker stored for a field whose value was not valid.</summary>
+    Public Const CampoValorInvalido As String = "CampoValorInvalido"
+
     Public Enum TipoTexto
         LegendaMensagem
         Traco

@@ -78,6 +78,10 @@ Partial Public Class LicenseStore
         Return GetCachedValue(section, key, showErrors)
     End Function
 
+    Public Function aqk(section As String, key As String, value As String, reload As Boolean) As Boolean
+        Return SaveValue(section, key, value, reload)
+    End Function
+
     Public Function AtualizaConfigCliente(section As String, key As String, value As String, reload As Boolean) As Boolean
         Return SaveValue(section, key, value, reload)
     End Function

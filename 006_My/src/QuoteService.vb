@@ -89,6 +89,8 @@ Public NotInheritable Class QuoteService
         ''' </summary>
         Decrease = 0
         Increase = 1
+        Discount = Decrease
+        Surcharge = Increase
     End Enum
 
 #End Region
