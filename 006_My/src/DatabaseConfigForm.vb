@@ -138,7 +138,7 @@ Public NotInheritable Class DatabaseConfigForm
 
         If bd.DBAbrir(PathTextBox.Text, USUARIO_SISTEMA_ADMINISTRADOR.Text, SENHA_ADMINISTRADOR.Text, True,
                       HostTextBox.Text, MachineSelector.Text, CType(CShort(Val(DatabaseTypeSelector.Text)), TiposBaseDados),
-                      True, True, ResourceStrings.Lookup(735100420), False, mensagemErro, True) Then
+                      True, True, ResourceStrings.Lookup(735100420), False, mensagemErro) Then
             If AppRuntime.GetDatabase().Info.Tipo = TiposBaseDados.Firebird Then
                 Dim erroSql As String = String.Empty
                 bd.TBExecutaSql(ResourceStrings.Lookup(735113886), True, 0, False, String.Empty, erroSql)

@@ -175,7 +175,7 @@ Public NotInheritable Class DatabaseToolsForm
         frmEscolha.ConfiguraForm("Arquivos de Dados", "Selecione os arquivos de dados que deverão ser restaurados.", False, True)
 
         frmEscolha.GridSelecao.Columns.Clear()
-        frmEscolha.GridSelecao.Rows.Clear()
+        frmEscolha.GridSelecao.Rows = 0
         frmEscolha.GridSelecao.AddColumnCheck("Marcado", False, String.Empty, KnownColor.Transparent, KnownColor.Transparent, True, DataGridViewContentAlignment.MiddleCenter, False)
         frmEscolha.GridSelecao.AddColumnText("Descricao", TiposDadosForms.Texto, 0, True, String.Empty, 2, True, KnownColor.Transparent, KnownColor.Transparent, True, DataGridViewContentAlignment.NotSet)
 

@@ -107,10 +107,10 @@ Public NotInheritable Class LicenseStore
 
                 ' Entries in this section are stored with an encrypted section and key, so both
                 ' are encrypted before the lookup and the stored value is decrypted.
-                section = Cripto.CriptoPadrao(section, s)
-                key = Cripto.CriptoPadrao(key, s)
+                section = Cripto.CriptoPadrao(section, s, False)
+                key = Cripto.CriptoPadrao(key, s, False)
 
-                sRet = Cripto.DesCriptoPadrao(NaoNulo(_settings.Item((section & ResourceStrings.Lookup(735077573) & key).ToLower)), s)
+                sRet = Cripto.DesCriptoPadrao(NaoNulo(_settings.Item((section & ResourceStrings.Lookup(735077573) & key).ToLower)), s, False)
             Else
                 sRet = NaoNulo(_settings.Item((section & ResourceStrings.Lookup(735077573) & key).ToLower))
             End If
@@ -149,9 +149,9 @@ Public NotInheritable Class LicenseStore
         If bIsLogin Then
             s1 = ResourceStrings.Lookup(735076533)
 
-            section = Cripto.CriptoPadrao(section, s1)
-            key = Cripto.CriptoPadrao(key, s1)
-            value = Cripto.CriptoPadrao(value, s1)
+            section = Cripto.CriptoPadrao(section, s1, False)
+            key = Cripto.CriptoPadrao(key, s1, False)
+            value = Cripto.CriptoPadrao(value, s1, False)
         End If
 
         ' If the cached value equals the new one, nothing is written and the result is True.

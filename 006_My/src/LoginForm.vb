@@ -73,7 +73,7 @@ Partial Friend NotInheritable Class LoginForm
                 'Abrindo a conexão
                 Dim strErroAbrir As String = String.Empty
                 If Not dbAux.DBAbrir(infBase.BaseDados, infBase.Usuario, infBase.Senha, False, infBase.Driver, infBase.Servidor, _
-                 infBase.Tipo, True, True, "DBPadrao", False, strErroAbrir, True) Then
+                 infBase.Tipo, True, True, "DBPadrao", False, strErroAbrir) Then
                     dbAux = Nothing
                     Me.Enabled = True
                     Exit Sub
@@ -206,7 +206,7 @@ Partial Friend NotInheritable Class LoginForm
 
         Dim strErro As String = String.Empty
         If AppRuntime.GetDatabase().DBAbrir(infBase.BaseDados, infBase.Usuario, infBase.Senha, True, infBase.Driver, infBase.Servidor, _
-         infBase.Tipo, False, True, "DBPadrao", False, strErro, True) Then
+         infBase.Tipo, False, True, "DBPadrao", False, strErro) Then
 
             Dim strMsgErro As String
             ' Val reads the leading entry number of the combo text, e.g. "3 - 12345" gives 3. A

@@ -16,7 +16,7 @@ Module LicenseManager
             Dim strConexao As String = If((AppRuntime.Config.goInfo.GetDocumentId() Is Nothing OrElse AppRuntime.Config.goInfo.GetDocumentId().Length = 0), "-", AppRuntime.Config.goInfo.GetDocumentId())
             Dim URL As String = My.Settings.ServidorLicenca & "?LOGIN=" & strConexao & "&MACHINE=" & NORRARA.Geral.RetornaNomeMaquina() & "&SISTEMA=REP_VENDAS_DOTNET&VERSAO=" & NORRARA.Geral.RetornaVersaoSistema(My.Application.Info.Version, True)
             Dim vErro As String = String.Empty
-            Dim ResultadoLogin As String = Trim(NORRARA.Rede.HttpTCP.DownloadString(URL, vErro, -1, False, String.Empty, ListaParan))
+            Dim ResultadoLogin As String = Trim(NORRARA.Rede.HttpTCP.DownloadString(URL, vErro, -1, False, String.Empty, ListaParan.ToDictionary(Function(p) p.Key, Function(p) p.Value)))
             If ResultadoLogin <> String.Empty Then
 
                 TipoUsuario = CType(Val(NORRARA.XHtml.LerTagXml("TIPO_USUARIO", ResultadoLogin, StringComparison.CurrentCultureIgnoreCase)), NORRARA.Licencas.Lorrania.TiposUsuarios)
@@ -193,7 +193,7 @@ Friend NotInheritable Class ReceiptFormatter
     Private goTextPrinterEsc As NORRARA.Impressao.TextPrinterEsc
 
     Public Sub New()
-        goTextPrinterEsc = New NORRARA.Impressao.TextPrinterEsc()
+        goTextPrinterEsc = New NORRARA.Impressao.TextPrinterEsc(NORRARA.Impressao.TextPrinterEsc.PadroesImpressaoModoTexto.Padrao)
 
     End Sub
 
