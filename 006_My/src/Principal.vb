@@ -193,7 +193,7 @@ Friend NotInheritable Class ReceiptFormatter
     Private goTextPrinterEsc As NORRARA.Impressao.TextPrinterEsc
 
     Public Sub New()
-        goTextPrinterEsc = New NORRARA.Impressao.TextPrinterEsc(NORRARA.Impressao.TextPrinterEsc.PadroesImpressaoModoTexto.Padrao)
+        goTextPrinterEsc = New NORRARA.Impressao.TextPrinterEsc()
 
     End Sub
 

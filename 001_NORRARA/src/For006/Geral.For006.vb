@@ -1,19 +1,5 @@
 ' Added for 006_My (RepVendas): helpers its screens call under these names.
 
-Partial Public NotInheritable Class Texto
-    ''' <summary>Number of times Find occurs in Text (same as CountStr).</summary>
-    Public Shared Function ContaCaracteres(ByVal Text As String, ByVal Find As String, Optional ByVal Compare As StringComparison = StringComparison.CurrentCultureIgnoreCase, Optional ByVal UseRegex As Boolean = False) As Integer
-        Return CountStr(Text, Find, Compare, UseRegex)
-    End Function
-End Class
-
-Partial Public NotInheritable Class Recursos
-    ''' <summary>True when the resource named is an icon (.ico), so it is read with RecIcone.</summary>
-    Public Shared Function TestaImagemIcone(ByVal NomeArquivoImagem As String) As Boolean
-        Return NomeArquivoImagem IsNot Nothing AndAlso NomeArquivoImagem.EndsWith(".ico", StringComparison.InvariantCultureIgnoreCase)
-    End Function
-End Class
-
 Namespace Seguranca
     Partial Public NotInheritable Class Cripto
         ''' <summary>
@@ -28,22 +14,6 @@ End Namespace
 
 Namespace Licencas
     Partial Public NotInheritable Class Suporte
-        ''' <summary>Parts of the system's site.</summary>
-        Public Enum TipoSite
-            Principal = 0
-            Loja = 1
-            Forum = 2
-            cnPadrao = Principal
-            cnForum = Forum
-        End Enum
-
-        ''' <summary>The system's site; this library keeps one address for all of its parts.</summary>
-        Public Shared ReadOnly Property SiteQuadatro(ByVal ComHttp As Boolean, ByVal Tipo As TipoSite) As String
-            Get
-                Return SiteQuadatro(ComHttp)
-            End Get
-        End Property
-
         ''' <summary>Support site: the site of the reseller (SiteEmpresa).</summary>
         Public ReadOnly Property SiteSuporte(Optional ByVal ComHttp As Boolean = True) As String
             Get
