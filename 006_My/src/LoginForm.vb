@@ -479,7 +479,8 @@ Partial Friend NotInheritable Class LoginForm
         DatabaseList.SmallImageList = IconImageList
 
         Me.Icon = AppRes.RecIcone(My.Resources.ProtocoloForms)
-        SettingsButton.Image = AppRes.RecIcone(My.Resources.ProtocoloIcones).ToBitmap
+        ' RecIcone gives Nothing when the icon is not found (its resource lookup takes a hidden name part).
+        SettingsButton.Image = AppRes.RecIcone(My.Resources.ProtocoloIcones)?.ToBitmap
 
         LogoPictureBox.Image = AppRes.RecImagem(My.Resources.ProtocoloImagens)
 
@@ -501,7 +502,7 @@ Partial Friend NotInheritable Class LoginForm
             strChavePadrao = ArquivosIniApi.LeINI("Empresa" & CStr(iContadorAux), "008_CNPJ", AppRuntime.Config.IniFilePath, True, String.Empty)
 
             If strChavePadrao <> String.Empty Then
-                ServerComboBox.Items.Add(New NORRARA.Visual.WinForms.ImageComboBox.ImageComboBoxItem(CStr(iContadorAux) & " - " & strChavePadrao, AppRes.RecIcone(My.Resources.ProtocoloIcones).ToBitmap, String.Empty, String.Empty))
+                ServerComboBox.Items.Add(New NORRARA.Visual.WinForms.ImageComboBox.ImageComboBoxItem(CStr(iContadorAux) & " - " & strChavePadrao, AppRes.RecIcone(My.Resources.ProtocoloIcones)?.ToBitmap, String.Empty, String.Empty))
             End If
         Next
         ' The "Outras..." search item is added only when there are more than 10 entries.
