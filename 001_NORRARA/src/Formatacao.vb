@@ -1474,6 +1474,11 @@ Public NotInheritable Class Formatacao
         MonthYear
         DataLonga
         DD_Slash_MM_Slash_YYYY = Brasil
+        ' Names used by 006_My (RepVendas).
+        dd_MM_yyyy = DD_Slash_MM_Slash_YYYY
+        DD_MM_AAAA = DD_Slash_MM_Slash_YYYY
+        AAAA_MM_DD = Japones
+        DataHoraSemSeg = Padrao
     End Enum
 
 End Class

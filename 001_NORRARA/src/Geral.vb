@@ -41,6 +41,11 @@ Public NotInheritable Class Geral
         Erro
         Leitura_Ok = Ok
         ErroPadrao = Erro
+        ' Names used by 006_My (RepVendas).
+        Sucesso = Ok
+        TemRetorno = Ok
+        ErroSql = Erro
+        trBaseErro = Erro
     End Enum
 
     ''' <summary>

@@ -8,6 +8,9 @@ Public NotInheritable Class Numeros
         ValExNumero = 0
         ValExMoeda = 1
         ValExPercentual = 2
+        ' Names used by 006_My (RepVendas).
+        Padrao = ValExNumero
+        cnFloat = ValExNumero
     End Enum
 
     ''' <summary>

@@ -47,6 +47,9 @@ Namespace Dados
         MSSQLServer = SqlServer
         Postgres = PostgreSQL
         Firebird_FB = Firebird
+        ' Names used by 006_My (RepVendas).
+        SQLiteEncrypted = SqLite
+        Local = Access
     End Enum
 
     ''' <summary>

@@ -40,6 +40,17 @@ Namespace Dados
             dbAutoIncrement = 13
             dbLong = dbInteger
             dbBoolean = dbInteger
+            ' Names used by 006_My (RepVendas).
+            tipBoolean = dbBoolean
+            tipDate = dbDate
+            tipDouble = dbDouble
+            tipMoney = dbDouble
+            tipNumeric = dbDouble
+            tipTime = dbDate
+            tipTimeStamp = dbDate
+            dbBinary = dbObject
+            dbDATETIME = dbDate
+            dbNUMERIC = dbDouble
         End Enum
 
         Protected iFieldCount As Short = 0

@@ -390,7 +390,13 @@ Namespace Impressao
             ' informações das impressoras
             If printerInfoSearch Is Nothing = False Then
                 ' OK, nenhum problema com o objeto de coleção
-                Dim printers As ManagementObjectCollection = printerInfoSearch.[Get]()
+                Dim printers As ManagementObjectCollection
+                Try
+                    printers = printerInfoSearch.[Get]()
+                Catch ex As NotImplementedException
+                    ' No WMI (Mono): the printers the print system knows, without driver or port.
+                    Return GetPrinterInfoSemWmi(printerName)
+                End Try
                 If printers Is Nothing = False Then
                     ' mais de uma leitura
                     '/---------------------------------------------------
@@ -426,6 +432,21 @@ Namespace Impressao
         ''' Obtem informações de impressora
         ''' </summary>
         ''' <returns>informações da impressora padrão do Windows</returns>
+        Private Shared Function GetPrinterInfoSemWmi(printerName As String) As PrinterInfo
+            Dim ajustes As New System.Drawing.Printing.PrinterSettings()
+            Dim nome As String = If(LCase$(Trim$(printerName)) = "default", ajustes.PrinterName, printerName)
+            For Each instalada As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
+                If LCase$(Trim$(instalada)) = LCase$(Trim$(nome)) Then
+                    Dim sPrinterInfo As New PrinterInfo
+                    sPrinterInfo.Name = instalada
+                    sPrinterInfo.DeviceName = String.Empty
+                    sPrinterInfo.Port = String.Empty
+                    Return sPrinterInfo
+                End If
+            Next
+            Return Nothing
+        End Function
+
         Public Shared Function GetDefaultWindowsPrinter() As PrinterInfo
             ' Relies on the "default" keyword. An installed printer actually named "default" would
             ' match by name as well.

@@ -13,6 +13,10 @@ Namespace Visual.WinForms
             vSinal_Vermelho
             vSinal_Novo
             vSinal_Atencao
+            ' Names used by 006_My (RepVendas).
+            ssNormal = vSinal_Verde
+            ssEdicao = vSinal_Atencao
+            ssVazio = vSinal_Novo
         End Enum
 
         ''' <summary>

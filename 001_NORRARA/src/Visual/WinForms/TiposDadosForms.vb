@@ -32,6 +32,9 @@ Namespace Visual.WinForms
         FFAlfanumerico = vNumeros_e_Letras
         TBData = vDatas
         FFCombo = vEstiloCombo
+        ' Names used by 006_My (RepVendas).
+        FFAfabetico = vTextoLivre
+        Tabela = vEstiloCombo
     End Enum
 
 End Namespace
