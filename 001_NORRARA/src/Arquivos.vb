@@ -448,6 +448,8 @@ Public NotInheritable Class Arquivos
 
     ''' <summary>Lê um valor de arquivo INI (ArquivosIniApi.LeINI).</summary>
     Public Shared Function LerINI(Secao As String, Chave As String, ArquivoIni As String, Optional ChaveCripto As String = "") As String
+        ' LeINI encrypts section and key and comes back here without a key to read the file.
+        If ChaveCripto = String.Empty Then Return IniArquivo.Ler(Secao, Chave, ArquivoIni)
         Return ArquivosIniApi.LeINI(Secao, Chave, ArquivoIni, False, ChaveCripto)
     End Function
 #End Region

@@ -12,7 +12,9 @@ Partial Public NotInheritable Class ArquivosIni
     ''' Auto makes the runtime choose the ANSI or Unicode entry point and marshal the strings to
     ''' match.
     ''' </summary>
-    Private Declare Auto Function WritePrivateProfileString Lib "Kernel32" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+    Private Shared Function WritePrivateProfileString(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
+        Return IniArquivo.Gravar(lpApplicationName, lpKeyName, lpString, lpFileName)
+    End Function
 
 #Region "Classes internas"
 

@@ -6,10 +6,12 @@ Public NotInheritable Class ArquivosIniApi
     ''' <summary>
     ''' Returns zero when the write fails.
     ''' </summary>
-    Private Declare Auto Function WritePrivateProfileString Lib "Kernel32" (ByVal lpAppName As String,
+    Private Shared Function WritePrivateProfileString(ByVal lpAppName As String,
         ByVal lpKeyName As String,
         ByVal lpString As String,
         ByVal lpFileName As String) As Integer
+        Return IniArquivo.Gravar(lpAppName, lpKeyName, lpString, lpFileName)
+    End Function
 
     ''' <summary>
     ''' Grava o valor duma chave
