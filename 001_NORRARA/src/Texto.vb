@@ -536,6 +536,8 @@
     Public Shared Function LocalizaPalavraInteiraTodas(ByVal Texto As String, ByVal PalavraProcurar As String, Optional ByVal SomentePrimeiraOcorrencia As Boolean = False, Optional ByVal ComecarNaPosicao As Integer = 0, Optional ByVal IgnorarEntreApostrofes As Boolean = True, Optional ByVal IgnorarEntreParenteses As Boolean = False, Optional ByVal AvaliarBordaPalavra As Boolean = True, Optional ByVal RetornarDetalhesLocalizados As Boolean = False, Optional ByRef listaDetalhesLocalizados As List(Of System.Text.RegularExpressions.Match) = Nothing, Optional ByVal IgnorarEntreColchetes As Boolean = False) As List(Of Integer)
 
         Dim Localizados As New List(Of Integer)
+        ' A blank word matches nowhere (an empty match would never advance the callers' loops).
+        If String.IsNullOrEmpty(PalavraProcurar) Then Return Localizados
 
         ' PalavraProcurar goes into the regex unescaped, so characters such as "." or "(" act as
         ' pattern syntax. Matching is always case-insensitive and culture-invariant. Regex.Matches
