@@ -104,7 +104,7 @@ Option Strict On
                 Return If(vIcone Is Nothing, Nothing, vIcone.ToBitmap)
             Else
                 Dim imagem As IO.Stream = RecBytes(NomeArquivoImagem, , vAsm)
-                If imagem Is Nothing Then Return Nothing
+                If imagem Is Nothing Then Return ImagemEmBranco(Tamanho)
                 ' GDI+ may keep reading from the source stream while the image lives, so the
                 ' stream is left open here.
                 Dim newImage As Image = Image.FromStream(imagem)
@@ -132,7 +132,7 @@ Option Strict On
         Try
             NomeArquivoImagem = CompletaExtensao(NomeArquivoImagem)
             Dim nx As IO.Stream = RecBytes(NomeArquivoImagem, , vAsm)
-            If nx Is Nothing Then Return Nothing
+            If nx Is Nothing Then Return IconeEmBranco(Tamanho)
             ' For .ico data, the Icon constructor given a size picks the closest size stored in
             ' the file.
             If TestaIcone(NomeArquivoImagem) Then

@@ -57,8 +57,24 @@ Friend NotInheritable Class Ui
         If Not done.WaitOne(timeoutSeconds * 1000) Then
             Throw New TimeoutException("UI action did not end; windows: " & String.Join(" | ", OpenWindows()))
         End If
-        If err IsNot Nothing Then Throw New Exception("UI action failed: " & err.ToString(), err)
+        If err IsNot Nothing Then Throw New Exception("UI action failed: " & Describe(err))
     End Sub
+
+    ''' <summary>Type, message and stack of an exception (Mono's Exception.ToString fails on some stacks).</summary>
+    Friend Shared Function Describe(ByVal ex As Exception) As String
+        Dim texto As String = String.Empty
+        Do While ex IsNot Nothing
+            Dim pilha As String
+            Try
+                pilha = ex.StackTrace
+            Catch
+                pilha = "(no stack)"
+            End Try
+            texto &= ex.GetType().FullName & ": " & ex.Message & vbLf & pilha & vbLf
+            ex = ex.InnerException
+        Loop
+        Return texto
+    End Function
 
     Friend Shared Function [Get](Of T)(ByVal f As Func(Of T)) As T
         Dim r As T = Nothing
