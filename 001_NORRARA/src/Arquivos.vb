@@ -35,6 +35,22 @@ Public NotInheritable Class Arquivos
     End Sub
 
 #Region "Existência"
+    ''' <summary>
+    ''' True when the file exists and cannot be opened for exclusive use (added for 004).
+    ''' </summary>
+    Public Shared Function ArquivoEmUso(Arquivo As String) As Boolean
+        If String.IsNullOrEmpty(Arquivo) OrElse Not File.Exists(Arquivo) Then Return False
+        Try
+            Using f As New FileStream(Arquivo, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            End Using
+            Return False
+        Catch ex As IOException
+            Return True
+        Catch ex As UnauthorizedAccessException
+            Return True
+        End Try
+    End Function
+
     Public Shared Function ArquivoExiste(Arquivo As String, Optional ExibirErros As Boolean = False) As Boolean
         Try
             Return Not String.IsNullOrEmpty(Arquivo) AndAlso File.Exists(Arquivo)
@@ -446,11 +462,9 @@ Public NotInheritable Class Arquivos
         End Try
     End Function
 
-    ''' <summary>Lê um valor de arquivo INI (ArquivosIniApi.LeINI).</summary>
-    Public Shared Function LerINI(Secao As String, Chave As String, ArquivoIni As String, Optional ChaveCripto As String = "") As String
-        ' LeINI encrypts section and key and comes back here without a key to read the file.
-        If ChaveCripto = String.Empty Then Return IniArquivo.Ler(Secao, Chave, ArquivoIni)
-        Return ArquivosIniApi.LeINI(Secao, Chave, ArquivoIni, False, ChaveCripto)
+    ''' <summary>Lê um valor de arquivo INI, ou ValorPadrao se a seção ou a chave faltam.</summary>
+    Public Shared Function LerINI(Secao As String, Chave As String, ArquivoIni As String, Optional ValorPadrao As String = "") As String
+        Return Kernel32.GetPrivateProfileString(Secao, Chave, ValorPadrao, ArquivoIni)
     End Function
 #End Region
 

@@ -8,14 +8,6 @@ Partial Public NotInheritable Class ArquivosIni
     'Variaveis Privadas
     Private _ArquivoIni As New Dictionary(Of String, IniEntry)
 
-    ''' <summary>
-    ''' Auto makes the runtime choose the ANSI or Unicode entry point and marshal the strings to
-    ''' match.
-    ''' </summary>
-    Private Shared Function WritePrivateProfileString(ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-        Return IniArquivo.Gravar(lpApplicationName, lpKeyName, lpString, lpFileName)
-    End Function
-
 #Region "Classes internas"
 
     Partial Private Structure IniEntry

@@ -12,6 +12,18 @@ Public NotInheritable Class Visual
         Desatualizada
         Pronta
         Processando
+        ' Names other versions of the programs use: 1 nothing found, 2 data found, 3 searching.
+        NaoConsultada = NaoTem
+        Falha = Desatualizada
+        Concluido = Pronta
+        Consultada = Pronta
+        cnDadosAtualizados = Pronta
+        Procurando = Processando
+        cnRealizandoConsulta = Processando
+        ' Names used by 006_My (RepVendas).
+        ConsultaLimpa = NaoTem
+        Atualizada = Pronta
+        ConsultaDisponivel = Pronta
     End Enum
 
     ''' <summary>
@@ -23,11 +35,26 @@ Public NotInheritable Class Visual
         [HTML]
         [PDF]
         XLS
+        ' Graphic printing, and the name other versions use for no printing (dialog cancelled).
+        Grafico = 4
+        Cancelado = Nenhum
+        ' Names used by 006_My (RepVendas).
+        ModoTexto = Texto
+        ModoPDF = [PDF]
+        miRelatorio = Texto
+        Diretamente = 100
+        Perguntar = 101
+        CancelarImpressao = 102
     End Enum
 
     Public Enum TiposSaida
         Tela = 0
         Impressora
+        ' Names used by 006_My (RepVendas).
+        tsTela = Tela
+        tsDialogo = Impressora
+        Printer = Impressora
+        Folder = 100
     End Enum
 
 #End Region

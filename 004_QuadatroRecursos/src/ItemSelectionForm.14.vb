@@ -29,7 +29,7 @@ Partial Public NotInheritable Class ItemSelectionForm
             sCodigo = String.Empty
             Dim bCarregaSugestao As Boolean
             Dim dDesconto As Double
-            Dim objNota As FiscalTextWriter.Document
+            Dim objNota As Object
             Dim linha As Integer
             Dim I As Integer
             Dim nSugestaoFornecedorNFe As Integer = 0
@@ -278,7 +278,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                             GetGrid01().SetValue(linha, 31, objNota.Entries(I).Taxes.CofinsCst)
                             GetGrid01().SetValue(linha, 28, objNota.Entries(I).Taxes.IpiCst)
                             GetGrid01().SetValue(linha, 16, CInt(objNota.Entries(I).Taxes.Origin) & objNota.Entries(I).Taxes.IcmsCst)
-                            GetGrid01().SetValue(linha, 17, FiscalItemRules.GetCodeDescription(CType(CInt(Val(objNota.Entries(I).Taxes.IcmsCst)), FiscalItemRules.DocumentCode)))
+                            GetGrid01().SetValue(linha, 17, FiscalItemRules.GetCodeDescription(CType(CInt(Val(objNota.Entries(I).Taxes.IcmsCst)), DocumentCode)))
                             GetGrid01().SetValue(linha, 19, objNota.Entries(I).Taxes.IcmsBase)
                             GetGrid01().SetValue(linha, 22, objNota.Entries(I).Taxes.IcmsAmount)
                             GetGrid01().SetValue(linha, 18, objNota.Entries(I).Taxes.IpiBase)
@@ -310,7 +310,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                     'PRODUTOS E DOCUMENTOS REFERENCIADOS
                     GetReferenceGrid().ClearRows()
                     If objNota.Header.Products IsNot Nothing AndAlso objNota.Header.Products.Length > 0 Then
-                        For Each produto As FiscalTextWriter.Product In objNota.Header.Products
+                        For Each produto As Object In objNota.Header.Products
                             Dim lin As Integer = GetReferenceGrid().AddRow()
                             GetReferenceGrid().TextMatrix(lin, 3) = Trim(produto.Code)
                             GetReferenceGrid().TextMatrix(lin, 0) = Trim(produto.Lot)
@@ -320,7 +320,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                     End If
 
                     If objNota.Extras.References IsNot Nothing AndAlso objNota.Extras.References.Length > 0 Then
-                        For Each referencia As FiscalTextWriter.ReferenceDocument In objNota.Extras.References
+                        For Each referencia As Object In objNota.Extras.References
                             Dim lin As Integer = GetReferenceGrid().AddRow()
                             GetReferenceGrid().TextMatrix(lin, 3) = Trim(referencia.Model)
                             GetReferenceGrid().TextMatrix(lin, 0) = Trim(referencia.AccessKey)

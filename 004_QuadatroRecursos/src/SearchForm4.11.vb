@@ -762,8 +762,8 @@ Partial Public NotInheritable Class SearchForm4
             ' in place with their descriptions. This must run only once per load: on a second run,
             ' Val would read the description text instead of the code.
             For i = 0 To Me.GridColumns.Rows - 1
-                Me.GridColumns.SetValue(i, 20, FiscalItemRules.GetCodeDescription(CType(Val(Me.GridColumns.TextMatrix(i, 20)), FiscalItemRules.DocumentCode)))
-                Me.GridColumns.SetValue(i, 31, FiscalItemRules.GetKindDescription(CType(Val(Me.GridColumns.TextMatrix(i, 31)), FiscalItemRules.RecordKind)))
+                Me.GridColumns.SetValue(i, 20, FiscalItemRules.GetCodeDescription(CType(Val(Me.GridColumns.TextMatrix(i, 20)), DocumentCode)))
+                Me.GridColumns.SetValue(i, 31, FiscalItemRules.GetKindDescription(CType(Val(Me.GridColumns.TextMatrix(i, 31)), RecordKind)))
                 Me.GridColumns.SetValue(i, 43, FiscalItemRules.GetStatusDescription(CType(Val(Me.GridColumns.TextMatrix(i, 43)), FiscalItemRules.StatusCode)))
                 Me.GridColumns.SetValue(i, 47, FiscalItemRules.GetStatusDescription(CType(Val(Me.GridColumns.TextMatrix(i, 47)), FiscalItemRules.StatusCode)))
 

@@ -40,6 +40,21 @@ Namespace Dados
             dbAutoIncrement = 13
             dbLong = dbInteger
             dbBoolean = dbInteger
+            ' Names the table catalogues of 003 use for the same values.
+            db_Long = dbInteger
+            db_Date = dbDate
+            db_Double = dbDouble
+            db_String = dbText
+            gdbLong = dbInteger
+            gdbDate = dbDate
+            gdbDouble = dbDouble
+            gdbText = dbText
+            dbBigint = dbInteger
+            dbVarchar = dbText
+            Int32 = dbInteger
+            Int64 = dbInteger
+            DateTime = dbDate
+            [String] = dbText
             ' Names used by 006_My (RepVendas).
             tipBoolean = dbBoolean
             tipDate = dbDate
@@ -355,6 +370,17 @@ Namespace Dados
             Return Me.ValueInteger(Me.FieldIndex(FieldName))
         End Function
 
+        ''' <summary>
+        ''' Converte o valor do campo em Boolean (added for 004): a booleana, o texto True ou um número diferente de zero.
+        ''' </summary>
+        Public Function ValueBoolean(ByVal FieldName As String) As Boolean
+            Dim v As Object = Me.Value(Me.FieldIndex(FieldName))
+            If v Is Nothing OrElse IsDBNull(v) Then Return False
+            If TypeOf v Is Boolean Then Return CBool(v)
+            Dim s As String = Trim(CStr(v))
+            Return s.Equals(Boolean.TrueString, StringComparison.OrdinalIgnoreCase) OrElse Numeros.Val(s) <> 0
+        End Function
+
 #End Region
 
 #Region "Get com índice Integer"
@@ -587,6 +613,25 @@ Namespace Dados
                 Next
             End If
             Return oValores.ToArray
+        End Function
+
+        ''' <summary>Nomes dos campos (chamado assim por 002).</summary>
+        Public Function GetFields() As String()
+            Return GetFieldNames()
+        End Function
+
+        ''' <summary>Valores dos campos indicados (todos com Nothing); chamado assim por 002.</summary>
+        Public Function GetValues(ByVal Fields As String(), ByVal AbsolutePosition As Boolean) As Object()
+            Return If(AbsolutePosition, GetAbsolutePositionValues(), GetFieldValues(Fields))
+        End Function
+
+        ''' <summary>Definição de tabela (nome da origem, campos, tipos e tamanhos) deste recordset.</summary>
+        Public Function GetTableInfo() As ITabelas.InfoTabela
+            Dim t As New ITabelas.InfoTabela With {.Nome = Me.SourceName, .Descricao = Me.SourceName}
+            For i As Short = 0 To Me.FieldCount - 1
+                t.Campos.Add(ITabelas.InfoCampo.Criar(Me.FieldName(i), CType(CInt(Me.FieldType(i)), Dados.TiposDadosDB), Me.FieldSize(i)))
+            Next
+            Return t
         End Function
 
         ''' <summary>

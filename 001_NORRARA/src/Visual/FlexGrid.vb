@@ -15,6 +15,14 @@ Public Class FlexGrid
     ''' </summary>
     Public Event SelChange(ByVal Linha As Integer, ByVal Coluna As Integer)
 
+    ''' <summary>
+    ''' Ajusta ao conteúdo as linhas e/ou as colunas (added for 004).
+    ''' </summary>
+    Public Overloads Sub AutoResize(ByVal Linhas As Boolean, ByVal Colunas As Boolean)
+        If Linhas Then Me.AutoResizeRows(DataGridViewAutoSizeRowsMode.AllCells)
+        If Colunas Then Me.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
+    End Sub
+
     Private Sub FlexGrid_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.CurrentCellChanged
         If Me.CurrentCell Is Nothing Then
             RaiseEvent SelChange(-1, -1)
@@ -350,8 +358,9 @@ Public Class FlexGrid
     ''' <summary>
     ''' O grid em HTML (ToStringHTML).
     ''' </summary>
-    Public Function ExportHtml(Optional ByVal GridTitle As String = "", Optional ByVal GridObs As String = "", Optional ByVal IncludeRowHeader As Boolean = True, Optional ByVal IncludeColHeader As Boolean = True, Optional ByVal IncludeCheckCols As Boolean = False, Optional ByVal GridTopHeader As String = "-1", Optional ByVal iFontePadraoPt As Short = 8, Optional ByVal ColsToIgnore As String = "", Optional ByVal GridFooter As String = "", Optional ByVal ContentAfterGrid As String = "", Optional ByVal HideInvisibleColumn As Boolean = False, Optional ByVal IgnoreProgressBar As Boolean = False) As String
-        Return Me.ToStringHTML(GridTitle, GridObs, IncludeRowHeader, IncludeColHeader, IncludeCheckCols, GridTopHeader, iFontePadraoPt, ColsToIgnore, GridFooter, ContentAfterGrid, HideInvisibleColumn, IgnoreProgressBar)
+    Public Function ExportHtml(Optional ByVal GridTitle As String = "", Optional ByVal GridObs As String = "", Optional ByVal IncludeRowHeader As Boolean = True, Optional ByVal IncludeColHeader As Boolean = True, Optional ByVal IncludeCheckCols As Boolean = False, Optional ByVal GridTopHeader As String = "-1", Optional ByVal iFontePadraoPt As Short = 8, Optional ByVal ColsToIgnore As String = "", Optional ByVal GridFooter As String = "", Optional ByVal ContentAfterGrid As String = "", Optional ByVal HideInvisibleColumn As Boolean = False, Optional ByVal IgnoreProgressBar As Boolean = False, Optional ByVal ExtraContent As String = "") As String
+        ' ExtraContent: 004's callers pass a 13th text (always empty there); it follows the grid.
+        Return Me.ToStringHTML(GridTitle, GridObs, IncludeRowHeader, IncludeColHeader, IncludeCheckCols, GridTopHeader, iFontePadraoPt, ColsToIgnore, GridFooter, ContentAfterGrid, HideInvisibleColumn, IgnoreProgressBar) & ExtraContent
     End Function
 
     ''' <summary>

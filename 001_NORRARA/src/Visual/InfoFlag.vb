@@ -21,8 +21,54 @@ Namespace Visual
             Vermelho = Red
             Cinza = Gray
             Novo = Gray
+            ' Names 004 uses (added for 004): saved/up to date green, out of date red, awaiting yellow.
+            Gravado = Green
+            Atualizado = Green
+            Desatualizado = Red
+            AguardandoConfirmacao = Yellow
             Amarelo = Yellow
             Atencao = Yellow
+            ' Names 004's finance screens use (group 3): changed and not saved red, saved or nothing
+            ' to save green, deleted back to new (gray).
+            NotSaved = Red
+            Modified = Red
+            Info = Green
+            NoData = Green
+            Deleted = Gray
+            ' Names 004 uses (group 2, CertificadoFundoForm): saved, attention, gray (new/unchanged).
+            Normal = Green
+            Attention = Yellow
+            Read_Only = Gray
+            ' Names 004's stock screens (group 4) use: saved/ok green, changed/error red, new/empty gray, warning yellow.
+            Saved = Green
+            eFlagOK = Green
+            sucesso = Green
+            Complete = Green
+            Nomal = Green
+            Unsaved = Red
+            Change = Red
+            Alterado = Red
+            eFlagError = Red
+            Falha = Red
+            Fail = Red
+            Invalido = Red
+            cancelado = Red
+            Insert = Gray
+            NovoCodigo = Gray
+            eFlagGray = Gray
+            None = Gray
+            Nenhum = Gray
+            Clear = Gray
+            Disabled = Gray
+            Inativo = Gray
+            ifFormVazio = Gray
+            Desconhecido = Gray
+            Warning = Yellow
+            Action = Yellow
+            pertoAutomatico = Yellow
+            ParteFile = Yellow
+            CampoPrincipal = Yellow
+            Blue = Yellow
         End Enum
 
         ''' <summary>
@@ -30,6 +76,14 @@ Namespace Visual
         ''' </summary>
         Public Sub Signal(ByVal Flag As Flags)
             Me.AlteraSinal(CType(Flag, Visual.WinForms.ImageSinal.enSinais))
+        End Sub
+
+        ''' <summary>
+        ''' Mostra o sinal de registro gravado (verde): a chamada sem sinal que 004 faz depois de
+        ''' carregar um registro (added for 004).
+        ''' </summary>
+        Public Sub Signal()
+            Me.Signal(Flags.Green)
         End Sub
 
         ''' <summary>

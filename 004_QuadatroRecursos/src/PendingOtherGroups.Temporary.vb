@@ -1,0 +1,1974 @@
+' TEMPORARY (issue 7, group 1): classes and members of other groups that group 1 names, so that
+' group 1 and the start can be built before those groups come in. Each block says the group that
+' brings the real class; DELETE the block when that group's files come into the build. Members
+' only fail (NotSupportedException): they stand for code that is not in the build yet. Classes
+' marked 'no class in the sources' are named by the dispatcher but exist in no group.
+
+' --- AddressForm (group 7)
+Partial Public Class AddressForm
+    Inherits System.Windows.Forms.Form
+    Public Function TextBoxCodigo1(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.TextBoxCodigo1: group 7 not in the build yet")
+    End Function
+    Public Function TextBoxCodigo2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.TextBoxCodigo2: group 7 not in the build yet")
+    End Function
+    Public Function CountryCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CountryNameTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryNameTextBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadAddress(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.LoadAddress: group 7 not in the build yet")
+    End Function
+    Public Function Confirmed(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Confirmed: group 7 not in the build yet")
+    End Function
+    Public Function Street(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Street: group 7 not in the build yet")
+    End Function
+    Public Function Number(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Number: group 7 not in the build yet")
+    End Function
+    Public Function Complement(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Complement: group 7 not in the build yet")
+    End Function
+    Public Function District(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.District: group 7 not in the build yet")
+    End Function
+    Public Function City(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.City: group 7 not in the build yet")
+    End Function
+    Public Function PostalCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.PostalCode: group 7 not in the build yet")
+    End Function
+    Public Function State(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.State: group 7 not in the build yet")
+    End Function
+    Public Function Country(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Country: group 7 not in the build yet")
+    End Function
+    Public Function Notes(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Notes: group 7 not in the build yet")
+    End Function
+    Public Function IbgeCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.IbgeCode: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- BatchGenerationForm (group 8)
+Partial Public Class BatchGenerationForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- BatchProcessForm (group 8)
+Partial Public Class BatchProcessForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- CadastroForm (group 7)
+Partial Public Class CadastroForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- CalendarReportForm (group 6)
+Partial Public Class CalendarReportForm
+    Inherits System.Windows.Forms.Form
+    Public Function ListViewRadio(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CalendarReportForm.ListViewRadio: group 6 not in the build yet")
+    End Function
+    Public Function OnSearchClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CalendarReportForm.OnSearchClick: group 6 not in the build yet")
+    End Function
+End Class
+
+' --- CarReportForm (group 6)
+Partial Public Class CarReportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ClientRecordForm (group 7)
+Partial Public Class ClientRecordForm
+    Inherits System.Windows.Forms.Form
+    Public Function GetAutoSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.GetAutoSearchTextBox: group 7 not in the build yet")
+    End Function
+    Public Function FilterTimerBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.FilterTimerBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- CodeRegistrationForm (group 7)
+Partial Public Class CodeRegistrationForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConfigForm (group 1)
+Partial Public Class ConfigForm
+    Inherits System.Windows.Forms.Form
+    Public Function NotesTimedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.NotesTimedTextBox: group 1 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.Initialize: group 1 not in the build yet")
+    End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.NewRecord: group 1 not in the build yet")
+    End Function
+    Public Function TimedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.TimedTextBox: group 1 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.CodeTextBox: group 1 not in the build yet")
+    End Function
+    Public Function AddGridRow(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.AddGridRow: group 1 not in the build yet")
+    End Function
+End Class
+
+' --- ConsultaColecaoForm (group 8)
+Partial Public Class ConsultaColecaoForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm (group 8)
+Partial Public Class ConsultaForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm10 (group 8)
+Partial Public Class ConsultaForm10
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm11 (group 8)
+Partial Public Class ConsultaForm11
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm2 (group 8)
+Partial Public Class ConsultaForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm3 (group 8)
+Partial Public Class ConsultaForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm4 (group 8)
+Partial Public Class ConsultaForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm5 (group 8)
+Partial Public Class ConsultaForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm6 (group 8)
+Partial Public Class ConsultaForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm7 (group 8)
+Partial Public Class ConsultaForm7
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm8 (group 8)
+Partial Public Class ConsultaForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm9 (group 8)
+Partial Public Class ConsultaForm9
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultationForm (group 8)
+Partial Public Class ConsultationForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- CustomerForm (group 7)
+Partial Public Class CustomerForm
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm.CodeBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- CustomerForm2 (group 7)
+Partial Public Class CustomerForm2
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CodeTextBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- DataImportForm (group 8)
+Partial Public Class DataImportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- DataQueryForm (group 6)
+Partial Public Class DataQueryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- DocumentEntryForm (group 7)
+Partial Public Class DocumentEntryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- DocumentLinkForm (group 8)
+Partial Public Class DocumentLinkForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- DocumentSearchForm (group 8)
+Partial Public Class DocumentSearchForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- DriverListForm (no class in the sources)
+Partial Public Class DriverListForm
+    Inherits System.Windows.Forms.Form
+    Public Function CboTipo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DriverListForm.CboTipo: no class in the sources not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DriverListForm.Initialize: no class in the sources not in the build yet")
+    End Function
+    Public Function OnExecuteClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DriverListForm.OnExecuteClick: no class in the sources not in the build yet")
+    End Function
+    Public Function cboCategorias(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DriverListForm.cboCategorias: no class in the sources not in the build yet")
+    End Function
+    Public Function dtpFinal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DriverListForm.dtpFinal: no class in the sources not in the build yet")
+    End Function
+    Public Function dtpInicial(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DriverListForm.dtpInicial: no class in the sources not in the build yet")
+    End Function
+End Class
+
+' --- EntryEditForm (group 7)
+Partial Public Class EntryEditForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- EntryForm (group 7)
+Partial Public Class EntryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- EntryForm2 (group 7)
+Partial Public Class EntryForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ExportForm (group 6)
+Partial Public Class ExportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ExportReportForm (group 6)
+Partial Public Class ExportReportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- FichaEditForm (no class in the sources)
+Partial Public Class FichaEditForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- GridEditForm (group 7)
+Partial Public Class GridEditForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- GridForm (group 8)
+Partial Public Class GridForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- HoraDecimalConverterForm (group 8)
+Partial Public Class HoraDecimalConverterForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ImportForm (group 8)
+Partial Public Class ImportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- InquiryForm (group 8)
+Partial Public Class InquiryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ListViewerForm (no class in the sources)
+Partial Public Class ListViewerForm
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListViewerForm.Initialize: no class in the sources not in the build yet")
+    End Function
+    Public Function hnw(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListViewerForm.hnw: no class in the sources not in the build yet")
+    End Function
+End Class
+
+' --- LookupForm (group 8)
+Partial Public Class LookupForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- LookupForm2 (group 8)
+Partial Public Class LookupForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- LookupForm3 (group 8)
+Partial Public Class LookupForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- LookupForm4 (group 8)
+Partial Public Class LookupForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- LookupForm5 (group 8)
+Partial Public Class LookupForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- PageEntryForm (group 7)
+Partial Public Class PageEntryForm
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.CodeBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- PageQueryForm (group 6)
+Partial Public Class PageQueryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- PesquisaForm (group 8)
+Partial Public Class PesquisaForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- PrintPreviewForm (group 6)
+Partial Public Class PrintPreviewForm
+    Inherits System.Windows.Forms.Form
+    Public Function AddPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.AddPage: group 6 not in the build yet")
+    End Function
+    Public Function ClearPages(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.ClearPages: group 6 not in the build yet")
+    End Function
+    Public Function ConfigureSource(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.ConfigureSource: group 6 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.Initialize: group 6 not in the build yet")
+    End Function
+    Public Function UpdateNavigation(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.UpdateNavigation: group 6 not in the build yet")
+    End Function
+    Public Function _pageCount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
+    End Function
+    Public Property CopyCount As Object
+        Get
+            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
+        End Set
+    End Property
+End Class
+
+' --- PrintQueryForm (group 6)
+Partial Public Class PrintQueryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- PrintQueryForm2 (group 6)
+Partial Public Class PrintQueryForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- PrinterSettingsForm (group 6)
+Partial Public Class PrinterSettingsForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm (group 6)
+Partial Public Class QueryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm10 (group 6)
+Partial Public Class QueryForm10
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm11 (group 6)
+Partial Public Class QueryForm11
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm12 (group 6)
+Partial Public Class QueryForm12
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm13 (group 6)
+Partial Public Class QueryForm13
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm14 (group 6)
+Partial Public Class QueryForm14
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm15 (group 6)
+Partial Public Class QueryForm15
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm16 (group 6)
+Partial Public Class QueryForm16
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm17 (group 6)
+Partial Public Class QueryForm17
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm18 (group 6)
+Partial Public Class QueryForm18
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm19 (group 6)
+Partial Public Class QueryForm19
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm2 (group 6)
+Partial Public Class QueryForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm20 (group 6)
+Partial Public Class QueryForm20
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm21 (group 6)
+Partial Public Class QueryForm21
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm22 (group 6)
+Partial Public Class QueryForm22
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm23 (group 6)
+Partial Public Class QueryForm23
+    Inherits System.Windows.Forms.Form
+    Public Function GetCustomerBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.GetCustomerBox: group 6 not in the build yet")
+    End Function
+    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.GetEndDatePicker: group 6 not in the build yet")
+    End Function
+    Public Function GetGroupCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.GetGroupCombo: group 6 not in the build yet")
+    End Function
+    Public Function GetPeriodCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.GetPeriodCombo: group 6 not in the build yet")
+    End Function
+    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.GetStartDatePicker: group 6 not in the build yet")
+    End Function
+    Public Function GetTypeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.GetTypeCombo: group 6 not in the build yet")
+    End Function
+    Public Function RunSelectedReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("QueryForm23.RunSelectedReport: group 6 not in the build yet")
+    End Function
+End Class
+
+' --- QueryForm24 (no class in the sources)
+Partial Public Class QueryForm24
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm25 (no class in the sources)
+Partial Public Class QueryForm25
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm26 (no class in the sources)
+Partial Public Class QueryForm26
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm3 (group 6)
+Partial Public Class QueryForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm4 (group 6)
+Partial Public Class QueryForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm5 (group 6)
+Partial Public Class QueryForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm6 (group 6)
+Partial Public Class QueryForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm7 (group 6)
+Partial Public Class QueryForm7
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryForm9 (group 6)
+Partial Public Class QueryForm9
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryListForm (group 6)
+Partial Public Class QueryListForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryListForm2 (group 6)
+Partial Public Class QueryListForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryListForm3 (group 6)
+Partial Public Class QueryListForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryPreviewForm (group 6)
+Partial Public Class QueryPreviewForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- QueryPrintForm (group 6)
+Partial Public Class QueryPrintForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm (group 7)
+Partial Public Class RecordEditForm
+    Inherits System.Windows.Forms.Form
+    Public Function codeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm.codeTextBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditForm10 (group 7)
+Partial Public Class RecordEditForm10
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm11 (group 7)
+Partial Public Class RecordEditForm11
+    Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm11.GetCodeTextBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditForm12 (group 7)
+Partial Public Class RecordEditForm12
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm13 (group 7)
+Partial Public Class RecordEditForm13
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm14 (group 7)
+Partial Public Class RecordEditForm14
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm15 (group 7)
+Partial Public Class RecordEditForm15
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm16 (group 7)
+Partial Public Class RecordEditForm16
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm17 (group 7)
+Partial Public Class RecordEditForm17
+    Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm17.GetCodeBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditForm18 (group 7)
+Partial Public Class RecordEditForm18
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm19 (group 7)
+Partial Public Class RecordEditForm19
+    Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm19.CodeTextBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditForm2 (group 7)
+Partial Public Class RecordEditForm2
+    Inherits System.Windows.Forms.Form
+    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: group 7 not in the build yet")
+    End Function
+    Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetNewButton: group 7 not in the build yet")
+    End Function
+    Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.ItemCodeTextBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditForm20 (no class in the sources)
+Partial Public Class RecordEditForm20
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm3 (group 7)
+Partial Public Class RecordEditForm3
+    Inherits System.Windows.Forms.Form
+    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.QuantityBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.LoadRecord: group 7 not in the build yet")
+    End Function
+    Public Function SetLoading(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SetLoading: group 7 not in the build yet")
+    End Function
+    Public Function GetQuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetQuantityBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditForm4 (group 7)
+Partial Public Class RecordEditForm4
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.LoadRecord: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditForm5 (group 7)
+Partial Public Class RecordEditForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm6 (group 7)
+Partial Public Class RecordEditForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditForm7 (group 7)
+Partial Public Class RecordEditForm7
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.GetCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function LinkedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.LinkedTextBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditForm8 (group 7)
+Partial Public Class RecordEditForm8
+    Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.SearchCodeBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditForm9 (group 7)
+Partial Public Class RecordEditForm9
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditor (group 7)
+Partial Public Class RecordEditor
+    Inherits System.Windows.Forms.Form
+    Public Function PrimaryCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditor.PrimaryCodeBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditorForm (group 7)
+Partial Public Class RecordEditorForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditorForm10 (group 7)
+Partial Public Class RecordEditorForm10
+    Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm10.GetCodeBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditorForm2 (group 7)
+Partial Public Class RecordEditorForm2
+    Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm2.CodeTextBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditorForm3 (group 7)
+Partial Public Class RecordEditorForm3
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm3.CodeBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditorForm4 (group 7)
+Partial Public Class RecordEditorForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditorForm5 (group 7)
+Partial Public Class RecordEditorForm5
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.NewRecord: group 7 not in the build yet")
+    End Function
+    Public Function SearchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchBox: group 7 not in the build yet")
+    End Function
+    Public Function SortModeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: group 7 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CustomerCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function TelefoneProdutor(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
+    End Function
+    Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetNewButton: group 7 not in the build yet")
+    End Function
+    Public Function MainTabControl(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditorForm6 (group 7)
+Partial Public Class RecordEditorForm6
+    Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm6.GetCodeBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEditorForm7 (group 7)
+Partial Public Class RecordEditorForm7
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditorForm8 (group 7)
+Partial Public Class RecordEditorForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordEditorForm9 (group 7)
+Partial Public Class RecordEditorForm9
+    Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm9.CodeTextBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEntryForm (group 7)
+Partial Public Class RecordEntryForm
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEntryForm.CodeBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- RecordEntryForm2 (group 7)
+Partial Public Class RecordEntryForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm (group 8)
+Partial Public Class RecordForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm10 (group 8)
+Partial Public Class RecordForm10
+    Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.CodeTextBox: group 8 not in the build yet")
+    End Function
+    Public Function NumberTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.NumberTextBox: group 8 not in the build yet")
+    End Function
+    Public Function PeriodTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.PeriodTextBox: group 8 not in the build yet")
+    End Function
+    Public Function SearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.SearchTextBox: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordForm11 (group 8)
+Partial Public Class RecordForm11
+    Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm11.CodeTextBox: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordForm12 (group 8)
+Partial Public Class RecordForm12
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm12.CodeBox: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordForm13 (group 8)
+Partial Public Class RecordForm13
+    Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm13.GetCodeBox: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordForm14 (group 8)
+Partial Public Class RecordForm14
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm15 (group 8)
+Partial Public Class RecordForm15
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm16 (no class in the sources)
+Partial Public Class RecordForm16
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm2 (group 8)
+Partial Public Class RecordForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm3 (group 8)
+Partial Public Class RecordForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm4 (group 8)
+Partial Public Class RecordForm4
+    Inherits System.Windows.Forms.Form
+    Public Function __nfad5cf1e597943a3e0dc8b94(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.__nfad5cf1e597943a3e0dc8b94: group 8 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.CodeBox: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordForm5 (group 8)
+Partial Public Class RecordForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm6 (group 8)
+Partial Public Class RecordForm6
+    Inherits System.Windows.Forms.Form
+    Public Function SaveClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SaveClick: group 8 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetStartDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEndDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetEmailTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEmailTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetCodeTextBox2: group 8 not in the build yet")
+    End Function
+    Public Function CodigoEntidadeVinculo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.CodigoEntidadeVinculo: group 8 not in the build yet")
+    End Function
+    Public Property Saved As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Property IsProcessing As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Function RecalculateInstallments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.RecalculateInstallments: group 8 not in the build yet")
+    End Function
+    Public Function IniciaVistoria(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.IniciaVistoria: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordForm7 (group 8)
+Partial Public Class RecordForm7
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm8 (group 8)
+Partial Public Class RecordForm8
+    Inherits System.Windows.Forms.Form
+    Public Structure ItemRecord
+        Public Code As String
+        Public Description As String
+        Public Unit As String
+        Public Price As Double
+        Public Total As Double
+        Public Quantity As Integer
+        Public Position As Integer
+        Public Value As String
+    End Structure
+    Public Function SelectItemsByCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.SelectItemsByCode: group 8 not in the build yet")
+    End Function
+    Public Function ProductBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ProductBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.LoadRecord: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordForm9 (group 8)
+Partial Public Class RecordForm9
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm9.CodeBox: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordImportForm (group 8)
+Partial Public Class RecordImportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm (group 8)
+Partial Public Class RecordMaintenanceForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm2 (group 8)
+Partial Public Class RecordMaintenanceForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm3 (group 8)
+Partial Public Class RecordMaintenanceForm3
+    Inherits System.Windows.Forms.Form
+    Public Function BranchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.BranchBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.LoadRecord: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordMaintenanceForm4 (group 8)
+Partial Public Class RecordMaintenanceForm4
+    Inherits System.Windows.Forms.Form
+    Public Function TextBoxPessoa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxPessoa: group 8 not in the build yet")
+    End Function
+    Public Function TextBoxParticipacao(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxParticipacao: group 8 not in the build yet")
+    End Function
+    Public Function ProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.ProductCodeBox: group 8 not in the build yet")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.QuantityBox: group 8 not in the build yet")
+    End Function
+    Public Function DescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.DescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordMaintenanceForm5 (group 8)
+Partial Public Class RecordMaintenanceForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm6 (group 8)
+Partial Public Class RecordMaintenanceForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm7 (group 8)
+Partial Public Class RecordMaintenanceForm7
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm8 (group 8)
+Partial Public Class RecordMaintenanceForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordPickerForm (group 8)
+Partial Public Class RecordPickerForm
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordPickerForm.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function LoadItems(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordPickerForm.LoadItems: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordSearchForm (group 8)
+Partial Public Class RecordSearchForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordSearchForm2 (group 8)
+Partial Public Class RecordSearchForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RegistryForm (group 7)
+Partial Public Class RegistryForm
+    Inherits System.Windows.Forms.Form
+    Public Function GetKeyBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RegistryForm.GetKeyBox: group 7 not in the build yet")
+    End Function
+End Class
+
+' --- ReportEngine (group 5)
+Partial Public Class ReportEngine
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportFilterForm (group 6)
+Partial Public Class ReportFilterForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportFilterForm2 (group 6)
+Partial Public Class ReportFilterForm2
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFilterForm2.Initialize: group 6 not in the build yet")
+    End Function
+    Public Function TypeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFilterForm2.TypeCombo: group 6 not in the build yet")
+    End Function
+End Class
+
+' --- ReportFilterForm3 (group 6)
+Partial Public Class ReportFilterForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportFilterForm4 (group 6)
+Partial Public Class ReportFilterForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportFilterForm5 (group 6)
+Partial Public Class ReportFilterForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportFilterForm6 (group 6)
+Partial Public Class ReportFilterForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportFilterForm7 (group 6)
+Partial Public Class ReportFilterForm7
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm (group 5)
+Partial Public Class ReportForm
+    Inherits System.Windows.Forms.Form
+    Public Function Prc_Carrega_Dados_Arquivo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.Prc_Carrega_Dados_Arquivo: group 5 not in the build yet")
+    End Function
+    Public Function cboOrdenado(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm.cboOrdenado: group 5 not in the build yet")
+    End Function
+    Public Function cboPesquisar(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.cboPesquisar: group 5 not in the build yet")
+    End Function
+    Public Function txtPesquisa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.txtPesquisa: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportForm2 (group 5)
+Partial Public Class ReportForm2
+    Inherits System.Windows.Forms.Form
+    Public Function CaseSensitiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.CaseSensitiveCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.Initialize: group 5 not in the build yet")
+    End Function
+    Public Function RefreshView(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.RefreshView: group 5 not in the build yet")
+    End Function
+    Public Function ReportCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.ReportCombo: group 5 not in the build yet")
+    End Function
+    Public Function SortOrderCombo(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm2.SortOrderCombo: group 5 not in the build yet")
+    End Function
+    Public Function StartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.StartDatePicker: group 5 not in the build yet")
+    End Function
+    Public Function StatusCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.StatusCombo: group 5 not in the build yet")
+    End Function
+    Public Function dtpPeriodoFinal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.dtpPeriodoFinal: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportForm3 (group 5)
+Partial Public Class ReportForm3
+    Inherits System.Windows.Forms.Form
+    Public Function GetCategoryComboBox(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm3.GetCategoryComboBox: group 5 not in the build yet")
+    End Function
+    Public Function RefreshLayout(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.RefreshLayout: group 5 not in the build yet")
+    End Function
+    Public Function ResetFilters(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.ResetFilters: group 5 not in the build yet")
+    End Function
+    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportForm4 (group 5)
+Partial Public Class ReportForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm5 (no class in the sources)
+Partial Public Class ReportForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm6 (group 5)
+Partial Public Class ReportForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm7 (group 5)
+Partial Public Class ReportForm7
+    Inherits System.Windows.Forms.Form
+    Public Function GetReportTypeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.GetReportTypeCombo: group 5 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.Initialize: group 5 not in the build yet")
+    End Function
+    Public Function RunReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.RunReport: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportForm8 (group 5)
+Partial Public Class ReportForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm9 (no class in the sources)
+Partial Public Class ReportForm9
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportGridForm (group 5)
+Partial Public Class ReportGridForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportGridForm2 (group 5)
+Partial Public Class ReportGridForm2
+    Inherits System.Windows.Forms.Form
+    Public Function RunSearch(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.RunSearch: group 5 not in the build yet")
+    End Function
+    Public Function GetTextBoxCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetTextBoxCode: group 5 not in the build yet")
+    End Function
+    Public Function GetShowDetailsCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetShowDetailsCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetSelectAllCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetSelectAllCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function GetReferenceDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetReferenceDatePicker: group 5 not in the build yet")
+    End Function
+    Public Function GetIncludeCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetIncludeCheckBox: group 5 not in the build yet")
+    End Function
+    Public Function GetExportCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetExportCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetActiveOnlyCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveOnlyCheck: group 5 not in the build yet")
+    End Function
+    Public Function GetActiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveCheckBox: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportQueryForm (group 6)
+Partial Public Class ReportQueryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportQueryForm2 (group 6)
+Partial Public Class ReportQueryForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportQueryForm3 (group 6)
+Partial Public Class ReportQueryForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportQueryForm4 (group 6)
+Partial Public Class ReportQueryForm4
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportQueryForm4.Initialize: group 6 not in the build yet")
+    End Function
+    Public Function RefreshQuery(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportQueryForm4.RefreshQuery: group 6 not in the build yet")
+    End Function
+    Public Function ReportTypeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportQueryForm4.ReportTypeCombo: group 6 not in the build yet")
+    End Function
+End Class
+
+' --- ReportQueryForm5 (group 6)
+Partial Public Class ReportQueryForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportSearchForm (group 6)
+Partial Public Class ReportSearchForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportSearchForm2 (group 6)
+Partial Public Class ReportSearchForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportSearchForm3 (group 6)
+Partial Public Class ReportSearchForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportSearchForm5 (group 6)
+Partial Public Class ReportSearchForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportSearchForm6 (group 6)
+Partial Public Class ReportSearchForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchDialog (group 8)
+Partial Public Class SearchDialog
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchForm (group 8)
+Partial Public Class SearchForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchForm2 (group 8)
+Partial Public Class SearchForm2
+    Inherits System.Windows.Forms.Form
+    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm2.GetEndDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetReportTypeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm2.GetReportTypeCombo: group 8 not in the build yet")
+    End Function
+    Public Function GetSituationCombo(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("SearchForm2.GetSituationCombo: group 8 not in the build yet")
+    End Function
+    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm2.GetStartDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm2.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function Search(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm2.Search: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- SearchForm3 (group 8)
+Partial Public Class SearchForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchForm5 (group 8)
+Partial Public Class SearchForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchReportForm (group 6)
+Partial Public Class SearchReportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchResultsForm (group 8)
+Partial Public Class SearchResultsForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- TimeEntryForm (group 7)
+Partial Public Class TimeEntryForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportHelper (group 5)
+Partial Friend Module ReportHelper
+    Public Function BuildPaddedQuantityText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildPaddedQuantityText: group 5 not in the build yet")
+    End Function
+    Public Function BuildPaddedUnitText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildPaddedUnitText: group 5 not in the build yet")
+    End Function
+    Public Function FinishPrintOutput(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FinishPrintOutput: group 5 not in the build yet")
+    End Function
+    Public Function FormatUnitCell(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatUnitCell: group 5 not in the build yet")
+    End Function
+    Public Function HasTextPrinterInstalled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.HasTextPrinterInstalled: group 5 not in the build yet")
+    End Function
+    Public Function ShowPrintOptions(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.ShowPrintOptions: group 5 not in the build yet")
+    End Function
+    Public Function ShowPrintPreview(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.ShowPrintPreview: group 5 not in the build yet")
+    End Function
+    Public Function ShowPrinterSetup(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.ShowPrinterSetup: group 5 not in the build yet")
+    End Function
+    Public Function FormatTwoDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatTwoDecimals: group 5 not in the build yet")
+    End Function
+    Public Function FormatTwoDecimalsMasked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatTwoDecimalsMasked: group 5 not in the build yet")
+    End Function
+    Public Function FormatFourDecimalsMasked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimalsMasked: group 5 not in the build yet")
+    End Function
+    Public Function FormatQuantityCell(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
+    End Function
+    Public Function SelectPrintMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
+    End Function
+    Public Function BuildDelimiterText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
+    End Function
+    Public Function FormatFourDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
+    End Function
+    Public Function BuildReportHeader(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildReportHeader: group 5 not in the build yet")
+    End Function
+    Public Function LoadTextPrintDefault(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.LoadTextPrintDefault: group 5 not in the build yet")
+    End Function
+    Public Function GetUnitWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetUnitWidth: group 5 not in the build yet")
+    End Function
+    Public Function BuildCustomerBlock(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildCustomerBlock: group 5 not in the build yet")
+    End Function
+    Public Function BuildAddressBlock(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildAddressBlock: group 5 not in the build yet")
+    End Function
+    Public Structure ReportHeader
+        Public Value As Object
+    End Structure
+    Public Function GetQuantityWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetQuantityWidth: group 5 not in the build yet")
+    End Function
+    Public Function BuildRuleText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
+    End Function
+    Public Function IsCompactPrint(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsCompactPrint: group 5 not in the build yet")
+    End Function
+    Public Function GetPageLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
+    End Function
+    Public Function GetLeftMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
+    End Function
+    Public Function GetRightMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
+    End Function
+    Public Function GetPrinterModel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
+    End Function
+    Public Function SelectTextPrinter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
+    End Function
+End Module
+
+' --- ReportBuilder2 (group 5)
+Partial Public NotInheritable Class ReportBuilder2
+    Inherits System.Windows.Forms.Form
+    Public Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Function CreatePdfReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5 not in the build yet")
+    End Function
+    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildRecordReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildRecordReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDocumentText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentText: group 5 not in the build yet")
+    End Function
+    Public Function PrintDocuments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
+    End Function
+End Class
+
+
+' --- ReportData (group 5)
+Partial Public Structure ReportData
+    Public Title As String
+    Public Reference As String
+    Public Notes As String
+    Public Amount As Double
+    Public Entries() As ShippingRate
+    Public Groups() As ReleaseInfo
+    Public Function FlattenRows(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportData.FlattenRows: group 5 not in the build yet")
+    End Function
+End Structure
+
+' --- AccessChecker2 (no class in the sources; named by groups 2, 3, 4, 6, 7 and 8: the fiscal
+' document store - loads/saves documents, company info, imports). Members fail until it is written.
+Partial Public Class AccessChecker2
+    Public Enum ImportMode
+        [Complete] = 0
+        [Standard] = 1
+        [Partial] = 2
+    End Enum
+    Public Function AddToPrintGroup(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.AddToPrintGroup: no class in the sources")
+    End Function
+    Public Function ApplyCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ApplyCode: no class in the sources")
+    End Function
+    Public Function ApplyText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ApplyText: no class in the sources")
+    End Function
+    Public Function CheckAccess(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckAccess: no class in the sources")
+    End Function
+    Public Function CheckDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckDocument: no class in the sources")
+    End Function
+    Public Function CheckInvoiceStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckInvoiceStatus: no class in the sources")
+    End Function
+    Public Function CheckRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CheckRecord: no class in the sources")
+    End Function
+    Public Function CollectPending(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.CollectPending: no class in the sources")
+    End Function
+    Public Function ExportDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ExportDocument: no class in the sources")
+    End Function
+    Public Function ExportFiles(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ExportFiles: no class in the sources")
+    End Function
+    Public Function GetCompanyInfo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetCompanyInfo: no class in the sources")
+    End Function
+    Public Function GetRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetRecord: no class in the sources")
+    End Function
+    Public Function GetRegistrationInfo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GetRegistrationInfo: no class in the sources")
+    End Function
+    Public Function GrDemandas(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.GrDemandas: no class in the sources")
+    End Function
+    Public Function ImportData(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ImportData: no class in the sources")
+    End Function
+    Public Function irt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.irt: no class in the sources")
+    End Function
+    Public Function LoadDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.LoadDocument: no class in the sources")
+    End Function
+    Public Function LoadLoanRepayments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.LoadLoanRepayments: no class in the sources")
+    End Function
+    Public Function OpenDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.OpenDocument: no class in the sources")
+    End Function
+    Public Function ProcessRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ProcessRecord: no class in the sources")
+    End Function
+    Public Function ReadEventRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.ReadEventRecord: no class in the sources")
+    End Function
+    Public Function SaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.SaveRecord: no class in the sources")
+    End Function
+    Public Function Synchronize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccessChecker2.Synchronize: no class in the sources")
+    End Function
+End Class
+
+' --- InvoiceXmlReader (group 2, left out of the build: its pieces name fields FiscalTextWriter's
+' records don't declare, see notes g2). NfeGateway names it.
+Partial Public Class InvoiceXmlReader
+    Public Delegate Sub IndexedCallback(text As String, ByRef index As Integer)
+    Public Delegate Sub FieldCallback(name As String, value As String, ByRef index As Integer)
+    Public Sub New(ByVal documentKey As String)
+    End Sub
+    Public Function AddMessageReceived(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoiceXmlReader.AddMessageReceived: left out of the build (group 2)")
+    End Function
+    Public Function AddProgressChanged(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoiceXmlReader.AddProgressChanged: left out of the build (group 2)")
+    End Function
+    Public Function ParseResponse(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoiceXmlReader.ParseResponse: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- InvoicePdfReport (group 2, left out of the build: it names FiscalTextWriter's record fields
+' under obfuscated names the records don't declare, see notes g2). NfeGateway names it.
+Partial Public Class InvoicePdfReport
+    Public Sub New(ByRef gatewaySettings As NfeGateway.GatewaySettings)
+    End Sub
+    Public Function SetShowDetails(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InvoicePdfReport.SetShowDetails: left out of the build (group 2)")
+    End Function
+    Public Function Generate(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.Generate: left out of the build (group 2)")
+    End Function
+    Public Function GenerateFromTextFile(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.GenerateFromTextFile: left out of the build (group 2)")
+    End Function
+    Public Function GenerateFromFiles(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("InvoicePdfReport.GenerateFromFiles: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- NfseRemoteClient (group 2, left out of the build: it names FiscalTextWriter's record fields
+' under names the records don't declare, see notes g2). NfeGateway and NfseSubmitter name it.
+Partial Public Class NfseRemoteClient
+    Public Function SubmitSignedXml(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("NfseRemoteClient.SubmitSignedXml: left out of the build (group 2)")
+    End Function
+    Public Function ExchangeViaTempFile(ParamArray args() As Object) As String
+        Throw New NotSupportedException("NfseRemoteClient.ExchangeViaTempFile: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- CteEventClient (group 2, left out of the build: it calls EnviarDadosWS and
+' ConstantesDocFiscais, declared nowhere). NfeGateway names it.
+Partial Public Class CteEventClient
+    Public Function SendCteEvent(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("CteEventClient.SendCteEvent: left out of the build (group 2)")
+    End Function
+End Class
+' --- AccessKeyBuilder (group 2)
+Partial Public NotInheritable Class AccessKeyBuilder
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyBuilder.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyBuilder.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyBuilder.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- AccessKeyGenerator (group 2)
+Partial Public NotInheritable Class AccessKeyGenerator
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyGenerator.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyGenerator.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyGenerator.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- ReportExporter2 (group 5)
+Public NotInheritable Class ReportExporter2
+    Public Function FillComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.FillComboBox: group 5 not in the build yet")
+    End Function
+    Public Function FormatCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.FormatCode: group 5 not in the build yet")
+    End Function
+    Public Function GenerateReportFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.GenerateReportFile: group 5 not in the build yet")
+    End Function
+    Public Function ShowPopupAndCopy(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.ShowPopupAndCopy: group 5 not in the build yet")
+    End Function
+    Public Shared Function GetLabelForCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.GetLabelForCode: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportFileWriter2 (group 5): events DataAccessBase handles (Public here; Private in ReportFileWriter2.vb)
+Public NotInheritable Class ReportFileWriter2
+    Public Event Configuring(ByRef sNomeBanco As String, ByRef iBanco As DocumentKind)
+    Public Event CodeResolving(ByVal sTexto As String, ByVal bTestaModalidade As Boolean, ByRef sRetorno As String)
+    Public Event LineFormatting(ByVal sCodigoBeneficiario As String, ByVal sNossoNumero As String, ByVal bTestaModalidade As Boolean, ByVal iCarteira As Short, ByRef sRetorno As String, ByVal sCarteira As String, ByVal sAgencia As String, ByVal sConta As String, ByVal dNumeroDocumento As Double)
+    Public Event FieldParsing(ByVal sLinha As String, ByVal sNossoNumero As String, ByRef sValor As String, ByRef sObservacao As String)
+    Public Function OpenFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.OpenFile: group 5 not in the build yet")
+    End Function
+    Public Function WriteHeader(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteHeader: group 5 not in the build yet")
+    End Function
+    Public Function WriteEntry(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteEntry: group 5 not in the build yet")
+    End Function
+    Public Function WriteItem(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteItem: group 5 not in the build yet")
+    End Function
+    Public Function WriteAddressRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteAddressRecord: group 5 not in the build yet")
+    End Function
+    Public Function WriteRemark(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteRemark: group 5 not in the build yet")
+    End Function
+    Public Function WriteSupplement(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteSupplement: group 5 not in the build yet")
+    End Function
+    Public Function WriteSummary(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteSummary: group 5 not in the build yet")
+    End Function
+    Public Function WriteFooter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.WriteFooter: group 5 not in the build yet")
+    End Function
+    Public Function CloseFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.CloseFile: group 5 not in the build yet")
+    End Function
+    Public Function ReadFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.ReadFile: group 5 not in the build yet")
+    End Function
+    Public Function IsValidFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
+Partial Public NotInheritable Class AccountForm
+    Public ReadOnly Property CodeBox As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("AccountForm.CodeBox: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- ContractForm: a member group 4 names (group 3; SearchForm4.21 types a contract number into tn_Busca)
+Partial Public NotInheritable Class ContractForm
+    Public ReadOnly Property tn_Busca As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("ContractForm.tn_Busca: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- FiscalNoteService: a member group 4 names (group 2; FiscalNoteService.6.vb, which holds ImportXmlFile, is left out)
+Partial Public NotInheritable Class FiscalNoteService
+    Public Function ImportXmlFile(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("FiscalNoteService.ImportXmlFile: FiscalNoteService.6.vb is not in the build yet")
+    End Function
+End Class
+
+' --- ReportBuilder3 (group 5)
+Partial Public Class ReportBuilder3
+    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildTextReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildTextReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildListingHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildListingHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRecordHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildRecordHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRecordPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildRecordPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildStatementPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildStatementPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDetailedPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildDetailedPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildReceiptHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildReceiptHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildHtmlReport2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport2: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportBuilder (group 5)
+Partial Public Class ReportBuilder
+    Public Shared Function BuildReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildPagedHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildPagedHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDetailedReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildDetailedReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildSummaryReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildSummaryReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildPaginatedReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildPaginatedReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildReport: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- DayCalendar (no class in the sources; named by groups 4, 5, 7)
+Partial Public Class DayCalendar
+    Public Shared Function PrintReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
+    End Function
+End Class
