@@ -1515,6 +1515,8 @@ Public NotInheritable Class Formatacao
         DDMMAAAA = Brasil
         DD_MM_AAAA = Brasil
         DiaMesAno = Brasil
+        ' Names used by 006_My (RepVendas).
+        DataHoraSemSeg = Padrao
     End Enum
 
 End Class

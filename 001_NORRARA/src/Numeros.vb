@@ -19,6 +19,8 @@ Public NotInheritable Class Numeros
         teDDFW_GetValDouble = ValExNumero
         DecimalFinanceiro = ValExMoeda
         Valor = ValExMoeda
+        ' Names used by 006_My (RepVendas).
+        cnFloat = ValExNumero
     End Enum
 
     ''' <summary>

@@ -20,6 +20,10 @@ Public NotInheritable Class Visual
         cnDadosAtualizados = Pronta
         Procurando = Processando
         cnRealizandoConsulta = Processando
+        ' Names used by 006_My (RepVendas).
+        ConsultaLimpa = NaoTem
+        Atualizada = Pronta
+        ConsultaDisponivel = Pronta
     End Enum
 
     ''' <summary>
@@ -34,11 +38,23 @@ Public NotInheritable Class Visual
         ' Graphic printing, and the name other versions use for no printing (dialog cancelled).
         Grafico = 4
         Cancelado = Nenhum
+        ' Names used by 006_My (RepVendas).
+        ModoTexto = Texto
+        ModoPDF = [PDF]
+        miRelatorio = Texto
+        Diretamente = 100
+        Perguntar = 101
+        CancelarImpressao = 102
     End Enum
 
     Public Enum TiposSaida
         Tela = 0
         Impressora
+        ' Names used by 006_My (RepVendas).
+        tsTela = Tela
+        tsDialogo = Impressora
+        Printer = Impressora
+        Folder = 100
     End Enum
 
 #End Region

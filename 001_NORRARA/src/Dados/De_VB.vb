@@ -53,6 +53,9 @@ Namespace Dados
         Firebird_FB = Firebird
         ' Base em arquivo (nome usado por 005).
         Ficheiro = Access
+        ' Names used by 006_My (RepVendas).
+        SQLiteEncrypted = SqLite
+        Local = Access
     End Enum
 
     ''' <summary>
