@@ -24,6 +24,8 @@ Public Class TestesGrupo1
         Using fecha As New FechaMensagens
             AbrirSessao(UserRole.Mestre)
             Using janela As New MainForm
+            janela.Show()
+            Assert.True(janela.Visible)
             janela.RefreshTree(False)
             Dim arvore = janela.GetNavigationTree()
             ' Home, favourites and modules always; ISS (15) and Portal (7) by the role's access.
