@@ -443,6 +443,14 @@ Public NotInheritable Class Formatacao
     End Function
 
     ''' <summary>
+    ''' O número com separador de milhar ("pontos") e as decimais dadas (004: Formatacao.F_Pontos,
+    ''' added for 004); entrega a Formata_Numeros.
+    ''' </summary>
+    Public Shared Function F_Pontos(ByVal Numero As Double, Optional ByVal Decimais As Integer = 2) As String
+        Return Formata_Numeros(Numero, Decimais, True)
+    End Function
+
+    ''' <summary>
     ''' Formata a data de acordo com cada tipo de formatação.
     ''' </summary>
     ''' <param name="Data">Data que será formatada.</param>
@@ -1515,6 +1523,8 @@ Public NotInheritable Class Formatacao
         DDMMAAAA = Brasil
         DD_MM_AAAA = Brasil
         DiaMesAno = Brasil
+        ' Names used by 006_My (RepVendas).
+        DataHoraSemSeg = Padrao
         ' Names 004 uses (group 7).
         Extenso = DataLonga
         ' Formats 004 names (group 7) that match none above: values of their own (Formata_Data gives them its default).

@@ -41,6 +41,11 @@ Public NotInheritable Class Geral
         Erro
         Leitura_Ok = Ok
         ErroPadrao = Erro
+        ' Names used by 006_My (RepVendas).
+        Sucesso = Ok
+        TemRetorno = Ok
+        ErroSql = Erro
+        trBaseErro = Erro
     End Enum
 
     ''' <summary>
@@ -447,6 +452,8 @@ Public NotInheritable Class Geral
         ' Nomes usados por 002: saída e código de retorno capturados, como CmdEx_2.
         Erro = CmdEx_2
         MensagemFinal = CmdEx_2
+        ' Name 004's stock screens use (group 4): run without showing the console window.
+        Oculto = CmdEx
     End Enum
 
     ''' <summary>

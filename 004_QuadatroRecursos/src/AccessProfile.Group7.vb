@@ -9,14 +9,6 @@ Imports NORRARA.Dados
 ''' </summary>
 Partial Public NotInheritable Class AccessProfile
 
-    Public Sub WriteLog(ByVal action As String, ByVal description As String, ByVal logType As TiposLog, ByVal detail As String)
-        LogEvent(action, description, logType, detail)
-    End Sub
-
-    Public Function CurrentRole() As UserRole
-        Return GetAccessLevel()
-    End Function
-
     Public Function GetUserField(ByVal fieldName As String) As String
         Return ReadValue(fieldName)
     End Function
@@ -25,16 +17,8 @@ Partial Public NotInheritable Class AccessProfile
         Return Not IsGranted(itemId)
     End Function
 
-    Public Function IsRestricted(ByVal itemId As Integer) As Boolean
-        Return Not IsGranted(itemId)
-    End Function
-
     Public Function TemRestricao(ByVal itemId As Integer) As Boolean
         Return Not IsGranted(itemId)
-    End Function
-
-    Public Function CurrentUserId() As String
-        Return GetModuleName()
     End Function
 
     Public Function GetUserCode() As String

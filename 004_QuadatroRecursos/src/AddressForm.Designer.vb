@@ -474,4 +474,9 @@ Partial Class AddressForm
     ' Boxes other editors fill under these names (group 7).
     Friend WithEvents FieldBox As New NORRARA.Visual.TextBox
     Friend WithEvents NameBox As New NORRARA.Visual.TextBox
+    ' Names other screens use on this form (group 7).
+    Friend WithEvents TextBoxCodigo1 As New NORRARA.Visual.TextBox
+    Friend WithEvents TextBoxCodigo2 As New NORRARA.Visual.TextBox
+    Friend WithEvents CountryCodeTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents CountryNameTextBox As New NORRARA.Visual.TextBox
 End Class

@@ -90,10 +90,6 @@ Partial Public NotInheritable Class AddressProfile
 
     ' The list of countries (GetName/GetTradeName by code) and the label texts the editors read here
     ' are kept by no class of the sources: they fail when used.
-    Public Function GetCountries() As Object
-        Throw New NotSupportedException("AddressProfile.GetCountries: no class of the sources holds the country list")
-    End Function
-
     Public ReadOnly Property Labels As Object
         Get
             Throw New NotSupportedException("AddressProfile.Labels: no class of the sources holds these label texts")

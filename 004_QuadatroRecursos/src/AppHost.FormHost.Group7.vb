@@ -16,15 +16,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property AddressForm As AddressForm
-            Get
-                Return My.Forms.AddressForm
-            End Get
-            Set(value As AddressForm)
-                My.Forms.AddressForm = value
-            End Set
-        End Property
-
         Public Property CategoryLookupForm As CategoryLookupForm
             Get
                 Return My.Forms.CategoryLookupForm
@@ -49,15 +40,6 @@ Partial Friend NotInheritable Class AppHost
             End Get
             Set(value As ControlHandle)
                 My.Forms.ControlHandle = value
-            End Set
-        End Property
-
-        Public Property CustomerForm As CustomerForm
-            Get
-                Return My.Forms.CustomerForm
-            End Get
-            Set(value As CustomerForm)
-                My.Forms.CustomerForm = value
             End Set
         End Property
 
@@ -106,15 +88,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property MainForm As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-            Set(value As MainForm)
-                My.Forms.MainForm = value
-            End Set
-        End Property
-
         Public Property MainScreen As MainForm
             Get
                 Return My.Forms.MainForm
@@ -142,33 +115,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property RecordEditForm17 As RecordEditForm17
-            Get
-                Return My.Forms.RecordEditForm17
-            End Get
-            Set(value As RecordEditForm17)
-                My.Forms.RecordEditForm17 = value
-            End Set
-        End Property
-
-        Public Property RecordEditForm7 As RecordEditForm7
-            Get
-                Return My.Forms.RecordEditForm7
-            End Get
-            Set(value As RecordEditForm7)
-                My.Forms.RecordEditForm7 = value
-            End Set
-        End Property
-
-        Public Property RecordEditorForm2 As RecordEditorForm2
-            Get
-                Return My.Forms.RecordEditorForm2
-            End Get
-            Set(value As RecordEditorForm2)
-                My.Forms.RecordEditorForm2 = value
-            End Set
-        End Property
-
         Public Property RecordEditorForm3 As RecordEditorForm3
             Get
                 Return My.Forms.RecordEditorForm3
@@ -184,33 +130,6 @@ Partial Friend NotInheritable Class AppHost
             End Get
             Set(value As RecordEditorForm6)
                 My.Forms.RecordEditorForm6 = value
-            End Set
-        End Property
-
-        Public Property RecordForm4 As RecordForm4
-            Get
-                Return My.Forms.RecordForm4
-            End Get
-            Set(value As RecordForm4)
-                My.Forms.RecordForm4 = value
-            End Set
-        End Property
-
-        Public Property RecordForm9 As RecordForm9
-            Get
-                Return My.Forms.RecordForm9
-            End Get
-            Set(value As RecordForm9)
-                My.Forms.RecordForm9 = value
-            End Set
-        End Property
-
-        Public Property RecordMaintenanceForm4 As RecordMaintenanceForm4
-            Get
-                Return My.Forms.RecordMaintenanceForm4
-            End Get
-            Set(value As RecordMaintenanceForm4)
-                My.Forms.RecordMaintenanceForm4 = value
             End Set
         End Property
 
@@ -257,10 +176,6 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.MainForm
         End Function
 
-        Public Function GetProductForm() As ProductForm
-            Return My.Forms.ProductForm
-        End Function
-
         Public Function GetRecordEditorForm5() As RecordEditorForm5
             Return My.Forms.RecordEditorForm5
         End Function
@@ -270,10 +185,6 @@ Partial Friend NotInheritable Class AppHost
         End Function
 
         Public Function GetScreenLog() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetWindowList() As MainForm
             Return My.Forms.MainForm
         End Function
 
@@ -303,27 +214,6 @@ Partial Friend NotInheritable Class AppHost
 
         Public Sub SetRecordEditorForm7(ByVal value As RecordEditorForm7)
             My.Forms.RecordEditorForm7 = value
-        End Sub
-
-        ''' <summary>Releases a dialog instance (the callers pass Nothing once they are done with it).</summary>
-        Public Sub klo(ByVal value As ClientRecord)
-            My.Forms.ClientRecord = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordEditForm8)
-            My.Forms.RecordEditForm8 = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordEditForm12)
-            My.Forms.RecordEditForm12 = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordEditForm15)
-            My.Forms.RecordEditForm15 = value
-        End Sub
-
-        Public Sub klo(ByVal value As CustomerForm2)
-            My.Forms.CustomerForm2 = value
         End Sub
 
         ' Host names whose form no class of the sources is known under: the callers reach members

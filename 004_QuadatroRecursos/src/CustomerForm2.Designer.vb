@@ -1234,4 +1234,6 @@ Partial Class CustomerForm2
     Friend WithEvents CodeBox As New NORRARA.Visual.TextBox
     ' Boxes other editors fill under these names (group 7).
     Friend WithEvents Id As New NORRARA.Visual.TextBox
+    ' Names other screens use on this form (group 7).
+    Friend WithEvents NumberTextBox As New NORRARA.Visual.TextBox
 End Class

@@ -261,7 +261,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                                         ' With column 16 blank and the checkbox off, column 17
                                         ' follows the computed value. A value of 0 gives the
                                         ' exempt code, and 12.50 gives the standard one.
-                                        GetGrid01().SetValue(row, 17, FiscalItemRules.GetCodeDescription(If(itemValue > 0, FiscalItemRules.DocumentCode.Standard, FiscalItemRules.DocumentCode.Exempt)))
+                                        GetGrid01().SetValue(row, 17, FiscalItemRules.GetCodeDescription(If(itemValue > 0, DocumentCode.Standard, DocumentCode.Exempt)))
                                     End If
                                 Else
                                     GetGrid01().SetValue(row, 17, FiscalItemRules.GetCodeDescription(FiscalItemRules.ParseCode(GetGrid01().TextMatrix(row, 16), GetActiveCheckBox2().Checked)))
@@ -300,7 +300,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                                 End If
 
                                 GetGrid01().SetValue(row, 17, FiscalItemRules.GetCodeDescription(FiscalItemRules.ParseCode(GetGrid01().TextMatrix(row, 16), GetActiveCheckBox2().Checked)))
-                                GetGrid01().SetValue(row, 27, FiscalItemRules.GetKindDescription(FiscalItemRules.RecordKind.Exempt))
+                                GetGrid01().SetValue(row, 27, FiscalItemRules.GetKindDescription(RecordKind.Exempt))
 
                                 GetGrid01().SetValue(row, 22, String.Empty)
 
@@ -351,14 +351,14 @@ Partial Public NotInheritable Class ItemSelectionForm
                                     If (Val(itemRecords.Value(StringResources.GetCachedString(1276843665))) = StringResources.GetCachedString(1276648305)) And Not ((GetActiveCheckBox2().Checked) And ((groupCode = StringResources.GetCachedString(1277130777)) Or (groupCode = StringResources.GetCachedString(1277130852)))) Then
 
                                         If (GetActiveCheckBox2().Checked) Then
-                                            GetGrid01().SetValue(row, 17, FiscalItemRules.GetCodeDescription(FiscalItemRules.DocumentCode.ExemptRetained))
+                                            GetGrid01().SetValue(row, 17, FiscalItemRules.GetCodeDescription(DocumentCode.ExemptRetained))
 
                                         Else
-                                            GetGrid01().SetValue(row, 17, FiscalItemRules.GetCodeDescription(FiscalItemRules.DocumentCode.Exempt))
+                                            GetGrid01().SetValue(row, 17, FiscalItemRules.GetCodeDescription(DocumentCode.Exempt))
 
                                         End If
 
-                                        GetGrid01().SetValue(row, 27, FiscalItemRules.GetKindDescription(FiscalItemRules.RecordKind.Exempt))
+                                        GetGrid01().SetValue(row, 27, FiscalItemRules.GetKindDescription(RecordKind.Exempt))
 
                                     Else
                                         GetGrid01().SetValue(row, 17, FiscalItemRules.GetCodeDescription(FiscalItemRules.ParseCode(GetGrid01().TextMatrix(row, 16), GetActiveCheckBox2().Checked)))

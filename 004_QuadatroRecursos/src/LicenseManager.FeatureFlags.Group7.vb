@@ -11,10 +11,6 @@ Imports NORRARA
 ''' </summary>
 Partial Public NotInheritable Class LicenseManager
 
-    Public Function HasAccess(ByVal tarefa As Boolean, ByVal venda As Boolean) As Boolean
-        Return CheckAccess(tarefa, venda)
-    End Function
-
     Public Function HasModuleLicense(ByVal tarefa As Boolean, ByVal venda As Boolean) As Boolean
         Return CheckAccess(tarefa, venda)
     End Function

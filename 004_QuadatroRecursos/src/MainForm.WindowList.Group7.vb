@@ -9,15 +9,7 @@ Partial Public Class MainForm
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
 
-    Public Overloads Sub Update(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
-        RefreshAndSelectWindow(caption, typeName, skipRefresh)
-    End Sub
-
     Public Sub UpdateWindowEntry(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
-        RefreshAndSelectWindow(caption, typeName, skipRefresh)
-    End Sub
-
-    Public Sub Track(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
 
@@ -66,10 +58,6 @@ Partial Public Class MainForm
     End Sub
 
     Public Sub ConfiguraPermissoes(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
-        RefreshAndSelectWindow(caption, typeName, skipRefresh)
-    End Sub
-
-    Public Sub RefreshWindowList(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
 

@@ -30,22 +30,6 @@ Partial Public Class CarReportForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- CategoryLookupForm (group 4)
-Partial Public Class CategoryLookupForm
-    Inherits System.Windows.Forms.Form
-Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CategoryLookupForm.CodeTextBox: group 4 not in the build yet")
-    End Function
-End Class
-
-' --- ConfigForm (group 1)
-Partial Public Class ConfigForm
-    Inherits System.Windows.Forms.Form
-    Public Function NotesTimedTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConfigForm.NotesTimedTextBox: group 1 not in the build yet")
-    End Function
-End Class
-
 ' --- ConsultaColecaoForm (group 8)
 Partial Public Class ConsultaColecaoForm
     Inherits System.Windows.Forms.Form
@@ -69,21 +53,6 @@ End Class
 ' --- ConsultaForm2 (group 8)
 Partial Public Class ConsultaForm2
     Inherits System.Windows.Forms.Form
-Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConsultaForm2.GetCodeBox: group 8 not in the build yet")
-    End Function
-Public Function GetDocumentBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConsultaForm2.GetDocumentBox: group 8 not in the build yet")
-    End Function
-Public Function GetRadioClosed(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConsultaForm2.GetRadioClosed: group 8 not in the build yet")
-    End Function
-Public Function Search(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConsultaForm2.Search: group 8 not in the build yet")
-    End Function
-Public Function TabControlMenu(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConsultaForm2.TabControlMenu: group 8 not in the build yet")
-    End Function
 End Class
 
 ' --- ConsultaForm3 (group 8)
@@ -169,11 +138,6 @@ Partial Public Class DriverListForm
     End Function
 End Class
 
-' --- EanLabelForm (group 4)
-Partial Public Class EanLabelForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ExportForm (group 6)
 Partial Public Class ExportForm
     Inherits System.Windows.Forms.Form
@@ -202,68 +166,11 @@ End Class
 ' --- ImportForm (group 8)
 Partial Public Class ImportForm
     Inherits System.Windows.Forms.Form
-Public Function NewButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ImportForm.NewButton: group 8 not in the build yet")
-    End Function
-Public Function SearchBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ImportForm.SearchBox: group 8 not in the build yet")
-    End Function
 End Class
 
 ' --- InquiryForm (group 8)
 Partial Public Class InquiryForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemEntryForm (group 4)
-Partial Public Class ItemEntryForm
-    Inherits System.Windows.Forms.Form
-    Public Function ItemCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemEntryForm.ItemCodeBox: group 4 not in the build yet")
-    End Function
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemEntryForm.CodeBox: group 4 not in the build yet")
-    End Function
-End Class
-
-' --- ItemRegistrationForm (group 4)
-Partial Public Class ItemRegistrationForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemRegistrationForm2 (group 4)
-Partial Public Class ItemRegistrationForm2
-    Inherits System.Windows.Forms.Form
-Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemRegistrationForm2.CodeTextBox: group 4 not in the build yet")
-    End Function
-End Class
-
-' --- ItemRegistrationForm3 (group 4)
-Partial Public Class ItemRegistrationForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemSearchForm (group 4)
-Partial Public Class ItemSearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemSelectionForm (group 4)
-Partial Public Class ItemSelectionForm
-    Inherits System.Windows.Forms.Form
-Public Function GetVisualTextBox01(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox01: group 4 not in the build yet")
-    End Function
-Public Function GetVisualTextBox04(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox04: group 4 not in the build yet")
-    End Function
-Public Function GetVisualTextBox05(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox05: group 4 not in the build yet")
-    End Function
-Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.LoadRecord: group 4 not in the build yet")
-    End Function
 End Class
 
 ' --- ListViewerForm (no class in the sources)
@@ -302,24 +209,6 @@ Partial Public Class LookupForm5
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- MovementEditForm (group 4)
-Partial Public Class MovementEditForm
-    Inherits System.Windows.Forms.Form
-Public Function PrimaryCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("MovementEditForm.PrimaryCodeTextBox: group 4 not in the build yet")
-    End Function
-End Class
-
-' --- MovementForm (group 4)
-Partial Public Class MovementForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- MovimentoForm (group 4)
-Partial Public Class MovimentoForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- PageQueryForm (group 6)
 Partial Public Class PageQueryForm
     Inherits System.Windows.Forms.Form
@@ -351,20 +240,12 @@ Partial Public Class PrintPreviewForm
     Public Function _pageCount(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
     End Function
-Public Property CopyCount As Object
+    Public Property CopyCount As Object
         Get
             Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
         End Get
         Set(value As Object)
             Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
-        End Set
-    End Property
-Public Property _documentTitle As Object
-        Get
-            Throw New NotSupportedException("PrintPreviewForm._documentTitle: group 6 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("PrintPreviewForm._documentTitle: group 6 not in the build yet")
         End Set
     End Property
 End Class
@@ -379,25 +260,9 @@ Partial Public Class PrintQueryForm2
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- PrintSelectionForm (group 4)
-Partial Public Class PrintSelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- PrinterSettingsForm (group 6)
 Partial Public Class PrinterSettingsForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- ProductForm (group 4)
-Partial Public Class ProductForm
-    Inherits System.Windows.Forms.Form
-    Public Function PhoneBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ProductForm.PhoneBox: group 4 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ProductForm.Initialize: group 4 not in the build yet")
-    End Function
 End Class
 
 ' --- QueryForm (group 6)
@@ -626,6 +491,12 @@ Partial Public Class RecordEditForm2
             Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
         End Set
     End Property
+Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetNewButton: group 7 not in the build yet")
+    End Function
+Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.ItemCodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm20 (no class in the sources)
@@ -648,6 +519,15 @@ Partial Public Class RecordEditForm3
     Public Function ReferenceBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.ReferenceBox: left out of the build (group 7)")
     End Function
+Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.QuantityBox: group 7 not in the build yet")
+    End Function
+Public Function SetLoading(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SetLoading: group 7 not in the build yet")
+    End Function
+Public Function GetQuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetQuantityBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm4 (group 7)
@@ -658,6 +538,9 @@ Partial Public Class RecordEditForm4
     End Function
     Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm4.LoadRecord: left out of the build (group 7)")
+    End Function
+Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.CodeBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -711,6 +594,21 @@ Partial Public Class RecordEditorForm5
     Public Function CustomerCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: left out of the build (group 7)")
     End Function
+Public Function SearchCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchCodeBox: group 7 not in the build yet")
+    End Function
+Public Function TelefoneProdutor(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
+    End Function
+Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetNewButton: group 7 not in the build yet")
+    End Function
+Public Function MainTabControl(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
+    End Function
+Public Function ReferenceTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.ReferenceTextBox: group 7 not in the build yet")
+    End Function
 End Class
 ' --- RecordForm (group 8)
 Partial Public Class RecordForm
@@ -720,21 +618,42 @@ End Class
 ' --- RecordForm10 (group 8)
 Partial Public Class RecordForm10
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.CodeTextBox: group 8 not in the build yet")
+    End Function
+    Public Function NumberTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.NumberTextBox: group 8 not in the build yet")
+    End Function
+    Public Function PeriodTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.PeriodTextBox: group 8 not in the build yet")
+    End Function
+    Public Function SearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.SearchTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm11 (group 8)
 Partial Public Class RecordForm11
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm11.CodeTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm12 (group 8)
 Partial Public Class RecordForm12
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm12.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm13 (group 8)
 Partial Public Class RecordForm13
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm13.GetCodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm14 (group 8)
@@ -755,7 +674,7 @@ End Class
 ' --- RecordForm2 (group 8)
 Partial Public Class RecordForm2
     Inherits System.Windows.Forms.Form
-Public Function RecordNumber(ParamArray args() As Object) As Object
+    Public Function RecordNumber(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm2.RecordNumber: group 8 not in the build yet")
     End Function
 End Class
@@ -768,7 +687,16 @@ End Class
 ' --- RecordForm4 (group 8)
 Partial Public Class RecordForm4
     Inherits System.Windows.Forms.Form
-Public Function CodeField(ParamArray args() As Object) As Object
+    Public Function __nfad5cf1e597943a3e0dc8b94(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.__nfad5cf1e597943a3e0dc8b94: group 8 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.CodeBox: group 8 not in the build yet")
+    End Function
+    Public Function NewIdTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.NewIdTextBox: group 8 not in the build yet")
+    End Function
+    Public Function CodeField(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm4.CodeField: group 8 not in the build yet")
     End Function
 End Class
@@ -827,13 +755,19 @@ Partial Public Class RecordForm6
             Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
         End Set
     End Property
-Public Function LoadRecord(ParamArray args() As Object) As Object
+    Public Function RecalculateInstallments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.RecalculateInstallments: group 8 not in the build yet")
+    End Function
+    Public Function IniciaVistoria(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.IniciaVistoria: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.LoadRecord: group 8 not in the build yet")
     End Function
-Public Function RunSearch(ParamArray args() As Object) As Object
+    Public Function RunSearch(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.RunSearch: group 8 not in the build yet")
     End Function
-Public Function VerificaBase(ParamArray args() As Object) As Object
+    Public Function VerificaBase(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.VerificaBase: group 8 not in the build yet")
     End Function
 End Class
@@ -841,7 +775,7 @@ End Class
 ' --- RecordForm7 (group 8)
 Partial Public Class RecordForm7
     Inherits System.Windows.Forms.Form
-Public Function Code(ParamArray args() As Object) As Object
+    Public Function Code(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm7.Code: group 8 not in the build yet")
     End Function
 End Class
@@ -849,48 +783,31 @@ End Class
 ' --- RecordForm8 (group 8)
 Partial Public Class RecordForm8
     Inherits System.Windows.Forms.Form
-Public Function AddGridRow(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.AddGridRow: group 8 not in the build yet")
+    Public Structure ItemRecord
+        Public Code As String
+        Public Description As String
+        Public Unit As String
+        Public Price As Double
+        Public Total As Double
+        Public Quantity As Integer
+        Public Position As Integer
+        Public Value As String
+    End Structure
+    Public Function SelectItemsByCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.SelectItemsByCode: group 8 not in the build yet")
     End Function
-Public Function ClientBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.ClientBox: group 8 not in the build yet")
-    End Function
-Public Function ClientNameBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.ClientNameBox: group 8 not in the build yet")
-    End Function
-Public Function DatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.DatePicker: group 8 not in the build yet")
-    End Function
-Public Function GetSearchBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.GetSearchBox: group 8 not in the build yet")
-    End Function
-Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.Initialize: group 8 not in the build yet")
-    End Function
-Public Function MainTabs(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.MainTabs: group 8 not in the build yet")
-    End Function
-Public Function NotesBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.NotesBox: group 8 not in the build yet")
-    End Function
-Public Function ObservationBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.ObservationBox: group 8 not in the build yet")
-    End Function
-Public Function OnNewClicked(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.OnNewClicked: group 8 not in the build yet")
-    End Function
-Public Function ProductBox(ParamArray args() As Object) As Object
+    Public Function ProductBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.ProductBox: group 8 not in the build yet")
     End Function
-Public Function RecalculateTotal(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.RecalculateTotal: group 8 not in the build yet")
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.LoadRecord: group 8 not in the build yet")
     End Function
 End Class
 
 ' --- RecordForm9 (group 8)
 Partial Public Class RecordForm9
     Inherits System.Windows.Forms.Form
-Public Function CodeBox(ParamArray args() As Object) As Object
+    Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm9.CodeBox: group 8 not in the build yet")
     End Function
 End Class
@@ -908,7 +825,7 @@ End Class
 ' --- RecordMaintenanceForm2 (group 8)
 Partial Public Class RecordMaintenanceForm2
     Inherits System.Windows.Forms.Form
-Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm2.GetCodeTextBox: group 8 not in the build yet")
     End Function
 End Class
@@ -916,34 +833,37 @@ End Class
 ' --- RecordMaintenanceForm3 (group 8)
 Partial Public Class RecordMaintenanceForm3
     Inherits System.Windows.Forms.Form
-Public Function BranchBox(ParamArray args() As Object) As Object
+    Public Function BranchBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm3.BranchBox: group 8 not in the build yet")
     End Function
-Public Function LoadRecord(ParamArray args() As Object) As Object
+    Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm3.LoadRecord: group 8 not in the build yet")
-    End Function
-Public Function NewButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.NewButton: group 8 not in the build yet")
-    End Function
-Public Function ResponsibleBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.ResponsibleBox: group 8 not in the build yet")
     End Function
 End Class
 
 ' --- RecordMaintenanceForm4 (group 8)
 Partial Public Class RecordMaintenanceForm4
     Inherits System.Windows.Forms.Form
-Public Function CodeTextBox(ParamArray args() As Object) As Object
+    Public Function TextBoxPessoa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxPessoa: group 8 not in the build yet")
+    End Function
+    Public Function TextBoxParticipacao(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxParticipacao: group 8 not in the build yet")
+    End Function
+    Public Function ProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.ProductCodeBox: group 8 not in the build yet")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.QuantityBox: group 8 not in the build yet")
+    End Function
+    Public Function DescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.DescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: group 8 not in the build yet")
     End Function
-Public Function SubCodeTextBox(ParamArray args() As Object) As Object
+    Public Function SubCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm4.SubCodeTextBox: group 8 not in the build yet")
-    End Function
-Public Function lblNome(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.lblNome: group 8 not in the build yet")
-    End Function
-Public Function txtnumhcl(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.txtnumhcl: group 8 not in the build yet")
     End Function
 End Class
 
@@ -965,10 +885,10 @@ End Class
 ' --- RecordMaintenanceForm8 (group 8)
 Partial Public Class RecordMaintenanceForm8
     Inherits System.Windows.Forms.Form
-Public Function CodeBox(ParamArray args() As Object) As Object
+    Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm8.CodeBox: group 8 not in the build yet")
     End Function
-Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm8.GetCodeTextBox: group 8 not in the build yet")
     End Function
 End Class
@@ -1098,14 +1018,8 @@ Partial Public Class ReportForm3
     Public Function ResetFilters(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.ResetFilters: group 5 not in the build yet")
     End Function
-Public Function CategoryComboBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.CategoryComboBox: group 5 not in the build yet")
-    End Function
-Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
+    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5 not in the build yet")
-    End Function
-Public Function MinValueTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.MinValueTextBox: group 5 not in the build yet")
     End Function
 End Class
 
@@ -1234,11 +1148,6 @@ Partial Public Class ReportSearchForm3
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportSearchForm4 (group 4)
-Partial Public Class ReportSearchForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportSearchForm5 (group 6)
 Partial Public Class ReportSearchForm5
     Inherits System.Windows.Forms.Form
@@ -1246,11 +1155,6 @@ End Class
 
 ' --- ReportSearchForm6 (group 6)
 Partial Public Class ReportSearchForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSelectionForm (group 4)
-Partial Public Class ReportSelectionForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1292,20 +1196,6 @@ Partial Public Class SearchForm3
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- SearchForm4 (group 4)
-Partial Public Class SearchForm4
-    Inherits System.Windows.Forms.Form
-    Public Function ValueTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.ValueTextBox: group 4 not in the build yet")
-    End Function
-    Public Function SearchKeyTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.SearchKeyTextBox: group 4 not in the build yet")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.LoadRecord: group 4 not in the build yet")
-    End Function
-End Class
-
 ' --- SearchForm5 (group 8)
 Partial Public Class SearchForm5
     Inherits System.Windows.Forms.Form
@@ -1319,87 +1209,6 @@ End Class
 ' --- SearchResultsForm (group 8)
 Partial Public Class SearchResultsForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- SelectionForm (group 4)
-Partial Public Class SelectionForm
-    Inherits System.Windows.Forms.Form
-Public Function AddOrUpdateRow(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.AddOrUpdateRow: group 4 not in the build yet")
-    End Function
-Public Function CityTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.CityTextBox: group 4 not in the build yet")
-    End Function
-Public Function ComplementTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.ComplementTextBox: group 4 not in the build yet")
-    End Function
-Public Function DistrictTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.DistrictTextBox: group 4 not in the build yet")
-    End Function
-Public Function EditionCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.EditionCombo: group 4 not in the build yet")
-    End Function
-Public Function EndDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.EndDatePicker: group 4 not in the build yet")
-    End Function
-Public Function FifthEditedTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.FifthEditedTextBox: group 4 not in the build yet")
-    End Function
-Public Function FilterComboBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.FilterComboBox: group 4 not in the build yet")
-    End Function
-Public Function FourthEditedTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.FourthEditedTextBox: group 4 not in the build yet")
-    End Function
-Public Function GetComplementTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.GetComplementTextBox: group 4 not in the build yet")
-    End Function
-Public Function GetReferenceTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.GetReferenceTextBox: group 4 not in the build yet")
-    End Function
-Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.Initialize: group 4 not in the build yet")
-    End Function
-Public Function LoadCustomerData(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.LoadCustomerData: group 4 not in the build yet")
-    End Function
-Public Function MainTabControl(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.MainTabControl: group 4 not in the build yet")
-    End Function
-Public Function NewButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.NewButton: group 4 not in the build yet")
-    End Function
-Public Function NewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.NewRecord: group 4 not in the build yet")
-    End Function
-Public Function ReferenceTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.ReferenceTextBox: group 4 not in the build yet")
-    End Function
-Public Function RefreshTotals(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.RefreshTotals: group 4 not in the build yet")
-    End Function
-Public Function SecondEditedTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.SecondEditedTextBox: group 4 not in the build yet")
-    End Function
-Public Function SeventeenthTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.SeventeenthTextBox: group 4 not in the build yet")
-    End Function
-Public Function SixthEditedTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.SixthEditedTextBox: group 4 not in the build yet")
-    End Function
-Public Function ThirdEditedTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.ThirdEditedTextBox: group 4 not in the build yet")
-    End Function
-End Class
-
-' --- PriceRecalculator (group 4)
-Partial Public NotInheritable Class PriceRecalculator
-    Public Shared Function RecalculateAll(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.RecalculateAll: group 4 not in the build yet")
-    End Function
-    Public Shared Function RecalculateAllGroups(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.RecalculateAllGroups: group 4 not in the build yet")
-    End Function
 End Class
 
 ' --- ReportHelper (group 5)
@@ -1467,25 +1276,28 @@ Partial Friend Module ReportHelper
     Public Structure ReportHeader
         Public Value As Object
     End Structure
-Public Function BuildRuleText(ParamArray args() As Object) As Object
+    Public Function GetQuantityWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetQuantityWidth: group 5 not in the build yet")
+    End Function
+    Public Function BuildRuleText(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
     End Function
-Public Function GetLeftMargin(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
-    End Function
-Public Function GetPageLines(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
-    End Function
-Public Function GetPrinterModel(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
-    End Function
-Public Function GetRightMargin(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
-    End Function
-Public Function IsCompactPrint(ParamArray args() As Object) As Object
+    Public Function IsCompactPrint(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.IsCompactPrint: group 5 not in the build yet")
     End Function
-Public Function SelectTextPrinter(ParamArray args() As Object) As Object
+    Public Function GetPageLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
+    End Function
+    Public Function GetLeftMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
+    End Function
+    Public Function GetRightMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
+    End Function
+    Public Function GetPrinterModel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
+    End Function
+    Public Function SelectTextPrinter(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
     End Function
 End Module
@@ -1499,43 +1311,49 @@ Partial Public NotInheritable Class ReportBuilder2
     Public Function CreatePdfReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
     End Function
-Public Function BuildDetailedOrderReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildDetailedOrderReport: group 5 not in the build yet")
-    End Function
-Public Function BuildDetailedReceipt(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildDetailedReceipt: group 5 not in the build yet")
-    End Function
-Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
+    Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5 not in the build yet")
     End Function
-Public Function BuildOrderReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildOrderReport: group 5 not in the build yet")
+    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5 not in the build yet")
     End Function
-Public Function BuildPaginatedReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildPaginatedReport: group 5 not in the build yet")
-    End Function
-Public Function BuildPrintReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildPrintReport: group 5 not in the build yet")
-    End Function
-Public Function BuildReceipt(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildReceipt: group 5 not in the build yet")
-    End Function
-Public Function BuildReport(ParamArray args() As Object) As Object
+    Public Function BuildReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildReport: group 5 not in the build yet")
     End Function
-Public Function BuildReportHtml(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildReportHtml: group 5 not in the build yet")
+    Public Function BuildRecordReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildRecordReport: group 5 not in the build yet")
     End Function
-Public Function BuildSummary(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildSummary: group 5 not in the build yet")
+    Public Function BuildDocumentText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentText: group 5 not in the build yet")
     End Function
-Public Function BuildTextReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildTextReport: group 5 not in the build yet")
-    End Function
-Public Function PrintDocuments(ParamArray args() As Object) As Object
+    Public Function PrintDocuments(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
     End Function
-Public Function edh(ParamArray args() As Object) As Object
+    Public Function BuildReport2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReport2: group 5 not in the build yet")
+    End Function
+    Public Function BuildDetailedReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDetailedReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDetailedOrderReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDetailedOrderReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDetailedReceipt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDetailedReceipt: group 5 not in the build yet")
+    End Function
+    Public Function BuildOrderReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildOrderReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildPrintReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildPrintReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildReceipt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReceipt: group 5 not in the build yet")
+    End Function
+    Public Function BuildTextReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildTextReport: group 5 not in the build yet")
+    End Function
+    Public Function edh(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.edh: group 5 not in the build yet")
     End Function
 End Class
@@ -1794,17 +1612,6 @@ Partial Public NotInheritable Class AccessKeyGenerator
     End Sub
 End Class
 
-' --- QuoteLine (group 4, SelectionForm.13.vb)
-Public Structure QuoteLine
-    Public IsActive As Boolean
-    Public Description As String
-    Public UnitPrice As Decimal
-    Public Discount As Decimal
-    Public Function GetSubtotal() As Decimal
-        Throw New NotSupportedException("QuoteLine.GetSubtotal: group 4 not in the build yet")
-    End Function
-End Structure
-
 ' --- ReportExporter2 (group 5)
 Public NotInheritable Class ReportExporter2
     Public Function FillComboBox(ParamArray args() As Object) As Object
@@ -1865,6 +1672,94 @@ Public NotInheritable Class ReportFileWriter2
     End Function
     Public Function IsValidFile(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
+Partial Public NotInheritable Class AccountForm
+    Public ReadOnly Property CodeBox As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("AccountForm.CodeBox: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- ContractForm: a member group 4 names (group 3; SearchForm4.21 types a contract number into tn_Busca)
+Partial Public NotInheritable Class ContractForm
+    Public ReadOnly Property tn_Busca As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("ContractForm.tn_Busca: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- FiscalNoteService: a member group 4 names (group 2; FiscalNoteService.6.vb, which holds ImportXmlFile, is left out)
+Partial Public NotInheritable Class FiscalNoteService
+    Public Function ImportXmlFile(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("FiscalNoteService.ImportXmlFile: FiscalNoteService.6.vb is not in the build yet")
+    End Function
+End Class
+
+' --- ReportBuilder3 (group 5)
+Partial Public Class ReportBuilder3
+    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildTextReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildTextReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildListingHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildListingHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRecordHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildRecordHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRecordPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildRecordPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildStatementPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildStatementPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDetailedPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildDetailedPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildReceiptHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildReceiptHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildHtmlReport2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport2: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportBuilder (group 5)
+Partial Public Class ReportBuilder
+    Public Shared Function BuildReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildPagedHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildPagedHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDetailedReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildDetailedReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildSummaryReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildSummaryReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildPaginatedReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildPaginatedReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildReport: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- DayCalendar (no class in the sources; named by groups 4, 5, 7)
+Partial Public Class DayCalendar
+    Public Shared Function PrintReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
     End Function
 End Class
 ' --- ListaConsulta (no class in the sources)

@@ -624,4 +624,6 @@ Partial Class RecordEditForm8
     Friend WithEvents CodeEntryBox As New NORRARA.Visual.TextBox
     Friend WithEvents GetCodeTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents GetReferenceCodeBox As New NORRARA.Visual.TextBox
+    ' Names other screens use on this form (group 7).
+    Friend WithEvents SearchCodeBox As New NORRARA.Visual.TextBox
 End Class

@@ -274,4 +274,8 @@ Partial Class RecordEditorForm10
     Friend WithEvents DescriptionLabel As System.Windows.Forms.Label
     Friend WithEvents CodeLabel As System.Windows.Forms.Label
 
+    ' Names other screens use on this form (group 7).
+    Friend Function GetCodeBox() As NORRARA.Visual.TextBox
+        Return CodeBox
+    End Function
 End Class

@@ -323,4 +323,8 @@ Partial Class RegistryForm
     Friend WithEvents KeyLabel As System.Windows.Forms.Label
     Friend WithEvents LastCodeLabel As System.Windows.Forms.Label
     Friend WithEvents LookupLink As NORRARA.Visual.LinkLabel
+    ' Names other screens use on this form (group 7).
+    Friend Function GetKeyBox() As NORRARA.Visual.TextBox
+        Return KeyBox
+    End Function
 End Class

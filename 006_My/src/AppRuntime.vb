@@ -8,6 +8,7 @@ Friend Module AppRuntime
     ''Configuração antes tela principal
     Public OutputKind As QUAVOTRA.Visual.TiposSaida
     Public Config As SessionState
+    Public ReadOnly Paths As New RuntimePaths
     Public ProgressScreen As NORRARA.Visual.WinForms.TelaProgresso = Nothing
     Public StarSeparator As Char
     Public HashSeparator As Char
@@ -93,7 +94,7 @@ Friend Module AppRuntime
     ''' set. Each value is read, then the whole access object is written back.
     ''' </summary>
     Public Sub ConfigureMail()
-        Dim AcessoEmails As NORRARA.Rede.Mail.SendMail.AcessoEmails = Config.Connection.GetEmailAccess()
+        Dim AcessoEmails As NORRARA.Rede.Mail.AcessoEmails = Config.Connection.GetEmailAccess()
         AcessoEmails.SMTP = Config.Branch.ReadSecondaryText(ResourceStrings.Lookup(735080006), True)
         AcessoEmails.Email = Config.Branch.ReadSecondaryText(ResourceStrings.Lookup(735079986), True)
         AcessoEmails.Senha = Config.Branch.ReadSecondaryText(ResourceStrings.Lookup(735079969), True)
@@ -131,9 +132,9 @@ Friend Module AppRuntime
             If Config.IsLocked Then
                 My.Forms.MainForm.ContentPanel.Visible = False
             End If
-            ' The check uses the name "TelaPrincipal". Setting My.Forms.MainForm to Nothing clears
+            ' Setting My.Forms.MainForm to Nothing clears
             ' the default instance.
-            If FormHelpers.IsFormOpen("TelaPrincipal") Then
+            If FormHelpers.IsFormOpen("MainForm") Then
                 My.Forms.MainForm.Dispose()
                 My.Forms.MainForm = Nothing
             End If
@@ -160,7 +161,7 @@ Friend Module AppRuntime
     ''' Writes each database event through LicenseManager with an empty final argument. Re-setting
     ''' the same instance afterwards leaves a single handler attached.
     ''' </summary>
-    Private Sub Handle_LogEventos(ByVal TabelaProprietaria As String, ByVal Campo As String, ByVal TipoEvento As NORRARA.Dados.BaseDadosX.TiposLogEventos, ByVal Mensagem As String)
+    Private Sub Handle_LogEventos(ByRef BaseDados As NORRARA.Dados.BaseDados, ByVal TabelaProprietaria As String, ByVal Mensagem As String, ByVal TipoEvento As NORRARA.Dados.TiposLog, ByVal Campo As String)
         Dim Conexao As NORRARA.Dados.BaseDadosX = GetDatabase()
         LicenseManager.WriteLogEntry(Conexao, TabelaProprietaria, Campo, TipoEvento, Mensagem, String.Empty)
         SetDatabase(Conexao)

@@ -53,6 +53,9 @@ Namespace Dados
         Firebird_FB = Firebird
         ' Base em arquivo (nome usado por 005).
         Ficheiro = Access
+        ' Names used by 006_My (RepVendas).
+        SQLiteEncrypted = SqLite
+        Local = Access
     End Enum
 
     ''' <summary>
@@ -97,6 +100,8 @@ Namespace Dados
         ' Names 004's finance files use (group 3).
         Informacao = Outros
         Complemento = Outros
+        ' Names 004's stock screens (group 4) use.
+        Alteracao = Gravar
         ' Name 004 uses (group 7).
         Adicao = Gravar
     End Enum
@@ -121,6 +126,22 @@ Namespace Dados
         Previous = Anterior
         [Next] = Proximo
         Last = Ultimo
+        ' Names 004's stock screens (group 4) use: navigation, and the kinds of a stock movement.
+        PrimeiroReg = Primeiro
+        eMovPrimeiro = Primeiro
+        eMovAnterior = Anterior
+        eMovProximo = Proximo
+        UltimoReg = Ultimo
+        eMovUltimo = Ultimo
+        [Último] = Ultimo
+        EhInclusao = 4
+        EhAlteracao = 5
+        EhExclusao = 6
+        EhInativacao = 7
+        MovEntrada = 8
+        MovSaida = 9
+        MovTrfEnv = 10
+        MovTrfRec = 11
         ' Names 004 uses (group 7, record editors) for the same four moves.
         VaiPrimeiro = Primeiro
         tmPrimeiro = Primeiro
@@ -141,16 +162,13 @@ Namespace Dados
         tmLast = Ultimo
         MovFim = Ultimo
         Final = Ultimo
-        Último = Ultimo
-        ' Kinds 004 passes under this type (group 7: stock movements, edit states) that are no record moves: values of their own.
-        movEntrada = 4
-        movSaida = 5
-        movUp = 6
-        movDown = 7
-        enuDefault = 8
-        enuInclusao = 9
-        enuEdicao = 10
-        enuExclusao = 11
+        ' Kinds 004 passes under this type (group 7): the edit states are group 4's Eh* kinds; the others get values of their own.
+        movUp = 12
+        movDown = 13
+        enuDefault = 14
+        enuInclusao = EhInclusao
+        enuEdicao = EhAlteracao
+        enuExclusao = EhExclusao
     End Enum
 End Namespace
 
@@ -235,14 +253,22 @@ Namespace Visual
         Lista
         UmaTabelaPorPagina
         UmaTabelaPorPessoa
+        ' Names 004's stock screens (group 4) use (other versions' vocabulary; Cancelado = no mode chosen).
+        Cancelado = Nenhum
+        Manual = 9
+        Automatico = 10
+        Grafico = 11
+        enNormal = 12
+        enReceita = 13
+        Tela = 14
+        Imprimir = 15
+        Visualizar = 16
         ' Names 004 uses (group 7): quick / dot-matrix printing is the text mode, graphic printing the HTML one.
         Rapida = Texto
         ImpMatricial = Texto
-        Grafico = HTML
         ' Print modes 004 names (group 7) that match none above: values of their own, for the report helpers (004 group 5) to tell apart.
         Impressora = 9
         Visualizacao = 10
-        Visualizar = 11
         ImpTela = 12
         ImpNewPage = 13
         ImpMV = 14
@@ -262,6 +288,11 @@ Namespace Visual
         Ativa = 4
         Desativada = 5
         Suspensa = 6
+        ' Names 004's stock screens (group 4) use.
+        NaoConsultado = NaoTem
+        Pendente = Desatualizada
+        Consultado = Pronta
+        Atualizada = Pronta
     End Enum
 
     ''' <summary>
@@ -358,8 +389,24 @@ Namespace Visual
         tdCodigo = Texto
         Auto = Texto
         Hide = Bloqueado
+        ' Names 004's stock screens (group 4) use.
+        Caracter2 = Texto
+        CaractereTexto = Texto
+        Memo = Texto
+        Combo2 = Combo
+        Alfa = NumerosLetras
+        ValorMonetario = Decimais
+        Decimal2E = Decimais
+        DataHora = Datas
+        Codigo = 11
+        Maiusculas = 12
+        eOracleNro = 13
+        Coringa = 14
+        MesAno = 15
+        Automatico = 16
+        ' Name 004's ConfigForm (group 1) gives its code boxes (taken as text).
+        CodigoAuxiliar = Texto
         ' Names 004 uses (group 7, record editors).
-        Codigo = Inteiros
         IDProprio = Inteiros
         Numero_SemLateralEsquerda = Inteiros
         Inteiro64bits = Inteiros
@@ -373,7 +420,6 @@ Namespace Visual
         Selecao = Combo
         Tx = Texto
         TextoEspecial = Texto
-        Maiusculas = Texto
         Nenhum = Texto
         ' Names 004 uses for code boxes (group 7, RecordEditorForm6/10): whole numbers.
         tdOrdens = Inteiros
@@ -393,8 +439,21 @@ Namespace Visual
         Visualizar = Tela
         ' No output chosen (004 group 2, CertificadoFundoForm resets the mode to it).
         Nenhuma
-        ' Names 004 uses (group 7).
+        ' Names 004's stock screens (group 4) use.
         Video = Tela
+        SaidaTela = Tela
+        Preview = Tela
+        enParaImpressora = Impressora
+        Imprimir = Impressora
+        Impressao = Impressora
+        Impres = Impressora
+        enParaArquivo = 4
+        SaidaFormulario = 5
+        Grade = 6
+        Indefinido = 7
+        ' Name 004's ConfigForm (group 1) gives the output of its report (taken as the screen).
+        maizena = Tela
+        ' Names 004 uses (group 7).
         vazio = Nenhuma
         ' Outputs 004 names (group 7) that match none above: values of their own.
         WordDoc = 5

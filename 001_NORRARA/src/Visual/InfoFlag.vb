@@ -39,6 +39,40 @@ Namespace Visual
             Normal = Green
             Attention = Yellow
             Read_Only = Gray
+            ' Names 004's stock screens (group 4) use: saved/ok green, changed/error red, new/empty gray, warning yellow.
+            Saved = Green
+            eFlagOK = Green
+            sucesso = Green
+            Complete = Green
+            Nomal = Green
+            Unsaved = Red
+            Change = Red
+            Alterado = Red
+            eFlagError = Red
+            Falha = Red
+            Fail = Red
+            Invalido = Red
+            cancelado = Red
+            Insert = Gray
+            NovoCodigo = Gray
+            eFlagGray = Gray
+            None = Gray
+            Nenhum = Gray
+            Clear = Gray
+            Disabled = Gray
+            Inativo = Gray
+            ifFormVazio = Gray
+            Desconhecido = Gray
+            Warning = Yellow
+            Action = Yellow
+            pertoAutomatico = Yellow
+            ParteFile = Yellow
+            CampoPrincipal = Yellow
+            Blue = Yellow
+            ' Names 004's ConfigForm (group 1) uses: expanded yes green, no red, blinking (gray state) yellow.
+            Yes = Green
+            No = Red
+            Blink = Yellow
             ' Names 004 uses (group 7, record editors). Each editor signals after saving
             ' If(saved, A, If(IsGray, B, C)) and after deleting If(deleted, C, If(IsGray, B, A)):
             ' A is the saved sign (green), B the new-record sign (gray), C the changed sign (red).
@@ -47,7 +81,6 @@ Namespace Visual
             AllChecked = Green
             Aviso = Gray
             Bloqueado = Gray
-            Blue = Green
             Cancelar = Gray
             Changed = Red
             Consulta = Green
@@ -61,29 +94,23 @@ Namespace Visual
             [Del] = Red
             Desligado = Red
             Disable = Gray
-            Disabled = Gray
             [Down] = Red
             Erro = Red
             [ERROR] = Red
             Existente = Green
             ExitoOk = Red
-            Fail = Gray
             Failed = Red
-            Falha = Red
             Flag0 = Green
             Flag1 = Red
             flBlock = Gray
             flError = Red
             flOK = Green
-            INATIVO = Gray
             Inexistente = Red
             Ligado = Green
             Limpo = Red
             Locked = Green
             Neg = Red
-            Nenhum = Green
             New_ = Gray
-            [None] = Green
             [Off] = Gray
             ok = Green
             Old = Green
@@ -93,13 +120,10 @@ Namespace Visual
             Processando = Gray
             Refused = Red
             Regular = Green
-            SAVED = Green
             Success = Green
-            Sucesso = Green
             [Up] = Green
             Vazio = Green
             Void = Gray
-            [Warning] = Red
         End Enum
 
         ''' <summary>
@@ -107,6 +131,14 @@ Namespace Visual
         ''' </summary>
         Public Sub Signal(ByVal Flag As Flags)
             Me.AlteraSinal(CType(Flag, Visual.WinForms.ImageSinal.enSinais))
+        End Sub
+
+        ''' <summary>
+        ''' Mostra o sinal de registro gravado (verde): a chamada sem sinal que 004 faz depois de
+        ''' carregar um registro (added for 004).
+        ''' </summary>
+        Public Sub Signal()
+            Me.Signal(Flags.Green)
         End Sub
 
         ''' <summary>
