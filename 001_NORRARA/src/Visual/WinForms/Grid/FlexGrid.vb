@@ -907,13 +907,15 @@ Namespace Visual.WinForms.Grid
             If _AutoRedraw AndAlso RowHeadersVisible AndAlso _ShowLineNumbers Then
                 Dim oBrush As New SolidBrush(RowHeadersDefaultCellStyle.ForeColor)
                 Dim rTexto As Rectangle = e.RowBounds
-                rTexto.Height = e.InheritedRowStyle.Font.Height
+                ' Mono paints rows with no font in the inherited style; the grid's font stands in.
+                Dim fonte As Font = If(e.InheritedRowStyle IsNot Nothing AndAlso e.InheritedRowStyle.Font IsNot Nothing, e.InheritedRowStyle.Font, Me.Font)
+                rTexto.Height = fonte.Height
                 rTexto.Y = CInt(e.RowBounds.Y + (e.RowBounds.Height - rTexto.Height) / 2)
                 ' The measured box includes one extra FlexGridFormat.Numeros, which leaves a gap
                 ' between the number and the header's right edge.
-                rTexto.Width = CInt(e.Graphics.MeasureString(CStr(e.RowIndex + 1) & FlexGridFormat.Numeros, e.InheritedRowStyle.Font).Width)
+                rTexto.Width = CInt(e.Graphics.MeasureString(CStr(e.RowIndex + 1) & FlexGridFormat.Numeros, fonte).Width)
                 rTexto.X = RowHeadersWidth - rTexto.Width
-                e.Graphics.DrawString((e.RowIndex + 1).ToString, e.InheritedRowStyle.Font, oBrush, rTexto)
+                e.Graphics.DrawString((e.RowIndex + 1).ToString, fonte, oBrush, rTexto)
                 oBrush.Dispose()
                 oBrush = Nothing
             End If
