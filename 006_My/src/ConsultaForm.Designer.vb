@@ -46,7 +46,7 @@ Partial Class ConsultaForm
         Me.StatusCaption = New System.Windows.Forms.Label
         Me.PeriodCaption = New System.Windows.Forms.Label
         Me.PeriodCombo = New System.Windows.Forms.ComboBox
-        CType(Me.ResultList, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.ResultGrid, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.FilterGroup.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -452,7 +452,7 @@ Partial Class ConsultaForm
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Relatório por Situação de Vendas"
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
-        CType(Me.ResultList, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.ResultGrid, System.ComponentModel.ISupportInitialize).EndInit()
         Me.FilterGroup.ResumeLayout(False)
         Me.FilterGroup.PerformLayout()
         Me.ResumeLayout(False)

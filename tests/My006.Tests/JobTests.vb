@@ -41,4 +41,60 @@ Public Class JobTests
         AssertReachedDatabase()
         Ui.Run(Sub() f.Hide())
     End Sub
+
+
+
+    <Fact>
+    Public Sub DocumentQueryRunsItsQuery()
+        Session.OpenFromMain(K.Dicionarios, 1, True)
+        Assert.True(Session.IsOpen(Of ConsultaForm)(), String.Join(",", Ui.OpenWindows()))
+        Dim f = Session.FormOf(Of ConsultaForm)()
+        Session.Click(f.SearchButton)
+        AssertReachedDatabase()
+        Ui.Run(Sub() f.Hide())
+    End Sub
+
+    <Fact>
+    Public Sub RecordPrintLooksUpTheRecord()
+        Session.OpenFromMain(K.Relatorios, 1, False)
+        Assert.True(Session.IsOpen(Of RecordPrintForm)(), String.Join(",", Ui.OpenWindows()))
+        Dim f = Session.FormOf(Of RecordPrintForm)()
+        Ui.Run(Sub() f.LookupBox.Text = "1")
+        Session.Click(f.PreviewButton)
+        ' The record check's SQL is built by the library from hidden strings; the message that
+        ' follows is the program's own (a hidden text).
+        Assert.Contains("#MsgBox_003_0215", Ui.DialogsText())
+        Ui.Run(Sub() f.Hide())
+    End Sub
+
+    <Fact>
+    Public Sub WebTableImportTriesTheWebDatabase()
+        Dim seen As New List(Of String)
+        Ui.Handlers.Add(Session.WhenShown(Of WebTableImportForm)(Sub(f) f.ImportButton.PerformClick(), seen))
+        Session.OpenFromMain(K.Arquivos, 0, False)
+        Assert.Contains("WebTableImportForm", seen)
+        ' No web database can be reached here: the import stops with the program's message.
+        Assert.NotEqual(String.Empty, Ui.DialogsText())
+    End Sub
+
+    <Fact>
+    Public Sub TableExportTriesTheWebDatabase()
+        Dim seen As New List(Of String)
+        Ui.Handlers.Add(Session.WhenShown(Of TableExportForm)(Sub(f) f.ApplyButton.PerformClick(), seen))
+        Session.OpenFromMain(K.Arquivos, 1, False)
+        Assert.Contains("TableExportForm", seen)
+    End Sub
+
+    <Fact>
+    Public Sub DatabaseToolsOpens()
+        Dim seen As New List(Of String)
+        Ui.Handlers.Add(Session.WhenShown(Of DatabaseToolsForm)(Nothing, seen))
+        Session.OpenFromMain(K.Relatorios, 2, False)
+        Assert.Contains("DatabaseToolsForm", seen)
+    End Sub
+
+
+
+
+
 End Class
