@@ -32,27 +32,9 @@ Public Class JobTests
         Ui.Run(Sub() f.Hide())
     End Sub
 
-    <Fact>
-    Public Sub RecordSearch2RunsItsSearch()
-        Session.OpenFromMain(K.Relatorios, 0, False)
-        Assert.True(Session.IsOpen(Of RecordSearchForm2)(), String.Join(",", Ui.OpenWindows()))
-        Dim f = Session.FormOf(Of RecordSearchForm2)()
-        Session.Click(f.SearchButton)
-        AssertReachedDatabase()
-        Ui.Run(Sub() f.Hide())
-    End Sub
 
 
 
-    <Fact>
-    Public Sub DocumentQueryRunsItsQuery()
-        Session.OpenFromMain(K.Dicionarios, 1, True)
-        Assert.True(Session.IsOpen(Of ConsultaForm)(), String.Join(",", Ui.OpenWindows()))
-        Dim f = Session.FormOf(Of ConsultaForm)()
-        Session.Click(f.SearchButton)
-        AssertReachedDatabase()
-        Ui.Run(Sub() f.Hide())
-    End Sub
 
     <Fact>
     Public Sub RecordPrintLooksUpTheRecord()

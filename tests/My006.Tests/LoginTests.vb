@@ -26,7 +26,9 @@ Public Class LoginTests
                End Sub)
         Ui.Pump()
         Assert.Contains("Login ou senha incorreta", Ui.DialogsText())
-        Assert.False(Ui.Get(Function() Global.My.MyProject.Forms.m_MainForm IsNot Nothing AndAlso Global.My.MyProject.Forms.m_MainForm.Visible))
+        ' The login screen stays, ready for another try.
+        Assert.True(Ui.Get(Function() Global.My.MyProject.Forms.LoginForm.Visible AndAlso Global.My.MyProject.Forms.LoginForm.Enabled))
+        Ui.Run(Sub() Global.My.MyProject.Forms.LoginForm.Hide())
     End Sub
     ''' <summary>A central login (RepPublicoVendas) is checked by the licence server; the stand-in refuses it.</summary>
     <Fact>

@@ -19,13 +19,21 @@ Friend Module Session
     Friend Sub Enter()
         World.Make()
         Ui.Run(Sub()
-                   If _entered Then Return
-                   AppRuntime.Config.IniFilePath = World.IniPath
-                   AppRuntime.Initialize()
+                   If Not _entered Then
+                       AppRuntime.Config.IniFilePath = World.IniPath
+                       AppRuntime.Initialize()
+                   End If
+                   ' The database of the session (a login screen opened meanwhile may have replaced it).
                    Dim db As BaseDadosX = AppRuntime.GetDatabase()
-                   Dim erro As String = String.Empty
-                   If Not db.DBAbrir(World.DbPath, String.Empty, String.Empty, False, String.Empty, String.Empty, TiposDB.SqLite, False, True, "DBPadrao", False, erro) Then
-                       Throw New Exception("database: " & erro)
+                   If db Is Nothing Then
+                       db = New BaseDadosX()
+                       AppRuntime.SetDatabase(db)
+                   End If
+                   If Not db.DBConectado() Then
+                       Dim erro As String = String.Empty
+                       If Not db.DBAbrir(World.DbPath, String.Empty, String.Empty, False, String.Empty, String.Empty, TiposDB.SqLite, False, True, "DBPadrao", False, erro) Then
+                           Throw New Exception("database: " & erro)
+                       End If
                    End If
                    AppRuntime.Config.DateChar = CChar(db.CarData)
                    AppRuntime.Config.LikeChar = CChar(db.CarLike)
@@ -35,6 +43,7 @@ Friend Module Session
                    AppRuntime.AltSeparator = AppRuntime.Config.LikeChar1
                    AppRuntime.Config.Session.UserName = World.UserLogin
                    AppRuntime.Config.Session.UserType = NORRARA.Licencas.Lorrania.TiposUsuarios.Administrador
+                   If _entered Then Return
                    AppRuntime.EnsureTables(False)
                    AppRuntime.ProgressScreen = New NORRARA.Visual.WinForms.TelaProgresso(Main)
                    Main.Initialize(False, False, True)
@@ -71,7 +80,7 @@ Friend Module Session
     End Function
 
     Friend Function FormOf(Of T As Form)() As T
-        Return Ui.Get(Function() Application.OpenForms.OfType(Of T).First())
+        Return Ui.Get(Function() Application.OpenForms.OfType(Of T).Last(Function(f) f.Visible))
     End Function
 
     ''' <summary>Clicks a button of a screen the way the user does.</summary>

@@ -30,6 +30,14 @@ Friend NotInheritable Class Ui
     Private Shared Sub Loop1()
         Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
         Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("pt-BR")
+        ' An exception the program leaves unhandled in an event is recorded, as the program's
+        ' own error box would show it, instead of ending the test host.
+        Application.SetUnhandledExceptionMode(UnhandledExceptionMode.CatchException)
+        AddHandler Application.ThreadException, Sub(o, ev)
+                                                   SyncLock Dialogs
+                                                       Dialogs.Add("Unhandled: " & ev.Exception.GetType().Name & ": " & ev.Exception.Message)
+                                                   End SyncLock
+                                               End Sub
         _invoker = New Control()
         _invoker.CreateControl()
         Dim h = _invoker.Handle
