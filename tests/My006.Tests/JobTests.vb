@@ -79,4 +79,41 @@ Public Class JobTests
 
 
 
+    <Fact>
+    Public Sub TrayHidesAndShowsTheMainWindow()
+        Ui.Run(Sub() Session.Main.HideMainWindow(Nothing, EventArgs.Empty))
+        Assert.True(AppRuntime.Paths.InTray)
+        Assert.False(Ui.Get(Function() Session.Main.Visible))
+        Ui.Run(Sub() Session.Main.HideMainWindow(Nothing, EventArgs.Empty))
+        Assert.False(AppRuntime.Paths.InTray)
+        Assert.True(Ui.Get(Function() Session.Main.Visible))
+    End Sub
+
+    <Fact>
+    Public Sub DatabaseConfigurationWritesTheIni()
+        Dim seen As New List(Of String)
+        Ui.Handlers.Add(Session.WhenShown(Of DatabaseConfigForm)(Sub(f)
+                                                                     f.ConfigSelector.Text = "2"
+                                                                     f.DescriptionTextBox.Text = "SEGUNDA EMPRESA"
+                                                                     f.PathTextBox.Text = "/tmp/segunda.db"
+                                                                     f.SaveButton.PerformClick()
+                                                                 End Sub, seen))
+        Ui.Run(Sub()
+                   Dim login As LoginForm = Global.My.MyProject.Forms.LoginForm
+                   login.Show()
+                   login.SettingsButton.PerformClick()
+                   login.Hide()
+               End Sub)
+        Assert.Contains("DatabaseConfigForm", seen)
+        ' The keys of the entry are hidden strings; the values the user typed are in the INI.
+        Dim ini As String = IO.File.ReadAllText(World.IniPath)
+        Assert.Contains("SEGUNDA EMPRESA", ini)
+        Assert.Contains("/tmp/segunda.db", ini)
+    End Sub
+
+    <Fact>
+    Public Sub UpdateCheckRuns()
+        Ui.Run(Sub() Session.Main.ActivateLicense(True, False))
+        Assert.True(Ui.Get(Function() Session.Main.Enabled))
+    End Sub
 End Class
