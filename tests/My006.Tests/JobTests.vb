@@ -116,4 +116,46 @@ Public Class JobTests
         Ui.Run(Sub() Session.Main.ActivateLicense(True, False))
         Assert.True(Ui.Get(Function() Session.Main.Enabled))
     End Sub
+    <Fact>
+    Public Sub PrintDestinationIsAsked()
+        Dim seen As New List(Of String)
+        Ui.Handlers.Add(Session.WhenShown(Of PrintDestinationForm)(Nothing, seen))
+        Dim modo = Ui.Get(Function() ReportFormatting.SelectPrintMode(True, True, Nothing, String.Empty))
+        Assert.Contains("PrintDestinationForm", seen)
+        ' Cancelled: no print mode.
+        Assert.Equal(QUAVOTRA.Visual.ModosImpressao.Nenhum, modo)
+    End Sub
+
+    <Fact>
+    Public Sub ReportPreviewShowsTheReport()
+        Dim paginas As Integer = -1
+        Ui.Handlers.Add(Function(f As Form) As Boolean
+                            If Not (TypeOf f Is ReportPreviewForm) Then Return False
+                            paginas = DirectCast(f, ReportPreviewForm).PageCount
+                            f.BeginInvoke(CType(Sub()
+                                                    f.DialogResult = DialogResult.Cancel
+                                                    f.Close()
+                                                End Sub, MethodInvoker))
+                            Return True
+                        End Function)
+        Ui.Run(Sub()
+                   ReportFormatting.ShowPrintPreview(QUAVOTRA.Visual.ModosImpressao.Texto)
+                   AppHost.Instance().ReportPreview().AddContent("Relatório de teste", "Teste", True, False)
+                   ReportFormatting.RunPrintJob(QUAVOTRA.Visual.ModosImpressao.Texto, True, False, False, String.Empty, False)
+               End Sub)
+        Assert.True(paginas > 0, "pages: " & paginas & " " & Ui.DialogsText())
+    End Sub
+
+    <Fact>
+    Public Sub MailSenderOpensFromThePreview()
+        Dim seen As New List(Of String)
+        Ui.Handlers.Add(Session.WhenShown(Of MailSenderForm)(Nothing, seen))
+        Ui.Run(Sub()
+                   ReportFormatting.ShowPrintPreview(QUAVOTRA.Visual.ModosImpressao.Texto)
+                   AppHost.Instance().ReportPreview().AddContent("Relatório de teste", "Teste", True, False)
+                   ' Shown in a window with e-mail: the preview hands the report to the mail sender.
+                   ReportFormatting.RunPrintJob(QUAVOTRA.Visual.ModosImpressao.Texto, True, False, True, String.Empty, True)
+               End Sub)
+        Assert.Contains("MailSenderForm", seen)
+    End Sub
 End Class
