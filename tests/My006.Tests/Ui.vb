@@ -129,15 +129,11 @@ Friend NotInheritable Class Ui
     Private Shared Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
         If _busy Then Return
         _busy = True
-        If Environment.GetEnvironmentVariable("MY006_TRACE") <> "" Then
-            IO.File.AppendAllText("/tmp/my006_trace.txt", DateTime.Now.ToString("HH:mm:ss.fff") & " active=" & If(Form.ActiveForm Is Nothing, "-", Form.ActiveForm.GetType().Name & "/" & Form.ActiveForm.Modal) & " open=" & String.Join(",", OpenWindows()) & vbLf)
-        End If
         Try
             Dim janelas As New List(Of Form)(Application.OpenForms.Cast(Of Form))
             ' Mono's message boxes are not listed in OpenForms; the active window is.
             If Form.ActiveForm IsNot Nothing AndAlso Not janelas.Contains(Form.ActiveForm) Then janelas.Add(Form.ActiveForm)
             For Each f As Form In janelas
-                Trace("form " & f.GetType().Name & " modal=" & f.Modal & " visible=" & f.Visible)
                 If Not (f.Modal AndAlso f.Visible) Then Continue For
                 Dim tratado As Boolean = False
                 For Each h In Handlers.ToArray()
@@ -147,19 +143,13 @@ Friend NotInheritable Class Ui
                 SyncLock Dialogs
                     Dialogs.Add(f.GetType().Name & ": " & TextOf(f))
                 End SyncLock
-                Trace("closing " & f.GetType().Name)
                 f.DialogResult = DialogResult.Cancel
                 f.Close()
-                Trace("closed " & f.GetType().Name)
             Next
         Catch
         Finally
             _busy = False
         End Try
-    End Sub
-
-    Private Shared Sub Trace(ByVal texto As String)
-        If Environment.GetEnvironmentVariable("MY006_TRACE") <> "" Then IO.File.AppendAllText("/tmp/my006_trace.txt", DateTime.Now.ToString("HH:mm:ss.fff") & " " & texto & vbLf)
     End Sub
 
     Friend Shared Sub ClearDialogs()
