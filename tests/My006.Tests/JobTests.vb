@@ -158,4 +158,23 @@ Public Class JobTests
                End Sub)
         Assert.Contains("MailSenderForm", seen)
     End Sub
+    <Fact>
+    Public Sub QuoteQueryRunsItsQuery()
+        Session.OpenFromMain(K.Dicionarios, 0, True)
+        Assert.True(Session.IsOpen(Of ConsultaForm2)(), String.Join(",", Ui.OpenWindows()))
+        Dim f = Session.FormOf(Of ConsultaForm2)()
+        Session.Click(f.btnConsultar)
+        AssertReachedDatabase()
+        Ui.Run(Sub() f.Hide())
+    End Sub
+
+    <Fact>
+    Public Sub DocumentQueryRunsItsQuery()
+        Session.OpenFromMain(K.Dicionarios, 1, True)
+        Assert.True(Session.IsOpen(Of ConsultaForm)(), String.Join(",", Ui.OpenWindows()))
+        Dim f = Session.FormOf(Of ConsultaForm)()
+        Session.Click(f.SearchButton)
+        AssertReachedDatabase()
+        Ui.Run(Sub() f.Hide())
+    End Sub
 End Class
