@@ -29,25 +29,12 @@ Partial Public Class CadastroForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- CalendarReportForm (group 6)
-Partial Public Class CalendarReportForm
-    Inherits System.Windows.Forms.Form
-    Public Function ListViewRadio(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CalendarReportForm.ListViewRadio: group 6 not in the build yet")
-    End Function
-    Public Function OnSearchClick(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CalendarReportForm.OnSearchClick: group 6 not in the build yet")
-    End Function
-End Class
-
-' --- CarReportForm (group 6)
-Partial Public Class CarReportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- CategoryLookupForm (group 4)
 Partial Public Class CategoryLookupForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CategoryLookupForm.CodeTextBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- CertificadoFundoForm (group 2)
@@ -143,11 +130,17 @@ End Class
 ' --- ContractForm2 (group 3)
 Partial Public Class ContractForm2
     Inherits System.Windows.Forms.Form
+    Public Function txtCod(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ContractForm2.txtCod: group 3 not in the build yet")
+    End Function
 End Class
 
 ' --- CustomerForm (group 7)
 Partial Public Class CustomerForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CustomerForm2 (group 7)
@@ -156,15 +149,25 @@ Partial Public Class CustomerForm2
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("CustomerForm2.CodeBox: group 7 not in the build yet")
     End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CustomerCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CustomerCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function CustomerCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CustomerCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function IdTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.IdTextBox: group 7 not in the build yet")
+    End Function
+    Public Function NameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.NameBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- DataImportForm (group 8)
 Partial Public Class DataImportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- DataQueryForm (group 6)
-Partial Public Class DataQueryForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -224,21 +227,20 @@ End Class
 ' --- EntryForm2 (group 7)
 Partial Public Class EntryForm2
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- ExportForm (group 6)
-Partial Public Class ExportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ExportReportForm (group 6)
-Partial Public Class ExportReportForm
-    Inherits System.Windows.Forms.Form
+    Public Function MonthBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("EntryForm2.MonthBox: group 7 not in the build yet")
+    End Function
+    Public Function YearBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("EntryForm2.YearBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- FichaEditForm (no class in the sources)
 Partial Public Class FichaEditForm
     Inherits System.Windows.Forms.Form
+    Public Function FichaCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FichaEditForm.FichaCode: no class not in the build yet")
+    End Function
 End Class
 
 ' --- GridEditForm (group 7)
@@ -259,6 +261,12 @@ End Class
 ' --- ImportForm (group 8)
 Partial Public Class ImportForm
     Inherits System.Windows.Forms.Form
+    Public Function FilterBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ImportForm.FilterBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ImportForm.LoadRecord: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- InquiryForm (group 8)
@@ -279,6 +287,9 @@ End Class
 ' --- ItemRegistrationForm2 (group 4)
 Partial Public Class ItemRegistrationForm2
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemRegistrationForm2.CodeTextBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- ItemRegistrationForm3 (group 4)
@@ -294,6 +305,30 @@ End Class
 ' --- ItemSelectionForm (group 4)
 Partial Public Class ItemSelectionForm
     Inherits System.Windows.Forms.Form
+    Public Function GetVisualTextBox01(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox01: group 4 not in the build yet")
+    End Function
+    Public Function GetVisualTextBox04(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox04: group 4 not in the build yet")
+    End Function
+    Public Function GetVisualTextBox05(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox05: group 4 not in the build yet")
+    End Function
+    Public Function ImportInvoice(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.ImportInvoice: group 4 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.LoadRecord: group 4 not in the build yet")
+    End Function
+    Public Function VisualTextBox01(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.VisualTextBox01: group 4 not in the build yet")
+    End Function
+    Public Function VisualTextBox04(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.VisualTextBox04: group 4 not in the build yet")
+    End Function
+    Public Function VisualTextBox05(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.VisualTextBox05: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- ListViewerForm (no class in the sources)
@@ -335,6 +370,9 @@ End Class
 ' --- MovementEditForm (group 4)
 Partial Public Class MovementEditForm
     Inherits System.Windows.Forms.Form
+    Public Function PrimaryCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("MovementEditForm.PrimaryCodeTextBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- MovementForm (group 4)
@@ -350,48 +388,19 @@ End Class
 ' --- PageEntryForm (group 7)
 Partial Public Class PageEntryForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- PageQueryForm (group 6)
-Partial Public Class PageQueryForm
-    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function LoadTree(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.LoadTree: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- PesquisaForm (group 8)
 Partial Public Class PesquisaForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- PrintPreviewForm (group 6)
-Partial Public Class PrintPreviewForm
-    Inherits System.Windows.Forms.Form
-    Public Function AddPage(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.AddPage: group 6 not in the build yet")
-    End Function
-    Public Function ClearPages(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.ClearPages: group 6 not in the build yet")
-    End Function
-    Public Function ConfigureSource(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.ConfigureSource: group 6 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.Initialize: group 6 not in the build yet")
-    End Function
-    Public Function UpdateNavigation(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.UpdateNavigation: group 6 not in the build yet")
-    End Function
-    Public Function _pageCount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
-    End Function
-End Class
-
-' --- PrintQueryForm (group 6)
-Partial Public Class PrintQueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- PrintQueryForm2 (group 6)
-Partial Public Class PrintQueryForm2
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -400,114 +409,14 @@ Partial Public Class PrintSelectionForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- PrinterSettingsForm (group 6)
-Partial Public Class PrinterSettingsForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ProductForm (group 4)
 Partial Public Class ProductForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm (group 6)
-Partial Public Class QueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm10 (group 6)
-Partial Public Class QueryForm10
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm11 (group 6)
-Partial Public Class QueryForm11
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm12 (group 6)
-Partial Public Class QueryForm12
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm13 (group 6)
-Partial Public Class QueryForm13
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm14 (group 6)
-Partial Public Class QueryForm14
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm15 (group 6)
-Partial Public Class QueryForm15
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm16 (group 6)
-Partial Public Class QueryForm16
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm17 (group 6)
-Partial Public Class QueryForm17
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm18 (group 6)
-Partial Public Class QueryForm18
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm19 (group 6)
-Partial Public Class QueryForm19
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm2 (group 6)
-Partial Public Class QueryForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm20 (group 6)
-Partial Public Class QueryForm20
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm21 (group 6)
-Partial Public Class QueryForm21
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm22 (group 6)
-Partial Public Class QueryForm22
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm23 (group 6)
-Partial Public Class QueryForm23
-    Inherits System.Windows.Forms.Form
-    Public Function GetCustomerBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetCustomerBox: group 6 not in the build yet")
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ProductForm.Initialize: group 4 not in the build yet")
     End Function
-    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetEndDatePicker: group 6 not in the build yet")
-    End Function
-    Public Function GetGroupCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetGroupCombo: group 6 not in the build yet")
-    End Function
-    Public Function GetPeriodCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetPeriodCombo: group 6 not in the build yet")
-    End Function
-    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetStartDatePicker: group 6 not in the build yet")
-    End Function
-    Public Function GetTypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetTypeCombo: group 6 not in the build yet")
-    End Function
-    Public Function RunSelectedReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.RunSelectedReport: group 6 not in the build yet")
+    Public Function PhoneBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ProductForm.PhoneBox: group 4 not in the build yet")
     End Function
 End Class
 
@@ -526,63 +435,8 @@ Partial Public Class QueryForm26
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- QueryForm3 (group 6)
-Partial Public Class QueryForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm4 (group 6)
-Partial Public Class QueryForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm5 (group 6)
-Partial Public Class QueryForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm6 (group 6)
-Partial Public Class QueryForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm7 (group 6)
-Partial Public Class QueryForm7
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- QueryForm8 (group 3)
 Partial Public Class QueryForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm9 (group 6)
-Partial Public Class QueryForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryListForm (group 6)
-Partial Public Class QueryListForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryListForm2 (group 6)
-Partial Public Class QueryListForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryListForm3 (group 6)
-Partial Public Class QueryListForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryPreviewForm (group 6)
-Partial Public Class QueryPreviewForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryPrintForm (group 6)
-Partial Public Class QueryPrintForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -594,6 +448,9 @@ End Class
 ' --- RecordEditForm (group 7)
 Partial Public Class RecordEditForm
     Inherits System.Windows.Forms.Form
+    Public Function codeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm.codeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm10 (group 7)
@@ -604,11 +461,17 @@ End Class
 ' --- RecordEditForm11 (group 7)
 Partial Public Class RecordEditForm11
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm11.GetCodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm12 (group 7)
 Partial Public Class RecordEditForm12
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm12.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm13 (group 7)
@@ -619,6 +482,9 @@ End Class
 ' --- RecordEditForm14 (group 7)
 Partial Public Class RecordEditForm14
     Inherits System.Windows.Forms.Form
+    Public Function CodeText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm14.CodeText: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm15 (group 7)
@@ -634,6 +500,15 @@ End Class
 ' --- RecordEditForm17 (group 7)
 Partial Public Class RecordEditForm17
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm17.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm17.GetCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm17.Initialize: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm18 (group 7)
@@ -644,11 +519,20 @@ End Class
 ' --- RecordEditForm19 (group 7)
 Partial Public Class RecordEditForm19
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm19.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm2 (group 7)
 Partial Public Class RecordEditForm2
     Inherits System.Windows.Forms.Form
+    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: group 7 not in the build yet")
+    End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.NewRecord: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm20 (no class in the sources)
@@ -659,6 +543,39 @@ End Class
 ' --- RecordEditForm3 (group 7)
 Partial Public Class RecordEditForm3
     Inherits System.Windows.Forms.Form
+    Public Function AddGridRow(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.AddGridRow: group 7 not in the build yet")
+    End Function
+    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function GetRecordGrid(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetRecordGrid: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function IsPreviewOn(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.LoadRecord: group 7 not in the build yet")
+    End Function
+    Public Function SaveItem(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SaveItem: group 7 not in the build yet")
+    End Function
+    Public Function SaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SaveRecord: group 7 not in the build yet")
+    End Function
+    Public Function TableNameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.TableNameBox: group 7 not in the build yet")
+    End Function
+    Public Function __nab73f14bbae8a94564ed70ab(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.__nab73f14bbae8a94564ed70ab: group 7 not in the build yet")
+    End Function
+    Public Function __ncec3870dee350148b12dbf69(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.__ncec3870dee350148b12dbf69: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm4 (group 7)
@@ -674,11 +591,20 @@ End Class
 ' --- RecordEditForm6 (group 7)
 Partial Public Class RecordEditForm6
     Inherits System.Windows.Forms.Form
+    Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm6.ItemCodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm7 (group 7)
 Partial Public Class RecordEditForm7
     Inherits System.Windows.Forms.Form
+    Public Function RegistroATUAL(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.RegistroATUAL: group 7 not in the build yet")
+    End Function
+    Public Function __n7038e54ee5d47378e49faac5(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.__n7038e54ee5d47378e49faac5: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm8 (group 7)
@@ -686,6 +612,15 @@ Partial Public Class RecordEditForm8
     Inherits System.Windows.Forms.Form
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm8.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function __n1468e43124befd82f1a15d69(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.__n1468e43124befd82f1a15d69: group 7 not in the build yet")
     End Function
 End Class
 
@@ -697,11 +632,17 @@ End Class
 ' --- RecordEditor (group 7)
 Partial Public Class RecordEditor
     Inherits System.Windows.Forms.Form
+    Public Function PrimaryCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditor.PrimaryCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm (group 7)
 Partial Public Class RecordEditorForm
     Inherits System.Windows.Forms.Form
+    Public Function GetCodigoTipoBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm.GetCodigoTipoBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm10 (group 7)
@@ -712,11 +653,20 @@ End Class
 ' --- RecordEditorForm2 (group 7)
 Partial Public Class RecordEditorForm2
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm2.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm3 (group 7)
 Partial Public Class RecordEditorForm3
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm3.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function SupplierCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm3.SupplierCodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm4 (group 7)
@@ -733,6 +683,30 @@ Partial Public Class RecordEditorForm5
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: group 7 not in the build yet")
     End Function
+    Public Function CustomerBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CustomerBox: group 7 not in the build yet")
+    End Function
+    Public Function IdTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.IdTextBox: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function PartnerCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.PartnerCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function RecordCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.RecordCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function __ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
+    End Function
+    Public Function txtCodEmpresa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.txtCodEmpresa: group 7 not in the build yet")
+    End Function
+    Public Function txtCodigo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.txtCodigo: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm6 (group 7)
@@ -743,6 +717,9 @@ End Class
 ' --- RecordEditorForm7 (group 7)
 Partial Public Class RecordEditorForm7
     Inherits System.Windows.Forms.Form
+    Public Function txtPermutaID(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm7.txtPermutaID: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm8 (group 7)
@@ -753,6 +730,9 @@ End Class
 ' --- RecordEditorForm9 (group 7)
 Partial Public Class RecordEditorForm9
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm9.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEntryForm (group 7)
@@ -763,21 +743,51 @@ End Class
 ' --- RecordEntryForm2 (group 7)
 Partial Public Class RecordEntryForm2
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEntryForm2.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm (group 8)
 Partial Public Class RecordForm
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm.GetCodeBox: group 8 not in the build yet")
+    End Function
+    Public Function __n17d1e07e5575dab0dda6fe18(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm.__n17d1e07e5575dab0dda6fe18: group 8 not in the build yet")
+    End Function
+    Public Function fldCodigoRel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm.fldCodigoRel: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm10 (group 8)
 Partial Public Class RecordForm10
     Inherits System.Windows.Forms.Form
+    Public Function InitialPartnerBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.InitialPartnerBox: group 8 not in the build yet")
+    End Function
+    Public Function ProcessCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.ProcessCodeBox: group 8 not in the build yet")
+    End Function
+    Public Function SeriesBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.SeriesBox: group 8 not in the build yet")
+    End Function
+    Public Function SeriesNameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.SeriesNameBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm11 (group 8)
 Partial Public Class RecordForm11
     Inherits System.Windows.Forms.Form
+    Public Function ProductBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm11.ProductBox: group 8 not in the build yet")
+    End Function
+    Public Function txtCodEmpresa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm11.txtCodEmpresa: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm12 (group 8)
@@ -808,26 +818,68 @@ End Class
 ' --- RecordForm2 (group 8)
 Partial Public Class RecordForm2
     Inherits System.Windows.Forms.Form
+    Public Function RecordNumber(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm2.RecordNumber: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm3 (group 8)
 Partial Public Class RecordForm3
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm3.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm4 (group 8)
 Partial Public Class RecordForm4
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm5 (group 8)
 Partial Public Class RecordForm5
     Inherits System.Windows.Forms.Form
+    Public Function CodeText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm5.CodeText: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm6 (group 8)
 Partial Public Class RecordForm6
     Inherits System.Windows.Forms.Form
+    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetExpiryDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetExpiryDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetLockButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetLockButton: group 8 not in the build yet")
+    End Function
+    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function IsProcessing(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+    End Function
+    Public Function SaveClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SaveClick: group 8 not in the build yet")
+    End Function
+    Public Function __nea2edfd006e24fca43b50fd0(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.__nea2edfd006e24fca43b50fd0: group 8 not in the build yet")
+    End Function
+    Public Function fzy(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.fzy: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm7 (group 8)
@@ -853,16 +905,28 @@ End Class
 ' --- RecordMaintenanceForm (group 8)
 Partial Public Class RecordMaintenanceForm
     Inherits System.Windows.Forms.Form
+    Public Function txtCodigo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm.txtCodigo: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm2 (group 8)
 Partial Public Class RecordMaintenanceForm2
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm2.GetCodeTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm3 (group 8)
 Partial Public Class RecordMaintenanceForm3
     Inherits System.Windows.Forms.Form
+    Public Function BranchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.BranchBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.LoadRecord: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm4 (group 8)
@@ -873,16 +937,28 @@ End Class
 ' --- RecordMaintenanceForm5 (group 8)
 Partial Public Class RecordMaintenanceForm5
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm5.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm6 (group 8)
 Partial Public Class RecordMaintenanceForm6
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm6.GetCodeTextBox: group 8 not in the build yet")
+    End Function
+    Public Function __n7824207d710dc84bdedf64be(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm6.__n7824207d710dc84bdedf64be: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm7 (group 8)
 Partial Public Class RecordMaintenanceForm7
     Inherits System.Windows.Forms.Form
+    Public Function vTextBoxCodigo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm7.vTextBoxCodigo: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm8 (group 8)
@@ -918,47 +994,6 @@ End Class
 
 ' --- ReportEngine (group 5)
 Partial Public Class ReportEngine
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm (group 6)
-Partial Public Class ReportFilterForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm2 (group 6)
-Partial Public Class ReportFilterForm2
-    Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFilterForm2.Initialize: group 6 not in the build yet")
-    End Function
-    Public Function TypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFilterForm2.TypeCombo: group 6 not in the build yet")
-    End Function
-End Class
-
-' --- ReportFilterForm3 (group 6)
-Partial Public Class ReportFilterForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm4 (group 6)
-Partial Public Class ReportFilterForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm5 (group 6)
-Partial Public Class ReportFilterForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm6 (group 6)
-Partial Public Class ReportFilterForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm7 (group 6)
-Partial Public Class ReportFilterForm7
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1071,67 +1106,8 @@ Partial Public Class ReportGridForm2
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportQueryForm (group 6)
-Partial Public Class ReportQueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportQueryForm2 (group 6)
-Partial Public Class ReportQueryForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportQueryForm3 (group 6)
-Partial Public Class ReportQueryForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportQueryForm4 (group 6)
-Partial Public Class ReportQueryForm4
-    Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportQueryForm4.Initialize: group 6 not in the build yet")
-    End Function
-    Public Function RefreshQuery(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportQueryForm4.RefreshQuery: group 6 not in the build yet")
-    End Function
-    Public Function ReportTypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportQueryForm4.ReportTypeCombo: group 6 not in the build yet")
-    End Function
-End Class
-
-' --- ReportQueryForm5 (group 6)
-Partial Public Class ReportQueryForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm (group 6)
-Partial Public Class ReportSearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm2 (group 6)
-Partial Public Class ReportSearchForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm3 (group 6)
-Partial Public Class ReportSearchForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportSearchForm4 (group 4)
 Partial Public Class ReportSearchForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm5 (group 6)
-Partial Public Class ReportSearchForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm6 (group 6)
-Partial Public Class ReportSearchForm6
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1181,15 +1157,79 @@ End Class
 ' --- SearchForm4 (group 4)
 Partial Public Class SearchForm4
     Inherits System.Windows.Forms.Form
+    Public Function CBTipoCalculo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.CBTipoCalculo: group 4 not in the build yet")
+    End Function
+    Public Function ExactMatchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.ExactMatchBox: group 4 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.Initialize: group 4 not in the build yet")
+    End Function
+    Public Function IsReadOnly(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.IsReadOnly: group 4 not in the build yet")
+    End Function
+    Public Function Label2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.Label2: group 4 not in the build yet")
+    End Function
+    Public Function LoadNextCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.LoadNextCode: group 4 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.LoadRecord: group 4 not in the build yet")
+    End Function
+    Public Function LoadRecordById(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.LoadRecordById: group 4 not in the build yet")
+    End Function
+    Public Function NameTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.NameTextBox: group 4 not in the build yet")
+    End Function
+    Public Function NotesTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.NotesTextBox: group 4 not in the build yet")
+    End Function
+    Public Function PendingItems(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.PendingItems: group 4 not in the build yet")
+    End Function
+    Public Function ProcessButton_Click(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.ProcessButton_Click: group 4 not in the build yet")
+    End Function
+    Public Function RecalculateDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.RecalculateDocument: group 4 not in the build yet")
+    End Function
+    Public Function RecalculateTotals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.RecalculateTotals: group 4 not in the build yet")
+    End Function
+    Public Function SaveButtonClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.SaveButtonClick: group 4 not in the build yet")
+    End Function
+    Public Function SearchKeyTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.SearchKeyTextBox: group 4 not in the build yet")
+    End Function
+    Public Function ShowDetails(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.ShowDetails: group 4 not in the build yet")
+    End Function
+    Public Function ShowHistory(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.ShowHistory: group 4 not in the build yet")
+    End Function
+    Public Function Title(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.Title: group 4 not in the build yet")
+    End Function
+    Public Function ValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.ValueTextBox: group 4 not in the build yet")
+    End Function
+    Public Function VisualTextBox20(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.VisualTextBox20: group 4 not in the build yet")
+    End Function
+    Public Function get_SearchKeyTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.get_SearchKeyTextBox: group 4 not in the build yet")
+    End Function
+    Public Function get_ValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.get_ValueTextBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- SearchForm5 (group 8)
 Partial Public Class SearchForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SearchReportForm (group 6)
-Partial Public Class SearchReportForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1201,11 +1241,26 @@ End Class
 ' --- SelectionForm (group 4)
 Partial Public Class SelectionForm
     Inherits System.Windows.Forms.Form
+    Public Function GetReferenceTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.GetReferenceTextBox: group 4 not in the build yet")
+    End Function
+    Public Function LoadCustomerData(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.LoadCustomerData: group 4 not in the build yet")
+    End Function
+    Public Function ReferenceTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.ReferenceTextBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- TimeEntryForm (group 7)
 Partial Public Class TimeEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function ReferenceBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("TimeEntryForm.ReferenceBox: group 7 not in the build yet")
+    End Function
+    Public Function ReferenceCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("TimeEntryForm.ReferenceCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- AccountingRules (group 3)
@@ -1252,12 +1307,36 @@ Partial Public NotInheritable Class AccountingRules
     Public Shared Function RunDataSync(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.RunDataSync: group 3 not in the build yet")
     End Function
+    Public Function GetBalance(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetBalance: group 3 not in the build yet")
+    End Function
+    Public Function GetCompanyCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetCompanyCode: group 3 not in the build yet")
+    End Function
+    Public Function GetPeriodLabels(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.GetPeriodLabels: group 3 not in the build yet")
+    End Function
+    Public Function LoadSelectItems(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.LoadSelectItems: group 3 not in the build yet")
+    End Function
+    Public Function ReadStoredAmount(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ReadStoredAmount: group 3 not in the build yet")
+    End Function
+    Public Function ShowChoiceMenu(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AccountingRules.ShowChoiceMenu: group 3 not in the build yet")
+    End Function
 End Class
 
 ' --- BillingCalculator (group 3)
 Partial Public NotInheritable Class BillingCalculator
     Public Shared Function CheckDebtStatus(ParamArray args() As Object) As Object
         Throw New NotSupportedException("BillingCalculator.CheckDebtStatus: group 3 not in the build yet")
+    End Function
+    Public Function GetNextAvailableCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.GetNextAvailableCode: group 3 not in the build yet")
+    End Function
+    Public Function UpdateSequence(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BillingCalculator.UpdateSequence: group 3 not in the build yet")
     End Function
 End Class
 
@@ -1268,6 +1347,12 @@ Partial Public NotInheritable Class InstallmentData
     End Function
     Public Shared Function GetMaxSequenceNumber(ParamArray args() As Object) As Object
         Throw New NotSupportedException("InstallmentData.GetMaxSequenceNumber: group 3 not in the build yet")
+    End Function
+    Public Function GetExtendedFieldNames(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.GetExtendedFieldNames: group 3 not in the build yet")
+    End Function
+    Public Function SelectRecordId(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("InstallmentData.SelectRecordId: group 3 not in the build yet")
     End Function
 End Class
 
@@ -1307,6 +1392,96 @@ Partial Friend Module ReportHelper
     Public Function ShowPrinterSetup(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.ShowPrinterSetup: group 5 not in the build yet")
     End Function
+    Public Function BuildDelimiterText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
+    End Function
+    Public Function BuildFooterDelimiter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildFooterDelimiter: group 5 not in the build yet")
+    End Function
+    Public Function BuildReportHeader(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildReportHeader: group 5 not in the build yet")
+    End Function
+    Public Function CalculateAvailableLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.CalculateAvailableLines: group 5 not in the build yet")
+    End Function
+    Public Function DefaultPrecision(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.DefaultPrecision: group 5 not in the build yet")
+    End Function
+    Public Function ExportRecordsetExcel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.ExportRecordsetExcel: group 5 not in the build yet")
+    End Function
+    Public Function ExportRecordsetPdf(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.ExportRecordsetPdf: group 5 not in the build yet")
+    End Function
+    Public Function FormatQuantityCell(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
+    End Function
+    Public Function FormatTwoDecimals(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.FormatTwoDecimals: group 5 not in the build yet")
+    End Function
+    Public Function GetLeftMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
+    End Function
+    Public Function GetLineWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetLineWidth: group 5 not in the build yet")
+    End Function
+    Public Function GetPageLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
+    End Function
+    Public Function GetPrinterModel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
+    End Function
+    Public Function GetRightMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
+    End Function
+    Public Function IsCompactPrint(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsCompactPrint: group 5 not in the build yet")
+    End Function
+    Public Function IsCondensedMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsCondensedMode: group 5 not in the build yet")
+    End Function
+    Public Function IsTextPrintEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsTextPrintEnabled: group 5 not in the build yet")
+    End Function
+    Public Function IsTextPrinterSelected(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsTextPrinterSelected: group 5 not in the build yet")
+    End Function
+    Public Function LoadTextPrintDefault(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.LoadTextPrintDefault: group 5 not in the build yet")
+    End Function
+    Public Function PrintRecordsetAsHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.PrintRecordsetAsHtml: group 5 not in the build yet")
+    End Function
+    Public Function PrintRecordsetAsText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.PrintRecordsetAsText: group 5 not in the build yet")
+    End Function
+    Public Function SaveCompactPrint(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveCompactPrint: group 5 not in the build yet")
+    End Function
+    Public Function SaveCondensedMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveCondensedMode: group 5 not in the build yet")
+    End Function
+    Public Function SaveLeftMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveLeftMargin: group 5 not in the build yet")
+    End Function
+    Public Function SaveLineWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveLineWidth: group 5 not in the build yet")
+    End Function
+    Public Function SavePageLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SavePageLines: group 5 not in the build yet")
+    End Function
+    Public Function SavePrinterModel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SavePrinterModel: group 5 not in the build yet")
+    End Function
+    Public Function SaveRightMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveRightMargin: group 5 not in the build yet")
+    End Function
+    Public Function SaveTextPrintDefault(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveTextPrintDefault: group 5 not in the build yet")
+    End Function
+    Public Function SelectPrintMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
+    End Function
 End Module
 
 ' --- ReportBuilder2 (group 5)
@@ -1315,5 +1490,148 @@ Partial Public NotInheritable Class ReportBuilder2
     Public Function BuildHtmlReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5 not in the build yet")
     End Function
+    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5 not in the build yet")
+    End Function
+    Public Function PrintDocuments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
+    End Function
 End Class
 
+' --- DataAccessBase (group 3; group 1 left it out for group 3)
+Public Class DataAccessBase
+    Public Function GetFieldText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DataAccessBase.GetFieldText: group 3 not in the build yet")
+    End Function
+    Public Function ResetWriters(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DataAccessBase.ResetWriters: group 3 not in the build yet")
+    End Function
+    Public Function SaveEntry(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DataAccessBase.SaveEntry: group 3 not in the build yet")
+    End Function
+    Public Function WriteFlaggedRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DataAccessBase.WriteFlaggedRecord: group 3 not in the build yet")
+    End Function
+    Public Function WriteFullRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DataAccessBase.WriteFullRecord: group 3 not in the build yet")
+    End Function
+    Public Function WriteMessage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DataAccessBase.WriteMessage: group 3 not in the build yet")
+    End Function
+    Public Function WritePair(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DataAccessBase.WritePair: group 3 not in the build yet")
+    End Function
+    Public Function WriteRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DataAccessBase.WriteRecord: group 3 not in the build yet")
+    End Function
+    Public Function WriteStatus(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DataAccessBase.WriteStatus: group 3 not in the build yet")
+    End Function
+    Public Function WriteTimedRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DataAccessBase.WriteTimedRecord: group 3 not in the build yet")
+    End Function
+End Class
+
+' --- AccessKeyBuilder (group 2)
+Public Class AccessKeyBuilder
+    Inherits DataAccessBase
+End Class
+
+' --- AccessKeyGenerator (group 2)
+Public Class AccessKeyGenerator
+    Inherits DataAccessBase
+End Class
+
+' --- BankSlip (group 3)
+Public Class BankSlip
+    Inherits DataAccessBase
+End Class
+
+' --- BankSlip2 (group 3)
+Public Class BankSlip2
+    Inherits DataAccessBase
+End Class
+
+' --- BankSlipGenerator (group 3)
+Public Class BankSlipGenerator
+    Inherits DataAccessBase
+End Class
+
+' --- BankSlipLayout (group 3)
+Public Class BankSlipLayout
+    Inherits DataAccessBase
+    Public Function IsSpecialBankCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("BankSlipLayout.IsSpecialBankCode: group 3 not in the build yet")
+    End Function
+End Class
+
+' --- PaymentSlip (group 3)
+Public Class PaymentSlip
+    Inherits DataAccessBase
+End Class
+
+' --- DocumentMailForm (group 8)
+Partial Public Class DocumentMailForm
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentMailForm.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function AssignRecipient(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentMailForm.AssignRecipient: group 8 not in the build yet")
+    End Function
+    Public Function AddRecipient(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentMailForm.AddRecipient: group 8 not in the build yet")
+    End Function
+    Public Property Subject As Object
+        Get
+            Throw New NotSupportedException("DocumentMailForm.Subject: group 8 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentMailForm.Subject: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Property SenderAddress As Object
+        Get
+            Throw New NotSupportedException("DocumentMailForm.SenderAddress: group 8 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentMailForm.SenderAddress: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Property RecipientList As Object
+        Get
+            Throw New NotSupportedException("DocumentMailForm.RecipientList: group 8 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentMailForm.RecipientList: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Property UseSmtp As Object
+        Get
+            Throw New NotSupportedException("DocumentMailForm.UseSmtp: group 8 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentMailForm.UseSmtp: group 8 not in the build yet")
+        End Set
+    End Property
+End Class
+
+' --- ChartBuilder (no class in the sources; group 6 screens use it)
+Partial Public Class ChartBuilder
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ChartBuilder.Initialize: no class not in the build yet")
+    End Function
+    Public Function SetupChart(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ChartBuilder.SetupChart: no class not in the build yet")
+    End Function
+    Public Function BeginChart(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ChartBuilder.BeginChart: no class not in the build yet")
+    End Function
+    Public Function AddSeries(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ChartBuilder.AddSeries: no class not in the build yet")
+    End Function
+    Public Function pqd(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ChartBuilder.pqd: no class not in the build yet")
+    End Function
+End Class
