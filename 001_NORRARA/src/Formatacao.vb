@@ -1487,6 +1487,22 @@ Public NotInheritable Class Formatacao
         FormatoDecimalSQL = Japones
         AAAA_MM_DD = Japones
         Completa = DataLonga
+        ' Names 004 uses (group 6): day/month/year, month/year, the long date.
+        DDMMAAAA = Brasil
+        DDMMYYYY = Brasil
+        DiaMesAno = Brasil
+        dsdt = Brasil
+        MesAno = MonthYear
+        DataHora = DataLonga
     End Enum
+
+    ''' <summary>Names 004 uses (group 6): the date of a field as text, plain or in a given format.</summary>
+    Public Shared Function FormataData(ByVal Texto As Object) As String
+        Return Formata_Data(CStr(Texto))
+    End Function
+
+    Public Shared Function DataPorExtenso(ByVal Texto As Object, Optional ByVal Tipo As FormatoDatas = FormatoDatas.DataLonga) As String
+        Return Formata_Data(CStr(Texto), Tipo)
+    End Function
 
 End Class

@@ -625,4 +625,24 @@ Public NotInheritable Class Numeros
         }.ToArray
     End Function
 
+    ''' <summary>
+    ''' Names 004 uses (group 6) for the number held in a field's value (a recordset value that may
+    ''' be Null or text): they hand on to ValEx.
+    ''' </summary>
+    Public Shared Function Valor(ByVal Numero As Object) As Double
+        Return ValEx(If(Numero Is Nothing OrElse IsDBNull(Numero), String.Empty, CStr(Numero)), TiposNumerosValEx.ValExNumero)
+    End Function
+
+    Public Shared Function ValorSngDouble(ByVal Numero As Object) As Double
+        Return Valor(Numero)
+    End Function
+
+    Public Shared Function ExtrairNumero(ByVal Numero As Object) As Double
+        Return Valor(Numero)
+    End Function
+
+    Public Shared Function Arredonda(ByVal Numero As Object) As Double
+        Return Valor(Numero)
+    End Function
+
 End Class

@@ -14,6 +14,16 @@ Public NotInheritable Class EnderecoService
 		FilialMatriz = 3
 		Item = 4
 		TodosSeguro = 5
+		' Kinds the report screens (group 6) pass; Cliente is the 1 ReportSearchForm passes for a
+		' client's address.
+		Cliente = 1
+		Cadastro = 6
+		Conta = 7
+		Empresa = 8
+		Quadatro = 9
+		Recurso = 10
+		SemDataInicioFim = 11
+		todosWercsFC = 12
 	End Enum
 
 	Public Enum TipoRegistro
@@ -29,6 +39,11 @@ Public NotInheritable Class EnderecoService
 		DocumentoCodigo = 9
 		DocumentoCodigoNumero = 10
 		Todos = 11
+		' Kinds the report screens (group 6) pass.
+		Cobranca = 12
+		Exercicio = 13
+		semCodigo = 14
+		xfReal = 15
 	End Enum
 
 	Private BaseDados As NORRARA.Dados.BaseDadosX = Nothing

@@ -96,6 +96,11 @@ Namespace Dados
         bteGComMovRegistroAnterior = Anterior
         bteGComMovProximoRegistro = Proximo
         bteGComMovUltimoRegistro = Ultimo
+        ' Names 004 uses (group 6, PrintPreviewForm's page buttons).
+        PrimeiroRegistro = Primeiro
+        AnteriorRegistro = Anterior
+        ProximoRegistro = Proximo
+        UltimoRegistro = Ultimo
     End Enum
 End Namespace
 
@@ -176,6 +181,32 @@ Namespace Visual
         ' Page orientations 004 gives the print preview (added for 004).
         Portrait
         Landscape
+        ' Names 004's report screens use (group 6). PrintOptionsDialog answers Padrao (standard
+        ' print), Visualizacao (preview), Duplex, Raw or Nenhum (cancelled); the screens compare the
+        ' answer with Texto/HTML under these names: the printer copy is text, the preview is HTML.
+        Duplex
+        Raw
+        Padrao = Texto
+        Text = Texto
+        Impressora = Texto
+        vImpressora = Texto
+        Normal = Texto
+        Visualizacao = HTML
+        Assinaturas = HTML
+        Grafico = HTML
+        Relatorio = HTML
+        Excel = XLS
+        Cancelado = Nenhum
+        Cancelada = Nenhum
+        Cancelar = Nenhum
+        mCancelar = Nenhum
+        ImprimirCancelar = Nenhum
+        Abortar = Nenhum
+        Fechado = Nenhum
+        Null = Nenhum
+        nulo = Nenhum
+        mipNada = Nenhum
+        Todos = Nenhum
     End Enum
 
     Public Enum SituacaoConsultas
@@ -189,6 +220,69 @@ Namespace Visual
         Ativa = 4
         Desativada = 5
         Suspensa = 6
+        ' Names 004's query screens use (group 6): each screen sets its own first name on load
+        ' (the value 1 where others write CType(1, ...)) and, after a grid query while it still
+        ' holds that, its second name (the value 2). The names a screen sets when a report type
+        ' changes the style are the third state.
+        AconsultarOuFiltrar = Desatualizada
+        ConsultaNaoOk = Desatualizada
+        EventosIniciais = Desatualizada
+        ExecutaEVisualiza = Desatualizada
+        Fechada = Desatualizada
+        Inicio = Desatualizada
+        Insatisfatoria = Desatualizada
+        Limpar = Desatualizada
+        ModeloModificado = Desatualizada
+        NaoExecutada = Desatualizada
+        NaoExecutou = Desatualizada
+        NaoPesquisado = Desatualizada
+        NaoProcessada = Desatualizada
+        NaoRealizada = Desatualizada
+        Nenhuma = Desatualizada
+        Normal = Desatualizada
+        NovaConsulta = Desatualizada
+        OK = Desatualizada
+        Pendente = Desatualizada
+        PorValidade = Desatualizada
+        Processada = Desatualizada
+        ST_CONSULTANAOOK = Desatualizada
+        SemConsulta = Desatualizada
+        SemValor = Desatualizada
+        aSituacaoAlterada = Desatualizada
+        elOK = Desatualizada
+        protStropped = Desatualizada
+        scNaoExecutada = Desatualizada
+        ÚltimaDescarreg = Desatualizada
+        AoSair = Pronta
+        Atualizada = Pronta
+        ClienteExistente = Pronta
+        Concluiu = Pronta
+        ConsultadoSemDados = Pronta
+        Consultar = Pronta
+        Depois = Pronta
+        Executada = Pronta
+        ExecutadaComSucesso = Pronta
+        Executado = Pronta
+        ExecutarPesquisa = Pronta
+        Gerada = Pronta
+        LiberadaI = Pronta
+        LimparEParametrizar = Pronta
+        Nova = Pronta
+        PodeImprimir = Pronta
+        Realizada = Pronta
+        ST_NAOCONSULTADA = Pronta
+        Satisfatoria = Pronta
+        SoExecuta = Pronta
+        aPrimeiraConsulta = Pronta
+        nenhum = Pronta
+        protostropped = Pronta
+        scExecutada = Pronta
+        scOK = Pronta
+        ConsultaOk = Pronta
+        protFinanceiro = Processando
+        OutrasConsultas = Processando
+        NaoInformado = Processando
+        NaoDisponivel = Processando
     End Enum
 
     ''' <summary>
@@ -281,6 +375,25 @@ Namespace Visual
         dsBase = Texto
         BooleanNumerico = Check
         Perodo
+        ' Names 004's report screens use (group 6).
+        Characters = Texto
+        dbText = Texto
+        tdPath = Texto
+        tdSubPath = Texto
+        Codigo = Inteiros
+        FL_Inteiro = Inteiros
+        TextoNumero_Inteiro = Inteiros
+        tdNumero = Inteiros
+        tpNumerico = Inteiros
+        tpNumericoSemSeparacao = Inteiros
+        tpNumero0a9 = Inteiros
+        dbInteger = Inteiros
+        dNumero01050 = Inteiros
+        tpDecimal = Decimais
+        dbDouble = Decimais
+        Marcacao = Check
+        Associado_CodigoOuNome = NumerosLetras
+        Natureza_CodigoOuNome = NumerosLetras
     End Enum
 
     Public Enum TiposSaida
@@ -289,12 +402,21 @@ Namespace Visual
         ' Outputs 004 uses (added for 004).
         PDF
         Excel
+        ' Names 004 uses (group 6): printing now or to the printer, on screen or preview, and
+        ' the reset after printing (the field's first value).
+        Impressao = Impressora
+        Imediato = Impressora
+        Video = Tela
+        Preview = Tela
+        Nenhum = Tela
     End Enum
 
     Public Enum enCalendarView
         CalView_Compact = 0
         CalView_Reduced = 1
         CalView_Normal = 2
+        ' Name 004 uses (group 6, CalendarReportForm).
+        Normal = CalView_Normal
     End Enum
 End Namespace
 
@@ -307,6 +429,8 @@ Namespace Visual.Chart
         ChartBarsHorizontal
         ChartCombinedBars
         ChartCombinedBarsHorizontal
+        ' Name 004 uses (group 6, ReportFilterForm4).
+        Linha = ChartLines
     End Enum
 
 End Namespace
