@@ -59,7 +59,7 @@ Partial Public NotInheritable Class CarReportForm
         ' appended.
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        Dim orderColumns As String = FormStateHelpers.JoinCheckedItemNames(ConfirmButton, False, String.Empty)
+        Dim orderColumns As String = FormStateHelpers.JoinCheckedItemNames(InvoicesListView, False, String.Empty)
         ' The separator is added only when at least one column is checked, so an empty selection
         ' leaves just the fixed leading order.
         orderColumns = StringResources.GetCachedString(1276182296) & If(orderColumns <> String.Empty, StringResources.GetCachedString(1276644857), String.Empty) & orderColumns
@@ -108,7 +108,7 @@ Erro:
         'Montando uma nova cláusula WHERE
         baseCriteria = AppSession.GetDatabase().MontaCriteriosSql(baseCriteria, True)
 
-        Dim orderColumns As String = FormStateHelpers.JoinCheckedItemNames(ConfirmButton, False, String.Empty)
+        Dim orderColumns As String = FormStateHelpers.JoinCheckedItemNames(InvoicesListView, False, String.Empty)
         orderColumns = StringResources.GetCachedString(1276182296) & If(orderColumns <> String.Empty, StringResources.GetCachedString(1276644857), String.Empty) & orderColumns
         'Montando a coluna de totalização de datas
         monthColumns = String.Empty
@@ -192,7 +192,7 @@ Erro:
         'Montando cláusula WHERE
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        orderColumns = FormStateHelpers.JoinCheckedItemNames(ConfirmButton, True, String.Empty)
+        orderColumns = FormStateHelpers.JoinCheckedItemNames(InvoicesListView, True, String.Empty)
         sql = StringResources.GetCachedString(1276244186) & criteria
 
         If AppSession.GetDatabase().TBExecutaSql(sql, totalRs, String.Empty, True, String.Empty, False) > 0 Then

@@ -522,4 +522,38 @@ Partial Public NotInheritable Class CarReportForm
     Friend WithEvents NameLabel As System.Windows.Forms.Label
     Friend WithEvents ValueLabel As System.Windows.Forms.Label
 
+    ' The pieces name the designer's controls differently: the column list every report type fills
+    ' and reads back (ReportsListView, ItemsListView, FilterListView) is InvoicesListView, the only
+    ' list view InitializeComponent builds; the type-1 option (ExtraOptionsPanel, DetailCheckBox) is
+    ' ExemptionCheckBox, the only check box it builds.
+    Friend ReadOnly Property ReportsListView As NORRARA.Visual.ListView
+        Get
+            Return Me.InvoicesListView
+        End Get
+    End Property
+
+    Friend ReadOnly Property ItemsListView As NORRARA.Visual.ListView
+        Get
+            Return Me.InvoicesListView
+        End Get
+    End Property
+
+    Friend ReadOnly Property FilterListView As NORRARA.Visual.ListView
+        Get
+            Return Me.InvoicesListView
+        End Get
+    End Property
+
+    Friend ReadOnly Property ExtraOptionsPanel As NORRARA.Visual.CheckBox
+        Get
+            Return Me.ExemptionCheckBox
+        End Get
+    End Property
+
+    Friend ReadOnly Property DetailCheckBox As NORRARA.Visual.CheckBox
+        Get
+            Return Me.ExemptionCheckBox
+        End Get
+    End Property
+
 End Class

@@ -649,6 +649,16 @@ Partial Public NotInheritable Class QueryForm20
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
+        ' Handlers of the code pieces that nothing else wires.
+        AddHandler Me.QueryButton.Click, AddressOf Me.OnGenerateClicked
+        AddHandler Me.PreviewButton.Click, AddressOf Me.OnPreviewClicked
+        AddHandler Me.CodeSearchButton.Click, AddressOf Me.OnBrowseDefault
+        AddHandler Me.CitySearchButton.Click, AddressOf Me.OnBrowseTarget
+        AddHandler Me.NameSearchButton.Click, AddressOf Me.OnBrowseCheckFile
+        AddHandler Me.DocumentSearchButton.Click, AddressOf Me.OnBrowseOutput
+        AddHandler Me.EmailSearchButton.Click, AddressOf Me.OnBrowseExtra
+        AddHandler Me.TypeCombo.SelectedIndexChanged, AddressOf Me.OnRefreshOptions
+        AddHandler Me.MonthCheckBox.CheckedChanged, AddressOf Me.OnDateFilterToggled
     End Sub
 
     Friend WithEvents FieldCombo As System.Windows.Forms.ComboBox
@@ -702,4 +712,137 @@ Partial Public NotInheritable Class QueryForm20
     Friend WithEvents ValueBox As NORRARA.Visual.TextBox
     Friend WithEvents StatusLabel As System.Windows.Forms.Label
     Friend WithEvents MonthCheckBox As NORRARA.Visual.CheckBox
+    ' Accessors the code pieces of the form call (each hands out the designer control named in it).
+    Public Function GetAmountText() As NORRARA.Visual.TextBox
+        Return Me.AmountText
+    End Function
+    Public Function GetCityLabel() As System.Windows.Forms.Label
+        Return Me.CityLabel
+    End Function
+    Public Function GetCitySearchButton() As NORRARA.Visual.ButtonPesqRapida
+        Return Me.CitySearchButton
+    End Function
+    Public Function GetCityText() As NORRARA.Visual.TextBox
+        Return Me.CityText
+    End Function
+    Public Function GetClearLink() As NORRARA.Visual.LinkLabel
+        Return Me.ClearLink
+    End Function
+    Public Function GetCodeSearchButton() As NORRARA.Visual.ButtonPesqRapida
+        Return Me.CodeSearchButton
+    End Function
+    Public Function GetCodeText() As NORRARA.Visual.TextBox
+        Return Me.CodeText
+    End Function
+    Public Function GetContactText() As NORRARA.Visual.TextBox
+        Return Me.ReferenceText
+    End Function
+    Public Function GetDateFilterCheck() As NORRARA.Visual.CheckBox
+        Return Me.MonthCheckBox
+    End Function
+    Public Function GetDateRangeCheck() As NORRARA.Visual.CheckBox
+        Return Me.MonthCheckBox
+    End Function
+    Public Function GetDescriptionText() As System.Windows.Forms.TextBox
+        Return Me.DescriptionText
+    End Function
+    Public Function GetDocumentSearchButton() As NORRARA.Visual.ButtonPesqRapida
+        Return Me.DocumentSearchButton
+    End Function
+    Public Function GetDocumentText() As NORRARA.Visual.TextBox
+        Return Me.DocumentText
+    End Function
+    Public Function GetEmailSearchButton() As NORRARA.Visual.ButtonPesqRapida
+        Return Me.EmailSearchButton
+    End Function
+    Public Function GetEmailText() As NORRARA.Visual.TextBox
+        Return Me.EmailText
+    End Function
+    Public Function GetEndDatePicker() As System.Windows.Forms.DateTimePicker
+        Return Me.EndDatePicker
+    End Function
+    Public Function GetFilterCheck() As NORRARA.Visual.CheckBox
+        Return Me.FilterCheck
+    End Function
+    Public Function GetFinalDatePicker() As System.Windows.Forms.DateTimePicker
+        Return Me.EndDatePicker
+    End Function
+    Public Function GetFromText() As System.Windows.Forms.TextBox
+        Return Me.FromText
+    End Function
+    Public Function GetMaxAmountText() As System.Windows.Forms.TextBox
+        Return Me.MaxAmountText
+    End Function
+    Public Function GetNameLabel() As System.Windows.Forms.Label
+        Return Me.NameLabel
+    End Function
+    Public Function GetNameLink() As NORRARA.Visual.LinkLabel
+        Return Me.NameLink
+    End Function
+    Public Function GetNameSearchButton() As NORRARA.Visual.ButtonPesqRapida
+        Return Me.NameSearchButton
+    End Function
+    Public Function GetNameText() As NORRARA.Visual.TextBox
+        Return Me.NameText
+    End Function
+    Public Function GetNoteText() As System.Windows.Forms.TextBox
+        Return Me.NoteText
+    End Function
+    Public Function GetOrderCombo() As System.Windows.Forms.ComboBox
+        Return Me.OrderCombo
+    End Function
+    Public Function GetPeriodCombo() As System.Windows.Forms.ComboBox
+        Return Me.PeriodCombo
+    End Function
+    Public Function GetPeriodLabel() As System.Windows.Forms.Label
+        Return Me.PeriodLabel
+    End Function
+    Public Function GetPhoneText() As System.Windows.Forms.TextBox
+        Return Me.PhoneText
+    End Function
+    Public Function GetResultGrid() As NORRARA.Visual.FlexGrid
+        Return Me.ResultGrid
+    End Function
+    Public Function GetResultList() As NORRARA.Visual.ListView
+        Return Me.ResultList
+    End Function
+    Public Function GetSearchModeCombo() As System.Windows.Forms.ComboBox
+        Return Me.FieldCombo
+    End Function
+    Public Function GetSearchText() As System.Windows.Forms.TextBox
+        Return Me.SearchText
+    End Function
+    Public Function GetSignCombo() As System.Windows.Forms.ComboBox
+        Return Me.FieldCombo
+    End Function
+    Public Function GetSortCombo() As System.Windows.Forms.ComboBox
+        Return Me.OrderCombo
+    End Function
+    Public Function GetStatusCombo() As System.Windows.Forms.ComboBox
+        Return Me.StatusCombo
+    End Function
+    Public Function GetToDatePicker() As System.Windows.Forms.DateTimePicker
+        Return Me.EndDatePicker
+    End Function
+    Public Function GetToText() As System.Windows.Forms.TextBox
+        Return Me.ToText
+    End Function
+    Public Function GetTradeNameText() As NORRARA.Visual.TextBox
+        Return Me.ReferenceText
+    End Function
+    Public Function GetTypeCombo() As System.Windows.Forms.ComboBox
+        Return Me.TypeCombo
+    End Function
+    Public Function GetValueBox() As NORRARA.Visual.TextBox
+        Return Me.ValueBox
+    End Function
+    Public Sub SetResultList(ByVal value As NORRARA.Visual.ListView)
+        Me.ResultList = value
+    End Sub
+    Public Function GetNumberText() As System.Windows.Forms.TextBox
+        Return Me.MinAmountText
+    End Function
+    Public Function GetEmailLink() As NORRARA.Visual.LinkLabel
+        Return Me.AdvancedLink
+    End Function
 End Class

@@ -94,10 +94,10 @@ Partial Public NotInheritable Class QueryForm23
     End Sub
 
     ''' <summary>
-    ''' Runs on HelpLink clicks and fills DescriptionFromBox through the lookup dialog.
+    ''' Runs on HelpLink clicks and fills DescriptionToBox through the lookup dialog.
     ''' </summary>
     Private Sub OnHelpLinkClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpLink.LinkClicked
-        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646325), Me.DescriptionFromBox, String.Empty, String.Empty, CType(0, AddressSearchForm.FieldSlot), String.Empty)
+        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646325), Me.DescriptionToBox, String.Empty, String.Empty, CType(0, AddressSearchForm.FieldSlot), String.Empty)
     End Sub
 
     ''' <summary>

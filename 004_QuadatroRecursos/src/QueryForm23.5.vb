@@ -7,15 +7,15 @@ Partial Public NotInheritable Class QueryForm23
         Dim sql As String, criteria As String
         criteria = If(Val(CustomerBox.Text) <> 0, StringResources.GetCachedString(1277052218) & Val(CustomerBox.Text), String.Empty) & _
             If(Val(DescriptionToBox.Text) <> 0, StringResources.GetCachedString(1276146076) & Val(DescriptionToBox.Text), String.Empty) & _
-            If(Val(CodeFilterBox.Text) <> 0, StringResources.GetCachedString(1276273968) & Val(CodeFilterBox.Text), String.Empty) & _
+            If(Val(CodeToBox.Text) <> 0, StringResources.GetCachedString(1276273968) & Val(CodeToBox.Text), String.Empty) & _
             If(Trim(SearchTextBox.Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & SearchTextBox.Text & StringResources.GetCachedString(1276645316)) & _
             GetCodeDescription() & _
             If(DocumentToBox.Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & DocumentToBox.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
             BuildPeriodClause() & _
             GetSituationFilter() & _
-            If(ExtraFilterBox.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276273321) & ExtraFilterBox.Text & StringResources.GetCachedString(1276189780))
+            If(NotesToBox.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276273321) & NotesToBox.Text & StringResources.GetCachedString(1276189780))
 
-        criteria = criteria & If(Not IncludeCanceledCheck.Checked, String.Empty, StringResources.GetCachedString(1276273210) & AppSession.GetDatabase().CDataDB(IssueDatePicker.Value, True) & StringResources.GetCachedString(1276273640) & AppSession.GetDatabase().CDataDB(IssueStartPicker.Value, True) & StringResources.GetCachedString(1276273445))
+        criteria = criteria & If(Not IncludeCanceledCheck.Checked, String.Empty, StringResources.GetCachedString(1276273210) & AppSession.GetDatabase().CDataDB(IssueStartPicker.Value, True) & StringResources.GetCachedString(1276273640) & AppSession.GetDatabase().CDataDB(IssueStartPicker.Value, True) & StringResources.GetCachedString(1276273445))
         criteria = criteria & StringResources.GetCachedString(1276644595) & GetCheckedItemsFilter()
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
         Dim columnFormats As Array, titleSuffix As String, orderBy As String
@@ -55,9 +55,9 @@ trata_erro:
     End Sub
     Private Function GetSituationFilter() As String
         If AppSession.Session.FeatureFlags.HideSituationFilter Then Return String.Empty
-        If SituationCombo.Text = StringResources.GetCachedString(1276644933) Then Return String.Empty
+        If StatusCombo.Text = StringResources.GetCachedString(1276644933) Then Return String.Empty
         Dim situation As Double, filter As String
-        situation = Val(SituationCombo.Text) : filter = String.Empty
+        situation = Val(StatusCombo.Text) : filter = String.Empty
         If situation = 0 Then filter = StringResources.GetCachedString(1276282027) Else If situation = 1 Then filter = StringResources.GetCachedString(1276282061)
         Return filter
     End Function
@@ -91,14 +91,14 @@ trata_erro:
         monthCount = Math.Abs(DateDiff(DateInterval.Month, startDate, endDate))
         criteria = If(Val(CustomerBox.Text) <> 0, StringResources.GetCachedString(1277052218) & Val(CustomerBox.Text), String.Empty) & _
             If(Val(DescriptionToBox.Text) <> 0, StringResources.GetCachedString(1276146076) & Val(DescriptionToBox.Text), String.Empty) & _
-            If(Val(CodeFilterBox.Text) <> 0, StringResources.GetCachedString(1276273968) & Val(CodeFilterBox.Text), String.Empty) & _
+            If(Val(CodeToBox.Text) <> 0, StringResources.GetCachedString(1276273968) & Val(CodeToBox.Text), String.Empty) & _
             If(Trim(SearchTextBox.Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & SearchTextBox.Text & StringResources.GetCachedString(1276645316)) & _
             GetCodeDescription() & _
             If(DocumentToBox.Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & DocumentToBox.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
             BuildPeriodClause() & _
             GetSituationFilter() & _
-            If(ExtraFilterBox.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276276438) & ExtraFilterBox.Text & StringResources.GetCachedString(1276885380))
-        criteria = criteria & If(Not IncludeCanceledCheck.Checked, String.Empty, StringResources.GetCachedString(1276273210) & AppSession.GetDatabase().CDataDB(IssueDatePicker.Value, True) & StringResources.GetCachedString(1276273640) & AppSession.GetDatabase().CDataDB(IssueStartPicker.Value, True) & StringResources.GetCachedString(1276273445))
+            If(NotesToBox.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276276438) & NotesToBox.Text & StringResources.GetCachedString(1276885380))
+        criteria = criteria & If(Not IncludeCanceledCheck.Checked, String.Empty, StringResources.GetCachedString(1276273210) & AppSession.GetDatabase().CDataDB(IssueStartPicker.Value, True) & StringResources.GetCachedString(1276273640) & AppSession.GetDatabase().CDataDB(IssueStartPicker.Value, True) & StringResources.GetCachedString(1276273445))
         criteria = criteria & StringResources.GetCachedString(1276644595) & GetCheckedItemsFilter()
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 

@@ -10,7 +10,7 @@ Partial NotInheritable Class QueryForm23
         Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(QueryForm23))
-        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.Components)
+        Me.FormToolTip = New System.Windows.Forms.ToolTip(Me.Components)
         Me.AllItemsCheck = New NORRARA.Visual.CheckBox()
         Me.EndDateLabel = New System.Windows.Forms.Label()
         Me.DocumentLabel = New System.Windows.Forms.Label()
@@ -24,10 +24,10 @@ Partial NotInheritable Class QueryForm23
         Me.FirstFilterBox = New System.Windows.Forms.TextBox()
         Me.SearchTextBox = New NORRARA.Visual.TextBox()
         Me.PeriodCombo = New System.Windows.Forms.ComboBox()
-        Me.CodeNameBox = New System.Windows.Forms.TextBox()
+        Me.CodeFromBox = New System.Windows.Forms.TextBox()
         Me.CodeLookupButton = New NORRARA.Visual.ButtonPesqRapida()
-        Me.CodeBox = New NORRARA.Visual.TextBox()
-        Me.DescriptionNameBox = New System.Windows.Forms.TextBox()
+        Me.CodeToBox = New NORRARA.Visual.TextBox()
+        Me.DescriptionBox = New System.Windows.Forms.TextBox()
         Me.DescriptionLookupButton = New NORRARA.Visual.ButtonPesqRapida()
         Me.DescriptionToBox = New NORRARA.Visual.TextBox()
         Me.IncludeCanceledCheck = New NORRARA.Visual.CheckBox()
@@ -60,7 +60,7 @@ Partial NotInheritable Class QueryForm23
         Me.PeriodLabel = New System.Windows.Forms.Label()
         Me.CodeTextBox = New System.Windows.Forms.TextBox()
         Me.QuickSearchButton = New NORRARA.Visual.ButtonPesqRapida()
-        Me.QuickSearchBox = New NORRARA.Visual.TextBox()
+        Me.NotesToBox = New NORRARA.Visual.TextBox()
         Me.HelpLink = New NORRARA.Visual.LinkLabel()
         Me.FilterGroup.SuspendLayout()
         CType(Me.ResultGrid, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -77,7 +77,7 @@ Partial NotInheritable Class QueryForm23
         Me.AllItemsCheck.TabIndex = 22
         Me.AllItemsCheck.Text = StringResources.GetCachedString(1276269928)
         Me.AllItemsCheck.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
-        Me.ToolTip1.SetToolTip(Me.AllItemsCheck, StringResources.GetCachedString(1276269945))
+        Me.FormToolTip.SetToolTip(Me.AllItemsCheck, StringResources.GetCachedString(1276269945))
         '
         'EndDateLabel
         '
@@ -88,7 +88,7 @@ Partial NotInheritable Class QueryForm23
         Me.EndDateLabel.TabIndex = 42
         Me.EndDateLabel.Text = StringResources.GetCachedString(1276269197)
         Me.EndDateLabel.TextAlign = System.Drawing.ContentAlignment.TopRight
-        Me.ToolTip1.SetToolTip(Me.EndDateLabel, StringResources.GetCachedString(1277051950))
+        Me.FormToolTip.SetToolTip(Me.EndDateLabel, StringResources.GetCachedString(1277051950))
         '
         'DocumentLabel
         '
@@ -99,7 +99,7 @@ Partial NotInheritable Class QueryForm23
         Me.DocumentLabel.TabIndex = 23
         Me.DocumentLabel.Text = StringResources.GetCachedString(1276269285)
         Me.DocumentLabel.TextAlign = System.Drawing.ContentAlignment.TopRight
-        Me.ToolTip1.SetToolTip(Me.DocumentLabel, StringResources.GetCachedString(1277051950))
+        Me.FormToolTip.SetToolTip(Me.DocumentLabel, StringResources.GetCachedString(1277051950))
         '
         'CustomerLabel
         '
@@ -110,7 +110,7 @@ Partial NotInheritable Class QueryForm23
         Me.CustomerLabel.TabIndex = 20
         Me.CustomerLabel.Text = StringResources.GetCachedString(1276269305)
         Me.CustomerLabel.TextAlign = System.Drawing.ContentAlignment.TopRight
-        Me.ToolTip1.SetToolTip(Me.CustomerLabel, StringResources.GetCachedString(1276260020))
+        Me.FormToolTip.SetToolTip(Me.CustomerLabel, StringResources.GetCachedString(1276260020))
         '
         'ViewButton
         '
@@ -195,13 +195,13 @@ Partial NotInheritable Class QueryForm23
         '
         'CodeNameBox
         '
-        Me.CodeNameBox.Location = New System.Drawing.Point(228, 130)
-        Me.CodeNameBox.MaxLength = 0
-        Me.CodeNameBox.Name = StringResources.GetCachedString(1276953739)
-        Me.CodeNameBox.ReadOnly = True
-        Me.CodeNameBox.Size = New System.Drawing.Size(183, 20)
-        Me.CodeNameBox.TabIndex = 11
-        Me.CodeNameBox.TabStop = False
+        Me.CodeFromBox.Location = New System.Drawing.Point(228, 130)
+        Me.CodeFromBox.MaxLength = 0
+        Me.CodeFromBox.Name = StringResources.GetCachedString(1276953739)
+        Me.CodeFromBox.ReadOnly = True
+        Me.CodeFromBox.Size = New System.Drawing.Size(183, 20)
+        Me.CodeFromBox.TabIndex = 11
+        Me.CodeFromBox.TabStop = False
         '
         'CodeLookupButton
         '
@@ -213,23 +213,23 @@ Partial NotInheritable Class QueryForm23
         '
         'CodeBox
         '
-        Me.CodeBox.CaracterEspecialPermitir = String.Empty
-        Me.CodeBox.Location = New System.Drawing.Point(102, 130)
-        Me.CodeBox.MaxLength = 13
-        Me.CodeBox.Name = StringResources.GetCachedString(1276953846)
-        Me.CodeBox.Size = New System.Drawing.Size(103, 20)
-        Me.CodeBox.TabIndex = 9
-        Me.CodeBox.TipoDados = NORRARA.Visual.TiposDados.Numeros
+        Me.CodeToBox.CaracterEspecialPermitir = String.Empty
+        Me.CodeToBox.Location = New System.Drawing.Point(102, 130)
+        Me.CodeToBox.MaxLength = 13
+        Me.CodeToBox.Name = StringResources.GetCachedString(1276953846)
+        Me.CodeToBox.Size = New System.Drawing.Size(103, 20)
+        Me.CodeToBox.TabIndex = 9
+        Me.CodeToBox.TipoDados = NORRARA.Visual.TiposDados.Numeros
         '
         'DescriptionNameBox
         '
-        Me.DescriptionNameBox.Location = New System.Drawing.Point(207, 151)
-        Me.DescriptionNameBox.MaxLength = 0
-        Me.DescriptionNameBox.Name = StringResources.GetCachedString(1277031163)
-        Me.DescriptionNameBox.ReadOnly = True
-        Me.DescriptionNameBox.Size = New System.Drawing.Size(204, 20)
-        Me.DescriptionNameBox.TabIndex = 15
-        Me.DescriptionNameBox.TabStop = False
+        Me.DescriptionBox.Location = New System.Drawing.Point(207, 151)
+        Me.DescriptionBox.MaxLength = 0
+        Me.DescriptionBox.Name = StringResources.GetCachedString(1277031163)
+        Me.DescriptionBox.ReadOnly = True
+        Me.DescriptionBox.Size = New System.Drawing.Size(204, 20)
+        Me.DescriptionBox.TabIndex = 15
+        Me.DescriptionBox.TabStop = False
         '
         'DescriptionLookupButton
         '
@@ -538,13 +538,13 @@ Partial NotInheritable Class QueryForm23
         '
         'QuickSearchBox
         '
-        Me.QuickSearchBox.CaracterEspecialPermitir = String.Empty
-        Me.QuickSearchBox.Location = New System.Drawing.Point(102, 173)
-        Me.QuickSearchBox.MaxLength = 10
-        Me.QuickSearchBox.Name = StringResources.GetCachedString(1276822098)
-        Me.QuickSearchBox.Size = New System.Drawing.Size(82, 20)
-        Me.QuickSearchBox.TabIndex = 17
-        Me.QuickSearchBox.TipoDados = NORRARA.Visual.TiposDados.Numeros
+        Me.NotesToBox.CaracterEspecialPermitir = String.Empty
+        Me.NotesToBox.Location = New System.Drawing.Point(102, 173)
+        Me.NotesToBox.MaxLength = 10
+        Me.NotesToBox.Name = StringResources.GetCachedString(1276822098)
+        Me.NotesToBox.Size = New System.Drawing.Size(82, 20)
+        Me.NotesToBox.TabIndex = 17
+        Me.NotesToBox.TipoDados = NORRARA.Visual.TiposDados.Numeros
         '
         'HelpLink
         '
@@ -566,7 +566,7 @@ Partial NotInheritable Class QueryForm23
         Me.Controls.Add(Me.FilterGroup)
         Me.Controls.Add(Me.CodeTextBox)
         Me.Controls.Add(Me.QuickSearchButton)
-        Me.Controls.Add(Me.QuickSearchBox)
+        Me.Controls.Add(Me.NotesToBox)
         Me.Controls.Add(Me.HelpLink)
         Me.Controls.Add(Me.RecordCountLabel)
         Me.Controls.Add(Me.ResultGrid)
@@ -575,10 +575,10 @@ Partial NotInheritable Class QueryForm23
         Me.Controls.Add(Me.SearchTextBox)
         Me.Controls.Add(Me.PeriodCombo)
         Me.Controls.Add(Me.AllItemsCheck)
-        Me.Controls.Add(Me.CodeNameBox)
+        Me.Controls.Add(Me.CodeFromBox)
         Me.Controls.Add(Me.CodeLookupButton)
-        Me.Controls.Add(Me.CodeBox)
-        Me.Controls.Add(Me.DescriptionNameBox)
+        Me.Controls.Add(Me.CodeToBox)
+        Me.Controls.Add(Me.DescriptionBox)
         Me.Controls.Add(Me.DescriptionLookupButton)
         Me.Controls.Add(Me.DescriptionToBox)
         Me.Controls.Add(Me.IncludeCanceledCheck)
@@ -625,4 +625,147 @@ Partial NotInheritable Class QueryForm23
 
     End Sub
 
+    ' Labels InitializeComponent builds that no other file declares.
+    Friend WithEvents ResultListLabel As System.Windows.Forms.Label
+    Friend WithEvents PeriodLabel As System.Windows.Forms.Label
+
+    ' Accessors the code pieces of the form call (each hands out the designer control named in it).
+    Public Function GetAgreementTypeBox() As NORRARA.Visual.TextBox
+        Return Me.CodeToBox
+    End Function
+    Public Function GetAllItemsCheck() As NORRARA.Visual.CheckBox
+        Return Me.AllItemsCheck
+    End Function
+    Public Function GetBasePlanFromPicker() As System.Windows.Forms.DateTimePicker
+        Return Me.IssueEndPicker
+    End Function
+    Public Function GetCancelDatePicker() As System.Windows.Forms.DateTimePicker
+        Return Me.IssueEndPicker
+    End Function
+    Public Function GetClearSelectionLink() As NORRARA.Visual.LinkLabel
+        Return Me.ClearSelectionLink
+    End Function
+    Public Function GetCodeLookupButton() As NORRARA.Visual.ButtonPesqRapida
+        Return Me.CodeLookupButton
+    End Function
+    Public Function GetCompanyBox() As NORRARA.Visual.TextBox
+        Return Me.CodeToBox
+    End Function
+    Public Function GetCustomerBox() As NORRARA.Visual.TextBox
+        Return Me.CustomerBox
+    End Function
+    Public Function GetCustomerLookupButton() As NORRARA.Visual.ButtonPesqRapida
+        Return Me.CustomerLookupButton
+    End Function
+    Public Function GetDescriptionLookupButton() As NORRARA.Visual.ButtonPesqRapida
+        Return Me.DescriptionLookupButton
+    End Function
+    Public Function GetDescriptionToBox() As NORRARA.Visual.TextBox
+        Return Me.DescriptionToBox
+    End Function
+    Public Function GetDocumentLabel() As System.Windows.Forms.Label
+        Return Me.DocumentLabel
+    End Function
+    Public Function GetDocumentLookupButton() As NORRARA.Visual.ButtonPesqRapida
+        Return Me.DocumentLookupButton
+    End Function
+    Public Function GetDocumentToBox() As NORRARA.Visual.TextBox
+        Return Me.DocumentToBox
+    End Function
+    Public Function GetEndDateLabel() As System.Windows.Forms.Label
+        Return Me.EndDateLabel
+    End Function
+    Public Function GetEndDatePicker() As System.Windows.Forms.DateTimePicker
+        Return Me.EndDatePicker
+    End Function
+    Public Function GetExportLink() As NORRARA.Visual.LinkLabel
+        Return Me.ExportLink
+    End Function
+    Public Function GetExtraFilterBox() As NORRARA.Visual.TextBox
+        Return Me.NotesToBox
+    End Function
+    Public Function GetFilterGroup() As System.Windows.Forms.GroupBox
+        Return Me.FilterGroup
+    End Function
+    Public Function GetFirstDatePicker() As System.Windows.Forms.DateTimePicker
+        Return Me.IssueEndPicker
+    End Function
+    Public Function GetFirstFilterBox() As System.Windows.Forms.TextBox
+        Return Me.FirstFilterBox
+    End Function
+    Public Function GetGroupCombo() As System.Windows.Forms.ComboBox
+        Return Me.GroupCombo
+    End Function
+    Public Function GetIncludeCanceledCheck() As NORRARA.Visual.CheckBox
+        Return Me.IncludeCanceledCheck
+    End Function
+    Public Function GetIssueEndPicker() As System.Windows.Forms.DateTimePicker
+        Return Me.IssueEndPicker
+    End Function
+    Public Function GetIssueStartPicker() As System.Windows.Forms.DateTimePicker
+        Return Me.IssueStartPicker
+    End Function
+    Public Function GetModeCombo() As System.Windows.Forms.ComboBox
+        Return Me.SortCombo
+    End Function
+    Public Function GetNumberBox() As NORRARA.Visual.TextBox
+        Return Me.CodeToBox
+    End Function
+    Public Function GetOptionsList() As System.Windows.Forms.CheckedListBox
+        Return Me.OptionsList
+    End Function
+    Public Function GetPeriodCombo() As System.Windows.Forms.ComboBox
+        Return Me.PeriodCombo
+    End Function
+    Public Function GetPrintLink() As NORRARA.Visual.LinkLabel
+        Return Me.PrintLink
+    End Function
+    Public Function GetProposalBox() As System.Windows.Forms.TextBox
+        Return Me.FirstFilterBox
+    End Function
+    Public Function GetRegisterDatePicker() As System.Windows.Forms.DateTimePicker
+        Return Me.IssueEndPicker
+    End Function
+    Public Function GetResultGrid() As NORRARA.Visual.FlexGrid
+        Return Me.ResultGrid
+    End Function
+    Public Function GetResultList() As NORRARA.Visual.ListView
+        Return Me.ResultList
+    End Function
+    Public Function GetSearchTextBox() As NORRARA.Visual.TextBox
+        Return Me.SearchTextBox
+    End Function
+    Public Function GetSectorBox() As NORRARA.Visual.TextBox
+        Return Me.CodeToBox
+    End Function
+    Public Function GetSelectAllLink() As NORRARA.Visual.LinkLabel
+        Return Me.SelectAllLink
+    End Function
+    Public Function GetStartDateLabel() As System.Windows.Forms.Label
+        Return Me.StartDateLabel
+    End Function
+    Public Function GetStartDatePicker() As System.Windows.Forms.DateTimePicker
+        Return Me.StartDatePicker
+    End Function
+    Public Function GetStatusCombo() As System.Windows.Forms.ComboBox
+        Return Me.StatusCombo
+    End Function
+    Public Function GetTaxIdBox() As System.Windows.Forms.TextBox
+        Return Me.FirstFilterBox
+    End Function
+    Public Function GetThirdCodeBox() As NORRARA.Visual.TextBox
+        Return Me.CodeToBox
+    End Function
+    Public Function GetThirdFilterBox() As System.Windows.Forms.TextBox
+        Return Me.FirstFilterBox
+    End Function
+    Public Function GetTypeCombo() As System.Windows.Forms.ComboBox
+        Return Me.TypeCombo
+    End Function
+    Public Sub SetCustomerBox(ByVal value As NORRARA.Visual.TextBox)
+        Me.CustomerBox = value
+    End Sub
+    Public Sub SetResultList(ByVal value As NORRARA.Visual.ListView)
+        Me.ResultList = value
+    End Sub
 End Class
