@@ -100,6 +100,22 @@ Partial Public Class MainForm
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
 
+    Public Sub SetFormInitState(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
+        RefreshAndSelectWindow(caption, typeName, skipRefresh)
+    End Sub
+
+    Public Sub AtualizaItensLista(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
+        RefreshAndSelectWindow(caption, typeName, skipRefresh)
+    End Sub
+
+    Public Sub Alocar_Programa(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
+        RefreshAndSelectWindow(caption, typeName, skipRefresh)
+    End Sub
+
+    Public Sub AdicionaFormLista(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
+        RefreshAndSelectWindow(caption, typeName, skipRefresh)
+    End Sub
+
     Public Overloads Sub Refresh(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
@@ -110,5 +126,10 @@ Partial Public Class MainForm
             Return GetSmallImages()
         End Get
     End Property
+
+    ''' <summary>The same 16x16 images under the name PrintOptionsDialog uses for its printer list.</summary>
+    Public Function __n58fbb7e2d756d75d79ad2298() As System.Windows.Forms.ImageList
+        Return GetSmallImages()
+    End Function
 
 End Class

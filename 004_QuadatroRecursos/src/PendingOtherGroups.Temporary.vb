@@ -1635,3 +1635,14 @@ Partial Public Class ChartBuilder
         Throw New NotSupportedException("ChartBuilder.pqd: no class not in the build yet")
     End Function
 End Class
+
+' --- ItemDetailForm (no class in the sources; ReportSearchForm uses it)
+Partial Public Class ItemDetailForm
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemDetailForm.Initialize: no class not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemDetailForm.CodeBox: no class not in the build yet")
+    End Function
+End Class

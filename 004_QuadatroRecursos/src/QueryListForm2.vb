@@ -14,8 +14,8 @@ Public NotInheritable Class QueryListForm2
         ' Only when Val of the selected text is 0 are the two field entries offered; any other
         ' selection leaves the field list empty.
         If Val(ComboSelector.Text) = 0 Then
-            ResultList.Items.Add(Constantes.Numero_Documento, "DOCUMENTO", String.Empty)
-            ResultList.Items.Add(Constantes.Data_Entrada, "*  Número OS:", String.Empty)
+            ResultList.Items.Add(Superior.Constantes.Numero_Documento, "DOCUMENTO", String.Empty)
+            ResultList.Items.Add(Superior.Constantes.Data_Entrada, "*  Número OS:", String.Empty)
         End If
         ResultList.CheckAll(True)
     End Sub

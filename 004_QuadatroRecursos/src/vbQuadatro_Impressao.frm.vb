@@ -2,7 +2,7 @@
 
 Imports NORRARA
 Imports NORRARA.Visual
-Imports NORRARA.Constantes.vbQuadatro.Relatorios
+Imports Quadatro.Recursos.Constantes.vbQuadatro.Relatorios
 
 #End Region 'Imports
 Partial Public NotInheritable Class QueryForm
