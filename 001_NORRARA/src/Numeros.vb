@@ -645,4 +645,9 @@ Public NotInheritable Class Numeros
         Return Valor(Numero)
     End Function
 
+    ''' <summary>Name 004 uses (group 6): the number held in a field's value, as text.</summary>
+    Public Overloads Shared Function ToString(ByVal Numero As Object) As String
+        Return CStr(Valor(Numero))
+    End Function
+
 End Class

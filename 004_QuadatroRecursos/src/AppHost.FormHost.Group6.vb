@@ -389,6 +389,65 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.ChartBuilder
         End Function
 
+        ''' <summary>
+        ''' Names whose form could not be told from their callers (each caller only shows the form
+        ''' and writes a code into a box of it whose name is not declared by any form): they fail
+        ''' when used, until the form they stand for is found.
+        ''' </summary>
+        Public ReadOnly Property vla As Object
+            Get
+                Throw New NotSupportedException("AppHost.FormHost.vla: the form this name stands for is not known")
+            End Get
+        End Property
+
+        Public ReadOnly Property vlf As Object
+            Get
+                Throw New NotSupportedException("AppHost.FormHost.vlf: the form this name stands for is not known")
+            End Get
+        End Property
+
+        Public ReadOnly Property vly As Object
+            Get
+                Throw New NotSupportedException("AppHost.FormHost.vly: the form this name stands for is not known")
+            End Get
+        End Property
+
+        Public ReadOnly Property vmd As Object
+            Get
+                Throw New NotSupportedException("AppHost.FormHost.vmd: the form this name stands for is not known")
+            End Get
+        End Property
+
+        Public ReadOnly Property vmq As Object
+            Get
+                Throw New NotSupportedException("AppHost.FormHost.vmq: the form this name stands for is not known")
+            End Get
+        End Property
+
+        Public ReadOnly Property vnb As Object
+            Get
+                Throw New NotSupportedException("AppHost.FormHost.vnb: the form this name stands for is not known")
+            End Get
+        End Property
+
+        Public ReadOnly Property vnd As Object
+            Get
+                Throw New NotSupportedException("AppHost.FormHost.vnd: the form this name stands for is not known")
+            End Get
+        End Property
+
+        Public ReadOnly Property vns As Object
+            Get
+                Throw New NotSupportedException("AppHost.FormHost.vns: the form this name stands for is not known")
+            End Get
+        End Property
+
+        Public ReadOnly Property vJanelaPrincipal As Object
+            Get
+                Throw New NotSupportedException("AppHost.FormHost.vJanelaPrincipal: the form this name stands for is not known")
+            End Get
+        End Property
+
         ''' <summary>Stores the instance ShowOrActivateForm handed back as the form's default instance.</summary>
         Public Sub klo(ByVal value As CategoryLookupForm)
             My.Forms.CategoryLookupForm = value

@@ -228,7 +228,7 @@ Erro:
             monthTotals(i) = monthQty
         Next
 
-        title = StringResources.GetCachedString(1276174529) & Formatacao.Formata_Data(endDate, 3) & StringResources.GetCachedString(1276868679) & Formatacao.Formata_Data(startDate, 3) & StringResources.GetCachedString(1276837057)
+        title = StringResources.GetCachedString(1276174529) & Formatacao.Formata_Data(endDate, CType(3, Formatacao.FormatoDatas)) & StringResources.GetCachedString(1276868679) & Formatacao.Formata_Data(startDate, CType(3, Formatacao.FormatoDatas)) & StringResources.GetCachedString(1276837057)
         ' Each record prints one item line plus one row per three months, i.e. 1 +
         ' ceil((monthCount + 1) / 3) lines. For 13 months: Fix(13 / 3) + 1 = 5, and 13 Mod 3 = 1
         ' adds one, giving 6.

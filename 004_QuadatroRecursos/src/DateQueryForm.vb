@@ -114,7 +114,7 @@ SAIDA:
                     SearchButton.Enabled = True
                     MessagesBox.Text = MessagesBox.Text & "Preço Atualizado: " & ReportHelper.FormatTwoDecimals(objRst("PrecoProduto"), String.Empty) & vbCrLf & "Em " & _
                              Formatacao.DataPorExtenso(objRst("DataAtualizacao"), Formatacao.FormatoDatas.DataHora) & vbCrLf & _
-                             "Dias desde a atualização: " & DateDiff(DateInterval.Day, objRst("DataAtualizacao"), Today) & vbCrLf
+                             "Dias desde a atualização: " & DateDiff(DateInterval.Day, CDate(objRst("DataAtualizacao")), Today) & vbCrLf
                 ElseIf Val(objRst("SistemaTributario")) = 4 Then
                     MessagesBox.Text = "Produto sem preço de venda definido." & vbCrLf & MessagesBox.Text & vbCrLf
                 Else

@@ -332,7 +332,7 @@ Public NotInheritable Class ExportReportForm
             If FormStateHelpers.IsFormOpen(StringResources.GetCachedString(1276955727)) Then My.Forms.PageEntryForm.Hide()
             My.Forms.PageEntryForm.Initialize(False)
             My.Forms.PageEntryForm.CodeBox.Text = CarCodeBox.Text
-            FormStateHelpers.ShowOrActivateForm(My.Forms.PageEntryForm, True, False, True, True, "", DialogMode.None)
+            FormStateHelpers.ShowOrActivateForm(My.Forms.PageEntryForm, True, False, True, True, "", DialogMode.None, System.Windows.Forms.DialogResult.None)
         End If
     End Sub
 
@@ -341,7 +341,7 @@ Public NotInheritable Class ExportReportForm
             If FormStateHelpers.IsFormOpen(StringResources.GetCachedString(1276956065)) Then My.Forms.ProductForm.Hide()
             My.Forms.ProductForm.Initialize(False)
             My.Forms.ProductForm.PhoneBox.Text = DocumentBox.Text
-            FormStateHelpers.ShowOrActivateForm(My.Forms.ProductForm, True, False, True, True, "", DialogMode.None)
+            FormStateHelpers.ShowOrActivateForm(My.Forms.ProductForm, True, False, True, True, "", DialogMode.None, System.Windows.Forms.DialogResult.None)
         End If
     End Sub
 
@@ -354,7 +354,7 @@ Public NotInheritable Class ExportReportForm
             If Val(CarCodeBox.Text) > 0 And Val(NumberFilterBox.Text) > 0 Then
                 My.Forms.PageEntryForm.LoadTree(CInt(Val(NumberFilterBox.Text)))
             End If
-            FormStateHelpers.ShowOrActivateForm(My.Forms.PageEntryForm, True, False, True, True, "", DialogMode.None)
+            FormStateHelpers.ShowOrActivateForm(My.Forms.PageEntryForm, True, False, True, True, "", DialogMode.None, System.Windows.Forms.DialogResult.None)
         End If
     End Sub
 
@@ -363,7 +363,7 @@ Public NotInheritable Class ExportReportForm
             If FormStateHelpers.IsFormOpen(StringResources.GetCachedString(1276445887)) Then My.Forms.RecordEditorForm5.Hide()
             My.Forms.RecordEditorForm5.Initialize(False)
             My.Forms.RecordEditorForm5.CodeBox.Text = AmountCodeBox.Text
-            FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditorForm5, True, False, True, True, "", DialogMode.None)
+            FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditorForm5, True, False, True, True, "", DialogMode.None, System.Windows.Forms.DialogResult.None)
         End If
     End Sub
 

@@ -90,3 +90,13 @@ Public NotInheritable Class Constantes
         End Class
     End Class
 End Class
+
+Partial Public Class QueryForm23
+    ''' <summary>
+    ''' QueryForm23 calls this after giving a date picker the focus (no file declares it): the picker
+    ''' takes the focus.
+    ''' </summary>
+    Private Sub DateTimePickerOnEnter(ByVal picker As System.Windows.Forms.DateTimePicker)
+        picker.Focus()
+    End Sub
+End Class

@@ -227,7 +227,7 @@ End Class
 ' --- EntryForm2 (group 7)
 Partial Public Class EntryForm2
     Inherits System.Windows.Forms.Form
-    Public Function MonthBox(ParamArray args() As Object) As Object
+    Public Function MonthBox(ParamArray args() As Object) As System.Windows.Forms.ComboBox
         Throw New NotSupportedException("EntryForm2.MonthBox: group 7 not in the build yet")
     End Function
     Public Function YearBox(ParamArray args() As Object) As Object
@@ -555,9 +555,14 @@ Partial Public Class RecordEditForm3
     Public Function Initialize(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.Initialize: group 7 not in the build yet")
     End Function
-    Public Function IsPreviewOn(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
-    End Function
+    Public Property IsPreviewOn As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
+        End Set
+    End Property
     Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.LoadRecord: group 7 not in the build yet")
     End Function
@@ -868,9 +873,14 @@ Partial Public Class RecordForm6
     Public Function Initialize(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.Initialize: group 8 not in the build yet")
     End Function
-    Public Function IsProcessing(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
-    End Function
+    Public Property IsProcessing As Object
+        Get
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Set
+    End Property
     Public Function SaveClick(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.SaveClick: group 8 not in the build yet")
     End Function
@@ -1166,9 +1176,14 @@ Partial Public Class SearchForm4
     Public Function Initialize(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SearchForm4.Initialize: group 4 not in the build yet")
     End Function
-    Public Function IsReadOnly(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.IsReadOnly: group 4 not in the build yet")
-    End Function
+    Public Property IsReadOnly As Object
+        Get
+            Throw New NotSupportedException("SearchForm4.IsReadOnly: group 4 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("SearchForm4.IsReadOnly: group 4 not in the build yet")
+        End Set
+    End Property
     Public Function Label2(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SearchForm4.Label2: group 4 not in the build yet")
     End Function
@@ -1187,9 +1202,14 @@ Partial Public Class SearchForm4
     Public Function NotesTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SearchForm4.NotesTextBox: group 4 not in the build yet")
     End Function
-    Public Function PendingItems(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.PendingItems: group 4 not in the build yet")
-    End Function
+    Public Property PendingItems As Object
+        Get
+            Throw New NotSupportedException("SearchForm4.PendingItems: group 4 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("SearchForm4.PendingItems: group 4 not in the build yet")
+        End Set
+    End Property
     Public Function ProcessButton_Click(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SearchForm4.ProcessButton_Click: group 4 not in the build yet")
     End Function
@@ -1205,15 +1225,30 @@ Partial Public Class SearchForm4
     Public Function SearchKeyTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SearchForm4.SearchKeyTextBox: group 4 not in the build yet")
     End Function
-    Public Function ShowDetails(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.ShowDetails: group 4 not in the build yet")
-    End Function
-    Public Function ShowHistory(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.ShowHistory: group 4 not in the build yet")
-    End Function
-    Public Function Title(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.Title: group 4 not in the build yet")
-    End Function
+    Public Property ShowDetails As Object
+        Get
+            Throw New NotSupportedException("SearchForm4.ShowDetails: group 4 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("SearchForm4.ShowDetails: group 4 not in the build yet")
+        End Set
+    End Property
+    Public Property ShowHistory As Object
+        Get
+            Throw New NotSupportedException("SearchForm4.ShowHistory: group 4 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("SearchForm4.ShowHistory: group 4 not in the build yet")
+        End Set
+    End Property
+    Public Property Title As Object
+        Get
+            Throw New NotSupportedException("SearchForm4.Title: group 4 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("SearchForm4.Title: group 4 not in the build yet")
+        End Set
+    End Property
     Public Function ValueTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SearchForm4.ValueTextBox: group 4 not in the build yet")
     End Function
@@ -1307,22 +1342,22 @@ Partial Public NotInheritable Class AccountingRules
     Public Shared Function RunDataSync(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.RunDataSync: group 3 not in the build yet")
     End Function
-    Public Function GetBalance(ParamArray args() As Object) As Object
+    Public Shared Function GetBalance(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.GetBalance: group 3 not in the build yet")
     End Function
-    Public Function GetCompanyCode(ParamArray args() As Object) As Object
+    Public Shared Function GetCompanyCode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.GetCompanyCode: group 3 not in the build yet")
     End Function
-    Public Function GetPeriodLabels(ParamArray args() As Object) As Object
+    Public Shared Function GetPeriodLabels(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.GetPeriodLabels: group 3 not in the build yet")
     End Function
-    Public Function LoadSelectItems(ParamArray args() As Object) As Object
+    Public Shared Function LoadSelectItems(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.LoadSelectItems: group 3 not in the build yet")
     End Function
-    Public Function ReadStoredAmount(ParamArray args() As Object) As Object
+    Public Shared Function ReadStoredAmount(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.ReadStoredAmount: group 3 not in the build yet")
     End Function
-    Public Function ShowChoiceMenu(ParamArray args() As Object) As Object
+    Public Shared Function ShowChoiceMenu(ParamArray args() As Object) As Object
         Throw New NotSupportedException("AccountingRules.ShowChoiceMenu: group 3 not in the build yet")
     End Function
 End Class
@@ -1332,10 +1367,10 @@ Partial Public NotInheritable Class BillingCalculator
     Public Shared Function CheckDebtStatus(ParamArray args() As Object) As Object
         Throw New NotSupportedException("BillingCalculator.CheckDebtStatus: group 3 not in the build yet")
     End Function
-    Public Function GetNextAvailableCode(ParamArray args() As Object) As Object
+    Public Shared Function GetNextAvailableCode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("BillingCalculator.GetNextAvailableCode: group 3 not in the build yet")
     End Function
-    Public Function UpdateSequence(ParamArray args() As Object) As Object
+    Public Shared Function UpdateSequence(ParamArray args() As Object) As Object
         Throw New NotSupportedException("BillingCalculator.UpdateSequence: group 3 not in the build yet")
     End Function
 End Class
@@ -1348,10 +1383,10 @@ Partial Public NotInheritable Class InstallmentData
     Public Shared Function GetMaxSequenceNumber(ParamArray args() As Object) As Object
         Throw New NotSupportedException("InstallmentData.GetMaxSequenceNumber: group 3 not in the build yet")
     End Function
-    Public Function GetExtendedFieldNames(ParamArray args() As Object) As Object
+    Public Shared Function GetExtendedFieldNames(ParamArray args() As Object) As Object
         Throw New NotSupportedException("InstallmentData.GetExtendedFieldNames: group 3 not in the build yet")
     End Function
-    Public Function SelectRecordId(ParamArray args() As Object) As Object
+    Public Shared Function SelectRecordId(ParamArray args() As Object) As Object
         Throw New NotSupportedException("InstallmentData.SelectRecordId: group 3 not in the build yet")
     End Function
 End Class
@@ -1482,6 +1517,8 @@ Partial Friend Module ReportHelper
     Public Function SelectPrintMode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
     End Function
+    Public Class ReportHeader
+    End Class
 End Module
 
 ' --- ReportBuilder2 (group 5)
@@ -1560,7 +1597,7 @@ End Class
 ' --- BankSlipLayout (group 3)
 Public Class BankSlipLayout
     Inherits DataAccessBase
-    Public Function IsSpecialBankCode(ParamArray args() As Object) As Object
+    Public Shared Function IsSpecialBankCode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("BankSlipLayout.IsSpecialBankCode: group 3 not in the build yet")
     End Function
 End Class
@@ -1644,5 +1681,11 @@ Partial Public Class ItemDetailForm
     End Function
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ItemDetailForm.CodeBox: no class not in the build yet")
+    End Function
+    Public Function NumberBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemDetailForm.NumberBox: no class not in the build yet")
+    End Function
+    Public Function LoadData(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemDetailForm.LoadData: no class not in the build yet")
     End Function
 End Class

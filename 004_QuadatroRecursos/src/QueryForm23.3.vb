@@ -107,7 +107,7 @@ Partial Public NotInheritable Class QueryForm23
                     If Math.Abs(DateDiff(DateInterval.Month, GetEndDatePicker().Value, GetStartDatePicker().Value)) > 12 Then
                         Geral.MsgBox(StringResources.GetCachedString(1276271393), MsgBoxStyle.Exclamation, "")
                         Enabled = True
-                        Foco(GetEndDatePicker(), True, True)
+                        NORRARA.Visual.Forms.Foco(GetEndDatePicker(), True, True)
                         DateTimePickerOnEnter(GetEndDatePicker())
                         Exit Sub
                     End If
@@ -123,7 +123,7 @@ Partial Public NotInheritable Class QueryForm23
                     If Math.Abs(DateDiff(DateInterval.Month, GetEndDatePicker().Value, GetStartDatePicker().Value)) > 12 Then
                         Geral.MsgBox(StringResources.GetCachedString(1276271393), MsgBoxStyle.Exclamation, "")
                         Enabled = True
-                        Foco(GetEndDatePicker(), True, True)
+                        NORRARA.Visual.Forms.Foco(GetEndDatePicker(), True, True)
                         DateTimePickerOnEnter(GetEndDatePicker())
                         Exit Sub
                     End If
@@ -175,7 +175,7 @@ Partial Public NotInheritable Class QueryForm23
                     If DateDiff(DateInterval.Month, GetEndDatePicker().Value, GetStartDatePicker().Value) < 1 OrElse DateDiff(DateInterval.Month, GetEndDatePicker().Value, GetStartDatePicker().Value) > 6 Then
                         Geral.MsgBox(StringResources.GetCachedString(1276271469), MsgBoxStyle.Exclamation, "")
                         Enabled = True
-                        Foco(GetEndDatePicker(), True, True)
+                        NORRARA.Visual.Forms.Foco(GetEndDatePicker(), True, True)
                         DateTimePickerOnEnter(GetEndDatePicker())
                         Exit Sub
                     End If
@@ -191,7 +191,7 @@ Partial Public NotInheritable Class QueryForm23
                     If DateDiff(DateInterval.Month, GetEndDatePicker().Value, GetStartDatePicker().Value) < 1 OrElse DateDiff(DateInterval.Month, GetEndDatePicker().Value, GetStartDatePicker().Value) > 6 Then
                         Geral.MsgBox(StringResources.GetCachedString(1276271469), MsgBoxStyle.Exclamation, "")
                         Enabled = True
-                        Foco(GetEndDatePicker(), True, True)
+                        NORRARA.Visual.Forms.Foco(GetEndDatePicker(), True, True)
                         DateTimePickerOnEnter(GetEndDatePicker())
                         Exit Sub
                     End If
@@ -262,7 +262,7 @@ Partial Public NotInheritable Class QueryForm23
             If toPrinter = False And vConsultaOk = 1 Then FormStateHelpers.ApplyQueryStatusStyle(Me, CType(2, SituacaoConsultas))
             If toPrinter = True Then ReportHelper.FinishPrintOutput(_printMode, True, False, False, "", False)
             BringToFront()
-            Foco(Me, True, True)
+            NORRARA.Visual.Forms.Foco(Me, True, True)
         End If
     End Sub
 

@@ -709,7 +709,7 @@ Partial NotInheritable Class QueryForm23
         Return Me.SortCombo
     End Function
     Public Function GetNumberBox() As NORRARA.Visual.TextBox
-        Return Me.CodeToBox
+        Return Me.NotesToBox
     End Function
     Public Function GetOptionsList() As System.Windows.Forms.CheckedListBox
         Return Me.OptionsList
@@ -720,8 +720,8 @@ Partial NotInheritable Class QueryForm23
     Public Function GetPrintLink() As NORRARA.Visual.LinkLabel
         Return Me.PrintLink
     End Function
-    Public Function GetProposalBox() As System.Windows.Forms.TextBox
-        Return Me.FirstFilterBox
+    Public Function GetProposalBox() As NORRARA.Visual.TextBox
+        Return Me.NotesToBox
     End Function
     Public Function GetRegisterDatePicker() As System.Windows.Forms.DateTimePicker
         Return Me.IssueEndPicker
@@ -750,14 +750,14 @@ Partial NotInheritable Class QueryForm23
     Public Function GetStatusCombo() As System.Windows.Forms.ComboBox
         Return Me.StatusCombo
     End Function
-    Public Function GetTaxIdBox() As System.Windows.Forms.TextBox
-        Return Me.FirstFilterBox
+    Public Function GetTaxIdBox() As NORRARA.Visual.TextBox
+        Return Me.NotesToBox
     End Function
     Public Function GetThirdCodeBox() As NORRARA.Visual.TextBox
         Return Me.CodeToBox
     End Function
-    Public Function GetThirdFilterBox() As System.Windows.Forms.TextBox
-        Return Me.FirstFilterBox
+    Public Function GetThirdFilterBox() As NORRARA.Visual.TextBox
+        Return Me.CodeToBox
     End Function
     Public Function GetTypeCombo() As System.Windows.Forms.ComboBox
         Return Me.TypeCombo

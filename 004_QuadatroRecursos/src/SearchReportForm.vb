@@ -708,7 +708,7 @@ Partial Public NotInheritable Class SearchReportForm
 
                 vc_Html = ResultsGrid.ExportHtml(GetCachedString(1276611708), String.Empty, True, True, False, _
                                                  ReportHelper.BuildReportHeader(GetCachedString(1276611708), vc_Filtros, True, -1, True, True, True, False, False, vl_Cabecalho), _
-                                                 8, String.Empty, vc_Titulo, String.Empty, True, False, String.Empty)
+                                                 8, String.Empty, vc_Titulo, String.Empty, True, False)
 
                 Dim vc_Pagina As String = String.Empty
                 Dim vc_Adicionar As Boolean = True
