@@ -12,34 +12,34 @@ Public NotInheritable Class BankSlipGenerator
     Public Overrides Function GetFieldText(ByVal strOrigem As String, ByVal dtVenc As Integer) As String
         ' The first 6 characters of the source, a fixed string, today's day and month (two digits
         ' each), and dtVenc padded to 4 digits.
-        Return Left$(strOrigem, 6) & StringResources.GetCachedString(1275684938) & Formatacao.ImpZeros(CStr(Day(Today)), 2) & Formatacao.ImpZeros(CStr(Month(Today)), 2) & Formatacao.ImpZeros(CStr(dtVenc), 4)
+        Return Left$(strOrigem, 6) & StringResources.GetCachedString(1275684938) & Formatacao.ImpZeros(CStr(Microsoft.VisualBasic.Day(Today)), 2) & Formatacao.ImpZeros(CStr(Month(Today)), 2) & Formatacao.ImpZeros(CStr(dtVenc), 4)
     End Function
 
     Public Overrides Function GetSourceName() As String
         Return "IXBERA"
     End Function
 
-    Public Overrides Function GetKind() As DocumentKind
+    Public Overrides Function SourceKind() As DocumentKind
         Return DocumentKind.Bank237
     End Function
 
-    Public Overrides Function HasRemittanceFile() As Boolean
+    Public Overrides Function IsSecondaryOption() As Boolean
         Return False
     End Function
 
-    Public Overrides Function HasReturnFile() As Boolean
+    Public Overrides Function UseFastFilter() As Boolean
         Return True
     End Function
 
-    Public Overrides Function GetDescription(Optional ByVal blnAbreviado As Boolean = False) As String
+    Public Overrides Function BuildSearchName(Optional ByVal blnAbreviado As Boolean = False) As String
         Return StringResources.GetCachedString(1275685291)
     End Function
 
-    Public Overrides Function GetPrefix() As String
+    Public Overrides Function DataSourceType() As String
         Return StringResources.GetCachedString(1276382147)
     End Function
 
-    Public Overrides Function GetSuffix() As String
+    Public Overrides Function GroupLevel() As String
         Return StringResources.GetCachedString(1276382189)
     End Function
 

@@ -234,6 +234,11 @@ Public Enum StatusCode
     [Cst74] = 44
     [Cst75] = 45
     [Cst98] = 46
+    [Imobilizado] = 47
+    [Insumos] = 48
+    [Outros] = 49
+    [Compras] = 50
+    [Servicos] = 51
 End Enum
 
 ''' <summary>Kind of a record.</summary>
@@ -274,6 +279,7 @@ Public Enum RecordKind
     [Cst52] = 33
     [Cst54] = 34
     [Cst55] = 35
+    [New] = 36
 End Enum
 
 ''' <summary>Kind of an entry or of a service-invoice provider.</summary>
