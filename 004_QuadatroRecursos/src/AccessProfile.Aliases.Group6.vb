@@ -27,11 +27,6 @@ Partial Public NotInheritable Class AccessProfile
         Return GetAccessLevelName()
     End Function
 
-    ''' <summary>Writes a log entry (action, description, kind, detail).</summary>
-    Public Sub Write(ByVal action As String, ByVal description As String, ByVal logType As NORRARA.Dados.TiposLog, ByVal detail As String)
-        LogEvent(action, description, logType, detail)
-    End Sub
-
     ''' <summary>Stores a user setting (section, name, value): SetSetting's shape.</summary>
     Public Function Write(ByVal section As String, ByVal name As String, ByVal value As String, ByVal updateCache As Boolean, ByVal lowerCase As Boolean) As Boolean
         Return SetSetting(section, name, value, updateCache, lowerCase)

@@ -53,15 +53,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property ProductForm As ProductForm
-            Get
-                Return My.Forms.ProductForm
-            End Get
-            Set(value As ProductForm)
-                My.Forms.ProductForm = value
-            End Set
-        End Property
-
         Public Property RecordEditForm14 As RecordEditForm14
             Get
                 Return My.Forms.RecordEditForm14
@@ -95,15 +86,6 @@ Partial Friend NotInheritable Class AppHost
             End Get
             Set(value As RecordEditorForm3)
                 My.Forms.RecordEditorForm3 = value
-            End Set
-        End Property
-
-        Public Property RecordEditorForm5 As RecordEditorForm5
-            Get
-                Return My.Forms.RecordEditorForm5
-            End Get
-            Set(value As RecordEditorForm5)
-                My.Forms.RecordEditorForm5 = value
             End Set
         End Property
 
@@ -188,15 +170,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property PrintPreviewForm As PrintPreviewForm
-            Get
-                Return My.Forms.PrintPreviewForm
-            End Get
-            Set(value As PrintPreviewForm)
-                My.Forms.PrintPreviewForm = value
-            End Set
-        End Property
-
         ''' <summary>The main window, under the names the screens use to report their window.</summary>
         Public ReadOnly Property GerenciadorJanelas As MainForm
             Get
@@ -267,10 +240,6 @@ Partial Friend NotInheritable Class AppHost
         End Function
 
         Public Function Recentes() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetWindowRegistry() As MainForm
             Return My.Forms.MainForm
         End Function
 
@@ -348,10 +317,6 @@ Partial Friend NotInheritable Class AppHost
 
         ''' <summary>The print preview window.</summary>
         Public Function GetPreviewForm() As PrintPreviewForm
-            Return My.Forms.PrintPreviewForm
-        End Function
-
-        Public Function GetPrintPreviewForm() As PrintPreviewForm
             Return My.Forms.PrintPreviewForm
         End Function
 

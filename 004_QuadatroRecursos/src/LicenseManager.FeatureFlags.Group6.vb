@@ -48,8 +48,4 @@ Partial Public Class LicenseManager
         Return Me.GetAlias()
     End Function
 
-    Public Function vvu() As String
-        Return Me.GetAlias()
-    End Function
-
 End Class

@@ -88,10 +88,6 @@ Partial Public Class MainForm
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
 
-    Public Sub UpdateScreenList(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
-        RefreshAndSelectWindow(caption, typeName, skipRefresh)
-    End Sub
-
     Public Sub UpdateWindowEntry(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub

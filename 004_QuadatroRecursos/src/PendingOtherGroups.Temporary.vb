@@ -588,6 +588,7 @@ Partial Public Class RecordEditForm7
     Inherits System.Windows.Forms.Form
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm7.CodeBox: group 7 not in the build yet")
+    End Function
     Public Function RegistroATUAL(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm7.RegistroATUAL: group 7 not in the build yet")
     End Function
@@ -652,6 +653,7 @@ Partial Public Class RecordEditorForm3
     Inherits System.Windows.Forms.Form
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm3.CodeBox: group 7 not in the build yet")
+    End Function
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm3.CodeTextBox: group 7 not in the build yet")
     End Function
@@ -688,6 +690,7 @@ Partial Public Class RecordEditorForm5
     End Function
     Public Function CustomerCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: group 7 not in the build yet")
+    End Function
     Public Function CustomerBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CustomerBox: group 7 not in the build yet")
     End Function
@@ -863,6 +866,7 @@ Partial Public Class RecordForm6
     Inherits System.Windows.Forms.Form
     Public Function SaveClick(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.SaveClick: group 8 not in the build yet")
+    End Function
     Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
     End Function
@@ -884,20 +888,11 @@ Partial Public Class RecordForm6
     Public Function GetStartDatePicker(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.GetStartDatePicker: group 8 not in the build yet")
     End Function
-    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
-    End Function
-    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
-    End Function
     Public Function GetEndDatePicker(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.GetEndDatePicker: group 8 not in the build yet")
     End Function
     Public Function GetEmailTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.GetEmailTextBox: group 8 not in the build yet")
-    End Function
-    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
     End Function
     Public Function GetCodeTextBox2(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.GetCodeTextBox2: group 8 not in the build yet")
@@ -921,17 +916,6 @@ Partial Public Class RecordForm6
             Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
         End Set
     End Property
-    Public Property IsProcessing As Object
-        Get
-            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
-        End Set
-    End Property
-    Public Function SaveClick(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.SaveClick: group 8 not in the build yet")
-    End Function
     Public Function __nea2edfd006e24fca43b50fd0(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.__nea2edfd006e24fca43b50fd0: group 8 not in the build yet")
     End Function
@@ -1244,6 +1228,7 @@ Partial Public Class SearchForm4
     Inherits System.Windows.Forms.Form
     Public Function ValueTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SearchForm4.ValueTextBox: group 4 not in the build yet")
+    End Function
     Public Function CBTipoCalculo(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SearchForm4.CBTipoCalculo: group 4 not in the build yet")
     End Function
@@ -1302,8 +1287,6 @@ Partial Public Class SearchForm4
     Public Function SearchKeyTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SearchForm4.SearchKeyTextBox: group 4 not in the build yet")
     End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.LoadRecord: group 4 not in the build yet")
     Public Property ShowDetails As Object
         Get
             Throw New NotSupportedException("SearchForm4.ShowDetails: group 4 not in the build yet")
@@ -1328,9 +1311,6 @@ Partial Public Class SearchForm4
             Throw New NotSupportedException("SearchForm4.Title: group 4 not in the build yet")
         End Set
     End Property
-    Public Function ValueTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.ValueTextBox: group 4 not in the build yet")
-    End Function
     Public Function VisualTextBox20(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SearchForm4.VisualTextBox20: group 4 not in the build yet")
     End Function
@@ -1421,6 +1401,7 @@ Partial Friend Module ReportHelper
     End Function
     Public Function FormatFourDecimalsMasked(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.FormatFourDecimalsMasked: group 5 not in the build yet")
+    End Function
     Public Function BuildDelimiterText(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
     End Function
@@ -1448,16 +1429,8 @@ Partial Friend Module ReportHelper
     Public Function SelectPrintMode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
     End Function
-    Public Function BuildDelimiterText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
-    End Function
     Public Function FormatFourDecimals(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
-    End Function
-    Public Function BuildReportHeader(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildReportHeader: group 5 not in the build yet")
-    Public Function FormatTwoDecimals(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatTwoDecimals: group 5 not in the build yet")
     End Function
     Public Function GetLeftMargin(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
@@ -1531,11 +1504,6 @@ Partial Friend Module ReportHelper
     Public Function SaveTextPrintDefault(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.SaveTextPrintDefault: group 5 not in the build yet")
     End Function
-    Public Function SelectPrintMode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
-    End Function
-    Public Class ReportHeader
-    End Class
 End Module
 
 ' --- ReportBuilder2 (group 5)
@@ -1874,6 +1842,7 @@ Public NotInheritable Class ReportFileWriter2
     End Function
     Public Function IsValidFile(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
+    End Function
     Public Function BuildSummaryReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5 not in the build yet")
     End Function
