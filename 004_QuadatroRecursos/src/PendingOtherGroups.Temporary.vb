@@ -1515,6 +1515,12 @@ Partial Public NotInheritable Class ReportBuilder2
     Public Function CreatePdfReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
     End Function
+    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5 not in the build yet")
+    End Function
+    Public Function PrintDocuments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
+    End Function
 End Class
 
 
@@ -1932,4 +1938,51 @@ Partial Public Class ChartBuilder
     Public Function pqd(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ChartBuilder.pqd: no class not in the build yet")
     End Function
+End Class
+
+' --- ReportExporter (group 5)
+Public Class ReportExporter
+    Public Sub AddProgressChanged(ByVal handler As Action(Of Integer, String))
+        Throw New NotSupportedException("ReportExporter.AddProgressChanged: group 5 not in the build yet")
+    End Sub
+    Public Sub AddMessage(ByVal handler As Action(Of String))
+        Throw New NotSupportedException("ReportExporter.AddMessage: group 5 not in the build yet")
+    End Sub
+    Public Sub AddCompleted(ByVal handler As Action)
+        Throw New NotSupportedException("ReportExporter.AddCompleted: group 5 not in the build yet")
+    End Sub
+    Public Sub AddCountChanged(ByVal handler As Action(Of Integer))
+        Throw New NotSupportedException("ReportExporter.AddCountChanged: group 5 not in the build yet")
+    End Sub
+    Public Sub AddStarted(ByVal handler As Action)
+        Throw New NotSupportedException("ReportExporter.AddStarted: group 5 not in the build yet")
+    End Sub
+    Public Sub AddStopped(ByVal handler As Action)
+        Throw New NotSupportedException("ReportExporter.AddStopped: group 5 not in the build yet")
+    End Sub
+    Public Function ExportCsv(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportCsv: group 5 not in the build yet")
+    End Function
+    Public Function ExportWorkbook(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportWorkbook: group 5 not in the build yet")
+    End Function
+    Public Function ExportTextFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportTextFile: group 5 not in the build yet")
+    End Function
+    Public Function ExportXml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportXml: group 5 not in the build yet")
+    End Function
+    Public Function ExportDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportDocument: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- FiscalTextExporter (group 2; left out of the build by group 2)
+Public Class FiscalTextExporter
+    ' The layouts ReportFilterForm6 names (the file's own enum names lfLayout40/50/60).
+    Public Enum ExportLayout
+        Standard = 0
+        Grouped = 1
+        Detailed = 2
+    End Enum
 End Class

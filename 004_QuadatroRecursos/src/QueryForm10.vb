@@ -120,7 +120,7 @@ TrataErro:
                     ' Column 0 of the current row is copied into txtCod only if the form was
                     ' actually shown.
                     If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.ContractForm2, False, False, True, True, StringResources.GetCachedString(1276643712), DialogMode.Normal, DialogResult.None) Then _
-                        AppHost.AppSession.ContractForm2.txtCod.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
+                        AppHost.AppSession.ContractForm2.CodeTextBox.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
                 Case Else
                     FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.ContractForm2, False, False, True, True, StringResources.GetCachedString(1276643712), DialogMode.Normal, DialogResult.None)
             End Select
