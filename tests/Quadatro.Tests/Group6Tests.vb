@@ -9,7 +9,7 @@ Imports Quadatro.Recursos
 ''' built-in administrator's profile and the licence a restored activation would hold. Where a
 ''' hidden string (StringResources placeholder) or a class of another group that is not in the
 ''' build yet stops a job, the test shows how far it got; the message boxes the program shows on
-''' the way are closed and kept (Caixas).
+''' the way are closed and kept.
 ''' </summary>
 Public Class Group6Tests
 
@@ -22,8 +22,8 @@ Public Class Group6Tests
     ''' <summary>
     ''' The session as the login leaves it: database (AppSession.SetDatabase), stored values, the
     ''' built-in administrator (#1276645231, role Dba) and the licence RunLoginLoop restores (here
-    ''' edition Ultra, as a restored activation would say; the test sets what the login would have
-    ''' set, the program itself has no way around the check).
+    ''' edition Ultra, as a restored activation would say: the test sets what the login would have
+    ''' set; the program itself has no way around the check).
     ''' </summary>
     Private Shared Function AbrirSessao(Optional criar As Action(Of NORRARA.Dados.BaseDadosX) = Nothing) As String
         Dim arquivo As String = Path.Combine(Path.GetTempPath(), "g6-" & Guid.NewGuid().ToString("N") & ".db")
@@ -58,15 +58,65 @@ Public Class Group6Tests
         Try : File.Delete(arquivo) : Catch : End Try
     End Sub
 
-    Private Shared Function Controle(Of T As Control)(janela As Form, nome As String) As T
-        Return CType(janela.GetType().GetField(nome, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase).GetValue(janela), T)
+    ''' <summary>A member of a screen (WithEvents controls are properties over a "_" field).</summary>
+    Private Shared Function Membro(Of T)(janela As Object, nome As String) As T
+        Const todos As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase
+        Dim prop As PropertyInfo = janela.GetType().GetProperty(nome, todos)
+        If prop IsNot Nothing Then Return CType(prop.GetValue(janela), T)
+        Dim campo As FieldInfo = If(janela.GetType().GetField(nome, todos), janela.GetType().GetField("_" & nome, todos))
+        Return CType(campo.GetValue(janela), T)
     End Function
 
+    Private Shared Sub DefinirMembro(janela As Object, nome As String, valor As Object)
+        Const todos As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+        janela.GetType().GetField(nome, todos).SetValue(janela, valor)
+    End Sub
+
     ''' <summary>
-    ''' Open a query screen from the program's dispatch (FormStateHelpers.OpenScreenByCode, the
-    ''' code the main window's list gives for QueryForm21). The dispatch first asks AccessControl:
-    ''' it looks the code up in the licence catalogue, whose names are hidden strings too; the test
-    ''' shows whether the screen opened or where the access check stopped it.
+    ''' Like Caixas, but the screens under test stay open: only the other windows (message and
+    ''' error boxes) are closed and kept. Exceptions raised in the screens' events are kept too.
+    ''' </summary>
+    Private Shared Function CaixasMenos(acao As Action, erros As List(Of Exception), ParamArray manter As Type()) As List(Of String)
+        Dim vistas As New List(Of String)
+        Dim aoErro As System.Threading.ThreadExceptionEventHandler = Sub(o, e) erros.Add(e.Exception)
+        AddHandler Application.ThreadException, aoErro
+        Using relogio As New System.Windows.Forms.Timer() With {.Interval = 100}
+            AddHandler relogio.Tick,
+                Sub()
+                    For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                        If manter.Any(Function(t) t.IsInstanceOfType(janela)) Then Continue For
+                        Dim texto As String = janela.Text
+                        For Each c As Control In janela.Controls
+                            texto &= " | " & c.Text
+                        Next
+                        vistas.Add(texto)
+                        janela.Close()
+                    Next
+                End Sub
+            relogio.Start()
+            Try
+                acao()
+            Catch ex As Exception
+                erros.Add(ex)
+            End Try
+            Application.DoEvents()
+            relogio.Stop()
+        End Using
+        RemoveHandler Application.ThreadException, aoErro
+        Return vistas
+    End Function
+
+    Private Sub Mostrar(vistas As List(Of String), erros As List(Of Exception))
+        For Each v In vistas : saida.WriteLine("box: " & v) : Next
+        For Each e In erros : saida.WriteLine("exception: " & e.GetType().Name & ": " & e.Message) : Next
+    End Sub
+
+    ''' <summary>
+    ''' Open a query screen from the program's dispatch (FormStateHelpers.OpenScreenByCode with the
+    ''' code the main window's list gives QueryForm21). AccessControl lets the administrator through
+    ''' and the screen is shown; its Load then stops where every query screen of the group stops:
+    ''' FormStateHelpers.ApplyQueryStatusStyle reaches the screen's controls by hidden names
+    ''' (#1276643883 ...), which no control has.
     ''' </summary>
     <Fact>
     Public Sub Despacho_AbreATelaDeConsultaPeloCodigo()
@@ -74,16 +124,17 @@ Public Class Group6Tests
         Try
             Dim codigo As String = StringResources.GetCachedString(1276645505)
             Dim aberta As Boolean = False
-            Dim vistas As List(Of String) = Caixas(
+            Dim erros As New List(Of Exception)
+            Dim vistas As List(Of String) = CaixasMenos(
                 Sub()
                     FormStateHelpers.OpenScreenByCode(True, codigo)
-                    aberta = Application.OpenForms.Cast(Of Form)().Any(Function(f) TypeOf f Is QueryForm21)
-                End Sub)
-            For Each v In vistas : saida.WriteLine("window: " & v) : Next
-            saida.WriteLine("code " & codigo & ", QueryForm21 open: " & aberta)
-            ' Either the screen is shown, or the access check stops the dispatch with its message
-            ' (#1276683099 edition / #1276683106 option / the per-user rights query).
-            Assert.True(aberta OrElse vistas.Count > 0)
+                    aberta = Application.OpenForms.Cast(Of Form)().Any(Function(f) TypeOf f Is QueryForm21 AndAlso f.Visible)
+                End Sub, erros, GetType(QueryForm21))
+            Mostrar(vistas, erros)
+            saida.WriteLine("code " & codigo & ", QueryForm21 shown: " & aberta)
+
+            Assert.True(aberta)
+            Assert.Contains(erros, Function(e) TypeOf e Is MissingMemberException AndAlso e.Message.Contains("#1276643883"))
         Finally
             FecharSessao(arquivo)
         End Try
@@ -91,10 +142,12 @@ Public Class Group6Tests
 
     ''' <summary>
     ''' Run a query screen's query on SQLite: QueryForm21 (products by maker) builds its SQL from
-    ''' literals, the search text and the checked columns of its list; GridBinder fills the grid.
-    ''' The column list is joined with a hidden separator (#1276644857, prefix #1276644801), so the
-    ''' ORDER BY is not SQL: the database refuses it and the program shows the error. The test
-    ''' shows the table is there and how far the query got.
+    ''' literals, the search text and the checked columns of its list, and GridBinder fills the grid.
+    ''' Its Load stops at the hidden control names (see above), before the grid binder and the list
+    ''' are set; the test does those two steps as Initialize would and runs the query. The column
+    ''' list is joined with a hidden separator (#1276644801 ... #1276644857), so the ORDER BY is not
+    ''' SQL: SQLite refuses it and the program shows the error. The filter part of the same query
+    ''' selects the two rows of the maker.
     ''' </summary>
     <Fact>
     Public Sub QueryForm21_ExecutaAConsultaNoSQLite()
@@ -106,26 +159,44 @@ Public Class Group6Tests
                 db.TBExecutaSql("INSERT INTO PRODUCTS VALUES ('OUTRA', 'P3', 'F')")
             End Sub)
         Try
-            Dim tela As QueryForm21 = Nothing
+            Dim tela As New QueryForm21()
+            Dim erros As New List(Of Exception)
             Dim linhas As Integer = -1
-            Dim vistas As List(Of String) = Caixas(
+            Dim colunas As String = ""
+            Dim vistas As List(Of String) = CaixasMenos(
                 Sub()
-                    tela = New QueryForm21()
                     tela.Show()
-                    Controle(Of TextBox)(tela, "SearchBox").Text = "ACME"
-                    Controle(Of Button)(tela, "QueryButton").PerformClick()
-                    linhas = Controle(Of NORRARA.Visual.FlexGrid)(tela, "DetailGrid").Rows
-                End Sub)
-            For Each v In vistas : saida.WriteLine("window: " & v) : Next
-            saida.WriteLine("grid rows: " & linhas)
+                    ' What Initialize would have done after the stop: the grid binder and the two
+                    ' columns SourceCombo_SelectedIndexChanged lists, both checked.
+                    Dim binder As New GridBinder()
+                    binder.Initialize(Membro(Of NORRARA.Visual.FlexGrid)(tela, "DetailGrid"), False)
+                    DefinirMembro(tela, "clsFlex", binder)
+                    Dim lista As NORRARA.Visual.ListView = Membro(Of NORRARA.Visual.ListView)(tela, "ResultsList")
+                    lista.Items.Clear()
+                    lista.Items.Add("SQL", "Campo", String.Empty)
+                    lista.Items.Add("ACTIVE = 'T'", "Pesquisar por:", String.Empty)
+                    lista.CheckAll(True)
+                    colunas = FormStateHelpers.JoinCheckedItemNames(lista, True, String.Empty)
+                    Membro(Of TextBox)(tela, "SearchBox").Text = "ACME"
+                    Membro(Of Button)(tela, "QueryButton").PerformClick()
+                    linhas = Membro(Of NORRARA.Visual.FlexGrid)(tela, "DetailGrid").Rows
+                End Sub, erros, GetType(QueryForm21))
+            Mostrar(vistas, erros)
+            saida.WriteLine("grid rows: " & linhas & ", ORDER BY " & colunas)
 
-            Dim contagem As Object = Nothing
             Dim rs As NORRARA.Dados.Recordset = Nothing
             AppSession.GetDatabase().TBExecutaSql("SELECT COUNT(*) AS N FROM PRODUCTS F WHERE (F.MAKER LIKE '%ACME%')", rs, "", False, "", False)
-            saida.WriteLine("rows the query's filter selects: " & CStr(rs.Value("N")))
+            saida.WriteLine("rows the screen's filter selects: " & CStr(rs.Value("N")))
             Assert.Equal(2, CInt(rs.Value("N")))
-            ' The grid stays without those rows: the hidden separator in the ORDER BY stops it.
-            Assert.True(linhas = 2 OrElse vistas.Any(Function(v) v.Contains("#") OrElse v.ToLower().Contains("erro")), String.Join(" / ", vistas))
+            ' The query ran against the database and came back with SQLite's refusal of the ORDER BY
+            ' the hidden separator builds (the grid stays empty).
+            Assert.True(linhas <= 1, "rows " & linhas)
+            Assert.StartsWith("#1276644801SQL#1276644857", colunas)
+            Assert.Contains(vistas, Function(v) v.StartsWith("Erro"))
+            Dim recusa As String = ""
+            AppSession.GetDatabase().TBExecutaSql("SELECT * FROM PRODUCTS F  WHERE (F.MAKER LIKE '%ACME%')  ORDER BY " & colunas, rs, recusa, False, "", False)
+            saida.WriteLine("the database says: " & recusa)
+            Assert.NotEqual("", recusa)
         Finally
             FecharSessao(arquivo)
         End Try
@@ -134,34 +205,35 @@ Public Class Group6Tests
     ''' <summary>
     ''' The print preview shows a result. A text report (CarReportForm, QueryForm23 ...) builds its
     ''' pages and hands each to PrintPreviewForm.AddPage; the preview shows the page in its text
-    ''' viewer and counts it. A query handed to ConfigureSource goes through group 5's ReportHelper,
-    ''' which is not in the build yet: the test shows that step stops there.
+    ''' viewer and counts it. A query handed to ConfigureSource goes through group 5's ReportHelper
+    ''' (PrintRecordsetAsText), which is not in the build yet: the test shows that step stops there.
     ''' </summary>
     <Fact>
     Public Sub PrintPreview_MostraOResultado()
         Dim arquivo As String = AbrirSessao()
         Try
-            Dim previa As PrintPreviewForm = Nothing
+            Dim previa As New PrintPreviewForm()
             Dim texto As String = "", paginas As Integer = 0
             Dim consulta As Exception = Nothing
-            Dim vistas As List(Of String) = Caixas(
+            Dim erros As New List(Of Exception)
+            Dim vistas As List(Of String) = CaixasMenos(
                 Sub()
-                    previa = New PrintPreviewForm()
                     previa.Initialize(NORRARA.Visual.ModosImpressao.Texto, True)
                     previa.AddPage("ACME  P1" & vbCrLf & "ACME  P2", String.Empty, True, False)
-                    texto = Controle(Of RichTextBox)(previa, "TextViewer").Text
-                    paginas = CInt(GetType(PrintPreviewForm).GetField("_pageCount", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(previa))
+                    texto = Membro(Of RichTextBox)(previa, "TextViewer").Text
+                    paginas = Membro(Of Integer)(previa, "_pageCount")
                     Try
-                        previa.ConfigureSource("Consulta", "SELECT 1", New String() {"Campo"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+                        previa.ConfigureSource("Consulta", "SELECT * FROM PRODUCTS", New String() {"Campo"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
                     Catch ex As Exception
                         consulta = ex
                     End Try
-                End Sub)
-            For Each v In vistas : saida.WriteLine("window: " & v) : Next
+                End Sub, erros, GetType(PrintPreviewForm))
+            Mostrar(vistas, erros)
             saida.WriteLine("viewer: " & texto.Replace(vbLf, " | ") & ", pages " & paginas)
+            saida.WriteLine("ConfigureSource: " & If(consulta Is Nothing, "ran", consulta.GetType().Name & ": " & consulta.Message))
+
             Assert.Equal(1, paginas)
             Assert.Contains("ACME  P2", texto)
-            saida.WriteLine("ConfigureSource: " & If(consulta Is Nothing, "ran", consulta.GetType().Name & ": " & consulta.Message))
             Assert.True(consulta Is Nothing OrElse TypeOf consulta Is NotSupportedException)
         Finally
             FecharSessao(arquivo)
