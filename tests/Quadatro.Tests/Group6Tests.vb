@@ -85,7 +85,7 @@ Public Class Group6Tests
                 Sub()
                     For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
                         If manter.Any(Function(t) t.IsInstanceOfType(janela)) Then Continue For
-                        Dim texto As String = janela.Text
+                        Dim texto As String = If(janela.GetType().Namespace = "Quadatro.Recursos", janela.GetType().Name & ": ", "") & janela.Text
                         For Each c As Control In janela.Controls
                             texto &= " | " & c.Text
                         Next
@@ -235,6 +235,90 @@ Public Class Group6Tests
             Assert.Equal(1, paginas)
             Assert.Contains("ACME  P2", texto)
             Assert.True(consulta Is Nothing OrElse TypeOf consulta Is NotSupportedException)
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Open every report, query and print screen of the group from the program's dispatch
+    ''' (OpenScreenByCode with the code the main window's list gives it): the screen is shown (a modal
+    ''' one is closed as it shows), or the dispatch says why not in a box (a licence option the
+    ''' edition lacks). Exceptions raised while the screen loads (the hidden control names of
+    ''' ApplyQueryStatusStyle, classes of group 5 not in the build yet) are listed.
+    ''' CalendarReportForm is not in the list: its load (a calendar query per day, each with
+    ''' placeholder SQL) did not end within minutes under the test's box closer.
+    ''' </summary>
+    <Theory>
+    <InlineData(1276646449, "CarReportForm", True, False)>
+    <InlineData(1276645571, "DataQueryForm", True, False)>
+    <InlineData(1276646965, "ExportForm", True, True)>
+    <InlineData(1276646946, "ExportReportForm", True, True)>
+    <InlineData(1276647397, "PageQueryForm", True, False)>
+    <InlineData(1276645901, "PrintQueryForm", True, False)>
+    <InlineData(1276646850, "PrintQueryForm2", True, False)>
+    <InlineData(1276645447, "PrinterSettingsForm", True, True)>
+    <InlineData(1276646015, "QueryForm", True, False)>
+    <InlineData(1276643712, "QueryForm10", True, False)>
+    <InlineData(1276643470, "QueryForm11", True, False)>
+    <InlineData(1276646269, "QueryForm12", True, False)>
+    <InlineData(1276646789, "QueryForm13", True, False)>
+    <InlineData(1276643702, "QueryForm14", True, False)>
+    <InlineData(1276647358, "QueryForm15", True, False)>
+    <InlineData(1276645544, "QueryForm16", True, False)>
+    <InlineData(1276645809, "QueryForm17", True, False)>
+    <InlineData(1276646435, "QueryForm18", True, False)>
+    <InlineData(1276645981, "QueryForm19", True, False)>
+    <InlineData(1276646052, "QueryForm2", True, False)>
+    <InlineData(1276646232, "QueryForm20", True, False)>
+    <InlineData(1276645505, "QueryForm21", True, False)>
+    <InlineData(1276645798, "QueryForm22", True, False)>
+    <InlineData(1276647189, "QueryForm23", True, False)>
+    <InlineData(1276646371, "QueryForm3", True, False)>
+    <InlineData(1276644289, "QueryForm4", True, False)>
+    <InlineData(1276645617, "QueryForm5", True, False)>
+    <InlineData(1276646775, "QueryForm6", True, False)>
+    <InlineData(1276645968, "QueryForm7", True, False)>
+    <InlineData(1276646528, "QueryForm9", True, False)>
+    <InlineData(1276646155, "QueryListForm", True, False)>
+    <InlineData(1276646312, "QueryListForm2", True, False)>
+    <InlineData(1276643653, "QueryListForm3", True, False)>
+    <InlineData(1276646650, "QueryPreviewForm", True, False)>
+    <InlineData(1276646276, "QueryPrintForm", True, False)>
+    <InlineData(1276645926, "ReportFilterForm", True, False)>
+    <InlineData(1276647155, "ReportFilterForm2", True, True)>
+    <InlineData(1276647209, "ReportFilterForm3", True, False)>
+    <InlineData(1276646625, "ReportFilterForm4", True, False)>
+    <InlineData(1276646400, "ReportFilterForm5", True, False)>
+    <InlineData(1276643437, "ReportFilterForm6", False, True)>
+    <InlineData(1276646202, "ReportFilterForm7", True, False)>
+    <InlineData(1276647070, "ReportQueryForm", True, False)>
+    <InlineData(1276647242, "ReportQueryForm2", True, False)>
+    <InlineData(1276645601, "ReportQueryForm3", True, False)>
+    <InlineData(1276646071, "ReportQueryForm4", True, False)>
+    <InlineData(1276646824, "ReportQueryForm5", True, False)>
+    <InlineData(1276643335, "ReportSearchForm", False, True)>
+    <InlineData(1276646547, "ReportSearchForm2", True, False)>
+    <InlineData(1276646811, "ReportSearchForm3", True, False)>
+    <InlineData(1276645522, "ReportSearchForm5", True, False)>
+    <InlineData(1276643559, "ReportSearchForm6", True, False)>
+    <InlineData(1276643617, "SearchReportForm", True, False)>
+    Public Sub Despacho_AbreCadaTelaDoGrupo(chave As Integer, tela As String, consulta As Boolean, modal As Boolean)
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim tipo As Type = GetType(QueryForm21).Assembly.GetType("Quadatro.Recursos." & tela)
+            Dim aberta As Boolean = False
+            Dim erros As New List(Of Exception)
+            Dim manter As Type() = If(modal, New Type() {}, New Type() {tipo})
+            Dim vistas As List(Of String) = CaixasMenos(
+                Sub()
+                    FormStateHelpers.OpenScreenByCode(consulta, StringResources.GetCachedString(chave))
+                    aberta = Application.OpenForms.Cast(Of Form)().Any(Function(f) tipo.IsInstanceOfType(f) AndAlso f.Visible)
+                End Sub, erros, manter)
+            Mostrar(vistas, erros)
+            Dim vista As Boolean = vistas.Any(Function(v) v.StartsWith(tipo.Name & ":"))
+            saida.WriteLine(tela & " shown: " & (aberta OrElse vista))
+            Assert.True(aberta OrElse vista OrElse vistas.Count > 0)
         Finally
             FecharSessao(arquivo)
         End Try
