@@ -481,6 +481,20 @@ Partial Public NotInheritable Class CarReportForm
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
+        ' Handlers of the code pieces that nothing else wires.
+        AddHandler Me.SearchButton.Click, AddressOf Me.RunWithoutPrompt
+        AddHandler Me.ViewButton.Click, AddressOf Me.RunWithPrompt
+        AddHandler Me.PeriodComboBox.SelectedIndexChanged, AddressOf Me.PopulateQueryItems
+        AddHandler Me.ConfirmButton.Click, AddressOf Me.ApplyButtonText
+        AddHandler Me.NameTextBox.TextChanged, AddressOf Me.UpdateDescriptionFromCode
+        AddHandler Me.ThirdQuickSearchButton.Click, AddressOf Me.OpenLookup
+        AddHandler Me.ExportLink.LinkClicked, AddressOf Me.OnCodeLinkClicked
+        AddHandler Me.FilterTextBox.TextChanged, AddressOf Me.UpdateNameFromCode
+        AddHandler Me.SecondQuickSearchButton.Click, AddressOf Me.EditTextField
+        AddHandler Me.InvertLink.LinkClicked, AddressOf Me.OnLookupLinkClicked
+        AddHandler Me.SearchTextBox.TextChanged, AddressOf Me.LookupDescriptionOnChange
+        AddHandler Me.QuickSearchButton.Click, AddressOf Me.PickTextBoxValue
+        AddHandler Me.HelpLink.LinkClicked, AddressOf Me.OnLinkLabelClicked
     End Sub
 
     Friend WithEvents ConfirmButton As System.Windows.Forms.Button

@@ -623,6 +623,14 @@ Partial NotInheritable Class QueryForm23
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
+        ' Handlers of the code pieces that nothing else wires.
+        AddHandler Me.SearchButton.Click, AddressOf Me.OnNoFilterClicked
+        AddHandler Me.ViewButton.Click, AddressOf Me.OnFilterClicked
+        AddHandler Me.IncludeCanceledCheck.CheckedChanged, AddressOf Me.OnAdvancedToggled
+        AddHandler Me.AllItemsCheck.CheckedChanged, AddressOf Me.RefreshFilterState
+        AddHandler Me.TypeCombo.SelectedIndexChanged, AddressOf Me.LoadOptionsForSelection
+        AddHandler Me.DescriptionLookupButton.Click, AddressOf Me.OnQuickSearchClicked
+        AddHandler Me.CustomerLookupButton.Click, AddressOf Me.HandleBrowseClick
     End Sub
 
     ' Labels InitializeComponent builds that no other file declares.
