@@ -1,8 +1,8 @@
 ''' <summary>
 ''' Names of the program's forms that the report, query and print screens (group 6) use on
 ''' AppHost.AppSession. Each hands on to the form of My.Forms it names; the short names (vte, vnm,
-''' ...) are read from the callers: the form each one's result is cast to (klo) or the members
-''' used on it. klo(form) stores the instance ShowOrActivateForm handed back as the default one.
+''' ...) are read from the callers: the form each one's result is cast to (klo, group 4's) or the
+''' members used on it.
 ''' </summary>
 Partial Friend NotInheritable Class AppHost
 
@@ -17,30 +17,12 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property CustomerForm As CustomerForm
-            Get
-                Return My.Forms.CustomerForm
-            End Get
-            Set(value As CustomerForm)
-                My.Forms.CustomerForm = value
-            End Set
-        End Property
-
         Public Property CustomerForm2 As CustomerForm2
             Get
                 Return My.Forms.CustomerForm2
             End Get
             Set(value As CustomerForm2)
                 My.Forms.CustomerForm2 = value
-            End Set
-        End Property
-
-        Public Property ItemSelectionForm As ItemSelectionForm
-            Get
-                Return My.Forms.ItemSelectionForm
-            End Get
-            Set(value As ItemSelectionForm)
-                My.Forms.ItemSelectionForm = value
             End Set
         End Property
 
@@ -125,15 +107,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property RecordForm4 As RecordForm4
-            Get
-                Return My.Forms.RecordForm4
-            End Get
-            Set(value As RecordForm4)
-                My.Forms.RecordForm4 = value
-            End Set
-        End Property
-
         Public Property RecordMaintenanceForm As RecordMaintenanceForm
             Get
                 Return My.Forms.RecordMaintenanceForm
@@ -178,12 +151,6 @@ Partial Friend NotInheritable Class AppHost
         End Property
 
         Public ReadOnly Property FrmPrincipal As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property MainForm As MainForm
             Get
                 Return My.Forms.MainForm
             End Get
@@ -240,10 +207,6 @@ Partial Friend NotInheritable Class AppHost
         End Function
 
         Public Function Recentes() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetWindowList() As MainForm
             Return My.Forms.MainForm
         End Function
 
@@ -316,10 +279,6 @@ Partial Friend NotInheritable Class AppHost
         End Function
 
         ''' <summary>The print preview window.</summary>
-        Public Function GetPreviewForm() As PrintPreviewForm
-            Return My.Forms.PrintPreviewForm
-        End Function
-
         Public ReadOnly Property PrintPreview As PrintPreviewForm
             Get
                 Return My.Forms.PrintPreviewForm
@@ -359,21 +318,9 @@ Partial Friend NotInheritable Class AppHost
         ''' and writes a code into a box of it whose name is not declared by any form): they fail
         ''' when used, until the form they stand for is found.
         ''' </summary>
-        Public ReadOnly Property vla As Object
-            Get
-                Throw New NotSupportedException("AppHost.FormHost.vla: the form this name stands for is not known")
-            End Get
-        End Property
-
         Public ReadOnly Property vlf As Object
             Get
                 Throw New NotSupportedException("AppHost.FormHost.vlf: the form this name stands for is not known")
-            End Get
-        End Property
-
-        Public ReadOnly Property vly As Object
-            Get
-                Throw New NotSupportedException("AppHost.FormHost.vly: the form this name stands for is not known")
             End Get
         End Property
 
@@ -386,12 +333,6 @@ Partial Friend NotInheritable Class AppHost
         Public ReadOnly Property vmq As Object
             Get
                 Throw New NotSupportedException("AppHost.FormHost.vmq: the form this name stands for is not known")
-            End Get
-        End Property
-
-        Public ReadOnly Property vnb As Object
-            Get
-                Throw New NotSupportedException("AppHost.FormHost.vnb: the form this name stands for is not known")
             End Get
         End Property
 
@@ -412,83 +353,6 @@ Partial Friend NotInheritable Class AppHost
                 Throw New NotSupportedException("AppHost.FormHost.vJanelaPrincipal: the form this name stands for is not known")
             End Get
         End Property
-
-        ''' <summary>Stores the instance ShowOrActivateForm handed back as the form's default instance.</summary>
-        Public Sub klo(ByVal value As CategoryLookupForm)
-            My.Forms.CategoryLookupForm = value
-        End Sub
-
-        Public Sub klo(ByVal value As CustomerForm2)
-            My.Forms.CustomerForm2 = value
-        End Sub
-
-        Public Sub klo(ByVal value As EntryEditForm)
-            My.Forms.EntryEditForm = value
-        End Sub
-
-        Public Sub klo(ByVal value As FichaEditForm)
-            My.Forms.FichaEditForm = value
-        End Sub
-
-        Public Sub klo(ByVal value As ItemRegistrationForm2)
-            My.Forms.ItemRegistrationForm2 = value
-        End Sub
-
-        Public Sub klo(ByVal value As ProductForm)
-            My.Forms.ProductForm = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordEditForm)
-            My.Forms.RecordEditForm = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordEditForm12)
-            My.Forms.RecordEditForm12 = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordEditForm15)
-            My.Forms.RecordEditForm15 = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordEditForm17)
-            My.Forms.RecordEditForm17 = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordEditForm2)
-            My.Forms.RecordEditForm2 = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordEditForm8)
-            My.Forms.RecordEditForm8 = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordEditor)
-            My.Forms.RecordEditor = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordEditorForm3)
-            My.Forms.RecordEditorForm3 = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordEditorForm5)
-            My.Forms.RecordEditorForm5 = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordForm)
-            My.Forms.RecordForm = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordForm6)
-            My.Forms.RecordForm6 = value
-        End Sub
-
-        Public Sub klo(ByVal value As RecordMaintenanceForm5)
-            My.Forms.RecordMaintenanceForm5 = value
-        End Sub
-
-        Public Sub klo(ByVal value As RegistryForm)
-            My.Forms.RegistryForm = value
-        End Sub
 
     End Class
 

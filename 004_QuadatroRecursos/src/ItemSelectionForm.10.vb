@@ -485,7 +485,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                 ' GetInstallment is indexed from 0 for each row after am. The schedule must
                 ' therefore hold at least as many installments as there are rows left in the grid.
                 For iLinha As Short = CShort(am + 1) To CShort(GetResultGrid().Rows - 1)
-                    GetResultGrid().SetValue(iLinha, 3, pli.GetInstallment(sidx).Amount)
+                    GetResultGrid().SetValue(iLinha, 3, pli.GetInstallment(sidx).GetAmount())
                     sidx = CShort(sidx + 1)
                 Next
                 pli = Nothing

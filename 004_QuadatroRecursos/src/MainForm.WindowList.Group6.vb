@@ -80,14 +80,6 @@ Partial Public Class MainForm
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
 
-    Public Sub Track(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
-        RefreshAndSelectWindow(caption, typeName, skipRefresh)
-    End Sub
-
-    Public Sub UpdateEntry(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
-        RefreshAndSelectWindow(caption, typeName, skipRefresh)
-    End Sub
-
     Public Sub UpdateWindowEntry(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub

@@ -7,6 +7,54 @@
 ' --- AddressForm (group 7)
 Partial Public Class AddressForm
     Inherits System.Windows.Forms.Form
+    Public Function TextBoxCodigo1(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.TextBoxCodigo1: group 7 not in the build yet")
+    End Function
+    Public Function TextBoxCodigo2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.TextBoxCodigo2: group 7 not in the build yet")
+    End Function
+    Public Function CountryCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CountryNameTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryNameTextBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadAddress(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.LoadAddress: group 7 not in the build yet")
+    End Function
+    Public Function Confirmed(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Confirmed: group 7 not in the build yet")
+    End Function
+    Public Function Street(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Street: group 7 not in the build yet")
+    End Function
+    Public Function Number(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Number: group 7 not in the build yet")
+    End Function
+    Public Function Complement(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Complement: group 7 not in the build yet")
+    End Function
+    Public Function District(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.District: group 7 not in the build yet")
+    End Function
+    Public Function City(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.City: group 7 not in the build yet")
+    End Function
+    Public Function PostalCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.PostalCode: group 7 not in the build yet")
+    End Function
+    Public Function State(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.State: group 7 not in the build yet")
+    End Function
+    Public Function Country(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Country: group 7 not in the build yet")
+    End Function
+    Public Function Notes(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Notes: group 7 not in the build yet")
+    End Function
+    Public Function IbgeCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.IbgeCode: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- BatchGenerationForm (group 8)
@@ -24,14 +72,6 @@ Partial Public Class CadastroForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- CategoryLookupForm (group 4)
-Partial Public Class CategoryLookupForm
-    Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CategoryLookupForm.CodeTextBox: group 4 not in the build yet")
-    End Function
-End Class
-
 ' --- ClientRecordForm (group 7)
 Partial Public Class ClientRecordForm
     Inherits System.Windows.Forms.Form
@@ -41,19 +81,29 @@ Partial Public Class ClientRecordForm
     Public Function FilterTimerBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ClientRecordForm.FilterTimerBox: group 7 not in the build yet")
     End Function
+    Public Function SearchTypeList(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.SearchTypeList: group 7 not in the build yet")
+    End Function
+    Public Function SearchFilterBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.SearchFilterBox: group 7 not in the build yet")
+    End Function
+    Public Function ResetForNewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.ResetForNewRecord: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function FilterNameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.FilterNameBox: group 7 not in the build yet")
+    End Function
+    Public Function DetailDescriptionBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.DetailDescriptionBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CodeRegistrationForm (group 7)
 Partial Public Class CodeRegistrationForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConfigForm (group 1)
-Partial Public Class ConfigForm
-    Inherits System.Windows.Forms.Form
-    Public Function NotesTimedTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConfigForm.NotesTimedTextBox: group 1 not in the build yet")
-    End Function
 End Class
 
 ' --- ConsultaColecaoForm (group 8)
@@ -138,6 +188,9 @@ Partial Public Class CustomerForm2
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("CustomerForm2.CodeTextBox: group 7 not in the build yet")
     End Function
+    Public Function NumberTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.NumberTextBox: group 7 not in the build yet")
+    End Function
     Public Function CustomerCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("CustomerForm2.CustomerCodeBox: group 7 not in the build yet")
     End Function
@@ -193,11 +246,6 @@ Partial Public Class DriverListForm
     Public Function dtpInicial(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DriverListForm.dtpInicial: no class in the sources not in the build yet")
     End Function
-End Class
-
-' --- EanLabelForm (group 4)
-Partial Public Class EanLabelForm
-    Inherits System.Windows.Forms.Form
 End Class
 
 ' --- EntryEditForm (group 7)
@@ -260,69 +308,6 @@ Partial Public Class InquiryForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ItemEntryForm (group 4)
-Partial Public Class ItemEntryForm
-    Inherits System.Windows.Forms.Form
-    Public Function ItemCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemEntryForm.ItemCodeBox: group 4 not in the build yet")
-    End Function
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemEntryForm.CodeBox: group 4 not in the build yet")
-    End Function
-End Class
-
-' --- ItemRegistrationForm (group 4)
-Partial Public Class ItemRegistrationForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemRegistrationForm2 (group 4)
-Partial Public Class ItemRegistrationForm2
-    Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemRegistrationForm2.CodeTextBox: group 4 not in the build yet")
-    End Function
-End Class
-
-' --- ItemRegistrationForm3 (group 4)
-Partial Public Class ItemRegistrationForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemSearchForm (group 4)
-Partial Public Class ItemSearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemSelectionForm (group 4)
-Partial Public Class ItemSelectionForm
-    Inherits System.Windows.Forms.Form
-    Public Function GetVisualTextBox01(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox01: group 4 not in the build yet")
-    End Function
-    Public Function GetVisualTextBox04(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox04: group 4 not in the build yet")
-    End Function
-    Public Function GetVisualTextBox05(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox05: group 4 not in the build yet")
-    End Function
-    Public Function ImportInvoice(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.ImportInvoice: group 4 not in the build yet")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.LoadRecord: group 4 not in the build yet")
-    End Function
-    Public Function VisualTextBox01(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.VisualTextBox01: group 4 not in the build yet")
-    End Function
-    Public Function VisualTextBox04(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.VisualTextBox04: group 4 not in the build yet")
-    End Function
-    Public Function VisualTextBox05(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.VisualTextBox05: group 4 not in the build yet")
-    End Function
-End Class
-
 ' --- ListViewerForm (no class in the sources)
 Partial Public Class ListViewerForm
     Inherits System.Windows.Forms.Form
@@ -359,32 +344,14 @@ Partial Public Class LookupForm5
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- MovementEditForm (group 4)
-Partial Public Class MovementEditForm
-    Inherits System.Windows.Forms.Form
-    Public Function PrimaryCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("MovementEditForm.PrimaryCodeTextBox: group 4 not in the build yet")
-    End Function
-End Class
-
-' --- MovementForm (group 4)
-Partial Public Class MovementForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- MovimentoForm (group 4)
-Partial Public Class MovimentoForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- PageEntryForm (group 7)
 Partial Public Class PageEntryForm
     Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PageEntryForm.CodeBox: group 7 not in the build yet")
-    End Function
     Public Function Initialize(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PageEntryForm.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.CodeBox: group 7 not in the build yet")
     End Function
     Public Function LoadTree(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PageEntryForm.LoadTree: group 7 not in the build yet")
@@ -394,22 +361,6 @@ End Class
 ' --- PesquisaForm (group 8)
 Partial Public Class PesquisaForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- PrintSelectionForm (group 4)
-Partial Public Class PrintSelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ProductForm (group 4)
-Partial Public Class ProductForm
-    Inherits System.Windows.Forms.Form
-    Public Function PhoneBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ProductForm.PhoneBox: group 4 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ProductForm.Initialize: group 4 not in the build yet")
-    End Function
 End Class
 
 ' --- QueryForm24 (no class in the sources)
@@ -482,11 +433,11 @@ End Class
 ' --- RecordEditForm17 (group 7)
 Partial Public Class RecordEditForm17
     Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm17.CodeBox: group 7 not in the build yet")
-    End Function
     Public Function GetCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm17.GetCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm17.CodeBox: group 7 not in the build yet")
     End Function
     Public Function Initialize(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm17.Initialize: group 7 not in the build yet")
@@ -512,6 +463,12 @@ Partial Public Class RecordEditForm2
     Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: group 7 not in the build yet")
     End Function
+    Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetNewButton: group 7 not in the build yet")
+    End Function
+    Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.ItemCodeTextBox: group 7 not in the build yet")
+    End Function
     Public Function NewRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm2.NewRecord: group 7 not in the build yet")
     End Function
@@ -525,11 +482,23 @@ End Class
 ' --- RecordEditForm3 (group 7)
 Partial Public Class RecordEditForm3
     Inherits System.Windows.Forms.Form
-    Public Function AddGridRow(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.AddGridRow: group 7 not in the build yet")
-    End Function
     Public Function GetProductCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.QuantityBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.LoadRecord: group 7 not in the build yet")
+    End Function
+    Public Function SetLoading(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SetLoading: group 7 not in the build yet")
+    End Function
+    Public Function GetQuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetQuantityBox: group 7 not in the build yet")
+    End Function
+    Public Function AddGridRow(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.AddGridRow: group 7 not in the build yet")
     End Function
     Public Function GetRecordGrid(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.GetRecordGrid: group 7 not in the build yet")
@@ -545,9 +514,6 @@ Partial Public Class RecordEditForm3
             Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
         End Set
     End Property
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.LoadRecord: group 7 not in the build yet")
-    End Function
     Public Function SaveItem(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.SaveItem: group 7 not in the build yet")
     End Function
@@ -568,6 +534,12 @@ End Class
 ' --- RecordEditForm4 (group 7)
 Partial Public Class RecordEditForm4
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.LoadRecord: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm5 (group 7)
@@ -589,6 +561,15 @@ Partial Public Class RecordEditForm7
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm7.CodeBox: group 7 not in the build yet")
     End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.GetCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function LinkedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.LinkedTextBox: group 7 not in the build yet")
+    End Function
     Public Function RegistroATUAL(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm7.RegistroATUAL: group 7 not in the build yet")
     End Function
@@ -602,6 +583,9 @@ Partial Public Class RecordEditForm8
     Inherits System.Windows.Forms.Form
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm8.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.SearchCodeBox: group 7 not in the build yet")
     End Function
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm8.CodeBox: group 7 not in the build yet")
@@ -638,6 +622,9 @@ End Class
 ' --- RecordEditorForm10 (group 7)
 Partial Public Class RecordEditorForm10
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm10.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm2 (group 7)
@@ -690,6 +677,21 @@ Partial Public Class RecordEditorForm5
     End Function
     Public Function CustomerCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function TelefoneProdutor(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
+    End Function
+    Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetNewButton: group 7 not in the build yet")
+    End Function
+    Public Function MainTabControl(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
+    End Function
+    Public Function ReferenceTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.ReferenceTextBox: group 7 not in the build yet")
     End Function
     Public Function CustomerBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CustomerBox: group 7 not in the build yet")
@@ -779,6 +781,18 @@ End Class
 ' --- RecordForm10 (group 8)
 Partial Public Class RecordForm10
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.CodeTextBox: group 8 not in the build yet")
+    End Function
+    Public Function NumberTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.NumberTextBox: group 8 not in the build yet")
+    End Function
+    Public Function PeriodTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.PeriodTextBox: group 8 not in the build yet")
+    End Function
+    Public Function SearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.SearchTextBox: group 8 not in the build yet")
+    End Function
     Public Function InitialPartnerBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm10.InitialPartnerBox: group 8 not in the build yet")
     End Function
@@ -796,6 +810,9 @@ End Class
 ' --- RecordForm11 (group 8)
 Partial Public Class RecordForm11
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm11.CodeTextBox: group 8 not in the build yet")
+    End Function
     Public Function ProductBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm11.ProductBox: group 8 not in the build yet")
     End Function
@@ -807,11 +824,17 @@ End Class
 ' --- RecordForm12 (group 8)
 Partial Public Class RecordForm12
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm12.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm13 (group 8)
 Partial Public Class RecordForm13
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm13.GetCodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm14 (group 8)
@@ -848,8 +871,14 @@ End Class
 ' --- RecordForm4 (group 8)
 Partial Public Class RecordForm4
     Inherits System.Windows.Forms.Form
+    Public Function __nfad5cf1e597943a3e0dc8b94(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.__nfad5cf1e597943a3e0dc8b94: group 8 not in the build yet")
+    End Function
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm4.CodeBox: group 8 not in the build yet")
+    End Function
+    Public Function NewIdTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.NewIdTextBox: group 8 not in the build yet")
     End Function
 End Class
 
@@ -916,6 +945,12 @@ Partial Public Class RecordForm6
             Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
         End Set
     End Property
+    Public Function RecalculateInstallments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.RecalculateInstallments: group 8 not in the build yet")
+    End Function
+    Public Function IniciaVistoria(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.IniciaVistoria: group 8 not in the build yet")
+    End Function
     Public Function __nea2edfd006e24fca43b50fd0(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.__nea2edfd006e24fca43b50fd0: group 8 not in the build yet")
     End Function
@@ -932,11 +967,33 @@ End Class
 ' --- RecordForm8 (group 8)
 Partial Public Class RecordForm8
     Inherits System.Windows.Forms.Form
+    Public Structure ItemRecord
+        Public Code As String
+        Public Description As String
+        Public Unit As String
+        Public Price As Double
+        Public Total As Double
+        Public Quantity As Integer
+        Public Position As Integer
+        Public Value As String
+    End Structure
+    Public Function SelectItemsByCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.SelectItemsByCode: group 8 not in the build yet")
+    End Function
+    Public Function ProductBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ProductBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.LoadRecord: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm9 (group 8)
 Partial Public Class RecordForm9
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm9.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordImportForm (group 8)
@@ -974,6 +1031,24 @@ End Class
 ' --- RecordMaintenanceForm4 (group 8)
 Partial Public Class RecordMaintenanceForm4
     Inherits System.Windows.Forms.Form
+    Public Function TextBoxPessoa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxPessoa: group 8 not in the build yet")
+    End Function
+    Public Function TextBoxParticipacao(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxParticipacao: group 8 not in the build yet")
+    End Function
+    Public Function ProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.ProductCodeBox: group 8 not in the build yet")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.QuantityBox: group 8 not in the build yet")
+    End Function
+    Public Function DescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.DescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm5 (group 8)
@@ -1032,6 +1107,9 @@ End Class
 ' --- RegistryForm (group 7)
 Partial Public Class RegistryForm
     Inherits System.Windows.Forms.Form
+    Public Function GetKeyBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RegistryForm.GetKeyBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportEngine (group 5)
@@ -1096,6 +1174,9 @@ Partial Public Class ReportForm3
     End Function
     Public Function ResetFilters(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.ResetFilters: group 5 not in the build yet")
+    End Function
+    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5 not in the build yet")
     End Function
 End Class
 
@@ -1175,16 +1256,6 @@ Partial Public Class ReportGridForm2
     End Function
 End Class
 
-' --- ReportSearchForm4 (group 4)
-Partial Public Class ReportSearchForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSelectionForm (group 4)
-Partial Public Class ReportSelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- SearchDialog (group 8)
 Partial Public Class SearchDialog
     Inherits System.Windows.Forms.Form
@@ -1223,105 +1294,6 @@ Partial Public Class SearchForm3
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- SearchForm4 (group 4)
-Partial Public Class SearchForm4
-    Inherits System.Windows.Forms.Form
-    Public Function ValueTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.ValueTextBox: group 4 not in the build yet")
-    End Function
-    Public Function CBTipoCalculo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.CBTipoCalculo: group 4 not in the build yet")
-    End Function
-    Public Function ExactMatchBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.ExactMatchBox: group 4 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.Initialize: group 4 not in the build yet")
-    End Function
-    Public Property IsReadOnly As Object
-        Get
-            Throw New NotSupportedException("SearchForm4.IsReadOnly: group 4 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("SearchForm4.IsReadOnly: group 4 not in the build yet")
-        End Set
-    End Property
-    Public Function Label2(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.Label2: group 4 not in the build yet")
-    End Function
-    Public Function LoadNextCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.LoadNextCode: group 4 not in the build yet")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.LoadRecord: group 4 not in the build yet")
-    End Function
-    Public Function LoadRecordById(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.LoadRecordById: group 4 not in the build yet")
-    End Function
-    Public Function NameTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.NameTextBox: group 4 not in the build yet")
-    End Function
-    Public Function NotesTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.NotesTextBox: group 4 not in the build yet")
-    End Function
-    Public Property PendingItems As Object
-        Get
-            Throw New NotSupportedException("SearchForm4.PendingItems: group 4 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("SearchForm4.PendingItems: group 4 not in the build yet")
-        End Set
-    End Property
-    Public Function ProcessButton_Click(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.ProcessButton_Click: group 4 not in the build yet")
-    End Function
-    Public Function RecalculateDocument(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.RecalculateDocument: group 4 not in the build yet")
-    End Function
-    Public Function RecalculateTotals(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.RecalculateTotals: group 4 not in the build yet")
-    End Function
-    Public Function SaveButtonClick(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.SaveButtonClick: group 4 not in the build yet")
-    End Function
-    Public Function SearchKeyTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.SearchKeyTextBox: group 4 not in the build yet")
-    End Function
-    Public Property ShowDetails As Object
-        Get
-            Throw New NotSupportedException("SearchForm4.ShowDetails: group 4 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("SearchForm4.ShowDetails: group 4 not in the build yet")
-        End Set
-    End Property
-    Public Property ShowHistory As Object
-        Get
-            Throw New NotSupportedException("SearchForm4.ShowHistory: group 4 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("SearchForm4.ShowHistory: group 4 not in the build yet")
-        End Set
-    End Property
-    Public Property Title As Object
-        Get
-            Throw New NotSupportedException("SearchForm4.Title: group 4 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("SearchForm4.Title: group 4 not in the build yet")
-        End Set
-    End Property
-    Public Function VisualTextBox20(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.VisualTextBox20: group 4 not in the build yet")
-    End Function
-    Public Function get_SearchKeyTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.get_SearchKeyTextBox: group 4 not in the build yet")
-    End Function
-    Public Function get_ValueTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.get_ValueTextBox: group 4 not in the build yet")
-    End Function
-End Class
-
 ' --- SearchForm5 (group 8)
 Partial Public Class SearchForm5
     Inherits System.Windows.Forms.Form
@@ -1332,20 +1304,6 @@ Partial Public Class SearchResultsForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- SelectionForm (group 4)
-Partial Public Class SelectionForm
-    Inherits System.Windows.Forms.Form
-    Public Function GetReferenceTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.GetReferenceTextBox: group 4 not in the build yet")
-    End Function
-    Public Function LoadCustomerData(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.LoadCustomerData: group 4 not in the build yet")
-    End Function
-    Public Function ReferenceTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.ReferenceTextBox: group 4 not in the build yet")
-    End Function
-End Class
-
 ' --- TimeEntryForm (group 7)
 Partial Public Class TimeEntryForm
     Inherits System.Windows.Forms.Form
@@ -1354,16 +1312,6 @@ Partial Public Class TimeEntryForm
     End Function
     Public Function ReferenceCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("TimeEntryForm.ReferenceCodeBox: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- PriceRecalculator (group 4)
-Partial Public NotInheritable Class PriceRecalculator
-    Public Shared Function RecalculateAll(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.RecalculateAll: group 4 not in the build yet")
-    End Function
-    Public Shared Function RecalculateAllGroups(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.RecalculateAllGroups: group 4 not in the build yet")
     End Function
 End Class
 
@@ -1474,6 +1422,15 @@ Partial Friend Module ReportHelper
     Public Structure ReportHeader
         Public Value As Object
     End Structure
+    Public Function GetQuantityWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetQuantityWidth: group 5 not in the build yet")
+    End Function
+    Public Function BuildRuleText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
+    End Function
+    Public Function SelectTextPrinter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
+    End Function
     Public Function PrintRecordsetAsHtml(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.PrintRecordsetAsHtml: group 5 not in the build yet")
     End Function
@@ -1515,11 +1472,29 @@ Partial Public NotInheritable Class ReportBuilder2
     Public Function CreatePdfReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
     End Function
+    Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5 not in the build yet")
+    End Function
     Public Function BuildSummaryReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5 not in the build yet")
     End Function
+    Public Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildRecordReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildRecordReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDocumentText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentText: group 5 not in the build yet")
+    End Function
     Public Function PrintDocuments(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
+    End Function
+    Public Function BuildReport2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReport2: group 5 not in the build yet")
+    End Function
+    Public Function BuildDetailedReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDetailedReport: group 5 not in the build yet")
     End Function
 End Class
 
@@ -1777,17 +1752,6 @@ Partial Public NotInheritable Class AccessKeyGenerator
     End Sub
 End Class
 
-' --- QuoteLine (group 4, SelectionForm.13.vb)
-Public Structure QuoteLine
-    Public IsActive As Boolean
-    Public Description As String
-    Public UnitPrice As Decimal
-    Public Discount As Decimal
-    Public Function GetSubtotal() As Decimal
-        Throw New NotSupportedException("QuoteLine.GetSubtotal: group 4 not in the build yet")
-    End Function
-End Structure
-
 ' --- ReportExporter2 (group 5)
 Public NotInheritable Class ReportExporter2
     Public Function FillComboBox(ParamArray args() As Object) As Object
@@ -1985,4 +1949,92 @@ Public Class FiscalTextExporter
         Grouped = 1
         Detailed = 2
     End Enum
+End Class
+
+' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
+Partial Public NotInheritable Class AccountForm
+    Public ReadOnly Property CodeBox As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("AccountForm.CodeBox: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- ContractForm: a member group 4 names (group 3; SearchForm4.21 types a contract number into tn_Busca)
+Partial Public NotInheritable Class ContractForm
+    Public ReadOnly Property tn_Busca As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("ContractForm.tn_Busca: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- FiscalNoteService: a member group 4 names (group 2; FiscalNoteService.6.vb, which holds ImportXmlFile, is left out)
+Partial Public NotInheritable Class FiscalNoteService
+    Public Function ImportXmlFile(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("FiscalNoteService.ImportXmlFile: FiscalNoteService.6.vb is not in the build yet")
+    End Function
+End Class
+
+' --- ReportBuilder3 (group 5)
+Partial Public Class ReportBuilder3
+    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildTextReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildTextReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildListingHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildListingHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRecordHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildRecordHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRecordPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildRecordPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildStatementPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildStatementPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDetailedPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildDetailedPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildReceiptHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildReceiptHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildHtmlReport2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport2: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportBuilder (group 5)
+Partial Public Class ReportBuilder
+    Public Shared Function BuildReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildPagedHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildPagedHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDetailedReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildDetailedReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildSummaryReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildSummaryReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildPaginatedReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildPaginatedReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildReport: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- DayCalendar (no class in the sources; named by groups 4, 5, 7)
+Partial Public Class DayCalendar
+    Public Shared Function PrintReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
+    End Function
 End Class

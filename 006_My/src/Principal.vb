@@ -4,7 +4,7 @@ Imports Microsoft.Win32
 
 Module LicenseManager
 
-    Friend Function ValidateLicense(ByVal Login As String, ByVal Senha As String, ByRef Info As NORRARA.Dados.InfoBaseDados, ByRef TipoUsuario As NORRARA.Licencas.Lorrania.TiposUsuarios, ByRef MsgErro As String) As Boolean
+    Friend Function ValidateLicense(ByVal Login As String, ByVal Senha As String, ByRef Info As NORRARA.Dados.InfoDB, ByRef TipoUsuario As NORRARA.Licencas.Lorrania.TiposUsuarios, ByRef MsgErro As String) As Boolean
 
         'Verifica se o login do representante é válido
         If Login = "RepPublicoVendas" OrElse Login.Contains("JCARVALHO") OrElse Login.Contains("MFPS") OrElse Login.Contains("SERGIO") Then
@@ -14,9 +14,9 @@ Module LicenseManager
             ListaParan.Add(New KeyValuePair(Of String, String)("pwd", NORRARA.Seguranca.Hash.HashSHA1(Senha, True)))
 
             Dim strConexao As String = If((AppRuntime.Config.goInfo.GetDocumentId() Is Nothing OrElse AppRuntime.Config.goInfo.GetDocumentId().Length = 0), "-", AppRuntime.Config.goInfo.GetDocumentId())
-            Dim URL As String = "http://auth.example/AuthCheck.asp?LOGIN=" & strConexao & "&MACHINE=" & NORRARA.Geral.RetornaNomeMaquina() & "&SISTEMA=REP_VENDAS_DOTNET&VERSAO=" & NORRARA.Geral.RetornaVersaoSistema(My.Application.Info.Version, True)
+            Dim URL As String = My.Settings.ServidorLicenca & "?LOGIN=" & strConexao & "&MACHINE=" & NORRARA.Geral.RetornaNomeMaquina() & "&SISTEMA=REP_VENDAS_DOTNET&VERSAO=" & NORRARA.Geral.RetornaVersaoSistema(My.Application.Info.Version, True)
             Dim vErro As String = String.Empty
-            Dim ResultadoLogin As String = Trim(NORRARA.Rede.HttpTCP.DownloadString(URL, vErro, -1, False, String.Empty, ListaParan))
+            Dim ResultadoLogin As String = Trim(NORRARA.Rede.HttpTCP.DownloadString(URL, vErro, -1, False, String.Empty, ListaParan.ToDictionary(Function(p) p.Key, Function(p) p.Value)))
             If ResultadoLogin <> String.Empty Then
 
                 TipoUsuario = CType(Val(NORRARA.XHtml.LerTagXml("TIPO_USUARIO", ResultadoLogin, StringComparison.CurrentCultureIgnoreCase)), NORRARA.Licencas.Lorrania.TiposUsuarios)

@@ -53,6 +53,9 @@ Namespace Dados
         Firebird_FB = Firebird
         ' Base em arquivo (nome usado por 005).
         Ficheiro = Access
+        ' Names used by 006_My (RepVendas).
+        SQLiteEncrypted = SqLite
+        Local = Access
     End Enum
 
     ''' <summary>
@@ -97,6 +100,8 @@ Namespace Dados
         ' Names 004's finance files use (group 3).
         Informacao = Outros
         Complemento = Outros
+        ' Names 004's stock screens (group 4) use.
+        Alteracao = Gravar
     End Enum
 
     Public Enum TiposMov
@@ -119,6 +124,22 @@ Namespace Dados
         Previous = Anterior
         [Next] = Proximo
         Last = Ultimo
+        ' Names 004's stock screens (group 4) use: navigation, and the kinds of a stock movement.
+        PrimeiroReg = Primeiro
+        eMovPrimeiro = Primeiro
+        eMovAnterior = Anterior
+        eMovProximo = Proximo
+        UltimoReg = Ultimo
+        eMovUltimo = Ultimo
+        [Último] = Ultimo
+        EhInclusao = 4
+        EhAlteracao = 5
+        EhExclusao = 6
+        EhInativacao = 7
+        MovEntrada = 8
+        MovSaida = 9
+        MovTrfEnv = 10
+        MovTrfRec = 11
         ' Names 004 uses (group 6, PrintPreviewForm's page buttons).
         PrimeiroRegistro = Primeiro
         AnteriorRegistro = Anterior
@@ -208,6 +229,16 @@ Namespace Visual
         Lista
         UmaTabelaPorPagina
         UmaTabelaPorPessoa
+        ' Names 004's stock screens (group 4) use (other versions' vocabulary; Cancelado = no mode chosen).
+        Cancelado = Nenhum
+        Manual = 9
+        Automatico = 10
+        Grafico = 11
+        enNormal = 12
+        enReceita = 13
+        Tela = 14
+        Imprimir = 15
+        Visualizar = 16
         ' Names 004's report screens use (group 6). PrintOptionsDialog answers Padrao (standard
         ' print), Visualizacao (preview), Duplex, Raw or Nenhum (cancelled); the screens compare the
         ' answer with Texto/HTML under these names: the printer copy is text, the preview is HTML.
@@ -220,10 +251,8 @@ Namespace Visual
         Normal = Texto
         Visualizacao = HTML
         Assinaturas = HTML
-        Grafico = HTML
         Relatorio = HTML
         Excel = XLS
-        Cancelado = Nenhum
         Cancelada = Nenhum
         Cancelar = Nenhum
         mCancelar = Nenhum
@@ -247,6 +276,11 @@ Namespace Visual
         Ativa = 4
         Desativada = 5
         Suspensa = 6
+        ' Names 004's stock screens (group 4) use.
+        NaoConsultado = NaoTem
+        Pendente = Desatualizada
+        Consultado = Pronta
+        Atualizada = Pronta
         ' Names 004's query screens use (group 6): each screen sets its own first name on load
         ' (the value 1 where others write CType(1, ...)) and, after a grid query while it still
         ' holds that, its second name (the value 2). The names a screen sets when a report type
@@ -269,7 +303,6 @@ Namespace Visual
         Normal = Desatualizada
         NovaConsulta = Desatualizada
         OK = Desatualizada
-        Pendente = Desatualizada
         PorValidade = Desatualizada
         Processada = Desatualizada
         ST_CONSULTANAOOK = Desatualizada
@@ -281,7 +314,6 @@ Namespace Visual
         scNaoExecutada = Desatualizada
         ÚltimaDescarreg = Desatualizada
         AoSair = Pronta
-        Atualizada = Pronta
         ClienteExistente = Pronta
         Concluiu = Pronta
         ConsultadoSemDados = Pronta
@@ -406,12 +438,28 @@ Namespace Visual
         tdCodigo = Texto
         Auto = Texto
         Hide = Bloqueado
+        ' Names 004's stock screens (group 4) use.
+        Caracter2 = Texto
+        CaractereTexto = Texto
+        Memo = Texto
+        Combo2 = Combo
+        Alfa = NumerosLetras
+        ValorMonetario = Decimais
+        Decimal2E = Decimais
+        DataHora = Datas
+        Codigo = 11
+        Maiusculas = 12
+        eOracleNro = 13
+        Coringa = 14
+        MesAno = 15
+        Automatico = 16
+        ' Name 004's ConfigForm (group 1) gives its code boxes (taken as text).
+        CodigoAuxiliar = Texto
         ' Names 004's report screens use (group 6).
         Characters = Texto
         dbText = Texto
         tdPath = Texto
         tdSubPath = Texto
-        Codigo = Inteiros
         FL_Inteiro = Inteiros
         TextoNumero_Inteiro = Inteiros
         tdNumero = Inteiros
@@ -437,12 +485,23 @@ Namespace Visual
         Visualizar = Tela
         ' No output chosen (004 group 2, CertificadoFundoForm resets the mode to it).
         Nenhuma
+        ' Names 004's stock screens (group 4) use.
+        Video = Tela
+        SaidaTela = Tela
+        Preview = Tela
+        enParaImpressora = Impressora
+        Imprimir = Impressora
+        Impressao = Impressora
+        Impres = Impressora
+        enParaArquivo = 4
+        SaidaFormulario = 5
+        Grade = 6
+        Indefinido = 7
+        ' Name 004's ConfigForm (group 1) gives the output of its report (taken as the screen).
+        maizena = Tela
         ' Names 004 uses (group 6): printing now or to the printer, on screen or preview, and
         ' the reset after printing (the field's first value).
-        Impressao = Impressora
         Imediato = Impressora
-        Video = Tela
-        Preview = Tela
         Nenhum = Tela
     End Enum
 

@@ -55,6 +55,17 @@ Namespace Dados
             Int64 = dbInteger
             DateTime = dbDate
             [String] = dbText
+            ' Names used by 006_My (RepVendas).
+            tipBoolean = dbBoolean
+            tipDate = dbDate
+            tipDouble = dbDouble
+            tipMoney = dbDouble
+            tipNumeric = dbDouble
+            tipTime = dbDate
+            tipTimeStamp = dbDate
+            dbBinary = dbObject
+            dbDATETIME = dbDate
+            dbNUMERIC = dbDouble
         End Enum
 
         Protected iFieldCount As Short = 0
