@@ -1884,26 +1884,6 @@ Partial Public Class ItemDetailForm
     End Function
 End Class
 
-' --- ChartBuilder (no class in the sources; the report screens use it)
-Partial Public Class ChartBuilder
-    Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ChartBuilder.Initialize: no class not in the build yet")
-    End Function
-    Public Function SetupChart(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ChartBuilder.SetupChart: no class not in the build yet")
-    End Function
-    Public Function BeginChart(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ChartBuilder.BeginChart: no class not in the build yet")
-    End Function
-    Public Function AddSeries(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ChartBuilder.AddSeries: no class not in the build yet")
-    End Function
-    Public Function pqd(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ChartBuilder.pqd: no class not in the build yet")
-    End Function
-End Class
-
 ' --- ReportExporter (group 5)
 Public Class ReportExporter
     Public Sub AddProgressChanged(ByVal handler As Action(Of Integer, String))

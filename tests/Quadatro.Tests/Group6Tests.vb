@@ -241,6 +241,28 @@ Public Class Group6Tests
     End Sub
 
     ''' <summary>
+    ''' The chart window of the report screens (ChartBuilder, written from its callers): a chart is
+    ''' begun and a series of (caption, value) pairs added as ReportFilterForm4 does; the chart
+    ''' control holds the title, the text and the points.
+    ''' </summary>
+    <Fact>
+    Public Sub ChartBuilder_MontaOGrafico()
+        Dim grafico As New ChartBuilder()
+        grafico.Initialize(True)
+        grafico.SetupChart(NORRARA.Visual.Chart.enChartType.Linha, "Vendas", True, "01/01/2026 a 31/01/2026")
+        Dim pontos As New List(Of KeyValuePair(Of String, Double)) From {
+            New KeyValuePair(Of String, Double)("jan", 10.5), New KeyValuePair(Of String, Double)("fev", 20)}
+        grafico.AddSeries(pontos, System.Drawing.KnownColor.Blue, "ACME", 2)
+        Dim controle As NORRARA.Visual.WinForms.Chart.Chart = Membro(Of NORRARA.Visual.WinForms.Chart.Chart)(grafico, "ChartView")
+        Assert.Equal("Vendas", grafico.Text)
+        Assert.Equal("Vendas", controle.Series.ChartTitle)
+        Assert.Equal(1, controle.Series.Count)
+        Assert.Equal(2, controle.Series(0).Count)
+        Assert.Equal(20.0, controle.Series(0)(1).Value)
+        grafico.Dispose()
+    End Sub
+
+    ''' <summary>
     ''' Open every report, query and print screen of the group from the program's dispatch
     ''' (OpenScreenByCode with the code the main window's list gives it): the screen is shown (a modal
     ''' one is closed as it shows), or the dispatch says why not in a box (a licence option the
