@@ -1530,6 +1530,18 @@ Public NotInheritable Class Formatacao
         ' Formats 004 names (group 7) that match none above: values of their own (Formata_Data gives them its default).
         DataHora = 7
         Vetorial = 8
+        ' Names 004 uses (group 6): month/year.
+        dsdt = Brasil
+        MesAno = MonthYear
     End Enum
+
+    ''' <summary>Names 004 uses (group 6): the date of a field as text, plain or in a given format.</summary>
+    Public Shared Function FormataData(ByVal Texto As Object) As String
+        Return Formata_Data(CStr(Texto))
+    End Function
+
+    Public Shared Function DataPorExtenso(ByVal Texto As Object, Optional ByVal Tipo As FormatoDatas = FormatoDatas.DataLonga) As String
+        Return Formata_Data(CStr(Texto), Tipo)
+    End Function
 
 End Class

@@ -686,4 +686,24 @@ Public NotInheritable Class Numeros
         }.ToArray
     End Function
 
+    ''' <summary>
+    ''' Names 004 uses (group 6) for the number held in a field's value: they hand on to Valor.
+    ''' </summary>
+    Public Shared Function ValorSngDouble(ByVal Numero As Object) As Double
+        Return Valor(Numero)
+    End Function
+
+    Public Shared Function ExtrairNumero(ByVal Numero As Object) As Double
+        Return Valor(Numero)
+    End Function
+
+    Public Shared Function Arredonda(ByVal Numero As Object) As Double
+        Return Valor(Numero)
+    End Function
+
+    ''' <summary>Name 004 uses (group 6): the number held in a field's value, as text.</summary>
+    Public Overloads Shared Function ToString(ByVal Numero As Object) As String
+        Return CStr(Valor(Numero))
+    End Function
+
 End Class

@@ -273,8 +273,8 @@ trata_erro:
                 ' form or the selection form. The two forms read different columns.
                 If UCase(Microsoft.VisualBasic.Left(Me.ResultsGrid.TextMatrix(Me.ResultsGrid.Row, 0), 3)) = StringResources.GetCachedString(1276206992) Then
                     If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.SearchForm4, False, False, True, True, StringResources.GetCachedString(1276646610), DialogMode.Nenhum, DialogResult.None) = True Then
-                        AppHost.AppSession.SearchForm4.get_SearchKeyTextBox.Text = Me.ResultsGrid.TextMatrix(Me.ResultsGrid.Row, 4)
-                        AppHost.AppSession.SearchForm4.get_ValueTextBox.Text = Me.ResultsGrid.TextMatrix(Me.ResultsGrid.Row, 5)
+                        AppHost.AppSession.SearchForm4.SearchKeyTextBox.Text = Me.ResultsGrid.TextMatrix(Me.ResultsGrid.Row, 4)
+                        AppHost.AppSession.SearchForm4.ValueTextBox.Text = Me.ResultsGrid.TextMatrix(Me.ResultsGrid.Row, 5)
                         AppHost.AppSession.SearchForm4.LoadRecord()
                     End If
                 Else

@@ -59,7 +59,7 @@ Partial Public NotInheritable Class CarReportForm
         ' appended.
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        Dim orderColumns As String = FormStateHelpers.JoinCheckedItemNames(ConfirmButton, False, String.Empty)
+        Dim orderColumns As String = FormStateHelpers.JoinCheckedItemNames(InvoicesListView, False, String.Empty)
         ' The separator is added only when at least one column is checked, so an empty selection
         ' leaves just the fixed leading order.
         orderColumns = StringResources.GetCachedString(1276182296) & If(orderColumns <> String.Empty, StringResources.GetCachedString(1276644857), String.Empty) & orderColumns
@@ -108,7 +108,7 @@ Erro:
         'Montando uma nova cláusula WHERE
         baseCriteria = AppSession.GetDatabase().MontaCriteriosSql(baseCriteria, True)
 
-        Dim orderColumns As String = FormStateHelpers.JoinCheckedItemNames(ConfirmButton, False, String.Empty)
+        Dim orderColumns As String = FormStateHelpers.JoinCheckedItemNames(InvoicesListView, False, String.Empty)
         orderColumns = StringResources.GetCachedString(1276182296) & If(orderColumns <> String.Empty, StringResources.GetCachedString(1276644857), String.Empty) & orderColumns
         'Montando a coluna de totalização de datas
         monthColumns = String.Empty
@@ -192,7 +192,7 @@ Erro:
         'Montando cláusula WHERE
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        orderColumns = FormStateHelpers.JoinCheckedItemNames(ConfirmButton, True, String.Empty)
+        orderColumns = FormStateHelpers.JoinCheckedItemNames(InvoicesListView, True, String.Empty)
         sql = StringResources.GetCachedString(1276244186) & criteria
 
         If AppSession.GetDatabase().TBExecutaSql(sql, totalRs, String.Empty, True, String.Empty, False) > 0 Then
@@ -228,7 +228,7 @@ Erro:
             monthTotals(i) = monthQty
         Next
 
-        title = StringResources.GetCachedString(1276174529) & Formatacao.Formata_Data(endDate, 3) & StringResources.GetCachedString(1276868679) & Formatacao.Formata_Data(startDate, 3) & StringResources.GetCachedString(1276837057)
+        title = StringResources.GetCachedString(1276174529) & Formatacao.Formata_Data(endDate, CType(3, Formatacao.FormatoDatas)) & StringResources.GetCachedString(1276868679) & Formatacao.Formata_Data(startDate, CType(3, Formatacao.FormatoDatas)) & StringResources.GetCachedString(1276837057)
         ' Each record prints one item line plus one row per three months, i.e. 1 +
         ' ceil((monthCount + 1) / 3) lines. For 13 months: Fix(13 / 3) + 1 = 5, and 13 Mod 3 = 1
         ' adds one, giving 6.

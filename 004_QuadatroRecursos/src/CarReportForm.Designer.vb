@@ -481,6 +481,20 @@ Partial Public NotInheritable Class CarReportForm
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
+        ' Handlers of the code pieces that nothing else wires.
+        AddHandler Me.SearchButton.Click, AddressOf Me.RunWithoutPrompt
+        AddHandler Me.ViewButton.Click, AddressOf Me.RunWithPrompt
+        AddHandler Me.PeriodComboBox.SelectedIndexChanged, AddressOf Me.PopulateQueryItems
+        AddHandler Me.ConfirmButton.Click, AddressOf Me.ApplyButtonText
+        AddHandler Me.NameTextBox.TextChanged, AddressOf Me.UpdateDescriptionFromCode
+        AddHandler Me.ThirdQuickSearchButton.Click, AddressOf Me.OpenLookup
+        AddHandler Me.ExportLink.LinkClicked, AddressOf Me.OnCodeLinkClicked
+        AddHandler Me.FilterTextBox.TextChanged, AddressOf Me.UpdateNameFromCode
+        AddHandler Me.SecondQuickSearchButton.Click, AddressOf Me.EditTextField
+        AddHandler Me.InvertLink.LinkClicked, AddressOf Me.OnLookupLinkClicked
+        AddHandler Me.SearchTextBox.TextChanged, AddressOf Me.LookupDescriptionOnChange
+        AddHandler Me.QuickSearchButton.Click, AddressOf Me.PickTextBoxValue
+        AddHandler Me.HelpLink.LinkClicked, AddressOf Me.OnLinkLabelClicked
     End Sub
 
     Friend WithEvents ConfirmButton As System.Windows.Forms.Button
@@ -521,5 +535,39 @@ Partial Public NotInheritable Class CarReportForm
     Friend WithEvents CodeLabel As System.Windows.Forms.Label
     Friend WithEvents NameLabel As System.Windows.Forms.Label
     Friend WithEvents ValueLabel As System.Windows.Forms.Label
+
+    ' The pieces name the designer's controls differently: the column list every report type fills
+    ' and reads back (ReportsListView, ItemsListView, FilterListView) is InvoicesListView, the only
+    ' list view InitializeComponent builds; the type-1 option (ExtraOptionsPanel, DetailCheckBox) is
+    ' ExemptionCheckBox, the only check box it builds.
+    Friend ReadOnly Property ReportsListView As NORRARA.Visual.ListView
+        Get
+            Return Me.InvoicesListView
+        End Get
+    End Property
+
+    Friend ReadOnly Property ItemsListView As NORRARA.Visual.ListView
+        Get
+            Return Me.InvoicesListView
+        End Get
+    End Property
+
+    Friend ReadOnly Property FilterListView As NORRARA.Visual.ListView
+        Get
+            Return Me.InvoicesListView
+        End Get
+    End Property
+
+    Friend ReadOnly Property ExtraOptionsPanel As NORRARA.Visual.CheckBox
+        Get
+            Return Me.ExemptionCheckBox
+        End Get
+    End Property
+
+    Friend ReadOnly Property DetailCheckBox As NORRARA.Visual.CheckBox
+        Get
+            Return Me.ExemptionCheckBox
+        End Get
+    End Property
 
 End Class

@@ -14,22 +14,6 @@ Partial Public Class BatchProcessForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- CalendarReportForm (group 6)
-Partial Public Class CalendarReportForm
-    Inherits System.Windows.Forms.Form
-    Public Function ListViewRadio(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CalendarReportForm.ListViewRadio: group 6 not in the build yet")
-    End Function
-    Public Function OnSearchClick(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CalendarReportForm.OnSearchClick: group 6 not in the build yet")
-    End Function
-End Class
-
-' --- CarReportForm (group 6)
-Partial Public Class CarReportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ConsultaColecaoForm (group 8)
 Partial Public Class ConsultaColecaoForm
     Inherits System.Windows.Forms.Form
@@ -100,11 +84,6 @@ Partial Public Class DataImportForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- DataQueryForm (group 6)
-Partial Public Class DataQueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- DocumentLinkForm (group 8)
 Partial Public Class DocumentLinkForm
     Inherits System.Windows.Forms.Form
@@ -138,19 +117,12 @@ Partial Public Class DriverListForm
     End Function
 End Class
 
-' --- ExportForm (group 6)
-Partial Public Class ExportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ExportReportForm (group 6)
-Partial Public Class ExportReportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- FichaEditForm (no class in the sources)
 Partial Public Class FichaEditForm
     Inherits System.Windows.Forms.Form
+    Public Function FichaCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FichaEditForm.FichaCode: no class not in the build yet")
+    End Function
 End Class
 
 ' --- GridForm (group 8)
@@ -166,6 +138,12 @@ End Class
 ' --- ImportForm (group 8)
 Partial Public Class ImportForm
     Inherits System.Windows.Forms.Form
+    Public Function FilterBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ImportForm.FilterBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ImportForm.LoadRecord: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- InquiryForm (group 8)
@@ -209,161 +187,9 @@ Partial Public Class LookupForm5
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- PageQueryForm (group 6)
-Partial Public Class PageQueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- PesquisaForm (group 8)
 Partial Public Class PesquisaForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- PrintPreviewForm (group 6)
-Partial Public Class PrintPreviewForm
-    Inherits System.Windows.Forms.Form
-    Public Function AddPage(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.AddPage: group 6 not in the build yet")
-    End Function
-    Public Function ClearPages(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.ClearPages: group 6 not in the build yet")
-    End Function
-    Public Function ConfigureSource(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.ConfigureSource: group 6 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.Initialize: group 6 not in the build yet")
-    End Function
-    Public Function UpdateNavigation(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.UpdateNavigation: group 6 not in the build yet")
-    End Function
-    Public Function _pageCount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
-    End Function
-    Public Property CopyCount As Object
-        Get
-            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
-        End Set
-    End Property
-End Class
-
-' --- PrintQueryForm (group 6)
-Partial Public Class PrintQueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- PrintQueryForm2 (group 6)
-Partial Public Class PrintQueryForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- PrinterSettingsForm (group 6)
-Partial Public Class PrinterSettingsForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm (group 6)
-Partial Public Class QueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm10 (group 6)
-Partial Public Class QueryForm10
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm11 (group 6)
-Partial Public Class QueryForm11
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm12 (group 6)
-Partial Public Class QueryForm12
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm13 (group 6)
-Partial Public Class QueryForm13
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm14 (group 6)
-Partial Public Class QueryForm14
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm15 (group 6)
-Partial Public Class QueryForm15
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm16 (group 6)
-Partial Public Class QueryForm16
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm17 (group 6)
-Partial Public Class QueryForm17
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm18 (group 6)
-Partial Public Class QueryForm18
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm19 (group 6)
-Partial Public Class QueryForm19
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm2 (group 6)
-Partial Public Class QueryForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm20 (group 6)
-Partial Public Class QueryForm20
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm21 (group 6)
-Partial Public Class QueryForm21
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm22 (group 6)
-Partial Public Class QueryForm22
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm23 (group 6)
-Partial Public Class QueryForm23
-    Inherits System.Windows.Forms.Form
-    Public Function GetCustomerBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetCustomerBox: group 6 not in the build yet")
-    End Function
-    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetEndDatePicker: group 6 not in the build yet")
-    End Function
-    Public Function GetGroupCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetGroupCombo: group 6 not in the build yet")
-    End Function
-    Public Function GetPeriodCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetPeriodCombo: group 6 not in the build yet")
-    End Function
-    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetStartDatePicker: group 6 not in the build yet")
-    End Function
-    Public Function GetTypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetTypeCombo: group 6 not in the build yet")
-    End Function
-    Public Function RunSelectedReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.RunSelectedReport: group 6 not in the build yet")
-    End Function
 End Class
 
 ' --- QueryForm24 (no class in the sources)
@@ -378,61 +204,6 @@ End Class
 
 ' --- QueryForm26 (no class in the sources)
 Partial Public Class QueryForm26
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm3 (group 6)
-Partial Public Class QueryForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm4 (group 6)
-Partial Public Class QueryForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm5 (group 6)
-Partial Public Class QueryForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm6 (group 6)
-Partial Public Class QueryForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm7 (group 6)
-Partial Public Class QueryForm7
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm9 (group 6)
-Partial Public Class QueryForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryListForm (group 6)
-Partial Public Class QueryListForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryListForm2 (group 6)
-Partial Public Class QueryListForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryListForm3 (group 6)
-Partial Public Class QueryListForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryPreviewForm (group 6)
-Partial Public Class QueryPreviewForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryPrintForm (group 6)
-Partial Public Class QueryPrintForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -491,10 +262,10 @@ Partial Public Class RecordEditForm2
             Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
         End Set
     End Property
-Public Function GetNewButton(ParamArray args() As Object) As Object
+    Public Function GetNewButton(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm2.GetNewButton: group 7 not in the build yet")
     End Function
-Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
+    Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm2.ItemCodeTextBox: group 7 not in the build yet")
     End Function
 End Class
@@ -519,14 +290,46 @@ Partial Public Class RecordEditForm3
     Public Function ReferenceBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.ReferenceBox: left out of the build (group 7)")
     End Function
-Public Function QuantityBox(ParamArray args() As Object) As Object
+    Public Function QuantityBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.QuantityBox: group 7 not in the build yet")
     End Function
-Public Function SetLoading(ParamArray args() As Object) As Object
+    Public Function SetLoading(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.SetLoading: group 7 not in the build yet")
     End Function
-Public Function GetQuantityBox(ParamArray args() As Object) As Object
+    Public Function GetQuantityBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.GetQuantityBox: group 7 not in the build yet")
+    End Function
+    Public Function AddGridRow(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.AddGridRow: group 7 not in the build yet")
+    End Function
+    Public Function GetRecordGrid(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetRecordGrid: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.Initialize: group 7 not in the build yet")
+    End Function
+    Public Property IsPreviewOn As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function SaveItem(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SaveItem: group 7 not in the build yet")
+    End Function
+    Public Function SaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SaveRecord: group 7 not in the build yet")
+    End Function
+    Public Function TableNameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.TableNameBox: group 7 not in the build yet")
+    End Function
+    Public Function __nab73f14bbae8a94564ed70ab(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.__nab73f14bbae8a94564ed70ab: group 7 not in the build yet")
+    End Function
+    Public Function __ncec3870dee350148b12dbf69(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.__ncec3870dee350148b12dbf69: group 7 not in the build yet")
     End Function
 End Class
 
@@ -539,7 +342,7 @@ Partial Public Class RecordEditForm4
     Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm4.LoadRecord: left out of the build (group 7)")
     End Function
-Public Function CodeBox(ParamArray args() As Object) As Object
+    Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm4.CodeBox: group 7 not in the build yet")
     End Function
 End Class
@@ -594,25 +397,59 @@ Partial Public Class RecordEditorForm5
     Public Function CustomerCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: left out of the build (group 7)")
     End Function
-Public Function SearchCodeBox(ParamArray args() As Object) As Object
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.SearchCodeBox: group 7 not in the build yet")
     End Function
-Public Function TelefoneProdutor(ParamArray args() As Object) As Object
+    Public Function TelefoneProdutor(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
     End Function
-Public Function GetNewButton(ParamArray args() As Object) As Object
+    Public Function GetNewButton(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.GetNewButton: group 7 not in the build yet")
     End Function
-Public Function MainTabControl(ParamArray args() As Object) As Object
+    Public Function MainTabControl(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
     End Function
-Public Function ReferenceTextBox(ParamArray args() As Object) As Object
+    Public Function ReferenceTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.ReferenceTextBox: group 7 not in the build yet")
     End Function
+    Public Function CustomerBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CustomerBox: group 7 not in the build yet")
+    End Function
+    Public Function IdTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.IdTextBox: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function PartnerCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.PartnerCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function RecordCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.RecordCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function __ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
+    End Function
+    Public Function txtCodEmpresa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.txtCodEmpresa: group 7 not in the build yet")
+    End Function
+    Public Function txtCodigo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.txtCodigo: group 7 not in the build yet")
+    End Function
 End Class
+
 ' --- RecordForm (group 8)
 Partial Public Class RecordForm
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm.GetCodeBox: group 8 not in the build yet")
+    End Function
+    Public Function __n17d1e07e5575dab0dda6fe18(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm.__n17d1e07e5575dab0dda6fe18: group 8 not in the build yet")
+    End Function
+    Public Function fldCodigoRel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm.fldCodigoRel: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm10 (group 8)
@@ -630,6 +467,18 @@ Partial Public Class RecordForm10
     Public Function SearchTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm10.SearchTextBox: group 8 not in the build yet")
     End Function
+    Public Function InitialPartnerBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.InitialPartnerBox: group 8 not in the build yet")
+    End Function
+    Public Function ProcessCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.ProcessCodeBox: group 8 not in the build yet")
+    End Function
+    Public Function SeriesBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.SeriesBox: group 8 not in the build yet")
+    End Function
+    Public Function SeriesNameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.SeriesNameBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm11 (group 8)
@@ -637,6 +486,12 @@ Partial Public Class RecordForm11
     Inherits System.Windows.Forms.Form
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm11.CodeTextBox: group 8 not in the build yet")
+    End Function
+    Public Function ProductBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm11.ProductBox: group 8 not in the build yet")
+    End Function
+    Public Function txtCodEmpresa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm11.txtCodEmpresa: group 8 not in the build yet")
     End Function
 End Class
 
@@ -682,6 +537,9 @@ End Class
 ' --- RecordForm3 (group 8)
 Partial Public Class RecordForm3
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm3.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm4 (group 8)
@@ -704,6 +562,9 @@ End Class
 ' --- RecordForm5 (group 8)
 Partial Public Class RecordForm5
     Inherits System.Windows.Forms.Form
+    Public Function CodeText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm5.CodeText: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm6 (group 8)
@@ -770,6 +631,18 @@ Partial Public Class RecordForm6
     Public Function VerificaBase(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.VerificaBase: group 8 not in the build yet")
     End Function
+    Public Function GetExpiryDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetExpiryDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetLockButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetLockButton: group 8 not in the build yet")
+    End Function
+    Public Function __nea2edfd006e24fca43b50fd0(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.__nea2edfd006e24fca43b50fd0: group 8 not in the build yet")
+    End Function
+    Public Function fzy(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.fzy: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm7 (group 8)
@@ -820,6 +693,9 @@ End Class
 ' --- RecordMaintenanceForm (group 8)
 Partial Public Class RecordMaintenanceForm
     Inherits System.Windows.Forms.Form
+    Public Function txtCodigo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm.txtCodigo: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm2 (group 8)
@@ -870,16 +746,28 @@ End Class
 ' --- RecordMaintenanceForm5 (group 8)
 Partial Public Class RecordMaintenanceForm5
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm5.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm6 (group 8)
 Partial Public Class RecordMaintenanceForm6
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm6.GetCodeTextBox: group 8 not in the build yet")
+    End Function
+    Public Function __n7824207d710dc84bdedf64be(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm6.__n7824207d710dc84bdedf64be: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm7 (group 8)
 Partial Public Class RecordMaintenanceForm7
     Inherits System.Windows.Forms.Form
+    Public Function vTextBoxCodigo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm7.vTextBoxCodigo: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm8 (group 8)
@@ -916,47 +804,6 @@ End Class
 
 ' --- ReportEngine (group 5)
 Partial Public Class ReportEngine
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm (group 6)
-Partial Public Class ReportFilterForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm2 (group 6)
-Partial Public Class ReportFilterForm2
-    Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFilterForm2.Initialize: group 6 not in the build yet")
-    End Function
-    Public Function TypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFilterForm2.TypeCombo: group 6 not in the build yet")
-    End Function
-End Class
-
-' --- ReportFilterForm3 (group 6)
-Partial Public Class ReportFilterForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm4 (group 6)
-Partial Public Class ReportFilterForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm5 (group 6)
-Partial Public Class ReportFilterForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm6 (group 6)
-Partial Public Class ReportFilterForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm7 (group 6)
-Partial Public Class ReportFilterForm7
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1099,65 +946,6 @@ Partial Public Class ReportGridForm2
     End Function
 End Class
 
-' --- ReportQueryForm (group 6)
-Partial Public Class ReportQueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportQueryForm2 (group 6)
-Partial Public Class ReportQueryForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportQueryForm3 (group 6)
-Partial Public Class ReportQueryForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportQueryForm4 (group 6)
-Partial Public Class ReportQueryForm4
-    Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportQueryForm4.Initialize: group 6 not in the build yet")
-    End Function
-    Public Function RefreshQuery(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportQueryForm4.RefreshQuery: group 6 not in the build yet")
-    End Function
-    Public Function ReportTypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportQueryForm4.ReportTypeCombo: group 6 not in the build yet")
-    End Function
-End Class
-
-' --- ReportQueryForm5 (group 6)
-Partial Public Class ReportQueryForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm (group 6)
-Partial Public Class ReportSearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm2 (group 6)
-Partial Public Class ReportSearchForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm3 (group 6)
-Partial Public Class ReportSearchForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm5 (group 6)
-Partial Public Class ReportSearchForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm6 (group 6)
-Partial Public Class ReportSearchForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- SearchDialog (group 8)
 Partial Public Class SearchDialog
     Inherits System.Windows.Forms.Form
@@ -1198,11 +986,6 @@ End Class
 
 ' --- SearchForm5 (group 8)
 Partial Public Class SearchForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SearchReportForm (group 6)
-Partial Public Class SearchReportForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1300,6 +1083,63 @@ Partial Friend Module ReportHelper
     Public Function SelectTextPrinter(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
     End Function
+    Public Function BuildFooterDelimiter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildFooterDelimiter: group 5 not in the build yet")
+    End Function
+    Public Function CalculateAvailableLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.CalculateAvailableLines: group 5 not in the build yet")
+    End Function
+    Public Function DefaultPrecision(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.DefaultPrecision: group 5 not in the build yet")
+    End Function
+    Public Function ExportRecordsetExcel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.ExportRecordsetExcel: group 5 not in the build yet")
+    End Function
+    Public Function ExportRecordsetPdf(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.ExportRecordsetPdf: group 5 not in the build yet")
+    End Function
+    Public Function GetLineWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetLineWidth: group 5 not in the build yet")
+    End Function
+    Public Function IsCondensedMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsCondensedMode: group 5 not in the build yet")
+    End Function
+    Public Function IsTextPrintEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsTextPrintEnabled: group 5 not in the build yet")
+    End Function
+    Public Function IsTextPrinterSelected(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsTextPrinterSelected: group 5 not in the build yet")
+    End Function
+    Public Function PrintRecordsetAsHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.PrintRecordsetAsHtml: group 5 not in the build yet")
+    End Function
+    Public Function PrintRecordsetAsText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.PrintRecordsetAsText: group 5 not in the build yet")
+    End Function
+    Public Function SaveCompactPrint(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveCompactPrint: group 5 not in the build yet")
+    End Function
+    Public Function SaveCondensedMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveCondensedMode: group 5 not in the build yet")
+    End Function
+    Public Function SaveLeftMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveLeftMargin: group 5 not in the build yet")
+    End Function
+    Public Function SaveLineWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveLineWidth: group 5 not in the build yet")
+    End Function
+    Public Function SavePageLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SavePageLines: group 5 not in the build yet")
+    End Function
+    Public Function SavePrinterModel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SavePrinterModel: group 5 not in the build yet")
+    End Function
+    Public Function SaveRightMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveRightMargin: group 5 not in the build yet")
+    End Function
+    Public Function SaveTextPrintDefault(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveTextPrintDefault: group 5 not in the build yet")
+    End Function
 End Module
 
 ' --- ReportBuilder2 (group 5)
@@ -1357,7 +1197,6 @@ Partial Public NotInheritable Class ReportBuilder2
         Throw New NotSupportedException("ReportBuilder2.edh: group 5 not in the build yet")
     End Function
 End Class
-
 
 ' --- ReportData (group 5)
 Partial Public Structure ReportData
@@ -1506,6 +1345,7 @@ Partial Public Class CteEventClient
         Throw New NotSupportedException("CteEventClient.SendCteEvent: left out of the build (group 2)")
     End Function
 End Class
+
 ' --- AccessKeyBuilder (group 2)
 Partial Public NotInheritable Class AccessKeyBuilder
     Inherits DataAccessBase
@@ -1673,6 +1513,12 @@ Public NotInheritable Class ReportFileWriter2
     Public Function IsValidFile(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
     End Function
+    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5 not in the build yet")
+    End Function
+    Public Function PrintDocuments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
+    End Function
 End Class
 
 ' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
@@ -1762,6 +1608,7 @@ Partial Public Class DayCalendar
         Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
     End Function
 End Class
+
 ' --- ListaConsulta (no class in the sources)
 Partial Public Class ListaConsulta
     Inherits System.Windows.Forms.Form
@@ -1798,3 +1645,176 @@ Partial Public Class DailySummaryForm
     End Function
 End Class
 
+' --- DocumentMailForm (group 8)
+Partial Public Class DocumentMailForm
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentMailForm.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function AssignRecipient(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentMailForm.AssignRecipient: group 8 not in the build yet")
+    End Function
+    Public Function AddRecipient(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentMailForm.AddRecipient: group 8 not in the build yet")
+    End Function
+    Public Property Subject As Object
+        Get
+            Throw New NotSupportedException("DocumentMailForm.Subject: group 8 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentMailForm.Subject: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Property SenderAddress As Object
+        Get
+            Throw New NotSupportedException("DocumentMailForm.SenderAddress: group 8 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentMailForm.SenderAddress: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Property RecipientList As Object
+        Get
+            Throw New NotSupportedException("DocumentMailForm.RecipientList: group 8 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentMailForm.RecipientList: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Property UseSmtp As Object
+        Get
+            Throw New NotSupportedException("DocumentMailForm.UseSmtp: group 8 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentMailForm.UseSmtp: group 8 not in the build yet")
+        End Set
+    End Property
+End Class
+
+' --- ItemDetailForm (no class in the sources; ReportSearchForm uses it)
+Partial Public Class ItemDetailForm
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemDetailForm.Initialize: no class not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemDetailForm.CodeBox: no class not in the build yet")
+    End Function
+    Public Function NumberBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemDetailForm.NumberBox: no class not in the build yet")
+    End Function
+    Public Function LoadData(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemDetailForm.LoadData: no class not in the build yet")
+    End Function
+End Class
+
+' --- ReportExporter (group 5)
+Public Class ReportExporter
+    Public Sub AddProgressChanged(ByVal handler As Action(Of Integer, String))
+        Throw New NotSupportedException("ReportExporter.AddProgressChanged: group 5 not in the build yet")
+    End Sub
+    Public Sub AddMessage(ByVal handler As Action(Of String))
+        Throw New NotSupportedException("ReportExporter.AddMessage: group 5 not in the build yet")
+    End Sub
+    Public Sub AddCompleted(ByVal handler As Action)
+        Throw New NotSupportedException("ReportExporter.AddCompleted: group 5 not in the build yet")
+    End Sub
+    Public Sub AddCountChanged(ByVal handler As Action(Of Integer))
+        Throw New NotSupportedException("ReportExporter.AddCountChanged: group 5 not in the build yet")
+    End Sub
+    Public Sub AddStarted(ByVal handler As Action)
+        Throw New NotSupportedException("ReportExporter.AddStarted: group 5 not in the build yet")
+    End Sub
+    Public Sub AddStopped(ByVal handler As Action)
+        Throw New NotSupportedException("ReportExporter.AddStopped: group 5 not in the build yet")
+    End Sub
+    Public Function ExportCsv(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportCsv: group 5 not in the build yet")
+    End Function
+    Public Function ExportWorkbook(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportWorkbook: group 5 not in the build yet")
+    End Function
+    Public Function ExportTextFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportTextFile: group 5 not in the build yet")
+    End Function
+    Public Function ExportXml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportXml: group 5 not in the build yet")
+    End Function
+    Public Function ExportDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportDocument: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- FiscalTextExporter (group 2; left out of the build by group 2)
+Public Class FiscalTextExporter
+    ' The layouts ReportFilterForm6 names (the file's own enum names lfLayout40/50/60).
+    Public Enum ExportLayout
+        Standard = 0
+        Grouped = 1
+        Detailed = 2
+    End Enum
+End Class
+
+' --- Names that group 6's screens call on group 7's forms and that those forms declare under no name known yet (both groups are in; the join is open)
+Partial Public Class CustomerForm2
+    Public Function CustomerCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CustomerCodeBox: not joined to a control of the form yet")
+    End Function
+    Public Function CustomerCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CustomerCodeTextBox: not joined to a control of the form yet")
+    End Function
+    Public Function IdTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.IdTextBox: not joined to a control of the form yet")
+    End Function
+    Public Function NameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.NameBox: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class RecordEditForm14
+    Public Function CodeText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm14.CodeText: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class RecordEditForm7
+    Public Function RegistroATUAL(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.RegistroATUAL: not joined to a control of the form yet")
+    End Function
+    Public Function __n7038e54ee5d47378e49faac5(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.__n7038e54ee5d47378e49faac5: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class RecordEditForm8
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.CodeBox: not joined to a control of the form yet")
+    End Function
+    Public Function __n1468e43124befd82f1a15d69(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.__n1468e43124befd82f1a15d69: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class RecordEditorForm
+    Public Function GetCodigoTipoBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm.GetCodigoTipoBox: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class RecordEditorForm3
+    Public Function SupplierCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm3.SupplierCodeTextBox: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class RecordEditorForm7
+    Public Function txtPermutaID(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm7.txtPermutaID: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class TimeEntryForm
+    Public Function ReferenceCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("TimeEntryForm.ReferenceCodeBox: not joined to a control of the form yet")
+    End Function
+End Class
