@@ -920,11 +920,6 @@ Partial Public Class RegistryForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportEngine (group 5)
-Partial Public Class ReportEngine
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportFilterForm (group 6)
 Partial Public Class ReportFilterForm
     Inherits System.Windows.Forms.Form
@@ -966,112 +961,13 @@ Partial Public Class ReportFilterForm7
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportForm (group 5)
-Partial Public Class ReportForm
-    Inherits System.Windows.Forms.Form
-    Public Function Prc_Carrega_Dados_Arquivo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.Prc_Carrega_Dados_Arquivo: group 5 not in the build yet")
-    End Function
-    Public Function cboOrdenado(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("ReportForm.cboOrdenado: group 5 not in the build yet")
-    End Function
-    Public Function cboPesquisar(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.cboPesquisar: group 5 not in the build yet")
-    End Function
-    Public Function txtPesquisa(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.txtPesquisa: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportForm2 (group 5)
-Partial Public Class ReportForm2
-    Inherits System.Windows.Forms.Form
-    Public Function CaseSensitiveCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.CaseSensitiveCheckBox: group 5 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.Initialize: group 5 not in the build yet")
-    End Function
-    Public Function RefreshView(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.RefreshView: group 5 not in the build yet")
-    End Function
-    Public Function ReportCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.ReportCombo: group 5 not in the build yet")
-    End Function
-    Public Function SortOrderCombo(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("ReportForm2.SortOrderCombo: group 5 not in the build yet")
-    End Function
-    Public Function StartDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.StartDatePicker: group 5 not in the build yet")
-    End Function
-    Public Function StatusCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.StatusCombo: group 5 not in the build yet")
-    End Function
-    Public Function dtpPeriodoFinal(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.dtpPeriodoFinal: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportForm3 (group 5)
-Partial Public Class ReportForm3
-    Inherits System.Windows.Forms.Form
-    Public Function GetCategoryComboBox(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("ReportForm3.GetCategoryComboBox: group 5 not in the build yet")
-    End Function
-    Public Function RefreshLayout(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.RefreshLayout: group 5 not in the build yet")
-    End Function
-    Public Function ResetFilters(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.ResetFilters: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportForm4 (group 5)
-Partial Public Class ReportForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportForm5 (no class in the sources)
 Partial Public Class ReportForm5
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportForm6 (group 5)
-Partial Public Class ReportForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportForm7 (group 5)
-Partial Public Class ReportForm7
-    Inherits System.Windows.Forms.Form
-    Public Function GetReportTypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm7.GetReportTypeCombo: group 5 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm7.Initialize: group 5 not in the build yet")
-    End Function
-    Public Function RunReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm7.RunReport: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportForm8 (group 5)
-Partial Public Class ReportForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportForm9 (no class in the sources)
 Partial Public Class ReportForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportGridForm (group 5)
-Partial Public Class ReportGridForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportGridForm2 (group 5)
-Partial Public Class ReportGridForm2
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1293,71 +1189,6 @@ Partial Public NotInheritable Class PriceRecalculator
         Throw New NotSupportedException("PriceRecalculator.RecalculateAllGroups: group 4 not in the build yet")
     End Function
 End Class
-
-' --- ReportHelper (group 5)
-Partial Friend Module ReportHelper
-    Public Function BuildPaddedQuantityText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildPaddedQuantityText: group 5 not in the build yet")
-    End Function
-    Public Function BuildPaddedUnitText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildPaddedUnitText: group 5 not in the build yet")
-    End Function
-    Public Function FinishPrintOutput(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FinishPrintOutput: group 5 not in the build yet")
-    End Function
-    Public Function FormatUnitCell(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatUnitCell: group 5 not in the build yet")
-    End Function
-    Public Function HasTextPrinterInstalled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.HasTextPrinterInstalled: group 5 not in the build yet")
-    End Function
-    Public Function ShowPrintOptions(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.ShowPrintOptions: group 5 not in the build yet")
-    End Function
-    Public Function ShowPrintPreview(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.ShowPrintPreview: group 5 not in the build yet")
-    End Function
-    Public Function ShowPrinterSetup(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.ShowPrinterSetup: group 5 not in the build yet")
-    End Function
-    Public Function FormatTwoDecimals(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatTwoDecimals: group 5 not in the build yet")
-    End Function
-    Public Function FormatTwoDecimalsMasked(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatTwoDecimalsMasked: group 5 not in the build yet")
-    End Function
-    Public Function FormatFourDecimalsMasked(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatFourDecimalsMasked: group 5 not in the build yet")
-    End Function
-    Public Function FormatQuantityCell(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
-    End Function
-End Module
-
-' --- ReportBuilder2 (group 5)
-Partial Public NotInheritable Class ReportBuilder2
-    Inherits System.Windows.Forms.Form
-    Public Function BuildHtmlReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5 not in the build yet")
-    End Function
-    Public Function CreatePdfReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
-    End Function
-End Class
-
-
-' --- ReportData (group 5)
-Partial Public Structure ReportData
-    Public Title As String
-    Public Reference As String
-    Public Notes As String
-    Public Amount As Double
-    Public Entries() As ShippingRate
-    Public Groups() As ReleaseInfo
-    Public Function FlattenRows(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportData.FlattenRows: group 5 not in the build yet")
-    End Function
-End Structure
 
 ' --- AccessChecker2 (no class in the sources; named by groups 2, 3, 4, 6, 7 and 8: the fiscal
 ' document store - loads/saves documents, company info, imports). Members fail until it is written.
