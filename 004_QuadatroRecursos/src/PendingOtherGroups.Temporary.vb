@@ -1367,3 +1367,42 @@ Partial Public Class CteEventClient
         Throw New NotSupportedException("CteEventClient.SendCteEvent: left out of the build (group 2)")
     End Function
 End Class
+
+' --- BankInfo, IndexSpec, FieldKind, ErrorSource (group 3; same members as group 3's SharedEnums.Group3.vb):
+' ReportFileWriter2 (group 5, the CNAB 240 writer/reader) names them.
+Public Enum BankInfo
+    [None] = 0
+End Enum
+Public Enum IndexSpec
+    [None] = 0
+End Enum
+Public Enum FieldKind
+    [None] = 0
+End Enum
+Public Enum ErrorSource
+    EntryRejected
+    ChangeRejected
+    InstructionRejected
+    EntradaRejeitada
+    AlteracaoRejeitada
+    InstrucaoRejeitada
+    Liquidacao
+    LiquidacaoCartorio
+    LiquidacaoAposBaixa
+    Baixa
+    DebitoTarifas
+End Enum
+
+' --- DataAccessBase (group 3: left out by group 1, comes in with the bank slips). ReportBuilder2
+' (group 5) passes one along to the label printer.
+Partial Public MustInherit Class DataAccessBase
+End Class
+
+' --- PriceSnapshot (group 3). ReportData.FlattenRows (group 5) returns them.
+Partial Public Structure PriceSnapshot
+    Dim Timestamp As Date
+    Dim Symbol As String
+    Dim Currency As String
+    Dim Source As String
+    Dim Price As Double
+End Structure

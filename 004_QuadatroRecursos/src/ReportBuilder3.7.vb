@@ -5,14 +5,6 @@ Imports System.Net
 
 Partial NotInheritable Class ReportBuilder3
 
-	''' <summary>
-	''' Convert.ToString turns Nothing and DBNull into an empty string, and HtmlEncode escapes
-	''' markup characters, so database text cannot inject HTML into the receipt.
-	''' </summary>
-	Private Shared Function HtmlText(ByVal value As Object) As String
-		Return WebUtility.HtmlEncode(Convert.ToString(value))
-	End Function
-
 	Public Function BuildHtmlReport2(ByVal branchCode As String, ByVal orderId As Integer) As String
 		Dim orderData As Recordset = Nothing
 		Dim database As BaseDadosX = AppSession.GetDatabase()

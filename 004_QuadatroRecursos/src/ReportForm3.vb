@@ -39,69 +39,60 @@ Partial Public NotInheritable Class ReportForm3
     ''' Assigning a WithEvents field detaches any Handles handlers from the old control and attaches
     ''' them to the new one. Replacing these controls at run time keeps their handlers wired.
     ''' </summary>
-    Friend WithEvents _resultListView As NORRARA.Visual.ListView
+    Friend WithEvents resultListView As NORRARA.Visual.ListView
     ''' <summary>
     ''' HintToolTip is Public rather than Friend, so code outside this assembly can reach it.
     ''' </summary>
     Public HintToolTip As System.Windows.Forms.ToolTip
-    Friend WithEvents _codeSearchButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _codeTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _descriptionTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _startCodeTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _endCodeTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _descriptionSearchButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _branchComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _statusComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _typeComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _activeCheckBox As NORRARA.Visual.CheckBox
-    Friend WithEvents _productSearchButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _productCodeTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _clientSearchButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _clientCodeTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _supplierSearchButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _supplierTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _categoryComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _remarksTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _resultColumnHeader As System.Windows.Forms.ColumnHeader
-    Friend WithEvents _startDatePicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _endDatePicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _issueStartDatePicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _issueEndDatePicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _minValueTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _maxValueTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _noteTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _resultGrid As NORRARA.Visual.FlexGrid
-    Friend WithEvents _countLabel As System.Windows.Forms.Label
-    Friend WithEvents _viewButton As NORRARA.Visual.ButtonVisualizar
-    Friend WithEvents _searchButton As NORRARA.Visual.ButtonConsultar
-    Friend WithEvents _closeButton As NORRARA.Visual.ButtonFechar
-    Friend WithEvents _filterGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents _referenceTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _observationTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents _optionsCheckedListBox As System.Windows.Forms.CheckedListBox
-    Friend WithEvents _clearLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _startDateLabel As System.Windows.Forms.Label
-    Friend WithEvents _endDateLabel As System.Windows.Forms.Label
-    Friend WithEvents _selectAllLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _branchLabel As System.Windows.Forms.Label
-    Friend WithEvents _statusLabel As System.Windows.Forms.Label
-    Friend WithEvents _helpLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _exportLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _printLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _resetLinkLabel As NORRARA.Visual.LinkLabel
-    Friend WithEvents _typeLabel As System.Windows.Forms.Label
-    Friend WithEvents _categoryLabel As System.Windows.Forms.Label
-    Friend WithEvents _valueLabel As System.Windows.Forms.Label
-    Friend WithEvents _periodSearchButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents _filterGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents _fieldCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents _fieldLabel As System.Windows.Forms.Label
-    Friend WithEvents _datePanel As System.Windows.Forms.Panel
-    Friend WithEvents _operatorCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents _fromDatePicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _endDatePicker2 As System.Windows.Forms.DateTimePicker
-    Friend WithEvents _monthComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents _printMode As NORRARA.Visual.ModosImpressao
+    Friend WithEvents codeSearchButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents codeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents descriptionTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents startCodeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents endCodeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents descriptionSearchButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents branchComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents statusComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents typeComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents activeCheckBox As NORRARA.Visual.CheckBox
+    Friend WithEvents productSearchButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents productCodeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents clientSearchButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents clientCodeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents supplierSearchButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents supplierTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents categoryComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents remarksTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents resultColumnHeader As System.Windows.Forms.ColumnHeader
+    Friend WithEvents startDatePicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents endDatePicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents issueStartDatePicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents issueEndDatePicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents minValueTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents maxValueTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents noteTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents resultGrid As NORRARA.Visual.FlexGrid
+    Friend WithEvents countLabel As System.Windows.Forms.Label
+    Friend WithEvents viewButton As NORRARA.Visual.ButtonVisualizar
+    Friend WithEvents searchButton As NORRARA.Visual.ButtonConsultar
+    Friend WithEvents closeButton As NORRARA.Visual.ButtonFechar
+    Friend WithEvents filterGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents referenceTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents observationTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents optionsCheckedListBox As System.Windows.Forms.CheckedListBox
+    Friend WithEvents clearLinkLabel As NORRARA.Visual.LinkLabel
+    Friend WithEvents startDateLabel As System.Windows.Forms.Label
+    Friend WithEvents endDateLabel As System.Windows.Forms.Label
+    Friend WithEvents selectAllLinkLabel As NORRARA.Visual.LinkLabel
+    Friend WithEvents branchLabel As System.Windows.Forms.Label
+    Friend WithEvents statusLabel As System.Windows.Forms.Label
+    Friend WithEvents helpLinkLabel As NORRARA.Visual.LinkLabel
+    Friend WithEvents exportLinkLabel As NORRARA.Visual.LinkLabel
+    Friend WithEvents printLinkLabel As NORRARA.Visual.LinkLabel
+    Friend WithEvents resetLinkLabel As NORRARA.Visual.LinkLabel
+    Friend WithEvents typeLabel As System.Windows.Forms.Label
+    Friend WithEvents categoryLabel As System.Windows.Forms.Label
+    Friend WithEvents valueLabel As System.Windows.Forms.Label
+    Private _printMode As NORRARA.Visual.ModosImpressao
 
 #Region " Declarações "
     Private _isLoaded As Boolean
