@@ -1406,3 +1406,161 @@ Partial Public Structure PriceSnapshot
     Dim Source As String
     Dim Price As Double
 End Structure
+
+' --- ReportForm (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm
+    Inherits System.Windows.Forms.Form
+    Public Function Prc_Carrega_Dados_Arquivo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.Prc_Carrega_Dados_Arquivo: group 5, left out of the build for now")
+    End Function
+    Public Function cboOrdenado(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm.cboOrdenado: group 5, left out of the build for now")
+    End Function
+    Public Function cboPesquisar(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.cboPesquisar: group 5, left out of the build for now")
+    End Function
+    Public Function txtPesquisa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.txtPesquisa: group 5, left out of the build for now")
+    End Function
+End Class
+
+' --- ReportForm2 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm2
+    Inherits System.Windows.Forms.Form
+    Public Function CaseSensitiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.CaseSensitiveCheckBox: group 5, left out of the build for now")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.Initialize: group 5, left out of the build for now")
+    End Function
+    Public Function RefreshView(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.RefreshView: group 5, left out of the build for now")
+    End Function
+    Public Function ReportCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.ReportCombo: group 5, left out of the build for now")
+    End Function
+    Public Function SortOrderCombo(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm2.SortOrderCombo: group 5, left out of the build for now")
+    End Function
+    Public Function StartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.StartDatePicker: group 5, left out of the build for now")
+    End Function
+    Public Function StatusCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.StatusCombo: group 5, left out of the build for now")
+    End Function
+    Public Function dtpPeriodoFinal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.dtpPeriodoFinal: group 5, left out of the build for now")
+    End Function
+End Class
+
+' --- ReportForm3 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm3
+    Inherits System.Windows.Forms.Form
+    Public Function GetCategoryComboBox(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm3.GetCategoryComboBox: group 5, left out of the build for now")
+    End Function
+    Public Function RefreshLayout(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.RefreshLayout: group 5, left out of the build for now")
+    End Function
+    Public Function ResetFilters(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.ResetFilters: group 5, left out of the build for now")
+    End Function
+    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5, left out of the build for now")
+    End Function
+End Class
+
+' --- ReportForm4 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm6 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm7 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm7
+    Inherits System.Windows.Forms.Form
+    Public Function GetReportTypeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.GetReportTypeCombo: group 5, left out of the build for now")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.Initialize: group 5, left out of the build for now")
+    End Function
+    Public Function RunReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.RunReport: group 5, left out of the build for now")
+    End Function
+End Class
+
+' --- ReportForm8 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportGridForm (group 5, left out for now: see notes g5)
+Partial Public Class ReportGridForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportGridForm2 (group 5, left out for now: see notes g5)
+Partial Public Class ReportGridForm2
+    Inherits System.Windows.Forms.Form
+    Public Function RunSearch(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.RunSearch: group 5, left out of the build for now")
+    End Function
+    Public Function GetTextBoxCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetTextBoxCode: group 5, left out of the build for now")
+    End Function
+    Public Function GetShowDetailsCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetShowDetailsCheck: group 5, left out of the build for now")
+    End Function
+    Public Function GetSelectAllCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetSelectAllCheckBox: group 5, left out of the build for now")
+    End Function
+    Public Function GetReferenceDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetReferenceDatePicker: group 5, left out of the build for now")
+    End Function
+    Public Function GetIncludeCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetIncludeCheckBox: group 5, left out of the build for now")
+    End Function
+    Public Function GetExportCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetExportCheck: group 5, left out of the build for now")
+    End Function
+    Public Function GetActiveOnlyCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveOnlyCheck: group 5, left out of the build for now")
+    End Function
+    Public Function GetActiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveCheckBox: group 5, left out of the build for now")
+    End Function
+End Class
+
+' --- ReportBuilder2 (group 5, left out for now: see notes g5)
+Partial Public NotInheritable Class ReportBuilder2
+    Inherits System.Windows.Forms.Form
+    Public Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5, left out of the build for now")
+    End Function
+    Public Function CreatePdfReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5, left out of the build for now")
+    End Function
+    Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5, left out of the build for now")
+    End Function
+    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5, left out of the build for now")
+    End Function
+    Public Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReport: group 5, left out of the build for now")
+    End Function
+    Public Function BuildRecordReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildRecordReport: group 5, left out of the build for now")
+    End Function
+    Public Function BuildDocumentText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentText: group 5, left out of the build for now")
+    End Function
+    Public Function PrintDocuments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5, left out of the build for now")
+    End Function
+End Class

@@ -660,4 +660,8 @@ Partial Public NotInheritable Class ReportForm2
 
     End Sub
 
+    ' Controls InitializeComponent creates, declared here (no file declared them).
+    Friend WithEvents CategoryCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents SetStartDatePicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents FromDateLabel As System.Windows.Forms.Label
 End Class

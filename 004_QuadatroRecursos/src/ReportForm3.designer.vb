@@ -707,4 +707,14 @@ Partial Public NotInheritable Class ReportForm3
         Me.PerformLayout()
 
     End Sub
+    ' Controls InitializeComponent creates, declared here (no file declared them).
+    Friend WithEvents FilterTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents FilterTextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents OptionComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents CodeFilterTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents QuickSearchButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents DetailGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents ValuePanel As System.Windows.Forms.Panel
+    Friend WithEvents StartDatePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents ValueCombo As System.Windows.Forms.ComboBox
 End Class

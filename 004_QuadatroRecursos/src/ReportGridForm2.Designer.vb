@@ -1030,4 +1030,59 @@ Partial Public NotInheritable Class ReportGridForm2
 
     End Sub
 
+    ' Controls InitializeComponent creates, declared here (no file declared them).
+    Friend WithEvents btPesqRapidaItem As System.Windows.Forms.Button
+    Friend WithEvents txtProcuraItem As System.Windows.Forms.TextBox
+    Friend WithEvents ChkEmCurso As NORRARA.Visual.CheckBox
+    Friend WithEvents ChkMeusAtend As NORRARA.Visual.CheckBox
+    Friend WithEvents chkAssuntoGenerico As NORRARA.Visual.CheckBox
+    Friend WithEvents cb_Assunto As System.Windows.Forms.ComboBox
+    Friend WithEvents lbObservacao As System.Windows.Forms.Label
+    Friend WithEvents txtNumServicoVinc As System.Windows.Forms.TextBox
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents txtDescricaoCliente As System.Windows.Forms.TextBox
+    Friend WithEvents Label31 As NORRARA.Visual.LinkLabel
+    Friend WithEvents linkTelefoneCel As System.Windows.Forms.TextBox
+    Friend WithEvents txtAlertaCliente As NORRARA.Visual.LinkLabel
+    Friend WithEvents LinkContrato As System.Windows.Forms.TextBox
+    Friend WithEvents txtTelefoneFixo As System.Windows.Forms.Label
+    Friend WithEvents Label48 As System.Windows.Forms.TextBox
+    Friend WithEvents txtCNPJ As System.Windows.Forms.TextBox
+    Friend WithEvents txtEmailCadastro As System.Windows.Forms.TextBox
+    Friend WithEvents txtNome As System.Windows.Forms.TextBox
+    Friend WithEvents txtObsCadastral As System.Windows.Forms.TextBox
+    Friend WithEvents txtDatactt As System.Windows.Forms.TextBox
+    Friend WithEvents txtTelefoneNovo As System.Windows.Forms.TextBox
+    Friend WithEvents txtTelefoneCelular As System.Windows.Forms.TextBox
+    Friend WithEvents txtLoja As NORRARA.Visual.LinkLabel
+    Friend WithEvents txtCodigo As System.Windows.Forms.Label
+    Friend WithEvents txtEmpresa As System.Windows.Forms.Label
+    Friend WithEvents txtNomeFanta As System.Windows.Forms.Label
+    Friend WithEvents linkEmailCadastro As System.Windows.Forms.Label
+    Friend WithEvents txtEndEntrega As System.Windows.Forms.Label
+    Friend WithEvents linkTelefoneFixo As NORRARA.Visual.LinkLabel
+    Friend WithEvents linkEmailPrincipal As NORRARA.Visual.LinkLabel
+    Friend WithEvents dtEmissao As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label220 As System.Windows.Forms.Label
+    Friend WithEvents Label77 As System.Windows.Forms.Label
+    Friend WithEvents txtEndereco As System.Windows.Forms.TextBox
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents tbpDetalhesItem As System.Windows.Forms.TabPage
+    Friend WithEvents fgDetalhesItemNavegacao As NORRARA.Visual.FlexGrid
+    Friend WithEvents tbphistoricos As System.Windows.Forms.TabPage
+    Friend WithEvents fgHistoricosNavegacao As NORRARA.Visual.FlexGrid
+    Friend WithEvents tblBarraOpcoes As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents chkCliente As NORRARA.Visual.CheckBox
+    Friend WithEvents chkSATNao As NORRARA.Visual.CheckBox
+    Friend WithEvents chkSATSim As NORRARA.Visual.CheckBox
+    Friend WithEvents chkEncerramento As NORRARA.Visual.CheckBox
+    Friend WithEvents chkAtencao As NORRARA.Visual.CheckBox
+    Friend WithEvents dtAgendamento As System.Windows.Forms.DateTimePicker
+    Friend WithEvents grpAtendendoCliente As System.Windows.Forms.GroupBox
+    Friend WithEvents btnVisImpresao As NORRARA.Visual.ButtonVisImpressao
+    Friend WithEvents btnImprimir As NORRARA.Visual.ButtonImprimir
+    Friend WithEvents grpRecebimento As System.Windows.Forms.GroupBox
 End Class
