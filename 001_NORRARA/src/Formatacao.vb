@@ -432,6 +432,25 @@ Public NotInheritable Class Formatacao
     End Function
 
     ''' <summary>
+    ''' Formats a date read from a record set (a Date or its text); the name 004's finance screens
+    ''' use for Formata_Data.
+    ''' </summary>
+    Public Shared Function FormataData(ByVal Data As Object, Optional ByVal Tipo As FormatoDatas = FormatoDatas.Padrao) As String
+        If TypeOf Data Is Date Then
+            Return Formata_Data(CDate(Data), Tipo)
+        End If
+        Return Formata_Data(CStr(Data), Tipo)
+    End Function
+
+    ''' <summary>
+    ''' O número com separador de milhar ("pontos") e as decimais dadas (004: Formatacao.F_Pontos,
+    ''' added for 004); entrega a Formata_Numeros.
+    ''' </summary>
+    Public Shared Function F_Pontos(ByVal Numero As Double, Optional ByVal Decimais As Integer = 2) As String
+        Return Formata_Numeros(Numero, Decimais, True)
+    End Function
+
+    ''' <summary>
     ''' Formata a data de acordo com cada tipo de formatação.
     ''' </summary>
     ''' <param name="Data">Data que será formatada.</param>
@@ -1477,6 +1496,10 @@ Public NotInheritable Class Formatacao
         MonthYear
         DataLonga
         DD_Slash_MM_Slash_YYYY = Brasil
+        ' Nomes usados por 002/005.
+        ddmmyyyy = Brasil
+        BR_Numerico = Brasil
+        Personalizado_06 = Japones
         ' Names 003 uses: year-month-day (as in the NF-e XML) and day/month/two-digit year.
         FormatoAmericano = Japones
         ISO8601 = Japones
@@ -1488,6 +1511,10 @@ Public NotInheritable Class Formatacao
         AAAA_MM_DD = Japones
         AnoMesDia = Japones
         Completa = DataLonga
+        ' Names 004's finance screens use (group 3): day/month/year.
+        DDMMAAAA = Brasil
+        DD_MM_AAAA = Brasil
+        DiaMesAno = Brasil
     End Enum
 
 End Class

@@ -4,14 +4,57 @@
 ' only fail (NotSupportedException): they stand for code that is not in the build yet. Classes
 ' marked 'no class in the sources' are named by the dispatcher but exist in no group.
 
-' --- AccountForm (group 3)
-Partial Public Class AccountForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- AddressForm (group 7)
 Partial Public Class AddressForm
     Inherits System.Windows.Forms.Form
+    Public Function TextBoxCodigo1(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.TextBoxCodigo1: group 7 not in the build yet")
+    End Function
+    Public Function TextBoxCodigo2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.TextBoxCodigo2: group 7 not in the build yet")
+    End Function
+    Public Function CountryCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CountryNameTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryNameTextBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadAddress(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.LoadAddress: group 7 not in the build yet")
+    End Function
+    Public Function Confirmed(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Confirmed: group 7 not in the build yet")
+    End Function
+    Public Function Street(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Street: group 7 not in the build yet")
+    End Function
+    Public Function Number(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Number: group 7 not in the build yet")
+    End Function
+    Public Function Complement(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Complement: group 7 not in the build yet")
+    End Function
+    Public Function District(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.District: group 7 not in the build yet")
+    End Function
+    Public Function City(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.City: group 7 not in the build yet")
+    End Function
+    Public Function PostalCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.PostalCode: group 7 not in the build yet")
+    End Function
+    Public Function State(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.State: group 7 not in the build yet")
+    End Function
+    Public Function Country(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Country: group 7 not in the build yet")
+    End Function
+    Public Function Notes(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Notes: group 7 not in the build yet")
+    End Function
+    Public Function IbgeCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.IbgeCode: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- BatchGenerationForm (group 8)
@@ -45,14 +88,15 @@ Partial Public Class CarReportForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- CategoryLookupForm (group 4)
-Partial Public Class CategoryLookupForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ClientRecordForm (group 7)
 Partial Public Class ClientRecordForm
     Inherits System.Windows.Forms.Form
+    Public Function GetAutoSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.GetAutoSearchTextBox: group 7 not in the build yet")
+    End Function
+    Public Function FilterTimerBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.FilterTimerBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CodeRegistrationForm (group 7)
@@ -63,6 +107,24 @@ End Class
 ' --- ConfigForm (group 1)
 Partial Public Class ConfigForm
     Inherits System.Windows.Forms.Form
+    Public Function NotesTimedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.NotesTimedTextBox: group 1 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.Initialize: group 1 not in the build yet")
+    End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.NewRecord: group 1 not in the build yet")
+    End Function
+    Public Function TimedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.TimedTextBox: group 1 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.CodeTextBox: group 1 not in the build yet")
+    End Function
+    Public Function AddGridRow(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.AddGridRow: group 1 not in the build yet")
+    End Function
 End Class
 
 ' --- ConsultaColecaoForm (group 8)
@@ -130,19 +192,12 @@ Partial Public Class ConsultationForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ContractForm (group 3)
-Partial Public Class ContractForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ContractForm2 (group 3)
-Partial Public Class ContractForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- CustomerForm (group 7)
 Partial Public Class CustomerForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CustomerForm2 (group 7)
@@ -150,6 +205,9 @@ Partial Public Class CustomerForm2
     Inherits System.Windows.Forms.Form
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("CustomerForm2.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CodeTextBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -199,11 +257,6 @@ Partial Public Class DriverListForm
     Public Function dtpInicial(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DriverListForm.dtpInicial: no class in the sources not in the build yet")
     End Function
-End Class
-
-' --- EanLabelForm (group 4)
-Partial Public Class EanLabelForm
-    Inherits System.Windows.Forms.Form
 End Class
 
 ' --- EntryEditForm (group 7)
@@ -261,36 +314,6 @@ Partial Public Class InquiryForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ItemEntryForm (group 4)
-Partial Public Class ItemEntryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemRegistrationForm (group 4)
-Partial Public Class ItemRegistrationForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemRegistrationForm2 (group 4)
-Partial Public Class ItemRegistrationForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemRegistrationForm3 (group 4)
-Partial Public Class ItemRegistrationForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemSearchForm (group 4)
-Partial Public Class ItemSearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemSelectionForm (group 4)
-Partial Public Class ItemSelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ListViewerForm (no class in the sources)
 Partial Public Class ListViewerForm
     Inherits System.Windows.Forms.Form
@@ -327,24 +350,15 @@ Partial Public Class LookupForm5
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- MovementEditForm (group 4)
-Partial Public Class MovementEditForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- MovementForm (group 4)
-Partial Public Class MovementForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- MovimentoForm (group 4)
-Partial Public Class MovimentoForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- PageEntryForm (group 7)
 Partial Public Class PageEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- PageQueryForm (group 6)
@@ -378,6 +392,14 @@ Partial Public Class PrintPreviewForm
     Public Function _pageCount(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
     End Function
+    Public Property CopyCount As Object
+        Get
+            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- PrintQueryForm (group 6)
@@ -390,18 +412,8 @@ Partial Public Class PrintQueryForm2
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- PrintSelectionForm (group 4)
-Partial Public Class PrintSelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- PrinterSettingsForm (group 6)
 Partial Public Class PrinterSettingsForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ProductForm (group 4)
-Partial Public Class ProductForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -546,11 +558,6 @@ Partial Public Class QueryForm7
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- QueryForm8 (group 3)
-Partial Public Class QueryForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- QueryForm9 (group 6)
 Partial Public Class QueryForm9
     Inherits System.Windows.Forms.Form
@@ -581,14 +588,12 @@ Partial Public Class QueryPrintForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- RateCalculatorForm (group 3)
-Partial Public Class RateCalculatorForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- RecordEditForm (group 7)
 Partial Public Class RecordEditForm
     Inherits System.Windows.Forms.Form
+    Public Function codeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm.codeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm10 (group 7)
@@ -599,6 +604,9 @@ End Class
 ' --- RecordEditForm11 (group 7)
 Partial Public Class RecordEditForm11
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm11.GetCodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm12 (group 7)
@@ -629,6 +637,9 @@ End Class
 ' --- RecordEditForm17 (group 7)
 Partial Public Class RecordEditForm17
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm17.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm18 (group 7)
@@ -639,11 +650,23 @@ End Class
 ' --- RecordEditForm19 (group 7)
 Partial Public Class RecordEditForm19
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm19.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm2 (group 7)
 Partial Public Class RecordEditForm2
     Inherits System.Windows.Forms.Form
+    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: group 7 not in the build yet")
+    End Function
+    Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetNewButton: group 7 not in the build yet")
+    End Function
+    Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.ItemCodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm20 (no class in the sources)
@@ -654,11 +677,32 @@ End Class
 ' --- RecordEditForm3 (group 7)
 Partial Public Class RecordEditForm3
     Inherits System.Windows.Forms.Form
+    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.QuantityBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.LoadRecord: group 7 not in the build yet")
+    End Function
+    Public Function SetLoading(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SetLoading: group 7 not in the build yet")
+    End Function
+    Public Function GetQuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetQuantityBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm4 (group 7)
 Partial Public Class RecordEditForm4
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.LoadRecord: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm5 (group 7)
@@ -674,6 +718,18 @@ End Class
 ' --- RecordEditForm7 (group 7)
 Partial Public Class RecordEditForm7
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.GetCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function LinkedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.LinkedTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm8 (group 7)
@@ -681,6 +737,9 @@ Partial Public Class RecordEditForm8
     Inherits System.Windows.Forms.Form
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm8.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.SearchCodeBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -692,6 +751,9 @@ End Class
 ' --- RecordEditor (group 7)
 Partial Public Class RecordEditor
     Inherits System.Windows.Forms.Form
+    Public Function PrimaryCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditor.PrimaryCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm (group 7)
@@ -702,16 +764,25 @@ End Class
 ' --- RecordEditorForm10 (group 7)
 Partial Public Class RecordEditorForm10
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm10.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm2 (group 7)
 Partial Public Class RecordEditorForm2
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm2.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm3 (group 7)
 Partial Public Class RecordEditorForm3
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm3.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm4 (group 7)
@@ -737,11 +808,32 @@ Partial Public Class RecordEditorForm5
     Public Function SortModeCombo(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: group 7 not in the build yet")
     End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CustomerCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function TelefoneProdutor(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
+    End Function
+    Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetNewButton: group 7 not in the build yet")
+    End Function
+    Public Function MainTabControl(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm6 (group 7)
 Partial Public Class RecordEditorForm6
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm6.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm7 (group 7)
@@ -757,11 +849,17 @@ End Class
 ' --- RecordEditorForm9 (group 7)
 Partial Public Class RecordEditorForm9
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm9.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEntryForm (group 7)
 Partial Public Class RecordEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEntryForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEntryForm2 (group 7)
@@ -777,21 +875,42 @@ End Class
 ' --- RecordForm10 (group 8)
 Partial Public Class RecordForm10
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.CodeTextBox: group 8 not in the build yet")
+    End Function
+    Public Function NumberTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.NumberTextBox: group 8 not in the build yet")
+    End Function
+    Public Function PeriodTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.PeriodTextBox: group 8 not in the build yet")
+    End Function
+    Public Function SearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm10.SearchTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm11 (group 8)
 Partial Public Class RecordForm11
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm11.CodeTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm12 (group 8)
 Partial Public Class RecordForm12
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm12.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm13 (group 8)
 Partial Public Class RecordForm13
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm13.GetCodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm14 (group 8)
@@ -822,6 +941,12 @@ End Class
 ' --- RecordForm4 (group 8)
 Partial Public Class RecordForm4
     Inherits System.Windows.Forms.Form
+    Public Function __nfad5cf1e597943a3e0dc8b94(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.__nfad5cf1e597943a3e0dc8b94: group 8 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm4.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm5 (group 8)
@@ -832,6 +957,58 @@ End Class
 ' --- RecordForm6 (group 8)
 Partial Public Class RecordForm6
     Inherits System.Windows.Forms.Form
+    Public Function SaveClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SaveClick: group 8 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.Initialize: group 8 not in the build yet")
+    End Function
+    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetStartDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEndDatePicker: group 8 not in the build yet")
+    End Function
+    Public Function GetEmailTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEmailTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function GetCodeTextBox2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetCodeTextBox2: group 8 not in the build yet")
+    End Function
+    Public Function CodigoEntidadeVinculo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.CodigoEntidadeVinculo: group 8 not in the build yet")
+    End Function
+    Public Property Saved As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Property IsProcessing As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
+        End Set
+    End Property
+    Public Function RecalculateInstallments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.RecalculateInstallments: group 8 not in the build yet")
+    End Function
+    Public Function IniciaVistoria(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.IniciaVistoria: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm7 (group 8)
@@ -842,11 +1019,33 @@ End Class
 ' --- RecordForm8 (group 8)
 Partial Public Class RecordForm8
     Inherits System.Windows.Forms.Form
+    Public Structure ItemRecord
+        Public Code As String
+        Public Description As String
+        Public Unit As String
+        Public Price As Double
+        Public Total As Double
+        Public Quantity As Integer
+        Public Position As Integer
+        Public Value As String
+    End Structure
+    Public Function SelectItemsByCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.SelectItemsByCode: group 8 not in the build yet")
+    End Function
+    Public Function ProductBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ProductBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.LoadRecord: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm9 (group 8)
 Partial Public Class RecordForm9
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm9.CodeBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordImportForm (group 8)
@@ -867,11 +1066,35 @@ End Class
 ' --- RecordMaintenanceForm3 (group 8)
 Partial Public Class RecordMaintenanceForm3
     Inherits System.Windows.Forms.Form
+    Public Function BranchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.BranchBox: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.LoadRecord: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm4 (group 8)
 Partial Public Class RecordMaintenanceForm4
     Inherits System.Windows.Forms.Form
+    Public Function TextBoxPessoa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxPessoa: group 8 not in the build yet")
+    End Function
+    Public Function TextBoxParticipacao(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxParticipacao: group 8 not in the build yet")
+    End Function
+    Public Function ProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.ProductCodeBox: group 8 not in the build yet")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.QuantityBox: group 8 not in the build yet")
+    End Function
+    Public Function DescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.DescriptionTextBox: group 8 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm5 (group 8)
@@ -918,6 +1141,9 @@ End Class
 ' --- RegistryForm (group 7)
 Partial Public Class RegistryForm
     Inherits System.Windows.Forms.Form
+    Public Function GetKeyBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RegistryForm.GetKeyBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportFilterForm (group 6)
@@ -961,14 +1187,143 @@ Partial Public Class ReportFilterForm7
     Inherits System.Windows.Forms.Form
 End Class
 
+' --- ReportForm (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm
+    Inherits System.Windows.Forms.Form
+    Public Function Prc_Carrega_Dados_Arquivo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.Prc_Carrega_Dados_Arquivo: group 5, left out of the build for now")
+    End Function
+    Public Function cboOrdenado(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm.cboOrdenado: group 5, left out of the build for now")
+    End Function
+    Public Function cboPesquisar(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.cboPesquisar: group 5, left out of the build for now")
+    End Function
+    Public Function txtPesquisa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.txtPesquisa: group 5, left out of the build for now")
+    End Function
+End Class
+
+' --- ReportForm2 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm2
+    Inherits System.Windows.Forms.Form
+    Public Function CaseSensitiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.CaseSensitiveCheckBox: group 5, left out of the build for now")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.Initialize: group 5, left out of the build for now")
+    End Function
+    Public Function RefreshView(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.RefreshView: group 5, left out of the build for now")
+    End Function
+    Public Function ReportCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.ReportCombo: group 5, left out of the build for now")
+    End Function
+    Public Function SortOrderCombo(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm2.SortOrderCombo: group 5, left out of the build for now")
+    End Function
+    Public Function StartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.StartDatePicker: group 5, left out of the build for now")
+    End Function
+    Public Function StatusCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.StatusCombo: group 5, left out of the build for now")
+    End Function
+    Public Function dtpPeriodoFinal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.dtpPeriodoFinal: group 5, left out of the build for now")
+    End Function
+End Class
+
+' --- ReportForm3 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm3
+    Inherits System.Windows.Forms.Form
+    Public Function GetCategoryComboBox(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm3.GetCategoryComboBox: group 5, left out of the build for now")
+    End Function
+    Public Function RefreshLayout(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.RefreshLayout: group 5, left out of the build for now")
+    End Function
+    Public Function ResetFilters(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.ResetFilters: group 5, left out of the build for now")
+    End Function
+    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5, left out of the build for now")
+    End Function
+End Class
+
+' --- ReportForm4 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
 ' --- ReportForm5 (no class in the sources)
 Partial Public Class ReportForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm6 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm7 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm7
+    Inherits System.Windows.Forms.Form
+    Public Function GetReportTypeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.GetReportTypeCombo: group 5, left out of the build for now")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.Initialize: group 5, left out of the build for now")
+    End Function
+    Public Function RunReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.RunReport: group 5, left out of the build for now")
+    End Function
+End Class
+
+' --- ReportForm8 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm8
     Inherits System.Windows.Forms.Form
 End Class
 
 ' --- ReportForm9 (no class in the sources)
 Partial Public Class ReportForm9
     Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportGridForm (group 5, left out for now: see notes g5)
+Partial Public Class ReportGridForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportGridForm2 (group 5, left out for now: see notes g5)
+Partial Public Class ReportGridForm2
+    Inherits System.Windows.Forms.Form
+    Public Function RunSearch(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.RunSearch: group 5, left out of the build for now")
+    End Function
+    Public Function GetTextBoxCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetTextBoxCode: group 5, left out of the build for now")
+    End Function
+    Public Function GetShowDetailsCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetShowDetailsCheck: group 5, left out of the build for now")
+    End Function
+    Public Function GetSelectAllCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetSelectAllCheckBox: group 5, left out of the build for now")
+    End Function
+    Public Function GetReferenceDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetReferenceDatePicker: group 5, left out of the build for now")
+    End Function
+    Public Function GetIncludeCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetIncludeCheckBox: group 5, left out of the build for now")
+    End Function
+    Public Function GetExportCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetExportCheck: group 5, left out of the build for now")
+    End Function
+    Public Function GetActiveOnlyCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveOnlyCheck: group 5, left out of the build for now")
+    End Function
+    Public Function GetActiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveCheckBox: group 5, left out of the build for now")
+    End Function
 End Class
 
 ' --- ReportQueryForm (group 6)
@@ -1020,11 +1375,6 @@ Partial Public Class ReportSearchForm3
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportSearchForm4 (group 4)
-Partial Public Class ReportSearchForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportSearchForm5 (group 6)
 Partial Public Class ReportSearchForm5
     Inherits System.Windows.Forms.Form
@@ -1032,11 +1382,6 @@ End Class
 
 ' --- ReportSearchForm6 (group 6)
 Partial Public Class ReportSearchForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSelectionForm (group 4)
-Partial Public Class ReportSelectionForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1078,11 +1423,6 @@ Partial Public Class SearchForm3
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- SearchForm4 (group 4)
-Partial Public Class SearchForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- SearchForm5 (group 8)
 Partial Public Class SearchForm5
     Inherits System.Windows.Forms.Form
@@ -1098,97 +1438,40 @@ Partial Public Class SearchResultsForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- SelectionForm (group 4)
-Partial Public Class SelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- TimeEntryForm (group 7)
 Partial Public Class TimeEntryForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- AccountingRules (group 3)
-Partial Public NotInheritable Class AccountingRules
-    Public Shared Function ApplyItemStatusChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyItemStatusChanges: group 3 not in the build yet")
+' --- ReportBuilder2 (group 5, left out for now: see notes g5)
+Partial Public NotInheritable Class ReportBuilder2
+    Inherits System.Windows.Forms.Form
+    Public Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5, left out of the build for now")
     End Function
-    Public Shared Function ApplyPendingChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyPendingChanges: group 3 not in the build yet")
+    Public Function CreatePdfReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5, left out of the build for now")
     End Function
-    Public Shared Function ApplyUnitStatusChanges(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ApplyUnitStatusChanges: group 3 not in the build yet")
+    Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5, left out of the build for now")
     End Function
-    Public Shared Function BuildNameListFromRecords(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.BuildNameListFromRecords: group 3 not in the build yet")
+    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5, left out of the build for now")
     End Function
-    Public Shared Function GetDefaultCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultCode: group 3 not in the build yet")
+    Public Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReport: group 5, left out of the build for now")
     End Function
-    Public Shared Function GetDefaultUnitCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultUnitCode: group 3 not in the build yet")
+    Public Function BuildRecordReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildRecordReport: group 5, left out of the build for now")
     End Function
-    Public Shared Function GetDefaultUnitName(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.GetDefaultUnitName: group 3 not in the build yet")
+    Public Function BuildDocumentText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentText: group 5, left out of the build for now")
     End Function
-    Public Shared Function IsActiveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.IsActiveRecord: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelA(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelA: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelB(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelB: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelC(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelC: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadConfiguredLabelD(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadConfiguredLabelD: group 3 not in the build yet")
-    End Function
-    Public Shared Function RebuildEntryLog(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RebuildEntryLog: group 3 not in the build yet")
-    End Function
-    Public Shared Function RunDataSync(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.RunDataSync: group 3 not in the build yet")
-    End Function
-    Public Shared Function MapToLegacyCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.MapToLegacyCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function MapFromLegacyCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.MapFromLegacyCode: group 3 not in the build yet")
-    End Function
-    Public Shared Function ReadStatusCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AccountingRules.ReadStatusCode: group 3 not in the build yet")
+    Public Function PrintDocuments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5, left out of the build for now")
     End Function
 End Class
 
-' --- BillingCalculator (group 3)
-Partial Public NotInheritable Class BillingCalculator
-    Public Shared Function CheckDebtStatus(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("BillingCalculator.CheckDebtStatus: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- InstallmentData (group 3)
-Partial Public NotInheritable Class InstallmentData
-    Public Shared Function GetConfiguredMonths(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetConfiguredMonths: group 3 not in the build yet")
-    End Function
-    Public Shared Function GetMaxSequenceNumber(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InstallmentData.GetMaxSequenceNumber: group 3 not in the build yet")
-    End Function
-End Class
-
-' --- PriceRecalculator (group 4)
-Partial Public NotInheritable Class PriceRecalculator
-    Public Shared Function RecalculateAll(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.RecalculateAll: group 4 not in the build yet")
-    End Function
-    Public Shared Function RecalculateAllGroups(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.RecalculateAllGroups: group 4 not in the build yet")
-    End Function
-End Class
 
 ' --- AccessChecker2 (no class in the sources; named by groups 2, 3, 4, 6, 7 and 8: the fiscal
 ' document store - loads/saves documents, company info, imports). Members fail until it is written.
@@ -1306,49 +1589,6 @@ Partial Public Class InvoicePdfReport
     End Function
 End Class
 
-' --- BoletoBarcode (group 3; the NF-e access-key reader/builder that group 2 calls)
-Partial Public Class BoletoBarcode
-    Public Function BuildBarcode(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.BuildBarcode: group 3 not in the build yet")
-    End Function
-    Public Function BuildPaymentLine(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.BuildPaymentLine: group 3 not in the build yet")
-    End Function
-    Public Function ComputeBarcodeNumber(ParamArray args() As Object) As Integer
-        Throw New NotSupportedException("BoletoBarcode.ComputeBarcodeNumber: group 3 not in the build yet")
-    End Function
-    Public Function ComputeBarcodeNumberAlt(ParamArray args() As Object) As Integer
-        Throw New NotSupportedException("BoletoBarcode.ComputeBarcodeNumberAlt: group 3 not in the build yet")
-    End Function
-    Public Function ExtractAmount(ParamArray args() As Object) As Integer
-        Throw New NotSupportedException("BoletoBarcode.ExtractAmount: group 3 not in the build yet")
-    End Function
-    Public Function GetAgencyCode(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.GetAgencyCode: group 3 not in the build yet")
-    End Function
-    Public Function GetBankPrefix(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.GetBankPrefix: group 3 not in the build yet")
-    End Function
-    Public Function GetBarcodeType(ParamArray args() As Object) As BarcodeKind
-        Throw New NotSupportedException("BoletoBarcode.GetBarcodeType: group 3 not in the build yet")
-    End Function
-    Public Function GetOurNumber(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.GetOurNumber: group 3 not in the build yet")
-    End Function
-    Public Function GetWalletCode(ParamArray args() As Object) As String
-        Throw New NotSupportedException("BoletoBarcode.GetWalletCode: group 3 not in the build yet")
-    End Function
-    Public Function IsPaymentSlip(ParamArray args() As Object) As Boolean
-        Throw New NotSupportedException("BoletoBarcode.IsPaymentSlip: group 3 not in the build yet")
-    End Function
-    Public Function IsValidLine(ParamArray args() As Object) As Boolean
-        Throw New NotSupportedException("BoletoBarcode.IsValidLine: group 3 not in the build yet")
-    End Function
-    Public Function ParseSlip(ParamArray args() As Object) As BarcodeKind
-        Throw New NotSupportedException("BoletoBarcode.ParseSlip: group 3 not in the build yet")
-    End Function
-End Class
-
 ' --- NfseRemoteClient (group 2, left out of the build: it names FiscalTextWriter's record fields
 ' under names the records don't declare, see notes g2). NfeGateway and NfseSubmitter name it.
 Partial Public Class NfseRemoteClient
@@ -1365,6 +1605,143 @@ End Class
 Partial Public Class CteEventClient
     Public Function SendCteEvent(ParamArray args() As Object) As Boolean
         Throw New NotSupportedException("CteEventClient.SendCteEvent: left out of the build (group 2)")
+    End Function
+End Class
+' --- AccessKeyBuilder (group 2)
+Partial Public NotInheritable Class AccessKeyBuilder
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyBuilder.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyBuilder.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyBuilder.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyBuilder.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyBuilder.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyBuilder.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyBuilder.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- AccessKeyGenerator (group 2)
+Partial Public NotInheritable Class AccessKeyGenerator
+    Inherits DataAccessBase
+    Public Overrides Function GetFieldText(ByVal FieldName As String, ByVal Index As Integer) As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetFieldText: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GetSourceName() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GetSourceName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function SourceKind() As DocumentKind
+        Throw New NotSupportedException("AccessKeyGenerator.SourceKind: group 2 not in the build yet")
+    End Function
+    Public Overrides Function BuildSearchName(Optional ByVal Abbreviated As Boolean = False) As String
+        Throw New NotSupportedException("AccessKeyGenerator.BuildSearchName: group 2 not in the build yet")
+    End Function
+    Public Overrides Function DataSourceType() As String
+        Throw New NotSupportedException("AccessKeyGenerator.DataSourceType: group 2 not in the build yet")
+    End Function
+    Public Overrides Function GroupLevel() As String
+        Throw New NotSupportedException("AccessKeyGenerator.GroupLevel: group 2 not in the build yet")
+    End Function
+    Public Overrides Function IsSecondaryOption() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.IsSecondaryOption: group 2 not in the build yet")
+    End Function
+    Public Overrides Function UseFastFilter() As Boolean
+        Throw New NotSupportedException("AccessKeyGenerator.UseFastFilter: group 2 not in the build yet")
+    End Function
+    Protected Overrides Sub RunQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.RunQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ValidateEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ValidateEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub SubmitRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.SubmitRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessQuery(ByVal Query As String, ByVal TableName As String, ByRef Result As String, ByRef ErrorText As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessQuery: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessEntry(ByVal Entry As String, ByVal Strict As Boolean, ByRef Result As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessEntry: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ProcessRecord(ByVal RecordSource As String, ByVal KeyColumn As String, ByVal IsNew As Boolean, ByVal Level As Int16, ByRef Result As String, ByVal Text1 As String, ByVal Text2 As String, ByVal Text3 As String, ByVal Amount As Double)
+        Throw New NotSupportedException("AccessKeyGenerator.ProcessRecord: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadRecordState(ByRef Id As Int16, ByRef Name As String, ByRef Title As String, ByRef Level As Int16, ByRef Value As String, ByRef Kind As DocumentKind)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadRecordState: group 2 not in the build yet")
+    End Sub
+    Protected Overrides Sub ReadTextState(ByRef Text1 As String, ByRef Text2 As String, ByRef Text3 As String, ByRef Text4 As String)
+        Throw New NotSupportedException("AccessKeyGenerator.ReadTextState: group 2 not in the build yet")
+    End Sub
+End Class
+
+' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
+Partial Public NotInheritable Class AccountForm
+    Public ReadOnly Property CodeBox As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("AccountForm.CodeBox: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- ContractForm: a member group 4 names (group 3; SearchForm4.21 types a contract number into tn_Busca)
+Partial Public NotInheritable Class ContractForm
+    Public ReadOnly Property tn_Busca As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("ContractForm.tn_Busca: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- FiscalNoteService: a member group 4 names (group 2; FiscalNoteService.6.vb, which holds ImportXmlFile, is left out)
+Partial Public NotInheritable Class FiscalNoteService
+    Public Function ImportXmlFile(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("FiscalNoteService.ImportXmlFile: FiscalNoteService.6.vb is not in the build yet")
+    End Function
+End Class
+
+' --- DayCalendar (no class in the sources; named by groups 4, 5, 7)
+Partial Public Class DayCalendar
+    Public Shared Function PrintReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
     End Function
 End Class
 
@@ -1406,161 +1783,3 @@ Partial Public Structure PriceSnapshot
     Dim Source As String
     Dim Price As Double
 End Structure
-
-' --- ReportForm (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm
-    Inherits System.Windows.Forms.Form
-    Public Function Prc_Carrega_Dados_Arquivo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.Prc_Carrega_Dados_Arquivo: group 5, left out of the build for now")
-    End Function
-    Public Function cboOrdenado(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("ReportForm.cboOrdenado: group 5, left out of the build for now")
-    End Function
-    Public Function cboPesquisar(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.cboPesquisar: group 5, left out of the build for now")
-    End Function
-    Public Function txtPesquisa(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.txtPesquisa: group 5, left out of the build for now")
-    End Function
-End Class
-
-' --- ReportForm2 (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm2
-    Inherits System.Windows.Forms.Form
-    Public Function CaseSensitiveCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.CaseSensitiveCheckBox: group 5, left out of the build for now")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.Initialize: group 5, left out of the build for now")
-    End Function
-    Public Function RefreshView(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.RefreshView: group 5, left out of the build for now")
-    End Function
-    Public Function ReportCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.ReportCombo: group 5, left out of the build for now")
-    End Function
-    Public Function SortOrderCombo(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("ReportForm2.SortOrderCombo: group 5, left out of the build for now")
-    End Function
-    Public Function StartDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.StartDatePicker: group 5, left out of the build for now")
-    End Function
-    Public Function StatusCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.StatusCombo: group 5, left out of the build for now")
-    End Function
-    Public Function dtpPeriodoFinal(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.dtpPeriodoFinal: group 5, left out of the build for now")
-    End Function
-End Class
-
-' --- ReportForm3 (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm3
-    Inherits System.Windows.Forms.Form
-    Public Function GetCategoryComboBox(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("ReportForm3.GetCategoryComboBox: group 5, left out of the build for now")
-    End Function
-    Public Function RefreshLayout(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.RefreshLayout: group 5, left out of the build for now")
-    End Function
-    Public Function ResetFilters(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.ResetFilters: group 5, left out of the build for now")
-    End Function
-    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5, left out of the build for now")
-    End Function
-End Class
-
-' --- ReportForm4 (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportForm6 (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportForm7 (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm7
-    Inherits System.Windows.Forms.Form
-    Public Function GetReportTypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm7.GetReportTypeCombo: group 5, left out of the build for now")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm7.Initialize: group 5, left out of the build for now")
-    End Function
-    Public Function RunReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm7.RunReport: group 5, left out of the build for now")
-    End Function
-End Class
-
-' --- ReportForm8 (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportGridForm (group 5, left out for now: see notes g5)
-Partial Public Class ReportGridForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportGridForm2 (group 5, left out for now: see notes g5)
-Partial Public Class ReportGridForm2
-    Inherits System.Windows.Forms.Form
-    Public Function RunSearch(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.RunSearch: group 5, left out of the build for now")
-    End Function
-    Public Function GetTextBoxCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetTextBoxCode: group 5, left out of the build for now")
-    End Function
-    Public Function GetShowDetailsCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetShowDetailsCheck: group 5, left out of the build for now")
-    End Function
-    Public Function GetSelectAllCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetSelectAllCheckBox: group 5, left out of the build for now")
-    End Function
-    Public Function GetReferenceDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetReferenceDatePicker: group 5, left out of the build for now")
-    End Function
-    Public Function GetIncludeCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetIncludeCheckBox: group 5, left out of the build for now")
-    End Function
-    Public Function GetExportCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetExportCheck: group 5, left out of the build for now")
-    End Function
-    Public Function GetActiveOnlyCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetActiveOnlyCheck: group 5, left out of the build for now")
-    End Function
-    Public Function GetActiveCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetActiveCheckBox: group 5, left out of the build for now")
-    End Function
-End Class
-
-' --- ReportBuilder2 (group 5, left out for now: see notes g5)
-Partial Public NotInheritable Class ReportBuilder2
-    Inherits System.Windows.Forms.Form
-    Public Function BuildHtmlReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5, left out of the build for now")
-    End Function
-    Public Function CreatePdfReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5, left out of the build for now")
-    End Function
-    Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5, left out of the build for now")
-    End Function
-    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5, left out of the build for now")
-    End Function
-    Public Function BuildReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildReport: group 5, left out of the build for now")
-    End Function
-    Public Function BuildRecordReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildRecordReport: group 5, left out of the build for now")
-    End Function
-    Public Function BuildDocumentText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildDocumentText: group 5, left out of the build for now")
-    End Function
-    Public Function PrintDocuments(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5, left out of the build for now")
-    End Function
-End Class
