@@ -34,10 +34,10 @@ Public NotInheritable Class ReportFileWriter2
     ''' The events are private and handlers attach only through the Add/Remove pairs below, so
     ''' callers cannot raise them.
     ''' </summary>
-    Private Event Configuring As Configurer
-    Private Event CodeResolving As CodeResolver
-    Private Event LineFormatting As LineFormatter
-    Private Event FieldParsing As FieldParser
+    Public Event Configuring As Configurer
+    Public Event CodeResolving As CodeResolver
+    Public Event LineFormatting As LineFormatter
+    Public Event FieldParsing As FieldParser
 
     ''' <summary>
     ''' Set by OpenFile and kept for every record of the file.
