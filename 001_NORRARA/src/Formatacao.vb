@@ -4,7 +4,7 @@ Imports System.Text.RegularExpressions
 ''' Holds only Shared methods and nested enums, and keeps no state between calls.
 ''' </summary>
 <Security.SecuritySafeCritical>
-Public NotInheritable Class Formatacao
+Partial Public NotInheritable Class Formatacao
 
     ''' <summary>
     ''' Formata um CNPJ, colocando os pontos, a barra e o traço.
@@ -1515,6 +1515,13 @@ Public NotInheritable Class Formatacao
         DDMMAAAA = Brasil
         DD_MM_AAAA = Brasil
         DiaMesAno = Brasil
+        ' Names 004's report engine uses (group 5): day/month/year, year first, the long date.
+        Data = Brasil
+        DataCurta = Brasil
+        fmd_Padrao = Padrao
+        Data_YYYYMMDD_Barra = Japones
+        fdDataCompleta = DataLonga
+        fmd_dd_de_MMMM_de_aaaa = DataLonga
     End Enum
 
 End Class

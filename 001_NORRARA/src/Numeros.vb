@@ -2,7 +2,7 @@ Imports System.Text
 Imports System.Globalization
 
 <System.Security.SecuritySafeCritical>
-Public NotInheritable Class Numeros
+Partial Public NotInheritable Class Numeros
 
     Public Enum TiposNumerosValEx
         ValExNumero = 0

@@ -7,7 +7,7 @@ Imports NORRARA.Dados
 ''' category, code and sequence pair has its own row.
 ''' </summary>
 <System.Security.SecuritySafeCritical()>
-Public NotInheritable Class AttachmentStore
+Partial Public NotInheritable Class AttachmentStore
 	Private database As BaseDadosX = Nothing
 	Public Sub New(ByRef db As BaseDadosX)
 		database = db
@@ -50,7 +50,7 @@ Public NotInheritable Class AttachmentStore
 			   StringResources.GetCachedString(1276648757) + code +
 			   StringResources.GetCachedString(1276644587)
 	End Function
-	Public Structure AttachmentRecord
+	Partial Public Structure AttachmentRecord
 		Public Category As AttachmentCategory
 		Public Sequencial As Integer
 		Public Code As String
@@ -441,5 +441,7 @@ Public NotInheritable Class AttachmentStore
 		' ProductForm's image panel (group 4) names the product images so; the same panel's other calls
 		' pass ImagensProdutos.
 		VerificacaoVencimentoPlanoTratamentoUnidadeMedida = ImagensProdutos
+		' The document templates ReportExporter2 (group 5) fills in are the contract templates.
+		ReportTemplate = ModelosContratos
 	End Enum
 End Class

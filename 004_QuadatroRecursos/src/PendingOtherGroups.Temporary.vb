@@ -400,6 +400,12 @@ Partial Public Class PrintPreviewForm
             Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
         End Set
     End Property
+    Public Function PrintDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.PrintDocument: group 6 not in the build yet")
+    End Function
+    Public Function ShowEmailDialog(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintPreviewForm.ShowEmailDialog: group 6 not in the build yet")
+    End Function
 End Class
 
 ' --- PrintQueryForm (group 6)
@@ -1742,5 +1748,31 @@ End Class
 Partial Public Class DayCalendar
     Public Shared Function PrintReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
+    End Function
+End Class
+
+' --- PrintOptionsDialog (group 6). ReportHelper.SelectPrintMode (group 5) shows it.
+Partial Public Class PrintOptionsDialog
+    Inherits System.Windows.Forms.Form
+    Public Function printerCheckList(ParamArray args() As Object) As System.Windows.Forms.CheckedListBox
+        Throw New NotSupportedException("PrintOptionsDialog.printerCheckList: group 6 not in the build yet")
+    End Function
+    Public Function ShowPrintDialog(ParamArray args() As Object) As NORRARA.Visual.ModosImpressao
+        Throw New NotSupportedException("PrintOptionsDialog.ShowPrintDialog: group 6 not in the build yet")
+    End Function
+End Class
+
+' --- PrintSelectionForm2 (no class in the sources; ReportHelper.ShowPrintOptions (group 5) shows it
+' through My.Forms: Initialize, printerList, ShowPrinterSelection).
+Partial Public Class PrintSelectionForm2
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintSelectionForm2.Initialize: no class in the sources")
+    End Function
+    Public Function printerList(ParamArray args() As Object) As System.Windows.Forms.ListBox
+        Throw New NotSupportedException("PrintSelectionForm2.printerList: no class in the sources")
+    End Function
+    Public Function ShowPrinterSelection(ParamArray args() As Object) As Integer
+        Throw New NotSupportedException("PrintSelectionForm2.ShowPrinterSelection: no class in the sources")
     End Function
 End Class

@@ -554,7 +554,7 @@ Public Class ReportEngine
             If lblLabel IsNot Nothing Then
                 ' Keeps the family and style and changes only the size; Val takes the number from
                 ' the item text, e.g. "12" gives 12.
-                lblLabel.Font = New Font(lblLabel.Font.FontFamily, Val(Me.fontSizeCombo.Text), lblLabel.Font.Style)
+                lblLabel.Font = New Font(lblLabel.Font.FontFamily, CSng(Val(Me.fontSizeCombo.Text)), lblLabel.Font.Style)
                 lblLabel = Nothing
             End If
         End If

@@ -83,6 +83,15 @@ Namespace Dados
         tMoney = dbDouble
         tDate = dbDate
         tDateTime = dbDate
+        ' Field-type names 004's report engine compares Recordset.FieldType with (added for 004, group 5).
+        wsfCurrency = dbDouble
+        wsfDouble = dbDouble
+        wsfNumeric = dbDouble
+        wsfDate = dbDate
+        wsfChar = dbText
+        wsfVarChar = dbText
+        wsfBoolean = dbBoolean
+        DSImage = dbObject
     End Enum
 
     Public Enum TiposLog
@@ -231,6 +240,9 @@ Namespace Visual
         Tela = 14
         Imprimir = 15
         Visualizar = 16
+        ' Spreadsheet output and its on-screen view, offered by 004's report engine (group 5).
+        Excel = XLS
+        VisualizarExcel = 17
     End Enum
 
     Public Enum SituacaoConsultas

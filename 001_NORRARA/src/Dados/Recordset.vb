@@ -269,6 +269,11 @@ Namespace Dados
       End Get
     End Property
 
+    ''' <summary>Whether the recordset has a column of that name (added for 004, group 5: PdfReportBuilder).</summary>
+    Public Function FieldExists(ByVal FieldName As String) As Boolean
+      Return FieldIndex(FieldName) >= 0
+    End Function
+
     ''' <summary>
     ''' Retorna um array de bytes de uma coluna (campo) de acordo com o respectivo índice.
     ''' </summary>

@@ -1,0 +1,48 @@
+''' <summary>
+''' Names 004's report builders (group 5) use to read a field value as a number (added for 004): each
+''' takes the value as the recordset hands it (text, number or DBNull) and hands on to Val.
+''' </summary>
+Partial Public NotInheritable Class Numeros
+
+    Private Shared Function ValorCampo(Valor As Object) As Double
+        If Valor Is Nothing OrElse IsDBNull(Valor) Then Return 0
+        Return Val(Convert.ToString(Valor))
+    End Function
+
+    Public Shared Function ValorNumerico(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
+    Public Shared Function ValorDouble(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
+    Public Shared Function Vl(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
+    Public Shared Function VarToCurrency(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
+    Public Shared Function AsDecimal(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
+    Public Shared Function bff(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
+    Public Shared Function Reais(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
+    Public Shared Function Numero(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
+    Public Shared Function FormatoDecimal15Digitos(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
+End Class
