@@ -1,12 +1,32 @@
 ''' <summary>
-''' Name 004's report engine (group 5) uses for Formata_Data on a field value (added for 004): an
-''' empty or null value gives an empty text, anything else is read as a date.
+''' Names 004's report engine (group 5) uses (added for 004): FormataDatas, FormatoData and FormatData
+''' are FormataData (a field value as a date, empty when there is none); FormatoNumero and bgk are
+''' Formata_Numeros; Formata_Moeda with a number of decimals formats with that many.
 ''' </summary>
 Partial Public NotInheritable Class Formatacao
 
     Public Shared Function FormataDatas(ByVal Valor As Object, Optional ByVal Tipo As FormatoDatas = FormatoDatas.Padrao) As String
-        If Valor Is Nothing OrElse IsDBNull(Valor) OrElse Convert.ToString(Valor).Trim.Length = 0 Then Return String.Empty
-        Return Formata_Data(CDate(Valor), Tipo)
+        Return FormataData(Valor, Tipo)
+    End Function
+
+    Public Shared Function FormatoData(ByVal Valor As Object, Optional ByVal Tipo As FormatoDatas = FormatoDatas.Padrao) As String
+        Return FormataData(Valor, Tipo)
+    End Function
+
+    Public Shared Function FormatData(ByVal Valor As Object, Optional ByVal Tipo As FormatoDatas = FormatoDatas.Padrao) As String
+        Return FormataData(Valor, Tipo)
+    End Function
+
+    Public Shared Function FormatoNumero(ByVal Numero As Double, Optional ByVal Decimais As Integer = 2) As String
+        Return Formata_Numeros(Numero, Decimais)
+    End Function
+
+    Public Shared Function bgk(ByVal Numero As Double, Optional ByVal Decimais As Integer = 2) As String
+        Return Formata_Numeros(Numero, Decimais)
+    End Function
+
+    Public Shared Function Formata_Moeda(ByVal Valor As Double, ByVal Decimais As Integer) As String
+        Return Formata_Numeros(Valor, Decimais)
     End Function
 
 End Class

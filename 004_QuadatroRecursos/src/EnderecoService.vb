@@ -4,7 +4,7 @@
 ''' delete.
 ''' </summary>
 <System.Security.SecuritySafeCritical()> _
-Public NotInheritable Class EnderecoService
+Partial Public NotInheritable Class EnderecoService
 
 	Public Enum TipoEntidade
 		Google = 0

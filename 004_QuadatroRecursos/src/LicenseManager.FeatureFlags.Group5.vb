@@ -9,4 +9,34 @@ Partial Public NotInheritable Class LicenseManager
         Return Me.GetEmailAccess()
     End Function
 
+    ' Guesses (no caller decides them): the four flags that gate printing a sale's payment mode
+    ' (IsPaymentModeEnabled, PaymentModesEnabled, IsRestrictedUseEnabled, ShowDocumentNumbers) =
+    ' HasBanks, as group 3 reads HasInstallmentLicense; IsAppendixEnabled (extra lines under a
+    ' detail line) = CheckDefaultAccess; GetFlagValue (a text compared with a fixed value) =
+    ' GetDocument, as group 3 reads vvu.
+
+    Public Function IsPaymentModeEnabled() As Boolean
+        Return Me.HasBanks()
+    End Function
+
+    Public Function PaymentModesEnabled() As Boolean
+        Return Me.HasBanks()
+    End Function
+
+    Public Function IsRestrictedUseEnabled() As Boolean
+        Return Me.HasBanks()
+    End Function
+
+    Public Function ShowDocumentNumbers() As Boolean
+        Return Me.HasBanks()
+    End Function
+
+    Public Function IsAppendixEnabled() As Boolean
+        Return Me.CheckDefaultAccess()
+    End Function
+
+    Public Function GetFlagValue() As String
+        Return Me.GetDocument()
+    End Function
+
 End Class

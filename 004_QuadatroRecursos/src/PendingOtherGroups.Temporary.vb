@@ -1749,6 +1749,12 @@ Partial Public Class DayCalendar
     Public Shared Function PrintReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
     End Function
+    Public Function DescribeDay(ParamArray args() As Object) As String
+        Throw New NotSupportedException("DayCalendar.DescribeDay: no class in the sources")
+    End Function
+    Public Function day(ParamArray args() As Object) As String
+        Throw New NotSupportedException("DayCalendar.day: no class in the sources")
+    End Function
 End Class
 
 ' --- PrintOptionsDialog (group 6). ReportHelper.SelectPrintMode (group 5) shows it.

@@ -67,8 +67,8 @@ Partial Public NotInheritable Class ReportBuilder
             End If
         End If
         html &= StringResources.GetCachedString(1276306363) & id
-        html &= StringResources.GetCachedString(1276306222) & Formata_Data(mainRs.Value(StringResources.GetCachedString(1276822729)), 3)
-        html &= StringResources.GetCachedString(1276306186) & Formata_Data(mainRs.Value(StringResources.GetCachedString(1276848150)), 3)
+        html &= StringResources.GetCachedString(1276306222) & FormataData(mainRs.Value(StringResources.GetCachedString(1276822729)), 3)
+        html &= StringResources.GetCachedString(1276306186) & FormataData(mainRs.Value(StringResources.GetCachedString(1276848150)), 3)
         part = String.Empty
         errorText = String.Empty
         ' Only the first row is read. A value that is not a date, or no row at all, leaves part
@@ -271,13 +271,13 @@ Partial Public NotInheritable Class ReportBuilder
                 html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310610) & fields(StringResources.GetCachedString(1277019717)) & StringResources.GetCachedString(1276679197)
                 ' This field is always empty when the fallback branch or the no-detail branch ran,
                 ' because neither fills it.
-                html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310970) & Formata_Data(fields(StringResources.GetCachedString(1277010307)), 3) & StringResources.GetCachedString(1276679197)
+                html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310970) & FormataData(fields(StringResources.GetCachedString(1277010307)), 3) & StringResources.GetCachedString(1276679197)
                 html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276311011) & fields(StringResources.GetCachedString(1277004238)) & StringResources.GetCachedString(1276679197)
                 html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310610) & fields(StringResources.GetCachedString(1277010400)) & StringResources.GetCachedString(1276679197)
                 html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310635) & fields(StringResources.GetCachedString(1276847129)) & StringResources.GetCachedString(1276679197)
                 html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310635) & fields(StringResources.GetCachedString(1277010321)) & StringResources.GetCachedString(1276679197)
-                html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310970) & Formata_Data(fields(StringResources.GetCachedString(1277019752)), 3) & StringResources.GetCachedString(1276679197)
-                html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310970) & Formata_Data(fields(StringResources.GetCachedString(1277010338)), 3) & StringResources.GetCachedString(1276679197)
+                html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310970) & FormataData(fields(StringResources.GetCachedString(1277019752)), 3) & StringResources.GetCachedString(1276679197)
+                html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310970) & FormataData(fields(StringResources.GetCachedString(1277010338)), 3) & StringResources.GetCachedString(1276679197)
                 html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310986) & fields(StringResources.GetCachedString(1276311172)) & StringResources.GetCachedString(1276679197)
                 html &= StringResources.GetCachedString(1276680144)
                 html &= StringResources.GetCachedString(1276680178)

@@ -510,8 +510,8 @@ Partial Public NotInheritable Class ReportBuilder
         If printMode Then
             ' Printer control codes are added only in print mode, so preview text has none. The
             ' page eject is appended only when pageBreak is set.
-            report = PrinterCodes.LinhaNormal & PrinterCodes.Compactado & report
-            If pageBreak Then report &= PrinterCodes.SaltoPagina
+            report = _textPrinter.LinhaNormal & _textPrinter.Compactado & report
+            If pageBreak Then report &= _textPrinter.SaltoPagina
         End If
         If printMode Then
             ' The order is marked as printed only in print mode, and only after the whole report

@@ -38,9 +38,9 @@ Partial Public NotInheritable Class ReportBuilder3
         ' When SN_NFSE_SESP is 1, the amount in words uses the gross value ServicoValor plus
         ' totalDesconto, for example 900.00 + 100.00 = 1000.00. Any other value uses totalLiquido.
         If Val(noteRs.Value("SN_NFSE_SESP")) = 1 Then
-            amountInWords = Numero_Extenso(ImpEsp(Numeros(noteRs.Value("ServicoValor")) + Numeros(noteRs.Value("totalDesconto")), 10, 1, 2), 2, 80, True, String.Empty)
+            amountInWords = Numero_Extenso(ImpEsp(Numero(noteRs.Value("ServicoValor")) + Numero(noteRs.Value("totalDesconto")), 10, 1, 2), 2, 80, True, String.Empty)
         Else
-            amountInWords = Numero_Extenso(ImpEsp(Numeros(noteRs.Value("totalLiquido")), 10, 1, 2), 2, 80, True, String.Empty)
+            amountInWords = Numero_Extenso(ImpEsp(Numero(noteRs.Value("totalLiquido")), 10, 1, 2), 2, 80, True, String.Empty)
         End If
 
         amountInWords = Replace(amountInWords, "M", String.Empty)
@@ -175,7 +175,7 @@ Partial Public NotInheritable Class ReportBuilder3
 
                 ' Numeros converts the field before summing, so the subtotal adds numbers rather
                 ' than joining strings.
-                subtotal += Numeros(itemsRs.Value("totalLiquidoItem"))
+                subtotal += Numero(itemsRs.Value("totalLiquidoItem"))
 
                 html &= StringResources.GetCachedString(1276324144) & HtmlText(itemsRs.Value(StringResources.GetCachedString(1276684478))) & StringResources.GetCachedString(1276679197)
 
@@ -199,9 +199,9 @@ Partial Public NotInheritable Class ReportBuilder3
                 html &= StringResources.GetCachedString(1276327552) & ImpEsp(itemsRs.Value("totalLiquidoItem"), 15, 1, 2) & StringResources.GetCachedString(1276679197)
 
                 If Not compact Then
-                    html &= StringResources.GetCachedString(1276327654) & ImpEsp(Numeros(itemsRs.Value(StringResources.GetCachedString(1276842649))), 15, 1, 2) & StringResources.GetCachedString(1276679197)
-                    html &= StringResources.GetCachedString(1276327654) & ImpEsp(Numeros(itemsRs.Value(StringResources.GetCachedString(1276842891))), 15, 1, 2) & StringResources.GetCachedString(1276679197)
-                    html &= StringResources.GetCachedString(1276327552) & ImpEsp(Numeros(itemsRs.Value(StringResources.GetCachedString(1277124201))), 15, 1, 2) & StringResources.GetCachedString(1276679197)
+                    html &= StringResources.GetCachedString(1276327654) & ImpEsp(Numero(itemsRs.Value(StringResources.GetCachedString(1276842649))), 15, 1, 2) & StringResources.GetCachedString(1276679197)
+                    html &= StringResources.GetCachedString(1276327654) & ImpEsp(Numero(itemsRs.Value(StringResources.GetCachedString(1276842891))), 15, 1, 2) & StringResources.GetCachedString(1276679197)
+                    html &= StringResources.GetCachedString(1276327552) & ImpEsp(Numero(itemsRs.Value(StringResources.GetCachedString(1277124201))), 15, 1, 2) & StringResources.GetCachedString(1276679197)
                 End If
 
                 ' A field value of 1 selects one label. Every other value, including empty,
@@ -284,7 +284,7 @@ Partial Public NotInheritable Class ReportBuilder3
             html &= StringResources.GetCachedString(1276328427) & ImpEsp(noteRs.Value(StringResources.GetCachedString(1276852153)), 15, 1, 2) &
                 StringResources.GetCachedString(1276328229) & ImpEsp(noteRs.Value(StringResources.GetCachedString(1276852194)), 15, 1, 2) &
                 StringResources.GetCachedString(1276328229) & ImpEsp(noteRs.Value(StringResources.GetCachedString(1277124216)), 15, 1, 2) &
-                StringResources.GetCachedString(1276328229) & ImpEsp(Numeros(noteRs.Value("totalDesconto")) + Numeros(noteRs.Value("ServicoValor")), 15, 1, 2) &
+                StringResources.GetCachedString(1276328229) & ImpEsp(Numero(noteRs.Value("totalDesconto")) + Numero(noteRs.Value("ServicoValor")), 15, 1, 2) &
                 StringResources.GetCachedString(1276331364) & ImpEsp(noteRs.Value("totalLiquido"), 15, 1, 2) &
                 StringResources.GetCachedString(1276855007)
         Else
