@@ -1,0 +1,290 @@
+Imports System.Reflection
+Imports Quadatro.Recursos
+
+''' <summary>
+''' 004 group 5 (report engine), through the program's own classes. The tests begin behind the
+''' licence check (its stand-in always refuses): they set up what the login would have set (the
+''' session's database, a SQLite file made here with the rows of the report, the company's stored
+''' values, the licence object with no licence restored, the user's profile and the progress
+''' popup). Where a hidden string (StringResources placeholder) stops a job, the test shows how far
+''' it got; the message boxes the program shows on the way are closed and kept (Caixas).
+''' </summary>
+Public Class Group5Tests
+
+    Private ReadOnly saida As Abstractions.ITestOutputHelper
+
+    Public Sub New(saida As Abstractions.ITestOutputHelper)
+        Me.saida = saida
+    End Sub
+
+    ''' <summary>The session as the login leaves it, on a database holding the report's rows.</summary>
+    Private Shared Function AbrirSessao() As String
+        Dim arquivo As String = Path.Combine(Path.GetTempPath(), "g5-" & Guid.NewGuid().ToString("N") & ".db")
+        Dim db As New NORRARA.Dados.BaseDadosX()
+        Dim erros As String = ""
+        Assert.True(db.DBAbrir(arquivo, "", "", False, "", "", NORRARA.Dados.TiposDB.SqLite, False, True, "Latin1", False, erros), erros)
+        AppSession.SetDatabase(db)
+        Caixas(Sub()
+                   AppSession.CurrentState.FieldValues = New AddressProfile(db)
+                   AppSession.CurrentState.Issuer = New LicenseManager(db, AppSession.CurrentState.FieldValues)
+                   AppSession.CurrentState.Logger = New AccessProfile(db, "g5", UserRole.Dba)
+               End Sub)
+        AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
+        ' The rows the reports are built from.
+        Dim rs As NORRARA.Dados.Recordset = Nothing
+        db.TBExecutaSql("CREATE TABLE Produtos (Codigo VARCHAR(10), Descricao VARCHAR(40), Preco DOUBLE)", rs, "", False, "", False)
+        db.TBExecutaSql("INSERT INTO Produtos VALUES ('P001', 'Parafuso sextavado', 12.5)", rs, "", False, "", False)
+        db.TBExecutaSql("INSERT INTO Produtos VALUES ('P002', 'Porca borboleta', 3.25)", rs, "", False, "", False)
+        db.TBExecutaSql("INSERT INTO Produtos VALUES ('P003', 'Arruela lisa', 0.4)", rs, "", False, "", False)
+        Return arquivo
+    End Function
+
+    Private Shared Sub FecharSessao(arquivo As String)
+        AppSession.GetDatabase.DBFechar()
+        AppSession.SetDatabase(Nothing)
+        AppSession.CurrentState.FieldValues = Nothing
+        AppSession.CurrentState.Issuer = Nothing
+        AppSession.CurrentState.Logger = Nothing
+        AppSession.ProgressPopup = Nothing
+        Try : File.Delete(arquivo) : Catch : End Try
+    End Sub
+
+    Private Shared Function Linhas() As NORRARA.Dados.Recordset
+        Dim rs As NORRARA.Dados.Recordset = Nothing
+        Dim erro As String = ""
+        AppSession.GetDatabase().TBExecutaSql("SELECT Codigo, Descricao, Preco FROM Produtos ORDER BY Codigo", rs, erro, False, "", False)
+        Assert.True(rs IsNot Nothing AndAlso rs.RecordCount = 3, erro)
+        Return rs
+    End Function
+
+    Private Sub Mostra(vistas As List(Of String))
+        For Each v In vistas : saida.WriteLine("box: " & v) : Next
+    End Sub
+
+    ''' <summary>
+    ''' Build a report from rows written in the test, as text: ReportHelper.PrintRecordsetAsText lays
+    ''' the rows out in fixed-width pages (for the screen and, with printer codes, for the printer).
+    ''' </summary>
+    <Fact>
+    Public Sub ReportHelper_MontaORelatorioEmTexto()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim paginas() As String = Nothing
+            Dim impressao() As String = Nothing
+            Dim rs As NORRARA.Dados.Recordset = Linhas()
+            Dim impressora As NORRARA.Impressao.TextPrinter = Nothing
+            Dim erro As Exception = Nothing
+            Mostra(Caixas(Sub()
+                              Try
+                                  ReportHelper.PrintRecordsetAsText("Produtos", "SELECT Codigo, Descricao, Preco FROM Produtos ORDER BY Codigo", Nothing, paginas, impressao,
+                                                                    "Todos os produtos", True, False, 60, impressora, Nothing, False, rs, False, String.Empty)
+                              Catch ex As Exception
+                                  erro = ex
+                              End Try
+                          End Sub))
+            Assert.Null(erro)
+            Dim texto As String = String.Join(vbLf, paginas)
+            saida.WriteLine(texto)
+            Assert.Contains("P001", texto)
+            Assert.Contains("Parafuso sextavado", texto)
+            Assert.Contains("Arruela lisa", texto)
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The same rows as HTML: ReportHelper.PrintRecordsetAsHtml runs the query and writes one paged
+    ''' table.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportHelper_MontaORelatorioEmHtml()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim html As String = String.Empty
+            Dim erro As Exception = Nothing
+            Mostra(Caixas(Sub()
+                              Try
+                                  ReportHelper.PrintRecordsetAsHtml("Produtos", "SELECT Codigo, Descricao, Preco FROM Produtos ORDER BY Codigo", Nothing, html,
+                                                                    "Todos os produtos", True, 0, False, True, False, 10, 0, Nothing, "Produtos", String.Empty)
+                              Catch ex As Exception
+                                  erro = ex
+                              End Try
+                          End Sub))
+            saida.WriteLine(html)
+            Assert.Null(erro)
+            Assert.Contains("P002", html)
+            Assert.Contains("Porca borboleta", html)
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The same rows as PDF: ReportHelper.ExportRecordsetPdf runs the query, fills a sheet and
+    ''' would save it as PDF in a new temporary file (then ask the system to open it).
+    ''' </summary>
+    <Fact>
+    Public Sub ReportHelper_ExportaORelatorioEmPdf()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim erro As Exception = Nothing
+            Dim vistas As List(Of String) = CaixasTudo(Sub()
+                                                           Try
+                                                               ReportHelper.ExportRecordsetPdf("Produtos", "SELECT Codigo, Descricao, Preco FROM Produtos ORDER BY Codigo", Nothing, "Todos os produtos",
+                                                                                               True, 0, False, True, False, 0, 10, Nothing, String.Empty, String.Empty)
+                                                           Catch ex As Exception
+                                                               erro = ex
+                                                           End Try
+                                                       End Sub)
+            Mostra(vistas)
+            Assert.Null(erro)
+            ' The query runs and the sheet is filled, but the sheet's column letters are hidden
+            ' strings: the first cell reference the export builds ("#1276679631" & row) is refused
+            ' by the sheet, the error box shows it and no PDF is written. That is as far as the job
+            ' gets here.
+            Assert.Contains(vistas, Function(v) v.Contains("Invalid CellReference: #1276679631"))
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The rows through a report layout: PdfReportBuilder.RenderRecordsetToPdf draws each row in a
+    ''' cell of the layout (here two text items, one the product's code and the other its
+    ''' description) and writes the PDF file.
+    ''' </summary>
+    <Fact>
+    Public Sub PdfReportBuilder_DesenhaAsLinhasNumPdf()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim modelo As New HtmlRecord With {.Height = 5, .Width = 5, .Left = 90, .Top = 20, .Bottom = 4, .Right = 2, .Rows = 2, .Depth = 10, .Columns = 0, .Spacing = 0, .Padding = 0}
+            modelo.Items = New List(Of RecordState)
+            modelo.Items.Add(New RecordState With {.Title = "Codigo", .Width = 2, .Height = 2, .Label = "arial", .Count = 10, .Kind = RecordState.RecordKind.Texto, .Selected = True})
+            modelo.Items.Add(New RecordState With {.Title = "Descricao", .Width = 2, .Height = 8, .Label = "arial", .Count = 10, .Kind = RecordState.RecordKind.Texto, .Selected = True})
+            Dim construtor As New PdfReportBuilder()
+            Dim pdf As String = construtor.ExposeCreator().FileName
+            Dim feito As Boolean = False
+            Dim erro As Exception = Nothing
+            Mostra(Caixas(Sub()
+                              Try
+                                  feito = construtor.RenderRecordsetToPdf(modelo, Linhas(), True, False, 0, 1, 0, False)
+                              Catch ex As Exception
+                                  erro = ex
+                              End Try
+                          End Sub))
+            saida.WriteLine("pdf " & pdf & " done " & feito & " starts with %PDF: " & EPdf(pdf))
+            Assert.Null(erro)
+            Assert.True(feito)
+            Assert.True(File.Exists(pdf))
+            ' The rows reach the page streams. The PDF syntax itself (header, object and operator
+            ' keywords) comes from 001's PDFCreator as hidden strings (StringLookup.nw), so the file
+            ' begins with a placeholder instead of %PDF: that is as far as the job gets here.
+            Dim conteudo As String = File.ReadAllText(pdf, System.Text.Encoding.GetEncoding(28591))
+            Assert.Contains("Parafuso sextavado", conteudo)
+            Assert.Contains("P003", conteudo)
+            Try : File.Delete(pdf) : Catch : End Try
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>Like Caixas, but keeps every text of each window (also those inside panels).</summary>
+    Private Shared Function CaixasTudo(acao As Action) As List(Of String)
+        Dim vistas As New List(Of String)
+        Dim textos As Func(Of System.Windows.Forms.Control, String) = Nothing
+        textos = Function(c) c.Text & String.Concat(c.Controls.Cast(Of System.Windows.Forms.Control)().Select(Function(f) " | " & textos(f)))
+        Using relogio As New System.Windows.Forms.Timer() With {.Interval = 100}
+            AddHandler relogio.Tick,
+                Sub()
+                    For Each janela As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
+                        ' Mono's message box draws its text itself: it is kept in a private field.
+                        Dim campo As FieldInfo = janela.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                        vistas.Add(textos(janela) & If(campo Is Nothing, "", " | " & CStr(campo.GetValue(janela))))
+                        janela.Close()
+                    Next
+                End Sub
+            relogio.Start()
+            acao()
+            relogio.Stop()
+        End Using
+        Return vistas
+    End Function
+
+    ''' <summary>
+    ''' A report of an order from the session's database: ReportBuilder3.BuildHtmlReport2 reads the
+    ''' order and its items with its own SQL. That SQL is a hidden string, so the query is refused
+    ''' (the database shows the error) and the builder gives back an empty report: as far as the
+    ''' job gets here.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportBuilder3_PedidoEmHtmlParaNaConsultaOculta()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            AppSession.DefaultPrinter = NORRARA.Impressao.Printer.GetDefaultWindowsPrinter
+            Dim construtor As ReportBuilder3 = Nothing
+            Dim html As String = Nothing
+            Dim erro As Exception = Nothing
+            Dim vistas As List(Of String) = CaixasTudo(Sub()
+                                                           Try
+                                                               construtor = New ReportBuilder3()
+                                                               html = construtor.BuildHtmlReport2("01", 1)
+                                                           Catch ex As Exception
+                                                               erro = ex
+                                                           End Try
+                                                       End Sub)
+            Mostra(vistas)
+            saida.WriteLine("html: [" & html & "]" & If(erro Is Nothing, "", " " & erro.ToString()))
+            Assert.Null(erro)
+            Assert.NotNull(construtor)
+            Assert.Equal(String.Empty, html)
+            Assert.Contains(vistas, Function(v) v.Contains("#1276333467"))
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The layout editor of the report engine: ReportEngine opens, makes a new layout (Initialize)
+    ''' and looks for the stored layout of a name among the attachments. The attachment query is a
+    ''' hidden string, so no stored layout is found (LoadModel gives False).
+    ''' </summary>
+    <Fact>
+    Public Sub ReportEngine_AbreOEditorENaoAchaOModeloGuardado()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim editor As ReportEngine = Nothing
+            Dim achou As Boolean = True
+            Dim erro As Exception = Nothing
+            Dim vistas As List(Of String) = CaixasTudo(Sub()
+                                                           Try
+                                                               editor = New ReportEngine()
+                                                               editor.Initialize(True)
+                                                               achou = editor.LoadModel("Etiqueta", 1, "Produtos")
+                                                           Catch ex As Exception
+                                                               erro = ex
+                                                           End Try
+                                                       End Sub)
+            Mostra(vistas)
+            saida.WriteLine("found " & achou & If(erro Is Nothing, "", " " & erro.ToString()))
+            Assert.Null(erro)
+            Assert.False(achou)
+            Assert.EndsWith("(Produtos)", editor.Text)
+            editor.Dispose()
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    Private Shared Function EPdf(caminho As String) As Boolean
+        Try
+            Using f As New FileStream(caminho, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+                Dim b(3) As Byte
+                Return f.Read(b, 0, 4) = 4 AndAlso System.Text.Encoding.ASCII.GetString(b) = "%PDF"
+            End Using
+        Catch
+            Return False
+        End Try
+    End Function
+
+End Class
