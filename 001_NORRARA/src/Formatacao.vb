@@ -1522,6 +1522,8 @@ Partial Public NotInheritable Class Formatacao
         Data_YYYYMMDD_Barra = Japones
         fdDataCompleta = DataLonga
         fmd_dd_de_MMMM_de_aaaa = DataLonga
+        ' Names used by 006_My (RepVendas).
+        DataHoraSemSeg = Padrao
     End Enum
 
 End Class

@@ -19,6 +19,8 @@ Partial Public NotInheritable Class Numeros
         teDDFW_GetValDouble = ValExNumero
         DecimalFinanceiro = ValExMoeda
         Valor = ValExMoeda
+        ' Names used by 006_My (RepVendas).
+        cnFloat = ValExNumero
     End Enum
 
     ''' <summary>
@@ -46,6 +48,15 @@ Partial Public NotInheritable Class Numeros
         If TypeOf Numero Is String Then Return Val(CStr(Numero))
         If IsNumeric(Numero) AndAlso Not TypeOf Numero Is Boolean Then Return CDbl(Numero)
         Return Val(CStr(Numero))
+    End Function
+
+    ''' <summary>Names 004 uses for Valor (added for 004).</summary>
+    Public Shared Function ValorDecimal(Numero As Object) As Double
+        Return Valor(Numero)
+    End Function
+
+    Public Shared Function VntoDecode(Numero As Object) As Double
+        Return Valor(Numero)
     End Function
 
     Public Shared Function CDblEx(Numero As Object) As Double

@@ -53,6 +53,9 @@ Namespace Dados
         Firebird_FB = Firebird
         ' Base em arquivo (nome usado por 005).
         Ficheiro = Access
+        ' Names used by 006_My (RepVendas).
+        SQLiteEncrypted = SqLite
+        Local = Access
     End Enum
 
     ''' <summary>
@@ -372,6 +375,8 @@ Namespace Visual
         Coringa = 14
         MesAno = 15
         Automatico = 16
+        ' Name 004's ConfigForm (group 1) gives its code boxes (taken as text).
+        CodigoAuxiliar = Texto
     End Enum
 
     Public Enum TiposSaida
@@ -396,6 +401,8 @@ Namespace Visual
         SaidaFormulario = 5
         Grade = 6
         Indefinido = 7
+        ' Name 004's ConfigForm (group 1) gives the output of its report (taken as the screen).
+        maizena = Tela
     End Enum
 
     Public Enum enCalendarView
