@@ -1299,11 +1299,6 @@ Partial Public Class ReportForm9
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportGridForm (group 5, left out for now: see notes g5)
-Partial Public Class ReportGridForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportGridForm2 (group 5, left out for now: see notes g5)
 Partial Public Class ReportGridForm2
     Inherits System.Windows.Forms.Form

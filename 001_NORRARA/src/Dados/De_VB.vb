@@ -246,6 +246,8 @@ Namespace Visual
         ' Spreadsheet output and its on-screen view, offered by 004's report engine (group 5).
         Excel = XLS
         VisualizarExcel = 17
+        ' No mode chosen (004 group 5's report screens), as Cancelado.
+        Cancelar = Nenhum
     End Enum
 
     Public Enum SituacaoConsultas
@@ -392,6 +394,8 @@ Namespace Visual
         ' Names 004's stock screens (group 4) use.
         Video = Tela
         SaidaTela = Tela
+        ' Name 004's report screens (group 5) use: printed output.
+        Impresso = Impressora
         Preview = Tela
         enParaImpressora = Impressora
         Imprimir = Impressora
