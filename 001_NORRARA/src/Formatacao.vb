@@ -1522,6 +1522,14 @@ Partial Public NotInheritable Class Formatacao
         Data_YYYYMMDD_Barra = Japones
         fdDataCompleta = DataLonga
         fmd_dd_de_MMMM_de_aaaa = DataLonga
+        DataCompleta = DataLonga
+        DataNormal = Brasil
+        fdDDMMAAAA = Brasil
+        DDMMAA = dd_mm_aa
+        AAAAMMDD = Japones
+        ' Date and time: no such form here; the default form, as DataHoraSemSeg.
+        DataHora = Padrao
+        EF = Padrao
         ' Names used by 006_My (RepVendas).
         DataHoraSemSeg = Padrao
     End Enum

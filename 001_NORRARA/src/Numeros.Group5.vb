@@ -45,4 +45,12 @@ Partial Public NotInheritable Class Numeros
         Return ValorCampo(Valor)
     End Function
 
+    Public Shared Function Formata_Num(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
+    Public Shared Function Formata_Numero(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
 End Class

@@ -21,6 +21,8 @@ Partial Public NotInheritable Class Numeros
         Valor = ValExMoeda
         ' Names used by 006_My (RepVendas).
         cnFloat = ValExNumero
+        ' Name 004's report builders (group 5) use for a quantity: a plain number.
+        Quantidade = ValExNumero
     End Enum
 
     ''' <summary>

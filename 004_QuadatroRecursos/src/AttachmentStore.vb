@@ -443,5 +443,10 @@ Partial Public NotInheritable Class AttachmentStore
 		VerificacaoVencimentoPlanoTratamentoUnidadeMedida = ImagensProdutos
 		' The document templates ReportExporter2 (group 5) fills in are the contract templates.
 		ReportTemplate = ModelosContratos
+		' Images ReportBuilder2 (group 5) reads by a code (guesses from the reports: a registration's sheet,
+		' a production receipt, a record's page).
+		Foto = AnexosFichas
+		Relatorio = AnexosFichas
+		Production = ImagensProdutos
 	End Enum
 End Class

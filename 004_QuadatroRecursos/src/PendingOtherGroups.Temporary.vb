@@ -1448,42 +1448,6 @@ Partial Public Class TimeEntryForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportBuilder2 (group 5, left out for now: see notes g5)
-Partial Public NotInheritable Class ReportBuilder2
-    Inherits System.Windows.Forms.Form
-    Public Function BuildHtmlReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5, left out of the build for now")
-    End Function
-    Public Function CreatePdfReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5, left out of the build for now")
-    End Function
-    Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5, left out of the build for now")
-    End Function
-    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5, left out of the build for now")
-    End Function
-    Public Function BuildReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildReport: group 5, left out of the build for now")
-    End Function
-    Public Function BuildRecordReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildRecordReport: group 5, left out of the build for now")
-    End Function
-    Public Function BuildDocumentText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildDocumentText: group 5, left out of the build for now")
-    End Function
-    Public Function PrintDocuments(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5, left out of the build for now")
-    End Function
-    Public Function BuildReport2(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildReport2: group 5 not in the build yet")
-    End Function
-    Public Function BuildDetailedReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildDetailedReport: group 5 not in the build yet")
-    End Function
-End Class
-
-
 ' --- AccessChecker2 (no class in the sources; named by groups 2, 3, 4, 6, 7 and 8: the fiscal
 ' document store - loads/saves documents, company info, imports). Members fail until it is written.
 Partial Public Class AccessChecker2

@@ -237,7 +237,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                                 ' Quantity times tam, rounded to 2 decimals. For example, Qtd 3
                                 ' and tam 1.25 give 3.75.
-                                qtd_emb = Math.Round(NORRARA.Numeros.FormatEx(rst_item.Value("Qtd.")) * tam, 2)
+                                qtd_emb = Math.Round(NORRARA.Numeros.ValorNumerico(rst_item.Value("Qtd.")) * tam, 2)
 
                             Else
 
@@ -249,7 +249,7 @@ Partial Public NotInheritable Class ReportBuilder2
                                 '************************************
                                 '* Percentual disponivel
                                 '************************************
-                                qtd_cx = NORRARA.Numeros.CalculaPercentual(NORRARA.Numeros.FormatEx(rst_item.Value("")), qtd_cx, False, False)
+                                qtd_cx = NORRARA.Numeros.CalculaPercentual(NORRARA.Numeros.ValorNumerico(rst_item.Value("")), qtd_cx, False, False)
 
                                 qtd_emb = NORRARA.Numeros.CalculaPercentual(qtd_cx, tam, False, False)
 
@@ -259,8 +259,8 @@ Partial Public NotInheritable Class ReportBuilder2
 
                         ' Totals are accumulated before the row is printed, so the printed total
                         ' always includes the current item.
-                        qtdRequisitada += NORRARA.Numeros.FormatEx(rst_item.Value("Qtd."))
-                        qtd_itens += NORRARA.Numeros.FormatEx(rst_item.Value(""))
+                        qtdRequisitada += NORRARA.Numeros.ValorNumerico(rst_item.Value("Qtd."))
+                        qtd_itens += NORRARA.Numeros.ValorNumerico(rst_item.Value(""))
 
                         ' With semValores the total is set back to 0 on every row, so the value
                         ' total always prints 0.
@@ -272,7 +272,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                             ' Running value is quantity times price times percentage over 100. For
                             ' example, 10 × 5 × (20 / 100) = 10.
-                            unario += NORRARA.Numeros.FormatEx(rst_item.Value("Qtd.")) * NORRARA.Numeros.FormatEx(rst_item.Value("")) * (NORRARA.Numeros.FormatEx(rst_item.Value("")) / 100)
+                            unario += NORRARA.Numeros.ValorNumerico(rst_item.Value("Qtd.")) * NORRARA.Numeros.ValorNumerico(rst_item.Value("")) * (NORRARA.Numeros.ValorNumerico(rst_item.Value("")) / 100)
 
                         End If
 
@@ -281,7 +281,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                         ' The values array must keep the same order as col_campos. tam at or below
                         ' zero prints as 0, and qtd_emb at or below zero prints blank.
-                        linhas += ReportHelper.BuildRowsText(col_campos, col_nome, {rst_item.Value(""), rst_item.Value(""), rst_item.Value(""), rst_item.Value("Qtd."), If(semValores, NORRARA.Numeros.FormatEx(rst_item.Value("")), NORRARA.Numeros.FormatEx(rst_item.Value(""))), If(semValores, 0, rst_item.Value("")), rst_item.Value(""), If(tam <= 0, 0, tam), If(qtd_emb <= 0, String.Empty, qtd_emb), rst_item.ValueStr("")}, False, True, False, 8, Nothing, False, True)
+                        linhas += ReportHelper.BuildRowsText(col_campos, col_nome, {rst_item.Value(""), rst_item.Value(""), rst_item.Value(""), rst_item.Value("Qtd."), If(semValores, NORRARA.Numeros.ValorNumerico(rst_item.Value("")), NORRARA.Numeros.ValorNumerico(rst_item.Value(""))), If(semValores, 0, rst_item.Value("")), rst_item.Value(""), If(tam <= 0, 0, tam), If(qtd_emb <= 0, String.Empty, qtd_emb), rst_item.ValueStr("")}, False, True, False, 8, Nothing, False, True)
 
                         InsertNumberedBlock(linhas, pedido, cont, codigoVenda)
 
@@ -388,8 +388,8 @@ Partial Public NotInheritable Class ReportBuilder2
 
                     While Not rst_itemf.EOF
 
-                        qtd += NORRARA.Numeros.FormatEx(rst_itemf.Value("Qtd."))
-                        qtd_itens_fechados += NORRARA.Numeros.FormatEx(rst_itemf.Value(""))
+                        qtd += NORRARA.Numeros.ValorNumerico(rst_itemf.Value("Qtd."))
+                        qtd_itens_fechados += NORRARA.Numeros.ValorNumerico(rst_itemf.Value(""))
 
 
                         ' As in the pending table, semValores resets the value total on every row,
@@ -400,7 +400,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                         Else
 
-                            Custo_Total += NORRARA.Numeros.FormatEx(rst_itemf.Value("Qtd.")) * NORRARA.Numeros.FormatEx(rst_itemf.Value("")) * (NORRARA.Numeros.FormatEx(rst_itemf.Value("")) / 100)
+                            Custo_Total += NORRARA.Numeros.ValorNumerico(rst_itemf.Value("Qtd.")) * NORRARA.Numeros.ValorNumerico(rst_itemf.Value("")) * (NORRARA.Numeros.ValorNumerico(rst_itemf.Value("")) / 100)
 
                         End If
 
@@ -411,7 +411,7 @@ Partial Public NotInheritable Class ReportBuilder2
                                          rst_itemf.Value(""),
                                          rst_itemf.Value(""),
                                          rst_itemf.Value("Qtd."),
-                                         If(semValores, NORRARA.Numeros.FormatEx(rst_itemf.Value("")), NORRARA.Numeros.FormatEx(rst_itemf.Value(""))),
+                                         If(semValores, NORRARA.Numeros.ValorNumerico(rst_itemf.Value("")), NORRARA.Numeros.ValorNumerico(rst_itemf.Value(""))),
                                          If(semValores, 0, rst_itemf.Value("")),
                                          rst_itemf.Value(""),
                                          rst_itemf.ValueStr("")},
@@ -518,9 +518,9 @@ Partial Public NotInheritable Class ReportBuilder2
             ' Grand totals add the pending and closed item counts. The last value also adds
             ' Valor_total_unitario and three header fields.
             linhas += ReportHelper.BuildRowsText(col_campos, col_nome, {String.Empty, "Total de Itens",
-                                   NORRARA.Numeros.FormatEx(rst.Value("")),
-                                    NORRARA.Numeros.FormatEx(rst.Value("")),
-                                  NORRARA.Numeros.FormatEx(rst.Value("")), qtd_itens, qtd_itens_fechados, qtd_itens + qtd_itens_fechados, Valor_total_unitario, qtd_itens + qtd_itens_fechados + Valor_total_unitario + NORRARA.Numeros.FormatEx(rst.Value("")) + NORRARA.Numeros.FormatEx(rst.Value("")) + NORRARA.Numeros.FormatEx(rst.Value("")), "Total de Itens"}, False, True, False, 8, Nothing, False, True)
+                                   NORRARA.Numeros.ValorNumerico(rst.Value("")),
+                                    NORRARA.Numeros.ValorNumerico(rst.Value("")),
+                                  NORRARA.Numeros.ValorNumerico(rst.Value("")), qtd_itens, qtd_itens_fechados, qtd_itens + qtd_itens_fechados, Valor_total_unitario, qtd_itens + qtd_itens_fechados + Valor_total_unitario + NORRARA.Numeros.ValorNumerico(rst.Value("")) + NORRARA.Numeros.ValorNumerico(rst.Value("")) + NORRARA.Numeros.ValorNumerico(rst.Value("")), "Total de Itens"}, False, True, False, 8, Nothing, False, True)
 
             linhas += New String("=", 134) & ""
 
@@ -584,7 +584,7 @@ Partial Public NotInheritable Class ReportBuilder2
             ' output.
             If compactado Then
 
-                linhas = PrinterCodes2.LinhaNormal & PrinterCodes2.Compactado & linhas
+                linhas = _printer.LinhaNormal & _printer.Compactado & linhas
 
             End If
 

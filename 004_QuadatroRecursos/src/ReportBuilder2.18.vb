@@ -52,7 +52,7 @@ Partial Public NotInheritable Class ReportBuilder2
                End If
 
                ' Dates on or before 1/1/1753 are replaced by today's date.
-               html &= StringResources.GetCachedString(1276679749) & NORRARA.Formatacao.TextoCaixaAlta(NORRARA.Formatacao.Formata_Data( _
+               html &= StringResources.GetCachedString(1276679749) & NORRARA.Formatacao.TextoCaixaAlta(NORRARA.Formatacao.FormataData( _
                      If(rs.ValueDate(StringResources.GetCachedString(1276822729)) <= #1/1/1753#, VB.Today, rs.ValueDate(StringResources.GetCachedString(1276822729))), 5)) & StringResources.GetCachedString(1276641373)
 
                html &= StringResources.GetCachedString(1276866465)
@@ -112,7 +112,7 @@ Partial Public NotInheritable Class ReportBuilder2
                   html &= StringResources.GetCachedString(1276644990)
                End If
 
-               html &= StringResources.GetCachedString(1276679867) & NORRARA.Formatacao.Formata_Data( _
+               html &= StringResources.GetCachedString(1276679867) & NORRARA.Formatacao.FormataData( _
                                           If(rs.ValueDate(StringResources.GetCachedString(1276822729)) <= #1/1/1753#, VB.Today, rs.ValueDate(StringResources.GetCachedString(1276822729))), 5) & _
                                           StringResources.GetCachedString(1276644135)
 

@@ -82,7 +82,7 @@ Partial Public NotInheritable Class ReportBuilder2
                 text += Chr(27) & Chr(50)
                 text += Chr(27) & "3" & Chr(24)
 
-                text += CondensadoOn()
+                text += _printer.Compactado
 
                 text &= ReportHelper.BuildAddressBlock(String.Empty, True, False, False, True, False, True, False, String.Empty) & _
                 Chr(27) & Chr(107) & Chr(1)
@@ -95,7 +95,7 @@ Partial Public NotInheritable Class ReportBuilder2
                 Chr(27) & Chr(107) & Chr(0) & _
                 Chr(27) & Chr(33) & Chr(1) & _
                 Chr(27) & Chr(100) & Chr(3) & _
-                "Recibo Referente a Consulta de: " & Formata_Data(consultation.Value("dt_consulta"), FormatoDatas.AAAAMMDD) & " Valor: R$ " & FormatEx(Numeros(consultation.Value("vlr_consulta")), "@@@.@@@.@@@.@@@,@@", False, True, False, False) & _
+                "Recibo Referente a Consulta de: " & Formata_Data(consultation.Value("dt_consulta"), FormatoDatas.AAAAMMDD) & " Valor: R$ " & FormatEx(Numeros.Numero(consultation.Value("vlr_consulta")), "@@@.@@@.@@@.@@@,@@", False, True, False, False) & _
                 Chr(27) & Chr(100) & Chr(3)
 
                 text &= Chr(27) & Chr(33) & Chr(8) & _
@@ -155,7 +155,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                         procedureLines &= Chr(27) & Chr(33) & Chr(17) & _
                         procedures.Value("desc_procedimento") & _
-                        " Qtde: " & Numeros(procedures.Value("qtd_realizada")) & _
+                        " Qtde: " & Numeros.Numero(procedures.Value("qtd_realizada")) & _
                         " Celular: " & Formata_Data(procedures.Value("data_a"), FormatoDatas.AAAAMMDD) & _
                         " Possui: " & ReportHelper.FormatTwoDecimals(CStr(procedures.Value("molar")), String.Empty) & Chr(27) & Chr(33) & Chr(1) & Chr(10)
                         procedures.MoveNext()
@@ -168,7 +168,7 @@ Partial Public NotInheritable Class ReportBuilder2
                     End If
                 End If
 
-                text &= CondensadoOff()
+                text &= _printer.Normal
 
             ElseIf printMode = ModosImpressao.Epson Then
 
@@ -176,7 +176,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                 text &= Space(30) & "Recibo referente a Consulta de: " & _
                 Formata_Data(consultation.Value("dt_consulta"), FormatoDatas.AAAAMMDD) & " Valor: " & _
-                FormatEx(Numeros(consultation.Value("vlr_consulta")), "R$ 999.999.999.999.999,99", False, True, False, False) & _
+                FormatEx(Numeros.Numero(consultation.Value("vlr_consulta")), "R$ 999.999.999.999.999,99", False, True, False, False) & _
                 Chr(13) & _
                 Chr(10)
                 text &= New String("-"c, 134) & Chr(10)
@@ -246,7 +246,7 @@ Partial Public NotInheritable Class ReportBuilder2
                 If Not procedures Is Nothing Then
                     procedureLines = String.Empty
                     Do While Not procedures.EOF
-                        procedureLines &= "Procedimento: [" & procedures.Value("desc_procedimento") & "] Qtde: [" & Numeros(procedures.Value("qtd_realizada")) & "] " & _
+                        procedureLines &= "Procedimento: [" & procedures.Value("desc_procedimento") & "] Qtde: [" & Numeros.Numero(procedures.Value("qtd_realizada")) & "] " & _
                         "Data: [" & Formata_Data(procedures.Value("data_a"), FormatoDatas.AAAAMMDD) & "] " & _
                         "Descrição: [" & ReportHelper.FormatTwoDecimals(CStr(procedures.Value("molar")), String.Empty) & "]" & _
                         Chr(13) & _

@@ -193,7 +193,7 @@ Partial Public NotInheritable Class ReportBuilder2
                 ' The CPF/CNPJ test here is the same as in the recipient block: a value of 1
                 ' counts as true.
                 valorEntrada = FiscalItemRules.ComputeEntryTotal(CStr(cRst.Value(StringResources.GetCachedString(1276684478))), Val(tRst.Value(StringResources.GetCachedString(1276895115))) = 1, tipoOperacaoEspecial, Destino.UF, NORRARA.Enderecos.ProcessaSiglaPais(Destino.Pais), False)
-                aliquotaItem = FiscalItemRules.ComputeItemRates(CStr(cRst.Value(StringResources.GetCachedString(1276684478))), CStr(cRst.Value(StringResources.GetCachedString(1276842564))), CInt(Val(tRst.Value(StringResources.GetCachedString(1276685264))))).lwb
+                aliquotaItem = FiscalItemRules.ComputeItemRates(CStr(cRst.Value(StringResources.GetCachedString(1276684478))), CStr(cRst.Value(StringResources.GetCachedString(1276842564))), CInt(Val(tRst.Value(StringResources.GetCachedString(1276685264))))).TaxRateA
 
                 texto.Append(StringResources.GetCachedString(1276680178))
                 texto.Append(StringResources.GetCachedString(1276894677) & AppSession.Session.FieldValues.vcr().pmy(CStr(cRst.Value(StringResources.GetCachedString(1276684478))), 1, True, 150) & StringResources.GetCachedString(1276679197))

@@ -197,7 +197,7 @@ Partial Public NotInheritable Class ReportBuilder2
                 texto &= StringResources.GetCachedString(1276845879)
 
                 'Imagens...
-                If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276845229) & Replace(AppSession.Session.FieldValues.GetAttachmentStore().BuildKeyPrefix(AttachmentCategory.ImagensProdutos, numeroDoc), "'", "''") & StringResources.GetCachedString(1276845294), rsImagens, String.Empty, True, String.Empty, False) > 0 Then
+                If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276845229) & Replace(AppSession.Session.FieldValues.GetAttachmentStore().BuildKeyPrefix(AttachmentStore.AttachmentCategory.ImagensProdutos, numeroDoc), "'", "''") & StringResources.GetCachedString(1276845294), rsImagens, String.Empty, True, String.Empty, False) > 0 Then
                     ' contador starts at 1 and advances for every image row, even when the
                     ' extracted file is not found. The break therefore falls on every third
                     ' record, not every third printed image.
@@ -206,8 +206,8 @@ Partial Public NotInheritable Class ReportBuilder2
                     Do While rsImagens.EOF = False
                         ' The image is written out to a file and its path is used in the HTML.
                         ' Both this call and the next parse the same code from the row.
-                        caminhoImagem = AppSession.Session.FieldValues.GetAttachmentStore().ExtractImageToFile(AttachmentCategory.ImagensProdutos, numeroDoc, AppSession.Session.FieldValues.GetAttachmentStore().ParseCodeNumber(CStr(rsImagens.Value(StringResources.GetCachedString(1276644844)))), Nothing, True, True, String.Empty)
-                        AppSession.Session.FieldValues.GetAttachmentStore().LoadFileFields(AttachmentCategory.ImagensProdutos, numeroDoc, AppSession.Session.FieldValues.GetAttachmentStore().ParseCodeNumber(CStr(rsImagens.Value(StringResources.GetCachedString(1276644844)))), tituloImagem, descricaoImagem, String.Empty)
+                        caminhoImagem = AppSession.Session.FieldValues.GetAttachmentStore().ExtractImageToFile(AttachmentStore.AttachmentCategory.ImagensProdutos, numeroDoc, AppSession.Session.FieldValues.GetAttachmentStore().ParseCodeNumber(CStr(rsImagens.Value(StringResources.GetCachedString(1276644844)))), Nothing, True, True, String.Empty)
+                        AppSession.Session.FieldValues.GetAttachmentStore().LoadFileFields(AttachmentStore.AttachmentCategory.ImagensProdutos, numeroDoc, AppSession.Session.FieldValues.GetAttachmentStore().ParseCodeNumber(CStr(rsImagens.Value(StringResources.GetCachedString(1276644844)))), tituloImagem, descricaoImagem, String.Empty)
                         ' Rows whose file does not exist produce no output, but they still advance
                         ' the counter.
                         If NORRARA.Arquivos.ArquivoExiste(caminhoImagem, False) Then

@@ -583,7 +583,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
             ' Printer control codes are prepended only after the whole body is built, so they come
             ' before the first line.
-            If incluirCodigosImpressora Then texto = PrinterCodes2.LinhaNormal & PrinterCodes2.Compactado & texto
+            If incluirCodigosImpressora Then texto = _printer.LinhaNormal & _printer.Compactado & texto
 
             rs = Nothing : rsItens = Nothing : rsAdicionais = Nothing
 

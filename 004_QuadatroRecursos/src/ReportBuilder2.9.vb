@@ -10,7 +10,7 @@ Partial Public NotInheritable Class ReportBuilder2
             pageNumber += 1
             text &= New String("."c, &H86&) & StringResources.GetCachedString(1276644135)
 
-            text &= ReportHelper.BuildReportHeader(StringResources.GetCachedString(1276850923) & reportNumber, String.Empty, False, CShort(pageNumber), True, False, True, False, False,) & New String("-"c, &H86&) & StringResources.GetCachedString(1276644135)
+            text &= ReportHelper.BuildReportHeader(StringResources.GetCachedString(1276850923) & reportNumber, String.Empty, False, CShort(pageNumber), True, False, True, False, False, New ReportHelper.ReportHeader) & New String("-"c, &H86&) & StringResources.GetCachedString(1276644135)
         End If
     End Sub
 

@@ -248,6 +248,20 @@ Namespace Visual
         VisualizarExcel = 17
         ' No mode chosen (004 group 5's report screens), as Cancelado.
         Cancelar = Nenhum
+        ' Modes of 004's report builders (group 5, ReportBuilder2): Padrao and miTexto are the text
+        ' preview (one piece passes miTexto where another passes Padrao to the same calls);
+        ' VisualInstancia is the other preview ReportBuilder2 offers beside it; the rest are told
+        ' apart by the code and get values of their own.
+        Padrao = Texto
+        miTexto = Texto
+        VisualInstancia = HTML
+        Direta = 18
+        Normal = 19
+        Epson = 20
+        Eclipse_COM = 21
+        Documento = 22
+        Monitor = 23
+        Arquivo = 24
     End Enum
 
     Public Enum SituacaoConsultas
