@@ -45,6 +45,10 @@ Partial Public NotInheritable Class Numeros
         Return ValorCampo(Valor)
     End Function
 
+    Public Shared Function mep(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
     Public Shared Function Formata_Num(Valor As Object) As Double
         Return ValorCampo(Valor)
     End Function

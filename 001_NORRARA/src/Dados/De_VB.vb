@@ -255,6 +255,9 @@ Namespace Visual
         Padrao = Texto
         miTexto = Texto
         VisualInstancia = HTML
+        ' The statement of ReportBuilder2.FinanceiroExtrato: formatted or text layout.
+        ImpressaoTexto = Texto
+        ImpressaoFormatada = HTML
         Direta = 18
         Normal = 19
         Epson = 20
