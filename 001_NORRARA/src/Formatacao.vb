@@ -4,7 +4,7 @@ Imports System.Text.RegularExpressions
 ''' Holds only Shared methods and nested enums, and keeps no state between calls.
 ''' </summary>
 <Security.SecuritySafeCritical>
-Public NotInheritable Class Formatacao
+Partial Public NotInheritable Class Formatacao
 
     ''' <summary>
     ''' Formata um CNPJ, colocando os pontos, a barra e o traço.
@@ -1523,12 +1523,26 @@ Public NotInheritable Class Formatacao
         DDMMAAAA = Brasil
         DD_MM_AAAA = Brasil
         DiaMesAno = Brasil
+        ' Names 004's report engine uses (group 5): day/month/year, year first, the long date.
+        Data = Brasil
+        DataCurta = Brasil
+        fmd_Padrao = Padrao
+        Data_YYYYMMDD_Barra = Japones
+        fdDataCompleta = DataLonga
+        fmd_dd_de_MMMM_de_aaaa = DataLonga
+        DataCompleta = DataLonga
+        DataNormal = Brasil
+        fdDDMMAAAA = Brasil
+        DDMMAA = dd_mm_aa
+        AAAAMMDD = Japones
+        ' Date and time: no such form here; the default form, as DataHoraSemSeg.
+        DataHora = Padrao
+        EF = Padrao
         ' Names used by 006_My (RepVendas).
         DataHoraSemSeg = Padrao
         ' Names 004 uses (group 7).
         Extenso = DataLonga
-        ' Formats 004 names (group 7) that match none above: values of their own (Formata_Data gives them its default).
-        DataHora = 7
+        ' Format 004 names (group 7) that matches none above: a value of its own (Formata_Data gives it its default).
         Vetorial = 8
         ' Names 004 uses (group 6): month/year.
         dsdt = Brasil

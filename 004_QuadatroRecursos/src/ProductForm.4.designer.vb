@@ -130,6 +130,9 @@ Partial Public NotInheritable Class ProductForm
         Me.SupplierLink = New NORRARA.Visual.LinkLabel
         Me.HelpButton = New System.Windows.Forms.Button
         Me.CodeBox = New NORRARA.Visual.TextBox
+        Me.ReferenceBox = New NORRARA.Visual.TextBox
+        Me.ItemsGrid = New NORRARA.Visual.FlexGrid
+        Me.InfoFlag = New NORRARA.Visual.InfoFlag
         Me.CodeLookupButton = New NORRARA.Visual.ButtonPesqRapida
         Me.DescriptionBox = New NORRARA.Visual.TextBox
         Me.DescriptionLookupButton = New NORRARA.Visual.ButtonPesqRapida

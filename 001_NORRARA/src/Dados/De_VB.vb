@@ -86,6 +86,15 @@ Namespace Dados
         tMoney = dbDouble
         tDate = dbDate
         tDateTime = dbDate
+        ' Field-type names 004's report engine compares Recordset.FieldType with (added for 004, group 5).
+        wsfCurrency = dbDouble
+        wsfDouble = dbDouble
+        wsfNumeric = dbDouble
+        wsfDate = dbDate
+        wsfChar = dbText
+        wsfVarChar = dbText
+        wsfBoolean = dbBoolean
+        DSImage = dbObject
     End Enum
 
     Public Enum TiposLog
@@ -282,6 +291,14 @@ Namespace Visual
         ImpMV
         ComCusto
         SemCusto
+        ' Modes of 004's report engine (group 5) that the code tells apart: values of their own.
+        VisualizarExcel
+        Direta
+        Epson
+        Eclipse_COM
+        Documento
+        Monitor
+        Arquivo
         Padrao = Texto
         Text = Texto
         Impressora = Texto
@@ -301,6 +318,12 @@ Namespace Visual
         nulo = Nenhum
         mipNada = Nenhum
         Todos = Nenhum
+        ' Names of 004's report builders (group 5, ReportBuilder2): miTexto is the text preview (one piece
+        ' passes it where another passes Padrao); VisualInstancia the other preview; the statement's layouts.
+        miTexto = Texto
+        VisualInstancia = HTML
+        ImpressaoTexto = Texto
+        ImpressaoFormatada = HTML
     End Enum
 
     Public Enum SituacaoConsultas
@@ -547,6 +570,8 @@ Namespace Visual
         ' Names 004's stock screens (group 4) use.
         Video = Tela
         SaidaTela = Tela
+        ' Name 004's report screens (group 5) use: printed output.
+        Impresso = Impressora
         Preview = Tela
         enParaImpressora = Impressora
         Imprimir = Impressora
