@@ -10,6 +10,14 @@ Partial Friend NotInheritable Class AppHost
             Me.ReleasePrintPreview(value)
         End Sub
 
+        ''' <summary>The main window's list of opened screens (ReportForm6 registers itself there, as the
+        ''' other screens do through ScreenTracker).</summary>
+        Public ReadOnly Property AccessLog As MainForm
+            Get
+                Return My.Forms.MainForm
+            End Get
+        End Property
+
     End Class
 
 End Class

@@ -1417,11 +1417,6 @@ Partial Public Class ReportForm4
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportForm6 (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportForm7 (group 5, left out for now: see notes g5)
 Partial Public Class ReportForm7
     Inherits System.Windows.Forms.Form

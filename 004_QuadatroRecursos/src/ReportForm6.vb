@@ -88,7 +88,7 @@ Partial Public NotInheritable Class ReportForm6 : Inherits Form
         ' or rebuild the grid binder.
         If recarregar = True OrElse Not inicializado = True Then
             FilterCombo.Items.Clear()
-            FilterCombo.Items.Add(Pub.NomeAplicacao)
+            FilterCombo.Items.Add(My.Application.Info.Title)
             ' Setting the index after Clear raises SelectedIndexChanged, which refills and checks
             ' ReportList.
             FilterCombo.SelectedIndex = 0

@@ -276,6 +276,102 @@ Public Class Group5Tests
         End Try
     End Sub
 
+    ' ---- The report screens (ReportForm*, ReportGridForm2), opened as the program opens them.
+
+    ''' <summary>
+    ''' The session for the screens: as AbrirSessao, with the built-in administrator and the licence a
+    ''' restored activation would hold (edition Ultra: the test sets what the login would have set;
+    ''' the program itself has no way around the check), so the dispatch lets the screen open.
+    ''' </summary>
+    Private Shared Function AbrirSessaoTelas() As String
+        Dim arquivo As String = AbrirSessao()
+        Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
+        Caixas(Sub() AppSession.CurrentState.Logger = New AccessProfile(db, StringResources.GetCachedString(1276645231), UserRole.Dba))
+        Dim licenca As New LicenseManager(db, AppSession.CurrentState.FieldValues)
+        Dim campo As FieldInfo = GetType(LicenseManager).GetField("BDL", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim dados As NORRARA.Licencas.Lorrania.LicencasQuadatro = CType(campo.GetValue(licenca), NORRARA.Licencas.Lorrania.LicencasQuadatro)
+        dados.Versao_Sistema = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Ultra
+        dados.Nome = "Empresa de Teste"
+        campo.SetValue(licenca, dados)
+        AppSession.CurrentState.Issuer = licenca
+        Return arquivo
+    End Function
+
+    Private Shared Sub FecharTelas(arquivo As String)
+        For Each janela As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
+            Try : janela.Close() : Catch : End Try
+        Next
+        FecharSessao(arquivo)
+    End Sub
+
+    ''' <summary>
+    ''' Like Caixas, but the screens of the given types stay open; exceptions raised in the screens'
+    ''' events are kept.
+    ''' </summary>
+    Private Shared Function CaixasMenos(acao As Action, erros As List(Of Exception), ParamArray manter As Type()) As List(Of String)
+        Dim vistas As New List(Of String)
+        Dim aoErro As System.Threading.ThreadExceptionEventHandler = Sub(o, e) erros.Add(e.Exception)
+        AddHandler System.Windows.Forms.Application.ThreadException, aoErro
+        Using relogio As New System.Windows.Forms.Timer() With {.Interval = 100}
+            AddHandler relogio.Tick,
+                Sub()
+                    For Each janela As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
+                        If manter.Any(Function(t) t.IsInstanceOfType(janela)) Then Continue For
+                        Dim texto As String = janela.GetType().Name & ": " & janela.Text
+                        For Each c As System.Windows.Forms.Control In janela.Controls
+                            texto &= " | " & c.Text
+                        Next
+                        vistas.Add(texto)
+                        janela.Close()
+                    Next
+                End Sub
+            relogio.Start()
+            Try
+                acao()
+            Catch ex As Exception
+                erros.Add(ex)
+            End Try
+            System.Windows.Forms.Application.DoEvents()
+            relogio.Stop()
+        End Using
+        RemoveHandler System.Windows.Forms.Application.ThreadException, aoErro
+        Return vistas
+    End Function
+
+    Private Sub MostraErros(vistas As List(Of String), erros As List(Of Exception))
+        Mostra(vistas)
+        For Each e In erros : saida.WriteLine("exception: " & e.GetType().Name & ": " & e.Message) : Next
+    End Sub
+
+    ''' <summary>
+    ''' ReportForm6 (the menu routines query) opens from the dispatch: FormStateHelpers.OpenScreenByCode
+    ''' in query mode with its code (#1276646001, the code the main window's list gives it). The
+    ''' administrator is let through and the screen is shown; its Load then stops where the query
+    ''' screens stop: FormStateHelpers.ApplyQueryStatusStyle reaches the controls by hidden names
+    ''' (#1276643883 ...), which no control has.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportForm6_AbrePeloDespacho()
+        Dim arquivo As String = AbrirSessaoTelas()
+        Try
+            Dim aberta As Boolean = False
+            Dim erros As New List(Of Exception)
+            Dim vistas As List(Of String) = CaixasMenos(
+                Sub()
+                    FormStateHelpers.OpenScreenByCode(True, StringResources.GetCachedString(1276646001))
+                    aberta = System.Windows.Forms.Application.OpenForms.OfType(Of ReportForm6)().Any(Function(f) f.Visible)
+                End Sub, erros, GetType(ReportForm6))
+            MostraErros(vistas, erros)
+            saida.WriteLine("ReportForm6 shown: " & aberta)
+            Assert.True(aberta)
+            Assert.Contains(erros, Function(e) TypeOf e Is MissingMemberException AndAlso e.Message.Contains("#1276643883"))
+        Finally
+            FecharTelas(arquivo)
+        End Try
+    End Sub
+
+    '@@NEXT@@
+
     Private Shared Function EPdf(caminho As String) As Boolean
         Try
             Using f As New FileStream(caminho, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)

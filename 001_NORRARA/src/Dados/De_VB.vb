@@ -352,6 +352,7 @@ Namespace Visual
         ExecutaEVisualiza = Desatualizada
         Fechada = Desatualizada
         Inicio = Desatualizada
+        EstadoInicial = Desatualizada
         Insatisfatoria = Desatualizada
         Limpar = Desatualizada
         ModeloModificado = Desatualizada
@@ -375,6 +376,7 @@ Namespace Visual
         scNaoExecutada = Desatualizada
         ÚltimaDescarreg = Desatualizada
         AoSair = Pronta
+        EstadoCarregado = Pronta
         ClienteExistente = Pronta
         Concluiu = Pronta
         ConsultadoSemDados = Pronta
