@@ -10,6 +10,20 @@ Partial Friend NotInheritable Class AppHost
             Me.ReleasePrintPreview(value)
         End Sub
 
+        ''' <summary>The screen ReportForm7 opens on a row of its first report (CodeBox): the edit
+        ''' screen the dispatch pairs with ReportForm7 under the same code (#1276646485), as
+        ''' ReportForm6 opens RecordForm9, its pair.</summary>
+        Public Function vnh() As RecordEditForm9
+            Return My.Forms.RecordEditForm9
+        End Function
+
+        ''' <summary>The customer selection screen ReportForm7 opens on a row's reference (screen code
+        ''' #1276647189, whose edit screen in the dispatch is SelectionForm: ReferenceTextBox,
+        ''' LoadCustomerData).</summary>
+        Public Function vmv() As SelectionForm
+            Return My.Forms.SelectionForm
+        End Function
+
         ''' <summary>The main window's list of opened screens (ReportForm6 registers itself there, as the
         ''' other screens do through ScreenTracker).</summary>
         Public ReadOnly Property AccessLog As MainForm

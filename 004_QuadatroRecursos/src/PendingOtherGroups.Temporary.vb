@@ -1417,20 +1417,6 @@ Partial Public Class ReportForm4
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportForm7 (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm7
-    Inherits System.Windows.Forms.Form
-    Public Function GetReportTypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm7.GetReportTypeCombo: group 5, left out of the build for now")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm7.Initialize: group 5, left out of the build for now")
-    End Function
-    Public Function RunReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm7.RunReport: group 5, left out of the build for now")
-    End Function
-End Class
-
 ' --- ReportForm8 (group 5, left out for now: see notes g5)
 Partial Public Class ReportForm8
     Inherits System.Windows.Forms.Form

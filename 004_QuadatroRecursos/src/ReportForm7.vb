@@ -291,7 +291,7 @@ Public NotInheritable Class ReportForm7
                     Else
                         With AppHost.AppSession
                             If FormStateHelpers.ShowOrActivateForm(.vls, False, False, True, True, StringResources.GetCachedString(1276646869), DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
-                                AppHost.AppSession.vls.QuickSearchTextBox.Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 3)
+                                AppHost.AppSession.vls.GetQuickSearchTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 3)
                             End If
                         End With
                     End If

@@ -283,14 +283,14 @@ Public Class Group5Tests
     ''' restored activation would hold (edition Ultra: the test sets what the login would have set;
     ''' the program itself has no way around the check), so the dispatch lets the screen open.
     ''' </summary>
-    Private Shared Function AbrirSessaoTelas() As String
+    Private Shared Function AbrirSessaoTelas(Optional edicao As NORRARA.Licencas.Lorrania.EdicoesQuadatro = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Ultra) As String
         Dim arquivo As String = AbrirSessao()
         Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
         Caixas(Sub() AppSession.CurrentState.Logger = New AccessProfile(db, StringResources.GetCachedString(1276645231), UserRole.Dba))
         Dim licenca As New LicenseManager(db, AppSession.CurrentState.FieldValues)
         Dim campo As FieldInfo = GetType(LicenseManager).GetField("BDL", BindingFlags.NonPublic Or BindingFlags.Instance)
         Dim dados As NORRARA.Licencas.Lorrania.LicencasQuadatro = CType(campo.GetValue(licenca), NORRARA.Licencas.Lorrania.LicencasQuadatro)
-        dados.Versao_Sistema = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Ultra
+        dados.Versao_Sistema = edicao
         dados.Nome = "Empresa de Teste"
         campo.SetValue(licenca, dados)
         AppSession.CurrentState.Issuer = licenca
@@ -318,9 +318,12 @@ Public Class Group5Tests
                     For Each janela As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
                         If manter.Any(Function(t) t.IsInstanceOfType(janela)) Then Continue For
                         Dim texto As String = janela.GetType().Name & ": " & janela.Text
-                        For Each c As System.Windows.Forms.Control In janela.Controls
-                            texto &= " | " & c.Text
-                        Next
+                        Dim pilha As New Stack(Of System.Windows.Forms.Control)(janela.Controls.Cast(Of System.Windows.Forms.Control)())
+                        While pilha.Count > 0
+                            Dim c As System.Windows.Forms.Control = pilha.Pop()
+                            If c.Text <> "" Then texto &= " | " & c.Text
+                            For Each f As System.Windows.Forms.Control In c.Controls : pilha.Push(f) : Next
+                        End While
                         vistas.Add(texto)
                         janela.Close()
                     Next
@@ -364,6 +367,32 @@ Public Class Group5Tests
             MostraErros(vistas, erros)
             saida.WriteLine("ReportForm6 shown: " & aberta)
             Assert.True(aberta)
+            Assert.Contains(erros, Function(e) TypeOf e Is MissingMemberException AndAlso e.Message.Contains("#1276643883"))
+        Finally
+            FecharTelas(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' ReportForm7 (the system log and session reports) opens from the dispatch: OpenScreenByCode in
+    ''' query mode with its code (#1276646485; the licence catalog gives it to edition 6 only).
+    ''' </summary>
+    <Fact>
+    Public Sub ReportForm7_AbrePeloDespacho()
+        ' The catalog gives this screen to one edition only (a special item of edition 6, Extintores).
+        Dim arquivo As String = AbrirSessaoTelas(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Extintores)
+        Try
+            Dim aberta As Boolean = False
+            Dim erros As New List(Of Exception)
+            Dim vistas As List(Of String) = CaixasMenos(
+                Sub()
+                    FormStateHelpers.OpenScreenByCode(True, StringResources.GetCachedString(1276646485))
+                    aberta = System.Windows.Forms.Application.OpenForms.OfType(Of ReportForm7)().Any(Function(f) f.Visible)
+                End Sub, erros, GetType(ReportForm7))
+            MostraErros(vistas, erros)
+            saida.WriteLine("ReportForm7 shown: " & aberta)
+            Assert.True(aberta)
+            ' Its Load stops at the same hidden control names as the other query screens.
             Assert.Contains(erros, Function(e) TypeOf e Is MissingMemberException AndAlso e.Message.Contains("#1276643883"))
         Finally
             FecharTelas(arquivo)

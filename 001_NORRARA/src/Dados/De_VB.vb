@@ -353,6 +353,7 @@ Namespace Visual
         Fechada = Desatualizada
         Inicio = Desatualizada
         EstadoInicial = Desatualizada
+        NaoExecutado = Desatualizada
         Insatisfatoria = Desatualizada
         Limpar = Desatualizada
         ModeloModificado = Desatualizada
@@ -405,6 +406,7 @@ Namespace Visual
         OutrasConsultas = Processando
         NaoInformado = Processando
         NaoDisponivel = Processando
+        NaoAplicavel = Processando
     End Enum
 
     ''' <summary>
