@@ -17,6 +17,23 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.RecordEditForm9
         End Function
 
+        ''' <summary>The customer screen ReportForm8 opens on a row (GetClientCodeBox): the edit screen the
+        ''' dispatch pairs with ReportForm8 under the same code (#1276643792).</summary>
+        Public Function vlv() As RecordEditForm10
+            Return My.Forms.RecordEditForm10
+        End Function
+
+        ''' <summary>The chart window ReportForm8 fills (Initialize, pqd, ShowDialog; set to Nothing to drop
+        ''' it): ChartBuilder, the chart the other report screens fill through the same pqd.</summary>
+        Public Property vsb As ChartBuilder
+            Get
+                Return My.Forms.ChartBuilder
+            End Get
+            Set(value As ChartBuilder)
+                My.Forms.ChartBuilder = value
+            End Set
+        End Property
+
         ''' <summary>The customer selection screen ReportForm7 opens on a row's reference (screen code
         ''' #1276647189, whose edit screen in the dispatch is SelectionForm: ReferenceTextBox,
         ''' LoadCustomerData).</summary>

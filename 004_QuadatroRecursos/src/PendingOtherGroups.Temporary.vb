@@ -1417,11 +1417,6 @@ Partial Public Class ReportForm4
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportForm8 (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportGridForm2 (group 5, left out for now: see notes g5)
 Partial Public Class ReportGridForm2
     Inherits System.Windows.Forms.Form

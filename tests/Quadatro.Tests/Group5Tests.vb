@@ -399,6 +399,31 @@ Public Class Group5Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' ReportForm8 (the payments/receipts reports and chart) opens from the dispatch: OpenScreenByCode
+    ''' in query mode with its code (#1276643792).
+    ''' </summary>
+    <Fact>
+    Public Sub ReportForm8_AbrePeloDespacho()
+        Dim arquivo As String = AbrirSessaoTelas()
+        Try
+            Dim aberta As Boolean = False
+            Dim erros As New List(Of Exception)
+            Dim vistas As List(Of String) = CaixasMenos(
+                Sub()
+                    FormStateHelpers.OpenScreenByCode(True, StringResources.GetCachedString(1276643792))
+                    aberta = System.Windows.Forms.Application.OpenForms.OfType(Of ReportForm8)().Any(Function(f) f.Visible)
+                End Sub, erros, GetType(ReportForm8))
+            MostraErros(vistas, erros)
+            saida.WriteLine("ReportForm8 shown: " & aberta)
+            Assert.True(aberta)
+            ' Its Load stops at the same hidden control names as the other query screens.
+            Assert.Contains(erros, Function(e) TypeOf e Is MissingMemberException AndAlso e.Message.Contains("#1276643883"))
+        Finally
+            FecharTelas(arquivo)
+        End Try
+    End Sub
+
     '@@NEXT@@
 
     Private Shared Function EPdf(caminho As String) As Boolean
