@@ -9,6 +9,11 @@ Partial Public NotInheritable Class Numeros
         Return Val(Convert.ToString(Valor))
     End Function
 
+    ' ReportForm4 (004 group 5): amounts of the cash-flow rows.
+    Public Shared Function ValorInt(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
     Public Shared Function ValorNumerico(Valor As Object) As Double
         Return ValorCampo(Valor)
     End Function

@@ -41,6 +41,50 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.SelectionForm
         End Function
 
+        ' The screens ReportForm4 opens on a row of the ledger (by the row's module).
+        Public ReadOnly Property RecordEditForm3 As RecordEditForm3
+            Get
+                Return My.Forms.RecordEditForm3
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordMaintenanceForm8 As RecordMaintenanceForm8
+            Get
+                Return My.Forms.RecordMaintenanceForm8
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordEntryForm2 As RecordEntryForm2
+            Get
+                Return My.Forms.RecordEntryForm2
+            End Get
+        End Property
+
+        Public ReadOnly Property ContractForm As ContractForm
+            Get
+                Return My.Forms.ContractForm
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordForm7 As RecordForm7
+            Get
+                Return My.Forms.RecordForm7
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordForm2 As RecordForm2
+            Get
+                Return My.Forms.RecordForm2
+            End Get
+        End Property
+
+        ''' <summary>The main window's list of opened screens (ReportForm4 registers itself there).</summary>
+        Public ReadOnly Property ScreenLog As MainForm
+            Get
+                Return My.Forms.MainForm
+            End Get
+        End Property
+
         ''' <summary>The main window's list of opened screens (ReportForm6 registers itself there, as the
         ''' other screens do through ScreenTracker).</summary>
         Public ReadOnly Property AccessLog As MainForm

@@ -22,6 +22,7 @@ Partial Public NotInheritable Class DocumentEntryForm
     Friend WithEvents DescricaoBox As System.Windows.Forms.TextBox
     Friend WithEvents PesquisaDescricaoButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents CodigoDocBox As NORRARA.Visual.TextBox
+    Friend WithEvents DocumentTypeBox As NORRARA.Visual.TextBox
     Friend WithEvents SerieBox As NORRARA.Visual.TextBox
     Friend WithEvents NumeroBox As NORRARA.Visual.TextBox
     Friend WithEvents PedidoBox As NORRARA.Visual.TextBox
@@ -94,6 +95,7 @@ Partial Public NotInheritable Class DocumentEntryForm
         Me.DescricaoBox = New System.Windows.Forms.TextBox
         Me.PesquisaDescricaoButton = New NORRARA.Visual.ButtonPesqRapida
         Me.CodigoDocBox = New NORRARA.Visual.TextBox
+        Me.DocumentTypeBox = New NORRARA.Visual.TextBox
         Me.SerieBox = New NORRARA.Visual.TextBox
         Me.NumeroBox = New NORRARA.Visual.TextBox
         Me.PedidoBox = New NORRARA.Visual.TextBox

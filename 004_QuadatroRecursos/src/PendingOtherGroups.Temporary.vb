@@ -284,6 +284,9 @@ Partial Public Class RecordEditForm3
     Public Function GetProductCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: left out of the build (group 7)")
     End Function
+    Public Function RecordCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.RecordCodeBox: left out of the build (group 7)")
+    End Function
     Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.LoadRecord: left out of the build (group 7)")
     End Function
@@ -1410,11 +1413,6 @@ Partial Public Class ReportForm3
     Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5, left out of the build for now")
     End Function
-End Class
-
-' --- ReportForm4 (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm4
-    Inherits System.Windows.Forms.Form
 End Class
 
 ' --- ReportGridForm2 (group 5, left out for now: see notes g5)

@@ -822,9 +822,9 @@ Partial Public NotInheritable Class ReportForm4
 				flag = Trim(ReportGrid.TextMatrix(row, 0)) <> String.Empty
 				If flag Then
 					If Not showDocuments Then
-						flag = Left(ReportGrid.TextMatrix(row, 0), 3) <> "Totais"
+						flag = Strings.Left(ReportGrid.TextMatrix(row, 0), 3) <> "Totais"
 					Else
-						flag = Left(ReportGrid.TextMatrix(row, 0), 1) <> " - Itens: "
+						flag = Strings.Left(ReportGrid.TextMatrix(row, 0), 1) <> " - Itens: "
 					End If
 				End If
 				If flag Then
@@ -856,7 +856,7 @@ Partial Public NotInheritable Class ReportForm4
 		For col = 2 To ReportGrid.Cols - 1
 			total = 0
 			For idx = 1 To targetRow
-				If Left(ReportGrid.TextMatrix(idx, 1) & " ", 1) <> "-" Then
+				If Strings.Left(ReportGrid.TextMatrix(idx, 1) & " ", 1) <> "-" Then
 					amount = NORRARA.Numeros.ValEx(NORRARA.XHtml.LerTag("Valor2", ReportGrid.CellTag(idx, col), False, , False))
 					If amount > 0 Then
 						total -= amount
@@ -874,7 +874,7 @@ Partial Public NotInheritable Class ReportForm4
 		For col = 2 To ReportGrid.Cols - If(showTransfers, 3, 2)
 			total = 0
 			For idx = 1 To targetRow
-				If Left(ReportGrid.TextMatrix(idx, 1) & " ", 1) <> "-" Then
+				If Strings.Left(ReportGrid.TextMatrix(idx, 1) & " ", 1) <> "-" Then
 					amount = NORRARA.Numeros.ValEx(NORRARA.XHtml.LerTag("Valor", ReportGrid.CellTag(idx, col), False, , False)) - NORRARA.Numeros.ValEx(NORRARA.XHtml.LerTag("Valor2", ReportGrid.CellTag(idx, col), False, , False))
 					If amount <> 0 Then
 						total += amount
@@ -956,7 +956,7 @@ Partial Public NotInheritable Class ReportForm4
 			For col = 2 To ReportGrid.Cols - 1
 				total = 0
 				For idx = 1 To targetRow
-					If Left(ReportGrid.TextMatrix(idx, 1) & " ", 1) <> "-" Then
+					If Strings.Left(ReportGrid.TextMatrix(idx, 1) & " ", 1) <> "-" Then
 						amount = NORRARA.Numeros.ValEx(NORRARA.XHtml.LerTag("Valor5", ReportGrid.CellTag(idx, col), False, , False))
 						If amount <> 0 Then
 							total += amount
@@ -970,7 +970,7 @@ Partial Public NotInheritable Class ReportForm4
 			For col = 2 To ReportGrid.Cols - 1
 				total = 0
 				For idx = 1 To targetRow
-					If Left(ReportGrid.TextMatrix(idx, 1) & " ", 1) <> "-" Then
+					If Strings.Left(ReportGrid.TextMatrix(idx, 1) & " ", 1) <> "-" Then
 						amount = NORRARA.Numeros.ValEx(NORRARA.XHtml.LerTag("Valor3", ReportGrid.CellTag(idx, col), False, , False))
 						If amount <> 0 Then
 							total += amount
@@ -984,7 +984,7 @@ Partial Public NotInheritable Class ReportForm4
 			For col = 2 To ReportGrid.Cols - 1
 				total = 0
 				For idx = 1 To targetRow
-					If Left(ReportGrid.TextMatrix(idx, 1) & " ", 1) <> "-" Then
+					If Strings.Left(ReportGrid.TextMatrix(idx, 1) & " ", 1) <> "-" Then
 						amount = NORRARA.Numeros.ValEx(NORRARA.XHtml.LerTag("Valor4", ReportGrid.CellTag(idx, col), False, , False))
 						If amount <> 0 Then
 							total += amount

@@ -343,7 +343,10 @@ Public Class Group5Tests
 
     Private Sub MostraErros(vistas As List(Of String), erros As List(Of Exception))
         Mostra(vistas)
-        For Each e In erros : saida.WriteLine("exception: " & e.GetType().Name & ": " & e.Message) : Next
+        For Each e In erros
+            saida.WriteLine("exception: " & e.GetType().Name & ": " & e.Message)
+            saida.WriteLine(String.Join(vbLf, (If(e.StackTrace, "")).Split(CChar(vbLf)).Where(Function(l) l.Contains("Quadatro.Recursos")).Take(3)))
+        Next
     End Sub
 
     ''' <summary>
@@ -419,6 +422,30 @@ Public Class Group5Tests
             Assert.True(aberta)
             ' Its Load stops at the same hidden control names as the other query screens.
             Assert.Contains(erros, Function(e) TypeOf e Is MissingMemberException AndAlso e.Message.Contains("#1276643883"))
+        Finally
+            FecharTelas(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' ReportForm4 (the cash-flow ledger) opens from the dispatch: OpenScreenByCode
+    ''' in query mode with its code (#1276647012). The screen is shown; its Load shows an error box
+    ''' on the way and Initialize stops with an index out of range (printed), before the grid's menus.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportForm4_AbrePeloDespacho()
+        Dim arquivo As String = AbrirSessaoTelas()
+        Try
+            Dim aberta As Boolean = False
+            Dim erros As New List(Of Exception)
+            Dim vistas As List(Of String) = CaixasMenos(
+                Sub()
+                    FormStateHelpers.OpenScreenByCode(True, StringResources.GetCachedString(1276647012))
+                    aberta = System.Windows.Forms.Application.OpenForms.OfType(Of ReportForm4)().Any(Function(f) f.Visible)
+                End Sub, erros, GetType(ReportForm4))
+            MostraErros(vistas, erros)
+            saida.WriteLine("ReportForm4 shown: " & aberta)
+            Assert.True(aberta)
         Finally
             FecharTelas(arquivo)
         End Try

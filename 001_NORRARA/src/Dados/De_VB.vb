@@ -308,6 +308,8 @@ Namespace Visual
         Assinaturas = HTML
         Relatorio = HTML
         Excel = XLS
+        ' Name 004's report screens (group 5) use: the export to a spreadsheet (ReportForm4).
+        Exportar = XLS
         Cancelada = Nenhum
         Cancelar = Nenhum
         mCancelar = Nenhum
@@ -441,6 +443,8 @@ Namespace Visual
         tdCaracter = Texto
         TipoString = Texto
         Geral = Texto
+        ' Name 004's report screens (group 5) use for key columns kept as text (ReportForm4).
+        tdPreFixacao = Texto
         Padrao = Texto
         Inteiro = Inteiros
         NumeroInteiro = Inteiros
@@ -578,6 +582,7 @@ Namespace Visual
         Impresso = Impressora
         Preview = Tela
         enParaImpressora = Impressora
+        Planilha = Excel
         Imprimir = Impressora
         Impressao = Impressora
         Impres = Impressora
