@@ -1507,6 +1507,9 @@ Public NotInheritable Class Formatacao
         DDMMAAAA = Brasil
         DD_MM_AAAA = Brasil
         DiaMesAno = Brasil
+        ' Names 004 uses (group 8): year-month-day and day/month/two-digit year (time not shown).
+        AAMMDD = Japones
+        DD_MM_AA_HH_MM = dd_mm_aa
     End Enum
 
 End Class

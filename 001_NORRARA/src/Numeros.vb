@@ -13,6 +13,10 @@ Public NotInheritable Class Numeros
         Normal = ValExNumero
         ' Name 004 uses (group 2, FiscalItemRules): plain number, sign or not.
         ValExComOuSemSinal = ValExNumero
+        ' Names 004 uses (group 8): plain number (integer parsing, no sign).
+        Inteiro = ValExNumero
+        [Integer] = ValExNumero
+        sem_sinal = ValExNumero
     End Enum
 
     ''' <summary>

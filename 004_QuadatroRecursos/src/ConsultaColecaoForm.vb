@@ -88,12 +88,12 @@ Partial Public NotInheritable Class ConsultaColecaoForm
     ''' <remarks></remarks>
     Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        vLstFRMs.PoeTitulo(Me.Text, Me.Name, False)
+        My.Forms.MainForm.PoeTitulo(Me.Text, Me.Name, False)
         Me.Initialize(False)
     End Sub
 
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        vLstFRMs.PoeTitulo(Me.Text, Me.Name, False)
+        My.Forms.MainForm.PoeTitulo(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

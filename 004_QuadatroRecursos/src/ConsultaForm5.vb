@@ -32,7 +32,7 @@ Public NotInheritable Class ConsultaForm5
 
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
 
-        My.Forms.FormPrincipal.CarregaFormularioSubSisteAI(Me.Text, Me.Name, False)
+        My.Forms.MainForm.CarregaFormularioSubSisteAI(Me.Text, Me.Name, False)
 
         ' Not forced, so a later Load keeps the values already on screen.
         Me.Initialize()
@@ -41,7 +41,7 @@ Public NotInheritable Class ConsultaForm5
 
     Private Sub frmRelClienteInfo_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
 
-        My.Forms.FormPrincipal.CarregaFormularioSubSisteAI(Me.Text, Me.Name, False)
+        My.Forms.MainForm.CarregaFormularioSubSisteAI(Me.Text, Me.Name, False)
 
         MyBase.Dispose()
 

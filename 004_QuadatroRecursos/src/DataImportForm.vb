@@ -364,11 +364,11 @@ Public NotInheritable Class DataImportForm
         contador = 0
 
         ' The maximum is the total line count, header and blank lines included.
-        AppSession.ProgressOverlay.Show(linhas.Count(), String.Empty, StringResources.GetCachedString(1275727865), True, True)
+        AppSession.ProgressPopup.Show(linhas.Count(), String.Empty, StringResources.GetCachedString(1275727865), True, True)
         For Each linha As String In linhas
 
             contador = contador + 1
-            AppSession.ProgressOverlay.Update(contador, String.Empty, False)
+            AppSession.ProgressPopup.Update(contador, String.Empty, False)
 
             ' Replace removes every occurrence of the string in the line, not only the leading
             ' one.
@@ -440,7 +440,7 @@ Public NotInheritable Class DataImportForm
             End If
         Next
 
-        AppSession.ProgressOverlay.Hide(True)
+        AppSession.ProgressPopup.Hide(True)
         Call AppSession.Session.Logger.WriteEntry(StringResources.GetCachedString(1276687544), StringResources.GetCachedString(1275724563), TiposLog.Informacao, String.Empty)
         ' This runs even when some rows failed. It stores the file path as the last-update value,
         ' where the download stores a date.

@@ -91,12 +91,12 @@ Partial Public NotInheritable Class LookupForm2
 
     Private Sub Formulario_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        My.Forms.RegistroEventos.AddInfoServico(Text, Me.Name, False)
+        My.Forms.MainForm.AddInfoServico(Text, Me.Name, False)
         Initialize(False)
     End Sub
 
     Private Sub Formulario_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        My.Forms.RegistroEventos.AddInfoServico(Text, Me.Name, False)
+        My.Forms.MainForm.AddInfoServico(Text, Me.Name, False)
         ' The form is disposed on close, so My.Forms gives a new instance the next time it is
         ' opened.
         MyBase.Dispose()

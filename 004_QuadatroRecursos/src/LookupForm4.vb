@@ -75,13 +75,13 @@ Public NotInheritable Class LookupForm4
   Private Sub LookupForm4_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
 
-    My.Forms.mdiJanela.SalvarEstadoMenu(Me.Text, Me.Name, False)
+    My.Forms.MainForm.SalvarEstadoMenu(Me.Text, Me.Name, False)
     ' Passing False means the setup runs only once for each instance.
     Me.Initialize(False)
   End Sub
 
   Private Sub LookupForm4_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-    My.Forms.mdiJanela.SalvarEstadoMenu(Me.Text, Me.Name, False)
+    My.Forms.MainForm.SalvarEstadoMenu(Me.Text, Me.Name, False)
     ' Disposing on close makes My.Forms build a fresh instance next time, and that instance runs
     ' Initialize again.
     MyBase.Dispose()

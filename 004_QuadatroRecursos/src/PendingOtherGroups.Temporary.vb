@@ -9,16 +9,6 @@ Partial Public Class AddressForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- BatchGenerationForm (group 8)
-Partial Public Class BatchGenerationForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- BatchProcessForm (group 8)
-Partial Public Class BatchProcessForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- CadastroForm (group 7)
 Partial Public Class CadastroForm
     Inherits System.Windows.Forms.Form
@@ -38,11 +28,17 @@ End Class
 ' --- CarReportForm (group 6)
 Partial Public Class CarReportForm
     Inherits System.Windows.Forms.Form
+    Public Function PeriodComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CarReportForm.PeriodComboBox: group 6 not in the build yet")
+    End Function
 End Class
 
 ' --- CategoryLookupForm (group 4)
 Partial Public Class CategoryLookupForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CategoryLookupForm.CodeTextBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- ClientRecordForm (group 7)
@@ -67,71 +63,9 @@ Partial Public Class ConfigForm
     Public Function NotesTimedTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ConfigForm.NotesTimedTextBox: group 1 not in the build yet")
     End Function
-End Class
-
-' --- ConsultaColecaoForm (group 8)
-Partial Public Class ConsultaColecaoForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm (group 8)
-Partial Public Class ConsultaForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm10 (group 8)
-Partial Public Class ConsultaForm10
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm11 (group 8)
-Partial Public Class ConsultaForm11
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm2 (group 8)
-Partial Public Class ConsultaForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm3 (group 8)
-Partial Public Class ConsultaForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm4 (group 8)
-Partial Public Class ConsultaForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm5 (group 8)
-Partial Public Class ConsultaForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm6 (group 8)
-Partial Public Class ConsultaForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm7 (group 8)
-Partial Public Class ConsultaForm7
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm8 (group 8)
-Partial Public Class ConsultaForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm9 (group 8)
-Partial Public Class ConsultaForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultationForm (group 8)
-Partial Public Class ConsultationForm
-    Inherits System.Windows.Forms.Form
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ConfigForm.LoadRecord: group 1 not in the build yet")
+    End Function
 End Class
 
 ' --- CustomerForm (group 7)
@@ -145,11 +79,24 @@ Partial Public Class CustomerForm2
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("CustomerForm2.CodeBox: group 7 not in the build yet")
     End Function
-End Class
-
-' --- DataImportForm (group 8)
-Partial Public Class DataImportForm
-    Inherits System.Windows.Forms.Form
+    Public Function Code(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.Code: group 7 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CustomerCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CustomerCode: group 7 not in the build yet")
+    End Function
+    Public Function TextBoxCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.TextBoxCode: group 7 not in the build yet")
+    End Function
+    Public Function ne14fc6a017799058806b4046(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.ne14fc6a017799058806b4046: group 7 not in the build yet")
+    End Function
+    Public Function __ne14fc6a017799058806b4046(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.__ne14fc6a017799058806b4046: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- DataQueryForm (group 6)
@@ -160,16 +107,18 @@ End Class
 ' --- DocumentEntryForm (group 7)
 Partial Public Class DocumentEntryForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- DocumentLinkForm (group 8)
-Partial Public Class DocumentLinkForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- DocumentSearchForm (group 8)
-Partial Public Class DocumentSearchForm
-    Inherits System.Windows.Forms.Form
+    Public Function CodigoAlvoBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentEntryForm.CodigoAlvoBox: group 7 not in the build yet")
+    End Function
+    Public Function CodigoDocBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentEntryForm.CodigoDocBox: group 7 not in the build yet")
+    End Function
+    Public Function CodigoEmitidoBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentEntryForm.CodigoEmitidoBox: group 7 not in the build yet")
+    End Function
+    Public Function NumeroBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentEntryForm.NumeroBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- DriverListForm (no class in the sources)
@@ -203,11 +152,20 @@ End Class
 ' --- EntryEditForm (group 7)
 Partial Public Class EntryEditForm
     Inherits System.Windows.Forms.Form
+    Public Function Id(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("EntryEditForm.Id: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- EntryForm (group 7)
 Partial Public Class EntryForm
     Inherits System.Windows.Forms.Form
+    Public Function accountCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("EntryForm.accountCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function seriesBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("EntryForm.seriesBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- EntryForm2 (group 7)
@@ -235,26 +193,6 @@ Partial Public Class GridEditForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- GridForm (group 8)
-Partial Public Class GridForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- HoraDecimalConverterForm (group 8)
-Partial Public Class HoraDecimalConverterForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ImportForm (group 8)
-Partial Public Class ImportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- InquiryForm (group 8)
-Partial Public Class InquiryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ItemEntryForm (group 4)
 Partial Public Class ItemEntryForm
     Inherits System.Windows.Forms.Form
@@ -269,6 +207,9 @@ End Class
 ' --- ItemRegistrationForm (group 4)
 Partial Public Class ItemRegistrationForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeInputBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemRegistrationForm.CodeInputBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- ItemRegistrationForm2 (group 4)
@@ -289,6 +230,27 @@ End Class
 ' --- ItemSelectionForm (group 4)
 Partial Public Class ItemSelectionForm
     Inherits System.Windows.Forms.Form
+    Public Function GetVisualTextBox01(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox01: group 4 not in the build yet")
+    End Function
+    Public Function GetVisualTextBox04(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox04: group 4 not in the build yet")
+    End Function
+    Public Function GetVisualTextBox05(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox05: group 4 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.LoadRecord: group 4 not in the build yet")
+    End Function
+    Public Function VisualTextBox01(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.VisualTextBox01: group 4 not in the build yet")
+    End Function
+    Public Function VisualTextBox04(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.VisualTextBox04: group 4 not in the build yet")
+    End Function
+    Public Function VisualTextBox05(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemSelectionForm.VisualTextBox05: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- ListViewerForm (no class in the sources)
@@ -300,31 +262,6 @@ Partial Public Class ListViewerForm
     Public Function hnw(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ListViewerForm.hnw: no class in the sources not in the build yet")
     End Function
-End Class
-
-' --- LookupForm (group 8)
-Partial Public Class LookupForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- LookupForm2 (group 8)
-Partial Public Class LookupForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- LookupForm3 (group 8)
-Partial Public Class LookupForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- LookupForm4 (group 8)
-Partial Public Class LookupForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- LookupForm5 (group 8)
-Partial Public Class LookupForm5
-    Inherits System.Windows.Forms.Form
 End Class
 
 ' --- MovementEditForm (group 4)
@@ -340,20 +277,27 @@ End Class
 ' --- MovimentoForm (group 4)
 Partial Public Class MovimentoForm
     Inherits System.Windows.Forms.Form
+    Public Function DocumentoCodigo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("MovimentoForm.DocumentoCodigo: group 4 not in the build yet")
+    End Function
+    Public Function MovimentoCodigo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("MovimentoForm.MovimentoCodigo: group 4 not in the build yet")
+    End Function
+    Public Function SerieCodigo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("MovimentoForm.SerieCodigo: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- PageEntryForm (group 7)
 Partial Public Class PageEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- PageQueryForm (group 6)
 Partial Public Class PageQueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- PesquisaForm (group 8)
-Partial Public Class PesquisaForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -601,6 +545,9 @@ Partial Public Class RecordEditForm11
     Public Function GetCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm11.GetCodeTextBox: group 7 not in the build yet")
     End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm11.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm12 (group 7)
@@ -621,21 +568,39 @@ End Class
 ' --- RecordEditForm15 (group 7)
 Partial Public Class RecordEditForm15
     Inherits System.Windows.Forms.Form
+    Public Function CodeEntryBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm15.CodeEntryBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm16 (group 7)
 Partial Public Class RecordEditForm16
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm16.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm16.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm17 (group 7)
 Partial Public Class RecordEditForm17
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm17.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm18 (group 7)
 Partial Public Class RecordEditForm18
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm18.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm18.QuantityBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm19 (group 7)
@@ -667,6 +632,12 @@ End Class
 ' --- RecordEditForm4 (group 7)
 Partial Public Class RecordEditForm4
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.LoadRecord: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm5 (group 7)
@@ -685,6 +656,12 @@ Partial Public Class RecordEditForm7
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm7.CodeBox: group 7 not in the build yet")
     End Function
+    Public Function Code(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.Code: group 7 not in the build yet")
+    End Function
+    Public Function RecordCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.RecordCode: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm8 (group 7)
@@ -692,6 +669,12 @@ Partial Public Class RecordEditForm8
     Inherits System.Windows.Forms.Form
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm8.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function __n1468e43124befd82f1a15d69(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.__n1468e43124befd82f1a15d69: group 7 not in the build yet")
     End Function
 End Class
 
@@ -703,6 +686,9 @@ End Class
 ' --- RecordEditor (group 7)
 Partial Public Class RecordEditor
     Inherits System.Windows.Forms.Form
+    Public Function PrimaryCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditor.PrimaryCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm (group 7)
@@ -713,6 +699,9 @@ End Class
 ' --- RecordEditorForm10 (group 7)
 Partial Public Class RecordEditorForm10
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm10.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm2 (group 7)
@@ -725,6 +714,9 @@ Partial Public Class RecordEditorForm3
     Inherits System.Windows.Forms.Form
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm3.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function __n6eed9cfbf6ce60ecfe8c486d(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm3.__n6eed9cfbf6ce60ecfe8c486d: group 7 not in the build yet")
     End Function
 End Class
 
@@ -756,6 +748,33 @@ Partial Public Class RecordEditorForm5
     End Function
     Public Function CustomerCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function Code(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.Code: group 7 not in the build yet")
+    End Function
+    Public Function CodigoBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CodigoBox: group 7 not in the build yet")
+    End Function
+    Public Function CodigoRegistro(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CodigoRegistro: group 7 not in the build yet")
+    End Function
+    Public Function RecordCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.RecordCode: group 7 not in the build yet")
+    End Function
+    Public Function RecordCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.RecordCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function TextBoxCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.TextBoxCode: group 7 not in the build yet")
+    End Function
+    Public Function ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
+    End Function
+    Public Function txtContratoFin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.txtContratoFin: group 7 not in the build yet")
+    End Function
+    Public Function __ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
     End Function
 End Class
 
@@ -795,206 +814,31 @@ Partial Public Class RecordEntryForm2
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- RecordForm (group 8)
-Partial Public Class RecordForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm10 (group 8)
-Partial Public Class RecordForm10
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm11 (group 8)
-Partial Public Class RecordForm11
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm12 (group 8)
-Partial Public Class RecordForm12
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm13 (group 8)
-Partial Public Class RecordForm13
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm14 (group 8)
-Partial Public Class RecordForm14
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm15 (group 8)
-Partial Public Class RecordForm15
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- RecordForm16 (no class in the sources)
 Partial Public Class RecordForm16
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm2 (group 8)
-Partial Public Class RecordForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm3 (group 8)
-Partial Public Class RecordForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm4 (group 8)
-Partial Public Class RecordForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm5 (group 8)
-Partial Public Class RecordForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm6 (group 8)
-Partial Public Class RecordForm6
-    Inherits System.Windows.Forms.Form
-    Public Function SaveClick(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.SaveClick: group 8 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.Initialize: group 8 not in the build yet")
-    End Function
-    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetStartDatePicker: group 8 not in the build yet")
-    End Function
-    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
-    End Function
-    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
-    End Function
-    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetEndDatePicker: group 8 not in the build yet")
-    End Function
-    Public Function GetEmailTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetEmailTextBox: group 8 not in the build yet")
-    End Function
-    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
-    End Function
-    Public Function GetCodeTextBox2(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetCodeTextBox2: group 8 not in the build yet")
-    End Function
-    Public Function CodigoEntidadeVinculo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.CodigoEntidadeVinculo: group 8 not in the build yet")
-    End Function
-    Public Property Saved As Boolean
-        Get
-            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
-        End Get
-        Set(value As Boolean)
-            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
-        End Set
-    End Property
-    Public Property IsProcessing As Boolean
-        Get
-            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
-        End Get
-        Set(value As Boolean)
-            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
-        End Set
-    End Property
-End Class
-
-' --- RecordForm7 (group 8)
-Partial Public Class RecordForm7
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm8 (group 8)
-Partial Public Class RecordForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm9 (group 8)
-Partial Public Class RecordForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordImportForm (group 8)
-Partial Public Class RecordImportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordMaintenanceForm (group 8)
-Partial Public Class RecordMaintenanceForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordMaintenanceForm2 (group 8)
-Partial Public Class RecordMaintenanceForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordMaintenanceForm3 (group 8)
-Partial Public Class RecordMaintenanceForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordMaintenanceForm4 (group 8)
-Partial Public Class RecordMaintenanceForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordMaintenanceForm5 (group 8)
-Partial Public Class RecordMaintenanceForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordMaintenanceForm6 (group 8)
-Partial Public Class RecordMaintenanceForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordMaintenanceForm7 (group 8)
-Partial Public Class RecordMaintenanceForm7
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordMaintenanceForm8 (group 8)
-Partial Public Class RecordMaintenanceForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordPickerForm (group 8)
-Partial Public Class RecordPickerForm
-    Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordPickerForm.Initialize: group 8 not in the build yet")
-    End Function
-    Public Function LoadItems(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordPickerForm.LoadItems: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordSearchForm (group 8)
-Partial Public Class RecordSearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordSearchForm2 (group 8)
-Partial Public Class RecordSearchForm2
     Inherits System.Windows.Forms.Form
 End Class
 
 ' --- RegistryForm (group 7)
 Partial Public Class RegistryForm
     Inherits System.Windows.Forms.Form
+    Public Function GetKeyBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RegistryForm.GetKeyBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportEngine (group 5)
 Partial Public Class ReportEngine
     Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportEngine.Initialize: group 5 not in the build yet")
+    End Function
+    Public Function InicializaFatura(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportEngine.InicializaFatura: group 5 not in the build yet")
+    End Function
+    Public Function LoadLabelsFromDatabase(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportEngine.LoadLabelsFromDatabase: group 5 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportFilterForm (group 6)
@@ -1052,6 +896,9 @@ Partial Public Class ReportForm
     End Function
     Public Function txtPesquisa(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm.txtPesquisa: group 5 not in the build yet")
+    End Function
+    Public Function ReportComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.ReportComboBox: group 5 not in the build yet")
     End Function
 End Class
 
@@ -1243,44 +1090,6 @@ Partial Public Class ReportSelectionForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- SearchDialog (group 8)
-Partial Public Class SearchDialog
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SearchForm (group 8)
-Partial Public Class SearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SearchForm2 (group 8)
-Partial Public Class SearchForm2
-    Inherits System.Windows.Forms.Form
-    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm2.GetEndDatePicker: group 8 not in the build yet")
-    End Function
-    Public Function GetReportTypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm2.GetReportTypeCombo: group 8 not in the build yet")
-    End Function
-    Public Function GetSituationCombo(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("SearchForm2.GetSituationCombo: group 8 not in the build yet")
-    End Function
-    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm2.GetStartDatePicker: group 8 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm2.Initialize: group 8 not in the build yet")
-    End Function
-    Public Function Search(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm2.Search: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- SearchForm3 (group 8)
-Partial Public Class SearchForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- SearchForm4 (group 4)
 Partial Public Class SearchForm4
     Inherits System.Windows.Forms.Form
@@ -1293,11 +1102,18 @@ Partial Public Class SearchForm4
     Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SearchForm4.LoadRecord: group 4 not in the build yet")
     End Function
-End Class
-
-' --- SearchForm5 (group 8)
-Partial Public Class SearchForm5
-    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.Initialize: group 4 not in the build yet")
+    End Function
+    Public Function OwnerForm(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.OwnerForm: group 4 not in the build yet")
+    End Function
+    Public Function PrintRecords(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.PrintRecords: group 4 not in the build yet")
+    End Function
+    Public Function RunCommand(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SearchForm4.RunCommand: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- SearchReportForm (group 6)
@@ -1305,14 +1121,12 @@ Partial Public Class SearchReportForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- SearchResultsForm (group 8)
-Partial Public Class SearchResultsForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- SelectionForm (group 4)
 Partial Public Class SelectionForm
     Inherits System.Windows.Forms.Form
+    Public Function GetReferenceTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SelectionForm.GetReferenceTextBox: group 4 not in the build yet")
+    End Function
 End Class
 
 ' --- TimeEntryForm (group 7)
@@ -1327,6 +1141,12 @@ Partial Public NotInheritable Class PriceRecalculator
     End Function
     Public Shared Function RecalculateAllGroups(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PriceRecalculator.RecalculateAllGroups: group 4 not in the build yet")
+    End Function
+    Public Shared Function SetMarkup(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PriceRecalculator.SetMarkup: group 4 not in the build yet")
+    End Function
+    Public Shared Function SetRate(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PriceRecalculator.SetRate: group 4 not in the build yet")
     End Function
 End Class
 
@@ -1395,6 +1215,12 @@ Partial Friend Module ReportHelper
     Public Structure ReportHeader
         Public Value As Object
     End Structure
+    Public Function BuildFooterDelimiter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildFooterDelimiter: group 5 not in the build yet")
+    End Function
+    Public Function SendReportByEmail(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SendReportByEmail: group 5 not in the build yet")
+    End Function
 End Module
 
 ' --- ReportBuilder2 (group 5)
@@ -1405,6 +1231,12 @@ Partial Public NotInheritable Class ReportBuilder2
     End Function
     Public Function CreatePdfReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocument: group 5 not in the build yet")
+    End Function
+    Public Function BuildReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReportHtml: group 5 not in the build yet")
     End Function
 End Class
 
@@ -1690,6 +1522,9 @@ Public NotInheritable Class ReportExporter2
     Public Shared Function GetLabelForCode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportExporter2.GetLabelForCode: group 5 not in the build yet")
     End Function
+    Public Function ComputeTotal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter2.ComputeTotal: group 5 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportFileWriter2 (group 5): events DataAccessBase handles (Public here; Private in ReportFileWriter2.vb)
@@ -1734,4 +1569,177 @@ Public NotInheritable Class ReportFileWriter2
     Public Function IsValidFile(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
     End Function
+End Class
+
+' ===== group 8 (issue 14): classes of group 8 still left out of the build (see the vbproj) =====
+' --- RecordMaintenanceForm4 (group 8, left out)
+Partial Public Class RecordMaintenanceForm4
+    Inherits System.Windows.Forms.Form
+    Public Function txtDesc(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.txtDesc: left out of the build (group 8)")
+    End Function
+    Public Function txtID(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.txtID: left out of the build (group 8)")
+    End Function
+End Class
+
+' --- RecordForm6 (group 8, left out)
+Partial Public Class RecordForm6
+    Inherits System.Windows.Forms.Form
+    Public Function SaveClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SaveClick: left out of the build (group 8)")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.Initialize: left out of the build (group 8)")
+    End Function
+    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetStartDatePicker: left out of the build (group 8)")
+    End Function
+    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: left out of the build (group 8)")
+    End Function
+    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: left out of the build (group 8)")
+    End Function
+    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEndDatePicker: left out of the build (group 8)")
+    End Function
+    Public Function GetEmailTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEmailTextBox: left out of the build (group 8)")
+    End Function
+    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: left out of the build (group 8)")
+    End Function
+    Public Function GetCodeTextBox2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetCodeTextBox2: left out of the build (group 8)")
+    End Function
+    Public Function CodigoEntidadeVinculo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.CodigoEntidadeVinculo: left out of the build (group 8)")
+    End Function
+    Public Property Saved As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.Saved: left out of the build (group 8)")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.Saved: left out of the build (group 8)")
+        End Set
+    End Property
+    Public Property IsProcessing As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.IsProcessing: left out of the build (group 8)")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.IsProcessing: left out of the build (group 8)")
+        End Set
+    End Property
+End Class
+
+' --- RecordMaintenanceForm3 (group 8, left out)
+Partial Public Class RecordMaintenanceForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ImportForm (group 8, left out)
+Partial Public Class ImportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- DocumentSearchForm (group 8, left out)
+Partial Public Class DocumentSearchForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm8 (group 8, left out)
+Partial Public Class RecordForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm14 (group 8, left out)
+Partial Public Class RecordForm14
+    Inherits System.Windows.Forms.Form
+    Public Function shortCodeInput(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm14.shortCodeInput: left out of the build (group 8)")
+    End Function
+End Class
+
+' --- RecordSearchForm2 (group 8, left out)
+Partial Public Class RecordSearchForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordImportForm (group 8, left out)
+Partial Public Class RecordImportForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- BatchGenerationForm (group 8, left out)
+Partial Public Class BatchGenerationForm
+    Inherits System.Windows.Forms.Form
+End Class
+' --- ConsultaForm3 (group 8, left out)
+Partial Public Class ConsultaForm3
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm5 (group 8, left out)
+Partial Public Class ConsultaForm5
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm8 (group 8, left out)
+Partial Public Class ConsultaForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ConsultaForm9 (group 8, left out)
+Partial Public Class ConsultaForm9
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm9 (group 8, left out)
+Partial Public Class RecordForm9
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm12 (group 8, left out)
+Partial Public Class RecordForm12
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm2 (group 8, left out)
+Partial Public Class RecordForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordForm7 (group 8, left out)
+Partial Public Class RecordForm7
+    Inherits System.Windows.Forms.Form
+    Public Function Code(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm7.Code: left out of the build (group 8)")
+    End Function
+End Class
+
+' --- RecordMaintenanceForm (group 8, left out)
+Partial Public Class RecordMaintenanceForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordMaintenanceForm8 (group 8, left out)
+Partial Public Class RecordMaintenanceForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordSearchForm (group 8, left out)
+Partial Public Class RecordSearchForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchForm (group 8, left out)
+Partial Public Class SearchForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SearchResultsForm (group 8, left out)
+Partial Public Class SearchResultsForm
+    Inherits System.Windows.Forms.Form
 End Class

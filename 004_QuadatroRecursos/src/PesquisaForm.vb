@@ -62,12 +62,12 @@ Public Class PesquisaForm
 
     Private Sub PesquisaForm_Load(ByVal sender As System.Object, ByVal e As EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        My.Forms.FormPrincipal.LogEventosVisuais(Me.Text, Me.Name, False)
+        My.Forms.MainForm.LogEventosVisuais(Me.Text, Me.Name, False)
         Call Initialize()
     End Sub
 
     Private Sub PesquisaForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        My.Forms.FormPrincipal.LogEventosVisuais(Me.Text, Me.Name, False)
+        My.Forms.MainForm.LogEventosVisuais(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

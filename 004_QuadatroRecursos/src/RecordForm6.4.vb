@@ -79,7 +79,7 @@ Partial Public NotInheritable Class RecordForm6
     ''' Same guard as MoveRecord. The record is reloaded only when the dialog returns True, and the
     ''' flag is cleared on both branches.
     ''' </summary>
-    Private Sub SaveRecord(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub QuickSearch(ByVal sender As Object, ByVal e As System.EventArgs)
         _isInitialized = True
         If FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276643702), New NORRARA.Visual.TextBox() {NotesTextBox, DescriptionTextBox, SearchTextBox}, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty) Then
             _isInitialized = False

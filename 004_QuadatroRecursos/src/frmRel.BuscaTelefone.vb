@@ -168,12 +168,12 @@ Public Class ConsultaForm11
     Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Replaces the icon set in the designer with one loaded at run time.
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        FormPrincipal.AtualizaMenuJanelas(Text, Name, False)
+        My.Forms.MainForm.AtualizaMenuJanelas(Text, Name, False)
         Initialize(False)
     End Sub
 
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        FormPrincipal.AtualizaMenuJanelas(Text, Name, False)
+        My.Forms.MainForm.AtualizaMenuJanelas(Text, Name, False)
         ' The form disposes itself once closed, so a closed instance cannot be shown again.
         Dispose()
     End Sub

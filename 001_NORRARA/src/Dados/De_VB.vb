@@ -97,6 +97,9 @@ Namespace Dados
         ' Names 004's finance files use (group 3).
         Informacao = Outros
         Complemento = Outros
+        ' Names 004's record screens use (group 8).
+        Gravacao = Gravar
+        Sistema = Outros
     End Enum
 
     Public Enum TiposMov
@@ -119,6 +122,24 @@ Namespace Dados
         Previous = Anterior
         [Next] = Proximo
         Last = Ultimo
+        ' Names 004's record screens use (group 8): navigation, and the movement kinds
+        ' RecordMaintenanceForm3 registers (new values after the four moves).
+        TipoPrimeiro = Primeiro
+        TipoAnterior = Anterior
+        TipoProximo = Proximo
+        TipoUltimo = Ultimo
+        Phrst = Primeiro
+        Prvs = Anterior
+        Nxt = Proximo
+        Lst = Ultimo
+        Inicio = Primeiro
+        Fim = Ultimo
+        Próximo = Proximo
+        Último = Ultimo
+        Entrada = 4
+        Saida = 5
+        Transferencia = 6
+        Devolucao = 7
     End Enum
 End Namespace
 
@@ -203,6 +224,23 @@ Namespace Visual
         Lista
         UmaTabelaPorPagina
         UmaTabelaPorPessoa
+        ' Names 004's record/consulta screens use (group 8): a cancelled choice (Nenhum), the page
+        ' orientations, and the graphic (HTML) or text output. NaTela/NaImpressora/Imprimir: the
+        ' screen is the HTML preview, the printer and "print" the text output (guess from the names).
+        Cancel = Nenhum
+        Cancelar = Nenhum
+        Cancelada = Nenhum
+        Cancelado = Nenhum
+        Concelado = Nenhum
+        ModoCancelado = Nenhum
+        ModoIndefinido = Nenhum
+        NaoSelecionado = Nenhum
+        Retrato = Portrait
+        Paisagem = Landscape
+        Grafico = HTML
+        NaTela = HTML
+        NaImpressora = Texto
+        Imprimir = Texto
     End Enum
 
     Public Enum SituacaoConsultas
@@ -216,6 +254,47 @@ Namespace Visual
         Ativa = 4
         Desativada = 5
         Suspensa = 6
+        ' Names 004's consulta screens use (group 8). Each screen has its own pair: the state it
+        ' sets while the criteria are new or changed (here Desatualizada) and the state after the
+        ' query ran (Pronta); the screens only compare with the first of their pair.
+        Nenhuma = NaoTem
+        scInicial = Desatualizada
+        scOK = Pronta
+        NaoEfetuada = Desatualizada
+        Efetuada = Pronta
+        Pendente = Desatualizada
+        Realizada = Pronta
+        Inicializada = Desatualizada
+        Carregada = Pronta
+        Reconsultar = Desatualizada
+        Ok = Pronta
+        Atualizada = Pronta
+        Aberta = Desatualizada
+        Exibida = Pronta
+        NaoSolicitada = Desatualizada
+        Sucesso = Pronta
+        nao_consultada = Desatualizada
+        expirada = Pronta
+        Iniciada = Desatualizada
+        Finalizada = Pronta
+        Consultado = Pronta
+        Invalida = Desatualizada
+        Executada = Pronta
+        EmProcesso = Desatualizada
+        ConsultaProcessada = Desatualizada
+        SemConsulta = Pronta
+        ComParametros = Desatualizada
+        SemParametros = Pronta
+        ListaNaoAtualizada = Desatualizada
+        ListaAtualizada = Pronta
+        Pesquisar = Desatualizada
+        Parar = Pronta
+        ConsultaIniciada = Desatualizada
+        ConsultaValidada = Pronta
+        Bloqueado = Desatualizada
+        Desbloqueado = Pronta
+        TodosCabecalhos = Desatualizada
+        TodosItens = Pronta
     End Enum
 
     ''' <summary>
@@ -312,6 +391,29 @@ Namespace Visual
         tdCodigo = Texto
         Auto = Texto
         Hide = Bloqueado
+        ' Names 004's record/consulta screens use (group 8).
+        Codigo = Texto
+        TextBox = Texto
+        TextBoxAuto = Texto
+        TextoSemAcentos = Texto
+        Enderecamento = Texto
+        Pesquisa = Texto
+        Lookup = Texto
+        Todos = Texto
+        StringNumeros = SequenciaNumeros
+        Numeros_ComDigitos = SequenciaNumeros
+        Numeros_SemDigitos = Inteiros
+        Numerica = Decimais
+        Numerico_Decimal8_2 = Decimais
+        Valor1 = Decimais
+        Preco = Decimais
+        Quantidade = Decimais
+        Ponto = Decimais
+        Intervalo01 = Decimais
+        DataEx1_60 = Datas
+        TextoSimNao = Check
+        EscondidoNum = Bloqueado
+        OculParOrdem = Bloqueado
     End Enum
 
     Public Enum TiposSaida
@@ -324,6 +426,11 @@ Namespace Visual
         Visualizar = Tela
         ' No output chosen (004 group 2, CertificadoFundoForm resets the mode to it).
         Nenhuma
+        ' Names 004's record screens use (group 8): straight to the printer, and the two output
+        ' modes QuickSave switches between (the program's own video output, the legacy default).
+        Direto = Impressora
+        SistemaQUADATROVideo
+        SistemasLegado
     End Enum
 
     Public Enum enCalendarView

@@ -39,6 +39,43 @@ Namespace Visual
             Normal = Green
             Attention = Yellow
             Read_Only = Gray
+            ' Names 004's record screens use (group 8): saved/found green; changed, not saved or
+            ' failed red; new, empty or read-only gray; data missing or not coherent yellow.
+            Ok = Green
+            Sucesso = Green
+            Registrado = Green
+            Registered = Green
+            Committed = Green
+            Inserted = Green
+            FlagOk = Green
+            Status_OK = Green
+            Alterado = Red
+            Alterando = Red
+            Edited = Red
+            NaoGravado = Red
+            NaoAtualizado = Red
+            Err = Red
+            Erro = Red
+            [Error] = Red
+            FlagRed = Red
+            Status_UnableToUpdate = Red
+            [Nothing] = Gray
+            None = Gray
+            Nenhum = Gray
+            Neutro = Gray
+            Vazio = Gray
+            Clear = Gray
+            EditClear = Gray
+            [Readonly] = Gray
+            LGray = Gray
+            FlagGray = Gray
+            Inicializado = Gray
+            Incluindo = Gray
+            Apagado = Gray
+            Inexistente = Gray
+            MissingData = Yellow
+            Malformated = Yellow
+            Status_NotCoherent = Yellow
         End Enum
 
         ''' <summary>

@@ -1,0 +1,298 @@
+' Names the record, lookup and consulta screens (group 8) use on AppHost.AppSession.
+Partial Friend NotInheritable Class AppHost
+
+    Partial Public NotInheritable Class FormHost
+
+        ' The forms of My.Forms under their own names.
+        Public ReadOnly Property CategoryLookupForm As CategoryLookupForm
+            Get
+                Return My.Forms.CategoryLookupForm
+            End Get
+        End Property
+
+        Public ReadOnly Property ConfigForm As ConfigForm
+            Get
+                Return My.Forms.ConfigForm
+            End Get
+        End Property
+
+        Public ReadOnly Property ControlHandle As ControlHandle
+            Get
+                Return My.Forms.ControlHandle
+            End Get
+        End Property
+
+        Public ReadOnly Property CustomerForm2 As CustomerForm2
+            Get
+                Return My.Forms.CustomerForm2
+            End Get
+        End Property
+
+        Public ReadOnly Property DocumentEntryForm As DocumentEntryForm
+            Get
+                Return My.Forms.DocumentEntryForm
+            End Get
+        End Property
+
+        Public ReadOnly Property EntryForm As EntryForm
+            Get
+                Return My.Forms.EntryForm
+            End Get
+        End Property
+
+        Public ReadOnly Property ImportForm As ImportForm
+            Get
+                Return My.Forms.ImportForm
+            End Get
+        End Property
+
+        Public ReadOnly Property ItemSelectionForm As ItemSelectionForm
+            Get
+                Return My.Forms.ItemSelectionForm
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordEditForm10 As RecordEditForm10
+            Get
+                Return My.Forms.RecordEditForm10
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordEditForm16 As RecordEditForm16
+            Get
+                Return My.Forms.RecordEditForm16
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordEditForm17 As RecordEditForm17
+            Get
+                Return My.Forms.RecordEditForm17
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordEditForm18 As RecordEditForm18
+            Get
+                Return My.Forms.RecordEditForm18
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordEditForm3 As RecordEditForm3
+            Get
+                Return My.Forms.RecordEditForm3
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordEditForm7 As RecordEditForm7
+            Get
+                Return My.Forms.RecordEditForm7
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordEditor As RecordEditor
+            Get
+                Return My.Forms.RecordEditor
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordEditorForm2 As RecordEditorForm2
+            Get
+                Return My.Forms.RecordEditorForm2
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordEntryForm2 As RecordEntryForm2
+            Get
+                Return My.Forms.RecordEntryForm2
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordForm As RecordForm
+            Get
+                Return My.Forms.RecordForm
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordForm11 As RecordForm11
+            Get
+                Return My.Forms.RecordForm11
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordForm6 As RecordForm6
+            Get
+                Return My.Forms.RecordForm6
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordForm7 As RecordForm7
+            Get
+                Return My.Forms.RecordForm7
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordForm9 As RecordForm9
+            Get
+                Return My.Forms.RecordForm9
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordMaintenanceForm8 As RecordMaintenanceForm8
+            Get
+                Return My.Forms.RecordMaintenanceForm8
+            End Get
+        End Property
+
+        Public ReadOnly Property ReportForm3 As ReportForm3
+            Get
+                Return My.Forms.ReportForm3
+            End Get
+        End Property
+
+        ' The main window, which keeps the list of open windows: the screens tell it (caption, name, False) on load and close.
+        Public ReadOnly Property MainForm As MainForm
+            Get
+                Return My.Forms.MainForm
+            End Get
+        End Property
+
+        Public ReadOnly Property Registra As MainForm
+            Get
+                Return My.Forms.MainForm
+            End Get
+        End Property
+
+        Public ReadOnly Property oSetup As MainForm
+            Get
+                Return My.Forms.MainForm
+            End Get
+        End Property
+
+        Public ReadOnly Property mnuSisconf As MainForm
+            Get
+                Return My.Forms.MainForm
+            End Get
+        End Property
+
+        Public ReadOnly Property mdi_princ As MainForm
+            Get
+                Return My.Forms.MainForm
+            End Get
+        End Property
+
+        Public ReadOnly Property MasterForm As MainForm
+            Get
+                Return My.Forms.MainForm
+            End Get
+        End Property
+
+        Public ReadOnly Property Page As MainForm
+            Get
+                Return My.Forms.MainForm
+            End Get
+        End Property
+
+        Public ReadOnly Property FormRegistry As MainForm
+            Get
+                Return My.Forms.MainForm
+            End Get
+        End Property
+
+        Public Function GetHomeScreen() As MainForm
+            Return My.Forms.MainForm
+        End Function
+
+        Public Function GetWindowMenu() As MainForm
+            Return My.Forms.MainForm
+        End Function
+
+        Public Function GetWindowTracker() As MainForm
+            Return My.Forms.MainForm
+        End Function
+
+        Public Function GetScreenTracker() As MainForm
+            Return My.Forms.MainForm
+        End Function
+
+        Public Function GetWindowList() As MainForm
+            Return My.Forms.MainForm
+        End Function
+
+        ''' <summary>The print preview (vte().AddPage, PrintPreview.ConfigureSource/AddPage: PrintPreviewForm's members).</summary>
+        Public Function vte() As PrintPreviewForm
+            Return My.Forms.PrintPreviewForm
+        End Function
+
+        Public ReadOnly Property PrintPreview As PrintPreviewForm
+            Get
+                Return My.Forms.PrintPreviewForm
+            End Get
+        End Property
+
+        ''' <summary>ConsultaForm's record form: callers cast it to RecordForm14 and fill its shortCodeInput.</summary>
+        Public Function vnu() As RecordForm14
+            Return My.Forms.RecordForm14
+        End Function
+
+        ''' <summary>LookupForm5's record form: callers cast it to RecordEditForm15 and fill its CodeEntryBox.</summary>
+        Public Function vkx() As RecordEditForm15
+            Return My.Forms.RecordEditForm15
+        End Function
+
+        ' Obfuscated names of record forms, read from the form each caller casts the same
+        ' instance to right beside (FormHost.klo(CType(frm, X))) or from the members it fills.
+        Public Function vnm() As RecordEditorForm5
+            Return My.Forms.RecordEditorForm5
+        End Function
+
+        Public Function vlx() As CustomerForm2
+            Return My.Forms.CustomerForm2
+        End Function
+
+        Public Function vmi() As RecordEditorForm3
+            Return My.Forms.RecordEditorForm3
+        End Function
+
+        Public Function vlq() As EntryEditForm
+            Return My.Forms.EntryEditForm
+        End Function
+
+        Public Function vkv() As RecordEditForm8
+            Return My.Forms.RecordEditForm8
+        End Function
+
+        Public Function vmz() As ProductForm
+            Return My.Forms.ProductForm
+        End Function
+
+        Public Function vng() As RegistryForm
+            Return My.Forms.RegistryForm
+        End Function
+
+        ''' <summary>The product form (caption "Produto"; its PhoneBox is filled, as through vmz).</summary>
+        Public ReadOnly Property MasterFormAtivo As ProductForm
+            Get
+                Return My.Forms.ProductForm
+            End Get
+        End Property
+
+        ''' <summary>The form that loads the labels of an invoice package (ReportEngine.LoadLabelsFromDatabase).</summary>
+        Public Property oExPacote As ReportEngine
+            Get
+                Return My.Forms.ReportEngine
+            End Get
+            Set(value As ReportEngine)
+                My.Forms.ReportEngine = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Called with the form a screen has just shown or activated (or Nothing): brings that form
+        ''' to the front when it is on screen.
+        ''' </summary>
+        Public Sub klo(ByVal form As System.Windows.Forms.Form)
+            If form IsNot Nothing AndAlso Not form.IsDisposed AndAlso form.Visible Then form.BringToFront()
+        End Sub
+
+    End Class
+
+End Class
