@@ -39,4 +39,9 @@ Partial Public NotInheritable Class AccessProfile
         Return IsFullAccess()
     End Function
 
+    ''' <summary>A stored value of the profile row by field name (one argument: ghc(field)'s shape).</summary>
+    Public Function GetSetting(ByVal fieldName As String) As String
+        Return ReadValue(fieldName)
+    End Function
+
 End Class

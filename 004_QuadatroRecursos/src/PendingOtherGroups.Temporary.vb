@@ -1706,34 +1706,6 @@ Partial Public Class RecordForm12
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- RecordForm2 (group 8, left out)
-Partial Public Class RecordForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm7 (group 8, left out)
-Partial Public Class RecordForm7
-    Inherits System.Windows.Forms.Form
-    Public Function Code(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm7.Code: left out of the build (group 8)")
-    End Function
-End Class
-
-' --- RecordMaintenanceForm (group 8, left out)
-Partial Public Class RecordMaintenanceForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordMaintenanceForm8 (group 8, left out)
-Partial Public Class RecordMaintenanceForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordSearchForm (group 8, left out)
-Partial Public Class RecordSearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- SearchForm (group 8, left out)
 Partial Public Class SearchForm
     Inherits System.Windows.Forms.Form
@@ -1742,4 +1714,11 @@ End Class
 ' --- SearchResultsForm (group 8, left out)
 Partial Public Class SearchResultsForm
     Inherits System.Windows.Forms.Form
+End Class
+
+' --- DayCalendar (no class in the sources; named by groups 4, 5, 7 and 8 as a report printer)
+Partial Public Class DayCalendar
+    Public Function PrintRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DayCalendar.PrintRecord: no class in the sources")
+    End Function
 End Class

@@ -94,23 +94,23 @@ Public NotInheritable Class RecordForm7
 #End Region
 
     Private Sub ProductSearchButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ProductSearchButton.Click
-        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645522), ProductCode, String.Empty, String.Empty, FieldSlot.None, String.Empty)
+        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645522), ProductCode, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
 
     Private Sub PartnerSearchButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PartnerSearchButton.Click
-        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646232), PartnerCode, String.Empty, String.Empty, FieldSlot.None, String.Empty)
+        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646232), PartnerCode, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
 
     Private Sub ReferenceSearchButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReferenceSearchButton.Click
-        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646325), ReferenceCode, String.Empty, String.Empty, FieldSlot.None, String.Empty)
+        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646325), ReferenceCode, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
 
     Private Sub CodeSearchButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CodeSearchButton.Click
-        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276647262), Code, String.Empty, String.Empty, FieldSlot.None, String.Empty)
+        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276647262), Code, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
 
     Private Sub SecondarySearchButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SecondarySearchButton.Click
-        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646155), SecondaryCode, String.Empty, String.Empty, FieldSlot.None, String.Empty)
+        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646155), SecondaryCode, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
 
     Private Sub DeleteButton_Click(sender As Object, e As EventArgs) Handles DeleteButton.Click

@@ -84,7 +84,7 @@ Public NotInheritable Class RecordMaintenanceForm8
     Public Sub lnkLinkedCode_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkLinkedCode.LinkClicked
         ' The code is copied only when the target form was shown or activated.
         If FormStateHelpers.ShowOrActivateForm(My.Forms.ControlHandle, False, False, True, True, StringResources.GetCachedString(1276643783), DialogMode.None, DialogResult.None) Then
-            My.Forms.ControlHandle.n91f120149c3d12f99ac1af91.Text = txtLinkedCode.Text
+            My.Forms.ControlHandle.CodeTextBox.Text = txtLinkedCode.Text
         End If
     End Sub
 

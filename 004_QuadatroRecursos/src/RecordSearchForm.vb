@@ -204,7 +204,7 @@ ErrorHandler:
 
     Public Sub OnCodeLabelClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CodeLabel.Click
         If FormStateHelpers.ShowOrActivateForm(My.Forms.ControlHandle, False, False, True, True, "", DialogMode.Normal, DialogResult.None) Then
-            My.Forms.ControlHandle.PesquisaBox.Text = UpperTextBox.Text
+            My.Forms.ControlHandle.CodeTextBox.Text = UpperTextBox.Text
         End If
     End Sub
 
