@@ -240,6 +240,25 @@ Partial Friend NotInheritable Class AppHost
 
         ' Obfuscated names of record forms, read from the form each caller casts the same
         ' instance to right beside (FormHost.klo(CType(frm, X))) or from the members it fills.
+        ''' <summary>ConsultaForm8's editor: its caption key (1276646352) is the one ItemSelectionForm opens RecordEditorForm10 with.</summary>
+        Public Function vnt() As RecordEditorForm10
+            Return My.Forms.RecordEditorForm10
+        End Function
+
+        ''' <summary>Guess: the client form (SearchForm opens it with the caption "Cliente" and fills CodeTextBox).</summary>
+        Public ReadOnly Property vne As ClientRecordForm
+            Get
+                Return My.Forms.ClientRecordForm
+            End Get
+        End Property
+
+        ''' <summary>Guess: the product form (caption "Produto", as MasterFormAtivo).</summary>
+        Public ReadOnly Property vmw As ProductForm
+            Get
+                Return My.Forms.ProductForm
+            End Get
+        End Property
+
         Public Function vnm() As RecordEditorForm5
             Return My.Forms.RecordEditorForm5
         End Function

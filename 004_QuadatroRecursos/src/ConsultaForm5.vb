@@ -336,7 +336,7 @@ finalizar:
                 Case 0, 1
                     If FormStateHelpers.ShowOrActivateForm(My.Forms.ContractForm, False, False, True, True, StringResources.GetCachedString(1276643738), DialogMode.Normal, DialogResult.None) Then
                         ' Reads column 0 of the grid's current row, not pLinha.
-                        My.Forms.ContractForm.CodigoContrato.Text = Me.GradeResultados.TextMatrix(Me.GradeResultados.Row, 0)
+                        My.Forms.ContractForm.ContractCodeBox.Text = Me.GradeResultados.TextMatrix(Me.GradeResultados.Row, 0)
                     End If
                 Case Else
                     FormStateHelpers.ShowOrActivateForm(My.Forms.ContractForm, False, False, True, True, StringResources.GetCachedString(1276643738), DialogMode.Normal, DialogResult.None)
@@ -369,7 +369,7 @@ finalizar:
 
         ' The code is copied only when the screen was opened or activated.
         If FormStateHelpers.ShowOrActivateForm(My.Forms.ContractForm2, False, False, True, True, StringResources.GetCachedString(1276643712), DialogMode.Normal, DialogResult.None) Then
-            My.Forms.ContractForm2.CodigoContrato.Text = Me.CodigoRegistro.Text
+            My.Forms.ContractForm2.CodeTextBox.Text = Me.CodigoRegistro.Text
         End If
 
     End Sub

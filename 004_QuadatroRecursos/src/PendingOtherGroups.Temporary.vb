@@ -50,6 +50,9 @@ Partial Public Class ClientRecordForm
     Public Function FilterTimerBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ClientRecordForm.FilterTimerBox: group 7 not in the build yet")
     End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CodeRegistrationForm (group 7)
@@ -310,7 +313,11 @@ Partial Public Class PrintPreviewForm
     Public Function ClearPages(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PrintPreviewForm.ClearPages: group 6 not in the build yet")
     End Function
-    Public Function ConfigureSource(ParamArray args() As Object) As Object
+    Public Function ConfigureSource(ByRef pTitulo As String, ByRef pSQL As String, ByRef pCampos As String(), ByRef pCampoGrupo As String,
+                                    ByRef pintTamanhoFonte As Integer, ByRef pblnNegrito As Boolean, ByRef pblnItalico As Boolean,
+                                    ByRef pblnSublinhado As Boolean, ByRef pshtGrade As Short, ByRef pintLargura As Integer,
+                                    ByVal Page_Print_Break As System.EventHandler(Of System.EventArgs),
+                                    ByVal tipoSaida As String, ByVal lineSpacing As String) As Boolean
         Throw New NotSupportedException("PrintPreviewForm.ConfigureSource: group 6 not in the build yet")
     End Function
     Public Function Initialize(ParamArray args() As Object) As Object
@@ -352,6 +359,12 @@ Partial Public Class ProductForm
     End Function
     Public Function Initialize(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ProductForm.Initialize: group 4 not in the build yet")
+    End Function
+    Public Function ProductBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ProductForm.ProductBox: group 4 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ProductForm.LoadRecord: group 4 not in the build yet")
     End Function
 End Class
 
@@ -701,6 +714,9 @@ Partial Public Class RecordEditorForm10
     Inherits System.Windows.Forms.Form
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm10.CodeBox: group 7 not in the build yet")
+    End Function
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm10.GetCodeBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -1522,7 +1538,7 @@ Public NotInheritable Class ReportExporter2
     Public Shared Function GetLabelForCode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportExporter2.GetLabelForCode: group 5 not in the build yet")
     End Function
-    Public Function ComputeTotal(ParamArray args() As Object) As Object
+    Public Shared Function ComputeTotal(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportExporter2.ComputeTotal: group 5 not in the build yet")
     End Function
 End Class
@@ -1676,49 +1692,29 @@ End Class
 Partial Public Class BatchGenerationForm
     Inherits System.Windows.Forms.Form
 End Class
-' --- ConsultaForm3 (group 8, left out)
-Partial Public Class ConsultaForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm5 (group 8, left out)
-Partial Public Class ConsultaForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm8 (group 8, left out)
-Partial Public Class ConsultaForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm9 (group 8, left out)
-Partial Public Class ConsultaForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm9 (group 8, left out)
-Partial Public Class RecordForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm12 (group 8, left out)
-Partial Public Class RecordForm12
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SearchForm (group 8, left out)
-Partial Public Class SearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SearchResultsForm (group 8, left out)
-Partial Public Class SearchResultsForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- DayCalendar (no class in the sources; named by groups 4, 5, 7 and 8 as a report printer)
 Partial Public Class DayCalendar
     Public Function PrintRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DayCalendar.PrintRecord: no class in the sources")
     End Function
+End Class
+' --- ConsultaForm3 (group 8, left out)
+Partial Public Class ConsultaForm3
+    Inherits System.Windows.Forms.Form
+End Class
+' --- ConsultaForm9 (group 8, left out)
+Partial Public Class ConsultaForm9
+    Inherits System.Windows.Forms.Form
+End Class
+' --- RecordForm9 (group 8, left out)
+Partial Public Class RecordForm9
+    Inherits System.Windows.Forms.Form
+End Class
+' --- RecordForm12 (group 8, left out)
+Partial Public Class RecordForm12
+    Inherits System.Windows.Forms.Form
+End Class
+' --- SearchResultsForm (group 8, left out)
+Partial Public Class SearchResultsForm
+    Inherits System.Windows.Forms.Form
 End Class

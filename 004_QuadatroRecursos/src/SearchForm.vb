@@ -197,8 +197,8 @@ Public NotInheritable Class SearchForm
                 ' value sum and the one before it (ctr_Titulo) gets the row count. Their own
                 ' values are overwritten. Example: type 2 rows of 100 and 50, then a type 1 row,
                 ' give that row 150 and 2.
-                Rst.SetValue(Rst.FieldCount - 1, Valortotal)
-                Rst.SetValue(Rst.FieldCount - 2, QtdeTot)
+                Rst.SetValue(CShort(Rst.FieldCount - 1), Valortotal)
+                Rst.SetValue(CShort(Rst.FieldCount - 2), QtdeTot)
 
             Else
 
