@@ -64,6 +64,10 @@ Public Class Group8Tests
                             Next
                             vistas.Add(texto)
                             janela.Close()
+                        ElseIf janela.Modal Then
+                            ' A screen shown as a dialog: kept by name, then closed.
+                            vistas.Add("modal:" & janela.GetType().Name)
+                            janela.Close()
                         End If
                     Next
                 End Sub
@@ -95,6 +99,100 @@ Public Class Group8Tests
             Function() Quadatro.Recursos.My.MyProject.Forms.SearchForm5}
     End Function
 
+    ''' <summary>The dispatcher's screen codes (FormStateHelpers.OpenScreenByCode) that open a group-8 screen: code, query mode, screen.</summary>
+    Private Shared Function CodigosDoDespacho() As List(Of Tuple(Of String, Boolean, String))
+        Return New List(Of Tuple(Of String, Boolean, String)) From {
+            Tuple.Create("#1276643488", False, "SearchResultsForm"),
+            Tuple.Create("#1276643575", False, "RecordPickerForm"),
+            Tuple.Create("#1276643547", False, "HoraDecimalConverterForm"),
+            Tuple.Create("#1276643352", False, "RecordImportForm"),
+            Tuple.Create("#1276643416", False, "DataImportForm"),
+            Tuple.Create("#1276643738", True, "ConsultaForm5"),
+            Tuple.Create("#1276643818", True, "ConsultaForm9"),
+            Tuple.Create("#1276643831", True, "LookupForm5"),
+            Tuple.Create("#1276643633", True, "LookupForm2"),
+            Tuple.Create("#1276643633", False, "RecordForm15"),
+            Tuple.Create("#1276643702", False, "RecordForm6"),
+            Tuple.Create("#1276643653", False, "RecordMaintenanceForm8"),
+            Tuple.Create("#1276643678", True, "ConsultaColecaoForm"),
+            Tuple.Create("#1276647086", True, "ConsultaForm4"),
+            Tuple.Create("#1276647040", True, "RecordSearchForm"),
+            Tuple.Create("#1276647108", False, "BatchProcessForm"),
+            Tuple.Create("#1276646930", False, "DocumentSearchForm"),
+            Tuple.Create("#1276647314", False, "BatchGenerationForm"),
+            Tuple.Create("#1276647384", True, "InquiryForm"),
+            Tuple.Create("#1276647170", False, "GridForm"),
+            Tuple.Create("#1276647273", True, "SearchForm"),
+            Tuple.Create("#1276647273", False, "RecordForm8"),
+            Tuple.Create("#1276647242", False, "RecordForm2"),
+            Tuple.Create("#1276647262", True, "ConsultaForm6"),
+            Tuple.Create("#1276647262", False, "RecordForm7"),
+            Tuple.Create("#1276646547", False, "ImportForm"),
+            Tuple.Create("#1276646625", False, "RecordMaintenanceForm3"),
+            Tuple.Create("#1276646599", True, "ConsultationForm"),
+            Tuple.Create("#1276646599", False, "RecordMaintenanceForm4"),
+            Tuple.Create("#1276646400", False, "RecordForm10"),
+            Tuple.Create("#1276646824", False, "RecordMaintenanceForm7"),
+            Tuple.Create("#1276646789", False, "RecordMaintenanceForm"),
+            Tuple.Create("#1276646698", True, "LookupForm"),
+            Tuple.Create("#1276646656", False, "RecordSearchForm2"),
+            Tuple.Create("#1276646727", True, "LookupForm3"),
+            Tuple.Create("#1276646021", True, "SearchForm2"),
+            Tuple.Create("#1276646043", True, "ConsultaForm7"),
+            Tuple.Create("#1276646083", True, "SearchForm5"),
+            Tuple.Create("#1276646098", True, "SearchDialog"),
+            Tuple.Create("#1276645940", True, "LookupForm4"),
+            Tuple.Create("#1276644289", False, "RecordForm5"),
+            Tuple.Create("#1276645988", True, "ConsultaForm11"),
+            Tuple.Create("#1276646001", False, "RecordForm9"),
+            Tuple.Create("#1276646015", False, "RecordForm3"),
+            Tuple.Create("#1276646312", False, "RecordForm12"),
+            Tuple.Create("#1276646276", False, "RecordForm13"),
+            Tuple.Create("#1276646294", True, "ConsultaForm10"),
+            Tuple.Create("#1276646371", False, "RecordForm4"),
+            Tuple.Create("#1276646392", True, "ConsultaForm2"),
+            Tuple.Create("#1276646352", True, "ConsultaForm8"),
+            Tuple.Create("#1276646167", False, "DocumentLinkForm"),
+            Tuple.Create("#1276646251", True, "SearchForm3"),
+            Tuple.Create("#1276646269", False, "RecordMaintenanceForm6"),
+            Tuple.Create("#1276645544", False, "RecordForm11"),
+            Tuple.Create("#1276645617", False, "RecordMaintenanceForm2"),
+            Tuple.Create("#1276645593", True, "ConsultaForm"),
+            Tuple.Create("#1276645593", False, "RecordForm14"),
+            Tuple.Create("#1276645463", True, "ConsultaForm3"),
+            Tuple.Create("#1276645463", False, "RecordMaintenanceForm5"),
+            Tuple.Create("#1276645798", False, "RecordForm"),
+            Tuple.Create("#1276645762", True, "PesquisaForm")}
+    End Function
+
+    <Fact>
+    Public Sub Explorar_Despacho()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Try
+            For Each item In CodigosDoDespacho()
+                Dim naTela As New List(Of String)
+                Dim guarda As Threading.ThreadExceptionEventHandler = Sub(o, ev) naTela.Add(ev.Exception.GetType().Name & ": " & ev.Exception.Message)
+                AddHandler Application.ThreadException, guarda
+                Dim falha As Exception = Nothing
+                Dim caixas As List(Of String) = Mensagens(Sub()
+                                                              Try
+                                                                  FormStateHelpers.OpenScreenByCode(item.Item2, item.Item1)
+                                                              Catch ex As Exception
+                                                                  falha = ex
+                                                              End Try
+                                                          End Sub)
+                RemoveHandler Application.ThreadException, guarda
+                Dim aberta As Boolean = Application.OpenForms.Cast(Of Form)().Any(Function(f) f.GetType().Name = item.Item3)
+                saida.WriteLine(item.Item3 & " (" & item.Item1 & "): aberta=" & aberta & " falha=" & If(falha Is Nothing, "-", falha.GetType().Name & ": " & falha.Message) & " | caixas: " & String.Join(" / ", caixas) & " | UI: " & String.Join(" // ", naTela))
+                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    Try : f.Close() : Catch : End Try
+                Next
+            Next
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Explorar_AbreCadaTela()
         Dim sessao As String = AbrirSessao(UserRole.Mestre)
@@ -103,7 +201,7 @@ Public Class Group8Tests
                 Dim falha As Exception = Nothing
                 Dim nome As String = "?"
                 Dim naTela As New List(Of String)
-                Dim guarda As Threading.ThreadExceptionEventHandler = Sub(o, ev) naTela.Add(ev.Exception.GetType().Name & ": " & ev.Exception.Message & " @ " & String.Join(" < ", If(ev.Exception.StackTrace, "").Split(ChrW(10)).Where(Function(l) l.Contains("Quadatro.Recursos")).Take(3)))
+                Dim guarda As Threading.ThreadExceptionEventHandler = Sub(o, ev) naTela.Add(ev.Exception.GetType().Name & ": " & ev.Exception.Message & " @ " & String.Join(" < ", If(ev.Exception.StackTrace, "").Split(ChrW(10)).Take(8)).Replace(ChrW(13), ""))
                 AddHandler Application.ThreadException, guarda
                 Dim caixas As List(Of String) = Mensagens(
                     Sub()
