@@ -4,9 +4,9 @@ Imports Quadatro.Recursos
 ''' <summary>
 ''' 004 group 8 (record, lookup and consulta screens), through the program's own code. The tests
 ''' begin behind the licence check (its stand-in always refuses): they set up what the login would
-''' have set (the session's SQLite database made here, the user's profile, the stored values and
-''' the licence manager with no licence restored). Where a hidden string (StringResources
-''' placeholder) stops an action, the test shows how far it got.
+''' have set (the session's SQLite database made here, the user's profile, the company's stored
+''' values and the licence manager with no licence restored). Where a hidden string
+''' (StringResources placeholder) stops an action, the test shows how far it got.
 ''' </summary>
 Public Class Group8Tests
 
@@ -24,18 +24,16 @@ Public Class Group8Tests
         Dim erros As String = ""
         Assert.True(db.DBAbrir(arquivo, "", "", False, "", "", NORRARA.Dados.TiposDB.SqLite, False, True, "Latin1", False, erros), erros)
         AppSession.SetDatabase(db)
-        Janelas.Caixas(Sub()
-                           AppSession.CurrentState.Logger = New AccessProfile(db, "teste", papel)
-                           AppSession.CurrentState.FieldValues = New AddressProfile(db)
-                           AppSession.CurrentState.Issuer = New LicenseManager(db, AppSession.CurrentState.Status)
-                       End Sub)
+        Mensagens(Sub()
+                      AppSession.CurrentState.Logger = New AccessProfile(db, "teste", papel)
+                      AppSession.CurrentState.FieldValues = New AddressProfile(db)
+                      AppSession.CurrentState.Issuer = New LicenseManager(db, AppSession.CurrentState.Status)
+                  End Sub)
         Return arquivo
     End Function
 
     Private Shared Sub FecharSessao(arquivo As String)
-        For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            Try : janela.Close() : Catch : End Try
-        Next
+        FecharTelas()
         AppSession.GetDatabase.DBFechar()
         AppSession.SetDatabase(Nothing)
         AppSession.CurrentState.FieldValues = Nothing
@@ -44,9 +42,16 @@ Public Class Group8Tests
         Try : File.Delete(arquivo) : Catch : End Try
     End Sub
 
+    Private Shared Sub FecharTelas()
+        For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            Try : janela.Close() : Catch : End Try
+        Next
+    End Sub
+
     ''' <summary>
     ''' Runs the action while a timer closes the message boxes the program shows (their modal loop
-    ''' runs the timer) and returns their texts; the screens themselves stay open.
+    ''' runs the timer) and any screen shown as a dialog; returns their texts ("modal:" and the
+    ''' screen's class for a dialog). Screens shown normally stay open.
     ''' </summary>
     Private Shared Function Mensagens(acao As Action) As List(Of String)
         Dim vistas As New List(Of String)
@@ -65,7 +70,6 @@ Public Class Group8Tests
                             vistas.Add(texto)
                             janela.Close()
                         ElseIf janela.Modal Then
-                            ' A screen shown as a dialog: kept by name, then closed.
                             vistas.Add("modal:" & janela.GetType().Name)
                             janela.Close()
                         End If
@@ -78,25 +82,26 @@ Public Class Group8Tests
         Return vistas
     End Function
 
-    ''' <summary>The screens of group 8 in the build, as the dispatcher reaches them (My.Forms).</summary>
-    Private Shared Function Telas() As List(Of Func(Of Form))
-        Return New List(Of Func(Of Form)) From {
-            Function() Quadatro.Recursos.My.MyProject.Forms.BatchProcessForm, Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaColecaoForm, Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm,
-            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm10, Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm11, Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm2,
-            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm4, Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm5, Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm6,
-            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm7, Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm8, Function() Quadatro.Recursos.My.MyProject.Forms.ConsultationForm,
-            Function() Quadatro.Recursos.My.MyProject.Forms.DataImportForm, Function() Quadatro.Recursos.My.MyProject.Forms.DocumentLinkForm, Function() Quadatro.Recursos.My.MyProject.Forms.GridForm,
-            Function() Quadatro.Recursos.My.MyProject.Forms.HoraDecimalConverterForm, Function() Quadatro.Recursos.My.MyProject.Forms.InquiryForm, Function() Quadatro.Recursos.My.MyProject.Forms.LookupForm,
-            Function() Quadatro.Recursos.My.MyProject.Forms.LookupForm2, Function() Quadatro.Recursos.My.MyProject.Forms.LookupForm3, Function() Quadatro.Recursos.My.MyProject.Forms.LookupForm4,
-            Function() Quadatro.Recursos.My.MyProject.Forms.LookupForm5, Function() Quadatro.Recursos.My.MyProject.Forms.PesquisaForm, Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm,
-            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm10, Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm11, Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm13,
-            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm15, Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm2, Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm3,
-            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm4, Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm5, Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm7,
-            Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm, Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm2, Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm5,
-            Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm6, Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm7, Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm8,
-            Function() Quadatro.Recursos.My.MyProject.Forms.RecordPickerForm, Function() Quadatro.Recursos.My.MyProject.Forms.RecordSearchForm, Function() Quadatro.Recursos.My.MyProject.Forms.SearchDialog,
-            Function() Quadatro.Recursos.My.MyProject.Forms.SearchForm, Function() Quadatro.Recursos.My.MyProject.Forms.SearchForm2, Function() Quadatro.Recursos.My.MyProject.Forms.SearchForm3,
-            Function() Quadatro.Recursos.My.MyProject.Forms.SearchForm5}
+    ''' <summary>
+    ''' Runs the action and keeps the exceptions the screens' event handlers raise on the UI thread
+    ''' (without a handler Mono's WinForms would end the message loop and close every window).
+    ''' </summary>
+    Private Shared Function NaTela(acao As Action) As List(Of Exception)
+        Dim vistas As New List(Of Exception)
+        Dim guarda As Threading.ThreadExceptionEventHandler = Sub(o, ev) vistas.Add(ev.Exception)
+        AddHandler Application.ThreadException, guarda
+        Try
+            acao()
+            Try
+                Application.DoEvents()
+            Catch ex As Exception
+                ' Mono hands an exception of a pending window message straight to DoEvents.
+                vistas.Add(ex)
+            End Try
+        Finally
+            RemoveHandler Application.ThreadException, guarda
+        End Try
+        Return vistas
     End Function
 
     ''' <summary>The dispatcher's screen codes (FormStateHelpers.OpenScreenByCode) that open a group-8 screen: code, query mode, screen.</summary>
@@ -117,7 +122,6 @@ Public Class Group8Tests
             Tuple.Create("#1276643678", True, "ConsultaColecaoForm"),
             Tuple.Create("#1276647086", True, "ConsultaForm4"),
             Tuple.Create("#1276647040", True, "RecordSearchForm"),
-            Tuple.Create("#1276647108", False, "BatchProcessForm"),
             Tuple.Create("#1276646930", False, "DocumentSearchForm"),
             Tuple.Create("#1276647314", False, "BatchGenerationForm"),
             Tuple.Create("#1276647384", True, "InquiryForm"),
@@ -165,62 +169,260 @@ Public Class Group8Tests
             Tuple.Create("#1276645762", True, "PesquisaForm")}
     End Function
 
+    ''' <summary>
+    ''' The screens of group 8 in the build, as the dispatcher reaches them (My.Forms). Not here:
+    ''' BatchProcessForm, whose designer makes a SearchForm4 (group 4, not in the build yet: its
+    ''' placeholder throws) after starting its refresh timer, which would go on ticking.
+    ''' </summary>
+    Private Shared Function Telas() As List(Of Func(Of Form))
+        Return New List(Of Func(Of Form)) From {
+            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaColecaoForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm10,
+            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm11,
+            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm2,
+            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm4,
+            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm5,
+            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm6,
+            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm7,
+            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm8,
+            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultationForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.DataImportForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.DocumentLinkForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.GridForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.HoraDecimalConverterForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.InquiryForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.LookupForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.LookupForm2,
+            Function() Quadatro.Recursos.My.MyProject.Forms.LookupForm3,
+            Function() Quadatro.Recursos.My.MyProject.Forms.LookupForm4,
+            Function() Quadatro.Recursos.My.MyProject.Forms.LookupForm5,
+            Function() Quadatro.Recursos.My.MyProject.Forms.PesquisaForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm10,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm11,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm13,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm15,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm2,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm3,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm4,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm5,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm7,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm2,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm5,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm6,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm7,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm8,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordPickerForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordSearchForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.SearchDialog,
+            Function() Quadatro.Recursos.My.MyProject.Forms.SearchForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.SearchForm2,
+            Function() Quadatro.Recursos.My.MyProject.Forms.SearchForm3,
+            Function() Quadatro.Recursos.My.MyProject.Forms.SearchForm5}
+    End Function
+
+    ''' <summary>
+    ''' Every group-8 code of the dispatcher, as a Mestre user after the login: the access check runs
+    ''' first and, with no licence restored (edition 0), refuses every catalogued screen with the
+    ''' edition message (#1276683099; the CNAB import with the option message #1276683106). Codes
+    ''' the catalogue does not list reach the screen.
+    ''' </summary>
     <Fact>
-    Public Sub Explorar_Despacho()
+    Public Sub Despacho_TelasDoGrupo8_ParamNaLicencaOuAbrem()
         Dim sessao As String = AbrirSessao(UserRole.Mestre)
         Try
+            Dim recusadas As Integer = 0, abertas As Integer = 0
             For Each item In CodigosDoDespacho()
-                Dim naTela As New List(Of String)
-                Dim guarda As Threading.ThreadExceptionEventHandler = Sub(o, ev) naTela.Add(ev.Exception.GetType().Name & ": " & ev.Exception.Message)
-                AddHandler Application.ThreadException, guarda
                 Dim falha As Exception = Nothing
+                Dim naUi As List(Of Exception) = Nothing
                 Dim caixas As List(Of String) = Mensagens(Sub()
-                                                              Try
-                                                                  FormStateHelpers.OpenScreenByCode(item.Item2, item.Item1)
-                                                              Catch ex As Exception
-                                                                  falha = ex
-                                                              End Try
+                                                              naUi = NaTela(Sub()
+                                                                                Try
+                                                                                    FormStateHelpers.OpenScreenByCode(item.Item2, item.Item1)
+                                                                                Catch ex As Exception
+                                                                                    falha = ex
+                                                                                End Try
+                                                                            End Sub)
                                                           End Sub)
-                RemoveHandler Application.ThreadException, guarda
-                Dim aberta As Boolean = Application.OpenForms.Cast(Of Form)().Any(Function(f) f.GetType().Name = item.Item3)
-                saida.WriteLine(item.Item3 & " (" & item.Item1 & "): aberta=" & aberta & " falha=" & If(falha Is Nothing, "-", falha.GetType().Name & ": " & falha.Message) & " | caixas: " & String.Join(" / ", caixas) & " | UI: " & String.Join(" // ", naTela))
-                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    Try : f.Close() : Catch : End Try
-                Next
+                Dim aberta As Boolean = caixas.Contains("modal:" & item.Item3) OrElse
+                    Application.OpenForms.Cast(Of Form)().Any(Function(f) f.GetType().Name = item.Item3)
+                Dim recusada As Boolean = caixas.Any(Function(t) t.Contains("#1276683099") OrElse t.Contains("#1276683106"))
+                saida.WriteLine(item.Item3 & " (" & item.Item1 & If(item.Item2, ", consulta", "") & "): " &
+                                If(recusada, "recusada pela licença", If(aberta, "aberta", "não aberta")) &
+                                If(falha Is Nothing, "", " | falha: " & falha.Message) &
+                                If(naUi.Count = 0, "", " | na tela: " & naUi(0).Message))
+                If recusada Then
+                    recusadas += 1
+                ElseIf aberta Then
+                    abertas += 1
+                Else
+                    Assert.True(False, item.Item3 & ": neither refused nor opened")
+                End If
+                FecharTelas()
             Next
+            saida.WriteLine("recusadas: " & recusadas & ", abertas: " & abertas)
+            Assert.True(recusadas > 40, "recusadas: " & recusadas)
+            Assert.True(abertas > 0, "abertas: " & abertas)
         Finally
             FecharSessao(sessao)
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Each group-8 screen in the build opened the way the dispatcher opens it once the access check
+    ''' has passed (FormStateHelpers.ShowOrActivateForm with My.Forms). Every screen is made and shown;
+    ''' the consulta screens stop in their first criteria change, where
+    ''' FormStateHelpers.ApplyQueryStatusStyle reaches the status controls by hidden names (#1276643883).
+    ''' </summary>
     <Fact>
-    Public Sub Explorar_AbreCadaTela()
+    Public Sub Telas_AbremComoODespachoAsAbre()
+        Dim consultas As String() = {"ConsultaColecaoForm", "ConsultaForm", "ConsultaForm10", "ConsultaForm11", "ConsultaForm2", "ConsultaForm4", "ConsultaForm5", "ConsultaForm6", "ConsultaForm7", "ConsultaForm8", "ConsultationForm", "InquiryForm", "LookupForm", "LookupForm2", "LookupForm3", "LookupForm4", "LookupForm5", "PesquisaForm", "RecordSearchForm", "SearchDialog", "SearchForm", "SearchForm2", "SearchForm3", "SearchForm5"}
         Dim sessao As String = AbrirSessao(UserRole.Mestre)
         Try
+            Dim feitas As Integer = 0
             For Each tela In Telas()
-                Dim falha As Exception = Nothing
                 Dim nome As String = "?"
-                Dim naTela As New List(Of String)
-                Dim guarda As Threading.ThreadExceptionEventHandler = Sub(o, ev) naTela.Add(ev.Exception.GetType().Name & ": " & ev.Exception.Message & " @ " & String.Join(" < ", If(ev.Exception.StackTrace, "").Split(ChrW(10)).Take(8)).Replace(ChrW(13), ""))
-                AddHandler Application.ThreadException, guarda
-                Dim caixas As List(Of String) = Mensagens(
-                    Sub()
-                        Try
-                            Dim f As Form = tela()
-                            nome = f.GetType().Name
-                            FormStateHelpers.ShowOrActivateForm(f, False, False, True, True, String.Empty, 0, DialogResult.None)
-                            Application.DoEvents()
-                            f.Close()
-                        Catch ex As Exception
-                            falha = ex
-                        End Try
-                    End Sub)
-                RemoveHandler Application.ThreadException, guarda
-                saida.WriteLine(nome & " [UI: " & String.Join(" // ", naTela) & "]")
-                saida.WriteLine(nome & ": " & If(falha Is Nothing, "ok", falha.GetType().Name & ": " & falha.Message & " @ " & String.Join(" < ", If(falha.StackTrace, "").Split(ChrW(10)).Take(14)).Replace(ChrW(13), "").Replace("[0x", "").Replace(" in <a3daa9b84fd241a497578a25f68bc3c7>:0", "")) & " | caixas: " & String.Join(" / ", caixas))
+                Dim falha As Exception = Nothing
+                Dim naUi As List(Of Exception) = Nothing
+                Dim caixas As List(Of String) = Mensagens(Sub()
+                                                              naUi = NaTela(Sub()
+                                                                                Try
+                                                                                    Dim f As Form = tela()
+                                                                                    nome = f.GetType().Name
+                                                                                    FormStateHelpers.ShowOrActivateForm(f, False, False, True, True, String.Empty, 0, DialogResult.None)
+                                                                                Catch ex As Exception
+                                                                                    falha = ex
+                                                                                End Try
+                                                                            End Sub)
+                                                          End Sub)
+                saida.WriteLine(nome & ": " & If(falha Is Nothing, "feita", "falha: " & falha.Message) &
+                                If(naUi.Count = 0, "", " | na tela: " & String.Join(" // ", naUi.Select(Function(x) x.GetType().Name & ": " & x.Message))) &
+                                If(caixas.Count = 0, "", " | caixas: " & String.Join(" / ", caixas)))
+                Assert.Null(falha)
+                feitas += 1
+                If consultas.Contains(nome) Then
+                    Assert.Contains(naUi, Function(x) TypeOf x Is MissingMemberException AndAlso x.Message.Contains("#1276643883"))
+                End If
+                NaTela(Sub() FecharTelas())
             Next
+            Assert.Equal(Telas().Count, feitas)
         Finally
             FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The product-group screen (RecordMaintenanceForm2, table GRP) on records written in the test:
+    ''' typing a code looks the record up, the navigation buttons move between records, "new" proposes
+    ''' a code and "save" stops at a hidden field name.
+    ''' </summary>
+    <Fact>
+    Public Sub Registro_GrupoDeProdutos_ProcuraOsRegistrosGravadosNoTeste()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Try
+            Dim db As NORRARA.Dados.BaseDadosX = AppSession.GetDatabase()
+            Dim erro As String = String.Empty
+            For Each comando As String In {"CREATE TABLE GRP (COD_GRP INTEGER PRIMARY KEY, NOM_GRP VARCHAR(60), MSG_GRP VARCHAR(200), ATV_GRP INTEGER)",
+                             "INSERT INTO GRP VALUES (1, 'Bebidas', 'Geladas', 1)",
+                             "INSERT INTO GRP VALUES (2, 'Frios', '', 0)"}
+                Dim rs As NORRARA.Dados.Recordset = Nothing
+                db.TBExecutaSql(comando, rs, erro, False)
+                Assert.True(erro = String.Empty, erro)
+            Next
+            Dim f As Form = Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm2
+            Dim tela As RecordMaintenanceForm2 = DirectCast(f, RecordMaintenanceForm2)
+            Dim caixas As New List(Of String)
+            Dim naUi As List(Of Exception) = NaTela(Sub() caixas.AddRange(Mensagens(Sub() FormStateHelpers.ShowOrActivateForm(f, False, False, True, True, String.Empty, 0, DialogResult.None))))
+            saida.WriteLine("ao abrir: " & String.Join(" // ", naUi.Select(Function(x) x.ToString())) & " | " & String.Join(" / ", caixas))
+            Assert.Empty(naUi)
+            Assert.True(tela.Visible)
+            ' On opening, "new" proposes a code: 001's next-code query (TBNovoCodigo) is made of its
+            ' own hidden strings, fails, and falls back to 1, which the screen then looks up.
+            Assert.Equal("1", tela.CodeTextBox.Text)
+            Assert.Equal("Bebidas", tela.NameTextBox.Text)
+
+            ' Lookup of the records written above.
+            tela.CodeTextBox.Text = "1"
+            Assert.Equal("Bebidas", tela.NameTextBox.Text)
+            Assert.Equal("Geladas", tela.NotesTextBox.Text)
+            Assert.True(tela.ActiveCheckBox.Checked)
+            tela.CodeTextBox.Text = "2"
+            Assert.Equal("Frios", tela.NameTextBox.Text)
+            Assert.False(tela.ActiveCheckBox.Checked)
+            tela.CodeTextBox.Text = "9"
+            Assert.Equal(String.Empty, tela.NameTextBox.Text)
+
+            ' Navigation: first and last record.
+            Mensagens(Sub() tela.FirstButton.PerformClick())
+            Assert.Equal("1", tela.CodeTextBox.Text)
+            Assert.Equal("Bebidas", tela.NameTextBox.Text)
+            Mensagens(Sub() tela.LastButton.PerformClick())
+            Assert.Equal("2", tela.CodeTextBox.Text)
+            Assert.Equal("Frios", tela.NameTextBox.Text)
+
+            ' A new group: a free code, a name, save.
+            tela.CodeTextBox.Text = "3"
+            Assert.Equal(String.Empty, tela.NameTextBox.Text)
+            tela.NameTextBox.Text = "Laticínios"
+            caixas = Mensagens(Sub() naUi = NaTela(Sub() tela.SaveButton.PerformClick()))
+            saida.WriteLine("gravar: " & String.Join(" // ", naUi.Select(Function(x) x.Message)) & " | " & String.Join(" / ", caixas))
+            ' Saving stops at the existence check, whose field argument is a hidden name
+            ' (#1276682617): the SQL error is shown and the group is not written.
+            Assert.Contains(caixas, Function(t) t.Contains("unrecognized token: ""#"""))
+            Dim nome As String = db.TBLerCampoTabela("NOM_GRP", "GRP", "COD_GRP = 3", False)
+            saida.WriteLine("gravado: " & nome)
+            Assert.Equal(String.Empty, nome)
+            Assert.True(tela.Enabled)
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Import of a small file through DataImportForm (the file tab, OK). Without a file the screen
+    ''' asks for one; with the small file it finds it and starts the import, which stops at its first
+    ''' step, the "import started" entry of the event log: AccessControl.WriteLogEntry stamps the
+    ''' entry in a time zone given by a hidden name (#1276685446), which the system doesn't know.
+    ''' (ImportForm and RecordImportForm are not in the build yet.)
+    ''' </summary>
+    <Fact>
+    Public Sub Importacao_ArquivoPequeno_ParaNoFusoDoRegistroDeEventos()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Dim arquivo As String = Path.Combine(Path.GetTempPath(), "g8-import-" & Guid.NewGuid().ToString("N") & ".txt")
+        Try
+            File.WriteAllText(arquivo, "CHAVE1;CHAVE2;LIMPAR;DESCRICAO;V1;V2;V3;V4;INI;FIM;T1;T2;T3" & vbCr & "A;1;0;Item de teste;1,5;2;3;4;01/2026;12/2026;x;y;z" & vbCr)
+            Dim f As Form = Quadatro.Recursos.My.MyProject.Forms.DataImportForm
+            Dim tela As DataImportForm = DirectCast(f, DataImportForm)
+            Dim naUi As List(Of Exception) = Nothing
+            Mensagens(Sub() naUi = NaTela(Sub() FormStateHelpers.ShowOrActivateForm(f, False, False, True, True, String.Empty, 0, DialogResult.None)))
+            Assert.Empty(naUi)
+            Assert.True(tela.Visible)
+
+            ' No file chosen: the screen asks for one.
+            tela.MainTabs.SelectedIndex = 0
+            tela.FilePathTextBox.Text = String.Empty
+            Dim caixas As List(Of String) = Mensagens(Sub() tela.OkButton.PerformClick())
+            Assert.Contains(caixas, Function(t) t.Contains("#1275724935"))
+
+            ' The small file: found (no "file not found" message), then the first log entry stops it.
+            tela.FilePathTextBox.Text = arquivo
+            Dim falha As Exception = Nothing
+            caixas = Mensagens(Sub()
+                                   Try
+                                       tela.OkButton.PerformClick()
+                                   Catch ex As Exception
+                                       falha = ex
+                                   End Try
+                               End Sub)
+            saida.WriteLine("importar: " & String.Join(" / ", caixas) & " | " & If(falha Is Nothing, "-", falha.GetType().Name & ": " & falha.Message))
+            Assert.DoesNotContain(caixas, Function(t) t.Contains("#1275725037"))
+            Assert.IsType(Of TimeZoneNotFoundException)(falha)
+            Assert.Contains("#1276685446", falha.Message)
+        Finally
+            FecharSessao(sessao)
+            Try : File.Delete(arquivo) : Catch : End Try
         End Try
     End Sub
 
