@@ -29,6 +29,11 @@ Partial Public NotInheritable Class AccessProfile
         Return SetSetting(section, name, value, updateCache, lowerCase)
     End Function
 
+    ''' <summary>Setting (section, name, value, updateCache, lower): SetSetting's shape.</summary>
+    Public Function SaveSetting(ByVal section As String, ByVal name As String, ByVal value As String, ByVal updateCache As Boolean, ByVal lowerCase As Boolean) As Boolean
+        Return SetSetting(section, name, value, updateCache, lowerCase)
+    End Function
+
     ''' <summary>Guess (no caller decides it): the user has full access.</summary>
     Public Function IsEnabled() As Boolean
         Return IsFullAccess()

@@ -640,6 +640,99 @@ End Class
 ' --- RecordEditForm3 (group 7)
 Partial Public Class RecordEditForm3
     Inherits System.Windows.Forms.Form
+    Public Function AddPayment(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.AddPayment: group 7 not in the build yet")
+    End Function
+    Public Function GetBankBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetBankBox: group 7 not in the build yet")
+    End Function
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function GetConfirmCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetConfirmCheck: group 7 not in the build yet")
+    End Function
+    Public Function GetDueDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetDueDatePicker: group 7 not in the build yet")
+    End Function
+    Public Function GetExemptDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetExemptDatePicker: group 7 not in the build yet")
+    End Function
+    Public Function GetExportCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetExportCheck: group 7 not in the build yet")
+    End Function
+    Public Function GetFilterCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetFilterCheck: group 7 not in the build yet")
+    End Function
+    Public Function GetIssueDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetIssueDatePicker: group 7 not in the build yet")
+    End Function
+    Public Function GetPartnerCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetPartnerCheck: group 7 not in the build yet")
+    End Function
+    Public Function GetPaymentDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetPaymentDatePicker: group 7 not in the build yet")
+    End Function
+    Public Function GetPeriodTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetPeriodTextBox: group 7 not in the build yet")
+    End Function
+    Public Function GetPrintHeaderCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetPrintHeaderCheck: group 7 not in the build yet")
+    End Function
+    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function GetProductNoteText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetProductNoteText: group 7 not in the build yet")
+    End Function
+    Public Function GetRetainedCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetRetainedCheck: group 7 not in the build yet")
+    End Function
+    Public Function GetStartDatePicker2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetStartDatePicker2: group 7 not in the build yet")
+    End Function
+    Public Function GetStatusFilterText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetStatusFilterText: group 7 not in the build yet")
+    End Function
+    Public Function GetSubgroupNameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetSubgroupNameBox: group 7 not in the build yet")
+    End Function
+    Public Function HasPendingItems(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.HasPendingItems: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.Initialize: group 7 not in the build yet")
+    End Function
+    Public Property IsConfirmed As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm3.IsConfirmed: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm3.IsConfirmed: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property IsLocked As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm3.IsLocked: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm3.IsLocked: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property IsPreviewOn As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.LoadRecord: group 7 not in the build yet")
+    End Function
+    Public Function SaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SaveRecord: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm4 (group 7)
@@ -688,6 +781,9 @@ Partial Public Class RecordEditForm8
     End Function
     Public Function __n1468e43124befd82f1a15d69(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm8.__n1468e43124befd82f1a15d69: group 7 not in the build yet")
+    End Function
+    Public Function GetBankCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.GetBankCodeBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -1680,11 +1776,6 @@ End Class
 
 ' --- RecordSearchForm2 (group 8, left out)
 Partial Public Class RecordSearchForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordImportForm (group 8, left out)
-Partial Public Class RecordImportForm
     Inherits System.Windows.Forms.Form
 End Class
 
