@@ -214,6 +214,7 @@ Public Class Group8Tests
             Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm6,
             Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm7,
             Function() Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm8,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordImportForm,
             Function() Quadatro.Recursos.My.MyProject.Forms.RecordPickerForm,
             Function() Quadatro.Recursos.My.MyProject.Forms.RecordSearchForm,
             Function() Quadatro.Recursos.My.MyProject.Forms.SearchDialog,
@@ -385,7 +386,7 @@ Public Class Group8Tests
     ''' asks for one; with the small file it finds it and starts the import, which stops at its first
     ''' step, the "import started" entry of the event log: AccessControl.WriteLogEntry stamps the
     ''' entry in a time zone given by a hidden name (#1276685446), which the system doesn't know.
-    ''' (ImportForm and RecordImportForm are not in the build yet.)
+    ''' (ImportForm is not in the build yet.)
     ''' </summary>
     <Fact>
     Public Sub Importacao_ArquivoPequeno_ParaNoFusoDoRegistroDeEventos()
@@ -423,6 +424,52 @@ Public Class Group8Tests
         Finally
             FecharSessao(sessao)
             Try : File.Delete(arquivo) : Catch : End Try
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Import of a bank return (CNAB) file through RecordImportForm: a folder holding a small return
+    ''' file, "load". The screen stops at its first check, the bank of the chosen layout, looked up in a
+    ''' table whose name is a hidden string: SQL error, then "Banco não encontrado"; no file is read.
+    ''' (Under Mono the box of the SQL error crashes in 001's FlexGrid first.)
+    ''' </summary>
+    <Fact>
+    Public Sub Importacao_RetornoCnab_ParaNaTabelaDosBancos()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Dim pasta As String = Path.Combine(Path.GetTempPath(), "g8-cnab-" & Guid.NewGuid().ToString("N"))
+        Try
+            Directory.CreateDirectory(pasta)
+            File.WriteAllText(Path.Combine(pasta, "RET0001.RET"), "02RETORNO01COBRANCA       00000000000000000000EMPRESA TESTE                 341BANCO ITAU SA   141226" & vbCrLf)
+            Dim f As Form = Quadatro.Recursos.My.MyProject.Forms.RecordImportForm
+            Dim tela As RecordImportForm = DirectCast(f, RecordImportForm)
+            Dim naUi As List(Of Exception) = Nothing
+            Dim caixas As List(Of String) = Mensagens(Sub() naUi = NaTela(Sub() FormStateHelpers.ShowOrActivateForm(f, False, False, True, True, String.Empty, 0, DialogResult.None)))
+            saida.WriteLine("abrir: " & String.Join(" / ", caixas) & " | " & String.Join(" // ", naUi.Select(Function(x) x.Message)))
+            Assert.True(tela.Visible)
+
+            tela.DirectoryBox.Text = pasta
+            Dim falha As Exception = Nothing
+            caixas = Mensagens(Sub() naUi = NaTela(Sub()
+                                                       Try
+                                                           tela.LoadButton.PerformClick()
+                                                       Catch ex As Exception
+                                                           falha = ex
+                                                       End Try
+                                                   End Sub))
+            saida.WriteLine("carregar: " & String.Join(" / ", caixas) & " | " & String.Join(" // ", naUi.Select(Function(x) x.Message)) & " | " & If(falha Is Nothing, "-", falha.ToString()))
+            If falha Is Nothing Then
+                Assert.Contains(caixas, Function(t) t.Contains("Banco não encontrado"))
+            Else
+                ' Under Mono the error box of that SQL crashes in 001's FlexGrid (DataGridView
+                ' AutoResizeColumns when the box re-enables the form); the stop is the same check.
+                Assert.Contains("TBRegistroExiste", falha.StackTrace)
+                Assert.Contains("RecordImportForm.LoadButton_Click", falha.StackTrace)
+            End If
+            ' No file was read (a read file gets the "processed" prefix).
+            Assert.True(File.Exists(Path.Combine(pasta, "RET0001.RET")))
+        Finally
+            FecharSessao(sessao)
+            Try : Directory.Delete(pasta, True) : Catch : End Try
         End Try
     End Sub
 
