@@ -122,6 +122,9 @@ Partial Public Class DocumentEntryForm
     Public Function NumeroBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DocumentEntryForm.NumeroBox: group 7 not in the build yet")
     End Function
+    Public Function SerieDocBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentEntryForm.SerieDocBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- DriverListForm (no class in the sources)
@@ -550,6 +553,9 @@ End Class
 ' --- RecordEditForm10 (group 7)
 Partial Public Class RecordEditForm10
     Inherits System.Windows.Forms.Form
+    Public Function GetClientCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm10.GetClientCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm11 (group 7)
@@ -733,6 +739,9 @@ Partial Public Class RecordEditForm3
     Public Function SaveRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.SaveRecord: group 7 not in the build yet")
     End Function
+    Public Function GetRecordCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetRecordCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm4 (group 7)
@@ -888,6 +897,9 @@ Partial Public Class RecordEditorForm5
     Public Function __ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
     End Function
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm6 (group 7)
@@ -924,6 +936,9 @@ End Class
 ' --- RecordEntryForm2 (group 7)
 Partial Public Class RecordEntryForm2
     Inherits System.Windows.Forms.Form
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEntryForm2.GetCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordForm16 (no class in the sources)
@@ -1744,6 +1759,18 @@ Partial Public Class RecordForm6
             Throw New NotSupportedException("RecordForm6.IsProcessing: left out of the build (group 8)")
         End Set
     End Property
+    Public Function GetHistoryGrid(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetHistoryGrid: group 8 not in the build yet")
+    End Function
+    Public Function GetLockButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetLockButton: group 8 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.LoadRecord: group 8 not in the build yet")
+    End Function
+    Public Function SetPeriodTitle(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SetPeriodTitle: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm3 (group 8, left out)
@@ -1779,10 +1806,6 @@ Partial Public Class RecordSearchForm2
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- BatchGenerationForm (group 8, left out)
-Partial Public Class BatchGenerationForm
-    Inherits System.Windows.Forms.Form
-End Class
 ' --- DayCalendar (no class in the sources; named by groups 4, 5, 7 and 8 as a report printer)
 Partial Public Class DayCalendar
     Public Function PrintRecord(ParamArray args() As Object) As Object

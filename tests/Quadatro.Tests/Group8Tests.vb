@@ -176,7 +176,7 @@ Public Class Group8Tests
     ''' </summary>
     Private Shared Function Telas() As List(Of Func(Of Form))
         Return New List(Of Func(Of Form)) From {
-            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaColecaoForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.BatchGenerationForm, Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaColecaoForm,
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm,
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm10,
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm11,
