@@ -53,6 +53,74 @@ Partial Public Class ClientRecordForm
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ClientRecordForm.CodeTextBox: group 7 not in the build yet")
     End Function
+    Public Property ActiveCheck As Object
+        Get
+            Throw New NotSupportedException("ClientRecordForm.ActiveCheck: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("ClientRecordForm.ActiveCheck: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property CanDelete As Object
+        Get
+            Throw New NotSupportedException("ClientRecordForm.CanDelete: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("ClientRecordForm.CanDelete: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property CanPrint As Object
+        Get
+            Throw New NotSupportedException("ClientRecordForm.CanPrint: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("ClientRecordForm.CanPrint: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function DetailDescriptionBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.DetailDescriptionBox: group 7 not in the build yet")
+    End Function
+    Public Function ExtraValueBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.ExtraValueBox: group 7 not in the build yet")
+    End Function
+    Public Function FilterNameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.FilterNameBox: group 7 not in the build yet")
+    End Function
+    Public Function GetFilterTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.GetFilterTextBox: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function LinkFilterBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.LinkFilterBox: group 7 not in the build yet")
+    End Function
+    Public Function NewRecordClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.NewRecordClick: group 7 not in the build yet")
+    End Function
+    Public Function OperationCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.OperationCombo: group 7 not in the build yet")
+    End Function
+    Public Property ReferenceBox As Object
+        Get
+            Throw New NotSupportedException("ClientRecordForm.ReferenceBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("ClientRecordForm.ReferenceBox: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function SaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.SaveRecord: group 7 not in the build yet")
+    End Function
+    Public Function SearchFilterBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.SearchFilterBox: group 7 not in the build yet")
+    End Function
+    Public Function SearchTypeList(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.SearchTypeList: group 7 not in the build yet")
+    End Function
+    Public Function SelectionCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.SelectionCodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CodeRegistrationForm (group 7)
@@ -1799,11 +1867,6 @@ Partial Public Class RecordForm14
     Public Function shortCodeInput(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm14.shortCodeInput: left out of the build (group 8)")
     End Function
-End Class
-
-' --- RecordSearchForm2 (group 8, left out)
-Partial Public Class RecordSearchForm2
-    Inherits System.Windows.Forms.Form
 End Class
 
 ' --- DayCalendar (no class in the sources; named by groups 4, 5, 7 and 8 as a report printer)
