@@ -34,6 +34,11 @@ Partial Public NotInheritable Class AccessProfile
         Return SetSetting(section, name, value, updateCache, lowerCase)
     End Function
 
+    ''' <summary>With no argument (RecordForm14, after saving the user's rights): reload the profile.</summary>
+    Public Sub ghc()
+        Reload()
+    End Sub
+
     ''' <summary>Guess (no caller decides it): the user has full access.</summary>
     Public Function IsEnabled() As Boolean
         Return IsFullAccess()

@@ -102,6 +102,11 @@ Partial Public Class MainForm
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
 
+    ''' <summary>The navigation tree (RecordForm14 lists its nodes under this obfuscated name).</summary>
+    Public Function __n9b67c7062544336af7ecbd2f() As System.Windows.Forms.TreeView
+        Return GetNavigationTree()
+    End Function
+
     Public Overloads Sub Update(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub

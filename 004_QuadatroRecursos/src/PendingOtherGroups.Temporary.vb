@@ -1861,14 +1861,6 @@ Partial Public Class RecordForm8
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- RecordForm14 (group 8, left out)
-Partial Public Class RecordForm14
-    Inherits System.Windows.Forms.Form
-    Public Function shortCodeInput(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm14.shortCodeInput: left out of the build (group 8)")
-    End Function
-End Class
-
 ' --- DayCalendar (no class in the sources; named by groups 4, 5, 7 and 8 as a report printer)
 Partial Public Class DayCalendar
     Public Function PrintRecord(ParamArray args() As Object) As Object
@@ -1894,4 +1886,11 @@ End Class
 ' --- SearchResultsForm (group 8, left out)
 Partial Public Class SearchResultsForm
     Inherits System.Windows.Forms.Form
+End Class
+
+' --- SettingsForm (group 1: SettingsForm.2-.6 are left out of the build)
+Partial Public NotInheritable Class SettingsForm
+    Public Shared Function GetDisplayText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SettingsForm.GetDisplayText: group 1 left it out of the build")
+    End Function
 End Class

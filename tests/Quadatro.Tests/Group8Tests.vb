@@ -201,7 +201,7 @@ Public Class Group8Tests
             Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm,
             Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm10,
             Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm11,
-            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm13,
+            Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm13, Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm14,
             Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm15,
             Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm2,
             Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm3,
