@@ -2,11 +2,6 @@
 ' (AppSession.Session.Logger), each handing on to the member that does the work.
 Partial Public NotInheritable Class AccessProfile
 
-    ''' <summary>Event log entry (action, description, type, detail): LogEvent's shape.</summary>
-    Public Sub WriteEntry(ByVal action As String, ByVal description As String, ByVal logType As NORRARA.Dados.TiposLog, ByVal detail As String)
-        LogEvent(action, description, logType, detail)
-    End Sub
-
     ''' <summary>The login the profile was loaded for (as GetUserName/vii).</summary>
     Public ReadOnly Property CurrentUser As String
         Get
@@ -29,11 +24,6 @@ Partial Public NotInheritable Class AccessProfile
         Return SetSetting(section, name, value, updateCache, lowerCase)
     End Function
 
-    ''' <summary>Setting (section, name, value, updateCache, lower): SetSetting's shape.</summary>
-    Public Function SaveSetting(ByVal section As String, ByVal name As String, ByVal value As String, ByVal updateCache As Boolean, ByVal lowerCase As Boolean) As Boolean
-        Return SetSetting(section, name, value, updateCache, lowerCase)
-    End Function
-
     ''' <summary>With no argument (RecordForm14, after saving the user's rights): reload the profile.</summary>
     Public Sub ghc()
         Reload()
@@ -41,11 +31,6 @@ Partial Public NotInheritable Class AccessProfile
 
     ''' <summary>Guess (no caller decides it): the user has full access.</summary>
     Public Function IsEnabled() As Boolean
-        Return IsFullAccess()
-    End Function
-
-    ''' <summary>Guess (RecordForm9 opens an extra dialog when it is set): the user has full access.</summary>
-    Public Function vik() As Boolean
         Return IsFullAccess()
     End Function
 

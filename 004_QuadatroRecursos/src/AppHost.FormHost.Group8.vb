@@ -46,12 +46,6 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        Public ReadOnly Property ItemSelectionForm As ItemSelectionForm
-            Get
-                Return My.Forms.ItemSelectionForm
-            End Get
-        End Property
-
         Public ReadOnly Property RecordEditForm10 As RecordEditForm10
             Get
                 Return My.Forms.RecordEditForm10
@@ -61,12 +55,6 @@ Partial Friend NotInheritable Class AppHost
         Public ReadOnly Property RecordEditForm16 As RecordEditForm16
             Get
                 Return My.Forms.RecordEditForm16
-            End Get
-        End Property
-
-        Public ReadOnly Property RecordEditForm17 As RecordEditForm17
-            Get
-                Return My.Forms.RecordEditForm17
             End Get
         End Property
 
@@ -82,21 +70,9 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        Public ReadOnly Property RecordEditForm7 As RecordEditForm7
-            Get
-                Return My.Forms.RecordEditForm7
-            End Get
-        End Property
-
         Public ReadOnly Property RecordEditor As RecordEditor
             Get
                 Return My.Forms.RecordEditor
-            End Get
-        End Property
-
-        Public ReadOnly Property RecordEditorForm2 As RecordEditorForm2
-            Get
-                Return My.Forms.RecordEditorForm2
             End Get
         End Property
 
@@ -118,21 +94,9 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        Public ReadOnly Property RecordForm6 As RecordForm6
-            Get
-                Return My.Forms.RecordForm6
-            End Get
-        End Property
-
         Public ReadOnly Property RecordForm7 As RecordForm7
             Get
                 Return My.Forms.RecordForm7
-            End Get
-        End Property
-
-        Public ReadOnly Property RecordForm9 As RecordForm9
-            Get
-                Return My.Forms.RecordForm9
             End Get
         End Property
 
@@ -142,19 +106,7 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        Public ReadOnly Property ReportForm3 As ReportForm3
-            Get
-                Return My.Forms.ReportForm3
-            End Get
-        End Property
-
         ' The main window, which keeps the list of open windows: the screens tell it (caption, name, False) on load and close.
-        Public ReadOnly Property MainForm As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
         Public ReadOnly Property Registra As MainForm
             Get
                 Return My.Forms.MainForm
@@ -191,12 +143,6 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        Public ReadOnly Property FormRegistry As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
         Public Function GetHomeScreen() As MainForm
             Return My.Forms.MainForm
         End Function
@@ -210,10 +156,6 @@ Partial Friend NotInheritable Class AppHost
         End Function
 
         Public Function GetScreenTracker() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetWindowList() As MainForm
             Return My.Forms.MainForm
         End Function
 
@@ -252,10 +194,17 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        ''' <summary>Guess: the product form (caption "Produto", as MasterFormAtivo).</summary>
-        Public ReadOnly Property vmw As ProductForm
+        ''' <summary>SearchForm's record editor: the dispatcher pairs SearchForm (query) with RecordForm8 (edit) under one code (#1276647273); RecordForm8 has ProductBox and LoadRecord.</summary>
+        Public ReadOnly Property vmw As RecordForm8
             Get
-                Return My.Forms.ProductForm
+                Return My.Forms.RecordForm8
+            End Get
+        End Property
+
+        ''' <summary>ConsultaForm3's record editor: the dispatcher pairs ConsultaForm3 with RecordMaintenanceForm5 under one code (#1276645463).</summary>
+        Public ReadOnly Property RecordMaintenance As RecordMaintenanceForm5
+            Get
+                Return My.Forms.RecordMaintenanceForm5
             End Get
         End Property
 

@@ -1,4 +1,4 @@
-Public NotInheritable Class ContractForm
+Partial Public NotInheritable Class ContractForm
     Private reportExporter As New ReportExporter2
     Private isLoading As Boolean
     ''' <summary>

@@ -172,9 +172,9 @@ L0:
           If vRetLookUp Then
             ' The grid's current Row is read here, not vLinha. The first three query columns must
             ' stay in this order, because they fill the three key boxes.
-            My.Forms.MovimentoForm.MovimentoCodigo.Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
-            My.Forms.MovimentoForm.SerieCodigo.Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
-            My.Forms.MovimentoForm.DocumentoCodigo.Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 2)
+            My.Forms.MovimentoForm.GetMovimentoCodigo.Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
+            My.Forms.MovimentoForm.GetContaCodigo.Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
+            My.Forms.MovimentoForm.GetDocumentoCodigo.Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 2)
           End If
 
         Case Else

@@ -7,6 +7,54 @@
 ' --- AddressForm (group 7)
 Partial Public Class AddressForm
     Inherits System.Windows.Forms.Form
+    Public Function TextBoxCodigo1(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.TextBoxCodigo1: group 7 not in the build yet")
+    End Function
+    Public Function TextBoxCodigo2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.TextBoxCodigo2: group 7 not in the build yet")
+    End Function
+    Public Function CountryCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CountryNameTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.CountryNameTextBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadAddress(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.LoadAddress: group 7 not in the build yet")
+    End Function
+    Public Function Confirmed(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Confirmed: group 7 not in the build yet")
+    End Function
+    Public Function Street(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Street: group 7 not in the build yet")
+    End Function
+    Public Function Number(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Number: group 7 not in the build yet")
+    End Function
+    Public Function Complement(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Complement: group 7 not in the build yet")
+    End Function
+    Public Function District(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.District: group 7 not in the build yet")
+    End Function
+    Public Function City(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.City: group 7 not in the build yet")
+    End Function
+    Public Function PostalCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.PostalCode: group 7 not in the build yet")
+    End Function
+    Public Function State(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.State: group 7 not in the build yet")
+    End Function
+    Public Function Country(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Country: group 7 not in the build yet")
+    End Function
+    Public Function Notes(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.Notes: group 7 not in the build yet")
+    End Function
+    Public Function IbgeCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("AddressForm.IbgeCode: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CadastroForm (group 7)
@@ -28,17 +76,14 @@ End Class
 ' --- CarReportForm (group 6)
 Partial Public Class CarReportForm
     Inherits System.Windows.Forms.Form
-    Public Function PeriodComboBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CarReportForm.PeriodComboBox: group 6 not in the build yet")
-    End Function
-End Class
-
-' --- CategoryLookupForm (group 4)
-Partial Public Class CategoryLookupForm
-    Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CategoryLookupForm.CodeTextBox: group 4 not in the build yet")
-    End Function
+    Public Property PeriodComboBox As Object
+        Get
+            Throw New NotSupportedException("CarReportForm.PeriodComboBox: group 6 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("CarReportForm.PeriodComboBox: group 6 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- ClientRecordForm (group 7)
@@ -50,8 +95,23 @@ Partial Public Class ClientRecordForm
     Public Function FilterTimerBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ClientRecordForm.FilterTimerBox: group 7 not in the build yet")
     End Function
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.CodeTextBox: group 7 not in the build yet")
+    Public Function SearchTypeList(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.SearchTypeList: group 7 not in the build yet")
+    End Function
+    Public Function SearchFilterBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.SearchFilterBox: group 7 not in the build yet")
+    End Function
+    Public Function ResetForNewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.ResetForNewRecord: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function FilterNameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.FilterNameBox: group 7 not in the build yet")
+    End Function
+    Public Function DetailDescriptionBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ClientRecordForm.DetailDescriptionBox: group 7 not in the build yet")
     End Function
     Public Property ActiveCheck As Object
         Get
@@ -77,20 +137,19 @@ Partial Public Class ClientRecordForm
             Throw New NotSupportedException("ClientRecordForm.CanPrint: group 7 not in the build yet")
         End Set
     End Property
-    Public Function DetailDescriptionBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.DetailDescriptionBox: group 7 not in the build yet")
-    End Function
+    Public Property CodeTextBox As Object
+        Get
+            Throw New NotSupportedException("ClientRecordForm.CodeTextBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("ClientRecordForm.CodeTextBox: group 7 not in the build yet")
+        End Set
+    End Property
     Public Function ExtraValueBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ClientRecordForm.ExtraValueBox: group 7 not in the build yet")
     End Function
-    Public Function FilterNameBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.FilterNameBox: group 7 not in the build yet")
-    End Function
     Public Function GetFilterTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ClientRecordForm.GetFilterTextBox: group 7 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.Initialize: group 7 not in the build yet")
     End Function
     Public Function LinkFilterBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ClientRecordForm.LinkFilterBox: group 7 not in the build yet")
@@ -112,12 +171,6 @@ Partial Public Class ClientRecordForm
     Public Function SaveRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ClientRecordForm.SaveRecord: group 7 not in the build yet")
     End Function
-    Public Function SearchFilterBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.SearchFilterBox: group 7 not in the build yet")
-    End Function
-    Public Function SearchTypeList(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.SearchTypeList: group 7 not in the build yet")
-    End Function
     Public Function SelectionCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ClientRecordForm.SelectionCodeBox: group 7 not in the build yet")
     End Function
@@ -128,20 +181,12 @@ Partial Public Class CodeRegistrationForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ConfigForm (group 1)
-Partial Public Class ConfigForm
-    Inherits System.Windows.Forms.Form
-    Public Function NotesTimedTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConfigForm.NotesTimedTextBox: group 1 not in the build yet")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ConfigForm.LoadRecord: group 1 not in the build yet")
-    End Function
-End Class
-
 ' --- CustomerForm (group 7)
 Partial Public Class CustomerForm
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm.CodeBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- CustomerForm2 (group 7)
@@ -150,23 +195,36 @@ Partial Public Class CustomerForm2
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("CustomerForm2.CodeBox: group 7 not in the build yet")
     End Function
-    Public Function Code(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.Code: group 7 not in the build yet")
-    End Function
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("CustomerForm2.CodeTextBox: group 7 not in the build yet")
     End Function
-    Public Function CustomerCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.CustomerCode: group 7 not in the build yet")
+    Public Function NumberTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.NumberTextBox: group 7 not in the build yet")
     End Function
-    Public Function TextBoxCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.TextBoxCode: group 7 not in the build yet")
+    Public Function Code(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.Code: group 7 not in the build yet")
+    End Function
+    Public Property CustomerCode As Object
+        Get
+            Throw New NotSupportedException("CustomerForm2.CustomerCode: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("CustomerForm2.CustomerCode: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property TextBoxCode As Object
+        Get
+            Throw New NotSupportedException("CustomerForm2.TextBoxCode: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("CustomerForm2.TextBoxCode: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function __ne14fc6a017799058806b4046(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.__ne14fc6a017799058806b4046: group 7 not in the build yet")
     End Function
     Public Function ne14fc6a017799058806b4046(ParamArray args() As Object) As Object
         Throw New NotSupportedException("CustomerForm2.ne14fc6a017799058806b4046: group 7 not in the build yet")
-    End Function
-    Public Function __ne14fc6a017799058806b4046(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.__ne14fc6a017799058806b4046: group 7 not in the build yet")
     End Function
 End Class
 
@@ -178,18 +236,33 @@ End Class
 ' --- DocumentEntryForm (group 7)
 Partial Public Class DocumentEntryForm
     Inherits System.Windows.Forms.Form
-    Public Function CodigoAlvoBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DocumentEntryForm.CodigoAlvoBox: group 7 not in the build yet")
-    End Function
-    Public Function CodigoDocBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DocumentEntryForm.CodigoDocBox: group 7 not in the build yet")
-    End Function
+    Public Property CodigoAlvoBox As Object
+        Get
+            Throw New NotSupportedException("DocumentEntryForm.CodigoAlvoBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentEntryForm.CodigoAlvoBox: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property CodigoDocBox As Object
+        Get
+            Throw New NotSupportedException("DocumentEntryForm.CodigoDocBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentEntryForm.CodigoDocBox: group 7 not in the build yet")
+        End Set
+    End Property
     Public Function CodigoEmitidoBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DocumentEntryForm.CodigoEmitidoBox: group 7 not in the build yet")
     End Function
-    Public Function NumeroBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DocumentEntryForm.NumeroBox: group 7 not in the build yet")
-    End Function
+    Public Property NumeroBox As Object
+        Get
+            Throw New NotSupportedException("DocumentEntryForm.NumeroBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentEntryForm.NumeroBox: group 7 not in the build yet")
+        End Set
+    End Property
     Public Function SerieDocBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DocumentEntryForm.SerieDocBox: group 7 not in the build yet")
     End Function
@@ -218,28 +291,38 @@ Partial Public Class DriverListForm
     End Function
 End Class
 
-' --- EanLabelForm (group 4)
-Partial Public Class EanLabelForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- EntryEditForm (group 7)
 Partial Public Class EntryEditForm
     Inherits System.Windows.Forms.Form
-    Public Function Id(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("EntryEditForm.Id: group 7 not in the build yet")
-    End Function
+    Public Property Id As Object
+        Get
+            Throw New NotSupportedException("EntryEditForm.Id: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("EntryEditForm.Id: group 7 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- EntryForm (group 7)
 Partial Public Class EntryForm
     Inherits System.Windows.Forms.Form
-    Public Function accountCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("EntryForm.accountCodeBox: group 7 not in the build yet")
-    End Function
-    Public Function seriesBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("EntryForm.seriesBox: group 7 not in the build yet")
-    End Function
+    Public Property accountCodeBox As Object
+        Get
+            Throw New NotSupportedException("EntryForm.accountCodeBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("EntryForm.accountCodeBox: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property seriesBox As Object
+        Get
+            Throw New NotSupportedException("EntryForm.seriesBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("EntryForm.seriesBox: group 7 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- EntryForm2 (group 7)
@@ -267,66 +350,6 @@ Partial Public Class GridEditForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ItemEntryForm (group 4)
-Partial Public Class ItemEntryForm
-    Inherits System.Windows.Forms.Form
-    Public Function ItemCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemEntryForm.ItemCodeBox: group 4 not in the build yet")
-    End Function
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemEntryForm.CodeBox: group 4 not in the build yet")
-    End Function
-End Class
-
-' --- ItemRegistrationForm (group 4)
-Partial Public Class ItemRegistrationForm
-    Inherits System.Windows.Forms.Form
-    Public Function CodeInputBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemRegistrationForm.CodeInputBox: group 4 not in the build yet")
-    End Function
-End Class
-
-' --- ItemRegistrationForm2 (group 4)
-Partial Public Class ItemRegistrationForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemRegistrationForm3 (group 4)
-Partial Public Class ItemRegistrationForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemSearchForm (group 4)
-Partial Public Class ItemSearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ItemSelectionForm (group 4)
-Partial Public Class ItemSelectionForm
-    Inherits System.Windows.Forms.Form
-    Public Function GetVisualTextBox01(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox01: group 4 not in the build yet")
-    End Function
-    Public Function GetVisualTextBox04(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox04: group 4 not in the build yet")
-    End Function
-    Public Function GetVisualTextBox05(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.GetVisualTextBox05: group 4 not in the build yet")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.LoadRecord: group 4 not in the build yet")
-    End Function
-    Public Function VisualTextBox01(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.VisualTextBox01: group 4 not in the build yet")
-    End Function
-    Public Function VisualTextBox04(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.VisualTextBox04: group 4 not in the build yet")
-    End Function
-    Public Function VisualTextBox05(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemSelectionForm.VisualTextBox05: group 4 not in the build yet")
-    End Function
-End Class
-
 ' --- ListViewerForm (no class in the sources)
 Partial Public Class ListViewerForm
     Inherits System.Windows.Forms.Form
@@ -338,33 +361,12 @@ Partial Public Class ListViewerForm
     End Function
 End Class
 
-' --- MovementEditForm (group 4)
-Partial Public Class MovementEditForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- MovementForm (group 4)
-Partial Public Class MovementForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- MovimentoForm (group 4)
-Partial Public Class MovimentoForm
-    Inherits System.Windows.Forms.Form
-    Public Function DocumentoCodigo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("MovimentoForm.DocumentoCodigo: group 4 not in the build yet")
-    End Function
-    Public Function MovimentoCodigo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("MovimentoForm.MovimentoCodigo: group 4 not in the build yet")
-    End Function
-    Public Function SerieCodigo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("MovimentoForm.SerieCodigo: group 4 not in the build yet")
-    End Function
-End Class
-
 ' --- PageEntryForm (group 7)
 Partial Public Class PageEntryForm
     Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PageEntryForm.Initialize: group 7 not in the build yet")
+    End Function
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PageEntryForm.CodeBox: group 7 not in the build yet")
     End Function
@@ -400,6 +402,14 @@ Partial Public Class PrintPreviewForm
     Public Function _pageCount(ParamArray args() As Object) As Object
         Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
     End Function
+    Public Property CopyCount As Object
+        Get
+            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- PrintQueryForm (group 6)
@@ -412,31 +422,9 @@ Partial Public Class PrintQueryForm2
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- PrintSelectionForm (group 4)
-Partial Public Class PrintSelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- PrinterSettingsForm (group 6)
 Partial Public Class PrinterSettingsForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- ProductForm (group 4)
-Partial Public Class ProductForm
-    Inherits System.Windows.Forms.Form
-    Public Function PhoneBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ProductForm.PhoneBox: group 4 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ProductForm.Initialize: group 4 not in the build yet")
-    End Function
-    Public Function ProductBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ProductForm.ProductBox: group 4 not in the build yet")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ProductForm.LoadRecord: group 4 not in the build yet")
-    End Function
 End Class
 
 ' --- QueryForm (group 6)
@@ -632,9 +620,14 @@ Partial Public Class RecordEditForm11
     Public Function GetCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm11.GetCodeTextBox: group 7 not in the build yet")
     End Function
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm11.CodeTextBox: group 7 not in the build yet")
-    End Function
+    Public Property CodeTextBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm11.CodeTextBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm11.CodeTextBox: group 7 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- RecordEditForm12 (group 7)
@@ -655,17 +648,27 @@ End Class
 ' --- RecordEditForm15 (group 7)
 Partial Public Class RecordEditForm15
     Inherits System.Windows.Forms.Form
-    Public Function CodeEntryBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm15.CodeEntryBox: group 7 not in the build yet")
-    End Function
+    Public Property CodeEntryBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm15.CodeEntryBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm15.CodeEntryBox: group 7 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- RecordEditForm16 (group 7)
 Partial Public Class RecordEditForm16
     Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm16.CodeBox: group 7 not in the build yet")
-    End Function
+    Public Property CodeBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm16.CodeBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm16.CodeBox: group 7 not in the build yet")
+        End Set
+    End Property
     Public Function GetCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm16.GetCodeBox: group 7 not in the build yet")
     End Function
@@ -682,12 +685,22 @@ End Class
 ' --- RecordEditForm18 (group 7)
 Partial Public Class RecordEditForm18
     Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm18.CodeBox: group 7 not in the build yet")
-    End Function
-    Public Function QuantityBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm18.QuantityBox: group 7 not in the build yet")
-    End Function
+    Public Property CodeBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm18.CodeBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm18.CodeBox: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property QuantityBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm18.QuantityBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm18.QuantityBox: group 7 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- RecordEditForm19 (group 7)
@@ -704,6 +717,12 @@ Partial Public Class RecordEditForm2
     Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: group 7 not in the build yet")
     End Function
+    Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetNewButton: group 7 not in the build yet")
+    End Function
+    Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.ItemCodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm20 (no class in the sources)
@@ -714,6 +733,21 @@ End Class
 ' --- RecordEditForm3 (group 7)
 Partial Public Class RecordEditForm3
     Inherits System.Windows.Forms.Form
+    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.QuantityBox: group 7 not in the build yet")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.LoadRecord: group 7 not in the build yet")
+    End Function
+    Public Function SetLoading(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SetLoading: group 7 not in the build yet")
+    End Function
+    Public Function GetQuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetQuantityBox: group 7 not in the build yet")
+    End Function
     Public Function AddPayment(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.AddPayment: group 7 not in the build yet")
     End Function
@@ -753,11 +787,11 @@ Partial Public Class RecordEditForm3
     Public Function GetPrintHeaderCheck(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.GetPrintHeaderCheck: group 7 not in the build yet")
     End Function
-    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: group 7 not in the build yet")
-    End Function
     Public Function GetProductNoteText(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.GetProductNoteText: group 7 not in the build yet")
+    End Function
+    Public Function GetRecordCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetRecordCodeBox: group 7 not in the build yet")
     End Function
     Public Function GetRetainedCheck(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.GetRetainedCheck: group 7 not in the build yet")
@@ -801,26 +835,28 @@ Partial Public Class RecordEditForm3
             Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
         End Set
     End Property
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.LoadRecord: group 7 not in the build yet")
-    End Function
     Public Function SaveRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.SaveRecord: group 7 not in the build yet")
-    End Function
-    Public Function GetRecordCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetRecordCodeBox: group 7 not in the build yet")
     End Function
 End Class
 
 ' --- RecordEditForm4 (group 7)
 Partial Public Class RecordEditForm4
     Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm4.CodeTextBox: group 7 not in the build yet")
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.CodeBox: group 7 not in the build yet")
     End Function
     Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm4.LoadRecord: group 7 not in the build yet")
     End Function
+    Public Property CodeTextBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm4.CodeTextBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm4.CodeTextBox: group 7 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- RecordEditForm5 (group 7)
@@ -839,6 +875,15 @@ Partial Public Class RecordEditForm7
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm7.CodeBox: group 7 not in the build yet")
     End Function
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.GetCodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.CodeTextBox: group 7 not in the build yet")
+    End Function
+    Public Function LinkedTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.LinkedTextBox: group 7 not in the build yet")
+    End Function
     Public Function Code(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm7.Code: group 7 not in the build yet")
     End Function
@@ -853,14 +898,14 @@ Partial Public Class RecordEditForm8
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm8.CodeTextBox: group 7 not in the build yet")
     End Function
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm8.CodeBox: group 7 not in the build yet")
-    End Function
-    Public Function __n1468e43124befd82f1a15d69(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm8.__n1468e43124befd82f1a15d69: group 7 not in the build yet")
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.SearchCodeBox: group 7 not in the build yet")
     End Function
     Public Function GetBankCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm8.GetBankCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function __n1468e43124befd82f1a15d69(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.__n1468e43124befd82f1a15d69: group 7 not in the build yet")
     End Function
 End Class
 
@@ -885,17 +930,25 @@ End Class
 ' --- RecordEditorForm10 (group 7)
 Partial Public Class RecordEditorForm10
     Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm10.CodeBox: group 7 not in the build yet")
-    End Function
     Public Function GetCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm10.GetCodeBox: group 7 not in the build yet")
     End Function
+    Public Property CodeBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditorForm10.CodeBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditorForm10.CodeBox: group 7 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- RecordEditorForm2 (group 7)
 Partial Public Class RecordEditorForm2
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm2.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditorForm3 (group 7)
@@ -938,35 +991,70 @@ Partial Public Class RecordEditorForm5
     Public Function CustomerCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: group 7 not in the build yet")
     End Function
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.SearchCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function TelefoneProdutor(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
+    End Function
+    Public Function GetNewButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetNewButton: group 7 not in the build yet")
+    End Function
+    Public Function MainTabControl(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
+    End Function
+    Public Function ReferenceTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.ReferenceTextBox: group 7 not in the build yet")
+    End Function
     Public Function Code(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.Code: group 7 not in the build yet")
     End Function
-    Public Function CodigoBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CodigoBox: group 7 not in the build yet")
-    End Function
-    Public Function CodigoRegistro(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CodigoRegistro: group 7 not in the build yet")
+    Public Property CodigoBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditorForm5.CodigoBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditorForm5.CodigoBox: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property CodigoRegistro As Object
+        Get
+            Throw New NotSupportedException("RecordEditorForm5.CodigoRegistro: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditorForm5.CodigoRegistro: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeBox: group 7 not in the build yet")
     End Function
     Public Function RecordCode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.RecordCode: group 7 not in the build yet")
     End Function
-    Public Function RecordCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.RecordCodeBox: group 7 not in the build yet")
-    End Function
-    Public Function TextBoxCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.TextBoxCode: group 7 not in the build yet")
+    Public Property RecordCodeBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditorForm5.RecordCodeBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditorForm5.RecordCodeBox: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property TextBoxCode As Object
+        Get
+            Throw New NotSupportedException("RecordEditorForm5.TextBoxCode: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditorForm5.TextBoxCode: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function __ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
     End Function
     Public Function ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
     End Function
     Public Function txtContratoFin(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.txtContratoFin: group 7 not in the build yet")
-    End Function
-    Public Function __ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
-    End Function
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetCodeBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -991,6 +1079,9 @@ End Class
 ' --- RecordEditorForm9 (group 7)
 Partial Public Class RecordEditorForm9
     Inherits System.Windows.Forms.Form
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm9.CodeTextBox: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEntryForm (group 7)
@@ -1025,11 +1116,11 @@ End Class
 ' --- ReportEngine (group 5)
 Partial Public Class ReportEngine
     Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportEngine.Initialize: group 5 not in the build yet")
-    End Function
     Public Function InicializaFatura(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportEngine.InicializaFatura: group 5 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportEngine.Initialize: group 5 not in the build yet")
     End Function
     Public Function LoadLabelsFromDatabase(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportEngine.LoadLabelsFromDatabase: group 5 not in the build yet")
@@ -1137,6 +1228,9 @@ Partial Public Class ReportForm3
     End Function
     Public Function ResetFilters(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.ResetFilters: group 5 not in the build yet")
+    End Function
+    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5 not in the build yet")
     End Function
 End Class
 
@@ -1265,11 +1359,6 @@ Partial Public Class ReportSearchForm3
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportSearchForm4 (group 4)
-Partial Public Class ReportSearchForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportSearchForm5 (group 6)
 Partial Public Class ReportSearchForm5
     Inherits System.Windows.Forms.Form
@@ -1280,69 +1369,14 @@ Partial Public Class ReportSearchForm6
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportSelectionForm (group 4)
-Partial Public Class ReportSelectionForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SearchForm4 (group 4)
-Partial Public Class SearchForm4
-    Inherits System.Windows.Forms.Form
-    Public Function ValueTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.ValueTextBox: group 4 not in the build yet")
-    End Function
-    Public Function SearchKeyTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.SearchKeyTextBox: group 4 not in the build yet")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.LoadRecord: group 4 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.Initialize: group 4 not in the build yet")
-    End Function
-    Public Function OwnerForm(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.OwnerForm: group 4 not in the build yet")
-    End Function
-    Public Function PrintRecords(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.PrintRecords: group 4 not in the build yet")
-    End Function
-    Public Function RunCommand(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm4.RunCommand: group 4 not in the build yet")
-    End Function
-End Class
-
 ' --- SearchReportForm (group 6)
 Partial Public Class SearchReportForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- SelectionForm (group 4)
-Partial Public Class SelectionForm
-    Inherits System.Windows.Forms.Form
-    Public Function GetReferenceTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SelectionForm.GetReferenceTextBox: group 4 not in the build yet")
-    End Function
-End Class
-
 ' --- TimeEntryForm (group 7)
 Partial Public Class TimeEntryForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- PriceRecalculator (group 4)
-Partial Public NotInheritable Class PriceRecalculator
-    Public Shared Function RecalculateAll(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.RecalculateAll: group 4 not in the build yet")
-    End Function
-    Public Shared Function RecalculateAllGroups(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.RecalculateAllGroups: group 4 not in the build yet")
-    End Function
-    Public Shared Function SetMarkup(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.SetMarkup: group 4 not in the build yet")
-    End Function
-    Public Shared Function SetRate(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PriceRecalculator.SetRate: group 4 not in the build yet")
-    End Function
 End Class
 
 ' --- ReportHelper (group 5)
@@ -1410,11 +1444,32 @@ Partial Friend Module ReportHelper
     Public Structure ReportHeader
         Public Value As Object
     End Structure
+    Public Function GetQuantityWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetQuantityWidth: group 5 not in the build yet")
+    End Function
+    Public Function BuildRuleText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
+    End Function
+    Public Function IsCompactPrint(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsCompactPrint: group 5 not in the build yet")
+    End Function
+    Public Function GetPageLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
+    End Function
+    Public Function GetLeftMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
+    End Function
+    Public Function GetRightMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
+    End Function
+    Public Function GetPrinterModel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
+    End Function
+    Public Function SelectTextPrinter(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
+    End Function
     Public Function BuildFooterDelimiter(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.BuildFooterDelimiter: group 5 not in the build yet")
-    End Function
-    Public Function SendReportByEmail(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SendReportByEmail: group 5 not in the build yet")
     End Function
 End Module
 
@@ -1426,6 +1481,30 @@ Partial Public NotInheritable Class ReportBuilder2
     End Function
     Public Function CreatePdfReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5 not in the build yet")
+    End Function
+    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildRecordReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildRecordReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDocumentText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDocumentText: group 5 not in the build yet")
+    End Function
+    Public Function PrintDocuments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
+    End Function
+    Public Function BuildReport2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReport2: group 5 not in the build yet")
+    End Function
+    Public Function BuildDetailedReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDetailedReport: group 5 not in the build yet")
     End Function
     Public Function BuildDocument(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildDocument: group 5 not in the build yet")
@@ -1689,17 +1768,6 @@ Partial Public NotInheritable Class AccessKeyGenerator
     End Sub
 End Class
 
-' --- QuoteLine (group 4, SelectionForm.13.vb)
-Public Structure QuoteLine
-    Public IsActive As Boolean
-    Public Description As String
-    Public UnitPrice As Decimal
-    Public Discount As Decimal
-    Public Function GetSubtotal() As Decimal
-        Throw New NotSupportedException("QuoteLine.GetSubtotal: group 4 not in the build yet")
-    End Function
-End Structure
-
 ' --- ReportExporter2 (group 5)
 Public NotInheritable Class ReportExporter2
     Public Function FillComboBox(ParamArray args() As Object) As Object
@@ -1766,15 +1834,124 @@ Public NotInheritable Class ReportFileWriter2
     End Function
 End Class
 
+' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
+Partial Public NotInheritable Class AccountForm
+    Public ReadOnly Property CodeBox As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("AccountForm.CodeBox: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- ContractForm: a member group 4 names (group 3; SearchForm4.21 types a contract number into tn_Busca)
+Partial Public NotInheritable Class ContractForm
+    Public ReadOnly Property tn_Busca As System.Windows.Forms.TextBox
+        Get
+            Throw New NotSupportedException("ContractForm.tn_Busca: no such field in the build yet")
+        End Get
+    End Property
+End Class
+
+' --- FiscalNoteService: a member group 4 names (group 2; FiscalNoteService.6.vb, which holds ImportXmlFile, is left out)
+Partial Public NotInheritable Class FiscalNoteService
+    Public Function ImportXmlFile(ParamArray args() As Object) As Boolean
+        Throw New NotSupportedException("FiscalNoteService.ImportXmlFile: FiscalNoteService.6.vb is not in the build yet")
+    End Function
+End Class
+
+' --- ReportBuilder3 (group 5)
+Partial Public Class ReportBuilder3
+    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildTextReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildTextReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildListingHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildListingHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRecordHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildRecordHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildRecordPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildRecordPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildStatementPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildStatementPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDetailedPage(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildDetailedPage: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildReceiptHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildReceiptHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildHtmlReport2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport2: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportBuilder (group 5)
+Partial Public Class ReportBuilder
+    Public Shared Function BuildReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildPagedHtmlReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildPagedHtmlReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildDetailedReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildDetailedReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildSummaryReportHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildSummaryReportHtml: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildPaginatedReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildPaginatedReport: group 5 not in the build yet")
+    End Function
+    Public Shared Function BuildReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder.BuildReport: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- DayCalendar (no class in the sources; named by groups 4, 5, 7 and 8)
+Partial Public Class DayCalendar
+    Public Shared Function PrintReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
+    End Function
+    Public Function PrintRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DayCalendar.PrintRecord: no class in the sources")
+    End Function
+End Class
+
 ' ===== group 8 (issue 14): classes of group 8 still left out of the build (see the vbproj) =====
 ' --- RecordMaintenanceForm4 (group 8, left out)
 Partial Public Class RecordMaintenanceForm4
     Inherits System.Windows.Forms.Form
+    Public Function TextBoxPessoa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxPessoa: left out of the build (group 8)")
+    End Function
+    Public Function TextBoxParticipacao(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxParticipacao: left out of the build (group 8)")
+    End Function
+    Public Function ProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.ProductCodeBox: left out of the build (group 8)")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.QuantityBox: left out of the build (group 8)")
+    End Function
+    Public Function DescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.DescriptionTextBox: left out of the build (group 8)")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: left out of the build (group 8)")
+    End Function
     Public Function txtDesc(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.txtDesc: left out of the build (group 8)")
+        Throw New NotSupportedException("RecordMaintenanceForm4.txtDesc: group 8 not in the build yet")
     End Function
     Public Function txtID(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.txtID: left out of the build (group 8)")
+        Throw New NotSupportedException("RecordMaintenanceForm4.txtID: group 8 not in the build yet")
     End Function
 End Class
 
@@ -1827,6 +2004,12 @@ Partial Public Class RecordForm6
             Throw New NotSupportedException("RecordForm6.IsProcessing: left out of the build (group 8)")
         End Set
     End Property
+    Public Function RecalculateInstallments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.RecalculateInstallments: left out of the build (group 8)")
+    End Function
+    Public Function IniciaVistoria(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.IniciaVistoria: left out of the build (group 8)")
+    End Function
     Public Function GetHistoryGrid(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.GetHistoryGrid: group 8 not in the build yet")
     End Function
@@ -1844,6 +2027,12 @@ End Class
 ' --- RecordMaintenanceForm3 (group 8, left out)
 Partial Public Class RecordMaintenanceForm3
     Inherits System.Windows.Forms.Form
+    Public Function BranchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.BranchBox: left out of the build (group 8)")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.LoadRecord: left out of the build (group 8)")
+    End Function
 End Class
 
 ' --- ImportForm (group 8, left out)
@@ -1859,30 +2048,48 @@ End Class
 ' --- RecordForm8 (group 8, left out)
 Partial Public Class RecordForm8
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- DayCalendar (no class in the sources; named by groups 4, 5, 7 and 8 as a report printer)
-Partial Public Class DayCalendar
-    Public Function PrintRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DayCalendar.PrintRecord: no class in the sources")
+    Public Structure ItemRecord
+        Public Code As String
+        Public Description As String
+        Public Unit As String
+        Public Price As Double
+        Public Total As Double
+        Public Quantity As Integer
+        Public Position As Integer
+        Public Value As String
+    End Structure
+    Public Function SelectItemsByCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.SelectItemsByCode: left out of the build (group 8)")
+    End Function
+    Public Function ProductBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ProductBox: left out of the build (group 8)")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.LoadRecord: left out of the build (group 8)")
     End Function
 End Class
-' --- ConsultaForm3 (group 8, left out)
-Partial Public Class ConsultaForm3
-    Inherits System.Windows.Forms.Form
-End Class
+
 ' --- ConsultaForm9 (group 8, left out)
 Partial Public Class ConsultaForm9
     Inherits System.Windows.Forms.Form
 End Class
+
 ' --- RecordForm9 (group 8, left out)
 Partial Public Class RecordForm9
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm9.CodeBox: left out of the build (group 8)")
+    End Function
 End Class
+
 ' --- RecordForm12 (group 8, left out)
 Partial Public Class RecordForm12
     Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm12.CodeBox: left out of the build (group 8)")
+    End Function
 End Class
+
 ' --- SearchResultsForm (group 8, left out)
 Partial Public Class SearchResultsForm
     Inherits System.Windows.Forms.Form

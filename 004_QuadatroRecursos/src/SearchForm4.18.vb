@@ -106,7 +106,7 @@ Partial Public NotInheritable Class SearchForm4
                                 If FiscalItemRules.IsFeatureEnabled() Then
                                     GridColumns.SetValue(row, 20, FiscalItemRules.GetCodeDescription(FiscalItemRules.ParseCode(GridColumns.TextMatrix(row, 19), FiscalItemRules.IsFeatureEnabled() AndAlso Not FiscalItemRules.IsSubModeEnabled())))
                                 Else
-                                    GridColumns.SetValue(row, 20, FiscalItemRules.GetCodeDescription(If(itemValue > 0, FiscalItemRules.DocumentCode.Cst00, FiscalItemRules.DocumentCode.Cst41)))
+                                    GridColumns.SetValue(row, 20, FiscalItemRules.GetCodeDescription(If(itemValue > 0, DocumentCode.Cst00, DocumentCode.Cst41)))
                                 End If
                             Else
                                 GridColumns.SetValue(row, 20, FiscalItemRules.GetCodeDescription(FiscalItemRules.ParseCode(GridColumns.TextMatrix(row, 19), FiscalItemRules.IsFeatureEnabled() AndAlso Not FiscalItemRules.IsSubModeEnabled())))
@@ -142,7 +142,7 @@ Partial Public NotInheritable Class SearchForm4
                                 End If
                             End If
                             GridColumns.SetValue(row, 20, FiscalItemRules.GetCodeDescription(FiscalItemRules.ParseCode(GridColumns.TextMatrix(row, 19), FiscalItemRules.IsFeatureEnabled() AndAlso Not FiscalItemRules.IsSubModeEnabled())))
-                            GridColumns.SetValue(row, 31, FiscalItemRules.GetKindDescription(FiscalItemRules.RecordKind.Cst53))
+                            GridColumns.SetValue(row, 31, FiscalItemRules.GetKindDescription(RecordKind.Cst53))
                             GridColumns.SetValue(row, 25, String.Empty)
                             GridColumns.SetValue(row, 26, String.Empty)
                             GridColumns.CellChecked(row, 24) = False
@@ -188,11 +188,11 @@ Partial Public NotInheritable Class SearchForm4
                                 ' one of the two listed codes. Otherwise column 19 is parsed.
                                 If Val(rs.Value(StringResources.GetCachedString(1276843665))) = 0 AndAlso (Not FiscalItemRules.IsFeatureEnabled() OrElse FiscalItemRules.IsSubModeEnabled() OrElse (Not parentCode = StringResources.GetCachedString(1277130777) AndAlso Not parentCode = StringResources.GetCachedString(1277130852))) Then
                                     If FiscalItemRules.IsFeatureEnabled() AndAlso Not FiscalItemRules.IsSubModeEnabled() Then
-                                        GridColumns.SetValue(row, 20, FiscalItemRules.GetCodeDescription(FiscalItemRules.DocumentCode.Csosn400))
+                                        GridColumns.SetValue(row, 20, FiscalItemRules.GetCodeDescription(DocumentCode.Csosn400))
                                     Else
-                                        GridColumns.SetValue(row, 20, FiscalItemRules.GetCodeDescription(FiscalItemRules.DocumentCode.Cst41))
+                                        GridColumns.SetValue(row, 20, FiscalItemRules.GetCodeDescription(DocumentCode.Cst41))
                                     End If
-                                    GridColumns.SetValue(row, 31, FiscalItemRules.GetKindDescription(FiscalItemRules.RecordKind.Cst53))
+                                    GridColumns.SetValue(row, 31, FiscalItemRules.GetKindDescription(RecordKind.Cst53))
                                 Else
                                     GridColumns.SetValue(row, 20, FiscalItemRules.GetCodeDescription(FiscalItemRules.ParseCode(GridColumns.TextMatrix(row, 19), FiscalItemRules.IsFeatureEnabled() AndAlso Not FiscalItemRules.IsSubModeEnabled())))
                                     GridColumns.SetValue(row, 31, FiscalItemRules.GetKindDescription(FiscalItemRules.ResolveRecordKind(parentCode, parentType, CStr(rs.Value(StringResources.GetCachedString(1276842564))))))

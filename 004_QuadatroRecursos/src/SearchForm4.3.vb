@@ -141,7 +141,7 @@ Partial Public NotInheritable Class SearchForm4
             ' If today's day of the month has already reached the chosen day, the first due date
             ' moves a month ahead. For example, on the 15th with day 10, row 0 falls in the month
             ' after DatePicker.
-            If Day(Today) >= Val(dayText) Then startNextMonth = True
+            If Microsoft.VisualBasic.DateAndTime.Day(Today) >= Val(dayText) Then startNextMonth = True
         End If
 
         ' Executa
@@ -232,7 +232,7 @@ Partial Public NotInheritable Class SearchForm4
             ' Rows are filled only when the combo holds a positive count.
             If Val(SortCombo.Text) > 0 Then
                 For row = 0 To CShort(plan.CountItems() - 1)
-                    ResultGrid.SetValue(row, 0, Formata_Data(plan.GetInstallment(row).DueDate()))
+                    ResultGrid.SetValue(row, 0, Formata_Data(plan.GetInstallment(row).GetDueDate()))
                     Dim interestValue, entryValue As Double
                     ' Interest and the VisualTextBox13 amount are added back only to row 0. That
                     ' way the column still adds up to the typed total, as long as the plan's
@@ -240,7 +240,7 @@ Partial Public NotInheritable Class SearchForm4
                     interestValue = If(SelectAllBox.Checked, If(row = 0, GetInterestValue(), 0), 0)
                     entryValue = If(ShowHiddenBox.Checked, If(row = 0, Numeros.ValEx(VisualTextBox13.Text), 0), 0)
 
-                    ResultGrid.SetValue(row, 3, plan.GetInstallment(row).Amount() + interestValue + entryValue)
+                    ResultGrid.SetValue(row, 3, plan.GetInstallment(row).GetAmount() + interestValue + entryValue)
                 Next
             End If
             plan = Nothing

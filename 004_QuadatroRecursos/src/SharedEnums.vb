@@ -280,6 +280,8 @@ Public Enum RecordKind
     [Cst54] = 34
     [Cst55] = 35
     [New] = 36
+    ' Name group 4's item screens use.
+    Exempt = 37
 End Enum
 
 ''' <summary>Kind of an entry or of a service-invoice provider.</summary>
@@ -420,6 +422,10 @@ Public Enum DocumentCode
     [Csosn500] = 62
     [Csosn900] = 63
     [Cst00] = 64
+    ' Names group 4's item screens use (tax situation of an item).
+    Standard = 65
+    Exempt = 66
+    ExemptRetained = 67
 End Enum
 
 ''' <summary>Rights of the current user on a record (AccessControl.GetRecordRights).</summary>
@@ -428,6 +434,26 @@ Public Structure ValidationFlags
     Public IsLocked As Boolean
     Public IsValid As Boolean
     Public HasWarnings As Boolean
+
+    ' Names the delete and edit checks use (group 4): the record-level rights GetRecordRights clears
+    ' when the user has no rights row for the record (IsValid, HasErrors).
+    Public ReadOnly Property Allowed As Boolean
+        Get
+            Return IsValid
+        End Get
+    End Property
+
+    Public ReadOnly Property CanDelete As Boolean
+        Get
+            Return IsValid
+        End Get
+    End Property
+
+    Public ReadOnly Property CanEdit As Boolean
+        Get
+            Return HasErrors
+        End Get
+    End Property
 End Structure
 
 ''' <summary>Category numbers StatusCatalog lists (0 to 2).</summary>
@@ -468,4 +494,29 @@ Public Enum DebtState
     MGR_OS_AjustePrazoPenalidade = Atrasado
     MGR_OS_AjustePrazoIncompleto = 3
     MGR_OS_AjustePrazoContato = 4
+End Enum
+
+''' <summary>
+''' What a selection screen does with the marked rows. SelectionForm's menu names the same four
+''' actions Primary..Quaternary that RunSelectionAction names by their job (joined by the hidden
+''' keys: the menu keys pair Primary/Tertiary and Secondary/Quaternary as the title keys pair
+''' the quotation and the purchase-order actions). RecordMaintenanceForm3 names its own members.
+''' </summary>
+Public Enum ActionKind
+    ImportQuotation = 0
+    ImportPurchaseOrder = 1
+    ReleaseQuotation = 2
+    ReleasePurchaseOrder = 3
+    Primary = ImportQuotation
+    Secondary = ImportPurchaseOrder
+    Tertiary = ReleaseQuotation
+    Quaternary = ReleasePurchaseOrder
+    Current = 4
+    Batch = 5
+    Compose = 6
+    List = 7
+    Recebimento = 8
+    Reforma = 9
+    Equipamento = 10
+    PedidoConserto = 11
 End Enum

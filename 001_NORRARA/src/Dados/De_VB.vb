@@ -53,6 +53,9 @@ Namespace Dados
         Firebird_FB = Firebird
         ' Base em arquivo (nome usado por 005).
         Ficheiro = Access
+        ' Names used by 006_My (RepVendas).
+        SQLiteEncrypted = SqLite
+        Local = Access
     End Enum
 
     ''' <summary>
@@ -97,6 +100,8 @@ Namespace Dados
         ' Names 004's finance files use (group 3).
         Informacao = Outros
         Complemento = Outros
+        ' Names 004's stock screens (group 4) use.
+        Alteracao = Gravar
         ' Names 004's record screens use (group 8).
         Gravacao = Gravar
         Sistema = Outros
@@ -122,6 +127,22 @@ Namespace Dados
         Previous = Anterior
         [Next] = Proximo
         Last = Ultimo
+        ' Names 004's stock screens (group 4) use: navigation, and the kinds of a stock movement.
+        PrimeiroReg = Primeiro
+        eMovPrimeiro = Primeiro
+        eMovAnterior = Anterior
+        eMovProximo = Proximo
+        UltimoReg = Ultimo
+        eMovUltimo = Ultimo
+        [Último] = Ultimo
+        EhInclusao = 4
+        EhAlteracao = 5
+        EhExclusao = 6
+        EhInativacao = 7
+        MovEntrada = 8
+        MovSaida = 9
+        MovTrfEnv = 10
+        MovTrfRec = 11
         ' Names 004's record screens use (group 8): navigation, and the movement kinds
         ' RecordMaintenanceForm3 registers (new values after the four moves).
         TipoPrimeiro = Primeiro
@@ -135,7 +156,6 @@ Namespace Dados
         Inicio = Primeiro
         Fim = Ultimo
         Próximo = Proximo
-        Último = Ultimo
         Entrada = 4
         Saida = 5
         Transferencia = 6
@@ -224,23 +244,30 @@ Namespace Visual
         Lista
         UmaTabelaPorPagina
         UmaTabelaPorPessoa
+        ' Names 004's stock screens (group 4) use (other versions' vocabulary; Cancelado = no mode chosen).
+        Cancelado = Nenhum
+        Manual = 9
+        Automatico = 10
+        Grafico = 11
+        enNormal = 12
+        enReceita = 13
+        Tela = 14
+        Imprimir = 15
+        Visualizar = 16
         ' Names 004's record/consulta screens use (group 8): a cancelled choice (Nenhum), the page
         ' orientations, and the graphic (HTML) or text output. NaTela/NaImpressora/Imprimir: the
         ' screen is the HTML preview, the printer and "print" the text output (guess from the names).
         Cancel = Nenhum
         Cancelar = Nenhum
         Cancelada = Nenhum
-        Cancelado = Nenhum
         Concelado = Nenhum
         ModoCancelado = Nenhum
         ModoIndefinido = Nenhum
         NaoSelecionado = Nenhum
         Retrato = Portrait
         Paisagem = Landscape
-        Grafico = HTML
         NaTela = HTML
         NaImpressora = Texto
-        Imprimir = Texto
     End Enum
 
     Public Enum SituacaoConsultas
@@ -254,6 +281,11 @@ Namespace Visual
         Ativa = 4
         Desativada = 5
         Suspensa = 6
+        ' Names 004's stock screens (group 4) use.
+        NaoConsultado = NaoTem
+        Pendente = Desatualizada
+        Consultado = Pronta
+        Atualizada = Pronta
         ' Names 004's consulta screens use (group 8). Each screen has its own pair: the state it
         ' sets while the criteria are new or changed (here Desatualizada) and the state after the
         ' query ran (Pronta); the screens only compare with the first of their pair.
@@ -262,13 +294,11 @@ Namespace Visual
         scOK = Pronta
         NaoEfetuada = Desatualizada
         Efetuada = Pronta
-        Pendente = Desatualizada
         Realizada = Pronta
         Inicializada = Desatualizada
         Carregada = Pronta
         Reconsultar = Desatualizada
         Ok = Pronta
-        Atualizada = Pronta
         Aberta = Desatualizada
         Exibida = Pronta
         NaoSolicitada = Desatualizada
@@ -277,7 +307,6 @@ Namespace Visual
         expirada = Pronta
         Iniciada = Desatualizada
         Finalizada = Pronta
-        Consultado = Pronta
         Invalida = Desatualizada
         Executada = Pronta
         EmProcesso = Desatualizada
@@ -391,8 +420,24 @@ Namespace Visual
         tdCodigo = Texto
         Auto = Texto
         Hide = Bloqueado
+        ' Names 004's stock screens (group 4) use.
+        Caracter2 = Texto
+        CaractereTexto = Texto
+        Memo = Texto
+        Combo2 = Combo
+        Alfa = NumerosLetras
+        ValorMonetario = Decimais
+        Decimal2E = Decimais
+        DataHora = Datas
+        Codigo = 11
+        Maiusculas = 12
+        eOracleNro = 13
+        Coringa = 14
+        MesAno = 15
+        Automatico = 16
+        ' Name 004's ConfigForm (group 1) gives its code boxes (taken as text).
+        CodigoAuxiliar = Texto
         ' Names 004's record/consulta screens use (group 8).
-        Codigo = Texto
         TextBox = Texto
         TextBoxAuto = Texto
         TextoSemAcentos = Texto
@@ -426,6 +471,20 @@ Namespace Visual
         Visualizar = Tela
         ' No output chosen (004 group 2, CertificadoFundoForm resets the mode to it).
         Nenhuma
+        ' Names 004's stock screens (group 4) use.
+        Video = Tela
+        SaidaTela = Tela
+        Preview = Tela
+        enParaImpressora = Impressora
+        Imprimir = Impressora
+        Impressao = Impressora
+        Impres = Impressora
+        enParaArquivo = 4
+        SaidaFormulario = 5
+        Grade = 6
+        Indefinido = 7
+        ' Name 004's ConfigForm (group 1) gives the output of its report (taken as the screen).
+        maizena = Tela
         ' Names 004's record screens use (group 8): straight to the printer, and the two output
         ' modes QuickSave switches between (the program's own video output, the legacy default).
         Direto = Impressora

@@ -39,17 +39,49 @@ Namespace Visual
             Normal = Green
             Attention = Yellow
             Read_Only = Gray
+            ' Names 004's stock screens (group 4) use: saved/ok green, changed/error red, new/empty gray, warning yellow.
+            Saved = Green
+            eFlagOK = Green
+            sucesso = Green
+            Complete = Green
+            Nomal = Green
+            Unsaved = Red
+            Change = Red
+            Alterado = Red
+            eFlagError = Red
+            Falha = Red
+            Fail = Red
+            Invalido = Red
+            cancelado = Red
+            Insert = Gray
+            NovoCodigo = Gray
+            eFlagGray = Gray
+            None = Gray
+            Nenhum = Gray
+            Clear = Gray
+            Disabled = Gray
+            Inativo = Gray
+            ifFormVazio = Gray
+            Desconhecido = Gray
+            Warning = Yellow
+            Action = Yellow
+            pertoAutomatico = Yellow
+            ParteFile = Yellow
+            CampoPrincipal = Yellow
+            Blue = Yellow
+            ' Names 004's ConfigForm (group 1) uses: expanded yes green, no red, blinking (gray state) yellow.
+            Yes = Green
+            No = Red
+            Blink = Yellow
             ' Names 004's record screens use (group 8): saved/found green; changed, not saved or
             ' failed red; new, empty or read-only gray; data missing or not coherent yellow.
             Ok = Green
-            Sucesso = Green
             Registrado = Green
             Registered = Green
             Committed = Green
             Inserted = Green
             FlagOk = Green
             Status_OK = Green
-            Alterado = Red
             Alterando = Red
             Edited = Red
             NaoGravado = Red
@@ -60,11 +92,8 @@ Namespace Visual
             FlagRed = Red
             Status_UnableToUpdate = Red
             [Nothing] = Gray
-            None = Gray
-            Nenhum = Gray
             Neutro = Gray
             Vazio = Gray
-            Clear = Gray
             EditClear = Gray
             [Readonly] = Gray
             LGray = Gray
@@ -83,6 +112,14 @@ Namespace Visual
         ''' </summary>
         Public Sub Signal(ByVal Flag As Flags)
             Me.AlteraSinal(CType(Flag, Visual.WinForms.ImageSinal.enSinais))
+        End Sub
+
+        ''' <summary>
+        ''' Mostra o sinal de registro gravado (verde): a chamada sem sinal que 004 faz depois de
+        ''' carregar um registro (added for 004).
+        ''' </summary>
+        Public Sub Signal()
+            Me.Signal(Flags.Green)
         End Sub
 
         ''' <summary>

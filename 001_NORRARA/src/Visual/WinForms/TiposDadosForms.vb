@@ -35,6 +35,9 @@ Namespace Visual.WinForms
         ' Nomes usados por 005.
         Nome_Directorio = vTextoLivre
         Data_Time_Minutos = vHoras
+        ' Names used by 006_My (RepVendas).
+        FFAfabetico = vTextoLivre
+        Tabela = vEstiloCombo
     End Enum
 
 End Namespace

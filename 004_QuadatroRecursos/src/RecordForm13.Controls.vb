@@ -1,0 +1,8 @@
+' Name ItemRegistrationForm uses for RecordForm13's key box, TX_Codigo (group 8).
+Partial Public NotInheritable Class RecordForm13
+
+    Public Function GetCodeBox() As NORRARA.Visual.TextBox
+        Return TX_Codigo
+    End Function
+
+End Class
