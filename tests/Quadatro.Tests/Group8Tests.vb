@@ -42,10 +42,15 @@ Public Class Group8Tests
         Try : File.Delete(arquivo) : Catch : End Try
     End Sub
 
+    ''' <summary>Closes every window left open; one whose closing fails (see the FlexGrid note) is disposed.</summary>
     Private Shared Sub FecharTelas()
         For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
             Try : janela.Close() : Catch : End Try
+            If Not janela.IsDisposed AndAlso Application.OpenForms.Cast(Of Form)().Contains(janela) Then
+                Try : janela.Dispose() : Catch : End Try
+            End If
         Next
+        Try : Application.DoEvents() : Catch : End Try
     End Sub
 
     ''' <summary>
@@ -180,7 +185,7 @@ Public Class Group8Tests
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm,
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm10,
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm11,
-            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm2,
+            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm2, Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm3,
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm4,
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm5,
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm6,
@@ -279,7 +284,7 @@ Public Class Group8Tests
     ''' </summary>
     <Fact>
     Public Sub Telas_AbremComoODespachoAsAbre()
-        Dim consultas As String() = {"ConsultaColecaoForm", "ConsultaForm", "ConsultaForm10", "ConsultaForm11", "ConsultaForm2", "ConsultaForm4", "ConsultaForm5", "ConsultaForm6", "ConsultaForm7", "ConsultaForm8", "ConsultationForm", "InquiryForm", "LookupForm", "LookupForm2", "LookupForm3", "LookupForm4", "LookupForm5", "PesquisaForm", "RecordSearchForm", "SearchDialog", "SearchForm", "SearchForm2", "SearchForm3", "SearchForm5"}
+        Dim consultas As String() = {"ConsultaColecaoForm", "ConsultaForm", "ConsultaForm3", "ConsultaForm10", "ConsultaForm11", "ConsultaForm2", "ConsultaForm4", "ConsultaForm5", "ConsultaForm6", "ConsultaForm7", "ConsultaForm8", "ConsultationForm", "InquiryForm", "LookupForm", "LookupForm2", "LookupForm3", "LookupForm4", "LookupForm5", "PesquisaForm", "RecordSearchForm", "SearchDialog", "SearchForm", "SearchForm2", "SearchForm3", "SearchForm5"}
         Dim sessao As String = AbrirSessao(UserRole.Mestre)
         Try
             Dim feitas As Integer = 0
