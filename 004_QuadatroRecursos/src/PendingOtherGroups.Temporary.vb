@@ -1471,6 +1471,9 @@ Partial Friend Module ReportHelper
     Public Function BuildFooterDelimiter(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.BuildFooterDelimiter: group 5 not in the build yet")
     End Function
+    Public Function SendReportByEmail(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SendReportByEmail: group 5 not in the build yet")
+    End Function
 End Module
 
 ' --- ReportBuilder2 (group 5)
