@@ -266,6 +266,47 @@ Partial Public Class DocumentEntryForm
     Public Function SerieDocBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DocumentEntryForm.SerieDocBox: group 7 not in the build yet")
     End Function
+    Public Function AgenciaBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentEntryForm.AgenciaBox: group 7 not in the build yet")
+    End Function
+    Public Property DataPrevistaPicker As Object
+        Get
+            Throw New NotSupportedException("DocumentEntryForm.DataPrevistaPicker: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentEntryForm.DataPrevistaPicker: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property Editando As Object
+        Get
+            Throw New NotSupportedException("DocumentEntryForm.Editando: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentEntryForm.Editando: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property Gravado As Object
+        Get
+            Throw New NotSupportedException("DocumentEntryForm.Gravado: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentEntryForm.Gravado: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentEntryForm.NewRecord: group 7 not in the build yet")
+    End Function
+    Public Function SaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DocumentEntryForm.SaveRecord: group 7 not in the build yet")
+    End Function
+    Public Property SituacaoCombo As Object
+        Get
+            Throw New NotSupportedException("DocumentEntryForm.SituacaoCombo: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("DocumentEntryForm.SituacaoCombo: group 7 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- DriverListForm (no class in the sources)
@@ -321,6 +362,44 @@ Partial Public Class EntryForm
         End Get
         Set(value As Object)
             Throw New NotSupportedException("EntryForm.seriesBox: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function OnNewClicked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("EntryForm.OnNewClicked: group 7 not in the build yet")
+    End Function
+    Public Function OnSaveClicked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("EntryForm.OnSaveClicked: group 7 not in the build yet")
+    End Function
+    Public Property _isNew As Object
+        Get
+            Throw New NotSupportedException("EntryForm._isNew: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("EntryForm._isNew: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property _saved As Object
+        Get
+            Throw New NotSupportedException("EntryForm._saved: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("EntryForm._saved: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property dueDatePicker As Object
+        Get
+            Throw New NotSupportedException("EntryForm.dueDatePicker: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("EntryForm.dueDatePicker: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property typeCombo As Object
+        Get
+            Throw New NotSupportedException("EntryForm.typeCombo: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("EntryForm.typeCombo: group 7 not in the build yet")
         End Set
     End Property
 End Class
@@ -838,6 +917,26 @@ Partial Public Class RecordEditForm3
     Public Function SaveRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.SaveRecord: group 7 not in the build yet")
     End Function
+    Public Function AddNewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.AddNewRecord: group 7 not in the build yet")
+    End Function
+    Public Function ClearItems(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.ClearItems: group 7 not in the build yet")
+    End Function
+    Public Property DocumentBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm3.DocumentBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm3.DocumentBox: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function SaveItem(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SaveItem: group 7 not in the build yet")
+    End Function
+    Public Function SetPaused(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SetPaused: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm4 (group 7)
@@ -1098,6 +1197,36 @@ Partial Public Class RecordEntryForm2
     Public Function GetCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEntryForm2.GetCodeBox: group 7 not in the build yet")
     End Function
+    Public Property IsPosting As Object
+        Get
+            Throw New NotSupportedException("RecordEntryForm2.IsPosting: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEntryForm2.IsPosting: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEntryForm2.NewRecord: group 7 not in the build yet")
+    End Function
+    Public Function SaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEntryForm2.SaveRecord: group 7 not in the build yet")
+    End Function
+    Public Property SaveSucceeded As Object
+        Get
+            Throw New NotSupportedException("RecordEntryForm2.SaveSucceeded: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEntryForm2.SaveSucceeded: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property StatusCombo As Object
+        Get
+            Throw New NotSupportedException("RecordEntryForm2.StatusCombo: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEntryForm2.StatusCombo: group 7 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- RecordForm16 (no class in the sources)
@@ -2025,6 +2154,18 @@ Partial Public Class RecordForm6
     Public Function SetPeriodTitle(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.SetPeriodTitle: group 8 not in the build yet")
     End Function
+    Public Function AddNewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.AddNewRecord: group 8 not in the build yet")
+    End Function
+    Public Function ClearItemsIfConfirmed(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.ClearItemsIfConfirmed: group 8 not in the build yet")
+    End Function
+    Public Function ConfirmAndCommit(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.ConfirmAndCommit: group 8 not in the build yet")
+    End Function
+    Public Function SetPaused(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SetPaused: group 8 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordMaintenanceForm3 (group 8, left out)
@@ -2040,11 +2181,6 @@ End Class
 
 ' --- ImportForm (group 8, left out)
 Partial Public Class ImportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- DocumentSearchForm (group 8, left out)
-Partial Public Class DocumentSearchForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -2102,5 +2238,13 @@ End Class
 Partial Public NotInheritable Class SettingsForm
     Public Shared Function GetDisplayText(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SettingsForm.GetDisplayText: group 1 left it out of the build")
+    End Function
+End Class
+
+' --- DateQueryForm (group 6)
+Partial Public Class DateQueryForm
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DateQueryForm.Initialize: group 6 not in the build yet")
     End Function
 End Class

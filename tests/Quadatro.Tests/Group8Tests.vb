@@ -193,7 +193,7 @@ Public Class Group8Tests
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm8,
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultationForm,
             Function() Quadatro.Recursos.My.MyProject.Forms.DataImportForm,
-            Function() Quadatro.Recursos.My.MyProject.Forms.DocumentLinkForm, Function() Quadatro.Recursos.My.MyProject.Forms.DocumentMailForm,
+            Function() Quadatro.Recursos.My.MyProject.Forms.DocumentLinkForm, Function() Quadatro.Recursos.My.MyProject.Forms.DocumentMailForm, Function() Quadatro.Recursos.My.MyProject.Forms.DocumentSearchForm,
             Function() Quadatro.Recursos.My.MyProject.Forms.GridForm,
             Function() Quadatro.Recursos.My.MyProject.Forms.HoraDecimalConverterForm,
             Function() Quadatro.Recursos.My.MyProject.Forms.InquiryForm,
