@@ -176,8 +176,9 @@ Public Class Group8Tests
 
     ''' <summary>
     ''' The screens of group 8 in the build, as the dispatcher reaches them (My.Forms). Not here:
-    ''' BatchProcessForm, whose designer makes a SearchForm4 (group 4, not in the build yet: its
-    ''' placeholder throws) after starting its refresh timer, which would go on ticking.
+    ''' BatchProcessForm: its designer makes a SearchForm4 (group 4), whose making asks ReportHelper
+    ''' (group 5, not in the build yet: its placeholder throws) after starting a refresh timer that
+    ''' would go on ticking.
     ''' </summary>
     Private Shared Function Telas() As List(Of Func(Of Form))
         Return New List(Of Func(Of Form)) From {
