@@ -456,6 +456,14 @@ Public NotInheritable Class Formatacao
     ''' <param name="Data">Data que será formatada.</param>
     ''' <param name="Tipo">Tipo de formatação a ser aplicada.</param>
     ''' <returns>Formatação solicitada.</returns>
+    ''' <summary>
+    ''' A stored date written in the given format (added for 004, whose record editors pass the
+    ''' field value as it comes from the recordset). Hands on to Formata_Data.
+    ''' </summary>
+    Public Shared Function DataExtenso(ByVal Data As Object, Optional ByVal Tipo As FormatoDatas = FormatoDatas.DataLonga) As String
+        Return Formata_Data(CDate(Data), Tipo)
+    End Function
+
     Public Shared Function Formata_Data(ByVal Data As Date, Optional ByVal Tipo As FormatoDatas = FormatoDatas.Padrao) As String
 
 		' Padrao and any value not listed fall to Case Else.
@@ -1517,6 +1525,11 @@ Public NotInheritable Class Formatacao
         DiaMesAno = Brasil
         ' Names used by 006_My (RepVendas).
         DataHoraSemSeg = Padrao
+        ' Names 004 uses (group 7).
+        Extenso = DataLonga
+        ' Formats 004 names (group 7) that match none above: values of their own (Formata_Data gives them its default).
+        DataHora = 7
+        Vetorial = 8
         ' Names 004 uses (group 8): year-month-day and day/month/two-digit year (time not shown).
         AAMMDD = Japones
         DD_MM_AA_HH_MM = dd_mm_aa

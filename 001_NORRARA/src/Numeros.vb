@@ -21,6 +21,11 @@ Public NotInheritable Class Numeros
         Valor = ValExMoeda
         ' Names used by 006_My (RepVendas).
         cnFloat = ValExNumero
+        ' Names 004 uses (group 7): plain number parsing.
+        [Decimal] = ValExNumero
+        Duplo = ValExNumero
+        ' Name 004 uses (group 7, RecordEditForm15): plain number parsing.
+        CastForcado = ValExNumero
         ' Names 004 uses (group 8): plain number (integer parsing, no sign).
         Inteiro = ValExNumero
         [Integer] = ValExNumero
@@ -404,6 +409,28 @@ Public NotInheritable Class Numeros
         Dim [Decimal] = ParteDecimal(ValorTruncar)
         If [Decimal].Length = 0 Then Return Sinal
         Return ValEx(Sinal & "." & Left([Decimal], CasasDecimais))
+    End Function
+
+    ''' <summary>
+    ''' The value cut (not rounded) to CasasDecimais places (added for 004: EntryForm2 shows a
+    ''' stored value cut to the two places it then formats). Hands on to TruncaValor.
+    ''' </summary>
+    Public Shared Function CortaAte(Valor As Object, Optional CasasDecimais As Integer = 2) As Double
+        Return TruncaValor(ValEx(CStr(Valor)), CasasDecimais)
+    End Function
+
+    ''' <summary>
+    ''' ValEx as a Single (added for 004: the record editors read stored hours with it).
+    ''' </summary>
+    Public Shared Function ValExSng(Valor As Object) As Single
+        Return CSng(ValEx(CStr(Valor)))
+    End Function
+
+    ''' <summary>
+    ''' A stored value as money text (added for 004). Hands on to Formatacao.Formata_Moeda.
+    ''' </summary>
+    Public Shared Function Moeda(Valor As Object) As String
+        Return Formatacao.Formata_Moeda(ValEx(CStr(Valor)))
     End Function
 
     Public Shared Function RaizCubica(Numero As Double, Optional Decimais As Integer = 4) As Double

@@ -184,7 +184,7 @@ Public NotInheritable Class AddressForm
     Private Sub LoadCountry()
         'Pesquisa Linha na Tabela do País e Carrega Nome Fantasia:
         txtCountry.Tag = NORRARA.Enderecos.ProcessaSiglaPais(txtCountry.Tag)
-        txtCountry.Text = AppSession.Session.FieldValues.GetCountries().GetTradeName(txtCountry.Tag)
+        txtCountry.Text = AppSession.Session.FieldValues.GetCountries().GetName(txtCountry.Tag)
 
         ''Zera Campo Sigla e sua Tag:
         txtCode.Text = String.Empty

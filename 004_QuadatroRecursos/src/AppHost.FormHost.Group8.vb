@@ -4,51 +4,9 @@ Partial Friend NotInheritable Class AppHost
     Partial Public NotInheritable Class FormHost
 
         ' The forms of My.Forms under their own names.
-        Public ReadOnly Property CategoryLookupForm As CategoryLookupForm
-            Get
-                Return My.Forms.CategoryLookupForm
-            End Get
-        End Property
-
-        Public ReadOnly Property ConfigForm As ConfigForm
-            Get
-                Return My.Forms.ConfigForm
-            End Get
-        End Property
-
-        Public ReadOnly Property ControlHandle As ControlHandle
-            Get
-                Return My.Forms.ControlHandle
-            End Get
-        End Property
-
-        Public ReadOnly Property CustomerForm2 As CustomerForm2
-            Get
-                Return My.Forms.CustomerForm2
-            End Get
-        End Property
-
-        Public ReadOnly Property DocumentEntryForm As DocumentEntryForm
-            Get
-                Return My.Forms.DocumentEntryForm
-            End Get
-        End Property
-
-        Public ReadOnly Property EntryForm As EntryForm
-            Get
-                Return My.Forms.EntryForm
-            End Get
-        End Property
-
         Public ReadOnly Property ImportForm As ImportForm
             Get
                 Return My.Forms.ImportForm
-            End Get
-        End Property
-
-        Public ReadOnly Property RecordEditForm10 As RecordEditForm10
-            Get
-                Return My.Forms.RecordEditForm10
             End Get
         End Property
 
@@ -159,11 +117,6 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.MainForm
         End Function
 
-        ''' <summary>The print preview (vte().AddPage, PrintPreview.ConfigureSource/AddPage: PrintPreviewForm's members).</summary>
-        Public Function vte() As PrintPreviewForm
-            Return My.Forms.PrintPreviewForm
-        End Function
-
         Public ReadOnly Property PrintPreview As PrintPreviewForm
             Get
                 Return My.Forms.PrintPreviewForm
@@ -187,13 +140,6 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.RecordEditorForm10
         End Function
 
-        ''' <summary>Guess: the client form (SearchForm opens it with the caption "Cliente" and fills CodeTextBox).</summary>
-        Public ReadOnly Property vne As ClientRecordForm
-            Get
-                Return My.Forms.ClientRecordForm
-            End Get
-        End Property
-
         ''' <summary>SearchForm's record editor: the dispatcher pairs SearchForm (query) with RecordForm8 (edit) under one code (#1276647273); RecordForm8 has ProductBox and LoadRecord.</summary>
         Public ReadOnly Property vmw As RecordForm8
             Get
@@ -208,24 +154,12 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        Public Function vnm() As RecordEditorForm5
-            Return My.Forms.RecordEditorForm5
-        End Function
-
-        Public Function vlx() As CustomerForm2
-            Return My.Forms.CustomerForm2
-        End Function
-
         Public Function vmi() As RecordEditorForm3
             Return My.Forms.RecordEditorForm3
         End Function
 
         Public Function vlq() As EntryEditForm
             Return My.Forms.EntryEditForm
-        End Function
-
-        Public Function vkv() As RecordEditForm8
-            Return My.Forms.RecordEditForm8
         End Function
 
         Public Function vmz() As ProductForm

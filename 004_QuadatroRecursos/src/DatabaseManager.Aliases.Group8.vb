@@ -1,30 +1,19 @@
 ' Names the record screens (group 8) call on the mirror-database manager (AppSession.ActiveHandle)
-' after a record is saved or deleted: copy that record (code, all = False) or everything to the
-' mirror databases. They hand on to SyncAllTables (guess: the screens do not say which table group).
+' after a record is saved or deleted. As for group 7's names (DatabaseManager.Group7.vb): which of the
+' Sync* table groups each stands for is not known, so they fail; ActiveHandle is Nothing unless mirror
+' databases are set up, and the screens check that first. (RefreshList, vcy, amr: group 7's.)
 Partial Public NotInheritable Class DatabaseManager
 
-    Public Function LocateRecord(ByVal identificador As Integer, ByVal todos As Boolean) As Boolean
-        Return SyncAllTables(identificador, todos)
-    End Function
+    Public Sub LocateRecord(ByVal codigo As Integer, ByVal todos As Boolean)
+        Throw Desconhecido("LocateRecord")
+    End Sub
 
-    Public Function SelectItem(ByVal identificador As Integer, ByVal todos As Boolean) As Boolean
-        Return SyncAllTables(identificador, todos)
-    End Function
+    Public Sub SelectItem(ByVal codigo As Integer, ByVal todos As Boolean)
+        Throw Desconhecido("SelectItem")
+    End Sub
 
-    Public Function amr(ByVal identificador As Integer, ByVal todos As Boolean) As Boolean
-        Return SyncAllTables(identificador, todos)
-    End Function
-
-    Public Function RefreshList() As Boolean
-        Return SyncAllTables(0, True)
-    End Function
-
-    Public Function ReloadList() As Boolean
-        Return SyncAllTables(0, True)
-    End Function
-
-    Public Function vcy() As Boolean
-        Return SyncAllTables(0, True)
-    End Function
+    Public Sub ReloadList()
+        Throw Desconhecido("ReloadList")
+    End Sub
 
 End Class

@@ -269,7 +269,7 @@ Partial Public NotInheritable Class EntryForm
                             ' text.
                             If Val(typeCombo.Text) = 1 Then
                                 If NORRARA.Numeros.ValEx(balanceValueLabel.Tag) > 0 Then
-                                    If Not BillingCalculator.PostFinancialEntry(If(Trim(phoneBox.Text) = String.Empty, StringResources.GetCachedString(1276533158), phoneBox.Text), CDbl(NORRARA.Numeros.ValEx(balanceValueLabel.Tag)), StringResources.GetCachedString(1276533127) & phoneBox.Text, False, EntryKind.Statement, String.Empty, CStr(Val(accountCodeBox.Text)), 0, 0, CInt(Val(seriesBox.Text)), dueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
+                                    If Not BillingCalculator.RegisterScoreEvent(If(Trim(phoneBox.Text) = String.Empty, StringResources.GetCachedString(1276533158), phoneBox.Text), CDbl(NORRARA.Numeros.ValEx(balanceValueLabel.Tag)), StringResources.GetCachedString(1276533127) & phoneBox.Text, False, EntryKind.Statement, String.Empty, CStr(Val(accountCodeBox.Text)), 0, 0, CInt(Val(seriesBox.Text)), dueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
                                         NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276507938), MsgBoxStyle.Exclamation, String.Empty)
                                     End If
                                 End If
@@ -281,13 +281,13 @@ Partial Public NotInheritable Class EntryForm
 
                                 ' Failed postings only show a message. The loop continues, and the
                                 ' header is already saved.
-                                If Not BillingCalculator.PostFinancialEntry(StringResources.GetCachedString(1276507920), 0, String.Empty, False, EntryKind.Item, UCase(Trim(itemsGrid.TextMatrix(Q, 0))), Trim(itemsGrid.TextMatrix(Q, 1)), CInt(Val(customerCodeBox.Text)), 0, CInt(Val(seriesBox.Text)), issueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
+                                If Not BillingCalculator.RegisterScoreEvent(StringResources.GetCachedString(1276507920), 0, String.Empty, False, EntryKind.Item, UCase(Trim(itemsGrid.TextMatrix(Q, 0))), Trim(itemsGrid.TextMatrix(Q, 1)), CInt(Val(customerCodeBox.Text)), 0, CInt(Val(seriesBox.Text)), issueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
                                     NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276533226) & Q & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
                                 End If
 
                                 ' Type 1 also posts each row's amount, rounded to two decimals, on
                                 ' the due date.
-                                If Val(typeCombo.Text) = 1 AndAlso Not BillingCalculator.PostFinancialEntry(StringResources.GetCachedString(1276527927), NORRARA.Numeros.ValEx(ReportHelper.FormatTwoDecimals(CStr(NORRARA.Numeros.ValEx(itemsGrid.TextMatrix(Q, 3))), String.Empty)), String.Empty, False, EntryKind.Item, UCase(Trim(itemsGrid.TextMatrix(Q, 0))), Trim(itemsGrid.TextMatrix(Q, 1)), CInt(Val(customerCodeBox.Text)), 0, CInt(Val(seriesBox.Text)), dueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
+                                If Val(typeCombo.Text) = 1 AndAlso Not BillingCalculator.RegisterScoreEvent(StringResources.GetCachedString(1276527927), NORRARA.Numeros.ValEx(ReportHelper.FormatTwoDecimals(CStr(NORRARA.Numeros.ValEx(itemsGrid.TextMatrix(Q, 3))), String.Empty)), String.Empty, False, EntryKind.Item, UCase(Trim(itemsGrid.TextMatrix(Q, 0))), Trim(itemsGrid.TextMatrix(Q, 1)), CInt(Val(customerCodeBox.Text)), 0, CInt(Val(seriesBox.Text)), dueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
                                     NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276533043) & Q & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
                                 End If
 

@@ -2,10 +2,6 @@
 ' and close (caption, form name, skip refresh): each hands on to RefreshAndSelectWindow.
 Partial Public Class MainForm
 
-    Public Sub RegisterWindow(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
-        RefreshAndSelectWindow(caption, typeName, skipRefresh)
-    End Sub
-
     Public Sub LogUsage(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
@@ -19,10 +15,6 @@ Partial Public Class MainForm
     End Sub
 
     Public Sub RefreshFormList(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
-        RefreshAndSelectWindow(caption, typeName, skipRefresh)
-    End Sub
-
-    Public Sub UpdateWindowMenu(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
 

@@ -4,64 +4,6 @@
 ' only fail (NotSupportedException): they stand for code that is not in the build yet. Classes
 ' marked 'no class in the sources' are named by the dispatcher but exist in no group.
 
-' --- AddressForm (group 7)
-Partial Public Class AddressForm
-    Inherits System.Windows.Forms.Form
-    Public Function TextBoxCodigo1(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.TextBoxCodigo1: group 7 not in the build yet")
-    End Function
-    Public Function TextBoxCodigo2(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.TextBoxCodigo2: group 7 not in the build yet")
-    End Function
-    Public Function CountryCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.CountryCodeTextBox: group 7 not in the build yet")
-    End Function
-    Public Function CountryNameTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.CountryNameTextBox: group 7 not in the build yet")
-    End Function
-    Public Function LoadAddress(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.LoadAddress: group 7 not in the build yet")
-    End Function
-    Public Function Confirmed(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.Confirmed: group 7 not in the build yet")
-    End Function
-    Public Function Street(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.Street: group 7 not in the build yet")
-    End Function
-    Public Function Number(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.Number: group 7 not in the build yet")
-    End Function
-    Public Function Complement(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.Complement: group 7 not in the build yet")
-    End Function
-    Public Function District(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.District: group 7 not in the build yet")
-    End Function
-    Public Function City(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.City: group 7 not in the build yet")
-    End Function
-    Public Function PostalCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.PostalCode: group 7 not in the build yet")
-    End Function
-    Public Function State(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.State: group 7 not in the build yet")
-    End Function
-    Public Function Country(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.Country: group 7 not in the build yet")
-    End Function
-    Public Function Notes(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.Notes: group 7 not in the build yet")
-    End Function
-    Public Function IbgeCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("AddressForm.IbgeCode: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- CadastroForm (group 7)
-Partial Public Class CadastroForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- CalendarReportForm (group 6)
 Partial Public Class CalendarReportForm
     Inherits System.Windows.Forms.Form
@@ -86,227 +28,9 @@ Partial Public Class CarReportForm
     End Property
 End Class
 
-' --- ClientRecordForm (group 7)
-Partial Public Class ClientRecordForm
-    Inherits System.Windows.Forms.Form
-    Public Function GetAutoSearchTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.GetAutoSearchTextBox: group 7 not in the build yet")
-    End Function
-    Public Function FilterTimerBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.FilterTimerBox: group 7 not in the build yet")
-    End Function
-    Public Function SearchTypeList(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.SearchTypeList: group 7 not in the build yet")
-    End Function
-    Public Function SearchFilterBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.SearchFilterBox: group 7 not in the build yet")
-    End Function
-    Public Function ResetForNewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.ResetForNewRecord: group 7 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.Initialize: group 7 not in the build yet")
-    End Function
-    Public Function FilterNameBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.FilterNameBox: group 7 not in the build yet")
-    End Function
-    Public Function DetailDescriptionBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.DetailDescriptionBox: group 7 not in the build yet")
-    End Function
-    Public Property ActiveCheck As Object
-        Get
-            Throw New NotSupportedException("ClientRecordForm.ActiveCheck: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("ClientRecordForm.ActiveCheck: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property CanDelete As Object
-        Get
-            Throw New NotSupportedException("ClientRecordForm.CanDelete: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("ClientRecordForm.CanDelete: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property CanPrint As Object
-        Get
-            Throw New NotSupportedException("ClientRecordForm.CanPrint: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("ClientRecordForm.CanPrint: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property CodeTextBox As Object
-        Get
-            Throw New NotSupportedException("ClientRecordForm.CodeTextBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("ClientRecordForm.CodeTextBox: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function ExtraValueBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.ExtraValueBox: group 7 not in the build yet")
-    End Function
-    Public Function GetFilterTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.GetFilterTextBox: group 7 not in the build yet")
-    End Function
-    Public Function LinkFilterBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.LinkFilterBox: group 7 not in the build yet")
-    End Function
-    Public Function NewRecordClick(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.NewRecordClick: group 7 not in the build yet")
-    End Function
-    Public Function OperationCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.OperationCombo: group 7 not in the build yet")
-    End Function
-    Public Property ReferenceBox As Object
-        Get
-            Throw New NotSupportedException("ClientRecordForm.ReferenceBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("ClientRecordForm.ReferenceBox: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function SaveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.SaveRecord: group 7 not in the build yet")
-    End Function
-    Public Function SelectionCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ClientRecordForm.SelectionCodeBox: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- CodeRegistrationForm (group 7)
-Partial Public Class CodeRegistrationForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- CustomerForm (group 7)
-Partial Public Class CustomerForm
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm.CodeBox: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- CustomerForm2 (group 7)
-Partial Public Class CustomerForm2
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.CodeBox: group 7 not in the build yet")
-    End Function
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.CodeTextBox: group 7 not in the build yet")
-    End Function
-    Public Function NumberTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.NumberTextBox: group 7 not in the build yet")
-    End Function
-    Public Function Code(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.Code: group 7 not in the build yet")
-    End Function
-    Public Property CustomerCode As Object
-        Get
-            Throw New NotSupportedException("CustomerForm2.CustomerCode: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("CustomerForm2.CustomerCode: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property TextBoxCode As Object
-        Get
-            Throw New NotSupportedException("CustomerForm2.TextBoxCode: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("CustomerForm2.TextBoxCode: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function __ne14fc6a017799058806b4046(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.__ne14fc6a017799058806b4046: group 7 not in the build yet")
-    End Function
-    Public Function ne14fc6a017799058806b4046(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.ne14fc6a017799058806b4046: group 7 not in the build yet")
-    End Function
-End Class
-
 ' --- DataQueryForm (group 6)
 Partial Public Class DataQueryForm
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- DocumentEntryForm (group 7)
-Partial Public Class DocumentEntryForm
-    Inherits System.Windows.Forms.Form
-    Public Property CodigoAlvoBox As Object
-        Get
-            Throw New NotSupportedException("DocumentEntryForm.CodigoAlvoBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("DocumentEntryForm.CodigoAlvoBox: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property CodigoDocBox As Object
-        Get
-            Throw New NotSupportedException("DocumentEntryForm.CodigoDocBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("DocumentEntryForm.CodigoDocBox: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function CodigoEmitidoBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DocumentEntryForm.CodigoEmitidoBox: group 7 not in the build yet")
-    End Function
-    Public Property NumeroBox As Object
-        Get
-            Throw New NotSupportedException("DocumentEntryForm.NumeroBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("DocumentEntryForm.NumeroBox: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function SerieDocBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DocumentEntryForm.SerieDocBox: group 7 not in the build yet")
-    End Function
-    Public Function AgenciaBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DocumentEntryForm.AgenciaBox: group 7 not in the build yet")
-    End Function
-    Public Property DataPrevistaPicker As Object
-        Get
-            Throw New NotSupportedException("DocumentEntryForm.DataPrevistaPicker: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("DocumentEntryForm.DataPrevistaPicker: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property Editando As Object
-        Get
-            Throw New NotSupportedException("DocumentEntryForm.Editando: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("DocumentEntryForm.Editando: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property Gravado As Object
-        Get
-            Throw New NotSupportedException("DocumentEntryForm.Gravado: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("DocumentEntryForm.Gravado: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function NewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DocumentEntryForm.NewRecord: group 7 not in the build yet")
-    End Function
-    Public Function SaveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DocumentEntryForm.SaveRecord: group 7 not in the build yet")
-    End Function
-    Public Property SituacaoCombo As Object
-        Get
-            Throw New NotSupportedException("DocumentEntryForm.SituacaoCombo: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("DocumentEntryForm.SituacaoCombo: group 7 not in the build yet")
-        End Set
-    End Property
 End Class
 
 ' --- DriverListForm (no class in the sources)
@@ -332,83 +56,6 @@ Partial Public Class DriverListForm
     End Function
 End Class
 
-' --- EntryEditForm (group 7)
-Partial Public Class EntryEditForm
-    Inherits System.Windows.Forms.Form
-    Public Property Id As Object
-        Get
-            Throw New NotSupportedException("EntryEditForm.Id: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("EntryEditForm.Id: group 7 not in the build yet")
-        End Set
-    End Property
-End Class
-
-' --- EntryForm (group 7)
-Partial Public Class EntryForm
-    Inherits System.Windows.Forms.Form
-    Public Property accountCodeBox As Object
-        Get
-            Throw New NotSupportedException("EntryForm.accountCodeBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("EntryForm.accountCodeBox: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property seriesBox As Object
-        Get
-            Throw New NotSupportedException("EntryForm.seriesBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("EntryForm.seriesBox: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function OnNewClicked(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("EntryForm.OnNewClicked: group 7 not in the build yet")
-    End Function
-    Public Function OnSaveClicked(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("EntryForm.OnSaveClicked: group 7 not in the build yet")
-    End Function
-    Public Property _isNew As Object
-        Get
-            Throw New NotSupportedException("EntryForm._isNew: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("EntryForm._isNew: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property _saved As Object
-        Get
-            Throw New NotSupportedException("EntryForm._saved: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("EntryForm._saved: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property dueDatePicker As Object
-        Get
-            Throw New NotSupportedException("EntryForm.dueDatePicker: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("EntryForm.dueDatePicker: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property typeCombo As Object
-        Get
-            Throw New NotSupportedException("EntryForm.typeCombo: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("EntryForm.typeCombo: group 7 not in the build yet")
-        End Set
-    End Property
-End Class
-
-' --- EntryForm2 (group 7)
-Partial Public Class EntryForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ExportForm (group 6)
 Partial Public Class ExportForm
     Inherits System.Windows.Forms.Form
@@ -424,11 +71,6 @@ Partial Public Class FichaEditForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- GridEditForm (group 7)
-Partial Public Class GridEditForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ListViewerForm (no class in the sources)
 Partial Public Class ListViewerForm
     Inherits System.Windows.Forms.Form
@@ -437,17 +79,6 @@ Partial Public Class ListViewerForm
     End Function
     Public Function hnw(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ListViewerForm.hnw: no class in the sources not in the build yet")
-    End Function
-End Class
-
-' --- PageEntryForm (group 7)
-Partial Public Class PageEntryForm
-    Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PageEntryForm.Initialize: group 7 not in the build yet")
-    End Function
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PageEntryForm.CodeBox: group 7 not in the build yet")
     End Function
 End Class
 
@@ -677,129 +308,65 @@ Partial Public Class QueryPrintForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- RecordEditForm (group 7)
-Partial Public Class RecordEditForm
-    Inherits System.Windows.Forms.Form
-    Public Function codeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm.codeTextBox: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEditForm10 (group 7)
-Partial Public Class RecordEditForm10
-    Inherits System.Windows.Forms.Form
-    Public Function GetClientCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm10.GetClientCodeBox: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEditForm11 (group 7)
-Partial Public Class RecordEditForm11
-    Inherits System.Windows.Forms.Form
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm11.GetCodeTextBox: group 7 not in the build yet")
-    End Function
-    Public Property CodeTextBox As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm11.CodeTextBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm11.CodeTextBox: group 7 not in the build yet")
-        End Set
-    End Property
-End Class
-
-' --- RecordEditForm12 (group 7)
-Partial Public Class RecordEditForm12
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm13 (group 7)
-Partial Public Class RecordEditForm13
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm14 (group 7)
-Partial Public Class RecordEditForm14
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm15 (group 7)
-Partial Public Class RecordEditForm15
-    Inherits System.Windows.Forms.Form
-    Public Property CodeEntryBox As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm15.CodeEntryBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm15.CodeEntryBox: group 7 not in the build yet")
-        End Set
-    End Property
-End Class
-
-' --- RecordEditForm16 (group 7)
-Partial Public Class RecordEditForm16
-    Inherits System.Windows.Forms.Form
-    Public Property CodeBox As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm16.CodeBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm16.CodeBox: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm16.GetCodeBox: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEditForm17 (group 7)
-Partial Public Class RecordEditForm17
-    Inherits System.Windows.Forms.Form
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm17.GetCodeBox: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEditForm18 (group 7)
-Partial Public Class RecordEditForm18
-    Inherits System.Windows.Forms.Form
-    Public Property CodeBox As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm18.CodeBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm18.CodeBox: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property QuantityBox As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm18.QuantityBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm18.QuantityBox: group 7 not in the build yet")
-        End Set
-    End Property
-End Class
-
-' --- RecordEditForm19 (group 7)
-Partial Public Class RecordEditForm19
-    Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm19.CodeTextBox: group 7 not in the build yet")
-    End Function
-End Class
-
 ' --- RecordEditForm2 (group 7)
 Partial Public Class RecordEditForm2
     Inherits System.Windows.Forms.Form
-    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: group 7 not in the build yet")
+    Public Function GetCityComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetCityComboBox: left out of the build (group 7)")
     End Function
-    Public Function GetNewButton(ParamArray args() As Object) As Object
+    Public Function GetComplementTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetComplementTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetItemsGrid(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetItemsGrid: left out of the build (group 7)")
+    End Function
+    Public Function GetLockButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetLockButton: left out of the build (group 7)")
+    End Function
+    Public Function GetNeighborhoodTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetNeighborhoodTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetNonExactSearchOption(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetNonExactSearchOption: left out of the build (group 7)")
+    End Function
+    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetStreetTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetStreetTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetZipCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.GetZipCodeTextBox: left out of the build (group 7)")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.Initialize: left out of the build (group 7)")
+    End Function
+    Public Function NewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.NewRecord: left out of the build (group 7)")
+    End Function
+    Public Function OnSaveClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm2.OnSaveClick: left out of the build (group 7)")
+    End Function
+    Public Property IsDirty As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm2.IsDirty: left out of the build (group 7)")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm2.IsDirty: left out of the build (group 7)")
+        End Set
+    End Property
+    Public Property IsBusy As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
+        End Set
+    End Property
+Public Function GetNewButton(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm2.GetNewButton: group 7 not in the build yet")
     End Function
-    Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
+Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm2.ItemCodeTextBox: group 7 not in the build yet")
     End Function
 End Class
@@ -812,24 +379,44 @@ End Class
 ' --- RecordEditForm3 (group 7)
 Partial Public Class RecordEditForm3
     Inherits System.Windows.Forms.Form
-    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: group 7 not in the build yet")
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetCodeTextBox: left out of the build (group 7)")
     End Function
-    Public Function QuantityBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.QuantityBox: group 7 not in the build yet")
+    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: left out of the build (group 7)")
     End Function
     Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.LoadRecord: group 7 not in the build yet")
+        Throw New NotSupportedException("RecordEditForm3.LoadRecord: left out of the build (group 7)")
     End Function
-    Public Function SetLoading(ParamArray args() As Object) As Object
+    Public Function ReferenceBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.ReferenceBox: left out of the build (group 7)")
+    End Function
+Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.QuantityBox: group 7 not in the build yet")
+    End Function
+Public Function SetLoading(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.SetLoading: group 7 not in the build yet")
     End Function
-    Public Function GetQuantityBox(ParamArray args() As Object) As Object
+Public Function GetQuantityBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.GetQuantityBox: group 7 not in the build yet")
+    End Function
+    Public Function AddNewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.AddNewRecord: group 7 not in the build yet")
     End Function
     Public Function AddPayment(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.AddPayment: group 7 not in the build yet")
     End Function
+    Public Function ClearItems(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.ClearItems: group 7 not in the build yet")
+    End Function
+    Public Property DocumentBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm3.DocumentBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm3.DocumentBox: group 7 not in the build yet")
+        End Set
+    End Property
     Public Function GetBankBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.GetBankBox: group 7 not in the build yet")
     End Function
@@ -914,25 +501,11 @@ Partial Public Class RecordEditForm3
             Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
         End Set
     End Property
-    Public Function SaveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.SaveRecord: group 7 not in the build yet")
-    End Function
-    Public Function AddNewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.AddNewRecord: group 7 not in the build yet")
-    End Function
-    Public Function ClearItems(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.ClearItems: group 7 not in the build yet")
-    End Function
-    Public Property DocumentBox As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm3.DocumentBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm3.DocumentBox: group 7 not in the build yet")
-        End Set
-    End Property
     Public Function SaveItem(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.SaveItem: group 7 not in the build yet")
+    End Function
+    Public Function SaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SaveRecord: group 7 not in the build yet")
     End Function
     Public Function SetPaused(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.SetPaused: group 7 not in the build yet")
@@ -942,11 +515,14 @@ End Class
 ' --- RecordEditForm4 (group 7)
 Partial Public Class RecordEditForm4
     Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm4.CodeBox: group 7 not in the build yet")
+    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.GetCodeTextBox: left out of the build (group 7)")
     End Function
     Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm4.LoadRecord: group 7 not in the build yet")
+        Throw New NotSupportedException("RecordEditForm4.LoadRecord: left out of the build (group 7)")
+    End Function
+Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm4.CodeBox: group 7 not in the build yet")
     End Function
     Public Property CodeTextBox As Object
         Get
@@ -958,151 +534,69 @@ Partial Public Class RecordEditForm4
     End Property
 End Class
 
-' --- RecordEditForm5 (group 7)
-Partial Public Class RecordEditForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm6 (group 7)
-Partial Public Class RecordEditForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm7 (group 7)
-Partial Public Class RecordEditForm7
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm7.CodeBox: group 7 not in the build yet")
-    End Function
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm7.GetCodeTextBox: group 7 not in the build yet")
-    End Function
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm7.CodeTextBox: group 7 not in the build yet")
-    End Function
-    Public Function LinkedTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm7.LinkedTextBox: group 7 not in the build yet")
-    End Function
-    Public Function Code(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm7.Code: group 7 not in the build yet")
-    End Function
-    Public Function RecordCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm7.RecordCode: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEditForm8 (group 7)
-Partial Public Class RecordEditForm8
-    Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm8.CodeTextBox: group 7 not in the build yet")
-    End Function
-    Public Function SearchCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm8.SearchCodeBox: group 7 not in the build yet")
-    End Function
-    Public Function GetBankCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm8.GetBankCodeBox: group 7 not in the build yet")
-    End Function
-    Public Function __n1468e43124befd82f1a15d69(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm8.__n1468e43124befd82f1a15d69: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEditForm9 (group 7)
-Partial Public Class RecordEditForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditor (group 7)
-Partial Public Class RecordEditor
-    Inherits System.Windows.Forms.Form
-    Public Function PrimaryCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditor.PrimaryCodeBox: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEditorForm (group 7)
-Partial Public Class RecordEditorForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditorForm10 (group 7)
-Partial Public Class RecordEditorForm10
-    Inherits System.Windows.Forms.Form
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm10.GetCodeBox: group 7 not in the build yet")
-    End Function
-    Public Property CodeBox As Object
-        Get
-            Throw New NotSupportedException("RecordEditorForm10.CodeBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditorForm10.CodeBox: group 7 not in the build yet")
-        End Set
-    End Property
-End Class
-
 ' --- RecordEditorForm2 (group 7)
 Partial Public Class RecordEditorForm2
     Inherits System.Windows.Forms.Form
     Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm2.CodeTextBox: group 7 not in the build yet")
+        Throw New NotSupportedException("RecordEditorForm2.CodeTextBox: left out of the build (group 7)")
     End Function
-End Class
-
-' --- RecordEditorForm3 (group 7)
-Partial Public Class RecordEditorForm3
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm3.CodeBox: group 7 not in the build yet")
-    End Function
-    Public Function __n6eed9cfbf6ce60ecfe8c486d(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm3.__n6eed9cfbf6ce60ecfe8c486d: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEditorForm4 (group 7)
-Partial Public Class RecordEditorForm4
-    Inherits System.Windows.Forms.Form
 End Class
 
 ' --- RecordEditorForm5 (group 7)
 Partial Public Class RecordEditorForm5
     Inherits System.Windows.Forms.Form
     Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CodeBox: group 7 not in the build yet")
+        Throw New NotSupportedException("RecordEditorForm5.CodeBox: left out of the build (group 7)")
     End Function
     Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: group 7 not in the build yet")
+        Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: left out of the build (group 7)")
     End Function
     Public Function NewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.NewRecord: group 7 not in the build yet")
+        Throw New NotSupportedException("RecordEditorForm5.NewRecord: left out of the build (group 7)")
     End Function
     Public Function SearchBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.SearchBox: group 7 not in the build yet")
+        Throw New NotSupportedException("RecordEditorForm5.SearchBox: left out of the build (group 7)")
     End Function
     Public Function SortModeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: group 7 not in the build yet")
+        Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: left out of the build (group 7)")
+    End Function
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeBox: left out of the build (group 7)")
     End Function
     Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: group 7 not in the build yet")
+        Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: left out of the build (group 7)")
+    End Function
+    Public Function GetDatabaseCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.GetDatabaseCodeBox: left out of the build (group 7)")
+    End Function
+    Public Function Id(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.Id: left out of the build (group 7)")
+    End Function
+    Public Function NameText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.NameText: left out of the build (group 7)")
+    End Function
+    Public Function TB_CodigoPesq(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.TB_CodigoPesq: left out of the build (group 7)")
+    End Function
+    Public Function Tex_Des(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.Tex_Des: left out of the build (group 7)")
     End Function
     Public Function CustomerCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: group 7 not in the build yet")
+        Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: left out of the build (group 7)")
     End Function
-    Public Function SearchCodeBox(ParamArray args() As Object) As Object
+Public Function SearchCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.SearchCodeBox: group 7 not in the build yet")
     End Function
-    Public Function TelefoneProdutor(ParamArray args() As Object) As Object
+Public Function TelefoneProdutor(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
     End Function
-    Public Function GetNewButton(ParamArray args() As Object) As Object
+Public Function GetNewButton(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.GetNewButton: group 7 not in the build yet")
     End Function
-    Public Function MainTabControl(ParamArray args() As Object) As Object
+Public Function MainTabControl(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
     End Function
-    Public Function ReferenceTextBox(ParamArray args() As Object) As Object
+Public Function ReferenceTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.ReferenceTextBox: group 7 not in the build yet")
     End Function
     Public Function Code(ParamArray args() As Object) As Object
@@ -1124,9 +618,6 @@ Partial Public Class RecordEditorForm5
             Throw New NotSupportedException("RecordEditorForm5.CodigoRegistro: group 7 not in the build yet")
         End Set
     End Property
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetCodeBox: group 7 not in the build yet")
-    End Function
     Public Function RecordCode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.RecordCode: group 7 not in the build yet")
     End Function
@@ -1146,9 +637,6 @@ Partial Public Class RecordEditorForm5
             Throw New NotSupportedException("RecordEditorForm5.TextBoxCode: group 7 not in the build yet")
         End Set
     End Property
-    Public Function __ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
-    End Function
     Public Function ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
     End Function
@@ -1156,90 +644,9 @@ Partial Public Class RecordEditorForm5
         Throw New NotSupportedException("RecordEditorForm5.txtContratoFin: group 7 not in the build yet")
     End Function
 End Class
-
-' --- RecordEditorForm6 (group 7)
-Partial Public Class RecordEditorForm6
-    Inherits System.Windows.Forms.Form
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm6.GetCodeBox: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEditorForm7 (group 7)
-Partial Public Class RecordEditorForm7
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditorForm8 (group 7)
-Partial Public Class RecordEditorForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditorForm9 (group 7)
-Partial Public Class RecordEditorForm9
-    Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm9.CodeTextBox: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEntryForm (group 7)
-Partial Public Class RecordEntryForm
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEntryForm.CodeBox: group 7 not in the build yet")
-    End Function
-End Class
-
-' --- RecordEntryForm2 (group 7)
-Partial Public Class RecordEntryForm2
-    Inherits System.Windows.Forms.Form
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEntryForm2.GetCodeBox: group 7 not in the build yet")
-    End Function
-    Public Property IsPosting As Object
-        Get
-            Throw New NotSupportedException("RecordEntryForm2.IsPosting: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEntryForm2.IsPosting: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function NewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEntryForm2.NewRecord: group 7 not in the build yet")
-    End Function
-    Public Function SaveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEntryForm2.SaveRecord: group 7 not in the build yet")
-    End Function
-    Public Property SaveSucceeded As Object
-        Get
-            Throw New NotSupportedException("RecordEntryForm2.SaveSucceeded: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEntryForm2.SaveSucceeded: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property StatusCombo As Object
-        Get
-            Throw New NotSupportedException("RecordEntryForm2.StatusCombo: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEntryForm2.StatusCombo: group 7 not in the build yet")
-        End Set
-    End Property
-End Class
-
 ' --- RecordForm16 (no class in the sources)
 Partial Public Class RecordForm16
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- RegistryForm (group 7)
-Partial Public Class RegistryForm
-    Inherits System.Windows.Forms.Form
-    Public Function GetKeyBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RegistryForm.GetKeyBox: group 7 not in the build yet")
-    End Function
 End Class
 
 ' --- ReportEngine (group 5)
@@ -1503,11 +910,6 @@ Partial Public Class SearchReportForm
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- TimeEntryForm (group 7)
-Partial Public Class TimeEntryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportHelper (group 5)
 Partial Friend Module ReportHelper
     Public Function BuildPaddedQuantityText(ParamArray args() As Object) As Object
@@ -1637,6 +1039,27 @@ Partial Public NotInheritable Class ReportBuilder2
     End Function
     Public Function BuildDetailedReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildDetailedReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDetailedOrderReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDetailedOrderReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildDetailedReceipt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildDetailedReceipt: group 5 not in the build yet")
+    End Function
+    Public Function BuildOrderReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildOrderReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildPrintReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildPrintReport: group 5 not in the build yet")
+    End Function
+    Public Function BuildReceipt(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildReceipt: group 5 not in the build yet")
+    End Function
+    Public Function BuildTextReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildTextReport: group 5 not in the build yet")
+    End Function
+    Public Function edh(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.edh: group 5 not in the build yet")
     End Function
     Public Function BuildDocument(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportBuilder2.BuildDocument: group 5 not in the build yet")
@@ -2047,13 +1470,48 @@ Partial Public Class ReportBuilder
     End Function
 End Class
 
-' --- DayCalendar (no class in the sources; named by groups 4, 5, 7 and 8)
+' --- DayCalendar (no class in the sources; named by groups 4, 5, 7)
 Partial Public Class DayCalendar
     Public Shared Function PrintReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
     End Function
     Public Function PrintRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DayCalendar.PrintRecord: no class in the sources")
+        Throw New NotSupportedException("DayCalendar.PrintRecord: no class in the sources; named by groups 4 not in the build yet")
+    End Function
+End Class
+' --- ListaConsulta (no class in the sources)
+Partial Public Class ListaConsulta
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListaConsulta.Initialize: no class in the sources")
+    End Function
+    Public Function PermiteSelecao(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListaConsulta.PermiteSelecao: no class in the sources")
+    End Function
+    Public Function DefineTitulo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListaConsulta.DefineTitulo: no class in the sources")
+    End Function
+    Public Function DefineFiltro(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListaConsulta.DefineFiltro: no class in the sources")
+    End Function
+    Public Function ExecutaConsulta(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ListaConsulta.ExecutaConsulta: no class in the sources")
+    End Function
+End Class
+
+' --- DailySummaryForm (no class in the sources)
+Partial Public Class DailySummaryForm
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DailySummaryForm.Initialize: no class in the sources")
+    End Function
+    Public ReadOnly Property ReferenceDatePicker As Object
+        Get
+            Throw New NotSupportedException("DailySummaryForm.ReferenceDatePicker: no class in the sources")
+        End Get
+    End Property
+    Public Function LoadReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DailySummaryForm.LoadReport: no class in the sources")
     End Function
 End Class
 
@@ -2078,6 +1536,9 @@ Partial Public Class RecordMaintenanceForm4
     End Function
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: left out of the build (group 8)")
+    End Function
+    Public Function SubCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.SubCodeTextBox: left out of the build (group 8)")
     End Function
     Public Function txtDesc(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm4.txtDesc: group 8 not in the build yet")
@@ -2142,17 +1603,14 @@ Partial Public Class RecordForm6
     Public Function IniciaVistoria(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.IniciaVistoria: left out of the build (group 8)")
     End Function
-    Public Function GetHistoryGrid(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetHistoryGrid: group 8 not in the build yet")
-    End Function
-    Public Function GetLockButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetLockButton: group 8 not in the build yet")
-    End Function
     Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.LoadRecord: group 8 not in the build yet")
+        Throw New NotSupportedException("RecordForm6.LoadRecord: left out of the build (group 8)")
     End Function
-    Public Function SetPeriodTitle(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.SetPeriodTitle: group 8 not in the build yet")
+    Public Function RunSearch(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.RunSearch: left out of the build (group 8)")
+    End Function
+    Public Function VerificaBase(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.VerificaBase: left out of the build (group 8)")
     End Function
     Public Function AddNewRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.AddNewRecord: group 8 not in the build yet")
@@ -2163,8 +1621,17 @@ Partial Public Class RecordForm6
     Public Function ConfirmAndCommit(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.ConfirmAndCommit: group 8 not in the build yet")
     End Function
+    Public Function GetHistoryGrid(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetHistoryGrid: group 8 not in the build yet")
+    End Function
+    Public Function GetLockButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetLockButton: group 8 not in the build yet")
+    End Function
     Public Function SetPaused(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.SetPaused: group 8 not in the build yet")
+    End Function
+    Public Function SetPeriodTitle(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SetPeriodTitle: group 8 not in the build yet")
     End Function
 End Class
 
@@ -2247,4 +1714,8 @@ Partial Public Class DateQueryForm
     Public Function Initialize(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DateQueryForm.Initialize: group 6 not in the build yet")
     End Function
+End Class
+' --- RecordSearchForm2 (group 8, left out)
+Partial Public Class RecordSearchForm2
+    Inherits System.Windows.Forms.Form
 End Class

@@ -379,7 +379,7 @@ Partial Public NotInheritable Class RecordEntryForm2
 			' linked an entry, it is not posted twice.
 			If Val(StatusCombo.Text) <> 0 Then
 				If Val(CodeExtra.Text) <= 0 Then
-					BillingCalculator.PostEntry(StringResources.GetCachedString(1275795277) & CStr(DateFrom.Value) & StringResources.GetCachedString(1277059770) & CStr(DateTo.Value),
+					BillingCalculator.RegisterScoreEvent(StringResources.GetCachedString(1275795277) & CStr(DateFrom.Value) & StringResources.GetCachedString(1277059770) & CStr(DateTo.Value),
 												If(NORRARA.Numeros.ValEx(AmountText.Text, CType(0, NORRARA.Numeros.TiposNumerosValEx)) <= 0, NORRARA.Numeros.ValEx(TotalText.Text, CType(0, NORRARA.Numeros.TiposNumerosValEx)), NORRARA.Numeros.ValEx(AmountText.Text, CType(0, NORRARA.Numeros.TiposNumerosValEx))),
 												StringResources.GetCachedString(1275794595), False, EntryKind.Ncm, "", CStr(Val(CodeBox.Text)), 0, CInt(Val(ItemCode.Text)), CInt(Val(CategoryCode.Text)), HiddenDate.Value, True, 0, 0, 0, "", 0, "", CInt(Val(SeqCode.Text)), True, -1, "", ChoiceMode.None)
 				End If

@@ -1,6 +1,10 @@
-' Names other screens (ConfigForm, ProductForm, ItemRegistrationForm) use for RecordForm4's key box,
+' Names other screens (ConfigForm, ProductForm, ItemRegistrationForm, GridEditForm) use for RecordForm4's key box,
 ' NumberTextBox, whose TextChanged loads the record (group 8).
 Partial Public NotInheritable Class RecordForm4
+
+    Public Function CodeField() As NORRARA.Visual.TextBox
+        Return NumberTextBox
+    End Function
 
     Public Function CodeBox() As NORRARA.Visual.TextBox
         Return NumberTextBox

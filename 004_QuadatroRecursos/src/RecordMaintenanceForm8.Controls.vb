@@ -11,6 +11,10 @@ Partial Public NotInheritable Class RecordMaintenanceForm8
     ' screen's own fields). Status 1 with the paid amount = the total and a payment date, status 0
     ' with none: cboType (index 1 = with transfer amount), txtTransferAmount, txtAmount,
     ' dtpTransferDate.
+    Public Function GetCodeTextBox() As NORRARA.Visual.TextBox
+        Return txtCode
+    End Function
+
     Public Function CodeBox() As NORRARA.Visual.TextBox
         Return txtCode
     End Function

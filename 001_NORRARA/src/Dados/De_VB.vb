@@ -102,6 +102,8 @@ Namespace Dados
         Complemento = Outros
         ' Names 004's stock screens (group 4) use.
         Alteracao = Gravar
+        ' Name 004 uses (group 7).
+        Adicao = Gravar
         ' Names 004's record screens use (group 8).
         Gravacao = Gravar
         Sistema = Outros
@@ -143,6 +145,33 @@ Namespace Dados
         MovSaida = 9
         MovTrfEnv = 10
         MovTrfRec = 11
+        ' Names 004 uses (group 7, record editors) for the same four moves.
+        VaiPrimeiro = Primeiro
+        tmPrimeiro = Primeiro
+        tmFirst = Primeiro
+        MovInicio = Primeiro
+        Inicial = Primeiro
+        VaiAnterior = Anterior
+        tmAnterior = Anterior
+        tmPrevious = Anterior
+        MovAnterior = Anterior
+        VaiProximo = Proximo
+        tmProximo = Proximo
+        tmNext = Proximo
+        MovProximo = Proximo
+        Próximo = Proximo
+        VaiUltimo = Ultimo
+        tmUltimo = Ultimo
+        tmLast = Ultimo
+        MovFim = Ultimo
+        Final = Ultimo
+        ' Kinds 004 passes under this type (group 7): the edit states are group 4's Eh* kinds; the others get values of their own.
+        movUp = 12
+        movDown = 13
+        enuDefault = 14
+        enuInclusao = EhInclusao
+        enuEdicao = EhAlteracao
+        enuExclusao = EhExclusao
         ' Names 004's record screens use (group 8): navigation, and the movement kinds
         ' RecordMaintenanceForm3 registers (new values after the four moves).
         TipoPrimeiro = Primeiro
@@ -155,7 +184,6 @@ Namespace Dados
         Lst = Ultimo
         Inicio = Primeiro
         Fim = Ultimo
-        Próximo = Proximo
         Entrada = 4
         Saida = 5
         Transferencia = 6
@@ -254,6 +282,18 @@ Namespace Visual
         Tela = 14
         Imprimir = 15
         Visualizar = 16
+        ' Names 004 uses (group 7): quick / dot-matrix printing is the text mode, graphic printing the HTML one.
+        Rapida = Texto
+        ImpMatricial = Texto
+        ' Print modes 004 names (group 7) that match none above: values of their own, for the report helpers (004 group 5) to tell apart.
+        Impressora = 9
+        Visualizacao = 10
+        ImpTela = 12
+        ImpNewPage = 13
+        ImpMV = 14
+        ComCusto = 15
+        SemCusto = 16
+        Normal = 17
         ' Names 004's record/consulta screens use (group 8): a cancelled choice (Nenhum), the page
         ' orientations, and the graphic (HTML) or text output. NaTela/NaImpressora/Imprimir: the
         ' screen is the HTML preview, the printer and "print" the text output (guess from the names).
@@ -437,6 +477,27 @@ Namespace Visual
         Automatico = 16
         ' Name 004's ConfigForm (group 1) gives its code boxes (taken as text).
         CodigoAuxiliar = Texto
+        ' Names 004 uses (group 7, record editors).
+        IDProprio = Inteiros
+        Numero_SemLateralEsquerda = Inteiros
+        Inteiro64bits = Inteiros
+        NumDecimal = Decimais
+        Numeros2Decimal = Decimais
+        Numerico3 = Decimais
+        NumericoN = Decimais
+        Alfanumerico_Caixa_Alta = NumerosLetras
+        SeqAlfaNum = NumerosLetras
+        LogicoX = Check
+        Selecao = Combo
+        Tx = Texto
+        TextoEspecial = Texto
+        Nenhum = Texto
+        ' Names 004 uses for code boxes (group 7, RecordEditorForm6/10): whole numbers.
+        tdOrdens = Inteiros
+        Tipo = Inteiros
+        ' Kinds 004 names (group 7) that match none above: values of their own.
+        TipoFormula = 11
+        Nota = 12
         ' Names 004's record/consulta screens use (group 8).
         TextBox = Texto
         TextBoxAuto = Texto
@@ -485,6 +546,12 @@ Namespace Visual
         Indefinido = 7
         ' Name 004's ConfigForm (group 1) gives the output of its report (taken as the screen).
         maizena = Tela
+        ' Names 004 uses (group 7).
+        vazio = Nenhuma
+        ' Outputs 004 names (group 7) that match none above: values of their own.
+        WordDoc = 5
+        Disp = 6
+        telaTotem = 7
         ' Names 004's record screens use (group 8): straight to the printer, and the two output
         ' modes QuickSave switches between (the program's own video output, the legacy default).
         Direto = Impressora

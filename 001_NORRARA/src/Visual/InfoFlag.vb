@@ -73,9 +73,59 @@ Namespace Visual
             Yes = Green
             No = Red
             Blink = Yellow
+            ' Names 004 uses (group 7, record editors). Each editor signals after saving
+            ' If(saved, A, If(IsGray, B, C)) and after deleting If(deleted, C, If(IsGray, B, A)):
+            ' A is the saved sign (green), B the new-record sign (gray), C the changed sign (red).
+            Aguardando = Gray
+            Alerta = Yellow
+            AllChecked = Green
+            Aviso = Gray
+            Bloqueado = Gray
+            Cancelar = Gray
+            Changed = Red
+            Consulta = Green
+            CrossGreenOnRed = Gray
+            DadosEditados = Red
+            DadosInvalidos = Gray
+            DadosValidos = Green
+            Danger = Red
+            DataAltera = Red
+            DataInclu = Green
+            [Del] = Red
+            Desligado = Red
+            Disable = Gray
+            [Down] = Red
+            Erro = Red
+            [ERROR] = Red
+            Existente = Green
+            ExitoOk = Red
+            Failed = Red
+            Flag0 = Green
+            Flag1 = Red
+            flBlock = Gray
+            flError = Red
+            flOK = Green
+            Inexistente = Red
+            Ligado = Green
+            Limpo = Red
+            Locked = Green
+            Neg = Red
+            New_ = Gray
+            [Off] = Gray
+            ok = Green
+            Old = Green
+            [PARTIAL] = Gray
+            Passed = Green
+            Pos = Green
+            Processando = Gray
+            Refused = Red
+            Regular = Green
+            Success = Green
+            [Up] = Green
+            Vazio = Green
+            Void = Gray
             ' Names 004's record screens use (group 8): saved/found green; changed, not saved or
             ' failed red; new, empty or read-only gray; data missing or not coherent yellow.
-            Ok = Green
             Registrado = Green
             Registered = Green
             Committed = Green
@@ -87,13 +137,10 @@ Namespace Visual
             NaoGravado = Red
             NaoAtualizado = Red
             Err = Red
-            Erro = Red
-            [Error] = Red
             FlagRed = Red
             Status_UnableToUpdate = Red
             [Nothing] = Gray
             Neutro = Gray
-            Vazio = Gray
             EditClear = Gray
             [Readonly] = Gray
             LGray = Gray
@@ -101,7 +148,6 @@ Namespace Visual
             Inicializado = Gray
             Incluindo = Gray
             Apagado = Gray
-            Inexistente = Gray
             MissingData = Yellow
             Malformated = Yellow
             Status_NotCoherent = Yellow
