@@ -227,32 +227,16 @@ Partial Friend NotInheritable Class AppHost
             Throw New NotSupportedException("AppHost.AppSession.GetPlanDialog: no form of the sources is known under this name (RecordEditForm3 (GetRateBox, GetLateChargesCheck, GetPlan, IsAccepted))")
         End Function
 
-        Public Function vkv() As Object
-            Throw New NotSupportedException("AppHost.AppSession.vkv: no form of the sources is known under this name (DocumentEntryForm)")
-        End Function
-
         Public Function vlf() As Object
             Throw New NotSupportedException("AppHost.AppSession.vlf: no form of the sources is known under this name (DocumentEntryForm)")
-        End Function
-
-        Public Function vlm() As Object
-            Throw New NotSupportedException("AppHost.AppSession.vlm: no form of the sources is known under this name (DocumentEntryForm)")
         End Function
 
         Public Function vlx() As Object
             Throw New NotSupportedException("AppHost.AppSession.vlx: no form of the sources is known under this name (TimeEntryForm)")
         End Function
 
-        Public Function vna() As Object
-            Throw New NotSupportedException("AppHost.AppSession.vna: no form of the sources is known under this name (TimeEntryForm)")
-        End Function
-
         Public Function vne() As Object
             Throw New NotSupportedException("AppHost.AppSession.vne: no form of the sources is known under this name (RecordEditorForm5)")
-        End Function
-
-        Public Function vnm() As Object
-            Throw New NotSupportedException("AppHost.AppSession.vnm: no form of the sources is known under this name (DocumentEntryForm, TimeEntryForm)")
         End Function
 
         Public Function vnp() As Object

@@ -28,27 +28,9 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        Public ReadOnly Property RecordEditor As RecordEditor
-            Get
-                Return My.Forms.RecordEditor
-            End Get
-        End Property
-
         Public ReadOnly Property RecordEntryForm2 As RecordEntryForm2
             Get
                 Return My.Forms.RecordEntryForm2
-            End Get
-        End Property
-
-        Public ReadOnly Property RecordForm As RecordForm
-            Get
-                Return My.Forms.RecordForm
-            End Get
-        End Property
-
-        Public ReadOnly Property RecordForm11 As RecordForm11
-            Get
-                Return My.Forms.RecordForm11
             End Get
         End Property
 
@@ -117,12 +99,6 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.MainForm
         End Function
 
-        Public ReadOnly Property PrintPreview As PrintPreviewForm
-            Get
-                Return My.Forms.PrintPreviewForm
-            End Get
-        End Property
-
         ''' <summary>ConsultaForm's record form: callers cast it to RecordForm14 and fill its shortCodeInput.</summary>
         Public Function vnu() As RecordForm14
             Return My.Forms.RecordForm14
@@ -160,10 +136,6 @@ Partial Friend NotInheritable Class AppHost
 
         Public Function vlq() As EntryEditForm
             Return My.Forms.EntryEditForm
-        End Function
-
-        Public Function vmz() As ProductForm
-            Return My.Forms.ProductForm
         End Function
 
         Public Function vng() As RegistryForm

@@ -4,35 +4,6 @@
 ' only fail (NotSupportedException): they stand for code that is not in the build yet. Classes
 ' marked 'no class in the sources' are named by the dispatcher but exist in no group.
 
-' --- CalendarReportForm (group 6)
-Partial Public Class CalendarReportForm
-    Inherits System.Windows.Forms.Form
-    Public Function ListViewRadio(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CalendarReportForm.ListViewRadio: group 6 not in the build yet")
-    End Function
-    Public Function OnSearchClick(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CalendarReportForm.OnSearchClick: group 6 not in the build yet")
-    End Function
-End Class
-
-' --- CarReportForm (group 6)
-Partial Public Class CarReportForm
-    Inherits System.Windows.Forms.Form
-    Public Property PeriodComboBox As Object
-        Get
-            Throw New NotSupportedException("CarReportForm.PeriodComboBox: group 6 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("CarReportForm.PeriodComboBox: group 6 not in the build yet")
-        End Set
-    End Property
-End Class
-
-' --- DataQueryForm (group 6)
-Partial Public Class DataQueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- DriverListForm (no class in the sources)
 Partial Public Class DriverListForm
     Inherits System.Windows.Forms.Form
@@ -56,19 +27,12 @@ Partial Public Class DriverListForm
     End Function
 End Class
 
-' --- ExportForm (group 6)
-Partial Public Class ExportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ExportReportForm (group 6)
-Partial Public Class ExportReportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- FichaEditForm (no class in the sources)
 Partial Public Class FichaEditForm
     Inherits System.Windows.Forms.Form
+    Public Function FichaCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("FichaEditForm.FichaCode: no class not in the build yet")
+    End Function
 End Class
 
 ' --- ListViewerForm (no class in the sources)
@@ -79,162 +43,6 @@ Partial Public Class ListViewerForm
     End Function
     Public Function hnw(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ListViewerForm.hnw: no class in the sources not in the build yet")
-    End Function
-End Class
-
-' --- PageQueryForm (group 6)
-Partial Public Class PageQueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- PrintPreviewForm (group 6)
-Partial Public Class PrintPreviewForm
-    Inherits System.Windows.Forms.Form
-    Public Function AddPage(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.AddPage: group 6 not in the build yet")
-    End Function
-    Public Function ClearPages(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.ClearPages: group 6 not in the build yet")
-    End Function
-    Public Function ConfigureSource(ByRef pTitulo As String, ByRef pSQL As String, ByRef pCampos As String(), ByRef pCampoGrupo As String,
-                                    ByRef pintTamanhoFonte As Integer, ByRef pblnNegrito As Boolean, ByRef pblnItalico As Boolean,
-                                    ByRef pblnSublinhado As Boolean, ByRef pshtGrade As Short, ByRef pintLargura As Integer,
-                                    ByVal Page_Print_Break As System.EventHandler(Of System.EventArgs),
-                                    ByVal tipoSaida As String, ByVal lineSpacing As String) As Boolean
-        Throw New NotSupportedException("PrintPreviewForm.ConfigureSource: group 6 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.Initialize: group 6 not in the build yet")
-    End Function
-    Public Function UpdateNavigation(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm.UpdateNavigation: group 6 not in the build yet")
-    End Function
-    Public Function _pageCount(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("PrintPreviewForm._pageCount: group 6 not in the build yet")
-    End Function
-    Public Property CopyCount As Object
-        Get
-            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("PrintPreviewForm.CopyCount: group 6 not in the build yet")
-        End Set
-    End Property
-End Class
-
-' --- PrintQueryForm (group 6)
-Partial Public Class PrintQueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- PrintQueryForm2 (group 6)
-Partial Public Class PrintQueryForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- PrinterSettingsForm (group 6)
-Partial Public Class PrinterSettingsForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm (group 6)
-Partial Public Class QueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm10 (group 6)
-Partial Public Class QueryForm10
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm11 (group 6)
-Partial Public Class QueryForm11
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm12 (group 6)
-Partial Public Class QueryForm12
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm13 (group 6)
-Partial Public Class QueryForm13
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm14 (group 6)
-Partial Public Class QueryForm14
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm15 (group 6)
-Partial Public Class QueryForm15
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm16 (group 6)
-Partial Public Class QueryForm16
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm17 (group 6)
-Partial Public Class QueryForm17
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm18 (group 6)
-Partial Public Class QueryForm18
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm19 (group 6)
-Partial Public Class QueryForm19
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm2 (group 6)
-Partial Public Class QueryForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm20 (group 6)
-Partial Public Class QueryForm20
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm21 (group 6)
-Partial Public Class QueryForm21
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm22 (group 6)
-Partial Public Class QueryForm22
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm23 (group 6)
-Partial Public Class QueryForm23
-    Inherits System.Windows.Forms.Form
-    Public Function GetCustomerBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetCustomerBox: group 6 not in the build yet")
-    End Function
-    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetEndDatePicker: group 6 not in the build yet")
-    End Function
-    Public Function GetGroupCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetGroupCombo: group 6 not in the build yet")
-    End Function
-    Public Function GetPeriodCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetPeriodCombo: group 6 not in the build yet")
-    End Function
-    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetStartDatePicker: group 6 not in the build yet")
-    End Function
-    Public Function GetTypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.GetTypeCombo: group 6 not in the build yet")
-    End Function
-    Public Function RunSelectedReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("QueryForm23.RunSelectedReport: group 6 not in the build yet")
     End Function
 End Class
 
@@ -250,61 +58,6 @@ End Class
 
 ' --- QueryForm26 (no class in the sources)
 Partial Public Class QueryForm26
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm3 (group 6)
-Partial Public Class QueryForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm4 (group 6)
-Partial Public Class QueryForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm5 (group 6)
-Partial Public Class QueryForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm6 (group 6)
-Partial Public Class QueryForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm7 (group 6)
-Partial Public Class QueryForm7
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryForm9 (group 6)
-Partial Public Class QueryForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryListForm (group 6)
-Partial Public Class QueryListForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryListForm2 (group 6)
-Partial Public Class QueryListForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryListForm3 (group 6)
-Partial Public Class QueryListForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryPreviewForm (group 6)
-Partial Public Class QueryPreviewForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- QueryPrintForm (group 6)
-Partial Public Class QueryPrintForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -363,10 +116,10 @@ Partial Public Class RecordEditForm2
             Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
         End Set
     End Property
-Public Function GetNewButton(ParamArray args() As Object) As Object
+    Public Function GetNewButton(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm2.GetNewButton: group 7 not in the build yet")
     End Function
-Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
+    Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm2.ItemCodeTextBox: group 7 not in the build yet")
     End Function
 End Class
@@ -391,14 +144,46 @@ Partial Public Class RecordEditForm3
     Public Function ReferenceBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.ReferenceBox: left out of the build (group 7)")
     End Function
-Public Function QuantityBox(ParamArray args() As Object) As Object
+    Public Function QuantityBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.QuantityBox: group 7 not in the build yet")
     End Function
-Public Function SetLoading(ParamArray args() As Object) As Object
+    Public Function SetLoading(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.SetLoading: group 7 not in the build yet")
     End Function
-Public Function GetQuantityBox(ParamArray args() As Object) As Object
+    Public Function GetQuantityBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.GetQuantityBox: group 7 not in the build yet")
+    End Function
+    Public Function AddGridRow(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.AddGridRow: group 7 not in the build yet")
+    End Function
+    Public Function GetRecordGrid(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetRecordGrid: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.Initialize: group 7 not in the build yet")
+    End Function
+    Public Property IsPreviewOn As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function SaveItem(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SaveItem: group 7 not in the build yet")
+    End Function
+    Public Function SaveRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SaveRecord: group 7 not in the build yet")
+    End Function
+    Public Function TableNameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.TableNameBox: group 7 not in the build yet")
+    End Function
+    Public Function __nab73f14bbae8a94564ed70ab(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.__nab73f14bbae8a94564ed70ab: group 7 not in the build yet")
+    End Function
+    Public Function __ncec3870dee350148b12dbf69(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.__ncec3870dee350148b12dbf69: group 7 not in the build yet")
     End Function
     Public Function AddNewRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.AddNewRecord: group 7 not in the build yet")
@@ -474,9 +259,6 @@ Public Function GetQuantityBox(ParamArray args() As Object) As Object
     Public Function HasPendingItems(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.HasPendingItems: group 7 not in the build yet")
     End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.Initialize: group 7 not in the build yet")
-    End Function
     Public Property IsConfirmed As Object
         Get
             Throw New NotSupportedException("RecordEditForm3.IsConfirmed: group 7 not in the build yet")
@@ -493,20 +275,6 @@ Public Function GetQuantityBox(ParamArray args() As Object) As Object
             Throw New NotSupportedException("RecordEditForm3.IsLocked: group 7 not in the build yet")
         End Set
     End Property
-    Public Property IsPreviewOn As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function SaveItem(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.SaveItem: group 7 not in the build yet")
-    End Function
-    Public Function SaveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.SaveRecord: group 7 not in the build yet")
-    End Function
     Public Function SetPaused(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.SetPaused: group 7 not in the build yet")
     End Function
@@ -521,7 +289,7 @@ Partial Public Class RecordEditForm4
     Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm4.LoadRecord: left out of the build (group 7)")
     End Function
-Public Function CodeBox(ParamArray args() As Object) As Object
+    Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm4.CodeBox: group 7 not in the build yet")
     End Function
     Public Property CodeTextBox As Object
@@ -584,20 +352,44 @@ Partial Public Class RecordEditorForm5
     Public Function CustomerCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: left out of the build (group 7)")
     End Function
-Public Function SearchCodeBox(ParamArray args() As Object) As Object
+    Public Function SearchCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.SearchCodeBox: group 7 not in the build yet")
     End Function
-Public Function TelefoneProdutor(ParamArray args() As Object) As Object
+    Public Function TelefoneProdutor(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
     End Function
-Public Function GetNewButton(ParamArray args() As Object) As Object
+    Public Function GetNewButton(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.GetNewButton: group 7 not in the build yet")
     End Function
-Public Function MainTabControl(ParamArray args() As Object) As Object
+    Public Function MainTabControl(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
     End Function
-Public Function ReferenceTextBox(ParamArray args() As Object) As Object
+    Public Function ReferenceTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.ReferenceTextBox: group 7 not in the build yet")
+    End Function
+    Public Function CustomerBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.CustomerBox: group 7 not in the build yet")
+    End Function
+    Public Function IdTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.IdTextBox: group 7 not in the build yet")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.Initialize: group 7 not in the build yet")
+    End Function
+    Public Function PartnerCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.PartnerCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function RecordCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.RecordCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function __ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
+    End Function
+    Public Function txtCodEmpresa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.txtCodEmpresa: group 7 not in the build yet")
+    End Function
+    Public Function txtCodigo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.txtCodigo: group 7 not in the build yet")
     End Function
     Public Function Code(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.Code: group 7 not in the build yet")
@@ -621,14 +413,6 @@ Public Function ReferenceTextBox(ParamArray args() As Object) As Object
     Public Function RecordCode(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.RecordCode: group 7 not in the build yet")
     End Function
-    Public Property RecordCodeBox As Object
-        Get
-            Throw New NotSupportedException("RecordEditorForm5.RecordCodeBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditorForm5.RecordCodeBox: group 7 not in the build yet")
-        End Set
-    End Property
     Public Property TextBoxCode As Object
         Get
             Throw New NotSupportedException("RecordEditorForm5.TextBoxCode: group 7 not in the build yet")
@@ -644,6 +428,7 @@ Public Function ReferenceTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.txtContratoFin: group 7 not in the build yet")
     End Function
 End Class
+
 ' --- RecordForm16 (no class in the sources)
 Partial Public Class RecordForm16
     Inherits System.Windows.Forms.Form
@@ -661,47 +446,6 @@ Partial Public Class ReportEngine
     Public Function LoadLabelsFromDatabase(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportEngine.LoadLabelsFromDatabase: group 5 not in the build yet")
     End Function
-End Class
-
-' --- ReportFilterForm (group 6)
-Partial Public Class ReportFilterForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm2 (group 6)
-Partial Public Class ReportFilterForm2
-    Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFilterForm2.Initialize: group 6 not in the build yet")
-    End Function
-    Public Function TypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFilterForm2.TypeCombo: group 6 not in the build yet")
-    End Function
-End Class
-
-' --- ReportFilterForm3 (group 6)
-Partial Public Class ReportFilterForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm4 (group 6)
-Partial Public Class ReportFilterForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm5 (group 6)
-Partial Public Class ReportFilterForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm6 (group 6)
-Partial Public Class ReportFilterForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportFilterForm7 (group 6)
-Partial Public Class ReportFilterForm7
-    Inherits System.Windows.Forms.Form
 End Class
 
 ' --- ReportForm (group 5)
@@ -846,70 +590,6 @@ Partial Public Class ReportGridForm2
     End Function
 End Class
 
-' --- ReportQueryForm (group 6)
-Partial Public Class ReportQueryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportQueryForm2 (group 6)
-Partial Public Class ReportQueryForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportQueryForm3 (group 6)
-Partial Public Class ReportQueryForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportQueryForm4 (group 6)
-Partial Public Class ReportQueryForm4
-    Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportQueryForm4.Initialize: group 6 not in the build yet")
-    End Function
-    Public Function RefreshQuery(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportQueryForm4.RefreshQuery: group 6 not in the build yet")
-    End Function
-    Public Function ReportTypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportQueryForm4.ReportTypeCombo: group 6 not in the build yet")
-    End Function
-End Class
-
-' --- ReportQueryForm5 (group 6)
-Partial Public Class ReportQueryForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm (group 6)
-Partial Public Class ReportSearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm2 (group 6)
-Partial Public Class ReportSearchForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm3 (group 6)
-Partial Public Class ReportSearchForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm5 (group 6)
-Partial Public Class ReportSearchForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportSearchForm6 (group 6)
-Partial Public Class ReportSearchForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SearchReportForm (group 6)
-Partial Public Class SearchReportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportHelper (group 5)
 Partial Friend Module ReportHelper
     Public Function BuildPaddedQuantityText(ParamArray args() As Object) As Object
@@ -1002,6 +682,60 @@ Partial Friend Module ReportHelper
     Public Function BuildFooterDelimiter(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.BuildFooterDelimiter: group 5 not in the build yet")
     End Function
+    Public Function CalculateAvailableLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.CalculateAvailableLines: group 5 not in the build yet")
+    End Function
+    Public Function DefaultPrecision(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.DefaultPrecision: group 5 not in the build yet")
+    End Function
+    Public Function ExportRecordsetExcel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.ExportRecordsetExcel: group 5 not in the build yet")
+    End Function
+    Public Function ExportRecordsetPdf(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.ExportRecordsetPdf: group 5 not in the build yet")
+    End Function
+    Public Function GetLineWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.GetLineWidth: group 5 not in the build yet")
+    End Function
+    Public Function IsCondensedMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsCondensedMode: group 5 not in the build yet")
+    End Function
+    Public Function IsTextPrintEnabled(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsTextPrintEnabled: group 5 not in the build yet")
+    End Function
+    Public Function IsTextPrinterSelected(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.IsTextPrinterSelected: group 5 not in the build yet")
+    End Function
+    Public Function PrintRecordsetAsHtml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.PrintRecordsetAsHtml: group 5 not in the build yet")
+    End Function
+    Public Function PrintRecordsetAsText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.PrintRecordsetAsText: group 5 not in the build yet")
+    End Function
+    Public Function SaveCompactPrint(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveCompactPrint: group 5 not in the build yet")
+    End Function
+    Public Function SaveCondensedMode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveCondensedMode: group 5 not in the build yet")
+    End Function
+    Public Function SaveLeftMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveLeftMargin: group 5 not in the build yet")
+    End Function
+    Public Function SaveLineWidth(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveLineWidth: group 5 not in the build yet")
+    End Function
+    Public Function SavePageLines(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SavePageLines: group 5 not in the build yet")
+    End Function
+    Public Function SavePrinterModel(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SavePrinterModel: group 5 not in the build yet")
+    End Function
+    Public Function SaveRightMargin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveRightMargin: group 5 not in the build yet")
+    End Function
+    Public Function SaveTextPrintDefault(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportHelper.SaveTextPrintDefault: group 5 not in the build yet")
+    End Function
     Public Function SendReportByEmail(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportHelper.SendReportByEmail: group 5 not in the build yet")
     End Function
@@ -1068,7 +802,6 @@ Partial Public NotInheritable Class ReportBuilder2
         Throw New NotSupportedException("ReportBuilder2.BuildReportHtml: group 5 not in the build yet")
     End Function
 End Class
-
 
 ' --- ReportData (group 5)
 Partial Public Structure ReportData
@@ -1217,6 +950,7 @@ Partial Public Class CteEventClient
         Throw New NotSupportedException("CteEventClient.SendCteEvent: left out of the build (group 2)")
     End Function
 End Class
+
 ' --- AccessKeyBuilder (group 2)
 Partial Public NotInheritable Class AccessKeyBuilder
     Inherits DataAccessBase
@@ -1387,6 +1121,12 @@ Public NotInheritable Class ReportFileWriter2
     Public Function IsValidFile(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
     End Function
+    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5 not in the build yet")
+    End Function
+    Public Function PrintDocuments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
+    End Function
 End Class
 
 ' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
@@ -1476,9 +1216,10 @@ Partial Public Class DayCalendar
         Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
     End Function
     Public Function PrintRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DayCalendar.PrintRecord: no class in the sources; named by groups 4 not in the build yet")
+        Throw New NotSupportedException("DayCalendar.PrintRecord: no class in the sources")
     End Function
 End Class
+
 ' --- ListaConsulta (no class in the sources)
 Partial Public Class ListaConsulta
     Inherits System.Windows.Forms.Form
@@ -1512,6 +1253,134 @@ Partial Public Class DailySummaryForm
     End Property
     Public Function LoadReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DailySummaryForm.LoadReport: no class in the sources")
+    End Function
+End Class
+
+' --- ItemDetailForm (no class in the sources; ReportSearchForm uses it)
+Partial Public Class ItemDetailForm
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemDetailForm.Initialize: no class not in the build yet")
+    End Function
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemDetailForm.CodeBox: no class not in the build yet")
+    End Function
+    Public Function NumberBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemDetailForm.NumberBox: no class not in the build yet")
+    End Function
+    Public Function LoadData(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ItemDetailForm.LoadData: no class not in the build yet")
+    End Function
+End Class
+
+' --- ReportExporter (group 5)
+Public Class ReportExporter
+    Public Sub AddProgressChanged(ByVal handler As Action(Of Integer, String))
+        Throw New NotSupportedException("ReportExporter.AddProgressChanged: group 5 not in the build yet")
+    End Sub
+    Public Sub AddMessage(ByVal handler As Action(Of String))
+        Throw New NotSupportedException("ReportExporter.AddMessage: group 5 not in the build yet")
+    End Sub
+    Public Sub AddCompleted(ByVal handler As Action)
+        Throw New NotSupportedException("ReportExporter.AddCompleted: group 5 not in the build yet")
+    End Sub
+    Public Sub AddCountChanged(ByVal handler As Action(Of Integer))
+        Throw New NotSupportedException("ReportExporter.AddCountChanged: group 5 not in the build yet")
+    End Sub
+    Public Sub AddStarted(ByVal handler As Action)
+        Throw New NotSupportedException("ReportExporter.AddStarted: group 5 not in the build yet")
+    End Sub
+    Public Sub AddStopped(ByVal handler As Action)
+        Throw New NotSupportedException("ReportExporter.AddStopped: group 5 not in the build yet")
+    End Sub
+    Public Function ExportCsv(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportCsv: group 5 not in the build yet")
+    End Function
+    Public Function ExportWorkbook(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportWorkbook: group 5 not in the build yet")
+    End Function
+    Public Function ExportTextFile(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportTextFile: group 5 not in the build yet")
+    End Function
+    Public Function ExportXml(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportXml: group 5 not in the build yet")
+    End Function
+    Public Function ExportDocument(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportExporter.ExportDocument: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- FiscalTextExporter (group 2; left out of the build by group 2)
+Public Class FiscalTextExporter
+    ' The layouts ReportFilterForm6 names (the file's own enum names lfLayout40/50/60).
+    Public Enum ExportLayout
+        Standard = 0
+        Grouped = 1
+        Detailed = 2
+    End Enum
+End Class
+
+' --- Names that group 6's screens call on group 7's forms and that those forms declare under no name known yet (both groups are in; the join is open)
+Partial Public Class CustomerForm2
+    Public Function CustomerCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CustomerCodeBox: not joined to a control of the form yet")
+    End Function
+    Public Function CustomerCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.CustomerCodeTextBox: not joined to a control of the form yet")
+    End Function
+    Public Function IdTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.IdTextBox: not joined to a control of the form yet")
+    End Function
+    Public Function NameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("CustomerForm2.NameBox: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class RecordEditForm14
+    Public Function CodeText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm14.CodeText: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class RecordEditForm7
+    Public Function RegistroATUAL(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.RegistroATUAL: not joined to a control of the form yet")
+    End Function
+    Public Function __n7038e54ee5d47378e49faac5(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm7.__n7038e54ee5d47378e49faac5: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class RecordEditForm8
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.CodeBox: not joined to a control of the form yet")
+    End Function
+    Public Function __n1468e43124befd82f1a15d69(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm8.__n1468e43124befd82f1a15d69: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class RecordEditorForm
+    Public Function GetCodigoTipoBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm.GetCodigoTipoBox: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class RecordEditorForm3
+    Public Function SupplierCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm3.SupplierCodeTextBox: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class RecordEditorForm7
+    Public Function txtPermutaID(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm7.txtPermutaID: not joined to a control of the form yet")
+    End Function
+End Class
+
+Partial Public Class TimeEntryForm
+    Public Function ReferenceCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("TimeEntryForm.ReferenceCodeBox: not joined to a control of the form yet")
     End Function
 End Class
 
@@ -1612,6 +1481,18 @@ Partial Public Class RecordForm6
     Public Function VerificaBase(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.VerificaBase: left out of the build (group 8)")
     End Function
+    Public Function GetExpiryDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetExpiryDatePicker: left out of the build (group 8)")
+    End Function
+    Public Function GetLockButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetLockButton: left out of the build (group 8)")
+    End Function
+    Public Function __nea2edfd006e24fca43b50fd0(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.__nea2edfd006e24fca43b50fd0: left out of the build (group 8)")
+    End Function
+    Public Function fzy(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.fzy: left out of the build (group 8)")
+    End Function
     Public Function AddNewRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.AddNewRecord: group 8 not in the build yet")
     End Function
@@ -1623,9 +1504,6 @@ Partial Public Class RecordForm6
     End Function
     Public Function GetHistoryGrid(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.GetHistoryGrid: group 8 not in the build yet")
-    End Function
-    Public Function GetLockButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetLockButton: group 8 not in the build yet")
     End Function
     Public Function SetPaused(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm6.SetPaused: group 8 not in the build yet")
@@ -1649,6 +1527,12 @@ End Class
 ' --- ImportForm (group 8, left out)
 Partial Public Class ImportForm
     Inherits System.Windows.Forms.Form
+    Public Function FilterBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ImportForm.FilterBox: left out of the build (group 8)")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ImportForm.LoadRecord: left out of the build (group 8)")
+    End Function
 End Class
 
 ' --- RecordForm8 (group 8, left out)
@@ -1701,21 +1585,14 @@ Partial Public Class SearchResultsForm
     Inherits System.Windows.Forms.Form
 End Class
 
+' --- RecordSearchForm2 (group 8, left out)
+Partial Public Class RecordSearchForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
 ' --- SettingsForm (group 1: SettingsForm.2-.6 are left out of the build)
 Partial Public NotInheritable Class SettingsForm
     Public Shared Function GetDisplayText(ParamArray args() As Object) As Object
         Throw New NotSupportedException("SettingsForm.GetDisplayText: group 1 left it out of the build")
     End Function
-End Class
-
-' --- DateQueryForm (group 6)
-Partial Public Class DateQueryForm
-    Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DateQueryForm.Initialize: group 6 not in the build yet")
-    End Function
-End Class
-' --- RecordSearchForm2 (group 8, left out)
-Partial Public Class RecordSearchForm2
-    Inherits System.Windows.Forms.Form
 End Class

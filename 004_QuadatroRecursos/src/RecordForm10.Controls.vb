@@ -19,4 +19,22 @@ Partial Public NotInheritable Class RecordForm10
         Return codconta
     End Function
 
+    ' ReportFilterForm5 (group 6) fills four boxes: process code, first instalment, series, process
+    ' number. Guess: RecordForm10's own lookup order {codativo, codigo, vcodconta, -, codconta}.
+    Public Function ProcessCodeBox() As NORRARA.Visual.TextBox
+        Return codativo
+    End Function
+
+    Public Function InitialPartnerBox() As NORRARA.Visual.TextBox
+        Return codigo
+    End Function
+
+    Public Function SeriesBox() As NORRARA.Visual.TextBox
+        Return vcodconta
+    End Function
+
+    Public Function SeriesNameBox() As NORRARA.Visual.TextBox
+        Return codconta
+    End Function
+
 End Class

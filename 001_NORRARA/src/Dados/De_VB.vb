@@ -172,6 +172,11 @@ Namespace Dados
         enuInclusao = EhInclusao
         enuEdicao = EhAlteracao
         enuExclusao = EhExclusao
+        ' Names 004 uses (group 6, PrintPreviewForm's page buttons).
+        PrimeiroRegistro = Primeiro
+        AnteriorRegistro = Anterior
+        ProximoRegistro = Proximo
+        UltimoRegistro = Ultimo
         ' Names 004's record screens use (group 8): navigation, and the movement kinds
         ' RecordMaintenanceForm3 registers (new values after the four moves).
         TipoPrimeiro = Primeiro
@@ -285,21 +290,41 @@ Namespace Visual
         ' Names 004 uses (group 7): quick / dot-matrix printing is the text mode, graphic printing the HTML one.
         Rapida = Texto
         ImpMatricial = Texto
+        ' Names 004's report screens use (group 6). PrintOptionsDialog answers Padrao (standard
+        ' print), Visualizacao (preview), Duplex, Raw or Nenhum (cancelled); the screens compare the
+        ' answer with Texto/HTML under these names: the printer copy is text, the preview is HTML.
+        Duplex
+        Raw
+        ' Print modes 004 names (group 7) that match none above: values of their own.
+        ImpTela
+        ImpNewPage
+        ImpMV
+        ComCusto
+        SemCusto
+        Padrao = Texto
+        Text = Texto
+        Impressora = Texto
+        vImpressora = Texto
+        Normal = Texto
+        Visualizacao = HTML
+        Assinaturas = HTML
+        Relatorio = HTML
+        Excel = XLS
+        Cancelada = Nenhum
+        Cancelar = Nenhum
+        mCancelar = Nenhum
+        ImprimirCancelar = Nenhum
+        Abortar = Nenhum
+        Fechado = Nenhum
+        Null = Nenhum
+        nulo = Nenhum
+        mipNada = Nenhum
+        Todos = Nenhum
         ' Print modes 004 names (group 7) that match none above: values of their own, for the report helpers (004 group 5) to tell apart.
-        Impressora = 9
-        Visualizacao = 10
-        ImpTela = 12
-        ImpNewPage = 13
-        ImpMV = 14
-        ComCusto = 15
-        SemCusto = 16
-        Normal = 17
         ' Names 004's record/consulta screens use (group 8): a cancelled choice (Nenhum), the page
         ' orientations, and the graphic (HTML) or text output. NaTela/NaImpressora/Imprimir: the
         ' screen is the HTML preview, the printer and "print" the text output (guess from the names).
         Cancel = Nenhum
-        Cancelar = Nenhum
-        Cancelada = Nenhum
         Concelado = Nenhum
         ModoCancelado = Nenhum
         ModoIndefinido = Nenhum
@@ -326,19 +351,76 @@ Namespace Visual
         Pendente = Desatualizada
         Consultado = Pronta
         Atualizada = Pronta
+        ' Names 004's query screens use (group 6): each screen sets its own first name on load
+        ' (the value 1 where others write CType(1, ...)) and, after a grid query while it still
+        ' holds that, its second name (the value 2). The names a screen sets when a report type
+        ' changes the style are the third state.
+        AconsultarOuFiltrar = Desatualizada
+        ConsultaNaoOk = Desatualizada
+        EventosIniciais = Desatualizada
+        ExecutaEVisualiza = Desatualizada
+        Fechada = Desatualizada
+        Inicio = Desatualizada
+        Insatisfatoria = Desatualizada
+        Limpar = Desatualizada
+        ModeloModificado = Desatualizada
+        NaoExecutada = Desatualizada
+        NaoExecutou = Desatualizada
+        NaoPesquisado = Desatualizada
+        NaoProcessada = Desatualizada
+        NaoRealizada = Desatualizada
+        Nenhuma = Desatualizada
+        Normal = Desatualizada
+        NovaConsulta = Desatualizada
+        OK = Desatualizada
+        PorValidade = Desatualizada
+        Processada = Desatualizada
+        ST_CONSULTANAOOK = Desatualizada
+        SemConsulta = Desatualizada
+        SemValor = Desatualizada
+        aSituacaoAlterada = Desatualizada
+        elOK = Desatualizada
+        protStropped = Desatualizada
+        scNaoExecutada = Desatualizada
+        ÚltimaDescarreg = Desatualizada
+        AoSair = Pronta
+        ClienteExistente = Pronta
+        Concluiu = Pronta
+        ConsultadoSemDados = Pronta
+        Consultar = Pronta
+        Depois = Pronta
+        Executada = Pronta
+        ExecutadaComSucesso = Pronta
+        Executado = Pronta
+        ExecutarPesquisa = Pronta
+        Gerada = Pronta
+        LiberadaI = Pronta
+        LimparEParametrizar = Pronta
+        Nova = Pronta
+        PodeImprimir = Pronta
+        Realizada = Pronta
+        ST_NAOCONSULTADA = Pronta
+        Satisfatoria = Pronta
+        SoExecuta = Pronta
+        aPrimeiraConsulta = Pronta
+        nenhum = Pronta
+        protostropped = Pronta
+        scExecutada = Pronta
+        scOK = Pronta
+        ConsultaOk = Pronta
+        protFinanceiro = Processando
+        OutrasConsultas = Processando
+        NaoInformado = Processando
+        NaoDisponivel = Processando
         ' Names 004's consulta screens use (group 8). Each screen has its own pair: the state it
         ' sets while the criteria are new or changed (here Desatualizada) and the state after the
         ' query ran (Pronta); the screens only compare with the first of their pair.
-        Nenhuma = NaoTem
         scInicial = Desatualizada
-        scOK = Pronta
         NaoEfetuada = Desatualizada
         Efetuada = Pronta
-        Realizada = Pronta
         Inicializada = Desatualizada
         Carregada = Pronta
         Reconsultar = Desatualizada
-        Ok = Pronta
         Aberta = Desatualizada
         Exibida = Pronta
         NaoSolicitada = Desatualizada
@@ -348,10 +430,8 @@ Namespace Visual
         Iniciada = Desatualizada
         Finalizada = Pronta
         Invalida = Desatualizada
-        Executada = Pronta
         EmProcesso = Desatualizada
         ConsultaProcessada = Desatualizada
-        SemConsulta = Pronta
         ComParametros = Desatualizada
         SemParametros = Pronta
         ListaNaoAtualizada = Desatualizada
@@ -496,8 +576,26 @@ Namespace Visual
         tdOrdens = Inteiros
         Tipo = Inteiros
         ' Kinds 004 names (group 7) that match none above: values of their own.
-        TipoFormula = 11
-        Nota = 12
+        TipoFormula = 17
+        Nota = 18
+        ' Names 004's report screens use (group 6).
+        Characters = Texto
+        dbText = Texto
+        tdPath = Texto
+        tdSubPath = Texto
+        FL_Inteiro = Inteiros
+        TextoNumero_Inteiro = Inteiros
+        tdNumero = Inteiros
+        tpNumerico = Inteiros
+        tpNumericoSemSeparacao = Inteiros
+        tpNumero0a9 = Inteiros
+        dbInteger = Inteiros
+        dNumero01050 = Inteiros
+        tpDecimal = Decimais
+        dbDouble = Decimais
+        Marcacao = Check
+        Associado_CodigoOuNome = NumerosLetras
+        Natureza_CodigoOuNome = NumerosLetras
         ' Names 004's record/consulta screens use (group 8).
         TextBox = Texto
         TextBoxAuto = Texto
@@ -549,9 +647,13 @@ Namespace Visual
         ' Names 004 uses (group 7).
         vazio = Nenhuma
         ' Outputs 004 names (group 7) that match none above: values of their own.
-        WordDoc = 5
-        Disp = 6
-        telaTotem = 7
+        WordDoc = 8
+        Disp = 9
+        telaTotem = 10
+        ' Names 004 uses (group 6): printing now or to the printer, on screen or preview, and
+        ' the reset after printing (the field's first value).
+        Imediato = Impressora
+        Nenhum = Tela
         ' Names 004's record screens use (group 8): straight to the printer, and the two output
         ' modes QuickSave switches between (the program's own video output, the legacy default).
         Direto = Impressora
@@ -563,6 +665,8 @@ Namespace Visual
         CalView_Compact = 0
         CalView_Reduced = 1
         CalView_Normal = 2
+        ' Name 004 uses (group 6, CalendarReportForm).
+        Normal = CalView_Normal
     End Enum
 End Namespace
 
@@ -575,6 +679,8 @@ Namespace Visual.Chart
         ChartBarsHorizontal
         ChartCombinedBars
         ChartCombinedBarsHorizontal
+        ' Name 004 uses (group 6, ReportFilterForm4).
+        Linha = ChartLines
     End Enum
 
 End Namespace
