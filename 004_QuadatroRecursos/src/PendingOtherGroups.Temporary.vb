@@ -1559,11 +1559,6 @@ Partial Public Class RecordForm8
     End Function
 End Class
 
-' --- ConsultaForm9 (group 8, left out)
-Partial Public Class ConsultaForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- RecordForm9 (group 8, left out)
 Partial Public Class RecordForm9
     Inherits System.Windows.Forms.Form

@@ -191,7 +191,7 @@ Public Class Group8Tests
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm5,
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm6,
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm7,
-            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm8,
+            Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm8, Function() Quadatro.Recursos.My.MyProject.Forms.ConsultaForm9,
             Function() Quadatro.Recursos.My.MyProject.Forms.ConsultationForm,
             Function() Quadatro.Recursos.My.MyProject.Forms.DataImportForm,
             Function() Quadatro.Recursos.My.MyProject.Forms.DocumentLinkForm, Function() Quadatro.Recursos.My.MyProject.Forms.DocumentMailForm, Function() Quadatro.Recursos.My.MyProject.Forms.DocumentSearchForm,
@@ -285,7 +285,7 @@ Public Class Group8Tests
     ''' </summary>
     <Fact>
     Public Sub Telas_AbremComoODespachoAsAbre()
-        Dim consultas As String() = {"ConsultaColecaoForm", "ConsultaForm", "ConsultaForm3", "ConsultaForm10", "ConsultaForm11", "ConsultaForm2", "ConsultaForm4", "ConsultaForm5", "ConsultaForm6", "ConsultaForm7", "ConsultaForm8", "ConsultationForm", "InquiryForm", "LookupForm", "LookupForm2", "LookupForm3", "LookupForm4", "LookupForm5", "PesquisaForm", "RecordSearchForm", "SearchDialog", "SearchForm", "SearchForm2", "SearchForm3", "SearchForm5"}
+        Dim consultas As String() = {"ConsultaColecaoForm", "ConsultaForm", "ConsultaForm3", "ConsultaForm10", "ConsultaForm11", "ConsultaForm2", "ConsultaForm4", "ConsultaForm5", "ConsultaForm6", "ConsultaForm7", "ConsultaForm8", "ConsultaForm9", "ConsultationForm", "InquiryForm", "LookupForm", "LookupForm2", "LookupForm3", "LookupForm4", "LookupForm5", "PesquisaForm", "RecordSearchForm", "SearchDialog", "SearchForm", "SearchForm2", "SearchForm3", "SearchForm5"}
         Dim sessao As String = AbrirSessao(UserRole.Mestre)
         Try
             Dim feitas As Integer = 0

@@ -54,6 +54,24 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property rndz() As String
+            Get
+                Return ResourceManager.GetString("rndz")
+            End Get
+        End Property
+
+        Friend ReadOnly Property FlxD_6E1EBFAFE84D9ED52B49() As String
+            Get
+                Return ResourceManager.GetString("FlxD_6E1EBFAFE84D9ED52B49")
+            End Get
+        End Property
+
+        Friend ReadOnly Property areas_juridicas() As String
+            Get
+                Return ResourceManager.GetString("areas_juridicas")
+            End Get
+        End Property
+
     End Module
 
 End Namespace
