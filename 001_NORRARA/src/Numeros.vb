@@ -2,7 +2,7 @@ Imports System.Text
 Imports System.Globalization
 
 <System.Security.SecuritySafeCritical>
-Public NotInheritable Class Numeros
+Partial Public NotInheritable Class Numeros
 
     Public Enum TiposNumerosValEx
         ValExNumero = 0
@@ -26,6 +26,8 @@ Public NotInheritable Class Numeros
         Duplo = ValExNumero
         ' Name 004 uses (group 7, RecordEditForm15): plain number parsing.
         CastForcado = ValExNumero
+        ' Name 004's report builders (group 5) use for a quantity: a plain number.
+        Quantidade = ValExNumero
         ' Names 004 uses (group 8): plain number (integer parsing, no sign).
         Inteiro = ValExNumero
         [Integer] = ValExNumero

@@ -149,13 +149,16 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        ''' <summary>The form that loads the labels of an invoice package (ReportEngine.LoadLabelsFromDatabase).</summary>
-        Public Property oExPacote As ReportEngine
+        ''' <summary>
+        ''' RecordPickerForm's invoice package (Initialize, InicializaFatura, LoadLabelsFromDatabase): no form of the
+        ''' sources has all three (ReportEngine lacks InicializaFatura), so it fails when used; setting it to
+        ''' Nothing (the caller releases it) has nothing to release.
+        ''' </summary>
+        Public Property oExPacote As Object
             Get
-                Return My.Forms.ReportEngine
+                Throw New NotSupportedException("AppHost.AppSession.oExPacote: no form of the sources is known under this name (Initialize, InicializaFatura, LoadLabelsFromDatabase)")
             End Get
-            Set(value As ReportEngine)
-                My.Forms.ReportEngine = value
+            Set(value As Object)
             End Set
         End Property
 

@@ -434,117 +434,8 @@ Partial Public Class RecordForm16
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- ReportEngine (group 5)
-Partial Public Class ReportEngine
-    Inherits System.Windows.Forms.Form
-    Public Function InicializaFatura(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportEngine.InicializaFatura: group 5 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportEngine.Initialize: group 5 not in the build yet")
-    End Function
-    Public Function LoadLabelsFromDatabase(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportEngine.LoadLabelsFromDatabase: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportForm (group 5)
-Partial Public Class ReportForm
-    Inherits System.Windows.Forms.Form
-    Public Function Prc_Carrega_Dados_Arquivo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.Prc_Carrega_Dados_Arquivo: group 5 not in the build yet")
-    End Function
-    Public Function cboOrdenado(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("ReportForm.cboOrdenado: group 5 not in the build yet")
-    End Function
-    Public Function cboPesquisar(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.cboPesquisar: group 5 not in the build yet")
-    End Function
-    Public Function txtPesquisa(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.txtPesquisa: group 5 not in the build yet")
-    End Function
-    Public Function ReportComboBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.ReportComboBox: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportForm2 (group 5)
-Partial Public Class ReportForm2
-    Inherits System.Windows.Forms.Form
-    Public Function CaseSensitiveCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.CaseSensitiveCheckBox: group 5 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.Initialize: group 5 not in the build yet")
-    End Function
-    Public Function RefreshView(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.RefreshView: group 5 not in the build yet")
-    End Function
-    Public Function ReportCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.ReportCombo: group 5 not in the build yet")
-    End Function
-    Public Function SortOrderCombo(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("ReportForm2.SortOrderCombo: group 5 not in the build yet")
-    End Function
-    Public Function StartDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.StartDatePicker: group 5 not in the build yet")
-    End Function
-    Public Function StatusCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.StatusCombo: group 5 not in the build yet")
-    End Function
-    Public Function dtpPeriodoFinal(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.dtpPeriodoFinal: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportForm3 (group 5)
-Partial Public Class ReportForm3
-    Inherits System.Windows.Forms.Form
-    Public Function GetCategoryComboBox(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("ReportForm3.GetCategoryComboBox: group 5 not in the build yet")
-    End Function
-    Public Function RefreshLayout(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.RefreshLayout: group 5 not in the build yet")
-    End Function
-    Public Function ResetFilters(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.ResetFilters: group 5 not in the build yet")
-    End Function
-    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportForm4 (group 5)
-Partial Public Class ReportForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ReportForm5 (no class in the sources)
 Partial Public Class ReportForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportForm6 (group 5)
-Partial Public Class ReportForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportForm7 (group 5)
-Partial Public Class ReportForm7
-    Inherits System.Windows.Forms.Form
-    Public Function GetReportTypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm7.GetReportTypeCombo: group 5 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm7.Initialize: group 5 not in the build yet")
-    End Function
-    Public Function RunReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm7.RunReport: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportForm8 (group 5)
-Partial Public Class ReportForm8
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -552,269 +443,6 @@ End Class
 Partial Public Class ReportForm9
     Inherits System.Windows.Forms.Form
 End Class
-
-' --- ReportGridForm (group 5)
-Partial Public Class ReportGridForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ReportGridForm2 (group 5)
-Partial Public Class ReportGridForm2
-    Inherits System.Windows.Forms.Form
-    Public Function RunSearch(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.RunSearch: group 5 not in the build yet")
-    End Function
-    Public Function GetTextBoxCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetTextBoxCode: group 5 not in the build yet")
-    End Function
-    Public Function GetShowDetailsCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetShowDetailsCheck: group 5 not in the build yet")
-    End Function
-    Public Function GetSelectAllCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetSelectAllCheckBox: group 5 not in the build yet")
-    End Function
-    Public Function GetReferenceDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetReferenceDatePicker: group 5 not in the build yet")
-    End Function
-    Public Function GetIncludeCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetIncludeCheckBox: group 5 not in the build yet")
-    End Function
-    Public Function GetExportCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetExportCheck: group 5 not in the build yet")
-    End Function
-    Public Function GetActiveOnlyCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetActiveOnlyCheck: group 5 not in the build yet")
-    End Function
-    Public Function GetActiveCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetActiveCheckBox: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportHelper (group 5)
-Partial Friend Module ReportHelper
-    Public Function BuildPaddedQuantityText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildPaddedQuantityText: group 5 not in the build yet")
-    End Function
-    Public Function BuildPaddedUnitText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildPaddedUnitText: group 5 not in the build yet")
-    End Function
-    Public Function FinishPrintOutput(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FinishPrintOutput: group 5 not in the build yet")
-    End Function
-    Public Function FormatUnitCell(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatUnitCell: group 5 not in the build yet")
-    End Function
-    Public Function HasTextPrinterInstalled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.HasTextPrinterInstalled: group 5 not in the build yet")
-    End Function
-    Public Function ShowPrintOptions(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.ShowPrintOptions: group 5 not in the build yet")
-    End Function
-    Public Function ShowPrintPreview(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.ShowPrintPreview: group 5 not in the build yet")
-    End Function
-    Public Function ShowPrinterSetup(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.ShowPrinterSetup: group 5 not in the build yet")
-    End Function
-    Public Function FormatTwoDecimals(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatTwoDecimals: group 5 not in the build yet")
-    End Function
-    Public Function FormatTwoDecimalsMasked(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatTwoDecimalsMasked: group 5 not in the build yet")
-    End Function
-    Public Function FormatFourDecimalsMasked(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatFourDecimalsMasked: group 5 not in the build yet")
-    End Function
-    Public Function FormatQuantityCell(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatQuantityCell: group 5 not in the build yet")
-    End Function
-    Public Function SelectPrintMode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SelectPrintMode: group 5 not in the build yet")
-    End Function
-    Public Function BuildDelimiterText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildDelimiterText: group 5 not in the build yet")
-    End Function
-    Public Function FormatFourDecimals(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.FormatFourDecimals: group 5 not in the build yet")
-    End Function
-    Public Function BuildReportHeader(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildReportHeader: group 5 not in the build yet")
-    End Function
-    Public Function LoadTextPrintDefault(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.LoadTextPrintDefault: group 5 not in the build yet")
-    End Function
-    Public Function GetUnitWidth(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetUnitWidth: group 5 not in the build yet")
-    End Function
-    Public Function BuildCustomerBlock(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildCustomerBlock: group 5 not in the build yet")
-    End Function
-    Public Function BuildAddressBlock(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildAddressBlock: group 5 not in the build yet")
-    End Function
-    Public Structure ReportHeader
-        Public Value As Object
-    End Structure
-    Public Function GetQuantityWidth(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetQuantityWidth: group 5 not in the build yet")
-    End Function
-    Public Function BuildRuleText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildRuleText: group 5 not in the build yet")
-    End Function
-    Public Function IsCompactPrint(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.IsCompactPrint: group 5 not in the build yet")
-    End Function
-    Public Function GetPageLines(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetPageLines: group 5 not in the build yet")
-    End Function
-    Public Function GetLeftMargin(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetLeftMargin: group 5 not in the build yet")
-    End Function
-    Public Function GetRightMargin(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetRightMargin: group 5 not in the build yet")
-    End Function
-    Public Function GetPrinterModel(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetPrinterModel: group 5 not in the build yet")
-    End Function
-    Public Function SelectTextPrinter(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SelectTextPrinter: group 5 not in the build yet")
-    End Function
-    Public Function BuildFooterDelimiter(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.BuildFooterDelimiter: group 5 not in the build yet")
-    End Function
-    Public Function CalculateAvailableLines(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.CalculateAvailableLines: group 5 not in the build yet")
-    End Function
-    Public Function DefaultPrecision(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.DefaultPrecision: group 5 not in the build yet")
-    End Function
-    Public Function ExportRecordsetExcel(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.ExportRecordsetExcel: group 5 not in the build yet")
-    End Function
-    Public Function ExportRecordsetPdf(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.ExportRecordsetPdf: group 5 not in the build yet")
-    End Function
-    Public Function GetLineWidth(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.GetLineWidth: group 5 not in the build yet")
-    End Function
-    Public Function IsCondensedMode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.IsCondensedMode: group 5 not in the build yet")
-    End Function
-    Public Function IsTextPrintEnabled(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.IsTextPrintEnabled: group 5 not in the build yet")
-    End Function
-    Public Function IsTextPrinterSelected(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.IsTextPrinterSelected: group 5 not in the build yet")
-    End Function
-    Public Function PrintRecordsetAsHtml(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.PrintRecordsetAsHtml: group 5 not in the build yet")
-    End Function
-    Public Function PrintRecordsetAsText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.PrintRecordsetAsText: group 5 not in the build yet")
-    End Function
-    Public Function SaveCompactPrint(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SaveCompactPrint: group 5 not in the build yet")
-    End Function
-    Public Function SaveCondensedMode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SaveCondensedMode: group 5 not in the build yet")
-    End Function
-    Public Function SaveLeftMargin(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SaveLeftMargin: group 5 not in the build yet")
-    End Function
-    Public Function SaveLineWidth(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SaveLineWidth: group 5 not in the build yet")
-    End Function
-    Public Function SavePageLines(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SavePageLines: group 5 not in the build yet")
-    End Function
-    Public Function SavePrinterModel(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SavePrinterModel: group 5 not in the build yet")
-    End Function
-    Public Function SaveRightMargin(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SaveRightMargin: group 5 not in the build yet")
-    End Function
-    Public Function SaveTextPrintDefault(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SaveTextPrintDefault: group 5 not in the build yet")
-    End Function
-    Public Function SendReportByEmail(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportHelper.SendReportByEmail: group 5 not in the build yet")
-    End Function
-End Module
-
-' --- ReportBuilder2 (group 5)
-Partial Public NotInheritable Class ReportBuilder2
-    Inherits System.Windows.Forms.Form
-    Public Function BuildHtmlReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildHtmlReport: group 5 not in the build yet")
-    End Function
-    Public Function CreatePdfReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.CreatePdfReport: group 5 not in the build yet")
-    End Function
-    Public Function BuildDocumentHtml(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildDocumentHtml: group 5 not in the build yet")
-    End Function
-    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5 not in the build yet")
-    End Function
-    Public Function BuildReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildReport: group 5 not in the build yet")
-    End Function
-    Public Function BuildRecordReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildRecordReport: group 5 not in the build yet")
-    End Function
-    Public Function BuildDocumentText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildDocumentText: group 5 not in the build yet")
-    End Function
-    Public Function PrintDocuments(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
-    End Function
-    Public Function BuildReport2(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildReport2: group 5 not in the build yet")
-    End Function
-    Public Function BuildDetailedReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildDetailedReport: group 5 not in the build yet")
-    End Function
-    Public Function BuildDetailedOrderReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildDetailedOrderReport: group 5 not in the build yet")
-    End Function
-    Public Function BuildDetailedReceipt(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildDetailedReceipt: group 5 not in the build yet")
-    End Function
-    Public Function BuildOrderReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildOrderReport: group 5 not in the build yet")
-    End Function
-    Public Function BuildPrintReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildPrintReport: group 5 not in the build yet")
-    End Function
-    Public Function BuildReceipt(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildReceipt: group 5 not in the build yet")
-    End Function
-    Public Function BuildTextReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildTextReport: group 5 not in the build yet")
-    End Function
-    Public Function edh(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.edh: group 5 not in the build yet")
-    End Function
-    Public Function BuildDocument(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildDocument: group 5 not in the build yet")
-    End Function
-    Public Function BuildReportHtml(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildReportHtml: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportData (group 5)
-Partial Public Structure ReportData
-    Public Title As String
-    Public Reference As String
-    Public Notes As String
-    Public Amount As Double
-    Public Entries() As ShippingRate
-    Public Groups() As ReleaseInfo
-    Public Function FlattenRows(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportData.FlattenRows: group 5 not in the build yet")
-    End Function
-End Structure
 
 ' --- AccessChecker2 (no class in the sources; named by groups 2, 3, 4, 6, 7 and 8: the fiscal
 ' document store - loads/saves documents, company info, imports). Members fail until it is written.
@@ -1057,78 +685,6 @@ Partial Public NotInheritable Class AccessKeyGenerator
     End Sub
 End Class
 
-' --- ReportExporter2 (group 5)
-Public NotInheritable Class ReportExporter2
-    Public Function FillComboBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportExporter2.FillComboBox: group 5 not in the build yet")
-    End Function
-    Public Function FormatCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportExporter2.FormatCode: group 5 not in the build yet")
-    End Function
-    Public Function GenerateReportFile(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportExporter2.GenerateReportFile: group 5 not in the build yet")
-    End Function
-    Public Function ShowPopupAndCopy(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportExporter2.ShowPopupAndCopy: group 5 not in the build yet")
-    End Function
-    Public Shared Function GetLabelForCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportExporter2.GetLabelForCode: group 5 not in the build yet")
-    End Function
-    Public Shared Function ComputeTotal(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportExporter2.ComputeTotal: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportFileWriter2 (group 5): events DataAccessBase handles (Public here; Private in ReportFileWriter2.vb)
-Public NotInheritable Class ReportFileWriter2
-    Public Event Configuring(ByRef sNomeBanco As String, ByRef iBanco As DocumentKind)
-    Public Event CodeResolving(ByVal sTexto As String, ByVal bTestaModalidade As Boolean, ByRef sRetorno As String)
-    Public Event LineFormatting(ByVal sCodigoBeneficiario As String, ByVal sNossoNumero As String, ByVal bTestaModalidade As Boolean, ByVal iCarteira As Short, ByRef sRetorno As String, ByVal sCarteira As String, ByVal sAgencia As String, ByVal sConta As String, ByVal dNumeroDocumento As Double)
-    Public Event FieldParsing(ByVal sLinha As String, ByVal sNossoNumero As String, ByRef sValor As String, ByRef sObservacao As String)
-    Public Function OpenFile(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFileWriter2.OpenFile: group 5 not in the build yet")
-    End Function
-    Public Function WriteHeader(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFileWriter2.WriteHeader: group 5 not in the build yet")
-    End Function
-    Public Function WriteEntry(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFileWriter2.WriteEntry: group 5 not in the build yet")
-    End Function
-    Public Function WriteItem(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFileWriter2.WriteItem: group 5 not in the build yet")
-    End Function
-    Public Function WriteAddressRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFileWriter2.WriteAddressRecord: group 5 not in the build yet")
-    End Function
-    Public Function WriteRemark(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFileWriter2.WriteRemark: group 5 not in the build yet")
-    End Function
-    Public Function WriteSupplement(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFileWriter2.WriteSupplement: group 5 not in the build yet")
-    End Function
-    Public Function WriteSummary(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFileWriter2.WriteSummary: group 5 not in the build yet")
-    End Function
-    Public Function WriteFooter(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFileWriter2.WriteFooter: group 5 not in the build yet")
-    End Function
-    Public Function CloseFile(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFileWriter2.CloseFile: group 5 not in the build yet")
-    End Function
-    Public Function ReadFile(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFileWriter2.ReadFile: group 5 not in the build yet")
-    End Function
-    Public Function IsValidFile(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportFileWriter2.IsValidFile: group 5 not in the build yet")
-    End Function
-    Public Function BuildSummaryReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.BuildSummaryReport: group 5 not in the build yet")
-    End Function
-    Public Function PrintDocuments(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder2.PrintDocuments: group 5 not in the build yet")
-    End Function
-End Class
-
 ' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
 Partial Public NotInheritable Class AccountForm
     Public ReadOnly Property CodeBox As System.Windows.Forms.TextBox
@@ -1154,66 +710,16 @@ Partial Public NotInheritable Class FiscalNoteService
     End Function
 End Class
 
-' --- ReportBuilder3 (group 5)
-Partial Public Class ReportBuilder3
-    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildTextReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder3.BuildTextReport: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildListingHtml(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder3.BuildListingHtml: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildRecordHtml(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder3.BuildRecordHtml: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildRecordPage(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder3.BuildRecordPage: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildStatementPage(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder3.BuildStatementPage: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildDetailedPage(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder3.BuildDetailedPage: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildReceiptHtml(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder3.BuildReceiptHtml: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildHtmlReport2(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder3.BuildHtmlReport2: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportBuilder (group 5)
-Partial Public Class ReportBuilder
-    Public Shared Function BuildReportHtml(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder.BuildReportHtml: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildHtmlReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder.BuildHtmlReport: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildPagedHtmlReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder.BuildPagedHtmlReport: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildDetailedReportHtml(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder.BuildDetailedReportHtml: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildSummaryReportHtml(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder.BuildSummaryReportHtml: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildPaginatedReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder.BuildPaginatedReport: group 5 not in the build yet")
-    End Function
-    Public Shared Function BuildReport(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportBuilder.BuildReport: group 5 not in the build yet")
-    End Function
-End Class
-
 ' --- DayCalendar (no class in the sources; named by groups 4, 5, 7)
 Partial Public Class DayCalendar
     Public Shared Function PrintReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
+    End Function
+    Public Function DescribeDay(ParamArray args() As Object) As String
+        Throw New NotSupportedException("DayCalendar.DescribeDay: no class in the sources")
+    End Function
+    Public Function day(ParamArray args() As Object) As String
+        Throw New NotSupportedException("DayCalendar.day: no class in the sources")
     End Function
     Public Function PrintRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DayCalendar.PrintRecord: no class in the sources")
@@ -1381,6 +887,148 @@ End Class
 Partial Public Class TimeEntryForm
     Public Function ReferenceCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("TimeEntryForm.ReferenceCodeBox: not joined to a control of the form yet")
+    End Function
+End Class
+
+' --- ReportForm (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm
+    Inherits System.Windows.Forms.Form
+    Public Function Prc_Carrega_Dados_Arquivo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.Prc_Carrega_Dados_Arquivo: group 5, left out of the build for now")
+    End Function
+    Public Function cboOrdenado(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm.cboOrdenado: group 5, left out of the build for now")
+    End Function
+    Public Function cboPesquisar(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.cboPesquisar: group 5, left out of the build for now")
+    End Function
+    Public Function txtPesquisa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.txtPesquisa: group 5, left out of the build for now")
+    End Function
+    Public Function ReportComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.ReportComboBox: group 5 not in the build yet")
+    End Function
+End Class
+
+' --- ReportForm2 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm2
+    Inherits System.Windows.Forms.Form
+    Public Function CaseSensitiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.CaseSensitiveCheckBox: group 5, left out of the build for now")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.Initialize: group 5, left out of the build for now")
+    End Function
+    Public Function RefreshView(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.RefreshView: group 5, left out of the build for now")
+    End Function
+    Public Function ReportCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.ReportCombo: group 5, left out of the build for now")
+    End Function
+    Public Function SortOrderCombo(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm2.SortOrderCombo: group 5, left out of the build for now")
+    End Function
+    Public Function StartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.StartDatePicker: group 5, left out of the build for now")
+    End Function
+    Public Function StatusCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.StatusCombo: group 5, left out of the build for now")
+    End Function
+    Public Function dtpPeriodoFinal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm2.dtpPeriodoFinal: group 5, left out of the build for now")
+    End Function
+End Class
+
+' --- ReportForm3 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm3
+    Inherits System.Windows.Forms.Form
+    Public Function GetCategoryComboBox(ParamArray args() As Object) As System.Windows.Forms.ComboBox
+        Throw New NotSupportedException("ReportForm3.GetCategoryComboBox: group 5, left out of the build for now")
+    End Function
+    Public Function RefreshLayout(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.RefreshLayout: group 5, left out of the build for now")
+    End Function
+    Public Function ResetFilters(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.ResetFilters: group 5, left out of the build for now")
+    End Function
+    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5, left out of the build for now")
+    End Function
+End Class
+
+' --- ReportForm4 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm4
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm6 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm6
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportForm7 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm7
+    Inherits System.Windows.Forms.Form
+    Public Function GetReportTypeCombo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.GetReportTypeCombo: group 5, left out of the build for now")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.Initialize: group 5, left out of the build for now")
+    End Function
+    Public Function RunReport(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm7.RunReport: group 5, left out of the build for now")
+    End Function
+End Class
+
+' --- ReportForm8 (group 5, left out for now: see notes g5)
+Partial Public Class ReportForm8
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- ReportGridForm2 (group 5, left out for now: see notes g5)
+Partial Public Class ReportGridForm2
+    Inherits System.Windows.Forms.Form
+    Public Function RunSearch(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.RunSearch: group 5, left out of the build for now")
+    End Function
+    Public Function GetTextBoxCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetTextBoxCode: group 5, left out of the build for now")
+    End Function
+    Public Function GetShowDetailsCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetShowDetailsCheck: group 5, left out of the build for now")
+    End Function
+    Public Function GetSelectAllCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetSelectAllCheckBox: group 5, left out of the build for now")
+    End Function
+    Public Function GetReferenceDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetReferenceDatePicker: group 5, left out of the build for now")
+    End Function
+    Public Function GetIncludeCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetIncludeCheckBox: group 5, left out of the build for now")
+    End Function
+    Public Function GetExportCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetExportCheck: group 5, left out of the build for now")
+    End Function
+    Public Function GetActiveOnlyCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveOnlyCheck: group 5, left out of the build for now")
+    End Function
+    Public Function GetActiveCheckBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportGridForm2.GetActiveCheckBox: group 5, left out of the build for now")
+    End Function
+End Class
+
+' --- PrintSelectionForm2 (no class in the sources; ReportHelper.ShowPrintOptions (group 5) shows it
+' through My.Forms: Initialize, printerList, ShowPrinterSelection).
+Partial Public Class PrintSelectionForm2
+    Inherits System.Windows.Forms.Form
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("PrintSelectionForm2.Initialize: no class in the sources")
+    End Function
+    Public Function printerList(ParamArray args() As Object) As System.Windows.Forms.ListBox
+        Throw New NotSupportedException("PrintSelectionForm2.printerList: no class in the sources")
+    End Function
+    Public Function ShowPrinterSelection(ParamArray args() As Object) As Integer
+        Throw New NotSupportedException("PrintSelectionForm2.ShowPrinterSelection: no class in the sources")
     End Function
 End Class
 

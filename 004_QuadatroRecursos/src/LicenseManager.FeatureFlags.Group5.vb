@@ -1,0 +1,42 @@
+Partial Public NotInheritable Class LicenseManager
+
+    ' FeatureFlags names the report engine (group 5) uses, handing on to LicenseManager's own
+    ' functions, as in LicenseManager.FeatureFlags.vb. GetEmailConfig: ReportHelper reads SMTP, Email,
+    ' Senha, Porta, LoginSMTP and the Usuario_* values of it, the AcessoEmails that
+    ' AppSession.LoadMailSettings stores with SetEmailAccess.
+
+    Public Function GetEmailConfig() As NORRARA.Rede.Mail.AcessoEmails
+        Return Me.GetEmailAccess()
+    End Function
+
+    ' Guesses (no caller decides them): the four flags that gate printing a sale's payment mode
+    ' (IsPaymentModeEnabled, PaymentModesEnabled, IsRestrictedUseEnabled, ShowDocumentNumbers) =
+    ' HasBanks, as group 3 reads HasInstallmentLicense; IsAppendixEnabled (extra lines under a
+    ' detail line) = CheckDefaultAccess; GetFlagValue (a text compared with a fixed value) =
+    ' GetDocument, as group 3 reads vvu.
+
+    Public Function IsPaymentModeEnabled() As Boolean
+        Return Me.HasBanks()
+    End Function
+
+    Public Function PaymentModesEnabled() As Boolean
+        Return Me.HasBanks()
+    End Function
+
+    Public Function IsRestrictedUseEnabled() As Boolean
+        Return Me.HasBanks()
+    End Function
+
+    Public Function ShowDocumentNumbers() As Boolean
+        Return Me.HasBanks()
+    End Function
+
+    Public Function IsAppendixEnabled() As Boolean
+        Return Me.CheckDefaultAccess()
+    End Function
+
+    Public Function GetFlagValue() As String
+        Return Me.GetDocument()
+    End Function
+
+End Class
