@@ -1547,6 +1547,9 @@ Partial Public NotInheritable Class Formatacao
         ' Names 004 uses (group 6): month/year.
         dsdt = Brasil
         MesAno = MonthYear
+        ' Names 004 uses (group 8): year-month-day and day/month/two-digit year (time not shown).
+        AAMMDD = Japones
+        DD_MM_AA_HH_MM = dd_mm_aa
     End Enum
 
     ''' <summary>Names 004 uses (group 6): the date of a field as text, plain or in a given format.</summary>

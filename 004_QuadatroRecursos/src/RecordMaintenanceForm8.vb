@@ -21,7 +21,7 @@ Public NotInheritable Class RecordMaintenanceForm8
 #Region "Rotinas Privadas"
 
     Private Sub RecordMaintenanceForm8_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
-        My.Forms.vsy.gpe(Me.Text, Me.Name, False)
+        My.Forms.MainForm.gpe(Me.Text, Me.Name, False)
 
         ' Libera o formulário da memória
         MyBase.Dispose()
@@ -84,7 +84,7 @@ Public NotInheritable Class RecordMaintenanceForm8
     Public Sub lnkLinkedCode_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkLinkedCode.LinkClicked
         ' The code is copied only when the target form was shown or activated.
         If FormStateHelpers.ShowOrActivateForm(My.Forms.ControlHandle, False, False, True, True, StringResources.GetCachedString(1276643783), DialogMode.None, DialogResult.None) Then
-            My.Forms.ControlHandle.n91f120149c3d12f99ac1af91.Text = txtLinkedCode.Text
+            My.Forms.ControlHandle.CodeTextBox.Text = txtLinkedCode.Text
         End If
     End Sub
 
@@ -200,7 +200,7 @@ Public NotInheritable Class RecordMaintenanceForm8
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
         btnAppendNotes.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1277127616), 0)
 
-        My.Forms.vsy.gpe(Me.Text, Me.Name, False)
+        My.Forms.MainForm.gpe(Me.Text, Me.Name, False)
 
         '------------------------------------------------------------------------------------------------
         ' inicializa as propriedades do formulário

@@ -124,6 +124,33 @@ Namespace Visual
             [Up] = Green
             Vazio = Green
             Void = Gray
+            ' Names 004's record screens use (group 8): saved/found green; changed, not saved or
+            ' failed red; new, empty or read-only gray; data missing or not coherent yellow.
+            Registrado = Green
+            Registered = Green
+            Committed = Green
+            Inserted = Green
+            FlagOk = Green
+            Status_OK = Green
+            Alterando = Red
+            Edited = Red
+            NaoGravado = Red
+            NaoAtualizado = Red
+            Err = Red
+            FlagRed = Red
+            Status_UnableToUpdate = Red
+            [Nothing] = Gray
+            Neutro = Gray
+            EditClear = Gray
+            [Readonly] = Gray
+            LGray = Gray
+            FlagGray = Gray
+            Inicializado = Gray
+            Incluindo = Gray
+            Apagado = Gray
+            MissingData = Yellow
+            Malformated = Yellow
+            Status_NotCoherent = Yellow
         End Enum
 
         ''' <summary>
