@@ -219,19 +219,11 @@ Public Class Group2Tests
 
     <Fact>
     Public Sub Tela_CertificadoFundoFormMontaOsControles()
-        ' The screen's designer builds its controls; its own icon is asked for under a hidden name,
-        ' which its resources don't hold (no icon, no failure). Today a 001 control it holds
-        ' (NORRARA.Visual.WinForms.ButtonBloquear) has no embedded resources, which stops it first.
-        Dim tela As CertificadoFundoForm = Nothing
-        Dim falha As Exception = Record.Exception(Sub() tela = New CertificadoFundoForm())
-        If falha IsNot Nothing Then
-            saida.WriteLine("falha: " & falha.Message)
-            Assert.IsType(Of System.Resources.MissingManifestResourceException)(falha)
-            Assert.Contains("NORRARA.Visual", falha.Message)
-        Else
-            Assert.True(tela.Controls.Count > 0)
-            tela.Dispose()
-        End If
+        ' The screen's designer builds its controls (001's ButtonBloquear with its blank image); its own
+        ' icon is asked for under a hidden name, which its resources don't hold (no icon, no failure).
+        Dim tela As New CertificadoFundoForm()
+        Assert.True(tela.Controls.Count > 0)
+        tela.Dispose()
     End Sub
 
 End Class
