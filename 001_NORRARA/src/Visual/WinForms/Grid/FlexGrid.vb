@@ -1844,6 +1844,10 @@ Namespace Visual.WinForms.Grid
                              Optional ByVal ListaItems() As String = Nothing, _
                              Optional ByVal HideDefaultValue As Boolean = False)
 
+            ' Mono sizes a new column over the uncommitted new row before giving that row its
+            ' cell (index out of range), so the new row is left out while the column is added.
+            Dim bNovaLinha As Boolean = AllowUserToAddRows
+            AllowUserToAddRows = False
             ' The column kind is chosen from DataType. Format is read only on the text-column
             ' branch.
             If DataType = TiposDadosForms.vEstiloCombo Then
@@ -1920,6 +1924,7 @@ Namespace Visual.WinForms.Grid
                 End If
 
             End If
+            AllowUserToAddRows = bNovaLinha
 
         End Sub
 
