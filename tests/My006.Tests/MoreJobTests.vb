@@ -1,0 +1,105 @@
+Imports K = UserLicenceTable.LicenceKind
+
+''' <summary>
+''' The screens that use the library's FlexGrid column set-up (quote editor, movements, second
+''' record search), About, and MainForm's own menus, on the test's SQLite database.
+''' </summary>
+<Collection("UI")>
+Public Class MoreJobTests
+
+    Public Sub New()
+        Session.Enter()
+        Ui.ClearDialogs()
+    End Sub
+
+    <Fact>
+    Public Sub QuoteEditorSaveStopsAtTheMissingRepresentative()
+        Session.OpenFromMain(K.Dicionarios, 0, False)
+        Assert.True(Session.IsOpen(Of SettingsForm)(), String.Join(",", Ui.OpenWindows()))
+        Dim f = Session.FormOf(Of SettingsForm)()
+        ' The item grid got its columns (FlexGrid.ConfigCol).
+        Assert.True(Ui.Get(Function() CType(f.grdItens, DataGridView).Columns.Count) >= 16)
+        ' At load, the model list's statement (hidden SQL) reached the database.
+        Assert.Contains("SQL logic error", Ui.DialogsText())
+        Ui.ClearDialogs()
+        Ui.Run(Sub() f.txtClienteCodigo.Text = "1")
+        Session.Click(f.btnGravar)
+        ' No licence: the representative's number is 0, so SaveQuote refuses before any statement
+        ' (its hidden message).
+        Assert.Contains("#735096621", Ui.DialogsText())
+        Ui.Run(Sub() f.Hide())
+    End Sub
+
+    <Fact>
+    Public Sub MovementsLoadsTheDocument()
+        Session.OpenFromMain(K.Dicionarios, 1, False)
+        Assert.True(Session.IsOpen(Of MovementsForm)(), String.Join(",", Ui.OpenWindows()))
+        Dim f = Session.FormOf(Of MovementsForm)()
+        Assert.True(Ui.Get(Function() CType(f.MainGrid, DataGridView).Columns.Count) > 0)
+        Ui.ClearDialogs()
+        Ui.Run(Sub() f.FilterBox.Text = "7")
+        Ui.Pump()
+        ' The document's statement (hidden SQL) reached SQLite, which refused it.
+        Assert.Contains("SQL logic error", Ui.DialogsText())
+        Ui.Run(Sub() f.Hide())
+    End Sub
+
+    <Fact>
+    Public Sub RecordSearch2RunsItsSearch()
+        Session.OpenFromMain(K.Relatorios, 0, False)
+        Assert.True(Session.IsOpen(Of RecordSearchForm2)(), String.Join(",", Ui.OpenWindows()))
+        Dim f = Session.FormOf(Of RecordSearchForm2)()
+        Assert.Equal(8, Ui.Get(Function() CType(f.ResultGrid, DataGridView).Columns.Count))
+        Ui.ClearDialogs()
+        Session.Click(f.SearchButton)
+        Assert.Contains("SQL logic error", Ui.DialogsText())
+        Ui.Run(Sub() f.Hide())
+    End Sub
+
+    <Fact>
+    Public Sub AboutOpens()
+        Dim seen As New List(Of String)
+        Ui.Handlers.Add(Session.WhenShown(Of AboutBox)(Nothing, seen))
+        Session.OpenFromMain(K.Relatorios, 3, False)
+        Assert.True(seen.Contains("AboutBox") OrElse Session.IsOpen(Of AboutBox)(), String.Join(",", Ui.OpenWindows()))
+    End Sub
+
+    <Fact>
+    Public Sub FavouriteIsWrittenToTheDatabase()
+        Session.OpenFromMain(K.Relatorios, 1, False)
+        For Each f In Ui.Get(Function() Application.OpenForms.OfType(Of RecordPrintForm).ToList())
+            Ui.Run(Sub() f.Hide())
+        Next
+        Ui.ClearDialogs()
+        Ui.Run(Sub() Session.Main.SaveSelectedItem(Nothing, EventArgs.Empty))
+        Ui.Pump()
+        Assert.True(Ui.DialogsText().Contains("#7"), "no statement reached the database: " & Ui.DialogsText())
+    End Sub
+
+    <Fact>
+    Public Sub ViewModeChangesTheList()
+        Ui.Run(Sub() Session.Main.SetDetailsView(Nothing, EventArgs.Empty))
+        Assert.Equal(View.Details, Ui.Get(Function() Session.Main.lvTelas.View))
+        Ui.Run(Sub() Session.Main.SetIconView(Nothing, EventArgs.Empty))
+        Assert.Equal(View.LargeIcon, Ui.Get(Function() Session.Main.lvTelas.View))
+    End Sub
+
+    <Fact>
+    Public Sub WindowListClosesTheChosenScreen()
+        Session.OpenFromMain(K.Relatorios, 0, False)
+        Dim f = Session.FormOf(Of RecordSearchForm2)()
+        ' The screen reported itself to the window list when it loaded; the user picks it and closes it.
+        Dim achou = Ui.Get(Function()
+                               For Each item As ListViewItem In Session.Main.SetContentList.Items
+                                   If CStr(item.Tag) = "RecordSearchForm2" AndAlso Application.OpenForms(CInt(item.Text)) Is f Then
+                                       item.Selected = True
+                                       Return True
+                                   End If
+                               Next
+                               Return False
+                           End Function)
+        Assert.True(achou, "not in the window list: " & String.Join(",", Ui.Get(Function() Session.Main.SetContentList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & ":" & CStr(i.Tag)).ToList())))
+        Ui.Run(Sub() Session.Main.CloseSelectedForm(Nothing, EventArgs.Empty))
+        Assert.True(Ui.Get(Function() f.IsDisposed))
+    End Sub
+End Class
