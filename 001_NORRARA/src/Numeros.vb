@@ -28,6 +28,10 @@ Partial Public NotInheritable Class Numeros
         CastForcado = ValExNumero
         ' Name 004's report builders (group 5) use for a quantity: a plain number.
         Quantidade = ValExNumero
+        ' Names 004 uses (group 8): plain number (integer parsing, no sign).
+        Inteiro = ValExNumero
+        [Integer] = ValExNumero
+        sem_sinal = ValExNumero
     End Enum
 
     ''' <summary>

@@ -41,34 +41,11 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.SelectionForm
         End Function
 
-        ' The screens ReportForm4 opens on a row of the ledger (by the row's module).
-        Public ReadOnly Property RecordEditForm3 As RecordEditForm3
-            Get
-                Return My.Forms.RecordEditForm3
-            End Get
-        End Property
-
-        Public ReadOnly Property RecordMaintenanceForm8 As RecordMaintenanceForm8
-            Get
-                Return My.Forms.RecordMaintenanceForm8
-            End Get
-        End Property
-
-        Public ReadOnly Property RecordEntryForm2 As RecordEntryForm2
-            Get
-                Return My.Forms.RecordEntryForm2
-            End Get
-        End Property
-
+        ' Screens ReportForm4 opens on a row of the ledger (by the row's module; the others are named in
+        ' AppHost.FormHost.Group8.vb).
         Public ReadOnly Property ContractForm As ContractForm
             Get
                 Return My.Forms.ContractForm
-            End Get
-        End Property
-
-        Public ReadOnly Property RecordForm7 As RecordForm7
-            Get
-                Return My.Forms.RecordForm7
             End Get
         End Property
 

@@ -4,96 +4,6 @@
 ' only fail (NotSupportedException): they stand for code that is not in the build yet. Classes
 ' marked 'no class in the sources' are named by the dispatcher but exist in no group.
 
-' --- BatchGenerationForm (group 8)
-Partial Public Class BatchGenerationForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- BatchProcessForm (group 8)
-Partial Public Class BatchProcessForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaColecaoForm (group 8)
-Partial Public Class ConsultaColecaoForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm (group 8)
-Partial Public Class ConsultaForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm10 (group 8)
-Partial Public Class ConsultaForm10
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm11 (group 8)
-Partial Public Class ConsultaForm11
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm2 (group 8)
-Partial Public Class ConsultaForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm3 (group 8)
-Partial Public Class ConsultaForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm4 (group 8)
-Partial Public Class ConsultaForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm5 (group 8)
-Partial Public Class ConsultaForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm6 (group 8)
-Partial Public Class ConsultaForm6
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm7 (group 8)
-Partial Public Class ConsultaForm7
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm8 (group 8)
-Partial Public Class ConsultaForm8
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultaForm9 (group 8)
-Partial Public Class ConsultaForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ConsultationForm (group 8)
-Partial Public Class ConsultationForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- DataImportForm (group 8)
-Partial Public Class DataImportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- DocumentLinkForm (group 8)
-Partial Public Class DocumentLinkForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- DocumentSearchForm (group 8)
-Partial Public Class DocumentSearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- DriverListForm (no class in the sources)
 Partial Public Class DriverListForm
     Inherits System.Windows.Forms.Form
@@ -125,32 +35,6 @@ Partial Public Class FichaEditForm
     End Function
 End Class
 
-' --- GridForm (group 8)
-Partial Public Class GridForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- HoraDecimalConverterForm (group 8)
-Partial Public Class HoraDecimalConverterForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- ImportForm (group 8)
-Partial Public Class ImportForm
-    Inherits System.Windows.Forms.Form
-    Public Function FilterBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ImportForm.FilterBox: group 8 not in the build yet")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ImportForm.LoadRecord: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- InquiryForm (group 8)
-Partial Public Class InquiryForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- ListViewerForm (no class in the sources)
 Partial Public Class ListViewerForm
     Inherits System.Windows.Forms.Form
@@ -160,36 +44,6 @@ Partial Public Class ListViewerForm
     Public Function hnw(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ListViewerForm.hnw: no class in the sources not in the build yet")
     End Function
-End Class
-
-' --- LookupForm (group 8)
-Partial Public Class LookupForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- LookupForm2 (group 8)
-Partial Public Class LookupForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- LookupForm3 (group 8)
-Partial Public Class LookupForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- LookupForm4 (group 8)
-Partial Public Class LookupForm4
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- LookupForm5 (group 8)
-Partial Public Class LookupForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- PesquisaForm (group 8)
-Partial Public Class PesquisaForm
-    Inherits System.Windows.Forms.Form
 End Class
 
 ' --- QueryForm24 (no class in the sources)
@@ -334,6 +188,99 @@ Partial Public Class RecordEditForm3
     Public Function __ncec3870dee350148b12dbf69(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.__ncec3870dee350148b12dbf69: group 7 not in the build yet")
     End Function
+    Public Function AddNewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.AddNewRecord: group 7 not in the build yet")
+    End Function
+    Public Function AddPayment(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.AddPayment: group 7 not in the build yet")
+    End Function
+    Public Function ClearItems(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.ClearItems: group 7 not in the build yet")
+    End Function
+    Public Property DocumentBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm3.DocumentBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm3.DocumentBox: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function GetBankBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetBankBox: group 7 not in the build yet")
+    End Function
+    Public Function GetCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function GetConfirmCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetConfirmCheck: group 7 not in the build yet")
+    End Function
+    Public Function GetDueDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetDueDatePicker: group 7 not in the build yet")
+    End Function
+    Public Function GetExemptDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetExemptDatePicker: group 7 not in the build yet")
+    End Function
+    Public Function GetExportCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetExportCheck: group 7 not in the build yet")
+    End Function
+    Public Function GetFilterCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetFilterCheck: group 7 not in the build yet")
+    End Function
+    Public Function GetIssueDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetIssueDatePicker: group 7 not in the build yet")
+    End Function
+    Public Function GetPartnerCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetPartnerCheck: group 7 not in the build yet")
+    End Function
+    Public Function GetPaymentDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetPaymentDatePicker: group 7 not in the build yet")
+    End Function
+    Public Function GetPeriodTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetPeriodTextBox: group 7 not in the build yet")
+    End Function
+    Public Function GetPrintHeaderCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetPrintHeaderCheck: group 7 not in the build yet")
+    End Function
+    Public Function GetProductNoteText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetProductNoteText: group 7 not in the build yet")
+    End Function
+    Public Function GetRecordCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetRecordCodeBox: group 7 not in the build yet")
+    End Function
+    Public Function GetRetainedCheck(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetRetainedCheck: group 7 not in the build yet")
+    End Function
+    Public Function GetStartDatePicker2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetStartDatePicker2: group 7 not in the build yet")
+    End Function
+    Public Function GetStatusFilterText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetStatusFilterText: group 7 not in the build yet")
+    End Function
+    Public Function GetSubgroupNameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.GetSubgroupNameBox: group 7 not in the build yet")
+    End Function
+    Public Function HasPendingItems(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.HasPendingItems: group 7 not in the build yet")
+    End Function
+    Public Property IsConfirmed As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm3.IsConfirmed: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm3.IsConfirmed: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property IsLocked As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm3.IsLocked: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm3.IsLocked: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function SetPaused(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SetPaused: group 7 not in the build yet")
+    End Function
 End Class
 
 ' --- RecordEditForm4 (group 7)
@@ -348,6 +295,14 @@ Partial Public Class RecordEditForm4
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm4.CodeBox: group 7 not in the build yet")
     End Function
+    Public Property CodeTextBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditForm4.CodeTextBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditForm4.CodeTextBox: group 7 not in the build yet")
+        End Set
+    End Property
 End Class
 
 ' --- RecordEditorForm2 (group 7)
@@ -439,369 +394,46 @@ Partial Public Class RecordEditorForm5
     Public Function txtCodigo(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.txtCodigo: group 7 not in the build yet")
     End Function
-End Class
-
-' --- RecordForm (group 8)
-Partial Public Class RecordForm
-    Inherits System.Windows.Forms.Form
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm.GetCodeBox: group 8 not in the build yet")
+    Public Function Code(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.Code: group 7 not in the build yet")
     End Function
-    Public Function __n17d1e07e5575dab0dda6fe18(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm.__n17d1e07e5575dab0dda6fe18: group 8 not in the build yet")
+    Public Property CodigoBox As Object
+        Get
+            Throw New NotSupportedException("RecordEditorForm5.CodigoBox: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditorForm5.CodigoBox: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Property CodigoRegistro As Object
+        Get
+            Throw New NotSupportedException("RecordEditorForm5.CodigoRegistro: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditorForm5.CodigoRegistro: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function RecordCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.RecordCode: group 7 not in the build yet")
     End Function
-    Public Function fldCodigoRel(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm.fldCodigoRel: group 8 not in the build yet")
+    Public Property TextBoxCode As Object
+        Get
+            Throw New NotSupportedException("RecordEditorForm5.TextBoxCode: group 7 not in the build yet")
+        End Get
+        Set(value As Object)
+            Throw New NotSupportedException("RecordEditorForm5.TextBoxCode: group 7 not in the build yet")
+        End Set
+    End Property
+    Public Function ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
     End Function
-End Class
-
-' --- RecordForm10 (group 8)
-Partial Public Class RecordForm10
-    Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm10.CodeTextBox: group 8 not in the build yet")
+    Public Function txtContratoFin(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.txtContratoFin: group 7 not in the build yet")
     End Function
-    Public Function NumberTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm10.NumberTextBox: group 8 not in the build yet")
-    End Function
-    Public Function PeriodTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm10.PeriodTextBox: group 8 not in the build yet")
-    End Function
-    Public Function SearchTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm10.SearchTextBox: group 8 not in the build yet")
-    End Function
-    Public Function InitialPartnerBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm10.InitialPartnerBox: group 8 not in the build yet")
-    End Function
-    Public Function ProcessCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm10.ProcessCodeBox: group 8 not in the build yet")
-    End Function
-    Public Function SeriesBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm10.SeriesBox: group 8 not in the build yet")
-    End Function
-    Public Function SeriesNameBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm10.SeriesNameBox: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordForm11 (group 8)
-Partial Public Class RecordForm11
-    Inherits System.Windows.Forms.Form
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm11.CodeTextBox: group 8 not in the build yet")
-    End Function
-    Public Function ProductBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm11.ProductBox: group 8 not in the build yet")
-    End Function
-    Public Function txtCodEmpresa(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm11.txtCodEmpresa: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordForm12 (group 8)
-Partial Public Class RecordForm12
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm12.CodeBox: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordForm13 (group 8)
-Partial Public Class RecordForm13
-    Inherits System.Windows.Forms.Form
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm13.GetCodeBox: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordForm14 (group 8)
-Partial Public Class RecordForm14
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm15 (group 8)
-Partial Public Class RecordForm15
-    Inherits System.Windows.Forms.Form
 End Class
 
 ' --- RecordForm16 (no class in the sources)
 Partial Public Class RecordForm16
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordForm2 (group 8)
-Partial Public Class RecordForm2
-    Inherits System.Windows.Forms.Form
-    Public Function RecordNumber(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm2.RecordNumber: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordForm3 (group 8)
-Partial Public Class RecordForm3
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm3.CodeBox: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordForm4 (group 8)
-Partial Public Class RecordForm4
-    Inherits System.Windows.Forms.Form
-    Public Function __nfad5cf1e597943a3e0dc8b94(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm4.__nfad5cf1e597943a3e0dc8b94: group 8 not in the build yet")
-    End Function
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm4.CodeBox: group 8 not in the build yet")
-    End Function
-    Public Function NewIdTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm4.NewIdTextBox: group 8 not in the build yet")
-    End Function
-    Public Function CodeField(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm4.CodeField: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordForm5 (group 8)
-Partial Public Class RecordForm5
-    Inherits System.Windows.Forms.Form
-    Public Function CodeText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm5.CodeText: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordForm6 (group 8)
-Partial Public Class RecordForm6
-    Inherits System.Windows.Forms.Form
-    Public Function SaveClick(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.SaveClick: group 8 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.Initialize: group 8 not in the build yet")
-    End Function
-    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetStartDatePicker: group 8 not in the build yet")
-    End Function
-    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: group 8 not in the build yet")
-    End Function
-    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: group 8 not in the build yet")
-    End Function
-    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetEndDatePicker: group 8 not in the build yet")
-    End Function
-    Public Function GetEmailTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetEmailTextBox: group 8 not in the build yet")
-    End Function
-    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: group 8 not in the build yet")
-    End Function
-    Public Function GetCodeTextBox2(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetCodeTextBox2: group 8 not in the build yet")
-    End Function
-    Public Function CodigoEntidadeVinculo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.CodigoEntidadeVinculo: group 8 not in the build yet")
-    End Function
-    Public Property Saved As Boolean
-        Get
-            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
-        End Get
-        Set(value As Boolean)
-            Throw New NotSupportedException("RecordForm6.Saved: group 8 not in the build yet")
-        End Set
-    End Property
-    Public Property IsProcessing As Boolean
-        Get
-            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
-        End Get
-        Set(value As Boolean)
-            Throw New NotSupportedException("RecordForm6.IsProcessing: group 8 not in the build yet")
-        End Set
-    End Property
-    Public Function RecalculateInstallments(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.RecalculateInstallments: group 8 not in the build yet")
-    End Function
-    Public Function IniciaVistoria(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.IniciaVistoria: group 8 not in the build yet")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.LoadRecord: group 8 not in the build yet")
-    End Function
-    Public Function RunSearch(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.RunSearch: group 8 not in the build yet")
-    End Function
-    Public Function VerificaBase(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.VerificaBase: group 8 not in the build yet")
-    End Function
-    Public Function GetExpiryDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetExpiryDatePicker: group 8 not in the build yet")
-    End Function
-    Public Function GetLockButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetLockButton: group 8 not in the build yet")
-    End Function
-    Public Function __nea2edfd006e24fca43b50fd0(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.__nea2edfd006e24fca43b50fd0: group 8 not in the build yet")
-    End Function
-    Public Function fzy(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.fzy: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordForm7 (group 8)
-Partial Public Class RecordForm7
-    Inherits System.Windows.Forms.Form
-    Public Function Code(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm7.Code: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordForm8 (group 8)
-Partial Public Class RecordForm8
-    Inherits System.Windows.Forms.Form
-    Public Structure ItemRecord
-        Public Code As String
-        Public Description As String
-        Public Unit As String
-        Public Price As Double
-        Public Total As Double
-        Public Quantity As Integer
-        Public Position As Integer
-        Public Value As String
-    End Structure
-    Public Function SelectItemsByCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.SelectItemsByCode: group 8 not in the build yet")
-    End Function
-    Public Function ProductBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.ProductBox: group 8 not in the build yet")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.LoadRecord: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordForm9 (group 8)
-Partial Public Class RecordForm9
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm9.CodeBox: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordImportForm (group 8)
-Partial Public Class RecordImportForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordMaintenanceForm (group 8)
-Partial Public Class RecordMaintenanceForm
-    Inherits System.Windows.Forms.Form
-    Public Function txtCodigo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm.txtCodigo: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordMaintenanceForm2 (group 8)
-Partial Public Class RecordMaintenanceForm2
-    Inherits System.Windows.Forms.Form
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm2.GetCodeTextBox: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordMaintenanceForm3 (group 8)
-Partial Public Class RecordMaintenanceForm3
-    Inherits System.Windows.Forms.Form
-    Public Function BranchBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.BranchBox: group 8 not in the build yet")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.LoadRecord: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordMaintenanceForm4 (group 8)
-Partial Public Class RecordMaintenanceForm4
-    Inherits System.Windows.Forms.Form
-    Public Function TextBoxPessoa(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxPessoa: group 8 not in the build yet")
-    End Function
-    Public Function TextBoxParticipacao(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxParticipacao: group 8 not in the build yet")
-    End Function
-    Public Function ProductCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.ProductCodeBox: group 8 not in the build yet")
-    End Function
-    Public Function QuantityBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.QuantityBox: group 8 not in the build yet")
-    End Function
-    Public Function DescriptionTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.DescriptionTextBox: group 8 not in the build yet")
-    End Function
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: group 8 not in the build yet")
-    End Function
-    Public Function SubCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.SubCodeTextBox: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordMaintenanceForm5 (group 8)
-Partial Public Class RecordMaintenanceForm5
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm5.CodeBox: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordMaintenanceForm6 (group 8)
-Partial Public Class RecordMaintenanceForm6
-    Inherits System.Windows.Forms.Form
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm6.GetCodeTextBox: group 8 not in the build yet")
-    End Function
-    Public Function __n7824207d710dc84bdedf64be(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm6.__n7824207d710dc84bdedf64be: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordMaintenanceForm7 (group 8)
-Partial Public Class RecordMaintenanceForm7
-    Inherits System.Windows.Forms.Form
-    Public Function vTextBoxCodigo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm7.vTextBoxCodigo: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordMaintenanceForm8 (group 8)
-Partial Public Class RecordMaintenanceForm8
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm8.CodeBox: group 8 not in the build yet")
-    End Function
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm8.GetCodeTextBox: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordPickerForm (group 8)
-Partial Public Class RecordPickerForm
-    Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordPickerForm.Initialize: group 8 not in the build yet")
-    End Function
-    Public Function LoadItems(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordPickerForm.LoadItems: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordSearchForm (group 8)
-Partial Public Class RecordSearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordSearchForm2 (group 8)
-Partial Public Class RecordSearchForm2
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -812,54 +444,6 @@ End Class
 
 ' --- ReportForm9 (no class in the sources)
 Partial Public Class ReportForm9
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SearchDialog (group 8)
-Partial Public Class SearchDialog
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SearchForm (group 8)
-Partial Public Class SearchForm
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SearchForm2 (group 8)
-Partial Public Class SearchForm2
-    Inherits System.Windows.Forms.Form
-    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm2.GetEndDatePicker: group 8 not in the build yet")
-    End Function
-    Public Function GetReportTypeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm2.GetReportTypeCombo: group 8 not in the build yet")
-    End Function
-    Public Function GetSituationCombo(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("SearchForm2.GetSituationCombo: group 8 not in the build yet")
-    End Function
-    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm2.GetStartDatePicker: group 8 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm2.Initialize: group 8 not in the build yet")
-    End Function
-    Public Function Search(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SearchForm2.Search: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- SearchForm3 (group 8)
-Partial Public Class SearchForm3
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SearchForm5 (group 8)
-Partial Public Class SearchForm5
-    Inherits System.Windows.Forms.Form
-End Class
-
-' --- SearchResultsForm (group 8)
-Partial Public Class SearchResultsForm
     Inherits System.Windows.Forms.Form
 End Class
 
@@ -1140,6 +724,9 @@ Partial Public Class DayCalendar
     Public Function day(ParamArray args() As Object) As String
         Throw New NotSupportedException("DayCalendar.day: no class in the sources")
     End Function
+    Public Function PrintRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DayCalendar.PrintRecord: no class in the sources")
+    End Function
 End Class
 
 ' --- ListaConsulta (no class in the sources)
@@ -1176,52 +763,6 @@ Partial Public Class DailySummaryForm
     Public Function LoadReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DailySummaryForm.LoadReport: no class in the sources")
     End Function
-End Class
-
-' --- DocumentMailForm (group 8)
-Partial Public Class DocumentMailForm
-    Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DocumentMailForm.Initialize: group 8 not in the build yet")
-    End Function
-    Public Function AssignRecipient(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DocumentMailForm.AssignRecipient: group 8 not in the build yet")
-    End Function
-    Public Function AddRecipient(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("DocumentMailForm.AddRecipient: group 8 not in the build yet")
-    End Function
-    Public Property Subject As Object
-        Get
-            Throw New NotSupportedException("DocumentMailForm.Subject: group 8 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("DocumentMailForm.Subject: group 8 not in the build yet")
-        End Set
-    End Property
-    Public Property SenderAddress As Object
-        Get
-            Throw New NotSupportedException("DocumentMailForm.SenderAddress: group 8 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("DocumentMailForm.SenderAddress: group 8 not in the build yet")
-        End Set
-    End Property
-    Public Property RecipientList As Object
-        Get
-            Throw New NotSupportedException("DocumentMailForm.RecipientList: group 8 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("DocumentMailForm.RecipientList: group 8 not in the build yet")
-        End Set
-    End Property
-    Public Property UseSmtp As Object
-        Get
-            Throw New NotSupportedException("DocumentMailForm.UseSmtp: group 8 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("DocumentMailForm.UseSmtp: group 8 not in the build yet")
-        End Set
-    End Property
 End Class
 
 ' --- ItemDetailForm (no class in the sources; ReportSearchForm uses it)
@@ -1367,6 +908,9 @@ Partial Public Class ReportForm
     Public Function txtPesquisa(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm.txtPesquisa: group 5, left out of the build for now")
     End Function
+    Public Function ReportComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm.ReportComboBox: group 5 not in the build yet")
+    End Function
 End Class
 
 ' --- ReportForm2 (group 5, left out for now: see notes g5)
@@ -1459,5 +1003,213 @@ Partial Public Class PrintSelectionForm2
     End Function
     Public Function ShowPrinterSelection(ParamArray args() As Object) As Integer
         Throw New NotSupportedException("PrintSelectionForm2.ShowPrinterSelection: no class in the sources")
+    End Function
+End Class
+
+' ===== group 8 (issue 14): classes of group 8 still left out of the build (see the vbproj) =====
+' --- RecordMaintenanceForm4 (group 8, left out)
+Partial Public Class RecordMaintenanceForm4
+    Inherits System.Windows.Forms.Form
+    Public Function TextBoxPessoa(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxPessoa: left out of the build (group 8)")
+    End Function
+    Public Function TextBoxParticipacao(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxParticipacao: left out of the build (group 8)")
+    End Function
+    Public Function ProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.ProductCodeBox: left out of the build (group 8)")
+    End Function
+    Public Function QuantityBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.QuantityBox: left out of the build (group 8)")
+    End Function
+    Public Function DescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.DescriptionTextBox: left out of the build (group 8)")
+    End Function
+    Public Function CodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: left out of the build (group 8)")
+    End Function
+    Public Function SubCodeTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.SubCodeTextBox: left out of the build (group 8)")
+    End Function
+    Public Function txtDesc(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.txtDesc: group 8 not in the build yet")
+    End Function
+    Public Function txtID(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm4.txtID: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordForm6 (group 8, left out)
+Partial Public Class RecordForm6
+    Inherits System.Windows.Forms.Form
+    Public Function SaveClick(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SaveClick: left out of the build (group 8)")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.Initialize: left out of the build (group 8)")
+    End Function
+    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetStartDatePicker: left out of the build (group 8)")
+    End Function
+    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: left out of the build (group 8)")
+    End Function
+    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: left out of the build (group 8)")
+    End Function
+    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEndDatePicker: left out of the build (group 8)")
+    End Function
+    Public Function GetEmailTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetEmailTextBox: left out of the build (group 8)")
+    End Function
+    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: left out of the build (group 8)")
+    End Function
+    Public Function GetCodeTextBox2(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetCodeTextBox2: left out of the build (group 8)")
+    End Function
+    Public Function CodigoEntidadeVinculo(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.CodigoEntidadeVinculo: left out of the build (group 8)")
+    End Function
+    Public Property Saved As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.Saved: left out of the build (group 8)")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.Saved: left out of the build (group 8)")
+        End Set
+    End Property
+    Public Property IsProcessing As Boolean
+        Get
+            Throw New NotSupportedException("RecordForm6.IsProcessing: left out of the build (group 8)")
+        End Get
+        Set(value As Boolean)
+            Throw New NotSupportedException("RecordForm6.IsProcessing: left out of the build (group 8)")
+        End Set
+    End Property
+    Public Function RecalculateInstallments(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.RecalculateInstallments: left out of the build (group 8)")
+    End Function
+    Public Function IniciaVistoria(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.IniciaVistoria: left out of the build (group 8)")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.LoadRecord: left out of the build (group 8)")
+    End Function
+    Public Function RunSearch(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.RunSearch: left out of the build (group 8)")
+    End Function
+    Public Function VerificaBase(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.VerificaBase: left out of the build (group 8)")
+    End Function
+    Public Function GetExpiryDatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetExpiryDatePicker: left out of the build (group 8)")
+    End Function
+    Public Function GetLockButton(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetLockButton: left out of the build (group 8)")
+    End Function
+    Public Function __nea2edfd006e24fca43b50fd0(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.__nea2edfd006e24fca43b50fd0: left out of the build (group 8)")
+    End Function
+    Public Function fzy(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.fzy: left out of the build (group 8)")
+    End Function
+    Public Function AddNewRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.AddNewRecord: group 8 not in the build yet")
+    End Function
+    Public Function ClearItemsIfConfirmed(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.ClearItemsIfConfirmed: group 8 not in the build yet")
+    End Function
+    Public Function ConfirmAndCommit(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.ConfirmAndCommit: group 8 not in the build yet")
+    End Function
+    Public Function GetHistoryGrid(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.GetHistoryGrid: group 8 not in the build yet")
+    End Function
+    Public Function SetPaused(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SetPaused: group 8 not in the build yet")
+    End Function
+    Public Function SetPeriodTitle(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm6.SetPeriodTitle: group 8 not in the build yet")
+    End Function
+End Class
+
+' --- RecordMaintenanceForm3 (group 8, left out)
+Partial Public Class RecordMaintenanceForm3
+    Inherits System.Windows.Forms.Form
+    Public Function BranchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.BranchBox: left out of the build (group 8)")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordMaintenanceForm3.LoadRecord: left out of the build (group 8)")
+    End Function
+End Class
+
+' --- ImportForm (group 8, left out)
+Partial Public Class ImportForm
+    Inherits System.Windows.Forms.Form
+    Public Function FilterBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ImportForm.FilterBox: left out of the build (group 8)")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ImportForm.LoadRecord: left out of the build (group 8)")
+    End Function
+End Class
+
+' --- RecordForm8 (group 8, left out)
+Partial Public Class RecordForm8
+    Inherits System.Windows.Forms.Form
+    Public Structure ItemRecord
+        Public Code As String
+        Public Description As String
+        Public Unit As String
+        Public Price As Double
+        Public Total As Double
+        Public Quantity As Integer
+        Public Position As Integer
+        Public Value As String
+    End Structure
+    Public Function SelectItemsByCode(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.SelectItemsByCode: left out of the build (group 8)")
+    End Function
+    Public Function ProductBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ProductBox: left out of the build (group 8)")
+    End Function
+    Public Function LoadRecord(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.LoadRecord: left out of the build (group 8)")
+    End Function
+End Class
+
+' --- RecordForm9 (group 8, left out)
+Partial Public Class RecordForm9
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm9.CodeBox: left out of the build (group 8)")
+    End Function
+End Class
+
+' --- RecordForm12 (group 8, left out)
+Partial Public Class RecordForm12
+    Inherits System.Windows.Forms.Form
+    Public Function CodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm12.CodeBox: left out of the build (group 8)")
+    End Function
+End Class
+
+' --- SearchResultsForm (group 8, left out)
+Partial Public Class SearchResultsForm
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- RecordSearchForm2 (group 8, left out)
+Partial Public Class RecordSearchForm2
+    Inherits System.Windows.Forms.Form
+End Class
+
+' --- SettingsForm (group 1: SettingsForm.2-.6 are left out of the build)
+Partial Public NotInheritable Class SettingsForm
+    Public Shared Function GetDisplayText(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("SettingsForm.GetDisplayText: group 1 left it out of the build")
     End Function
 End Class

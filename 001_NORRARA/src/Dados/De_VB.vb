@@ -113,6 +113,9 @@ Namespace Dados
         Alteracao = Gravar
         ' Name 004 uses (group 7).
         Adicao = Gravar
+        ' Names 004's record screens use (group 8).
+        Gravacao = Gravar
+        Sistema = Outros
     End Enum
 
     Public Enum TiposMov
@@ -183,6 +186,22 @@ Namespace Dados
         AnteriorRegistro = Anterior
         ProximoRegistro = Proximo
         UltimoRegistro = Ultimo
+        ' Names 004's record screens use (group 8): navigation, and the movement kinds
+        ' RecordMaintenanceForm3 registers (new values after the four moves).
+        TipoPrimeiro = Primeiro
+        TipoAnterior = Anterior
+        TipoProximo = Proximo
+        TipoUltimo = Ultimo
+        Phrst = Primeiro
+        Prvs = Anterior
+        Nxt = Proximo
+        Lst = Ultimo
+        Inicio = Primeiro
+        Fim = Ultimo
+        Entrada = 4
+        Saida = 5
+        Transferencia = 6
+        Devolucao = 7
     End Enum
 End Namespace
 
@@ -326,6 +345,19 @@ Namespace Visual
         VisualInstancia = HTML
         ImpressaoTexto = Texto
         ImpressaoFormatada = HTML
+        ' Print modes 004 names (group 7) that match none above: values of their own, for the report helpers (004 group 5) to tell apart.
+        ' Names 004's record/consulta screens use (group 8): a cancelled choice (Nenhum), the page
+        ' orientations, and the graphic (HTML) or text output. NaTela/NaImpressora/Imprimir: the
+        ' screen is the HTML preview, the printer and "print" the text output (guess from the names).
+        Cancel = Nenhum
+        Concelado = Nenhum
+        ModoCancelado = Nenhum
+        ModoIndefinido = Nenhum
+        NaoSelecionado = Nenhum
+        Retrato = Portrait
+        Paisagem = Landscape
+        NaTela = HTML
+        NaImpressora = Texto
     End Enum
 
     Public Enum SituacaoConsultas
@@ -409,6 +441,38 @@ Namespace Visual
         NaoInformado = Processando
         NaoDisponivel = Processando
         NaoAplicavel = Processando
+        ' Names 004's consulta screens use (group 8). Each screen has its own pair: the state it
+        ' sets while the criteria are new or changed (here Desatualizada) and the state after the
+        ' query ran (Pronta); the screens only compare with the first of their pair.
+        scInicial = Desatualizada
+        NaoEfetuada = Desatualizada
+        Efetuada = Pronta
+        Inicializada = Desatualizada
+        Carregada = Pronta
+        Reconsultar = Desatualizada
+        Aberta = Desatualizada
+        Exibida = Pronta
+        NaoSolicitada = Desatualizada
+        Sucesso = Pronta
+        nao_consultada = Desatualizada
+        expirada = Pronta
+        Iniciada = Desatualizada
+        Finalizada = Pronta
+        Invalida = Desatualizada
+        EmProcesso = Desatualizada
+        ConsultaProcessada = Desatualizada
+        ComParametros = Desatualizada
+        SemParametros = Pronta
+        ListaNaoAtualizada = Desatualizada
+        ListaAtualizada = Pronta
+        Pesquisar = Desatualizada
+        Parar = Pronta
+        ConsultaIniciada = Desatualizada
+        ConsultaValidada = Pronta
+        Bloqueado = Desatualizada
+        Desbloqueado = Pronta
+        TodosCabecalhos = Desatualizada
+        TodosItens = Pronta
     End Enum
 
     ''' <summary>
@@ -563,6 +627,28 @@ Namespace Visual
         Marcacao = Check
         Associado_CodigoOuNome = NumerosLetras
         Natureza_CodigoOuNome = NumerosLetras
+        ' Names 004's record/consulta screens use (group 8).
+        TextBox = Texto
+        TextBoxAuto = Texto
+        TextoSemAcentos = Texto
+        Enderecamento = Texto
+        Pesquisa = Texto
+        Lookup = Texto
+        Todos = Texto
+        StringNumeros = SequenciaNumeros
+        Numeros_ComDigitos = SequenciaNumeros
+        Numeros_SemDigitos = Inteiros
+        Numerica = Decimais
+        Numerico_Decimal8_2 = Decimais
+        Valor1 = Decimais
+        Preco = Decimais
+        Quantidade = Decimais
+        Ponto = Decimais
+        Intervalo01 = Decimais
+        DataEx1_60 = Datas
+        TextoSimNao = Check
+        EscondidoNum = Bloqueado
+        OculParOrdem = Bloqueado
     End Enum
 
     Public Enum TiposSaida
@@ -602,6 +688,11 @@ Namespace Visual
         ' the reset after printing (the field's first value).
         Imediato = Impressora
         Nenhum = Tela
+        ' Names 004's record screens use (group 8): straight to the printer, and the two output
+        ' modes QuickSave switches between (the program's own video output, the legacy default).
+        Direto = Impressora
+        SistemaQUADATROVideo
+        SistemasLegado
     End Enum
 
     Public Enum enCalendarView
