@@ -55,6 +55,16 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
+        ''' <summary>The print preview ReportForm2 hands its query to (ConfigureSource).</summary>
+        Public Function CreatePrintPreview() As PrintPreviewForm
+            Return Me.GetPrintPreview()
+        End Function
+
+        ''' <summary>The main window's list of opened screens (ReportForm2 registers itself there: LogWindow).</summary>
+        Public Function GetActivityLog() As MainForm
+            Return My.Forms.MainForm
+        End Function
+
         ''' <summary>The main window's list of opened screens (ReportForm4 registers itself there).</summary>
         Public ReadOnly Property ScreenLog As MainForm
             Get

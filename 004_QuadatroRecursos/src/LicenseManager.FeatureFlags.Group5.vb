@@ -39,4 +39,16 @@ Partial Public NotInheritable Class LicenseManager
         Return Me.GetDocument()
     End Function
 
+    ' Guesses (no caller decides them): the two flags that add a sort option to ReportForm2's list:
+    ' IsOptionEnabled(tarefa, venda) = CheckAccessLevel, as group 4's flags of the same shape;
+    ' IsExtraOptionEnabled = CheckDefaultAccess, as IsAppendixEnabled above.
+
+    Public Function IsOptionEnabled(ByVal tarefa As Boolean, ByVal venda As Boolean) As Boolean
+        Return Me.CheckAccessLevel(tarefa, venda)
+    End Function
+
+    Public Function IsExtraOptionEnabled() As Boolean
+        Return Me.CheckDefaultAccess()
+    End Function
+
 End Class

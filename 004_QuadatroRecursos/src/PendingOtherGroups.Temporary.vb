@@ -913,35 +913,6 @@ Partial Public Class ReportForm
     End Function
 End Class
 
-' --- ReportForm2 (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm2
-    Inherits System.Windows.Forms.Form
-    Public Function CaseSensitiveCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.CaseSensitiveCheckBox: group 5, left out of the build for now")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.Initialize: group 5, left out of the build for now")
-    End Function
-    Public Function RefreshView(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.RefreshView: group 5, left out of the build for now")
-    End Function
-    Public Function ReportCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.ReportCombo: group 5, left out of the build for now")
-    End Function
-    Public Function SortOrderCombo(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("ReportForm2.SortOrderCombo: group 5, left out of the build for now")
-    End Function
-    Public Function StartDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.StartDatePicker: group 5, left out of the build for now")
-    End Function
-    Public Function StatusCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.StatusCombo: group 5, left out of the build for now")
-    End Function
-    Public Function dtpPeriodoFinal(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm2.dtpPeriodoFinal: group 5, left out of the build for now")
-    End Function
-End Class
-
 ' --- ReportForm3 (group 5, left out for now: see notes g5)
 Partial Public Class ReportForm3
     Inherits System.Windows.Forms.Form

@@ -34,7 +34,9 @@ Partial Public NotInheritable Class ReportForm2
         Me.OptionsList = New System.Windows.Forms.CheckedListBox()
         Me.SelectProductButton = New NORRARA.Visual.ButtonPesqRapida()
         Me.ProductNameTextBox = New NORRARA.Visual.TextBox()
-        Me.CustomerCodeTextBox = New System.Windows.Forms.TextBox()
+        Me.CustomerCodeTextBox = New NORRARA.Visual.TextBox()
+        Me.SupplierCombo = New System.Windows.Forms.ComboBox()
+        Me.CustomerIdTextBox = New System.Windows.Forms.TextBox()
         Me.SelectCustomerButton = New NORRARA.Visual.ButtonPesqRapida()
         Me.CustomerNameTextBox = New NORRARA.Visual.TextBox()
         Me.ResultsGrid = New NORRARA.Visual.FlexGrid()
@@ -664,4 +666,7 @@ Partial Public NotInheritable Class ReportForm2
     Friend WithEvents CategoryCombo As System.Windows.Forms.ComboBox
     Friend WithEvents SetStartDatePicker As System.Windows.Forms.DateTimePicker
     Friend WithEvents FromDateLabel As System.Windows.Forms.Label
+    ' Controls the code uses that the designer did not build (another version of the screen).
+    Friend WithEvents SupplierCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents CustomerIdTextBox As System.Windows.Forms.TextBox
 End Class

@@ -31,7 +31,7 @@ Partial Public NotInheritable Class ReportForm2
     Friend WithEvents OptionsList As System.Windows.Forms.CheckedListBox
     Friend WithEvents SelectProductButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents ProductNameTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents CustomerCodeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents CustomerCodeTextBox As NORRARA.Visual.TextBox
     Friend WithEvents SelectCustomerButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents CustomerNameTextBox As NORRARA.Visual.TextBox
     Friend WithEvents ResultsGrid As NORRARA.Visual.FlexGrid

@@ -451,6 +451,30 @@ Public Class Group5Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' ReportForm2 (the stock and visit reports) opens from the dispatch: OpenScreenByCode
+    ''' in query mode with its code (#1276646325). The screen is shown; its Load shows error boxes on
+    ''' the way (its lists are read with hidden SQL).
+    ''' </summary>
+    <Fact>
+    Public Sub ReportForm2_AbrePeloDespacho()
+        Dim arquivo As String = AbrirSessaoTelas()
+        Try
+            Dim aberta As Boolean = False
+            Dim erros As New List(Of Exception)
+            Dim vistas As List(Of String) = CaixasMenos(
+                Sub()
+                    FormStateHelpers.OpenScreenByCode(True, StringResources.GetCachedString(1276646325))
+                    aberta = System.Windows.Forms.Application.OpenForms.OfType(Of ReportForm2)().Any(Function(f) f.Visible)
+                End Sub, erros, GetType(ReportForm2))
+            MostraErros(vistas, erros)
+            saida.WriteLine("ReportForm2 shown: " & aberta)
+            Assert.True(aberta)
+        Finally
+            FecharTelas(arquivo)
+        End Try
+    End Sub
+
     '@@NEXT@@
 
     Private Shared Function EPdf(caminho As String) As Boolean

@@ -318,6 +318,7 @@ Namespace Visual
         Documento
         Monitor
         Arquivo
+        FolhaVertical
         Padrao = Texto
         Text = Texto
         Impressora = Texto
@@ -388,6 +389,8 @@ Namespace Visual
         Inicio = Desatualizada
         EstadoInicial = Desatualizada
         NaoExecutado = Desatualizada
+        Atualizando = Desatualizada
+        SimNao = Desatualizada
         Insatisfatoria = Desatualizada
         Limpar = Desatualizada
         ModeloModificado = Desatualizada
@@ -441,6 +444,7 @@ Namespace Visual
         NaoInformado = Processando
         NaoDisponivel = Processando
         NaoAplicavel = Processando
+        SomaScalar = Processando
         ' Names 004's consulta screens use (group 8). Each screen has its own pair: the state it
         ' sets while the criteria are new or changed (here Desatualizada) and the state after the
         ' query ran (Pronta); the screens only compare with the first of their pair.

@@ -1,0 +1,11 @@
+Partial Public Class MainForm
+
+    ''' <summary>
+    ''' The name under which ReportForm2 (group 5) asks the main window to rebuild its list of open
+    ''' windows; it hands on to RefreshAndSelectWindow like Register.
+    ''' </summary>
+    Public Sub LogWindow(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
+        RefreshAndSelectWindow(caption, typeName, skipRefresh)
+    End Sub
+
+End Class
