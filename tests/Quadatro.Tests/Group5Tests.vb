@@ -40,6 +40,11 @@ Public Class Group5Tests
     End Function
 
     Private Shared Sub FecharSessao(arquivo As String)
+        ' The windows the program left open (progress popup, previews) are closed, so that the next
+        ' test class does not find them among its message boxes.
+        For Each janela As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
+            Try : janela.Close() : janela.Dispose() : Catch : End Try
+        Next
         AppSession.GetDatabase.DBFechar()
         AppSession.SetDatabase(Nothing)
         AppSession.CurrentState.FieldValues = Nothing
