@@ -21,11 +21,8 @@ Public Class MoreJobTests
         Assert.True(Ui.Get(Function() CType(f.grdItens, DataGridView).Columns.Count) >= 16)
         ' At load, the model list's statement (hidden SQL) reached the database.
         Assert.Contains("SQL logic error", Ui.DialogsText())
-        ' Then the empty new record is loaded: 001's Base.LocalizaItemCombo takes a
-        ' NORRARA.Visual.ComboBox, so the screen's plain ComboBox fails the cast and the screen
-        ' stays disabled (a user could not press Gravar).
-        Assert.Contains("Unhandled: InvalidCastException", Ui.DialogsText())
-        Assert.False(Ui.Get(Function() f.Enabled))
+        ' Then the empty new record is loaded and the screen is ready for Gravar.
+        Assert.True(Ui.Get(Function() f.Enabled))
         Ui.ClearDialogs()
         Ui.Run(Sub() f.txtClienteCodigo.Text = "1")
         ' The save handler run as the button would run it.

@@ -91,7 +91,7 @@ Namespace Visual.WinForms
         '
         ' Summary:
         '     Localiza item em um ComboBox orientado a Textos e retorna seu índice
-        Public Shared Function LocalizaItemCombo(ByRef ObjetoComboBox As ComboBox, _
+        Public Shared Function LocalizaItemCombo(ByRef ObjetoComboBox As System.Windows.Forms.ComboBox, _
                                                  ByVal DadosLocalizar As String, _
                                                  Optional ByVal SomenteOsDoisPrimeirosCaracteres As Boolean = True, _
                                                  Optional ByVal BuscarComoNumeroInteiro As Boolean = True, _
