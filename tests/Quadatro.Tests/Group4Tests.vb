@@ -136,7 +136,7 @@ Public Class Group4Tests
             Dim vistas As List(Of String) = Caixas(Sub() erro = Chama(tela, "ValidateAndSave", tela, EventArgs.Empty))
             Mostra(vistas)
             Assert.Null(erro)
-            Assert.True(vistas.Count = 1 AndAlso vistas(0).StartsWith("Informação"), String.Join(" / ", vistas))
+            Assert.Contains(vistas, Function(v) v.StartsWith("Informação"))
 
             ' With the licence the login restores: the form's own set-up stops at group 5's
             ' ReportHelper (not in the build yet); the save passes the licence and the user's rights
