@@ -1,0 +1,102 @@
+Imports Xunit
+
+''' <summary>
+''' Testes das telas do programa 002 (Enlace) que terminam em caixa de mensagem: teste de conexão
+''' (ConnectionForm), configuração de e-mail, Sobre e pasta de dados. As caixas são fechadas por
+''' um timer (Janelas.Caixas).
+''' </summary>
+<Collection("002")>
+Public Class Telas002
+
+    ' 2. Testar a conexão de um arquivo SQLite (ConnectionForm, como ProfileForm a abre: Initialize,
+    '    LoadConnection com o XML salvo, botão Testar). A tela só oferece SQL Server: o tipo SQLite do
+    '    XML não está na lista, o teste vai ao SQL Server com o arquivo como nome da base, e falha
+    '    (Snix_Connect) depois do tempo de teste de 30 s: é também o caminho da conexão ruim.
+    <Fact>
+    Public Sub ConnectionForm_ArquivoSqLite_TestadoComoSqlServer_Falha()
+        Dim pasta As String = PastaTemp()
+        BaseSqLiteNova(pasta).DBFechar()
+        Dim arq As String = IO.Path.Combine(pasta, "config.db")
+        Dim f As New ConnectionForm
+        f.Initialize(True)
+        f.LoadConnection(New NORRARA.Dados.InfoDB With {.Tipo = NORRARA.Dados.TiposDB.SqLite, .BaseDados = arq}.ToXml())
+        f.Show()
+        Try
+            Assert.Equal(1, f.cboTipoDB.Items.Count)
+            Assert.Equal(NORRARA.Dados.TiposDB.SqlServer, CType(NORRARA.Numeros.ValInt(f.cboTipoDB.Text), NORRARA.Dados.TiposDB))
+            Assert.Equal(arq, f.txtBase.Text)
+            Dim vistas As List(Of String) = Caixas(Sub() f.cmdTeste.PerformClick())
+            Assert.Equal(2, vistas.Count)
+            Assert.Contains("Snix_Connect", vistas(0))
+            Assert.Contains("msgFalhaConexao", vistas(1))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' 7. Editar a configuração de e-mail (SmtpSettingsForm, como o menu a abre): sem servidor é
+    '    recusado com a mensagem; preenchido, a tela fecha com OK. A gravação vai à base de
+    '    configurações com SQL de textos ocultos e não fica: relida, a configuração vem vazia.
+    <Fact>
+    Public Sub ConfiguracaoEmail_Editar()
+        SyncEntry.ActiveDatabase = BaseSqLiteNova(PastaTemp())
+        Try
+            Dim f As New SmtpSettingsForm
+            f.Initialize(True)
+            f.Show()
+            f.chkAutenticar.Checked = True
+            f.txtServidorEMail.Text = String.Empty
+            Dim vistas As List(Of String) = Caixas(Sub() f.btnOK.PerformClick())
+            Assert.Single(vistas)
+            Assert.Contains("Necessário informar o Servidor de E-Mail.", vistas(0))
+            Assert.Equal(Windows.Forms.DialogResult.None, f.DialogResult)
+
+            f.txtServidorEMail.Text = "smtp.teste.com"
+            f.cbbPortaSMTP.Text = "2525"
+            f.txtEMail.Text = "backup@teste.com"
+            f.txtLoginSMTP.Text = "backup@teste.com"
+            f.txtSenhaEMail.Text = "segredo"
+            f.txtCopyTo.Text = "copia@teste.com"
+            vistas = Caixas(Sub() f.btnOK.PerformClick())
+            Assert.Empty(vistas)
+            Assert.Equal(Windows.Forms.DialogResult.OK, f.DialogResult)
+            Assert.True(f.IsDisposed)
+
+            Dim g As New SmtpSettingsForm
+            g.Initialize(True)
+            Assert.Equal(String.Empty, g.txtServidorEMail.Text)
+            Assert.Equal(String.Empty, g.txtCopyTo.Text)
+            Assert.False(g.chkAutenticar.Checked)
+            g.Dispose()
+        Finally
+            SyncEntry.ActiveDatabase.DBFechar()
+            SyncEntry.ActiveDatabase = Nothing
+        End Try
+    End Sub
+
+    ' 7. Sobre: uma caixa com título, descrição e versão; os textos entre eles são ocultos.
+    <Fact>
+    Public Sub Sobre_MostraCaixa()
+        Dim f As New MainForm
+        Try
+            Dim vistas As List(Of String) = Caixas(Sub() f.ShowAbout(Nothing, EventArgs.Empty))
+            Assert.Single(vistas)
+            Assert.Contains("#926518765", vistas(0))
+            Assert.Contains("#926522848", vistas(0))
+            Assert.Contains("#926538249", vistas(0))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' 7. Pasta de dados (o que o menu abre com ExecutarCMD, que não é chamado aqui): criada sob a
+    '    pasta de dados comuns; o nome dela é oculto.
+    <Fact>
+    Public Sub PastaDados_Criada()
+        Dim p As String = SyncEntry.GetCommonDataPath()
+        Assert.StartsWith(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), p)
+        Assert.Contains("#926522378", p)
+        Assert.True(IO.Directory.Exists(p))
+    End Sub
+
+End Class
