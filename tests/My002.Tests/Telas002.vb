@@ -99,4 +99,34 @@ Public Class Telas002
         Assert.True(IO.Directory.Exists(p))
     End Sub
 
+    ' 1 (erro). Agendamento ativo cuja pasta não existe (ProfileForm, como o menu o abre para um novo
+    '    agendamento): recusado com a mensagem, a tela fica aberta e nada é gravado.
+    <Fact>
+    Public Sub Perfil_PastaInexistente_Recusado()
+        SyncEntry.ActiveDatabase = BaseSqLiteNova(PastaTemp())
+        Try
+            Dim origem As String = PastaTemp()
+            Dim f As New ProfileForm
+            f.Initialize(True)
+            f.LoadProfile(0, String.Empty)
+            f.Show()
+            Try
+                f.EnabledCheckBox.Checked = True
+                f.NameTextBox.Text = "Diario"
+                f.DestinationTree.Nodes("app").Nodes.Add(String.Empty, origem, "folder", "folder").Tag = origem
+                f.FolderTextBox.Text = IO.Path.Combine(origem, "nao_existe")
+                Dim vistas As List(Of String) = Caixas(Sub() f.OkButton.PerformClick())
+                Assert.Single(vistas)
+                Assert.Contains("nf_Salva_ErroCopia_Existe", vistas(0))
+                Assert.Equal(Windows.Forms.DialogResult.None, f.DialogResult)
+                Assert.False(f.IsDisposed)
+            Finally
+                f.Dispose()
+            End Try
+        Finally
+            SyncEntry.ActiveDatabase.DBFechar()
+            SyncEntry.ActiveDatabase = Nothing
+        End Try
+    End Sub
+
 End Class
