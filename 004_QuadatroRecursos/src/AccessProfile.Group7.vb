@@ -33,4 +33,9 @@ Partial Public NotInheritable Class AccessProfile
         Return GetAccessLevel() = UserRole.Coordenador OrElse GetAccessLevel() = UserRole.Mestre
     End Function
 
+    ' Guess (no caller decides it): the profile is active = the user has full access (as IsEnabled).
+    Public Function IsActive() As Boolean
+        Return IsFullAccess()
+    End Function
+
 End Class

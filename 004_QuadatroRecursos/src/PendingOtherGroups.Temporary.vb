@@ -283,28 +283,6 @@ Partial Public Class RecordEditForm3
     End Function
 End Class
 
-' --- RecordEditForm4 (group 7)
-Partial Public Class RecordEditForm4
-    Inherits System.Windows.Forms.Form
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm4.GetCodeTextBox: left out of the build (group 7)")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm4.LoadRecord: left out of the build (group 7)")
-    End Function
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm4.CodeBox: group 7 not in the build yet")
-    End Function
-    Public Property CodeTextBox As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm4.CodeTextBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm4.CodeTextBox: group 7 not in the build yet")
-        End Set
-    End Property
-End Class
-
 ' --- RecordEditorForm2 (group 7)
 Partial Public Class RecordEditorForm2
     Inherits System.Windows.Forms.Form
@@ -1149,6 +1127,39 @@ Partial Public Class RecordForm8
     End Function
     Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordForm8.LoadRecord: left out of the build (group 8)")
+    End Function
+    Public Function Initialize(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.Initialize: left out of the build (group 8)")
+    End Function
+    Public Function OnNewClicked(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.OnNewClicked: left out of the build (group 8)")
+    End Function
+    Public Function DatePicker(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.DatePicker: left out of the build (group 8)")
+    End Function
+    Public Function ClientBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ClientBox: left out of the build (group 8)")
+    End Function
+    Public Function ClientNameBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ClientNameBox: left out of the build (group 8)")
+    End Function
+    Public Function ObservationBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.ObservationBox: left out of the build (group 8)")
+    End Function
+    Public Function GetSearchBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.GetSearchBox: left out of the build (group 8)")
+    End Function
+    Public Function NotesBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.NotesBox: left out of the build (group 8)")
+    End Function
+    Public Function AddGridRow(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.AddGridRow: left out of the build (group 8)")
+    End Function
+    Public Function RecalculateTotal(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.RecalculateTotal: left out of the build (group 8)")
+    End Function
+    Public Function MainTabs(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordForm8.MainTabs: left out of the build (group 8)")
     End Function
 End Class
 

@@ -20,7 +20,7 @@ Partial Class RecordEditForm4
         Me.gde = New NORRARA.Visual.FlexGrid
         Me.DetailsTab = New System.Windows.Forms.TabPage
         Me.DetailsGroup = New System.Windows.Forms.GroupBox
-        Me.CodeTextBox = New System.Windows.Forms.TextBox
+        Me.CodeTextBox = New NORRARA.Visual.TextBox
         Me.QuickSearchButton = New NORRARA.Visual.ButtonPesqRapida
         Me.DescriptionTextBox = New NORRARA.Visual.TextBox
         Me.HelpLinkLabel = New NORRARA.Visual.LinkLabel

@@ -11,7 +11,7 @@ Partial Public NotInheritable Class RecordEditForm4
     Friend WithEvents ExportLabel As System.Windows.Forms.Label
     Friend WithEvents DetailsTab As System.Windows.Forms.TabPage
     Friend WithEvents DetailsGroup2 As System.Windows.Forms.GroupBox
-    Friend WithEvents CodeTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents CodeTextBox As NORRARA.Visual.TextBox
     Friend WithEvents QuickSearchButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents DescriptionTextBox As NORRARA.Visual.TextBox
     Friend WithEvents HelpLinkLabel As NORRARA.Visual.LinkLabel
@@ -92,7 +92,7 @@ Partial Public NotInheritable Class RecordEditForm4
                         ' The target is initialized and put into a new record before any field is
                         ' copied, so that reset cannot overwrite the copied values.
                         AppHost.AppSession.SelectionForm.Initialize(False)
-                        AppHost.AppSession.SelectionForm.NewRecord(Nothing, New System.EventArgs)
+                        AppHost.AppSession.SelectionForm.NewCode_Click(Nothing, New System.EventArgs)
                         AppHost.AppSession.SelectionForm.EndDatePicker.Value = Today
                         AppHost.AppSession.SelectionForm.ComplementTextBox.Text = ComplementTextBox.Text
                         AppHost.AppSession.SelectionForm.FilterComboBox.SelectedIndex = FilterComboBox.SelectedIndex
@@ -101,10 +101,10 @@ Partial Public NotInheritable Class RecordEditForm4
                         AppHost.AppSession.SelectionForm.EditionCombo.SelectedIndex = CategoryComboBox.SelectedIndex
                         AppHost.AppSession.SelectionForm.SecondEditedTextBox.Text = AddressTextBox.Text
                         AppHost.AppSession.SelectionForm.DistrictTextBox.Text = DescriptionTextBox.Text
-                        AppHost.AppSession.SelectionForm.FourthEditedTextBox.Text = StateTextBox.Text
+                        AppHost.AppSession.SelectionForm.GetFourthEditedTextBox().Text = StateTextBox.Text
                         AppHost.AppSession.SelectionForm.ThirdEditedTextBox.Text = NumberTextBox.Text
-                        AppHost.AppSession.SelectionForm.FifthEditedTextBox.Text = PhoneTextBox.Text
-                        AppHost.AppSession.SelectionForm.SixthEditedTextBox.Text = NotesTextBox.Text
+                        AppHost.AppSession.SelectionForm.GetFifthEditedTextBox().Text = PhoneTextBox.Text
+                        AppHost.AppSession.SelectionForm.GetSixthEditedTextBox().Text = NotesTextBox.Text
                         ' Only marked rows are copied. Column 1 goes through CShort, so a value
                         ' outside the Short range raises an error and ends up in falha.
                         For row = 0 To .TotalLinhas - 1
@@ -118,7 +118,7 @@ Partial Public NotInheritable Class RecordEditForm4
                         Next
                         selector = Nothing
                         '
-                        AppHost.AppSession.SelectionForm.RefreshTotals()
+                        AppHost.AppSession.SelectionForm.RecalculateAllTotals()
                         AppHost.AppSession.SelectionForm.MainTabControl.SelectedIndex = 0
                         FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.SelectionForm, False, False, True, True, String.Empty, DialogMode.Normal, System.Windows.Forms.DialogResult.None)
                     End With

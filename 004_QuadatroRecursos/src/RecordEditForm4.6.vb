@@ -463,9 +463,9 @@ ErrorHandler:
                 ' Pending messages are processed before and after the filters are set, so the form
                 ' can finish showing before the layout is refreshed.
                 System.Windows.Forms.Application.DoEvents()
-                My.Forms.ReportForm3.CategoryComboBox.SelectedIndex = 0
+                My.Forms.ReportForm3.GetCategoryComboBox().SelectedIndex = 0
                 My.Forms.ReportForm3.ResetFilters(True, True)
-                My.Forms.ReportForm3.MinValueTextBox.Text = Me.txt_cod_cliente.Text
+                My.Forms.ReportForm3.GetMinValueTextBox().Text = Me.txt_cod_cliente.Text
                 System.Windows.Forms.Application.DoEvents()
                 Call My.Forms.ReportForm3.RefreshLayout()
             End If

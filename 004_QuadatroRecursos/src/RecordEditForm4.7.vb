@@ -97,9 +97,9 @@ Partial Public NotInheritable Class RecordEditForm4
         If AppSession.Session.FeatureFlags.UsesInstallments() Then
 
             Select Case InstallmentData.GetPaymentModeFor(CInt(Val(txtCodCliente.Text)))
-                Case PaymentMode.Cash
+                Case InstallmentData.PaymentMode.Cash
                     strEstoque = StringResources.GetCachedString(1276129072)
-                Case PaymentMode.Installment
+                Case InstallmentData.PaymentMode.Installment
                     strEstoque = StringResources.GetCachedString(1276129124)
             End Select
 
@@ -118,7 +118,7 @@ Partial Public NotInheritable Class RecordEditForm4
             popup.AddSep()
 
             Select Case InstallmentData.GetPaymentModeFor(CInt(Val(txtCodCliente.Text)))
-                Case PaymentMode.Cash
+                Case InstallmentData.PaymentMode.Cash
                     popup.AddMenu(StringResources.GetCachedString(1276128391), StringResources.GetCachedString(1276128506), False, False, True, True, Nothing)
             End Select
 
@@ -352,7 +352,7 @@ Partial Public NotInheritable Class RecordEditForm4
 
             For Linha = 0 To msg.Rows - 1
                 Codigo = msg.TextMatrix(Linha, 0)
-                If InstallmentData.GetApprovalStatus(Codigo) = ApprovalStatus.Approved Then
+                If InstallmentData.GetApprovalStatus(Codigo) = InstallmentData.ApprovalStatus.Approved Then
                     Campo = InstallmentData.ReadRecordField(Codigo)
                     ' Rows with a missing field, an empty key or a factor of zero or less are left
                     ' out of the totals. They are reported by code and one-based row number, and

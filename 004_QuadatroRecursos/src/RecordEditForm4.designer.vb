@@ -72,6 +72,8 @@ Partial NotInheritable Class RecordEditForm4
 
     ' Controls and accessors the code uses that no designer declared (group 7).
     Friend WithEvents AddressTextBox As New NORRARA.Visual.TextBox
+    Friend WithEvents btnAtualizar As New System.Windows.Forms.Button
+    Friend WithEvents cmdEscolherProduto As New System.Windows.Forms.Button
     Friend WithEvents AgentCodeTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents AuxLink1 As New NORRARA.Visual.LinkLabel
     Friend WithEvents AuxLink2 As New NORRARA.Visual.LinkLabel
@@ -243,5 +245,9 @@ Partial NotInheritable Class RecordEditForm4
     End Function
     Friend Function GetQuickSearchButton() As NORRARA.Visual.ButtonPesqRapida
         Return QuickSearchButton
+    End Function
+    ' The code box other screens fill before LoadRecord (SelectionForm.12): the one LoadRecord reads.
+    Friend Function CodeBox() As NORRARA.Visual.TextBox
+        Return IdTextBox
     End Function
 End Class

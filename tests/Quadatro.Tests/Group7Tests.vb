@@ -93,7 +93,7 @@ Public Class Group7Tests
         Get
             Return {"AddressForm", "AddressSearchForm", "CadastroForm", "ClientRecord", "ClientRecordForm", "CodeRegistrationForm",
                     "CustomerForm", "CustomerForm2", "DateEntryForm", "DocumentEntryForm", "EntryEditForm", "EntryForm", "EntryForm2",
-                    "GridEditForm", "PageEntryForm", "RecordEditForm", "RecordEditForm5", "RecordEditForm6", "RecordEditForm7",
+                    "GridEditForm", "PageEntryForm", "RecordEditForm", "RecordEditForm4", "RecordEditForm5", "RecordEditForm6", "RecordEditForm7",
                     "RecordEditForm8", "RecordEditForm9", "RecordEditForm10", "RecordEditForm11", "RecordEditForm12", "RecordEditForm13",
                     "RecordEditForm14", "RecordEditForm15", "RecordEditForm16", "RecordEditForm17", "RecordEditForm18", "RecordEditForm19",
                     "RecordEditor", "RecordEditorForm", "RecordEditorForm3", "RecordEditorForm4", "RecordEditorForm6", "RecordEditorForm7",
