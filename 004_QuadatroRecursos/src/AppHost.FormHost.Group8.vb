@@ -149,6 +149,11 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
+        ' RecordForm9 shows it as a dialog from its menu; no form of the sources could be identified.
+        Public Function vto() As Object
+            Throw New NotSupportedException("AppHost.AppSession.vto: no form of the sources is known under this name (RecordForm9 shows it as a dialog from its menu)")
+        End Function
+
         ''' <summary>
         ''' RecordPickerForm's invoice package (Initialize, InicializaFatura, LoadLabelsFromDatabase): no form of the
         ''' sources has all three (ReportEngine lacks InicializaFatura), so it fails when used; setting it to

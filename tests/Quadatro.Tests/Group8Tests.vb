@@ -479,4 +479,43 @@ Public Class Group8Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Makes the screen through My.Forms and shows it as the dispatcher does after its access check
+    ''' (FormStateHelpers.ShowOrActivateForm); writes what happened and returns the exception of the
+    ''' making/showing (Nothing when the screen was made and shown).
+    ''' </summary>
+    Private Function AbrirComoODespacho(tela As Func(Of Form)) As Exception
+        Dim nome As String = "?"
+        Dim falha As Exception = Nothing
+        Dim naUi As List(Of Exception) = Nothing
+        Dim caixas As List(Of String) = Mensagens(Sub()
+                                                      naUi = NaTela(Sub()
+                                                                        Try
+                                                                            Dim f As Form = tela()
+                                                                            nome = f.GetType().Name
+                                                                            FormStateHelpers.ShowOrActivateForm(f, False, False, True, True, String.Empty, 0, DialogResult.None)
+                                                                        Catch ex As Exception
+                                                                            falha = ex
+                                                                        End Try
+                                                                    End Sub)
+                                                  End Sub)
+        saida.WriteLine(nome & ": " & If(falha Is Nothing, "feita", "falha: " & falha.ToString()) &
+                        If(naUi.Count = 0, "", " | na tela: " & String.Join(" // ", naUi.Select(Function(x) x.GetType().Name & ": " & x.Message))) &
+                        If(caixas.Count = 0, "", " | caixas: " & String.Join(" / ", caixas)))
+        Return falha
+    End Function
+
+    ''' <summary>RecordForm9 (brought in by g8b) opened as the dispatcher opens it; its code box is there.</summary>
+    <Fact>
+    Public Sub RecordForm9_AbreComoODespachoAAbre()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Try
+            Assert.Null(AbrirComoODespacho(Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm9))
+            Assert.NotNull(Quadatro.Recursos.My.MyProject.Forms.RecordForm9.CodeBox)
+            NaTela(Sub() FecharTelas())
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
 End Class
