@@ -1152,14 +1152,6 @@ Partial Public Class RecordForm8
     End Function
 End Class
 
-' --- RecordForm12 (group 8, left out)
-Partial Public Class RecordForm12
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm12.CodeBox: left out of the build (group 8)")
-    End Function
-End Class
-
 ' --- SearchResultsForm (group 8, left out)
 Partial Public Class SearchResultsForm
     Inherits System.Windows.Forms.Form

@@ -518,4 +518,20 @@ Public Class Group8Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' RecordForm12 (brought in by g8b) opened as the dispatcher opens it. Its constants (table,
+    ''' access area, icon, SQL) are declared nowhere and hold placeholders ("#" & name).
+    ''' </summary>
+    <Fact>
+    Public Sub RecordForm12_AbreComoODespachoAAbre()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Try
+            Dim falha As Exception = AbrirComoODespacho(Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm12)
+            Assert.Null(falha)
+            NaTela(Sub() FecharTelas())
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
 End Class
