@@ -149,6 +149,14 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
+        ' SearchResultsForm fills it (TabeladeOrigem, IsAvoParaExclusao, sChaveUnicaRegistro, CampoPai...) and shows it as
+        ' a dialog from its "ok" menu item; no form of the sources has these members.
+        Public ReadOnly Property TableSettingsForm As Object
+            Get
+                Throw New NotSupportedException("AppHost.AppSession.TableSettingsForm: no form of the sources is known under this name (TabeladeOrigem, IsAvoParaExclusao, sChaveUnicaRegistro, CampoPaiFiltrar)")
+            End Get
+        End Property
+
         ' RecordForm9 shows it as a dialog from its menu; no form of the sources could be identified.
         Public Function vto() As Object
             Throw New NotSupportedException("AppHost.AppSession.vto: no form of the sources is known under this name (RecordForm9 shows it as a dialog from its menu)")

@@ -1152,11 +1152,6 @@ Partial Public Class RecordForm8
     End Function
 End Class
 
-' --- SearchResultsForm (group 8, left out)
-Partial Public Class SearchResultsForm
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- RecordSearchForm2 (group 8, left out)
 Partial Public Class RecordSearchForm2
     Inherits System.Windows.Forms.Form
