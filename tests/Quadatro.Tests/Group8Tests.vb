@@ -534,19 +534,13 @@ Public Class Group8Tests
         End Try
     End Sub
 
-    ''' <summary>
-    ''' SearchResultsForm (brought in by g8b) opened as the dispatcher opens it: its making stops in
-    ''' the designer, which names the one image of its icon list (Images.SetKeyName(0, ...)) while the
-    ''' list's ImageStream has no entry in the form's .resx (the image list is empty).
-    ''' </summary>
+    ''' <summary>SearchResultsForm (brought in by g8b) opened as the dispatcher opens it.</summary>
     <Fact>
-    Public Sub SearchResultsForm_AbreComoODespacho_ParaNaListaDeIconesVazia()
+    Public Sub SearchResultsForm_AbreComoODespacho()
         Dim sessao As String = AbrirSessao(UserRole.Mestre)
         Try
             Dim falha As Exception = AbrirComoODespacho(Function() Quadatro.Recursos.My.MyProject.Forms.SearchResultsForm)
-            Assert.NotNull(falha)
-            Assert.IsType(Of IndexOutOfRangeException)(falha.InnerException)
-            Assert.Contains("SetKeyName", falha.InnerException.StackTrace)
+            Assert.Null(falha)
             NaTela(Sub() FecharTelas())
         Finally
             FecharSessao(sessao)
