@@ -9,6 +9,10 @@ Partial Public Class CustomerForm2
         Return CodeTextBox
     End Function
 
+    Public Function CodeText() As NORRARA.Visual.TextBox
+        Return CodeTextBox
+    End Function
+
     Public Function TextBoxCode() As NORRARA.Visual.TextBox
         Return CodeTextBox
     End Function

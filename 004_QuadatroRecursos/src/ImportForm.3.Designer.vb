@@ -93,7 +93,7 @@ Partial Public NotInheritable Class ImportForm
         Me.DetailsGroup.SuspendLayout()
         Me.HistoryTab.SuspendLayout()
         Me.FooterGroup.SuspendLayout()
-        CType(Me.AlertButton, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.StatusFlag, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
         'ConfirmButton
@@ -781,17 +781,17 @@ Partial Public NotInheritable Class ImportForm
         '
         'StatusFlag
         '
-        Me.StatusFlag.Appearance = System.Windows.Forms.Appearance.Button
+        Me.LockButton.Appearance = System.Windows.Forms.Appearance.Button
         Me.StatusFlag.Location = New System.Drawing.Point(171, 12)
         Me.StatusFlag.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
         Me.StatusFlag.Name = "ifFlag1"
-        Me.StatusFlag.NaoDestacarBloqueado = False
+        Me.LockButton.NaoDestacarBloqueado = False
         Me.StatusFlag.TabIndex = 6
-        Me.StatusFlag.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.LockButton.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'AlertButton
         '
-        Me.AlertButton.Disabled = False
+        Me.StatusFlag.Disabled = False
         Me.AlertButton.Location = New System.Drawing.Point(198, 12)
         Me.AlertButton.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
         Me.AlertButton.Name = "btnAlerta"
@@ -956,7 +956,7 @@ Partial Public NotInheritable Class ImportForm
         Me.HistoryTab.PerformLayout()
         Me.FooterGroup.ResumeLayout(False)
         Me.FooterGroup.PerformLayout()
-        CType(Me.AlertButton, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.StatusFlag, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

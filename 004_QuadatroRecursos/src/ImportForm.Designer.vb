@@ -95,6 +95,39 @@ Partial Public NotInheritable Class ImportForm
     Friend WithEvents StatusCombo As System.Windows.Forms.ComboBox
     Friend WithEvents CaptionLabel As System.Windows.Forms.Label
     Friend WithEvents RefreshButton As System.Windows.Forms.Button
+    ' made in InitializeComponent (ImportForm.3.Designer.vb) but declared in no designer: the type it makes them with
+    Friend WithEvents BlockedLabel As System.Windows.Forms.Label
+    Friend WithEvents EventDateLabel As System.Windows.Forms.Label
+    Friend WithEvents FooterGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents GetCaptionLabel As System.Windows.Forms.Label
+    Friend WithEvents GetRunButton As System.Windows.Forms.Button
+    Friend WithEvents IssuerLink As NORRARA.Visual.LinkLabel
+    Friend WithEvents OriginDateLabel As System.Windows.Forms.Label
+    Friend WithEvents OutputTypeLabel As System.Windows.Forms.Label
+    Friend WithEvents PreviewButton As NORRARA.Visual.ButtonVisImpressao
+    Friend WithEvents ResponsibleLabel As System.Windows.Forms.Label
+    Friend WithEvents SetTypeCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents StatusFlag As NORRARA.Visual.InfoFlag
+    Friend WithEvents SummaryText As System.Windows.Forms.TextBox
+    Friend WithEvents TagDescriptionText As System.Windows.Forms.TextBox
+    Friend WithEvents TransitDateLabel As System.Windows.Forms.Label
+    Friend WithEvents WarehouseLink As NORRARA.Visual.LinkLabel
+    ' used by the code, made by no designer: the type their use shows (made here: not on the form)
+    Friend WithEvents BaseDate As New System.Windows.Forms.DateTimePicker
+    Friend WithEvents CountText As New System.Windows.Forms.TextBox
+    Friend WithEvents DateLabel As New System.Windows.Forms.Label
+    Friend WithEvents DescriptionText As New System.Windows.Forms.TextBox
+    Friend WithEvents DisabledCheck As New System.Windows.Forms.CheckBox
+    Friend WithEvents EntryDate As New System.Windows.Forms.DateTimePicker
+    Friend WithEvents KeepFieldsCheck As New System.Windows.Forms.CheckBox
+    Friend WithEvents NoteText As New System.Windows.Forms.TextBox
+    Friend WithEvents OwnerCodeText As New NORRARA.Visual.TextBox
+    Friend WithEvents OwnerLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents QuantityText As New System.Windows.Forms.TextBox
+    Friend WithEvents QuickSearchText As New NORRARA.Visual.TextBox
+    Friend WithEvents SearchLink As New NORRARA.Visual.LinkLabel
+    Friend WithEvents SearchNameText As New System.Windows.Forms.TextBox
+    Friend WithEvents SourceTableCombo As New System.Windows.Forms.ComboBox
     Private _isConfirmed As Boolean
     Private _isDirty As Boolean
     Private _blockInsert As Boolean

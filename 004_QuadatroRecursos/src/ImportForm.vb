@@ -67,34 +67,34 @@ Partial Public NotInheritable Class ImportForm
                     NORRARA.Visual.Forms.Cursor(Cursors.WaitCursor, Nothing)
 
                     With selector
-                        AppHost.AppSession.RecordForm.Initialize(False)
-                        AppHost.AppSession.RecordForm.NewRecord(Nothing, New EventArgs)
+                        AppHost.AppSession.RecordMaintenanceForm3.Initialize(False)
+                        AppHost.AppSession.RecordMaintenanceForm3.NewRecord(Nothing, New EventArgs)
 
-                        AppHost.AppSession.RecordForm.EndDatePicker.Value = Today
-                        AppHost.AppSession.RecordForm.ResponsibleBox.Text = SearchBox.Text
-                        AppHost.AppSession.RecordForm.QuantityBox.Text = QuantityText.Text
-                        AppHost.AppSession.RecordForm.FileNameBox.Text = ReferenceText.Text
-                        AppHost.AppSession.RecordForm.SelectorCombo.SelectedIndex = TypeCombo.SelectedIndex
-                        AppHost.AppSession.RecordForm.SearchNameBox.Text = SearchNameText.Text
-                        AppHost.AppSession.RecordForm.LookupBox.Text = LookupText.Text
-                        AppHost.AppSession.RecordForm.DocumentBox.Text = DocumentText.Text
-                        AppHost.AppSession.RecordForm.ObservationBox.Text = OwnerText.Text
-                        AppHost.AppSession.RecordForm.RegistrationBox.Text = RegistryText.Text
+                        AppHost.AppSession.RecordMaintenanceForm3.EndDatePicker.Value = Today
+                        AppHost.AppSession.RecordMaintenanceForm3.ResponsibleBox.Text = SearchBox.Text
+                        AppHost.AppSession.RecordMaintenanceForm3.QuantityBox.Text = QuantityText.Text
+                        AppHost.AppSession.RecordMaintenanceForm3.FileNameBox.Text = ReferenceText.Text
+                        AppHost.AppSession.RecordMaintenanceForm3.SelectorCombo.SelectedIndex = TypeCombo.SelectedIndex
+                        AppHost.AppSession.RecordMaintenanceForm3.SearchNameBox.Text = SearchNameText.Text
+                        AppHost.AppSession.RecordMaintenanceForm3.LookupBox.Text = LookupText.Text
+                        AppHost.AppSession.RecordMaintenanceForm3.DocumentBox.Text = DocumentText.Text
+                        AppHost.AppSession.RecordMaintenanceForm3.ObservationBox.Text = OwnerText.Text
+                        AppHost.AppSession.RecordMaintenanceForm3.RegistrationBox.Text = RegistryText.Text
 
                         ' Only marked rows are copied. Column 6 of the selection data is never
                         ' used.
                         For rowIndex = 0 To .TotalLinhas - 1
                             If .LinhaMarcada(rowIndex) Then
-                                AppHost.AppSession.RecordForm.AddOrUpdateRow(.DadosSelecao(rowIndex, 1), .DadosSelecao(rowIndex, 2), .DadosSelecao(rowIndex, 3), ValEx(.DadosSelecao(rowIndex, 4)), ValEx(.DadosSelecao(rowIndex, 5)), ValEx(.DadosSelecao(rowIndex, 7)), Val(FilterBox.Text), .DadosSelecao(rowIndex, 8), String.Empty, String.Empty)
+                                AppHost.AppSession.RecordMaintenanceForm3.AddOrUpdateRow(.DadosSelecao(rowIndex, 1), .DadosSelecao(rowIndex, 2), .DadosSelecao(rowIndex, 3), ValEx(.DadosSelecao(rowIndex, 4)), ValEx(.DadosSelecao(rowIndex, 5)), ValEx(.DadosSelecao(rowIndex, 7)), Val(FilterBox.Text), .DadosSelecao(rowIndex, 8), String.Empty, String.Empty)
                             End If
                         Next rowIndex
 
                         ' Totals are recalculated once, after every selected row has been added.
-                        AppHost.AppSession.RecordForm.RecalculateTotals()
+                        AppHost.AppSession.RecordMaintenanceForm3.RecalculateTotals()
 
-                        AppHost.AppSession.RecordForm.MainTabs.SelectedIndex = 0
+                        AppHost.AppSession.RecordMaintenanceForm3.MainTabs.SelectedIndex = 0
 
-                        ShowOrActivateForm(AppHost.AppSession.RecordForm, False, False, True, True, String.Empty, DialogMode.Insert, System.Windows.Forms.DialogResult.None)
+                        ShowOrActivateForm(AppHost.AppSession.RecordMaintenanceForm3, False, False, True, True, String.Empty, DialogMode.Insert, System.Windows.Forms.DialogResult.None)
                     End With
 
                     NORRARA.Visual.Forms.Cursor(Nothing, Nothing)

@@ -392,7 +392,6 @@ Public Class Group8Tests
     ''' asks for one; with the small file it finds it and starts the import, which stops at its first
     ''' step, the "import started" entry of the event log: AccessControl.WriteLogEntry stamps the
     ''' entry in a time zone given by a hidden name (#1276685446), which the system doesn't know.
-    ''' (ImportForm is not in the build yet.)
     ''' </summary>
     <Fact>
     Public Sub Importacao_ArquivoPequeno_ParaNoFusoDoRegistroDeEventos()
@@ -544,6 +543,58 @@ Public Class Group8Tests
             NaTela(Sub() FecharTelas())
         Finally
             FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' ImportForm (brought in by g8d) opened as the dispatcher opens it (code #1276646547, not in
+    ''' query mode), then its import (RunImport) on a small file the test writes: the screen reads no
+    ''' file itself (its items come from SQL made of hidden strings), so the file's line is put in its
+    ''' item grid, as the loaded loan would be, and the import run.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportForm_AbreComoODespacho_ImportaArquivoPequeno()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Dim arquivo As String = Path.Combine(Path.GetTempPath(), "g8d-import-" & Guid.NewGuid().ToString("N") & ".txt")
+        Try
+            File.WriteAllText(arquivo, "S;PARAFUSO;Parafuso 6mm;UN;2;2;0,50;1,00;L1;A;x;Teste" & vbLf)
+            Dim tela As ImportForm = Quadatro.Recursos.My.MyProject.Forms.ImportForm
+            Dim naUi As List(Of Exception) = Nothing
+            Dim abrir As List(Of String) = Mensagens(Sub() naUi = NaTela(Sub() FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None)))
+            saida.WriteLine("abrir: " & String.Join(" / ", abrir) & " | " & String.Join(" // ", naUi.Select(Function(x) x.ToString())))
+            ' Made and shown; its record and item SQL are hidden strings: two SQL error boxes, the screen stays open.
+            Assert.Empty(naUi)
+            Assert.True(tela.Visible)
+            Assert.Contains(abrir, Function(t) t.Contains("#1276122639"))
+            Dim erro As Exception = Nothing
+            Dim caixas As List(Of String) = Mensagens(Sub() naUi = NaTela(Sub()
+                                                                               Try
+                                                                                   tela.FilterBox.Text = "1"
+                                                                                   Dim linhas() As String = File.ReadAllLines(arquivo)
+                                                                                   tela.ItemGrid.Rows = linhas.Length
+                                                                                   For i As Integer = 0 To linhas.Length - 1
+                                                                                       Dim campos() As String = linhas(i).Split(";"c)
+                                                                                       For c As Integer = 0 To campos.Length - 1
+                                                                                           tela.ItemGrid.SetValue(i, c, campos(c))
+                                                                                       Next
+                                                                                   Next
+                                                                                   GetType(ImportForm).GetMethod("RunImport", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tela, Nothing)
+                                                                               Catch ex As Exception
+                                                                                   erro = ex
+                                                                               End Try
+                                                                           End Sub))
+            saida.WriteLine("importar: " & String.Join(" / ", caixas) & " | " & String.Join(" // ", naUi.Select(Function(x) x.Message)) & " | " & If(erro Is Nothing, "-", erro.ToString()))
+            ' The file's line is in the grid; the import stops at its access check (area #1276646625, a
+            ' hidden string), which with no licence restored answers with the edition message: nothing saved
+            ' or copied into RecordMaintenanceForm3.
+            Assert.Null(erro)
+            Assert.Empty(naUi)
+            Assert.Equal(1, tela.ItemGrid.Rows)
+            Assert.Contains(caixas, Function(t) t.Contains("#1276683099"))
+            NaTela(Sub() FecharTelas())
+        Finally
+            FecharSessao(sessao)
+            Try : File.Delete(arquivo) : Catch : End Try
         End Try
     End Sub
 
