@@ -23,25 +23,6 @@ Public Class Group2Tests
         Me.saida = saida
     End Sub
 
-    ''' <summary>The session's database, as the login leaves it (AppSession.SetDatabase).</summary>
-    Private Shared Function AbrirSessao() As String
-        Dim arquivo As String = Path.Combine(Path.GetTempPath(), "g2-" & Guid.NewGuid().ToString("N") & ".db")
-        Dim db As New NORRARA.Dados.BaseDadosX()
-        Dim erros As String = ""
-        Assert.True(db.DBAbrir(arquivo, "", "", False, "", "", NORRARA.Dados.TiposDB.SqLite, False, True, "Latin1", False, erros), erros)
-        AppSession.SetDatabase(db)
-        ' The company's stored values, as the login loads them (the boxes the load shows are closed).
-        Caixas(Sub() AppSession.CurrentState.FieldValues = New AddressProfile(db))
-        Return arquivo
-    End Function
-
-    Private Shared Sub FecharSessao(arquivo As String)
-        AppSession.GetDatabase.DBFechar()
-        AppSession.SetDatabase(Nothing)
-        AppSession.CurrentState.FieldValues = Nothing
-        Try : File.Delete(arquivo) : Catch : End Try
-    End Sub
-
     ''' <summary>A sale of one item, in the program's own record (FiscalTextWriter.Document).</summary>
     Private Shared Function Venda() As FiscalTextWriter.Document
         Dim doc As New FiscalTextWriter.Document
@@ -104,7 +85,7 @@ Public Class Group2Tests
 
     <Fact>
     Public Sub NotaFiscal_XmlDaVenda_ParaNaConferenciaDoXml()
-        Dim sessao As String = AbrirSessao()
+        Dim sessao As String = AbrirBancoDaSessao("g2")
         Try
             Dim doc As FiscalTextWriter.Document = Venda()
             Dim erro As String = String.Empty
@@ -117,7 +98,7 @@ Public Class Group2Tests
             Assert.Equal(String.Empty, xml)
             Assert.False(String.IsNullOrEmpty(erro))
         Finally
-            FecharSessao(sessao)
+            FecharBancoDaSessao(sessao)
         End Try
     End Sub
 
@@ -164,7 +145,7 @@ Public Class Group2Tests
 
     <Fact>
     Public Sub Autorizacao_NfeAuthorizationClientParaNaEscolhaDoCertificado()
-        Dim sessao As String = AbrirSessao()
+        Dim sessao As String = AbrirBancoDaSessao("g2")
         Try
             Using sefaz As New SefazSoap.SefazSoapServidor()
                 Dim doc As FiscalTextWriter.Document = Venda()
@@ -183,7 +164,7 @@ Public Class Group2Tests
                 Assert.Null(sefaz.UltimoPedido)
             End Using
         Finally
-            FecharSessao(sessao)
+            FecharBancoDaSessao(sessao)
         End Try
     End Sub
 

@@ -17,26 +17,6 @@ Public Class Group3Tests
         Me.saida = saida
     End Sub
 
-    ''' <summary>The session's database, as the login leaves it (AppSession.SetDatabase).</summary>
-    Private Shared Function AbrirSessao() As String
-        Dim arquivo As String = Path.Combine(Path.GetTempPath(), "g3-" & Guid.NewGuid().ToString("N") & ".db")
-        Dim db As New NORRARA.Dados.BaseDadosX()
-        Dim erros As String = ""
-        Assert.True(db.DBAbrir(arquivo, "", "", False, "", "", NORRARA.Dados.TiposDB.SqLite, False, True, "Latin1", False, erros), erros)
-        AppSession.SetDatabase(db)
-        ' The company's stored values (the login loads them; their SQL is a placeholder, so they
-        ' stay empty and the boxes the load shows are closed).
-        Caixas(Sub() AppSession.CurrentState.FieldValues = New AddressProfile(db))
-        Return arquivo
-    End Function
-
-    Private Shared Sub FecharSessao(arquivo As String)
-        AppSession.GetDatabase.DBFechar()
-        AppSession.SetDatabase(Nothing)
-        AppSession.CurrentState.FieldValues = Nothing
-        Try : File.Delete(arquivo) : Catch : End Try
-    End Sub
-
     ''' <summary>Modulo 11 with weights 2..9 from the right, remainders 0 and 1 giving 0 (BoletoBarcode's rule).</summary>
     Private Shared Function Modulo11(corpo As String) As Integer
         Dim soma As Integer = 0, peso As Integer = 2
@@ -116,7 +96,7 @@ Public Class Group3Tests
     ''' </summary>
     <Fact>
     Public Sub BankSlipRenderer_DesenhaOBoletoNumPdf()
-        Dim arquivo As String = AbrirSessao()
+        Dim arquivo As String = AbrirBancoDaSessao("g3")
         Try
             Dim renderizador As New BankSlipRenderer()
             Dim pdf As String = renderizador.GetFileName()
@@ -149,7 +129,7 @@ Public Class Group3Tests
             Assert.True(inicio = "%PDF-" OrElse inicio.StartsWith("#-"), inicio)
             Try : File.Delete(pdf) : Catch : End Try
         Finally
-            FecharSessao(arquivo)
+            FecharBancoDaSessao(arquivo)
         End Try
     End Sub
 
@@ -174,7 +154,7 @@ Public Class Group3Tests
         Assert.Equal(New Date(2026, 3, 5), plano.GetInstallment(1).GetDueDate())
         Assert.Equal({30D, 35D, 35D}, InstallmentPlan.DistributeRounding(3, 100, New List(Of Decimal) From {30D}, 1).ToArray())
 
-        Dim arquivo As String = AbrirSessao()
+        Dim arquivo As String = AbrirBancoDaSessao("g3")
         Try
             Dim credito As String = "", debito As String = ""
             Dim juros As Double = -1
@@ -183,7 +163,7 @@ Public Class Group3Tests
             Assert.Equal(0, juros)
             Assert.Equal(String.Empty, credito)
         Finally
-            FecharSessao(arquivo)
+            FecharBancoDaSessao(arquivo)
         End Try
     End Sub
 
@@ -194,7 +174,7 @@ Public Class Group3Tests
     ''' </summary>
     <Fact>
     Public Sub AccountingRules_LancamentoParaNoNomeDaTabela()
-        Dim arquivo As String = AbrirSessao()
+        Dim arquivo As String = AbrirBancoDaSessao("g3")
         Try
             Dim codigo As Integer = 0
             Dim feito As Boolean = True
@@ -203,7 +183,7 @@ Public Class Group3Tests
             Assert.False(feito)
             Assert.Equal(0, codigo)
         Finally
-            FecharSessao(arquivo)
+            FecharBancoDaSessao(arquivo)
         End Try
     End Sub
 

@@ -20,27 +20,15 @@ Public Class Group4Tests
 
     ''' <summary>The session as the login leaves it (database, stored values, licence, profile).</summary>
     Private Shared Function AbrirSessao() As String
-        Dim arquivo As String = Path.Combine(Path.GetTempPath(), "g4-" & Guid.NewGuid().ToString("N") & ".db")
-        Dim db As New NORRARA.Dados.BaseDadosX()
-        Dim erros As String = ""
-        Assert.True(db.DBAbrir(arquivo, "", "", False, "", "", NORRARA.Dados.TiposDB.SqLite, False, True, "Latin1", False, erros), erros)
-        AppSession.SetDatabase(db)
+        Dim arquivo As String = AbrirBancoDaSessao("g4")
+        Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
         Caixas(Sub()
-                   AppSession.CurrentState.FieldValues = New AddressProfile(db)
                    AppSession.CurrentState.Issuer = New LicenseManager(db, AppSession.CurrentState.FieldValues)
                    AppSession.CurrentState.Logger = New AccessProfile(db, "g4", UserRole.Dba)
                End Sub)
         Return arquivo
     End Function
 
-    Private Shared Sub FecharSessao(arquivo As String)
-        AppSession.GetDatabase.DBFechar()
-        AppSession.SetDatabase(Nothing)
-        AppSession.CurrentState.FieldValues = Nothing
-        AppSession.CurrentState.Issuer = Nothing
-        AppSession.CurrentState.Logger = Nothing
-        Try : File.Delete(arquivo) : Catch : End Try
-    End Sub
 
     ''' <summary>
     ''' The licence the login restores, with the edition the catalog asks for the given screen
@@ -115,7 +103,7 @@ Public Class Group4Tests
             Assert.True(New FileInfo(pdf).Length > 500)
             Try : File.Delete(pdf) : Catch : End Try
         Finally
-            FecharSessao(arquivo)
+            FecharBancoDaSessao(arquivo)
         End Try
     End Sub
 
@@ -153,7 +141,7 @@ Public Class Group4Tests
             Assert.Contains(vistas, Function(v) v.StartsWith("Erro"))
             tela.Dispose()
         Finally
-            FecharSessao(arquivo)
+            FecharBancoDaSessao(arquivo)
         End Try
     End Sub
 
@@ -189,7 +177,7 @@ Public Class Group4Tests
             tela4.Dispose()
             tela.Dispose()
         Finally
-            FecharSessao(arquivo)
+            FecharBancoDaSessao(arquivo)
         End Try
     End Sub
 
@@ -218,7 +206,7 @@ Public Class Group4Tests
             Assert.Contains(vistas, Function(v) v.StartsWith("Erro"))
             tela.Dispose()
         Finally
-            FecharSessao(arquivo)
+            FecharBancoDaSessao(arquivo)
         End Try
     End Sub
 
@@ -254,7 +242,7 @@ Public Class Group4Tests
             Assert.True(Double.IsNaN(valor))
             Assert.Equal("#1276345084", mensagem)
         Finally
-            FecharSessao(arquivo)
+            FecharBancoDaSessao(arquivo)
         End Try
     End Sub
 

@@ -19,13 +19,9 @@ Public Class Group5Tests
 
     ''' <summary>The session as the login leaves it, on a database holding the report's rows.</summary>
     Private Shared Function AbrirSessao() As String
-        Dim arquivo As String = Path.Combine(Path.GetTempPath(), "g5-" & Guid.NewGuid().ToString("N") & ".db")
-        Dim db As New NORRARA.Dados.BaseDadosX()
-        Dim erros As String = ""
-        Assert.True(db.DBAbrir(arquivo, "", "", False, "", "", NORRARA.Dados.TiposDB.SqLite, False, True, "Latin1", False, erros), erros)
-        AppSession.SetDatabase(db)
+        Dim arquivo As String = AbrirBancoDaSessao("g5")
+        Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
         Caixas(Sub()
-                   AppSession.CurrentState.FieldValues = New AddressProfile(db)
                    AppSession.CurrentState.Issuer = New LicenseManager(db, AppSession.CurrentState.FieldValues)
                    AppSession.CurrentState.Logger = New AccessProfile(db, "g5", UserRole.Dba)
                End Sub)
@@ -45,13 +41,8 @@ Public Class Group5Tests
         For Each janela As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
             Try : janela.Close() : janela.Dispose() : Catch : End Try
         Next
-        AppSession.GetDatabase.DBFechar()
-        AppSession.SetDatabase(Nothing)
-        AppSession.CurrentState.FieldValues = Nothing
-        AppSession.CurrentState.Issuer = Nothing
-        AppSession.CurrentState.Logger = Nothing
+        FecharBancoDaSessao(arquivo)
         AppSession.ProgressPopup = Nothing
-        Try : File.Delete(arquivo) : Catch : End Try
     End Sub
 
     Private Shared Function Linhas() As NORRARA.Dados.Recordset

@@ -1,4 +1,6 @@
-' What the program shows while a test runs.
+Imports Quadatro.Recursos
+
+' What the program shows while a test runs, and the session's database as the login leaves it.
 Friend Module Janelas
 
     ''' <summary>
@@ -25,5 +27,30 @@ Friend Module Janelas
         End Using
         Return vistas
     End Function
+
+    ''' <summary>
+    ''' A new SQLite file (its name starts with prefixo) opened as the program's database
+    ''' (AppSession.SetDatabase), and the company's stored values loaded as the login loads them
+    ''' (their SQL is a placeholder, so they stay empty and the boxes the load shows are closed).
+    ''' </summary>
+    Public Function AbrirBancoDaSessao(prefixo As String) As String
+        Dim arquivo As String = IO.Path.Combine(IO.Path.GetTempPath(), prefixo & "-" & Guid.NewGuid().ToString("N") & ".db")
+        Dim db As New NORRARA.Dados.BaseDadosX()
+        Dim erros As String = ""
+        Xunit.Assert.True(db.DBAbrir(arquivo, "", "", False, "", "", NORRARA.Dados.TiposDB.SqLite, False, True, "Latin1", False, erros), erros)
+        AppSession.SetDatabase(db)
+        Caixas(Sub() AppSession.CurrentState.FieldValues = New AddressProfile(db))
+        Return arquivo
+    End Function
+
+    ''' <summary>Closes the session's database and clears what AbrirBancoDaSessao and the tests set.</summary>
+    Public Sub FecharBancoDaSessao(arquivo As String)
+        AppSession.GetDatabase.DBFechar()
+        AppSession.SetDatabase(Nothing)
+        AppSession.CurrentState.FieldValues = Nothing
+        AppSession.CurrentState.Issuer = Nothing
+        AppSession.CurrentState.Logger = Nothing
+        Try : IO.File.Delete(arquivo) : Catch : End Try
+    End Sub
 
 End Module
