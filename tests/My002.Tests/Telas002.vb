@@ -11,7 +11,8 @@ Public Class Telas002
     ' 2. Testar a conexão de um arquivo SQLite (ConnectionForm, como ProfileForm a abre: Initialize,
     '    LoadConnection com o XML salvo, botão Testar). A tela só oferece SQL Server: o tipo SQLite do
     '    XML não está na lista, o teste vai ao SQL Server com o arquivo como nome da base, e falha
-    '    (Snix_Connect) depois do tempo de teste de 30 s: é também o caminho da conexão ruim.
+    '    (Snix_Connect): é também o caminho da conexão ruim. O servidor digitado é esta máquina, onde
+    '    nada atende na porta do SQL Server.
     <Fact>
     Public Sub ConnectionForm_ArquivoSqLite_TestadoComoSqlServer_Falha()
         Dim pasta As String = PastaTemp()
@@ -25,6 +26,7 @@ Public Class Telas002
             Assert.Equal(1, f.cboTipoDB.Items.Count)
             Assert.Equal(NORRARA.Dados.TiposDB.SqlServer, CType(NORRARA.Numeros.ValInt(f.cboTipoDB.Text), NORRARA.Dados.TiposDB))
             Assert.Equal(arq, f.txtBase.Text)
+            f.ServerName.Text = "127.0.0.1"
             Dim vistas As List(Of String) = Caixas(Sub() f.cmdTeste.PerformClick())
             Assert.Equal(2, vistas.Count)
             Assert.Contains("Snix_Connect", vistas(0))
