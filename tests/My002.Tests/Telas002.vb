@@ -11,8 +11,8 @@ Public Class Telas002
     ' 2. Testar a conexão de um arquivo SQLite (ConnectionForm, como ProfileForm a abre: Initialize,
     '    LoadConnection com o XML salvo, botão Testar). A tela só oferece SQL Server: o tipo SQLite do
     '    XML não está na lista, o teste vai ao SQL Server com o arquivo como nome da base, e falha
-    '    (Snix_Connect): é também o caminho da conexão ruim. O servidor digitado é esta máquina, onde
-    '    nada atende na porta do SQL Server.
+    '    (Snix_PreLogin): é também o caminho da conexão ruim. O servidor digitado é uma porta desta
+    '    máquina que aceita e fecha a conexão sem falar SQL Server.
     <Fact>
     Public Sub ConnectionForm_ArquivoSqLite_TestadoComoSqlServer_Falha()
         Dim pasta As String = PastaTemp()
@@ -21,18 +21,27 @@ Public Class Telas002
         Dim f As New ConnectionForm
         f.Initialize(True)
         f.LoadConnection(New NORRARA.Dados.InfoDB With {.Tipo = NORRARA.Dados.TiposDB.SqLite, .BaseDados = arq}.ToXml())
+        Dim porta As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        porta.Start()
+        Dim atende As Task = Task.Run(Sub()
+                                          Try
+                                              Do : porta.AcceptTcpClient().Close() : Loop
+                                          Catch
+                                          End Try
+                                      End Sub)
         f.Show()
         Try
             Assert.Equal(1, f.cboTipoDB.Items.Count)
             Assert.Equal(NORRARA.Dados.TiposDB.SqlServer, CType(NORRARA.Numeros.ValInt(f.cboTipoDB.Text), NORRARA.Dados.TiposDB))
             Assert.Equal(arq, f.txtBase.Text)
-            f.ServerName.Text = "127.0.0.1"
+            f.ServerName.Text = "127.0.0.1," & CType(porta.LocalEndpoint, Net.IPEndPoint).Port
             Dim vistas As List(Of String) = Caixas(Sub() f.cmdTeste.PerformClick())
             Assert.Equal(2, vistas.Count)
-            Assert.Contains("Snix_Connect", vistas(0))
+            Assert.Contains("Snix_PreLogin", vistas(0))
             Assert.Contains("msgFalhaConexao", vistas(1))
         Finally
             f.Dispose()
+            porta.Stop()
         End Try
     End Sub
 
