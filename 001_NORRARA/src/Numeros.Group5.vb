@@ -38,6 +38,11 @@ Partial Public NotInheritable Class Numeros
         Return ValorCampo(Valor)
     End Function
 
+    ' ReportForm (004 group 5): amounts of the monthly report's rows.
+    Public Shared Function AjustaDecimais(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
     Public Shared Function Reais(Valor As Object) As Double
         Return ValorCampo(Valor)
     End Function

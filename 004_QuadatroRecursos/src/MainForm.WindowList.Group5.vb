@@ -8,4 +8,9 @@ Partial Public Class MainForm
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub
 
+    ''' <summary>The name ReportForm (group 5) uses on load and close, as LogWindow.</summary>
+    Public Sub RefreshWindowEntry(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
+        RefreshAndSelectWindow(caption, typeName, skipRefresh)
+    End Sub
+
 End Class

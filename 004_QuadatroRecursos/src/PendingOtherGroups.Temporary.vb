@@ -875,26 +875,6 @@ Partial Public Class TimeEntryForm
     End Function
 End Class
 
-' --- ReportForm (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm
-    Inherits System.Windows.Forms.Form
-    Public Function Prc_Carrega_Dados_Arquivo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.Prc_Carrega_Dados_Arquivo: group 5, left out of the build for now")
-    End Function
-    Public Function cboOrdenado(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("ReportForm.cboOrdenado: group 5, left out of the build for now")
-    End Function
-    Public Function cboPesquisar(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.cboPesquisar: group 5, left out of the build for now")
-    End Function
-    Public Function txtPesquisa(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.txtPesquisa: group 5, left out of the build for now")
-    End Function
-    Public Function ReportComboBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm.ReportComboBox: group 5 not in the build yet")
-    End Function
-End Class
-
 ' --- ReportForm3 (group 5, left out for now: see notes g5)
 Partial Public Class ReportForm3
     Inherits System.Windows.Forms.Form

@@ -60,7 +60,7 @@ Private Sub EditSecondValue(ByVal am As Object, ByVal an As System.EventArgs)
 
 End Sub
 
-Private Sub OnLinkClicked(ByVal am As Object, ByVal an As System.EventArgs)
+Private Sub ReportSelectionChanged(ByVal am As Object, ByVal an As System.EventArgs) Handles cboReport.SelectedIndexChanged
 
    ' The whole rebuild runs only while _reportTypeTextBox is enabled. When it is disabled, nothing
    ' here changes, and the column list and every field keep whatever the previous kind left them

@@ -142,7 +142,7 @@ Partial Public NotInheritable Class ReportForm
                     ' The header is prepended when the page is flushed, so it carries the number
                     ' of the page being closed. pageNumber starts at 1 and rises once per flushed
                     ' page.
-                    pageText = ReportHelper.BuildReportHeader(StringResources.GetCachedString(1276210859), periodText, True, pageNumber, True, False, True, False, False) & New String("-"c, 134) &
+                    pageText = ReportHelper.BuildReportHeader(StringResources.GetCachedString(1276210859), periodText, True, pageNumber, True, False, True, False, False, New ReportHelper.ReportHeader) & New String("-"c, 134) &
                                StringResources.GetCachedString(1276207630) & Space(94) & StringResources.GetCachedString(1276210983) &
                                New String("-"c, 134) & StringResources.GetCachedString(1276644135) &
                                pageText

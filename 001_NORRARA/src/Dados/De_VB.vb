@@ -477,6 +477,13 @@ Namespace Visual
         Desbloqueado = Pronta
         TodosCabecalhos = Desatualizada
         TodosItens = Pronta
+        ' Names 004's ReportForm uses (group 5): the pair it sets when a report type changes (as
+        ' Bloqueado/Desbloqueado), the state after a grid query, and the one it sets after printing
+        ' from that state (the third state, as NaoAplicavel; no value shown).
+        Bloqueada = Desatualizada
+        Liberada = Pronta
+        Executou_Select = Pronta
+        Executou_Imprimiu = Processando
     End Enum
 
     ''' <summary>
@@ -653,6 +660,9 @@ Namespace Visual
         TextoSimNao = Check
         EscondidoNum = Bloqueado
         OculParOrdem = Bloqueado
+        ' Names 004's ReportForm uses (group 5): any value (the free type); a CPF box (a value of its own).
+        [Variant] = Livre
+        Cpf = 19
     End Enum
 
     Public Enum TiposSaida
