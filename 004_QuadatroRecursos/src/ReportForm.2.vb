@@ -632,7 +632,7 @@ End Sub
 ''' Runs the report in the first mode. It differs from ChooseSecondaryLinkedRecord only in the False
 ''' passed to GenerateReport.
 ''' </summary>
-Private Sub ChooseLinkedRecord(ByVal am As Object, ByVal an As System.EventArgs)
+Private Sub ChooseLinkedRecord(ByVal am As Object, ByVal an As System.EventArgs) Handles btnLimpar.Click
 
    GenerateReport(False)
 
@@ -642,7 +642,7 @@ End Sub
 ''' Runs the report in the second mode by passing True to GenerateReport. Everything else matches
 ''' ChooseLinkedRecord.
 ''' </summary>
-Private Sub ChooseSecondaryLinkedRecord(ByVal am As Object, ByVal an As System.EventArgs)
+Private Sub ChooseSecondaryLinkedRecord(ByVal am As Object, ByVal an As System.EventArgs) Handles bvCurso.Click
 
    GenerateReport(True)
 
