@@ -23,16 +23,16 @@ Partial Public NotInheritable Class ReportForm
 
         ' Val reads only the leading number and returns 0 for blank or non-numeric text, so such
         ' boxes add no condition. Only the number is inserted, e.g. "12abc" becomes 12.
-        criteria = criteria & If(Val(txtValue1.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtValue1.Text)), "")
-        criteria = criteria & If(Val(txtValue2.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtValue2.Text)), "")
-        criteria = criteria & If(Val(txtValue3.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtValue3.Text)), "")
+        criteria = criteria & If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtCompanyCode.Text)), "")
+        criteria = criteria & If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtLinkedCode.Text)), "")
+        criteria = criteria & If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtSecondaryLinkedCode.Text)), "")
         ' Any choice other than the no-filter text becomes a 0/1 flag. It is 1 only when Val gives
         ' exactly 1, so "1 - ..." gives 1 and a non-numeric entry gives 0.
         criteria = criteria & If(cboActive.Text <> StringResources.GetCachedString(1276644933), StringResources.GetCachedString(1276198303) & CStr(If(Val(cboActive.Text) = 1, 1, 0)), "")
         ' Matching the no-filter text skips the condition; otherwise the leading number of the
         ' choice is used, and a choice with no leading number yields 0.
-        criteria = criteria & If(cboOption1.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & CStr(Val(cboOption1.Text)))
-        criteria = criteria & If(cboOption2.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & CStr(Val(cboOption2.Text)))
+        criteria = criteria & If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & CStr(Val(txtFirstValue.Text)))
+        criteria = criteria & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & CStr(Val(txtSecondValue.Text)))
 
         criteria = criteria & BuildPeriodCriteria()
 
@@ -48,7 +48,7 @@ Partial Public NotInheritable Class ReportForm
 
         ' Single quotes are doubled so the typed text stays inside one quoted literal. The
         ' wrapping resources here differ from those in the summary, category and period reports.
-        criteria = criteria & If(txtSearch.Text = "", "", StringResources.GetCachedString(1277163131) & Replace(txtSearch.Text, "'", "''") & StringResources.GetCachedString(1276885380))
+        criteria = criteria & If(txtSearchText.Text = "", "", StringResources.GetCachedString(1277163131) & Replace(txtSearchText.Text, "'", "''") & StringResources.GetCachedString(1276885380))
 
         ' Every fragment must be appended before this call; the returned text is reused unchanged
         ' in each query segment below.
@@ -57,7 +57,7 @@ Partial Public NotInheritable Class ReportForm
         Dim recordCount As Integer
 
         Dim itemsText As String
-        itemsText = FormStateHelpers.JoinCheckedItemNames(lvwItems, False, "")
+        itemsText = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, "")
         ' The separator resource is added only when at least one item is checked, so with none
         ' checked the label stands alone.
         itemsText = StringResources.GetCachedString(1276200475) & If(itemsText <> "", StringResources.GetCachedString(1276644857), "") & itemsText
@@ -127,11 +127,11 @@ trata_erro:
         Dim itemsText As String
         Dim sql As String
 
-        criteria = criteria & If(Val(txtValue1.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtValue1.Text)), "")
-        criteria = criteria & If(Val(txtValue2.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtValue2.Text)), "")
-        criteria = criteria & If(Val(txtValue3.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtValue3.Text)), "")
-        criteria = criteria & If(cboOption1.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & CStr(Val(cboOption1.Text)))
-        criteria = criteria & If(cboOption2.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & CStr(Val(cboOption2.Text)))
+        criteria = criteria & If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtCompanyCode.Text)), "")
+        criteria = criteria & If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtLinkedCode.Text)), "")
+        criteria = criteria & If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtSecondaryLinkedCode.Text)), "")
+        criteria = criteria & If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & CStr(Val(txtFirstValue.Text)))
+        criteria = criteria & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & CStr(Val(txtSecondValue.Text)))
 
         criteria = criteria & BuildPeriodCriteria()
 
@@ -139,11 +139,11 @@ trata_erro:
         criteria = criteria & BuildTextFilter(StringResources.GetCachedString(1276217738))
 
         ' Single quotes are doubled so the typed text stays inside one quoted literal.
-        criteria = criteria & If(txtSearch.Text = "", "", StringResources.GetCachedString(1276189890) & Replace(txtSearch.Text, "'", "''") & StringResources.GetCachedString(1276189780))
+        criteria = criteria & If(txtSearchText.Text = "", "", StringResources.GetCachedString(1276189890) & Replace(txtSearchText.Text, "'", "''") & StringResources.GetCachedString(1276189780))
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        itemsText = FormStateHelpers.JoinCheckedItemNames(lvwItems, False, "")
+        itemsText = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, "")
         itemsText = StringResources.GetCachedString(1277045744) & If(itemsText = "", "", StringResources.GetCachedString(1276644857)) & itemsText
 
         sql = StringResources.GetCachedString(1276217836) & criteria
@@ -214,22 +214,22 @@ trata_erro:
         Dim itemsText As String
         Dim sql As String
 
-        criteria = criteria & If(Val(txtValue1.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtValue1.Text)), "")
-        criteria = criteria & If(Val(txtValue2.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtValue2.Text)), "")
-        criteria = criteria & If(Val(txtValue3.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtValue3.Text)), "")
-        criteria = criteria & If(cboOption1.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & CStr(Val(cboOption1.Text)))
-        criteria = criteria & If(cboOption2.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & CStr(Val(cboOption2.Text)))
+        criteria = criteria & If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtCompanyCode.Text)), "")
+        criteria = criteria & If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtLinkedCode.Text)), "")
+        criteria = criteria & If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtSecondaryLinkedCode.Text)), "")
+        criteria = criteria & If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & CStr(Val(txtFirstValue.Text)))
+        criteria = criteria & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & CStr(Val(txtSecondValue.Text)))
 
         criteria = criteria & BuildPeriodCriteria()
 
         criteria = criteria & BuildItemList(True, StringResources.GetCachedString(1276736094))
         criteria = criteria & BuildTextFilter(StringResources.GetCachedString(1276736094))
 
-        criteria = criteria & If(txtSearch.Text = "", "", StringResources.GetCachedString(1276189890) & Replace(txtSearch.Text, "'", "''") & StringResources.GetCachedString(1276189780))
+        criteria = criteria & If(txtSearchText.Text = "", "", StringResources.GetCachedString(1276189890) & Replace(txtSearchText.Text, "'", "''") & StringResources.GetCachedString(1276189780))
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        itemsText = FormStateHelpers.JoinCheckedItemNames(lvwItems, False, "")
+        itemsText = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, "")
         itemsText = StringResources.GetCachedString(1276220060) & If(itemsText = "", "", StringResources.GetCachedString(1276644857)) & itemsText
 
         sql = StringResources.GetCachedString(1276220113) & criteria
@@ -279,11 +279,11 @@ trata_erro:
         ' An explicit empty start; same result as the unassigned start in the other reports.
         criteria = ""
 
-        criteria = criteria & If(Val(txtValue1.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtValue1.Text)), "")
-        criteria = criteria & If(Val(txtValue2.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtValue2.Text)), "")
-        criteria = criteria & If(Val(txtValue3.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtValue3.Text)), "")
-        criteria = criteria & If(cboOption1.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & CStr(Val(cboOption1.Text)))
-        criteria = criteria & If(cboOption2.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & CStr(Val(cboOption2.Text)))
+        criteria = criteria & If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtCompanyCode.Text)), "")
+        criteria = criteria & If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtLinkedCode.Text)), "")
+        criteria = criteria & If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtSecondaryLinkedCode.Text)), "")
+        criteria = criteria & If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & CStr(Val(txtFirstValue.Text)))
+        criteria = criteria & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & CStr(Val(txtSecondValue.Text)))
 
         criteria = criteria & BuildPeriodCriteria()
 
@@ -291,11 +291,11 @@ trata_erro:
 
         criteria = criteria & BuildTextFilter(StringResources.GetCachedString(1276718919))
 
-        criteria = criteria & If(txtSearch.Text = "", "", StringResources.GetCachedString(1276189890) & Replace(txtSearch.Text, "'", "''") & StringResources.GetCachedString(1276189780))
+        criteria = criteria & If(txtSearchText.Text = "", "", StringResources.GetCachedString(1276189890) & Replace(txtSearchText.Text, "'", "''") & StringResources.GetCachedString(1276189780))
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        itemsText = FormStateHelpers.JoinCheckedItemNames(lvwItems, False, "")
+        itemsText = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, "")
         itemsText = StringResources.GetCachedString(1277063655) & If(itemsText = "", "", StringResources.GetCachedString(1276644857)) & itemsText
 
         sql = StringResources.GetCachedString(1276222600) & criteria
@@ -339,12 +339,12 @@ trata_erro:
 
         criteria = ""
 
-        criteria = criteria & If(Val(txtValue1.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtValue1.Text)), "")
-        criteria = criteria & If(Val(txtValue2.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtValue2.Text)), "")
-        criteria = criteria & If(Val(txtValue3.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtValue3.Text)), "")
+        criteria = criteria & If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtCompanyCode.Text)), "")
+        criteria = criteria & If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtLinkedCode.Text)), "")
+        criteria = criteria & If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtSecondaryLinkedCode.Text)), "")
         criteria = criteria & If(cboActive.Text <> StringResources.GetCachedString(1276644933), StringResources.GetCachedString(1276198303) & CStr(If(Val(cboActive.Text) = 1, 1, 0)), "")
-        criteria = criteria & If(cboOption1.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & CStr(Val(cboOption1.Text)))
-        criteria = criteria & If(cboOption2.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & CStr(Val(cboOption2.Text)))
+        criteria = criteria & If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & CStr(Val(txtFirstValue.Text)))
+        criteria = criteria & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & CStr(Val(txtSecondValue.Text)))
 
         criteria = criteria & BuildPeriodCriteria()
 
@@ -358,11 +358,11 @@ trata_erro:
 
         ' Single quotes are doubled so the typed text stays inside one quoted literal; the
         ' wrapping resources match the detailed report.
-        criteria = criteria & If(txtSearch.Text = "", "", StringResources.GetCachedString(1277163131) & Replace(txtSearch.Text, "'", "''") & StringResources.GetCachedString(1276885380))
+        criteria = criteria & If(txtSearchText.Text = "", "", StringResources.GetCachedString(1277163131) & Replace(txtSearchText.Text, "'", "''") & StringResources.GetCachedString(1276885380))
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        itemsText = FormStateHelpers.JoinCheckedItemNames(lvwItems, False, "")
+        itemsText = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, "")
         itemsText = StringResources.GetCachedString(1277063655) & If(itemsText <> "", StringResources.GetCachedString(1276644857), "") & itemsText
 
         ' The first segment places criteria between two resources; the second uses the same

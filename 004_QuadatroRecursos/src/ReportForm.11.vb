@@ -8,20 +8,20 @@ Partial Public NotInheritable Class ReportForm
         On Error GoTo ErrorHandler
 
         Dim sql As String
-        Dim criteria As String = If(Val(edC.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(edC.Text)), String.Empty) & _
-                                 If(Val(edL.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(edL.Text)), String.Empty) & _
-                                 If(Val(edB.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(edB.Text)), String.Empty) & _
-                                 If(cbP.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & CStr(Val(cbP.Text))) & _
-                                 If(cbT.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & CStr(Val(cbT.Text))) & _
+        Dim criteria As String = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtCompanyCode.Text)), String.Empty) & _
+                                 If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtLinkedCode.Text)), String.Empty) & _
+                                 If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtSecondaryLinkedCode.Text)), String.Empty) & _
+                                 If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & CStr(Val(txtFirstValue.Text))) & _
+                                 If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & CStr(Val(txtSecondValue.Text))) & _
                                  BuildPeriodCriteria() & _
                                  BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                                  BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
-                                 If(meW.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & meW.Text & StringResources.GetCachedString(1276189780))
+                                 If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & txtSearchText.Text & StringResources.GetCachedString(1276189780))
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
         Dim order As String
-        order = FormStateHelpers.JoinCheckedItemNames(lvSortFields, False, String.Empty)
+        order = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
         order = StringResources.GetCachedString(1277045744) & If(order = String.Empty, String.Empty, StringResources.GetCachedString(1276644857)) & order
 
         sql = StringResources.GetCachedString(1276225309) & criteria
@@ -59,20 +59,20 @@ ErrorHandler:
 
         Dim sql As String
         Dim order As String
-        Dim criteria As String = If(Val(edC.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(edC.Text)), String.Empty) & _
-                                 If(Val(edL.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(edL.Text)), String.Empty) & _
-                                 If(Val(edB.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(edB.Text)), String.Empty) & _
-                                 If(cbP.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & CStr(Val(cbP.Text))) & _
-                                 If(cbT.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & CStr(Val(cbT.Text))) & _
+        Dim criteria As String = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtCompanyCode.Text)), String.Empty) & _
+                                 If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtLinkedCode.Text)), String.Empty) & _
+                                 If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtSecondaryLinkedCode.Text)), String.Empty) & _
+                                 If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & CStr(Val(txtFirstValue.Text))) & _
+                                 If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & CStr(Val(txtSecondValue.Text))) & _
                                  BuildPeriodCriteria() & _
                                  StringResources.GetCachedString(1276214458) & _
                                  BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                                  BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
-                                 If(meW.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & meW.Text & StringResources.GetCachedString(1276885380))
+                                 If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & txtSearchText.Text & StringResources.GetCachedString(1276885380))
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        order = FormStateHelpers.JoinCheckedItemNames(lvSortFields, False, String.Empty)
+        order = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
         order = StringResources.GetCachedString(1277045744) & If(order = String.Empty, String.Empty, StringResources.GetCachedString(1276644857)) & order
 
         sql = StringResources.GetCachedString(1276224117) & criteria & StringResources.GetCachedString(1276223492)
@@ -104,22 +104,22 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         Dim sql As String
-        Dim criteria As String = If(Val(edC.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(edC.Text)), String.Empty) & _
-                                 If(Val(edL.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(edL.Text)), String.Empty) & _
-                                 If(Val(edB.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(edB.Text)), String.Empty) & _
-                                 If(cbP.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & CStr(Val(cbP.Text))) & _
-                                 If(cbT.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & CStr(Val(cbT.Text))) & _
+        Dim criteria As String = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtCompanyCode.Text)), String.Empty) & _
+                                 If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtLinkedCode.Text)), String.Empty) & _
+                                 If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtSecondaryLinkedCode.Text)), String.Empty) & _
+                                 If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & CStr(Val(txtFirstValue.Text))) & _
+                                 If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & CStr(Val(txtSecondValue.Text))) & _
                                  BuildPeriodCriteria() & _
                                  StringResources.GetCachedString(1276198358) & _
                                  BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                                  BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
                                  GetCheckedItemsText() & _
-                                 If(meW.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & meW.Text & StringResources.GetCachedString(1276885380))
+                                 If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & txtSearchText.Text & StringResources.GetCachedString(1276885380))
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
         Dim order As String
-        order = FormStateHelpers.JoinCheckedItemNames(lvSortFields, False, String.Empty)
+        order = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
         order = StringResources.GetCachedString(1276227292) & If(order = String.Empty, String.Empty, StringResources.GetCachedString(1276644857)) & order
 
         sql = StringResources.GetCachedString(1276227095) & criteria & StringResources.GetCachedString(1276226578)
@@ -161,16 +161,16 @@ ErrorHandler:
         Dim order As String = String.Empty
         Dim extra As String = String.Empty
 
-        criteria = If(Val(edC.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(edC.Text)), String.Empty) & _
-                   If(Val(edL.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(edL.Text)), String.Empty) & _
-                   If(Val(edB.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(edB.Text)), String.Empty) & _
-                   If(cbP.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & CStr(Val(cbP.Text))) & _
-                   If(cbT.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276225597) & CStr(Val(cbT.Text))) & _
+        criteria = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtCompanyCode.Text)), String.Empty) & _
+                   If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtLinkedCode.Text)), String.Empty) & _
+                   If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtSecondaryLinkedCode.Text)), String.Empty) & _
+                   If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & CStr(Val(txtFirstValue.Text))) & _
+                   If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276225597) & CStr(Val(txtSecondValue.Text))) & _
                    BuildPeriodCriteria() & _
                    BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                    BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
                    GetCheckedItemsText() & _
-                   If(meW.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276225996) & meW.Text & StringResources.GetCachedString(1276885380))
+                   If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276225996) & txtSearchText.Text & StringResources.GetCachedString(1276885380))
 
         If extraFilter Then
             extra &= StringResources.GetCachedString(1276225846)
@@ -178,7 +178,7 @@ ErrorHandler:
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        order = FormStateHelpers.JoinCheckedItemNames(lvSortFields, False, String.Empty)
+        order = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
         order = StringResources.GetCachedString(1276225819) & If(order <> String.Empty, StringResources.GetCachedString(1276644857), String.Empty) & order
 
         sql = StringResources.GetCachedString(1276229290) & AppSession.GetDatabase().MontaCriteriosSql(criteria & StringResources.GetCachedString(1276644595) & extra, True)
@@ -221,16 +221,16 @@ ErrorHandler:
     Private Sub PrintSortedReport(extraFilter As Boolean)
         On Error GoTo ErrorHandler
 
-        Dim criteria As String = If(Val(edC.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(edC.Text)), String.Empty) & _
-                                 If(Val(edL.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(edL.Text)), String.Empty) & _
-                                 If(Val(edB.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(edB.Text)), String.Empty) & _
-                                 If(cbP.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & CStr(Val(cbP.Text))) & _
-                                 If(cbT.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & CStr(Val(cbT.Text))) & _
+        Dim criteria As String = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtCompanyCode.Text)), String.Empty) & _
+                                 If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtLinkedCode.Text)), String.Empty) & _
+                                 If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtSecondaryLinkedCode.Text)), String.Empty) & _
+                                 If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & CStr(Val(txtFirstValue.Text))) & _
+                                 If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & CStr(Val(txtSecondValue.Text))) & _
                                  BuildPeriodCriteria() & _
                                  BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                                  BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
                                  GetCheckedItemsText() & _
-                                 If(meW.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276225996) & meW.Text & StringResources.GetCachedString(1276885380))
+                                 If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276225996) & txtSearchText.Text & StringResources.GetCachedString(1276885380))
 
         If extraFilter Then
             criteria &= StringResources.GetCachedString(1276225846)
@@ -239,7 +239,7 @@ ErrorHandler:
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
         Dim sql As String, order As String
-        order = FormStateHelpers.JoinCheckedItemNames(lvSortFields, True, String.Empty)
+        order = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, True, String.Empty)
 
         sql = StringResources.GetCachedString(1276228550) & criteria
         sql = sql & StringResources.GetCachedString(1276644595) & order

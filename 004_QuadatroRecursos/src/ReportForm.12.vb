@@ -17,20 +17,20 @@ Partial Public NotInheritable Class ReportForm
         ' Filters 1 to 3 are added only when Val gives a nonzero number. Val reads leading digits,
         ' so "12abc" filters on 12, while blank or non-numeric text gives 0 and adds nothing.
         criterios = _
-            If(Val(txtFiltro1.Text) <> 0, StringResources.GetCachedString(1276190291) &
-               CStr(Val(txtFiltro1.Text)), String.Empty) & _
-            If(Val(txtFiltro2.Text) <> 0, StringResources.GetCachedString(1276190649) &
-               CStr(Val(txtFiltro2.Text)), String.Empty) & _
-            If(Val(txtFiltro3.Text) <> 0, StringResources.GetCachedString(1276190689) &
-               CStr(Val(txtFiltro3.Text)), String.Empty) & _
-           If(txtFiltro4.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) &
-               CStr(Val(txtFiltro4.Text))) & _
-             If(txtFiltro5.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) &
-               CStr(Val(txtFiltro5.Text))) & BuildPeriodCriteria() & BuildDetailCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
+            If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) &
+               CStr(Val(txtCompanyCode.Text)), String.Empty) & _
+            If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) &
+               CStr(Val(txtLinkedCode.Text)), String.Empty) & _
+            If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) &
+               CStr(Val(txtSecondaryLinkedCode.Text)), String.Empty) & _
+           If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) &
+               CStr(Val(txtFirstValue.Text))) & _
+             If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) &
+               CStr(Val(txtSecondValue.Text))) & BuildPeriodCriteria() & BuildDetailCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
              BuildNameFilter() & _
-             If(txtFiltroTexto.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) &
-               Replace(txtFiltroTexto.Text, "'", "''") & StringResources.GetCachedString(1276189780))
+             If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) &
+               Replace(txtSearchText.Text, "'", "''") & StringResources.GetCachedString(1276189780))
 
         ' MontaCriteriosSql runs before the A, C and B fragments are added, so those three are
         ' appended exactly as written. Move them above this call and they would pass through it as
@@ -56,7 +56,7 @@ Partial Public NotInheritable Class ReportForm
         Dim ordem As String
 
         ' The False argument here matches every layout except the grouped one, which passes True.
-        ordem = FormStateHelpers.JoinCheckedItemNames(lvwOrdenacao, False, String.Empty)
+        ordem = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
 
         ' The separator is added only when at least one sort item is checked. With none checked,
         ' only the fixed leading fragment remains and no separator is left dangling.
@@ -125,26 +125,26 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         Dim criterios As String = _
-            If(Val(txtFiltro1.Text) <> 0, StringResources.GetCachedString(1276190291) &
-               CStr(Val(txtFiltro1.Text)), String.Empty) & _
-            If(Val(txtFiltro2.Text) <> 0, StringResources.GetCachedString(1276190649) &
-               CStr(Val(txtFiltro2.Text)), String.Empty) & _
-            If(Val(txtFiltro3.Text) <> 0, StringResources.GetCachedString(1276190689) &
-               CStr(Val(txtFiltro3.Text)), String.Empty) & _
-           If(txtFiltro4.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) &
-               CStr(Val(txtFiltro4.Text))) & _
-             If(txtFiltro5.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) &
-               CStr(Val(txtFiltro5.Text))) & BuildPeriodCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
+            If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) &
+               CStr(Val(txtCompanyCode.Text)), String.Empty) & _
+            If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) &
+               CStr(Val(txtLinkedCode.Text)), String.Empty) & _
+            If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) &
+               CStr(Val(txtSecondaryLinkedCode.Text)), String.Empty) & _
+           If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) &
+               CStr(Val(txtFirstValue.Text))) & _
+             If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) &
+               CStr(Val(txtSecondValue.Text))) & BuildPeriodCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
-             If(txtFiltroTexto.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) &
-               Replace(txtFiltroTexto.Text, "'", "''") & StringResources.GetCachedString(1276189780)) & _
+             If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) &
+               Replace(txtSearchText.Text, "'", "''") & StringResources.GetCachedString(1276189780)) & _
              BuildNameFilter()
 
         criterios = AppSession.GetDatabase().MontaCriteriosSql(criterios, True)
 
         Dim ordem As String
 
-        ordem = FormStateHelpers.JoinCheckedItemNames(lvwOrdenacao, False, String.Empty)
+        ordem = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
 
         ' A fixed fragment follows the checked names, so it ends the sort even when no item is
         ' checked.
@@ -195,26 +195,26 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         Dim criterios As String = _
-            If(Val(txtFiltro1.Text) <> 0, StringResources.GetCachedString(1276190291) &
-               CStr(Val(txtFiltro1.Text)), String.Empty) & _
-            If(Val(txtFiltro2.Text) <> 0, StringResources.GetCachedString(1276190649) &
-               CStr(Val(txtFiltro2.Text)), String.Empty) & _
-            If(Val(txtFiltro3.Text) <> 0, StringResources.GetCachedString(1276190689) &
-               CStr(Val(txtFiltro3.Text)), String.Empty) & _
-           If(txtFiltro4.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) &
-               CStr(Val(txtFiltro4.Text))) & _
-             If(txtFiltro5.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) &
-               CStr(Val(txtFiltro5.Text))) & BuildPeriodCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
+            If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) &
+               CStr(Val(txtCompanyCode.Text)), String.Empty) & _
+            If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) &
+               CStr(Val(txtLinkedCode.Text)), String.Empty) & _
+            If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) &
+               CStr(Val(txtSecondaryLinkedCode.Text)), String.Empty) & _
+           If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) &
+               CStr(Val(txtFirstValue.Text))) & _
+             If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) &
+               CStr(Val(txtSecondValue.Text))) & BuildPeriodCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
-             If(txtFiltroTexto.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) &
-               Replace(txtFiltroTexto.Text, "'", "''") & StringResources.GetCachedString(1276189780)) & _
+             If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) &
+               Replace(txtSearchText.Text, "'", "''") & StringResources.GetCachedString(1276189780)) & _
              BuildNameFilter() & StringResources.GetCachedString(1276232471)
 
         criterios = AppSession.GetDatabase().MontaCriteriosSql(criterios, True)
 
         Dim ordem As String
 
-        ordem = FormStateHelpers.JoinCheckedItemNames(lvwOrdenacao, False, String.Empty)
+        ordem = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
 
         ' This layout starts the sort with its own leading fragment, not the one the other layouts
         ' use.
@@ -264,19 +264,19 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         Dim criterios As String = _
-            If(Val(txtFiltro1.Text) <> 0, StringResources.GetCachedString(1276190291) &
-               CStr(Val(txtFiltro1.Text)), String.Empty) & _
-            If(Val(txtFiltro2.Text) <> 0, StringResources.GetCachedString(1276190649) &
-               CStr(Val(txtFiltro2.Text)), String.Empty) & _
-            If(Val(txtFiltro3.Text) <> 0, StringResources.GetCachedString(1276190689) &
-               CStr(Val(txtFiltro3.Text)), String.Empty) & _
-           If(txtFiltro4.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) &
-               CStr(Val(txtFiltro4.Text))) & _
-             If(txtFiltro5.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) &
-               CStr(Val(txtFiltro5.Text))) & BuildPeriodCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
+            If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) &
+               CStr(Val(txtCompanyCode.Text)), String.Empty) & _
+            If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) &
+               CStr(Val(txtLinkedCode.Text)), String.Empty) & _
+            If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) &
+               CStr(Val(txtSecondaryLinkedCode.Text)), String.Empty) & _
+           If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) &
+               CStr(Val(txtFirstValue.Text))) & _
+             If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) &
+               CStr(Val(txtSecondValue.Text))) & BuildPeriodCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
-             If(txtFiltroTexto.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) &
-               Replace(txtFiltroTexto.Text, "'", "''") & StringResources.GetCachedString(1276189780))
+             If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) &
+               Replace(txtSearchText.Text, "'", "''") & StringResources.GetCachedString(1276189780))
 
         ' The extra fragment is added inside the call, so it passes through MontaCriteriosSql with
         ' the on-screen filters.
@@ -284,7 +284,7 @@ ErrorHandler:
 
         Dim ordem As String
 
-        ordem = FormStateHelpers.JoinCheckedItemNames(lvwOrdenacao, True, String.Empty)
+        ordem = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, True, String.Empty)
 
         Dim sql As String = StringResources.GetCachedString(1276234493) & criterios
 
@@ -345,26 +345,26 @@ ErrorHandler:
     ''' </summary>
     Private Sub PrintDateRangeReport()
 
-        Dim criterios As String = If(Val(txtFiltro1.Text) <> 0, StringResources.GetCachedString(1276190291) &
-               CStr(Val(txtFiltro1.Text)), String.Empty) & _
-            If(Val(txtFiltro2.Text) <> 0, StringResources.GetCachedString(1276190649) &
-               CStr(Val(txtFiltro2.Text)), String.Empty) & _
-            If(Val(txtFiltro3.Text) <> 0, StringResources.GetCachedString(1276190689) &
-               CStr(Val(txtFiltro3.Text)), String.Empty) & _
-           If(txtFiltro4.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) &
-               CStr(Val(txtFiltro4.Text))) & _
-             If(txtFiltro5.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) &
-               CStr(Val(txtFiltro5.Text))) & BuildPeriodCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
+        Dim criterios As String = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) &
+               CStr(Val(txtCompanyCode.Text)), String.Empty) & _
+            If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) &
+               CStr(Val(txtLinkedCode.Text)), String.Empty) & _
+            If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) &
+               CStr(Val(txtSecondaryLinkedCode.Text)), String.Empty) & _
+           If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) &
+               CStr(Val(txtFirstValue.Text))) & _
+             If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) &
+               CStr(Val(txtSecondValue.Text))) & BuildPeriodCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
-             If(txtFiltroTexto.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) &
-               Replace(txtFiltroTexto.Text, "'", "''") & StringResources.GetCachedString(1276189780)) & _
+             If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) &
+               Replace(txtSearchText.Text, "'", "''") & StringResources.GetCachedString(1276189780)) & _
              BuildNameFilter()
 
         criterios = AppSession.GetDatabase().MontaCriteriosSql(criterios, True)
 
         Dim ordem As String
 
-        ordem = FormStateHelpers.JoinCheckedItemNames(lvwOrdenacao, False, String.Empty)
+        ordem = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
 
         ordem = StringResources.GetCachedString(1277063655) & If(ordem = String.Empty, String.Empty, StringResources.GetCachedString(1276644857)) & ordem
 
@@ -382,8 +382,8 @@ ErrorHandler:
             ' The subtitle shows the start and end dates, each formatted by CDataBrasil with the
             ' same format argument. Only the preview receives it; the grid call below passes no
             ' subtitle.
-            Dim subtitulo As String = StringResources.GetCachedString(1276237750) & CDataBrasil(dtpInicio.Value, False, StringResources.GetCachedString(1276649005)) & StringResources.GetCachedString(1276237699) &
-                CDataBrasil(dtpFim.Value, False, StringResources.GetCachedString(1276649005))
+            Dim subtitulo As String = StringResources.GetCachedString(1276237750) & CDataBrasil(dtp1.Value, False, StringResources.GetCachedString(1276649005)) & StringResources.GetCachedString(1276237699) &
+                CDataBrasil(dtp2.Value, False, StringResources.GetCachedString(1276649005))
 
             AppHost.AppSession.GetPreviewForm().ConfigureSource(titulo, sql, colunas, subtitulo, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub

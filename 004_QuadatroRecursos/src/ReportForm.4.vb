@@ -26,7 +26,7 @@ Partial Public NotInheritable Class ReportForm
         ' criteria after this call does not pass through MontaCriteriosSql.
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        Dim orderBy As String = FormStateHelpers.JoinCheckedItemNames(lvwOrderColumns, False, String.Empty)
+        Dim orderBy As String = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
 
         ' The separator is added only when at least one column is checked, so the fixed leading
         ' sort key never ends with a dangling separator. With nothing checked the result is the
@@ -77,7 +77,7 @@ TrataErro:
         criteria &= If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) & BuildPeriodCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & BuildTextFilter(StringResources.GetCachedString(1276718919)) & If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276189780))
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        Dim orderBy As String = FormStateHelpers.JoinCheckedItemNames(lvwOrderColumns, False, String.Empty)
+        Dim orderBy As String = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
 
         ' This uses the same leading sort key and separator rule as the detailed report.
         orderBy = StringResources.GetCachedString(1276182296) & If(orderBy = String.Empty, String.Empty, StringResources.GetCachedString(1276644857)) & orderBy
@@ -122,7 +122,7 @@ TrataErro:
 
         ' Unlike the other reports, this one passes True to JoinCheckedItemNames and adds no fixed
         ' leading sort key. Its order comes only from the checked columns.
-        Dim orderBy As String = FormStateHelpers.JoinCheckedItemNames(lvwOrderColumns, True, String.Empty)
+        Dim orderBy As String = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, True, String.Empty)
 
         ' CDataDB() is interleaved twelve times between fixed fragments, and the criteria goes in
         ' only once, near the end. Keep the count and order in step if a fragment is added or
@@ -160,7 +160,7 @@ TrataErro:
         criteria &= If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) & BuildPeriodCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & BuildTextFilter(StringResources.GetCachedString(1276718919)) & If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276189780)) & BuildNameFilter()
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        Dim orderBy As String = FormStateHelpers.JoinCheckedItemNames(lvwOrderColumns, False, String.Empty)
+        Dim orderBy As String = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
 
         ' The period, criteria and totals reports share this leading sort key, which differs from
         ' the one used by the detailed and summary reports.
@@ -203,7 +203,7 @@ TrataErro:
         criteria &= StringResources.GetCachedString(1276196756)
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        Dim orderBy As String = FormStateHelpers.JoinCheckedItemNames(lvwOrderColumns, False, String.Empty)
+        Dim orderBy As String = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
         Dim sql As String
 
         orderBy = StringResources.GetCachedString(1277063655) & If(orderBy = String.Empty, String.Empty, StringResources.GetCachedString(1276644857)) & orderBy
@@ -239,7 +239,7 @@ TrataErro:
         criteria &= If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) & BuildPeriodCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & BuildTextFilter(StringResources.GetCachedString(1276718919)) & If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276189780))
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
-        Dim orderBy As String = FormStateHelpers.JoinCheckedItemNames(lvwOrderColumns, False, String.Empty)
+        Dim orderBy As String = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
 
         orderBy = StringResources.GetCachedString(1277063655) & If(orderBy = String.Empty, String.Empty, StringResources.GetCachedString(1276644857)) & orderBy
 

@@ -23,14 +23,14 @@ Partial Public NotInheritable Class ReportForm
     Dim columns As String()
     ' Critérios
     criteria = _
-     If(Val(DFColBanco.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(DFColBanco.Text), String.Empty) & _
-     If(Val(DFColAgencia.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(DFColAgencia.Text), String.Empty) & _
-     If(Val(DFColConta.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(DFColConta.Text), String.Empty) & _
-     If(DFOptBordero.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(DFOptBordero.Text)) & _
-     If(DFOptRemessa.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(DFOptRemessa.Text)) & _
+     If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), String.Empty) & _
+     If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), String.Empty) & _
+     If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), String.Empty) & _
+     If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) & _
+     If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) & _
       BuildPeriodCriteria() & _
       BuildItemList(True, StringResources.GetCachedString(1276718919)) & BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
-     If(DFColHistorico.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & DFColHistorico.Text.Replace("'", "''") & StringResources.GetCachedString(1276189780)) & _
+     If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276189780)) & _
       BuildNameFilter()
     ' In the criteria above, Val turns each bank, agency and account box into a number, and a zero
     ' or empty box adds no filter, so only a number, never the raw text, reaches the SQL.
@@ -40,7 +40,7 @@ Partial Public NotInheritable Class ReportForm
     ' Efetua montagem do SQL
     criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
     ' Campos selecionados
-    fields = FormStateHelpers.JoinCheckedItemNames(DFLstCampos, False, String.Empty)
+    fields = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
     ' The separator is added only when at least one field is checked, so with nothing checked only
     ' the fixed leading part remains.
     fields = StringResources.GetCachedString(1276182296) & If(fields = String.Empty, String.Empty, StringResources.GetCachedString(1276644857)) & fields
@@ -104,7 +104,7 @@ Erro:
     Dim result As DialogResult = DialogResult.None
     Dim shown As Boolean = FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditForm19, showModal, hideCurrent, allowNew, allowEdit, caption, mode, result)
     ' The agency code is copied only when the form was actually shown or activated.
-    If shown Then My.Forms.RecordEditForm19.CodeTextBox.Text = DFColAgencia.Text
+    If shown Then My.Forms.RecordEditForm19.CodeTextBox.Text = txtLinkedCode.Text
   End Sub
 
   ''' <summary>
@@ -119,26 +119,26 @@ Erro:
     Dim mode As Integer = 0
     Dim result As DialogResult = DialogResult.None
     Dim shown As Boolean = FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditorForm5, showModal, hideCurrent, allowNew, allowEdit, caption, mode, result)
-    ' The DFColBanco text is copied into the opened form only when the form was shown or
+    ' The txtCompanyCode text is copied into the opened form only when the form was shown or
     ' activated.
-    If shown Then My.Forms.RecordEditorForm5.CodeTextBox.Text = DFColBanco.Text
+    If shown Then My.Forms.RecordEditorForm5.CodeTextBox.Text = txtCompanyCode.Text
   End Sub
 
   ''' <summary>
   ''' Preenche nome do banco
   ''' </summary>
   Private Sub UpdateSecondDescription(ByVal am As Object, ByVal an As System.EventArgs)
-    ' The lookup key is built with Val, so empty or non-numeric text in DFColAgencia looks up key
+    ' The lookup key is built with Val, so empty or non-numeric text in txtLinkedCode looks up key
     ' 0.
-    DFTxtBanco.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276682506), StringResources.GetCachedString(1276644309) & Val(DFColAgencia.Text), False)
+    DFTxtBanco.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276682506), StringResources.GetCachedString(1276644309) & Val(txtLinkedCode.Text), False)
   End Sub
 
   ''' <summary>
   ''' Preenche nome da agência
   ''' </summary>
   Private Sub UpdateFirstDescription(ByVal am As Object, ByVal an As System.EventArgs)
-    ' The lookup key is built with Val, so empty or non-numeric text in DFColBanco looks up key 0.
-    DFTxtAgencia.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & Val(DFColBanco.Text), False)
+    ' The lookup key is built with Val, so empty or non-numeric text in txtCompanyCode looks up key 0.
+    DFTxtAgencia.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & Val(txtCompanyCode.Text), False)
   End Sub
 #End Region
 
@@ -152,15 +152,15 @@ Erro:
     Dim am As String
 
     ' CRITÉRIOS
-    am = If(Val(DFColBanco.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(DFColBanco.Text), String.Empty) & _
-         If(Val(DFColAgencia.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(DFColAgencia.Text), String.Empty) & _
-         If(Val(DFColConta.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(DFColConta.Text), String.Empty) & _
+    am = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), String.Empty) & _
+         If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), String.Empty) & _
+         If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), String.Empty) & _
          If(DFOptVinculo.Text <> StringResources.GetCachedString(1276644933), StringResources.GetCachedString(1276198303) & If(Val(DFOptVinculo.Text) = 1, 1, 0), String.Empty) & _
-         If(DFOptBordero.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(DFOptBordero.Text)) & _
-         If(DFOptRemessa.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(DFOptRemessa.Text)) & _
+         If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) & _
+         If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) & _
            BuildPeriodCriteria() & _
            StringResources.GetCachedString(1276198358) & BuildItemList(True, StringResources.GetCachedString(1276718919)) & BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
-         If(DFColHistorico.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & DFColHistorico.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380)) & _
+         If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380)) & _
            BuildNameFilter()
 
     ' Formata e efetua a montagem dos critérios
@@ -168,7 +168,7 @@ Erro:
 
     ' EXECUÇÃO
     Dim fields, sql As String
-    fields = FormStateHelpers.JoinCheckedItemNames(DFLstCampos, False, String.Empty)
+    fields = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
     ' The separator is added only when some field is checked.
     fields = StringResources.GetCachedString(1276198155) & If(fields <> String.Empty, StringResources.GetCachedString(1276644857), String.Empty) & fields
     ' All three segments below use the same criteria string am, so they must change together.
@@ -219,19 +219,19 @@ Erro:
     ' Parâmetros
     ba = DFChkTotal.Checked
     ' Critérios
-    an = If(Val(DFColBanco.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(DFColBanco.Text), String.Empty) & _
-         If(Val(DFColAgencia.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(DFColAgencia.Text), String.Empty) & _
-         If(Val(DFColConta.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(DFColConta.Text), String.Empty) & _
+    an = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), String.Empty) & _
+         If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), String.Empty) & _
+         If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), String.Empty) & _
          If(DFOptVinculo.Text <> StringResources.GetCachedString(1276644933), StringResources.GetCachedString(1276198303) & If(Val(DFOptVinculo.Text) = 1, 1, 0), String.Empty) & _
-         If(DFOptBordero.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(DFOptBordero.Text)) & _
-         If(DFOptRemessa.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(DFOptRemessa.Text)) & _
+         If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) & _
+         If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) & _
            BuildPeriodCriteria() & _
            StringResources.GetCachedString(1276198358) & BuildItemList(True, StringResources.GetCachedString(1276718919)) & BuildTextFilter(StringResources.GetCachedString(1276718919)) & GetCheckedItemsText() & _
-         If(DFColHistorico.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & DFColHistorico.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380)) & _
+         If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380)) & _
            BuildNameFilter()
     an = AppSession.GetDatabase().MontaCriteriosSql(an, True)
     Dim recordCount As Integer
-    fields = FormStateHelpers.JoinCheckedItemNames(DFLstCampos, False, String.Empty)
+    fields = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
     ' This report is the only one that also adds GetCheckedItemsText to its criteria.
     fields = StringResources.GetCachedString(1276200475) & If(fields <> String.Empty, StringResources.GetCachedString(1276644857), String.Empty) & fields
     ' Verifica o total de registros
@@ -302,19 +302,19 @@ Erro:
     Dim sql As String
     ' Critérios
     am = _
-     If(Val(DFColBanco.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(DFColBanco.Text), String.Empty) & _
-     If(Val(DFColAgencia.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(DFColAgencia.Text), String.Empty) & _
-     If(Val(DFColConta.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(DFColConta.Text), String.Empty) & _
+     If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), String.Empty) & _
+     If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), String.Empty) & _
+     If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), String.Empty) & _
      If(DFOptVinculo.Text <> StringResources.GetCachedString(1276644933), StringResources.GetCachedString(1276198303) & If(Val(DFOptVinculo.Text) = 1, 1, 0), String.Empty) & _
-     If(DFOptBordero.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(DFOptBordero.Text)) & _
-     If(DFOptRemessa.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(DFOptRemessa.Text)) & _
+     If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) & _
+     If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) & _
        BuildPeriodCriteria() & _
        StringResources.GetCachedString(1276198358) & BuildItemList(True, StringResources.GetCachedString(1276718919)) & BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
-     If(DFColHistorico.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & DFColHistorico.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380))
+     If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380))
     ' Unlike the summary and count reports, this criteria string does not include BuildNameFilter.
     am = AppSession.GetDatabase().MontaCriteriosSql(am, True)
     ' Campos selecionados
-    fields = FormStateHelpers.JoinCheckedItemNames(DFLstCampos, False, String.Empty)
+    fields = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
     ' The separator is added only when some field is checked.
     fields = StringResources.GetCachedString(1276202762) & If(fields <> String.Empty, StringResources.GetCachedString(1276644857), String.Empty) & fields
     ' Monta o SQL
@@ -380,19 +380,19 @@ Erro:
     Dim sql As String
     ' Critérios
     am = _
-     If(Val(DFColBanco.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(DFColBanco.Text), String.Empty) & _
-     If(Val(DFColAgencia.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(DFColAgencia.Text), String.Empty) & _
-     If(Val(DFColConta.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(DFColConta.Text), String.Empty) & _
+     If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), String.Empty) & _
+     If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), String.Empty) & _
+     If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), String.Empty) & _
      If(DFOptVinculo.Text <> StringResources.GetCachedString(1276644933), StringResources.GetCachedString(1276198303) & If(Val(DFOptVinculo.Text) = 1, 1, 0), String.Empty) & _
-     If(DFOptBordero.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(DFOptBordero.Text)) & _
-     If(DFOptRemessa.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(DFOptRemessa.Text)) & _
+     If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) & _
+     If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) & _
        BuildPeriodCriteria() & _
        StringResources.GetCachedString(1276198358) & BuildItemList(True, StringResources.GetCachedString(1276718919)) & BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
-     If(DFColHistorico.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & DFColHistorico.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380))
+     If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380))
     ' This criteria string also leaves out BuildNameFilter.
     am = AppSession.GetDatabase().MontaCriteriosSql(am, True)
     ' Campos selecionados
-    fields = FormStateHelpers.JoinCheckedItemNames(DFLstCampos, False, String.Empty)
+    fields = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
     fields = StringResources.GetCachedString(1276202762) & If(fields <> String.Empty, StringResources.GetCachedString(1276644857), String.Empty) & fields
     ' Monta o SQL
     sql = StringResources.GetCachedString(1276203734) & am & StringResources.GetCachedString(1276203880)

@@ -123,7 +123,7 @@ Partial Public NotInheritable Class ReportForm
     End Function
 
     Private Function BuildPeriodCriteria() As String
-        Dim criteria = StringResources.GetCachedString(1276206302) & AppSession.GetDatabase().CDataDB(PeriodStartPicker.Value, True) & StringResources.GetCachedString(1277163412) & AppSession.GetDatabase().CDataDB(PeriodEndPicker.Value, True)
+        Dim criteria = StringResources.GetCachedString(1276206302) & AppSession.GetDatabase().CDataDB(dtp1.Value, True) & StringResources.GetCachedString(1277163412) & AppSession.GetDatabase().CDataDB(dtp2.Value, True)
         Return criteria
     End Function
 
@@ -154,19 +154,19 @@ Partial Public NotInheritable Class ReportForm
     Private Sub RunReport()
         On Error GoTo ErrorHandler
         Dim query As String
-        Dim criteria As String = If(Val(FromCodeTextBox.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(FromCodeTextBox.Text), String.Empty) &
-            If(Val(ToCodeTextBox.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(ToCodeTextBox.Text), String.Empty) &
-            If(Val(CodeTextBox.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(CodeTextBox.Text), String.Empty) &
-            If(GroupComboBox.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(GroupComboBox.Text)) &
-            If(AccountComboBox.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(AccountComboBox.Text)) &
+        Dim criteria As String = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), String.Empty) &
+            If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), String.Empty) &
+            If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), String.Empty) &
+            If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) &
+            If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) &
             BuildPeriodCriteria() &
             BuildItemList(True, StringResources.GetCachedString(1276718919)) &
             BuildTextFilter(StringResources.GetCachedString(1276718919)) &
-            If(ExtraFilterTextBox.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & ExtraFilterTextBox.Text & StringResources.GetCachedString(1276189780))
+            If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & txtSearchText.Text & StringResources.GetCachedString(1276189780))
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
         Dim columns, subQuery As String
-        columns = FormStateHelpers.JoinCheckedItemNames(ColumnsListView, False, String.Empty)
+        columns = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
         columns = StringResources.GetCachedString(1276206548) & If(columns = String.Empty, String.Empty, StringResources.GetCachedString(1276644857)) & columns
 
         subQuery = StringResources.GetCachedString(1276206350) & AppSession.GetDatabase().MontaCriteriosSql(Replace(criteria, StringResources.GetCachedString(1276206420), StringResources.GetCachedString(1276205744), 1, -1, CompareMethod.Text), True) & StringResources.GetCachedString(1276644587)

@@ -32,21 +32,21 @@ Partial Public NotInheritable Class ReportForm
         Dim CodigoItem As String
         Dim PrinterEsc As NORRARA.Impressao.TextPrinterEsc
 
-        DataIni = objDataCompetenciaDe.Value
-        DataFim = objDataCompetenciaAte.Value
+        DataIni = dtp1.Value
+        DataFim = dtp2.Value
         CampoData = StringResources.GetCachedString(1276822729)
         ' The month span counts both ends, so the loops below run TotalSimulados + 1 times. For
         ' example, January to March gives 2 here and three months.
         TotalSimulados = CInt(System.Math.Abs(DateDiff(DateInterval.Month, DataIni, DataFim)))
         ' Val turns non-numeric text into 0, which drops that filter. Single quotes in the
         ' free-text filter are doubled so they stay inside the SQL literal.
-        Considerar = If(Val(TextBox1.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(TextBox1.Text)), String.Empty) &
-                     If(Val(TextBox2.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(TextBox2.Text)), String.Empty) &
-                     If(Val(TextBox3.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(TextBox3.Text)), String.Empty) &
-                     If(ComboBox1.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & CStr(Val(ComboBox1.Text))) &
-                     If(ComboBox2.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & CStr(Val(ComboBox2.Text))) &
-                     StringResources.GetCachedString(1276206302) & AppSession.GetDatabase().CDataDB(objDataCompetenciaAte.Value, True) &
-                     StringResources.GetCachedString(1277163412) & AppSession.GetDatabase().CDataDB(objDataCompetenciaDe.Value, True) &
+        Considerar = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & CStr(Val(txtCompanyCode.Text)), String.Empty) &
+                     If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & CStr(Val(txtLinkedCode.Text)), String.Empty) &
+                     If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & CStr(Val(txtSecondaryLinkedCode.Text)), String.Empty) &
+                     If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & CStr(Val(txtFirstValue.Text))) &
+                     If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & CStr(Val(txtSecondValue.Text))) &
+                     StringResources.GetCachedString(1276206302) & AppSession.GetDatabase().CDataDB(dtp2.Value, True) &
+                     StringResources.GetCachedString(1277163412) & AppSession.GetDatabase().CDataDB(dtp1.Value, True) &
                      StringResources.GetCachedString(1276198358) & BuildItemList(True, StringResources.GetCachedString(1276718919)) & BuildTextFilter(StringResources.GetCachedString(1276718919)) &
                      If(txtFiltro.Text = String.Empty, String.Empty,
                      StringResources.GetCachedString(1277163131) & Replace(txtFiltro.Text, "'", "''") & StringResources.GetCachedString(1276885380))
@@ -54,7 +54,7 @@ Partial Public NotInheritable Class ReportForm
 
         Considerar = AppSession.GetDatabase().MontaCriteriosSql(Considerar, True)
 
-        Aluno = FormStateHelpers.JoinCheckedItemNames(lstItens, True, String.Empty)
+        Aluno = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, True, String.Empty)
 
         sql = StringResources.GetCachedString(1276208833) & Considerar
         If AppSession.GetDatabase().TBExecutaSql(sql, rsBase, "", True, String.Empty, False) > 0 Then Total = CDbl(ReportHelper.FormatUnitCell(CStr(NORRARA.Numeros.AjustaDecimais(rsBase.Value(StringResources.GetCachedString(1276900229)))), String.Empty, True))

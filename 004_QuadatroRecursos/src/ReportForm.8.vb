@@ -13,7 +13,7 @@ Partial Public NotInheritable Class ReportForm
         Dim excelRow, pageLines, linesPerItem, pageNumber, monthCount, itemCode As Integer
         Dim criteria As String, sql As String, pageText As String, periodText As String, selectedItems As String
         Dim valueText As String, percentText As String, monthKey As String, errorText As String
-        Dim endDate As DateTime = dte_ate.Value, startDate As DateTime = dte_de.Value
+        Dim endDate As DateTime = dtp2.Value, startDate As DateTime = dtp1.Value
         Dim dateField As String = StringResources.GetCachedString(1276822729)
         Dim monthDate As DateTime, monthDates() As DateTime
         Dim totalValue, itemValue, monthBase, monthValue As Decimal, monthTotals() As Decimal
@@ -25,23 +25,23 @@ Partial Public NotInheritable Class ReportForm
         monthCount = Math.Abs(DateDiff(DateInterval.Month, endDate, startDate))
 
         ' Numeric filters are added only when Val of the field is nonzero, so blank or non-numeric
-        ' input adds no filter. ipt_ini and ipt_fim are skipped only when they equal one fixed
-        ' resource string; any other text goes through Val. Single quotes in ipt_pur are doubled
+        ' input adds no filter. txtFirstValue and txtSecondValue are skipped only when they equal one fixed
+        ' resource string; any other text goes through Val. Single quotes in txtSearchText are doubled
         ' so the text stays inside its quoted SQL literal.
-        criteria = If(Val(ipt_emp.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(ipt_emp.Text), String.Empty) &
-                   If(Val(ipt_fil.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(ipt_fil.Text), String.Empty) &
-                   If(Val(ipt_cc.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(ipt_cc.Text), String.Empty) &
-                   If(ipt_ini.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(ipt_ini.Text)) &
-                   If(ipt_fim.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(ipt_fim.Text)) &
-                   StringResources.GetCachedString(1276206302) & AppSession.GetDatabase().CDataDB(dte_de.Value, True) &
-                   StringResources.GetCachedString(1277163412) & AppSession.GetDatabase().CDataDB(dte_ate.Value, True) &
+        criteria = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), String.Empty) &
+                   If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), String.Empty) &
+                   If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), String.Empty) &
+                   If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) &
+                   If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) &
+                   StringResources.GetCachedString(1276206302) & AppSession.GetDatabase().CDataDB(dtp1.Value, True) &
+                   StringResources.GetCachedString(1277163412) & AppSession.GetDatabase().CDataDB(dtp2.Value, True) &
                    BuildItemList(True, StringResources.GetCachedString(1276718919)) &
                    BuildTextFilter(StringResources.GetCachedString(1276718919)) &
-                   If(ipt_pur.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & ipt_pur.Text.Replace("'", "''") & StringResources.GetCachedString(1276189780))
+                   If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276189780))
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria)
 
-        selectedItems = FormStateHelpers.JoinCheckedItemNames(lsv, True, String.Empty)
+        selectedItems = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, True, String.Empty)
 
         sql = StringResources.GetCachedString(1276207206) & criteria
 
@@ -259,19 +259,19 @@ Partial Public NotInheritable Class ReportForm
         Dim sql As String, criteria As String
         Dim selectedItems As String
 
-        criteria = If(Val(ipt_emp.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(ipt_emp.Text), String.Empty) &
-                   If(Val(ipt_fil.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(ipt_fil.Text), String.Empty) &
-                   If(Val(ipt_cc.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(ipt_cc.Text), String.Empty) &
-                   If(ipt_ini.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(ipt_ini.Text)) &
-                   If(ipt_fim.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(ipt_fim.Text)) &
+        criteria = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), String.Empty) &
+                   If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), String.Empty) &
+                   If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), String.Empty) &
+                   If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) &
+                   If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) &
                    BuildPeriodCriteria() &
                    BuildItemList(True, StringResources.GetCachedString(1276718919)) &
                    BuildTextFilter(StringResources.GetCachedString(1276718919)) &
-                   If(ipt_pur.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & ipt_pur.Text.Replace("'", "''") & StringResources.GetCachedString(1276189780))
+                   If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276189780))
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria)
 
-        selectedItems = FormStateHelpers.JoinCheckedItemNames(lsv, False, String.Empty)
+        selectedItems = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
 
         ' The prefix is always added, but the joining string only when some item is checked. An
         ' empty selection leaves the prefix on its own.
@@ -309,7 +309,7 @@ L0:
 
     ''' <summary>
     ''' Detail listing. It uses the same filters as the summary plus one fixed condition, and wraps
-    ''' ipt_pur differently. Runtime errors go to L0.
+    ''' txtSearchText differently. Runtime errors go to L0.
     ''' </summary>
     Private Sub ShowDetailReport()
 
@@ -318,20 +318,20 @@ L0:
         Dim sql As String, criteria As String
         Dim selectedItems As String
 
-        criteria = If(Val(ipt_emp.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(ipt_emp.Text), String.Empty) &
-                   If(Val(ipt_fil.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(ipt_fil.Text), String.Empty) &
-                   If(Val(ipt_cc.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(ipt_cc.Text), String.Empty) &
-                   If(ipt_ini.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(ipt_ini.Text)) &
-                   If(ipt_fim.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(ipt_fim.Text)) &
+        criteria = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), String.Empty) &
+                   If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), String.Empty) &
+                   If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), String.Empty) &
+                   If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) &
+                   If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) &
                    BuildPeriodCriteria() &
                    StringResources.GetCachedString(1276198358) &
                    BuildItemList(True, StringResources.GetCachedString(1276718919)) &
                    BuildTextFilter(StringResources.GetCachedString(1276718919)) &
-                   If(ipt_pur.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & ipt_pur.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380))
+                   If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380))
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria)
 
-        selectedItems = FormStateHelpers.JoinCheckedItemNames(lsv, False, String.Empty)
+        selectedItems = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
 
         selectedItems = StringResources.GetCachedString(1277045744) & If(selectedItems = String.Empty, String.Empty, StringResources.GetCachedString(1276644857)) & selectedItems
 

@@ -37,21 +37,21 @@ Partial Public NotInheritable Class ReportForm
         ' is left out. For example, "15x" filters on 15 and "abc" adds no filter. Combo filters
         ' are skipped when the text matches the shared resource entry; otherwise the leading
         ' number of the chosen entry is used.
-        Dim MontaSelect As String = If(Val(RecordNumberBox.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(RecordNumberBox.Text), "") _
-            & If(Val(StartCodeBox.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(StartCodeBox.Text), "") _
-            & If(Val(LinkedCodeBox.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(LinkedCodeBox.Text), "") _
-            & If(TypeCombo.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & Val(TypeCombo.Text)) _
-            & If(UsageCombo.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & Val(UsageCombo.Text)) _
+        Dim MontaSelect As String = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), "") _
+            & If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), "") _
+            & If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), "") _
+            & If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) _
+            & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) _
             & BuildPeriodCriteria() _
             & BuildItemList(True, StringResources.GetCachedString(1276718919)) _
             & BuildTextFilter(StringResources.GetCachedString(1276718919)) _
-            & If(SecondaryCodeBox.Text = "", "", StringResources.GetCachedString(1276189890) & EscapeSqlText(SecondaryCodeBox.Text) & StringResources.GetCachedString(1276189780))
+            & If(txtSearchText.Text = "", "", StringResources.GetCachedString(1276189890) & EscapeSqlText(txtSearchText.Text) & StringResources.GetCachedString(1276189780))
         ' The processed criteria are built once and inserted in both parts of the query below, so
         ' both parts always filter on the same rows.
         MontaSelect = AppSession.GetDatabase().MontaCriteriosSql(MontaSelect, True)
 
         Dim fgSql As String
-        Dim flds As String = FormStateHelpers.JoinCheckedItemNames(FieldsList, False, String.Empty)
+        Dim flds As String = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
         ' The separator is added only when at least one field is checked. With nothing checked,
         ' flds holds just the leading resource text and has no trailing separator.
         flds = StringResources.GetCachedString(1277045744) & If(flds = "", "", StringResources.GetCachedString(1276644857)) & flds
@@ -89,15 +89,15 @@ ErrHnd:
     Private Sub OpenResultsWindow()
         On Error GoTo ErrHnd
 
-        Dim MontaSelect As String = If(Val(RecordNumberBox.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(RecordNumberBox.Text), "") _
-            & If(Val(StartCodeBox.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(StartCodeBox.Text), "") _
-            & If(Val(LinkedCodeBox.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(LinkedCodeBox.Text), "") _
-            & If(TypeCombo.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & Val(TypeCombo.Text)) _
-            & If(UsageCombo.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & Val(UsageCombo.Text)) _
+        Dim MontaSelect As String = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), "") _
+            & If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), "") _
+            & If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), "") _
+            & If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) _
+            & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) _
             & BuildPeriodCriteria() _
             & BuildItemList(True, StringResources.GetCachedString(1276718919)) _
             & BuildTextFilter(StringResources.GetCachedString(1276718919)) _
-            & If(SecondaryCodeBox.Text = "", "", StringResources.GetCachedString(1276189890) & EscapeSqlText(SecondaryCodeBox.Text) & StringResources.GetCachedString(1276189780))
+            & If(txtSearchText.Text = "", "", StringResources.GetCachedString(1276189890) & EscapeSqlText(txtSearchText.Text) & StringResources.GetCachedString(1276189780))
 
         ' Access is checked after the criteria are built but before the picker is touched. A
         ' denied check returns silently.
@@ -127,20 +127,20 @@ ErrHnd:
     Private Sub ExportDetailReport()
         On Error GoTo ErrHnd
 
-        Dim MontaSelect As String = If(Val(RecordNumberBox.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(RecordNumberBox.Text), "") _
-            & If(Val(StartCodeBox.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(StartCodeBox.Text), "") _
-            & If(Val(LinkedCodeBox.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(LinkedCodeBox.Text), "") _
-            & If(TypeCombo.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & Val(TypeCombo.Text)) _
-            & If(UsageCombo.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & Val(UsageCombo.Text)) _
+        Dim MontaSelect As String = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), "") _
+            & If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), "") _
+            & If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), "") _
+            & If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) _
+            & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) _
             & BuildPeriodCriteria() _
             & StringResources.GetCachedString(1276214458) _
             & BuildItemList(True, StringResources.GetCachedString(1276718919)) _
             & BuildTextFilter(StringResources.GetCachedString(1276718919)) _
-            & If(SecondaryCodeBox.Text = "", "", StringResources.GetCachedString(1277163131) & EscapeSqlText(SecondaryCodeBox.Text) & StringResources.GetCachedString(1276885380))
+            & If(txtSearchText.Text = "", "", StringResources.GetCachedString(1277163131) & EscapeSqlText(txtSearchText.Text) & StringResources.GetCachedString(1276885380))
         MontaSelect = AppSession.GetDatabase().MontaCriteriosSql(MontaSelect, True)
 
         Dim fgSql As String
-        Dim flds As String = FormStateHelpers.JoinCheckedItemNames(FieldsList, False, String.Empty)
+        Dim flds As String = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
         flds = StringResources.GetCachedString(1277045744) & If(flds = "", "", StringResources.GetCachedString(1276644857)) & flds
 
         ' MontaSelect appears twice in the query, so both parts share the processed criteria.
@@ -179,20 +179,20 @@ ErrHnd:
     Private Sub ExportSummaryReport()
         On Error GoTo ErrHnd
 
-        Dim MontaSelect As String = If(Val(RecordNumberBox.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(RecordNumberBox.Text), "") _
-            & If(Val(StartCodeBox.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(StartCodeBox.Text), "") _
-            & If(Val(LinkedCodeBox.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(LinkedCodeBox.Text), "") _
-            & If(TypeCombo.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & Val(TypeCombo.Text)) _
-            & If(UsageCombo.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & Val(UsageCombo.Text)) _
+        Dim MontaSelect As String = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), "") _
+            & If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), "") _
+            & If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), "") _
+            & If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) _
+            & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) _
             & BuildPeriodCriteria() _
             & StringResources.GetCachedString(1276214458) _
             & BuildItemList(True, StringResources.GetCachedString(1276718919)) _
             & BuildTextFilter(StringResources.GetCachedString(1276718919)) _
-            & If(SecondaryCodeBox.Text = "", "", StringResources.GetCachedString(1277163131) & EscapeSqlText(SecondaryCodeBox.Text) & StringResources.GetCachedString(1276885380))
+            & If(txtSearchText.Text = "", "", StringResources.GetCachedString(1277163131) & EscapeSqlText(txtSearchText.Text) & StringResources.GetCachedString(1276885380))
         MontaSelect = AppSession.GetDatabase().MontaCriteriosSql(MontaSelect, True)
 
         Dim fgSql As String
-        Dim flds As String = FormStateHelpers.JoinCheckedItemNames(FieldsList, False, String.Empty)
+        Dim flds As String = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
         flds = StringResources.GetCachedString(1277045744) & If(flds = "", "", StringResources.GetCachedString(1276644857)) & flds
 
         ' The criteria go into two query parts, as in the other reports.
@@ -225,14 +225,14 @@ ErrHnd:
     ''' </summary>
     Public Sub ChooseLinkedRecord(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.CustomerForm, False, False, True, True, StringResources.GetCachedString(1276645901), DialogMode.Normal, DialogResult.None) Then
-            AppHost.AppSession.CustomerForm.CodeBox.Text = LinkedCodeBox.Text
+            AppHost.AppSession.CustomerForm.CodeBox.Text = txtSecondaryLinkedCode.Text
         End If
     End Sub
 
     Private Sub RefreshLookupText(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Val turns non-numeric or blank text into 0, so such input looks up code 0 rather than
         ' failing.
-        LookupDescriptionBox.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276685597), StringResources.GetCachedString(1276644309) & Val(LinkedCodeBox.Text), False)
+        LookupDescriptionBox.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276685597), StringResources.GetCachedString(1276644309) & Val(txtSecondaryLinkedCode.Text), False)
     End Sub
 
     ''' <summary>
@@ -242,18 +242,18 @@ ErrHnd:
     Private Sub PrintFilteredList()
         On Error GoTo ErrHnd
 
-        Dim MontaSelect As String = If(Val(RecordNumberBox.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(RecordNumberBox.Text), "") _
-            & If(Val(StartCodeBox.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(StartCodeBox.Text), "") _
-            & If(Val(LinkedCodeBox.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(LinkedCodeBox.Text), "") _
-            & If(TypeCombo.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & Val(TypeCombo.Text)) _
-            & If(UsageCombo.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & Val(UsageCombo.Text)) _
+        Dim MontaSelect As String = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), "") _
+            & If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), "") _
+            & If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), "") _
+            & If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) _
+            & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) _
             & BuildPeriodCriteria() _
             & BuildItemList(True, StringResources.GetCachedString(1276718919)) _
             & BuildTextFilter(StringResources.GetCachedString(1276718919)) _
-            & If(SecondaryCodeBox.Text = "", "", StringResources.GetCachedString(1276189890) & EscapeSqlText(SecondaryCodeBox.Text) & StringResources.GetCachedString(1276189780))
+            & If(txtSearchText.Text = "", "", StringResources.GetCachedString(1276189890) & EscapeSqlText(txtSearchText.Text) & StringResources.GetCachedString(1276189780))
         MontaSelect = AppSession.GetDatabase().MontaCriteriosSql(MontaSelect & StringResources.GetCachedString(1276217088), True)
 
-        FormStateHelpers.JoinCheckedItemNames(FieldsList, True, String.Empty)
+        FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, True, String.Empty)
 
         ' This report uses only the processed criteria after a fixed prefix. It has no field list
         ' and no second query part.
@@ -284,19 +284,19 @@ ErrHnd:
     Private Sub ExportFullGrid()
         On Error GoTo ErrHnd
 
-        Dim MontaSelect As String = If(Val(RecordNumberBox.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(RecordNumberBox.Text), "") _
-            & If(Val(StartCodeBox.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(StartCodeBox.Text), "") _
-            & If(Val(LinkedCodeBox.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(LinkedCodeBox.Text), "") _
-            & If(TypeCombo.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & Val(TypeCombo.Text)) _
-            & If(UsageCombo.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & Val(UsageCombo.Text)) _
+        Dim MontaSelect As String = If(Val(txtCompanyCode.Text) <> 0, StringResources.GetCachedString(1276190291) & Val(txtCompanyCode.Text), "") _
+            & If(Val(txtLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190649) & Val(txtLinkedCode.Text), "") _
+            & If(Val(txtSecondaryLinkedCode.Text) <> 0, StringResources.GetCachedString(1276190689) & Val(txtSecondaryLinkedCode.Text), "") _
+            & If(txtFirstValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190665) & Val(txtFirstValue.Text)) _
+            & If(txtSecondValue.Text = StringResources.GetCachedString(1276644933), "", StringResources.GetCachedString(1276190518) & Val(txtSecondValue.Text)) _
             & BuildPeriodCriteria() _
             & BuildItemList(True, StringResources.GetCachedString(1276718919)) _
             & BuildTextFilter(StringResources.GetCachedString(1276718919)) _
-            & If(SecondaryCodeBox.Text = "", "", StringResources.GetCachedString(1276189890) & EscapeSqlText(SecondaryCodeBox.Text) & StringResources.GetCachedString(1276189780))
+            & If(txtSearchText.Text = "", "", StringResources.GetCachedString(1276189890) & EscapeSqlText(txtSearchText.Text) & StringResources.GetCachedString(1276189780))
         MontaSelect = AppSession.GetDatabase().MontaCriteriosSql(MontaSelect, True)
 
         Dim fgSql As String
-        Dim flds As String = FormStateHelpers.JoinCheckedItemNames(FieldsList, False, String.Empty)
+        Dim flds As String = FormStateHelpers.JoinCheckedItemNames(_fieldsCheckList, False, String.Empty)
         ' This report uses its own leading field text. It is not the one the other reports use.
         flds = StringResources.GetCachedString(1276182296) & If(flds = "", "", StringResources.GetCachedString(1276644857)) & flds
 
@@ -341,19 +341,19 @@ ErrHnd:
     Private Sub RefreshSecondaryLookupText(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The secondary code is quoted after escaping, so a quote in the code cannot end the
         ' literal early. A blank code looks up an empty literal.
-        SecondaryDescriptionBox.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & EscapeSqlText(SecondaryCodeBox.Text) & StringResources.GetCachedString(1276645316), False)
+        SecondaryDescriptionBox.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & EscapeSqlText(txtSearchText.Text) & StringResources.GetCachedString(1276645316), False)
     End Sub
 
     Private Sub OpenSelectorForTextBox(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' The lookup dialog writes its choice into SecondaryCodeBox. Assigning that text may in
+        ' The lookup dialog writes its choice into txtSearchText. Assigning that text may in
         ' turn trigger the description refresh, if that handler is wired to the box.
-        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646325), SecondaryCodeBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
+        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646325), txtSearchText, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
 
     Public Sub ChooseSecondaryLinkedRecord(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         ' The code is copied into PhoneBox only when the product form could be shown or activated.
         If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.ProductForm, False, False, True, True, StringResources.GetCachedString(1276646325), DialogMode.Normal, DialogResult.None) Then
-            AppHost.AppSession.ProductForm.PhoneBox.Text = SecondaryCodeBox.Text
+            AppHost.AppSession.ProductForm.PhoneBox.Text = txtSearchText.Text
         End If
     End Sub
 #End Region

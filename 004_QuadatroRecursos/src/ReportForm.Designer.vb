@@ -21,15 +21,6 @@ Partial Public NotInheritable Class ReportForm
         Me.lnkFilter3 = New NORRARA.Visual.LinkLabel()
         Me.lnkNumber = New NORRARA.Visual.LinkLabel()
         Me._fieldsCheckList = New NORRARA.Visual.ListView()
-        Me.ColumnsListView = New NORRARA.Visual.ListView()
-        Me.DFLstCampos = New NORRARA.Visual.ListView()
-        Me.FieldsList = New NORRARA.Visual.ListView()
-        Me.lstItens = New NORRARA.Visual.ListView()
-        Me.lsv = New NORRARA.Visual.ListView()
-        Me.lvSortFields = New NORRARA.Visual.ListView()
-        Me.lvwItems = New NORRARA.Visual.ListView()
-        Me.lvwOrdenacao = New NORRARA.Visual.ListView()
-        Me.lvwOrderColumns = New NORRARA.Visual.ListView()
         Me.txtFilter1 = New NORRARA.Visual.TextBox()
         Me.txtFilter2 = New NORRARA.Visual.TextBox()
         Me.txtFilter3 = New NORRARA.Visual.TextBox()
@@ -45,48 +36,30 @@ Partial Public NotInheritable Class ReportForm
         Me._layoutComboBox = New System.Windows.Forms.ComboBox()
         Me._modeComboBox = New System.Windows.Forms.ComboBox()
         Me._optionComboBox = New System.Windows.Forms.ComboBox()
-        Me.AccountComboBox = New System.Windows.Forms.ComboBox()
         Me.cboActive = New System.Windows.Forms.ComboBox()
         Me.cboArea = New System.Windows.Forms.ComboBox()
         Me.cboCollections = New System.Windows.Forms.ComboBox()
         Me.cboDateType = New System.Windows.Forms.ComboBox()
         Me.cboDays = New System.Windows.Forms.ComboBox()
         Me.cboGrace = New System.Windows.Forms.ComboBox()
-        Me.cboOption1 = New System.Windows.Forms.ComboBox()
-        Me.cboOption2 = New System.Windows.Forms.ComboBox()
         Me.cboOrdenado = New System.Windows.Forms.ComboBox()
         Me.cboPesquisar = New System.Windows.Forms.ComboBox()
         Me.cboPrecedence = New System.Windows.Forms.ComboBox()
         Me.cboReport = New System.Windows.Forms.ComboBox()
         Me.cboStatus = New System.Windows.Forms.ComboBox()
-        Me.cbP = New System.Windows.Forms.ComboBox()
-        Me.cbT = New System.Windows.Forms.ComboBox()
         Me.CmbProdutos = New System.Windows.Forms.ComboBox()
         Me.CmbTipos = New System.Windows.Forms.ComboBox()
-        Me.ComboBox1 = New System.Windows.Forms.ComboBox()
-        Me.ComboBox2 = New System.Windows.Forms.ComboBox()
         Me.DetailOptionComboBox = New System.Windows.Forms.ComboBox()
-        Me.GroupComboBox = New System.Windows.Forms.ComboBox()
         Me.PatternComboBox = New System.Windows.Forms.ComboBox()
-        Me.TypeCombo = New System.Windows.Forms.ComboBox()
-        Me.UsageCombo = New System.Windows.Forms.ComboBox()
         Me.ctlDetalhe1 = New System.Windows.Forms.Control()
         Me.ctlDetalhe2 = New System.Windows.Forms.Control()
         Me.ctlDetalhe3 = New System.Windows.Forms.Control()
         Me.DetailEndPicker = New System.Windows.Forms.DateTimePicker()
         Me.DetailStartPicker = New System.Windows.Forms.DateTimePicker()
-        Me.dte_ate = New System.Windows.Forms.DateTimePicker()
-        Me.dte_de = New System.Windows.Forms.DateTimePicker()
         Me.dtp1 = New System.Windows.Forms.DateTimePicker()
         Me.dtp2 = New System.Windows.Forms.DateTimePicker()
-        Me.dtpFim = New System.Windows.Forms.DateTimePicker()
-        Me.dtpInicio = New System.Windows.Forms.DateTimePicker()
         Me.EntryEndPicker = New System.Windows.Forms.DateTimePicker()
         Me.EntryStartPicker = New System.Windows.Forms.DateTimePicker()
-        Me.objDataCompetenciaAte = New System.Windows.Forms.DateTimePicker()
-        Me.objDataCompetenciaDe = New System.Windows.Forms.DateTimePicker()
-        Me.PeriodEndPicker = New System.Windows.Forms.DateTimePicker()
-        Me.PeriodStartPicker = New System.Windows.Forms.DateTimePicker()
         Me._filterLabel = New System.Windows.Forms.Label()
         Me._modeLabel = New System.Windows.Forms.Label()
         Me._optionLabel = New System.Windows.Forms.Label()
@@ -97,61 +70,24 @@ Partial Public NotInheritable Class ReportForm
         Me._choiceTextBox = New System.Windows.Forms.TextBox()
         Me._firstLookupTextBox = New System.Windows.Forms.TextBox()
         Me._secondLookupTextBox = New System.Windows.Forms.TextBox()
-        Me.CodeTextBox = New System.Windows.Forms.TextBox()
-        Me.DFColAgencia = New System.Windows.Forms.TextBox()
-        Me.DFColBanco = New System.Windows.Forms.TextBox()
-        Me.DFColConta = New System.Windows.Forms.TextBox()
-        Me.DFColHistorico = New System.Windows.Forms.TextBox()
-        Me.DFOptBordero = New System.Windows.Forms.TextBox()
-        Me.DFOptRemessa = New System.Windows.Forms.TextBox()
         Me.DFOptVinculo = New System.Windows.Forms.TextBox()
         Me.DFTxtAgencia = New System.Windows.Forms.TextBox()
         Me.DFTxtBanco = New System.Windows.Forms.TextBox()
-        Me.edB = New System.Windows.Forms.TextBox()
-        Me.edC = New System.Windows.Forms.TextBox()
-        Me.edL = New System.Windows.Forms.TextBox()
-        Me.ExtraFilterTextBox = New System.Windows.Forms.TextBox()
-        Me.FromCodeTextBox = New System.Windows.Forms.TextBox()
-        Me.ipt_cc = New System.Windows.Forms.TextBox()
-        Me.ipt_emp = New System.Windows.Forms.TextBox()
-        Me.ipt_fil = New System.Windows.Forms.TextBox()
-        Me.ipt_fim = New System.Windows.Forms.TextBox()
-        Me.ipt_ini = New System.Windows.Forms.TextBox()
-        Me.ipt_pur = New System.Windows.Forms.TextBox()
         Me.ItemsTextBox = New System.Windows.Forms.TextBox()
-        Me.LinkedCodeBox = New System.Windows.Forms.TextBox()
         Me.LookupDescriptionBox = New System.Windows.Forms.TextBox()
-        Me.meW = New System.Windows.Forms.TextBox()
-        Me.RecordNumberBox = New System.Windows.Forms.TextBox()
-        Me.SecondaryCodeBox = New System.Windows.Forms.TextBox()
         Me.SecondaryDescriptionBox = New System.Windows.Forms.TextBox()
-        Me.StartCodeBox = New System.Windows.Forms.TextBox()
-        Me.TextBox1 = New System.Windows.Forms.TextBox()
-        Me.TextBox2 = New System.Windows.Forms.TextBox()
-        Me.TextBox3 = New System.Windows.Forms.TextBox()
-        Me.ToCodeTextBox = New System.Windows.Forms.TextBox()
         Me.txtCompanyCode = New System.Windows.Forms.TextBox()
         Me.txtFiltro = New System.Windows.Forms.TextBox()
-        Me.txtFiltro1 = New System.Windows.Forms.TextBox()
-        Me.txtFiltro2 = New System.Windows.Forms.TextBox()
-        Me.txtFiltro3 = New System.Windows.Forms.TextBox()
-        Me.txtFiltro4 = New System.Windows.Forms.TextBox()
-        Me.txtFiltro5 = New System.Windows.Forms.TextBox()
         Me.txtFiltroA = New System.Windows.Forms.TextBox()
         Me.txtFiltroB = New System.Windows.Forms.TextBox()
         Me.txtFiltroC = New System.Windows.Forms.TextBox()
-        Me.txtFiltroTexto = New System.Windows.Forms.TextBox()
-        Me.txtFirstValue = New System.Windows.Forms.TextBox()
+        Me.txtFirstValue = New System.Windows.Forms.ComboBox()
         Me.txtLinkedCode = New System.Windows.Forms.TextBox()
         Me.txtPesquisa = New System.Windows.Forms.TextBox()
-        Me.txtSearch = New System.Windows.Forms.TextBox()
         Me.txtSearchText = New System.Windows.Forms.TextBox()
         Me.txtSecondaryLinkedCode = New System.Windows.Forms.TextBox()
-        Me.txtSecondValue = New System.Windows.Forms.TextBox()
+        Me.txtSecondValue = New System.Windows.Forms.ComboBox()
         Me.txtSelection = New System.Windows.Forms.TextBox()
-        Me.txtValue1 = New System.Windows.Forms.TextBox()
-        Me.txtValue2 = New System.Windows.Forms.TextBox()
-        Me.txtValue3 = New System.Windows.Forms.TextBox()
         Me._startDatePicker = New System.Windows.Forms.DateTimePicker()
         Me._startDateLabel = New System.Windows.Forms.Label()
         Me._filterTextBox2 = New System.Windows.Forms.TextBox()
@@ -1008,6 +944,8 @@ Partial Public NotInheritable Class ReportForm
     Friend WithEvents txtEmail As System.Windows.Forms.TextBox
     Friend WithEvents pnlMeio As System.Windows.Forms.Panel
     ' Controls the code pieces use (other versions of this screen): created in InitializeComponent, not placed
+    ' The pieces' own names for the same filter boxes, period pickers and column list (each written
+    ' beside the same criteria/sort keys) were joined to one name each: see notes i11a.
     Friend WithEvents btnFilter1 As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents btnFilter2 As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents btnFilter3 As NORRARA.Visual.ButtonPesqRapida
@@ -1018,15 +956,6 @@ Partial Public NotInheritable Class ReportForm
     Friend WithEvents lnkFilter3 As NORRARA.Visual.LinkLabel
     Friend WithEvents lnkNumber As NORRARA.Visual.LinkLabel
     Friend WithEvents _fieldsCheckList As NORRARA.Visual.ListView
-    Friend WithEvents ColumnsListView As NORRARA.Visual.ListView
-    Friend WithEvents DFLstCampos As NORRARA.Visual.ListView
-    Friend WithEvents FieldsList As NORRARA.Visual.ListView
-    Friend WithEvents lstItens As NORRARA.Visual.ListView
-    Friend WithEvents lsv As NORRARA.Visual.ListView
-    Friend WithEvents lvSortFields As NORRARA.Visual.ListView
-    Friend WithEvents lvwItems As NORRARA.Visual.ListView
-    Friend WithEvents lvwOrdenacao As NORRARA.Visual.ListView
-    Friend WithEvents lvwOrderColumns As NORRARA.Visual.ListView
     Friend WithEvents txtFilter1 As NORRARA.Visual.TextBox
     Friend WithEvents txtFilter2 As NORRARA.Visual.TextBox
     Friend WithEvents txtFilter3 As NORRARA.Visual.TextBox
@@ -1042,48 +971,30 @@ Partial Public NotInheritable Class ReportForm
     Friend WithEvents _layoutComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents _modeComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents _optionComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents AccountComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents cboActive As System.Windows.Forms.ComboBox
     Friend WithEvents cboArea As System.Windows.Forms.ComboBox
     Friend WithEvents cboCollections As System.Windows.Forms.ComboBox
     Friend WithEvents cboDateType As System.Windows.Forms.ComboBox
     Friend WithEvents cboDays As System.Windows.Forms.ComboBox
     Friend WithEvents cboGrace As System.Windows.Forms.ComboBox
-    Friend WithEvents cboOption1 As System.Windows.Forms.ComboBox
-    Friend WithEvents cboOption2 As System.Windows.Forms.ComboBox
     Friend WithEvents cboOrdenado As System.Windows.Forms.ComboBox
     Friend WithEvents cboPesquisar As System.Windows.Forms.ComboBox
     Friend WithEvents cboPrecedence As System.Windows.Forms.ComboBox
     Friend WithEvents cboReport As System.Windows.Forms.ComboBox
     Friend WithEvents cboStatus As System.Windows.Forms.ComboBox
-    Friend WithEvents cbP As System.Windows.Forms.ComboBox
-    Friend WithEvents cbT As System.Windows.Forms.ComboBox
     Friend WithEvents CmbProdutos As System.Windows.Forms.ComboBox
     Friend WithEvents CmbTipos As System.Windows.Forms.ComboBox
-    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
-    Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
     Friend WithEvents DetailOptionComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents GroupComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents PatternComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents TypeCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents UsageCombo As System.Windows.Forms.ComboBox
     Friend WithEvents ctlDetalhe1 As System.Windows.Forms.Control
     Friend WithEvents ctlDetalhe2 As System.Windows.Forms.Control
     Friend WithEvents ctlDetalhe3 As System.Windows.Forms.Control
     Friend WithEvents DetailEndPicker As System.Windows.Forms.DateTimePicker
     Friend WithEvents DetailStartPicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents dte_ate As System.Windows.Forms.DateTimePicker
-    Friend WithEvents dte_de As System.Windows.Forms.DateTimePicker
     Friend WithEvents dtp1 As System.Windows.Forms.DateTimePicker
     Friend WithEvents dtp2 As System.Windows.Forms.DateTimePicker
-    Friend WithEvents dtpFim As System.Windows.Forms.DateTimePicker
-    Friend WithEvents dtpInicio As System.Windows.Forms.DateTimePicker
     Friend WithEvents EntryEndPicker As System.Windows.Forms.DateTimePicker
     Friend WithEvents EntryStartPicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents objDataCompetenciaAte As System.Windows.Forms.DateTimePicker
-    Friend WithEvents objDataCompetenciaDe As System.Windows.Forms.DateTimePicker
-    Friend WithEvents PeriodEndPicker As System.Windows.Forms.DateTimePicker
-    Friend WithEvents PeriodStartPicker As System.Windows.Forms.DateTimePicker
     Friend WithEvents _filterLabel As System.Windows.Forms.Label
     Friend WithEvents _modeLabel As System.Windows.Forms.Label
     Friend WithEvents _optionLabel As System.Windows.Forms.Label
@@ -1094,59 +1005,22 @@ Partial Public NotInheritable Class ReportForm
     Friend WithEvents _choiceTextBox As System.Windows.Forms.TextBox
     Friend WithEvents _firstLookupTextBox As System.Windows.Forms.TextBox
     Friend WithEvents _secondLookupTextBox As System.Windows.Forms.TextBox
-    Friend CodeTextBox As System.Windows.Forms.TextBox ' not WithEvents: that would define _CodeTextBox, the name of ReportForm.vb's _codeTextBox
-    Friend WithEvents DFColAgencia As System.Windows.Forms.TextBox
-    Friend WithEvents DFColBanco As System.Windows.Forms.TextBox
-    Friend WithEvents DFColConta As System.Windows.Forms.TextBox
-    Friend WithEvents DFColHistorico As System.Windows.Forms.TextBox
-    Friend WithEvents DFOptBordero As System.Windows.Forms.TextBox
-    Friend WithEvents DFOptRemessa As System.Windows.Forms.TextBox
     Friend WithEvents DFOptVinculo As System.Windows.Forms.TextBox
     Friend WithEvents DFTxtAgencia As System.Windows.Forms.TextBox
     Friend WithEvents DFTxtBanco As System.Windows.Forms.TextBox
-    Friend WithEvents edB As System.Windows.Forms.TextBox
-    Friend WithEvents edC As System.Windows.Forms.TextBox
-    Friend WithEvents edL As System.Windows.Forms.TextBox
-    Friend WithEvents ExtraFilterTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents FromCodeTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents ipt_cc As System.Windows.Forms.TextBox
-    Friend WithEvents ipt_emp As System.Windows.Forms.TextBox
-    Friend WithEvents ipt_fil As System.Windows.Forms.TextBox
-    Friend WithEvents ipt_fim As System.Windows.Forms.TextBox
-    Friend WithEvents ipt_ini As System.Windows.Forms.TextBox
-    Friend WithEvents ipt_pur As System.Windows.Forms.TextBox
     Friend WithEvents ItemsTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents LinkedCodeBox As System.Windows.Forms.TextBox
     Friend WithEvents LookupDescriptionBox As System.Windows.Forms.TextBox
-    Friend WithEvents meW As System.Windows.Forms.TextBox
-    Friend WithEvents RecordNumberBox As System.Windows.Forms.TextBox
-    Friend WithEvents SecondaryCodeBox As System.Windows.Forms.TextBox
     Friend WithEvents SecondaryDescriptionBox As System.Windows.Forms.TextBox
-    Friend WithEvents StartCodeBox As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
-    Friend WithEvents ToCodeTextBox As System.Windows.Forms.TextBox
     Friend WithEvents txtCompanyCode As System.Windows.Forms.TextBox
     Friend WithEvents txtFiltro As System.Windows.Forms.TextBox
-    Friend WithEvents txtFiltro1 As System.Windows.Forms.TextBox
-    Friend WithEvents txtFiltro2 As System.Windows.Forms.TextBox
-    Friend WithEvents txtFiltro3 As System.Windows.Forms.TextBox
-    Friend WithEvents txtFiltro4 As System.Windows.Forms.TextBox
-    Friend WithEvents txtFiltro5 As System.Windows.Forms.TextBox
     Friend WithEvents txtFiltroA As System.Windows.Forms.TextBox
     Friend WithEvents txtFiltroB As System.Windows.Forms.TextBox
     Friend WithEvents txtFiltroC As System.Windows.Forms.TextBox
-    Friend WithEvents txtFiltroTexto As System.Windows.Forms.TextBox
-    Friend WithEvents txtFirstValue As System.Windows.Forms.TextBox
+    Friend WithEvents txtFirstValue As System.Windows.Forms.ComboBox
     Friend WithEvents txtLinkedCode As System.Windows.Forms.TextBox
     Friend WithEvents txtPesquisa As System.Windows.Forms.TextBox
-    Friend WithEvents txtSearch As System.Windows.Forms.TextBox
     Friend WithEvents txtSearchText As System.Windows.Forms.TextBox
     Friend WithEvents txtSecondaryLinkedCode As System.Windows.Forms.TextBox
-    Friend WithEvents txtSecondValue As System.Windows.Forms.TextBox
+    Friend WithEvents txtSecondValue As System.Windows.Forms.ComboBox
     Friend WithEvents txtSelection As System.Windows.Forms.TextBox
-    Friend WithEvents txtValue1 As System.Windows.Forms.TextBox
-    Friend WithEvents txtValue2 As System.Windows.Forms.TextBox
-    Friend WithEvents txtValue3 As System.Windows.Forms.TextBox
 End Class
