@@ -21,21 +21,21 @@ End Sub
 
 ''' <summary>
 ''' Runs on FormClosed, after the form has closed. It opens the lookup dialog with
-''' _firstLookupTextBox as the field to fill.
+''' txtLinkedCode as the field to fill.
 ''' </summary>
 Private Sub HandleFormClosed(ByVal am As Object, ByVal an As System.EventArgs) Handles Me.FormClosed
 
-   FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645988), _firstLookupTextBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
+   FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645988), txtLinkedCode, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
 
 End Sub
 
 ''' <summary>
-''' Opens the lookup dialog with _secondLookupTextBox as the field to fill. The other arguments are
+''' Opens the lookup dialog with txtSecondaryLinkedCode as the field to fill. The other arguments are
 ''' the same empty values and FieldSlot.None as the first lookup.
 ''' </summary>
 Private Sub EditFirstValue(ByVal am As Object, ByVal an As System.EventArgs)
 
-   FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645901), _secondLookupTextBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
+   FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645901), txtSecondaryLinkedCode, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
 
 End Sub
 

@@ -439,8 +439,8 @@ Partial Public NotInheritable Class ReportForm
 
     End Sub
     Private Sub BrowseSelectionClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' The lookup result is written into txtFilter1.
-        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646232), txtFilter1, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
+        ' The lookup result is written into txtCompanyCode.
+        FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646232), txtCompanyCode, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
     ''' <summary>
     ''' This handles Load. It calls Initialize without force, so the setup runs only on the first
@@ -615,7 +615,7 @@ Partial Public NotInheritable Class ReportForm
             ReportSelectionChanged(cboReport, New System.EventArgs)
 
             'Configurações de Campos
-            txtFilter1.Configura(Visual.TiposDados.Texto, btnFilter1, lnkFilter1, 0, False)
+            txtCompanyCode.Configura(Visual.TiposDados.Texto, btnFilter1, lnkFilter1, 0, False)
             txtFilter2.Configura(Visual.TiposDados.Texto, btnFilter2, lnkFilter2, 0, False)
             txtFilter3.Configura(Visual.TiposDados.Texto, btnFilter3, lnkFilter3, 0, False)
             txtValue.Configura(Visual.TiposDados.[Variant], Nothing, Nothing, 0, False)

@@ -135,16 +135,16 @@ Partial Public NotInheritable Class ReportForm
 
     Public Sub OnLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.PageEntryForm, False, False, True, True, StringResources.GetCachedString(1276645968), DialogMode.Normal, DialogResult.None) Then
-            AppHost.AppSession.PageEntryForm.CodeBox.Text = Val(GroupsCheckedListBox.Text)
+            AppHost.AppSession.PageEntryForm.CodeBox.Text = Val(lstCategories.Text)
         End If
     End Sub
 
     Private Function GetCheckedItemsText() As String
-        If GroupsCheckedListBox.CheckedIndices.Count <= 0 Then Return String.Empty
+        If lstCategories.CheckedIndices.Count <= 0 Then Return String.Empty
         Dim text As String = String.Empty
-        For index As Integer = 0 To GroupsCheckedListBox.Items.Count - 1
-            If GroupsCheckedListBox.GetItemChecked(index) = True Then
-                text = text & If(text = String.Empty, String.Empty, StringResources.GetCachedString(1276944465)) & StringResources.GetCachedString(1276178530) & Val(GroupsCheckedListBox.Items(index)) & StringResources.GetCachedString(1276644595)
+        For index As Integer = 0 To lstCategories.Items.Count - 1
+            If lstCategories.GetItemChecked(index) = True Then
+                text = text & If(text = String.Empty, String.Empty, StringResources.GetCachedString(1276944465)) & StringResources.GetCachedString(1276178530) & Val(lstCategories.Items(index)) & StringResources.GetCachedString(1276644595)
             End If
         Next
         text = StringResources.GetCachedString(1276835723) & text & StringResources.GetCachedString(1276644587)

@@ -15,13 +15,10 @@ Partial Public NotInheritable Class ReportForm
         Me.btnFilter2 = New NORRARA.Visual.ButtonPesqRapida()
         Me.btnFilter3 = New NORRARA.Visual.ButtonPesqRapida()
         Me.btnNumber = New NORRARA.Visual.ButtonPesqRapida()
-        Me.grdResults = New NORRARA.Visual.FlexGrid()
         Me.lnkFilter1 = New NORRARA.Visual.LinkLabel()
         Me.lnkFilter2 = New NORRARA.Visual.LinkLabel()
         Me.lnkFilter3 = New NORRARA.Visual.LinkLabel()
         Me.lnkNumber = New NORRARA.Visual.LinkLabel()
-        Me._fieldsCheckList = New NORRARA.Visual.ListView()
-        Me.txtFilter1 = New NORRARA.Visual.TextBox()
         Me.txtFilter2 = New NORRARA.Visual.TextBox()
         Me.txtFilter3 = New NORRARA.Visual.TextBox()
         Me.txtNumber = New NORRARA.Visual.TextBox()
@@ -30,7 +27,6 @@ Partial Public NotInheritable Class ReportForm
         Me._groupCheckBox = New System.Windows.Forms.CheckBox()
         Me.chkDetailed = New System.Windows.Forms.CheckBox()
         Me.DFChkTotal = New System.Windows.Forms.CheckBox()
-        Me.GroupsCheckedListBox = New System.Windows.Forms.CheckedListBox()
         Me.lstCategories = New System.Windows.Forms.CheckedListBox()
         Me._filterComboBox = New System.Windows.Forms.ComboBox()
         Me._layoutComboBox = New System.Windows.Forms.ComboBox()
@@ -68,15 +64,13 @@ Partial Public NotInheritable Class ReportForm
         Me.lblFiltroB = New System.Windows.Forms.Label()
         Me.ExactMatchRadioButton = New System.Windows.Forms.RadioButton()
         Me._choiceTextBox = New System.Windows.Forms.TextBox()
-        Me._firstLookupTextBox = New System.Windows.Forms.TextBox()
-        Me._secondLookupTextBox = New System.Windows.Forms.TextBox()
         Me.DFOptVinculo = New System.Windows.Forms.TextBox()
         Me.DFTxtAgencia = New System.Windows.Forms.TextBox()
         Me.DFTxtBanco = New System.Windows.Forms.TextBox()
         Me.ItemsTextBox = New System.Windows.Forms.TextBox()
         Me.LookupDescriptionBox = New System.Windows.Forms.TextBox()
         Me.SecondaryDescriptionBox = New System.Windows.Forms.TextBox()
-        Me.txtCompanyCode = New System.Windows.Forms.TextBox()
+        Me.txtCompanyCode = New NORRARA.Visual.TextBox()
         Me.txtFiltro = New System.Windows.Forms.TextBox()
         Me.txtFiltroA = New System.Windows.Forms.TextBox()
         Me.txtFiltroB = New System.Windows.Forms.TextBox()
@@ -115,7 +109,7 @@ Partial Public NotInheritable Class ReportForm
         Me.bpNumNotaDico = New NORRARA.Visual.ButtonPesqRapida
         Me.txtCpfCNPJ = New System.Windows.Forms.TextBox
         Me.nudNumNotaConc = New System.Windows.Forms.ComboBox
-        Me.ListView1 = New NORRARA.Visual.ListView
+        Me._fieldsCheckList = New NORRARA.Visual.ListView
         Me.ColumnHeader5 = New System.Windows.Forms.ColumnHeader
         Me.txtSTDic = New NORRARA.Visual.TextBox
         Me.nudCodEstadoUF = New NORRARA.Visual.TextBox
@@ -133,7 +127,7 @@ Partial Public NotInheritable Class ReportForm
         Me.lblDataInicio = New System.Windows.Forms.Label
         Me.lblOrigem = New System.Windows.Forms.Label
         Me.mskDataFim = New System.Windows.Forms.Label
-        Me.txtHistGripes = New NORRARA.Visual.FlexGrid
+        Me.grdResults = New NORRARA.Visual.FlexGrid
         Me.lblIncricaoAberta = New System.Windows.Forms.Label
         Me.pnlLinhaCima = New System.Windows.Forms.GroupBox
         Me.btnLimpar = New NORRARA.Visual.ButtonConsultar
@@ -155,7 +149,7 @@ Partial Public NotInheritable Class ReportForm
         Me.txtEmail = New System.Windows.Forms.TextBox
         Me.pnlMeio = New System.Windows.Forms.Panel
         Me.pnlAux.SuspendLayout()
-        CType(Me.txtHistGripes, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.grdResults, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnlLinhaCima.SuspendLayout()
         Me.pnlMeio.SuspendLayout()
         Me.SuspendLayout()
@@ -390,16 +384,16 @@ Partial Public NotInheritable Class ReportForm
         Me.nudNumNotaConc.Size = New System.Drawing.Size(577, 21)
         Me.nudNumNotaConc.TabIndex = 1
         '
-        'ListView1
+        '_fieldsCheckList
         '
-        Me.ListView1.CheckBoxes = True
-        Me.ListView1.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader5})
-        Me.ListView1.FullRowSelect = True
-        Me.ListView1.Location = New System.Drawing.Point(111, 27)
-        Me.ListView1.Name = "ListView1"
-        Me.ListView1.Size = New System.Drawing.Size(577, 79)
-        Me.ListView1.TabIndex = 3
-        Me.ListView1.View = System.Windows.Forms.View.Details
+        Me._fieldsCheckList.CheckBoxes = True
+        Me._fieldsCheckList.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader5})
+        Me._fieldsCheckList.FullRowSelect = True
+        Me._fieldsCheckList.Location = New System.Drawing.Point(111, 27)
+        Me._fieldsCheckList.Name = "_fieldsCheckList"
+        Me._fieldsCheckList.Size = New System.Drawing.Size(577, 79)
+        Me._fieldsCheckList.TabIndex = 3
+        Me._fieldsCheckList.View = System.Windows.Forms.View.Details
         '
         'ColumnHeader5
         '
@@ -583,15 +577,15 @@ Partial Public NotInheritable Class ReportForm
         Me.mskDataFim.Text = "Data Fim Períódo:"
         Me.mskDataFim.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
-        'txtHistGripes
+        'grdResults
         '
-        Me.txtHistGripes.AllowMoveRows = False
-        Me.txtHistGripes.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.txtHistGripes.Location = New System.Drawing.Point(0, 65)
-        Me.txtHistGripes.Name = "trwHistGripes"
-        Me.txtHistGripes.ShowLineNumbers = True
-        Me.txtHistGripes.Size = New System.Drawing.Size(687, 174)
-        Me.txtHistGripes.TabIndex = 1
+        Me.grdResults.AllowMoveRows = False
+        Me.grdResults.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.grdResults.Location = New System.Drawing.Point(0, 65)
+        Me.grdResults.Name = "trwHistGripes"
+        Me.grdResults.ShowLineNumbers = True
+        Me.grdResults.Size = New System.Drawing.Size(687, 174)
+        Me.grdResults.TabIndex = 1
         '
         'lblIncricaoAberta
         '
@@ -802,7 +796,7 @@ Partial Public NotInheritable Class ReportForm
         Me.pnlMeio.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.pnlMeio.Controls.Add(Me.txtHistGripes)
+        Me.pnlMeio.Controls.Add(Me.grdResults)
         Me.pnlMeio.Controls.Add(Me.pnlAux)
         Me.pnlMeio.Location = New System.Drawing.Point(6, 294)
         Me.pnlMeio.Name = "pnlMeio"
@@ -839,7 +833,7 @@ Partial Public NotInheritable Class ReportForm
         Me.Controls.Add(Me.bpNumNotaDico)
         Me.Controls.Add(Me.txtCpfCNPJ)
         Me.Controls.Add(Me.nudNumNotaConc)
-        Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me._fieldsCheckList)
         Me.Controls.Add(Me.txtSTDic)
         Me.Controls.Add(Me.nudCodEstadoUF)
         Me.Controls.Add(Me.txtNumImpressos)
@@ -869,7 +863,7 @@ Partial Public NotInheritable Class ReportForm
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.pnlAux.ResumeLayout(False)
         Me.pnlAux.PerformLayout()
-        CType(Me.txtHistGripes, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.grdResults, System.ComponentModel.ISupportInitialize).EndInit()
         Me.pnlLinhaCima.ResumeLayout(False)
         Me.pnlLinhaCima.PerformLayout()
         Me.pnlMeio.ResumeLayout(False)
@@ -904,7 +898,7 @@ Partial Public NotInheritable Class ReportForm
     Friend WithEvents bpNumNotaDico As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents txtCpfCNPJ As System.Windows.Forms.TextBox
     Friend WithEvents nudNumNotaConc As System.Windows.Forms.ComboBox
-    Friend WithEvents ListView1 As NORRARA.Visual.ListView
+    Friend WithEvents _fieldsCheckList As NORRARA.Visual.ListView
     Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
     Friend WithEvents txtSTDic As NORRARA.Visual.TextBox
     Friend WithEvents nudCodEstadoUF As NORRARA.Visual.TextBox
@@ -922,7 +916,7 @@ Partial Public NotInheritable Class ReportForm
     Friend WithEvents lblDataInicio As System.Windows.Forms.Label
     Friend WithEvents lblOrigem As System.Windows.Forms.Label
     Friend WithEvents mskDataFim As System.Windows.Forms.Label
-    Friend WithEvents txtHistGripes As NORRARA.Visual.FlexGrid
+    Friend WithEvents grdResults As NORRARA.Visual.FlexGrid
     Friend WithEvents lblIncricaoAberta As System.Windows.Forms.Label
     Friend WithEvents pnlLinhaCima As System.Windows.Forms.GroupBox
     Friend WithEvents btnLimpar As NORRARA.Visual.ButtonConsultar
@@ -950,13 +944,10 @@ Partial Public NotInheritable Class ReportForm
     Friend WithEvents btnFilter2 As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents btnFilter3 As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents btnNumber As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents grdResults As NORRARA.Visual.FlexGrid
     Friend WithEvents lnkFilter1 As NORRARA.Visual.LinkLabel
     Friend WithEvents lnkFilter2 As NORRARA.Visual.LinkLabel
     Friend WithEvents lnkFilter3 As NORRARA.Visual.LinkLabel
     Friend WithEvents lnkNumber As NORRARA.Visual.LinkLabel
-    Friend WithEvents _fieldsCheckList As NORRARA.Visual.ListView
-    Friend WithEvents txtFilter1 As NORRARA.Visual.TextBox
     Friend WithEvents txtFilter2 As NORRARA.Visual.TextBox
     Friend WithEvents txtFilter3 As NORRARA.Visual.TextBox
     Friend WithEvents txtNumber As NORRARA.Visual.TextBox
@@ -965,7 +956,6 @@ Partial Public NotInheritable Class ReportForm
     Friend WithEvents _groupCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents chkDetailed As System.Windows.Forms.CheckBox
     Friend WithEvents DFChkTotal As System.Windows.Forms.CheckBox
-    Friend WithEvents GroupsCheckedListBox As System.Windows.Forms.CheckedListBox
     Friend WithEvents lstCategories As System.Windows.Forms.CheckedListBox
     Friend WithEvents _filterComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents _layoutComboBox As System.Windows.Forms.ComboBox
@@ -1003,15 +993,13 @@ Partial Public NotInheritable Class ReportForm
     Friend WithEvents lblFiltroB As System.Windows.Forms.Label
     Friend WithEvents ExactMatchRadioButton As System.Windows.Forms.RadioButton
     Friend WithEvents _choiceTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _firstLookupTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents _secondLookupTextBox As System.Windows.Forms.TextBox
     Friend WithEvents DFOptVinculo As System.Windows.Forms.TextBox
     Friend WithEvents DFTxtAgencia As System.Windows.Forms.TextBox
     Friend WithEvents DFTxtBanco As System.Windows.Forms.TextBox
     Friend WithEvents ItemsTextBox As System.Windows.Forms.TextBox
     Friend WithEvents LookupDescriptionBox As System.Windows.Forms.TextBox
     Friend WithEvents SecondaryDescriptionBox As System.Windows.Forms.TextBox
-    Friend WithEvents txtCompanyCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtCompanyCode As NORRARA.Visual.TextBox
     Friend WithEvents txtFiltro As System.Windows.Forms.TextBox
     Friend WithEvents txtFiltroA As System.Windows.Forms.TextBox
     Friend WithEvents txtFiltroB As System.Windows.Forms.TextBox
