@@ -938,8 +938,9 @@ Partial Public NotInheritable Class ReportForm
     Friend WithEvents txtEmail As System.Windows.Forms.TextBox
     Friend WithEvents pnlMeio As System.Windows.Forms.Panel
     ' Controls the code pieces use (other versions of this screen): created in InitializeComponent, not placed
-    ' The pieces' own names for the same filter boxes, period pickers and column list (each written
-    ' beside the same criteria/sort keys) were joined to one name each: see notes i11a.
+    ' Each version's names for the same controls were joined to one name (renamed in the pieces): the six
+    ' criteria boxes txtCompanyCode .. txtSearchText (by the criteria key written beside each), the period
+    ' dtp1/dtp2, the column list _fieldsCheckList (ListView1) and the grid grdResults (the designer's only ones).
     Friend WithEvents btnFilter1 As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents btnFilter2 As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents btnFilter3 As NORRARA.Visual.ButtonPesqRapida
