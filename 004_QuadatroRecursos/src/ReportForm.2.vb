@@ -21,21 +21,21 @@ End Sub
 
 ''' <summary>
 ''' Runs on FormClosed, after the form has closed. It opens the lookup dialog with
-''' _firstLookupTextBox as the field to fill.
+''' txtLinkedCode as the field to fill.
 ''' </summary>
 Private Sub HandleFormClosed(ByVal am As Object, ByVal an As System.EventArgs) Handles Me.FormClosed
 
-   FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645988), _firstLookupTextBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
+   FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645988), txtLinkedCode, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
 
 End Sub
 
 ''' <summary>
-''' Opens the lookup dialog with _secondLookupTextBox as the field to fill. The other arguments are
+''' Opens the lookup dialog with txtSecondaryLinkedCode as the field to fill. The other arguments are
 ''' the same empty values and FieldSlot.None as the first lookup.
 ''' </summary>
 Private Sub EditFirstValue(ByVal am As Object, ByVal an As System.EventArgs)
 
-   FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645901), _secondLookupTextBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
+   FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645901), txtSecondaryLinkedCode, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
 
 End Sub
 
@@ -60,7 +60,7 @@ Private Sub EditSecondValue(ByVal am As Object, ByVal an As System.EventArgs)
 
 End Sub
 
-Private Sub OnLinkClicked(ByVal am As Object, ByVal an As System.EventArgs)
+Private Sub ReportSelectionChanged(ByVal am As Object, ByVal an As System.EventArgs) Handles cboReport.SelectedIndexChanged
 
    ' The whole rebuild runs only while _reportTypeTextBox is enabled. When it is disabled, nothing
    ' here changes, and the column list and every field keep whatever the previous kind left them
@@ -632,7 +632,7 @@ End Sub
 ''' Runs the report in the first mode. It differs from ChooseSecondaryLinkedRecord only in the False
 ''' passed to GenerateReport.
 ''' </summary>
-Private Sub ChooseLinkedRecord(ByVal am As Object, ByVal an As System.EventArgs)
+Private Sub ChooseLinkedRecord(ByVal am As Object, ByVal an As System.EventArgs) Handles btnLimpar.Click
 
    GenerateReport(False)
 
@@ -642,7 +642,7 @@ End Sub
 ''' Runs the report in the second mode by passing True to GenerateReport. Everything else matches
 ''' ChooseLinkedRecord.
 ''' </summary>
-Private Sub ChooseSecondaryLinkedRecord(ByVal am As Object, ByVal an As System.EventArgs)
+Private Sub ChooseSecondaryLinkedRecord(ByVal am As Object, ByVal an As System.EventArgs) Handles bvCurso.Click
 
    GenerateReport(True)
 

@@ -10,6 +10,81 @@ Partial Public NotInheritable Class ReportForm
         Dim DataGridViewCellStyle9 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
         Dim DataGridViewCellStyle10 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
         Me.HelpToolTip = New System.Windows.Forms.ToolTip(Me._components)
+        ' Controls the code pieces (other versions of this screen) use and no designer built; created, not placed (no layout known)
+        Me.btnFilter1 = New NORRARA.Visual.ButtonPesqRapida()
+        Me.btnFilter2 = New NORRARA.Visual.ButtonPesqRapida()
+        Me.btnFilter3 = New NORRARA.Visual.ButtonPesqRapida()
+        Me.btnNumber = New NORRARA.Visual.ButtonPesqRapida()
+        Me.lnkFilter1 = New NORRARA.Visual.LinkLabel()
+        Me.lnkFilter2 = New NORRARA.Visual.LinkLabel()
+        Me.lnkFilter3 = New NORRARA.Visual.LinkLabel()
+        Me.lnkNumber = New NORRARA.Visual.LinkLabel()
+        Me.txtFilter2 = New NORRARA.Visual.TextBox()
+        Me.txtFilter3 = New NORRARA.Visual.TextBox()
+        Me.txtNumber = New NORRARA.Visual.TextBox()
+        Me.txtValue = New NORRARA.Visual.TextBox()
+        Me._choiceButton = New System.Windows.Forms.Button()
+        Me._groupCheckBox = New System.Windows.Forms.CheckBox()
+        Me.chkDetailed = New System.Windows.Forms.CheckBox()
+        Me.DFChkTotal = New System.Windows.Forms.CheckBox()
+        Me.lstCategories = New System.Windows.Forms.CheckedListBox()
+        Me._filterComboBox = New System.Windows.Forms.ComboBox()
+        Me._layoutComboBox = New System.Windows.Forms.ComboBox()
+        Me._modeComboBox = New System.Windows.Forms.ComboBox()
+        Me._optionComboBox = New System.Windows.Forms.ComboBox()
+        Me.cboActive = New System.Windows.Forms.ComboBox()
+        Me.cboArea = New System.Windows.Forms.ComboBox()
+        Me.cboCollections = New System.Windows.Forms.ComboBox()
+        Me.cboDateType = New System.Windows.Forms.ComboBox()
+        Me.cboDays = New System.Windows.Forms.ComboBox()
+        Me.cboGrace = New System.Windows.Forms.ComboBox()
+        Me.cboOrdenado = New System.Windows.Forms.ComboBox()
+        Me.cboPesquisar = New System.Windows.Forms.ComboBox()
+        Me.cboPrecedence = New System.Windows.Forms.ComboBox()
+        Me.cboReport = New System.Windows.Forms.ComboBox()
+        Me.cboStatus = New System.Windows.Forms.ComboBox()
+        Me.CmbProdutos = New System.Windows.Forms.ComboBox()
+        Me.CmbTipos = New System.Windows.Forms.ComboBox()
+        Me.DetailOptionComboBox = New System.Windows.Forms.ComboBox()
+        Me.PatternComboBox = New System.Windows.Forms.ComboBox()
+        Me.ctlDetalhe1 = New System.Windows.Forms.Control()
+        Me.ctlDetalhe2 = New System.Windows.Forms.Control()
+        Me.ctlDetalhe3 = New System.Windows.Forms.Control()
+        Me.DetailEndPicker = New System.Windows.Forms.DateTimePicker()
+        Me.DetailStartPicker = New System.Windows.Forms.DateTimePicker()
+        Me.dtp1 = New System.Windows.Forms.DateTimePicker()
+        Me.dtp2 = New System.Windows.Forms.DateTimePicker()
+        Me.EntryEndPicker = New System.Windows.Forms.DateTimePicker()
+        Me.EntryStartPicker = New System.Windows.Forms.DateTimePicker()
+        Me._filterLabel = New System.Windows.Forms.Label()
+        Me._modeLabel = New System.Windows.Forms.Label()
+        Me._optionLabel = New System.Windows.Forms.Label()
+        Me._secondaryLabel = New System.Windows.Forms.Label()
+        Me.lblFiltroA = New System.Windows.Forms.Label()
+        Me.lblFiltroB = New System.Windows.Forms.Label()
+        Me.ExactMatchRadioButton = New System.Windows.Forms.RadioButton()
+        Me._choiceTextBox = New System.Windows.Forms.TextBox()
+        Me.DFOptVinculo = New System.Windows.Forms.TextBox()
+        Me.DFTxtAgencia = New System.Windows.Forms.TextBox()
+        Me.DFTxtBanco = New System.Windows.Forms.TextBox()
+        Me.ItemsTextBox = New System.Windows.Forms.TextBox()
+        Me.LookupDescriptionBox = New System.Windows.Forms.TextBox()
+        Me.SecondaryDescriptionBox = New System.Windows.Forms.TextBox()
+        Me.txtCompanyCode = New NORRARA.Visual.TextBox()
+        Me.txtFiltro = New System.Windows.Forms.TextBox()
+        Me.txtFiltroA = New System.Windows.Forms.TextBox()
+        Me.txtFiltroB = New System.Windows.Forms.TextBox()
+        Me.txtFiltroC = New System.Windows.Forms.TextBox()
+        Me.txtFirstValue = New System.Windows.Forms.ComboBox()
+        Me.txtLinkedCode = New System.Windows.Forms.TextBox()
+        Me.txtPesquisa = New System.Windows.Forms.TextBox()
+        Me.txtSearchText = New System.Windows.Forms.TextBox()
+        Me.txtSecondaryLinkedCode = New System.Windows.Forms.TextBox()
+        Me.txtSecondValue = New System.Windows.Forms.ComboBox()
+        Me.txtSelection = New System.Windows.Forms.TextBox()
+        Me._startDatePicker = New System.Windows.Forms.DateTimePicker()
+        Me._startDateLabel = New System.Windows.Forms.Label()
+        Me._filterTextBox2 = New System.Windows.Forms.TextBox()
         Me.btnAddMultiCurso = New System.Windows.Forms.Button
         Me.bvCurso = New NORRARA.Visual.ButtonVisualizar
         Me.txtObservacao = New System.Windows.Forms.TextBox
@@ -34,7 +109,7 @@ Partial Public NotInheritable Class ReportForm
         Me.bpNumNotaDico = New NORRARA.Visual.ButtonPesqRapida
         Me.txtCpfCNPJ = New System.Windows.Forms.TextBox
         Me.nudNumNotaConc = New System.Windows.Forms.ComboBox
-        Me.ListView1 = New NORRARA.Visual.ListView
+        Me._fieldsCheckList = New NORRARA.Visual.ListView
         Me.ColumnHeader5 = New System.Windows.Forms.ColumnHeader
         Me.txtSTDic = New NORRARA.Visual.TextBox
         Me.nudCodEstadoUF = New NORRARA.Visual.TextBox
@@ -52,7 +127,7 @@ Partial Public NotInheritable Class ReportForm
         Me.lblDataInicio = New System.Windows.Forms.Label
         Me.lblOrigem = New System.Windows.Forms.Label
         Me.mskDataFim = New System.Windows.Forms.Label
-        Me.txtHistGripes = New NORRARA.Visual.FlexGrid
+        Me.grdResults = New NORRARA.Visual.FlexGrid
         Me.lblIncricaoAberta = New System.Windows.Forms.Label
         Me.pnlLinhaCima = New System.Windows.Forms.GroupBox
         Me.btnLimpar = New NORRARA.Visual.ButtonConsultar
@@ -74,7 +149,7 @@ Partial Public NotInheritable Class ReportForm
         Me.txtEmail = New System.Windows.Forms.TextBox
         Me.pnlMeio = New System.Windows.Forms.Panel
         Me.pnlAux.SuspendLayout()
-        CType(Me.txtHistGripes, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.grdResults, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnlLinhaCima.SuspendLayout()
         Me.pnlMeio.SuspendLayout()
         Me.SuspendLayout()
@@ -309,16 +384,16 @@ Partial Public NotInheritable Class ReportForm
         Me.nudNumNotaConc.Size = New System.Drawing.Size(577, 21)
         Me.nudNumNotaConc.TabIndex = 1
         '
-        'ListView1
+        '_fieldsCheckList
         '
-        Me.ListView1.CheckBoxes = True
-        Me.ListView1.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader5})
-        Me.ListView1.FullRowSelect = True
-        Me.ListView1.Location = New System.Drawing.Point(111, 27)
-        Me.ListView1.Name = "ListView1"
-        Me.ListView1.Size = New System.Drawing.Size(577, 79)
-        Me.ListView1.TabIndex = 3
-        Me.ListView1.View = System.Windows.Forms.View.Details
+        Me._fieldsCheckList.CheckBoxes = True
+        Me._fieldsCheckList.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader5})
+        Me._fieldsCheckList.FullRowSelect = True
+        Me._fieldsCheckList.Location = New System.Drawing.Point(111, 27)
+        Me._fieldsCheckList.Name = "_fieldsCheckList"
+        Me._fieldsCheckList.Size = New System.Drawing.Size(577, 79)
+        Me._fieldsCheckList.TabIndex = 3
+        Me._fieldsCheckList.View = System.Windows.Forms.View.Details
         '
         'ColumnHeader5
         '
@@ -502,15 +577,15 @@ Partial Public NotInheritable Class ReportForm
         Me.mskDataFim.Text = "Data Fim Períódo:"
         Me.mskDataFim.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
-        'txtHistGripes
+        'grdResults
         '
-        Me.txtHistGripes.AllowMoveRows = False
-        Me.txtHistGripes.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.txtHistGripes.Location = New System.Drawing.Point(0, 65)
-        Me.txtHistGripes.Name = "trwHistGripes"
-        Me.txtHistGripes.ShowLineNumbers = True
-        Me.txtHistGripes.Size = New System.Drawing.Size(687, 174)
-        Me.txtHistGripes.TabIndex = 1
+        Me.grdResults.AllowMoveRows = False
+        Me.grdResults.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.grdResults.Location = New System.Drawing.Point(0, 65)
+        Me.grdResults.Name = "trwHistGripes"
+        Me.grdResults.ShowLineNumbers = True
+        Me.grdResults.Size = New System.Drawing.Size(687, 174)
+        Me.grdResults.TabIndex = 1
         '
         'lblIncricaoAberta
         '
@@ -721,7 +796,7 @@ Partial Public NotInheritable Class ReportForm
         Me.pnlMeio.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.pnlMeio.Controls.Add(Me.txtHistGripes)
+        Me.pnlMeio.Controls.Add(Me.grdResults)
         Me.pnlMeio.Controls.Add(Me.pnlAux)
         Me.pnlMeio.Location = New System.Drawing.Point(6, 294)
         Me.pnlMeio.Name = "pnlMeio"
@@ -758,7 +833,7 @@ Partial Public NotInheritable Class ReportForm
         Me.Controls.Add(Me.bpNumNotaDico)
         Me.Controls.Add(Me.txtCpfCNPJ)
         Me.Controls.Add(Me.nudNumNotaConc)
-        Me.Controls.Add(Me.ListView1)
+        Me.Controls.Add(Me._fieldsCheckList)
         Me.Controls.Add(Me.txtSTDic)
         Me.Controls.Add(Me.nudCodEstadoUF)
         Me.Controls.Add(Me.txtNumImpressos)
@@ -788,7 +863,7 @@ Partial Public NotInheritable Class ReportForm
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.pnlAux.ResumeLayout(False)
         Me.pnlAux.PerformLayout()
-        CType(Me.txtHistGripes, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.grdResults, System.ComponentModel.ISupportInitialize).EndInit()
         Me.pnlLinhaCima.ResumeLayout(False)
         Me.pnlLinhaCima.PerformLayout()
         Me.pnlMeio.ResumeLayout(False)
@@ -823,7 +898,7 @@ Partial Public NotInheritable Class ReportForm
     Friend WithEvents bpNumNotaDico As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents txtCpfCNPJ As System.Windows.Forms.TextBox
     Friend WithEvents nudNumNotaConc As System.Windows.Forms.ComboBox
-    Friend WithEvents ListView1 As NORRARA.Visual.ListView
+    Friend WithEvents _fieldsCheckList As NORRARA.Visual.ListView
     Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
     Friend WithEvents txtSTDic As NORRARA.Visual.TextBox
     Friend WithEvents nudCodEstadoUF As NORRARA.Visual.TextBox
@@ -841,7 +916,7 @@ Partial Public NotInheritable Class ReportForm
     Friend WithEvents lblDataInicio As System.Windows.Forms.Label
     Friend WithEvents lblOrigem As System.Windows.Forms.Label
     Friend WithEvents mskDataFim As System.Windows.Forms.Label
-    Friend WithEvents txtHistGripes As NORRARA.Visual.FlexGrid
+    Friend WithEvents grdResults As NORRARA.Visual.FlexGrid
     Friend WithEvents lblIncricaoAberta As System.Windows.Forms.Label
     Friend WithEvents pnlLinhaCima As System.Windows.Forms.GroupBox
     Friend WithEvents btnLimpar As NORRARA.Visual.ButtonConsultar
@@ -862,4 +937,79 @@ Partial Public NotInheritable Class ReportForm
     Friend WithEvents lblEvento As System.Windows.Forms.Label
     Friend WithEvents txtEmail As System.Windows.Forms.TextBox
     Friend WithEvents pnlMeio As System.Windows.Forms.Panel
+    ' Controls the code pieces use (other versions of this screen): created in InitializeComponent, not placed
+    ' Each version's names for the same controls were joined to one name (renamed in the pieces): the six
+    ' criteria boxes txtCompanyCode .. txtSearchText (by the criteria key written beside each), the period
+    ' dtp1/dtp2, the column list _fieldsCheckList (ListView1) and the grid grdResults (the designer's only ones).
+    Friend WithEvents btnFilter1 As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents btnFilter2 As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents btnFilter3 As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents btnNumber As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents lnkFilter1 As NORRARA.Visual.LinkLabel
+    Friend WithEvents lnkFilter2 As NORRARA.Visual.LinkLabel
+    Friend WithEvents lnkFilter3 As NORRARA.Visual.LinkLabel
+    Friend WithEvents lnkNumber As NORRARA.Visual.LinkLabel
+    Friend WithEvents txtFilter2 As NORRARA.Visual.TextBox
+    Friend WithEvents txtFilter3 As NORRARA.Visual.TextBox
+    Friend WithEvents txtNumber As NORRARA.Visual.TextBox
+    Friend WithEvents txtValue As NORRARA.Visual.TextBox
+    Friend WithEvents _choiceButton As System.Windows.Forms.Button
+    Friend WithEvents _groupCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents chkDetailed As System.Windows.Forms.CheckBox
+    Friend WithEvents DFChkTotal As System.Windows.Forms.CheckBox
+    Friend WithEvents lstCategories As System.Windows.Forms.CheckedListBox
+    Friend WithEvents _filterComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents _layoutComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents _modeComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents _optionComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents cboActive As System.Windows.Forms.ComboBox
+    Friend WithEvents cboArea As System.Windows.Forms.ComboBox
+    Friend WithEvents cboCollections As System.Windows.Forms.ComboBox
+    Friend WithEvents cboDateType As System.Windows.Forms.ComboBox
+    Friend WithEvents cboDays As System.Windows.Forms.ComboBox
+    Friend WithEvents cboGrace As System.Windows.Forms.ComboBox
+    Friend WithEvents cboOrdenado As System.Windows.Forms.ComboBox
+    Friend WithEvents cboPesquisar As System.Windows.Forms.ComboBox
+    Friend WithEvents cboPrecedence As System.Windows.Forms.ComboBox
+    Friend WithEvents cboReport As System.Windows.Forms.ComboBox
+    Friend WithEvents cboStatus As System.Windows.Forms.ComboBox
+    Friend WithEvents CmbProdutos As System.Windows.Forms.ComboBox
+    Friend WithEvents CmbTipos As System.Windows.Forms.ComboBox
+    Friend WithEvents DetailOptionComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents PatternComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents ctlDetalhe1 As System.Windows.Forms.Control
+    Friend WithEvents ctlDetalhe2 As System.Windows.Forms.Control
+    Friend WithEvents ctlDetalhe3 As System.Windows.Forms.Control
+    Friend WithEvents DetailEndPicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DetailStartPicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtp1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtp2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents EntryEndPicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents EntryStartPicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents _filterLabel As System.Windows.Forms.Label
+    Friend WithEvents _modeLabel As System.Windows.Forms.Label
+    Friend WithEvents _optionLabel As System.Windows.Forms.Label
+    Friend WithEvents _secondaryLabel As System.Windows.Forms.Label
+    Friend WithEvents lblFiltroA As System.Windows.Forms.Label
+    Friend WithEvents lblFiltroB As System.Windows.Forms.Label
+    Friend WithEvents ExactMatchRadioButton As System.Windows.Forms.RadioButton
+    Friend WithEvents _choiceTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents DFOptVinculo As System.Windows.Forms.TextBox
+    Friend WithEvents DFTxtAgencia As System.Windows.Forms.TextBox
+    Friend WithEvents DFTxtBanco As System.Windows.Forms.TextBox
+    Friend WithEvents ItemsTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents LookupDescriptionBox As System.Windows.Forms.TextBox
+    Friend WithEvents SecondaryDescriptionBox As System.Windows.Forms.TextBox
+    Friend WithEvents txtCompanyCode As NORRARA.Visual.TextBox
+    Friend WithEvents txtFiltro As System.Windows.Forms.TextBox
+    Friend WithEvents txtFiltroA As System.Windows.Forms.TextBox
+    Friend WithEvents txtFiltroB As System.Windows.Forms.TextBox
+    Friend WithEvents txtFiltroC As System.Windows.Forms.TextBox
+    Friend WithEvents txtFirstValue As System.Windows.Forms.ComboBox
+    Friend WithEvents txtLinkedCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtPesquisa As System.Windows.Forms.TextBox
+    Friend WithEvents txtSearchText As System.Windows.Forms.TextBox
+    Friend WithEvents txtSecondaryLinkedCode As System.Windows.Forms.TextBox
+    Friend WithEvents txtSecondValue As System.Windows.Forms.ComboBox
+    Friend WithEvents txtSelection As System.Windows.Forms.TextBox
 End Class
