@@ -10,7 +10,7 @@ Partial Public NotInheritable Class ImportForm
     ''' <summary>
     ''' Grava Registro
     ''' </summary>
-    Private Sub Save(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Save(ByVal sender As Object, ByVal e As EventArgs) Handles SaveButton.Click
 
         If Not AccessControl.CheckAccess(GetCachedString(1276646547), GetCachedString(1276644140), 1, True, String.Empty, False) Then Exit Sub
 
@@ -245,16 +245,16 @@ Partial Public NotInheritable Class ImportForm
     ''' <summary>
     ''' The four handlers differ only in the value 0 to 3 passed as TiposMov.
     ''' </summary>
-    Private Sub RunMovement0(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RunMovement0(ByVal sender As Object, ByVal e As EventArgs) Handles FirstButton.Click
         RunMovement(0)
     End Sub
-    Private Sub RunMovement1(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RunMovement1(ByVal sender As Object, ByVal e As EventArgs) Handles PreviousButton.Click
         RunMovement(1)
     End Sub
-    Private Sub RunMovement2(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RunMovement2(ByVal sender As Object, ByVal e As EventArgs) Handles NextButton.Click
         RunMovement(2)
     End Sub
-    Private Sub RunMovement3(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RunMovement3(ByVal sender As Object, ByVal e As EventArgs) Handles LastButton.Click
         RunMovement(3)
     End Sub
     ''' <summary>
@@ -277,7 +277,7 @@ Partial Public NotInheritable Class ImportForm
     ''' <summary>
     ''' Obtém uma nova chave para o registro corrente
     ''' </summary>
-    Public Sub GenerateNewCode(ByVal sender As Object, ByVal e As EventArgs)
+    Public Sub GenerateNewCode(ByVal sender As Object, ByVal e As EventArgs) Handles NewButton.Click
 
         ' Fetches a fresh code, loads it, and signals 2 so the flag no longer shows a confirmed
         ' record.
@@ -294,15 +294,15 @@ Partial Public NotInheritable Class ImportForm
 
 #Region " SUBS DE PESQUISA "
 
-    Private Sub LookupByCode(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LookupByCode(ByVal sender As Object, ByVal e As EventArgs) Handles FilterLookupButton.Click
         FormStateHelpers.ShowLookupDialog(GetCachedString(1276645522), FilterCodeText, String.Empty, String.Empty, 0, String.Empty)
     End Sub
 
-    Private Sub LookupSecondary(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LookupSecondary(ByVal sender As Object, ByVal e As EventArgs) Handles TagLookupButton.Click
         FormStateHelpers.ShowLookupDialog(GetCachedString(1276646232), SearchBox, String.Empty, String.Empty, 0, String.Empty)
     End Sub
 
-    Private Sub LookupAndRefresh(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LookupAndRefresh(ByVal sender As Object, ByVal e As EventArgs) Handles SearchButton.Click
 
         Dim by As Boolean
 

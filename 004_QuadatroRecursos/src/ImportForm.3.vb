@@ -70,9 +70,9 @@ Partial Public NotInheritable Class ImportForm
         SearchBox.Configura(TiposDados.Intervalo01, TagLookupButton, SearchLink, 0, False)
         SearchBox.AtivaTimer(500)
 
-        OwnerCodeText.Configura(TiposDados.Intervalo01, FilterLookupButton, OwnerLink, 0, False)
+        FilterCodeText.Configura(TiposDados.Intervalo01, FilterLookupButton, OwnerLink, 0, False)
         LookupText.Configura(TiposDados.Intervalo01, LookupButton, ReportLink, 0, False)
-        QuickSearchText.Configura(TiposDados.Intervalo01, QuickSearchButton, HelpLink, 0, False)
+        NameText.Configura(TiposDados.Intervalo01, QuickSearchButton, HelpLink, 0, False)
 
         ' Valores
         OwnerText.Configura(TiposDados.Numero, Nothing, Nothing, 0, False)
@@ -92,17 +92,17 @@ Partial Public NotInheritable Class ImportForm
 #Region " Rotinas de Localizações "
 
     ' Abre a janela de consulta e devolve o codigo informado
-    Public Sub OpenFirstLookup(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    Public Sub OpenFirstLookup(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles OwnerLink.LinkClicked
 
         ' The code is copied only when the lookup window could be shown or activated.
         If FormStateHelpers.ShowOrActivateForm(My.Forms.CustomerForm2, False, False, True, True, StringResources.GetCachedString(1276645522), DialogMode.Normal, DialogResult.None) Then
-            My.Forms.CustomerForm2.CodeText.Text = OwnerCodeText.Text
+            My.Forms.CustomerForm2.CodeText.Text = FilterCodeText.Text
         End If
 
     End Sub
 
     ' Abre a janela de consulta e devolve o codigo informado
-    Public Sub OpenSecondLookup(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    Public Sub OpenSecondLookup(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles SearchLink.LinkClicked
 
         If FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditorForm5, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.Normal, DialogResult.None) Then
             My.Forms.RecordEditorForm5.NumberText.Text = SearchBox.Text
@@ -111,7 +111,7 @@ Partial Public NotInheritable Class ImportForm
     End Sub
 
     ' Abre a janela de consulta e devolve o codigo informado
-    Public Sub OpenThirdLookup(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    Public Sub OpenThirdLookup(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles ReportLink.LinkClicked
 
         If FormStateHelpers.ShowOrActivateForm(My.Forms.CustomerForm, False, False, True, True, StringResources.GetCachedString(1276645901), DialogMode.Normal, DialogResult.None) Then
             My.Forms.CustomerForm.CodeBox.Text = LookupText.Text
@@ -120,9 +120,9 @@ Partial Public NotInheritable Class ImportForm
     End Sub
 
     ' Atualiza a descricao
-    Private Sub UpdateDescription(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub UpdateDescription(ByVal sender As Object, ByVal e As EventArgs) Handles FilterCodeText.TextChanged
 
-        ObservationText.Text = AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276790512), StringResources.GetCachedString(1276644309) & CStr(Val(OwnerCodeText.Text)), False)
+        ObservationText.Text = AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276790512), StringResources.GetCachedString(1276644309) & CStr(Val(FilterCodeText.Text)), False)
 
     End Sub
 
@@ -130,7 +130,7 @@ Partial Public NotInheritable Class ImportForm
 
 #Region " Rotinas  "
 
-    Private Sub ReloadRecord()
+    Private Sub ReloadRecord() Handles FilterBox.TextChangedTimer
         LoadRecord()
     End Sub
 
@@ -166,9 +166,9 @@ Partial Public NotInheritable Class ImportForm
             EntryDate.Value = rs.ValueDate(StringResources.GetCachedString(1276822729))
             FilterText.Text = rs.Value(StringResources.GetCachedString(1276848371))
             StartDate.Value = rs.ValueDate(StringResources.GetCachedString(1276824631))
-            OwnerCodeText.Text = rs.Value(StringResources.GetCachedString(1276682548))
+            FilterCodeText.Text = rs.Value(StringResources.GetCachedString(1276682548))
             SearchBox.Text = rs.Value(StringResources.GetCachedString(1276685264))
-            QuickSearchText.Text = rs.Value(StringResources.GetCachedString(1276698553))
+            NameText.Text = rs.Value(StringResources.GetCachedString(1276698553))
             LookupText.Text = rs.Value(StringResources.GetCachedString(1276685597))
 
             SourceTableCombo.SelectedIndex = LocalizaItemCombo(SourceTableCombo, CStr(Val(rs.Value(StringResources.GetCachedString(1276848566)))), True, True, -1)
@@ -206,9 +206,9 @@ Partial Public NotInheritable Class ImportForm
             ReferenceText.Text = Trim(AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1276644303), StringResources.GetCachedString(1276644303), StringResources.GetCachedString(1276122667), False))
             FilterText.Text = String.Empty
             ' A new record starts with the last owner code entered, not an empty one.
-            OwnerCodeText.Text = AppSession.Session.Logger.GetLastValue(StringResources.GetCachedString(1276682548))
+            FilterCodeText.Text = AppSession.Session.Logger.GetLastValue(StringResources.GetCachedString(1276682548))
             SearchBox.Text = String.Empty
-            QuickSearchText.Text = String.Empty
+            NameText.Text = String.Empty
             LookupText.Text = String.Empty
 
             SourceTableCombo.SelectedIndex = 0
@@ -285,7 +285,7 @@ Partial Public NotInheritable Class ImportForm
     End Sub
 
     ' Destaca o campo de observacao, conforme o texto
-    Private Sub HighlightStatusText(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub HighlightStatusText(ByVal sender As Object, ByVal e As EventArgs) Handles NoteText.TextChanged
 
         ' CompareMethod.Text ignores case; when the first two texts and the third are all present,
         ' yellow wins.
@@ -300,7 +300,7 @@ Partial Public NotInheritable Class ImportForm
     End Sub
 
     ' Atualiza as informações conforme o codigo digitado
-    Private Sub LoadOwnerDetails(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LoadOwnerDetails(ByVal sender As Object, ByVal e As EventArgs) Handles SearchBox.TextChanged
 
         Dim Rs As Recordset = Nothing
 
@@ -309,7 +309,7 @@ Partial Public NotInheritable Class ImportForm
             If .TBExecutaSql(StringResources.GetCachedString(1276122324) & CStr(Val(SearchBox.Text)), Rs, String.Empty, True, String.Empty, False) > 0 Then
                 DescriptionText.Text = Rs.Value(StringResources.GetCachedString(1276645214))
                 LookupText.Text = Rs.Value(StringResources.GetCachedString(1276685597))
-                QuickSearchText.Text = Rs.Value(StringResources.GetCachedString(1276698553))
+                NameText.Text = Rs.Value(StringResources.GetCachedString(1276698553))
                 SourceTableCombo.SelectedIndex = LocalizaItemCombo(SourceTableCombo, CStr(Val(Rs.Value(StringResources.GetCachedString(1277120983)))), True, True, -1)
             Else
                 DescriptionText.Text = String.Empty
@@ -450,7 +450,7 @@ Partial Public NotInheritable Class ImportForm
 #Region " Impressão "
 
     ' Imprime o registro
-    Private Sub PrintReport(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub PrintReport(ByVal sender As Object, ByVal e As EventArgs) Handles PreviewButton.Click
 
         ' Printing needs the record to be saved; an unsaved number stops here with a message.
         If Not AppSession.GetDatabase.TBRegistroExiste(StringResources.GetCachedString(1276924898), StringResources.GetCachedString(1276823411) & CStr(Val(FilterBox.Text)), True, StringResources.GetCachedString(1276682617)) Then
@@ -520,7 +520,7 @@ Partial Public NotInheritable Class ImportForm
     End Sub
 
     ' Imprime direto na impressora
-    Private Sub PrintReportToPrinter(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub PrintReportToPrinter(ByVal sender As Object, ByVal e As EventArgs) Handles PrintButton.Click
 
         ' The output goes to the printer for this one call only and is then set back to Tela,
         ' whatever mode was active before.

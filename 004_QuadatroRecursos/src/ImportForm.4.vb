@@ -146,7 +146,7 @@ Erro:
 
     End Sub
 
-    Public Sub OnLinkLabelClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
+    Public Sub OnLinkLabelClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles HelpLink.LinkClicked
 
         If FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditorForm2, False, False, True, True, StringResources.GetCachedString(1276646528), DialogMode.Normal, DialogResult.None) Then
             My.Forms.RecordEditorForm2.CodeTextBox.Text = NameText.Text
@@ -154,11 +154,11 @@ Erro:
 
     End Sub
 
-    Private Sub RefreshCodeLabel(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RefreshCodeLabel(ByVal sender As Object, ByVal e As EventArgs) Handles NameText.TextChanged
         CodeText.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276698553), StringResources.GetCachedString(1276644309) & CStr(Val(NameText.Text)), False)
     End Sub
 
-    Private Sub ConfigureAlertButton()
+    Private Sub ConfigureAlertButton() Handles SearchBox.TextChangedTimer
 
         Dim btnG As ButtonAlerta
 
@@ -168,15 +168,15 @@ Erro:
 
     End Sub
 
-    Private Sub RefreshSecondLabel(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RefreshSecondLabel(ByVal sender As Object, ByVal e As EventArgs) Handles LookupText.TextChanged
         NotesText.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276685597), StringResources.GetCachedString(1276644309) & CStr(Val(LookupText.Text)), False)
     End Sub
 
-    Private Sub EditFirstField(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub EditFirstField(ByVal sender As Object, ByVal e As EventArgs) Handles LookupButton.Click
         FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645901), LookupText, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
 
-    Private Sub EditSecondField(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub EditSecondField(ByVal sender As Object, ByVal e As EventArgs) Handles QuickSearchButton.Click
         FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646528), NameText, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
 
@@ -201,7 +201,7 @@ Erro:
         Me.ComputeTotals()
     End Sub
 
-    Private Sub LoadRowDetails(ByVal row As Integer, ByVal col As Integer, ByVal CalcularValorItemDevolucao As Boolean)
+    Private Sub LoadRowDetails(ByVal row As Integer, ByVal col As Integer, ByVal CalcularValorItemDevolucao As Boolean) Handles ItemGrid.Change
 
         Dim rst, rst1 As Recordset
 
@@ -275,7 +275,7 @@ Erro:
 
     End Sub
 
-    Private Sub OpenRowEditor(ByVal row As Integer, ByVal col As Integer, ByVal Texto As String)
+    Private Sub OpenRowEditor(ByVal row As Integer, ByVal col As Integer, ByVal Texto As String) Handles ItemGrid.MenuClick
 
         Dim Desc As String
 
@@ -325,7 +325,7 @@ Erro:
 
 #Region "Seleção de Item"
 
-    Private Sub PromptCellText(ByVal row As Integer, ByVal col As Integer, ByRef Cancel As Boolean)
+    Private Sub PromptCellText(ByVal row As Integer, ByVal col As Integer, ByRef Cancel As Boolean) Handles ItemGrid.ButtonClick
 
         If row < 0 Then Exit Sub
 
@@ -410,7 +410,7 @@ Erro:
 
 #Region "Botão GE"
 
-    Private Sub ShowTabPanel()
+    Private Sub ShowTabPanel() Handles AlertButton.Click
 
         ' The report opens only when the alert button's Tag reads as 1.
         If Val(Me.AlertButton.Tag) = 1 Then
@@ -439,11 +439,11 @@ Erro:
 
 #End Region
 
-    Private Sub ToggleFieldEnabled(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ToggleFieldEnabled(ByVal sender As Object, ByVal e As EventArgs) Handles SetTypeCombo.SelectedIndexChanged
 
         ' Type 9 disables and clears the document field; other types only re-enable it and keep
         ' its text.
-        If Val(TypeCombo.Text) = 9 Then
+        If Val(SetTypeCombo.Text) = 9 Then
             DocumentText.Enabled = False
             DocumentText.Text = String.Empty
             StateLabel.Enabled = False
@@ -454,7 +454,7 @@ Erro:
 
     End Sub
 
-    Private Sub ShowContextMenu(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ShowContextMenu(ByVal sender As Object, ByVal e As EventArgs) Handles GetRunButton.Click
 
         Dim Menu As New PopUpMenu
 

@@ -121,10 +121,8 @@ Partial Public NotInheritable Class ImportForm
     Friend WithEvents EntryDate As New System.Windows.Forms.DateTimePicker
     Friend WithEvents KeepFieldsCheck As New System.Windows.Forms.CheckBox
     Friend WithEvents NoteText As New System.Windows.Forms.TextBox
-    Friend WithEvents OwnerCodeText As New NORRARA.Visual.TextBox
     Friend WithEvents OwnerLink As New NORRARA.Visual.LinkLabel
     Friend WithEvents QuantityText As New System.Windows.Forms.TextBox
-    Friend WithEvents QuickSearchText As New NORRARA.Visual.TextBox
     Friend WithEvents SearchLink As New NORRARA.Visual.LinkLabel
     Friend WithEvents SearchNameText As New System.Windows.Forms.TextBox
     Friend WithEvents SourceTableCombo As New System.Windows.Forms.ComboBox

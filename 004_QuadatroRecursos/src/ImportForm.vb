@@ -5,10 +5,9 @@ Imports NORRARA.Numeros
 Partial Public NotInheritable Class ImportForm
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents TypeCombo As System.Windows.Forms.ComboBox
     Friend WithEvents RunButton As System.Windows.Forms.Button
 
-    Private Sub OnCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnCheckChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ActiveCheck.CheckedChanged
         If ActiveCheck.Checked Then
             DateLabel.Visible = True
             DatePicker.Visible = True
@@ -74,7 +73,7 @@ Partial Public NotInheritable Class ImportForm
                         AppHost.AppSession.RecordMaintenanceForm3.ResponsibleBox.Text = SearchBox.Text
                         AppHost.AppSession.RecordMaintenanceForm3.QuantityBox.Text = QuantityText.Text
                         AppHost.AppSession.RecordMaintenanceForm3.FileNameBox.Text = ReferenceText.Text
-                        AppHost.AppSession.RecordMaintenanceForm3.SelectorCombo.SelectedIndex = TypeCombo.SelectedIndex
+                        AppHost.AppSession.RecordMaintenanceForm3.SelectorCombo.SelectedIndex = SetTypeCombo.SelectedIndex
                         AppHost.AppSession.RecordMaintenanceForm3.SearchNameBox.Text = SearchNameText.Text
                         AppHost.AppSession.RecordMaintenanceForm3.LookupBox.Text = LookupText.Text
                         AppHost.AppSession.RecordMaintenanceForm3.DocumentBox.Text = DocumentText.Text
@@ -113,7 +112,7 @@ Erros:
         ExibeErros(Err.GetException, String.Empty)
         Me.Enabled = True
     End Sub
-    Private Sub OnNumberLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnNumberLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReferenceText.DoubleClick
         AppendLookupValue(ReferenceText, False, True)
     End Sub
     Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -121,7 +120,7 @@ Erros:
         SaveSelectedTab(MainTabs)
     End Sub
 
-    Private Sub OnDeleteClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnDeleteClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeleteButton.Click
         If CheckAccess(GetCachedString(1276646547), GetCachedString(1276644140), DialogMode.Delete, True, String.Empty, False) Then
             ' When a linked record exists for this key, a warning is shown and nothing is deleted.
             If GetDatabase().TBRegistroExiste(GetCachedString(1277158853), GetCachedString(1276119554) & Val(FilterBox.Text), True, GetCachedString(1276682617)) Then

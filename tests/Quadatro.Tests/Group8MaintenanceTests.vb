@@ -1,0 +1,173 @@
+Imports System.Windows.Forms
+Imports Quadatro.Recursos
+
+''' <summary>
+''' 004 group 8, the maintenance screens brought in by i14b (ImportForm's buttons, RecordSearchForm2,
+''' RecordMaintenanceForm3, RecordMaintenanceForm4), through the program's own code, behind the
+''' licence check (its stand-in always refuses, so the screens are shown the way the dispatcher shows
+''' them once its check has passed). Where a hidden string stops an action, the test shows how far it got.
+''' </summary>
+Public Class Group8MaintenanceTests
+
+    Private ReadOnly saida As Abstractions.ITestOutputHelper
+
+    Public Sub New(saida As Abstractions.ITestOutputHelper)
+        Me.saida = saida
+    End Sub
+
+    ''' <summary>The session as the login leaves it, on a new SQLite database.</summary>
+    Private Shared Function AbrirSessao() As String
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+        Dim arquivo As String = AbrirBancoDaSessao("g8m")
+        Caixas(Sub()
+                   AppSession.CurrentState.Logger = New AccessProfile(AppSession.GetDatabase(), "teste", UserRole.Mestre)
+                   AppSession.CurrentState.Issuer = New LicenseManager(AppSession.GetDatabase(), AppSession.CurrentState.Status)
+               End Sub)
+        Return arquivo
+    End Function
+
+    Private Shared Sub FecharSessao(arquivo As String)
+        Mostrar(Sub()
+                    For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                        Try : janela.Close() : Catch : End Try
+                        If Not janela.IsDisposed Then Try : janela.Dispose() : Catch : End Try
+                    Next
+                End Sub)
+        FecharBancoDaSessao(arquivo)
+    End Sub
+
+    Private Shared Sub Executar(db As NORRARA.Dados.BaseDadosX, ParamArray comandos() As String)
+        For Each comando As String In comandos
+            Dim rs As NORRARA.Dados.Recordset = Nothing
+            Dim erro As String = String.Empty
+            db.TBExecutaSql(comando, rs, erro, False)
+            Assert.True(erro = String.Empty, comando & ": " & erro)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action while a timer closes the message boxes, dialogs and pop-up menus the program
+    ''' shows (their loops run the timer); returns their texts ("menu:" and the items of a pop-up
+    ''' menu, "modal:" and the class of a dialog). Exceptions of the screens' handlers are kept in
+    ''' naUi (without a handler Mono's WinForms would end the message loop).
+    ''' </summary>
+    Private Shared Function Mostrar(acao As Action, Optional naUi As List(Of Exception) = Nothing) As List(Of String)
+        Dim vistas As New List(Of String)
+        Dim guarda As Threading.ThreadExceptionEventHandler = Sub(o, ev) If naUi IsNot Nothing Then naUi.Add(ev.Exception)
+        AddHandler Application.ThreadException, guarda
+        Using relogio As New Timer() With {.Interval = 50}
+            AddHandler relogio.Tick,
+                Sub()
+                    For Each menu As ContextMenuStrip In MenusAbertos()
+                        vistas.Add("menu:" & String.Join("|", menu.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Text)))
+                        menu.Close()
+                    Next
+                    For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                        If janela.GetType().Name.Contains("MessageBox") Then
+                            Dim texto As String = janela.Text
+                            For Each campo In janela.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                If campo.FieldType Is GetType(String) Then texto &= " | " & CStr(campo.GetValue(janela))
+                            Next
+                            vistas.Add(texto)
+                            janela.Close()
+                        ElseIf janela.Modal Then
+                            vistas.Add("modal:" & janela.GetType().Name)
+                            janela.Close()
+                        End If
+                    Next
+                End Sub
+            relogio.Start()
+            Try
+                acao()
+                Try
+                    Application.DoEvents()
+                Catch ex As Exception
+                    If naUi IsNot Nothing Then naUi.Add(ex)
+                End Try
+            Finally
+                relogio.Stop()
+                RemoveHandler Application.ThreadException, guarda
+            End Try
+        End Using
+        Return vistas
+    End Function
+
+    ''' <summary>The pop-up menus on screen (Mono's ToolStripManager keeps every tool strip made).</summary>
+    Private Shared Function MenusAbertos() As List(Of ContextMenuStrip)
+        Dim campo = GetType(ToolStripManager).GetField("toolstrips", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+        Dim lista As IEnumerable = If(campo Is Nothing, Nothing, TryCast(campo.GetValue(Nothing), IEnumerable))
+        If lista Is Nothing Then Return New List(Of ContextMenuStrip)
+        Dim menus As New List(Of ContextMenuStrip)
+        For Each item In lista
+            Dim strip As Object = If(TypeOf item Is WeakReference, DirectCast(item, WeakReference).Target, item)
+            If TypeOf strip Is ContextMenuStrip AndAlso DirectCast(strip, ContextMenuStrip).Visible Then menus.Add(DirectCast(strip, ContextMenuStrip))
+        Next
+        Return menus
+    End Function
+
+    ''' <summary>Shows the screen as the dispatcher shows it once its access check has passed.</summary>
+    Private Function Abrir(tela As Form) As List(Of String)
+        Dim naUi As New List(Of Exception)
+        Dim caixas As List(Of String) = Mostrar(Sub() FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None), naUi)
+        saida.WriteLine(tela.GetType().Name & " aberta: " & String.Join(" / ", caixas) & " | " & String.Join(" // ", naUi.Select(Function(x) x.GetType().Name & ": " & x.Message)))
+        Assert.Empty(naUi)
+        Assert.True(tela.Visible)
+        Return caixas
+    End Function
+
+    ''' <summary>
+    ''' The dispatcher's code of the screen, as a Mestre user with no licence restored: the access
+    ''' check answers with the edition message (#1276683099) and the screen is not opened.
+    ''' </summary>
+    Private Sub DespachoRecusa(codigo As String, nome As String)
+        Dim caixas As List(Of String) = Mostrar(Sub() FormStateHelpers.OpenScreenByCode(False, codigo))
+        saida.WriteLine(nome & " pelo despacho (" & codigo & "): " & String.Join(" / ", caixas))
+        Assert.Contains(caixas, Function(t) t.Contains("#1276683099"))
+        Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) f.GetType().Name = nome)
+    End Sub
+
+    ''' <summary>
+    ''' Import of a small file through ImportForm's own button ("Eventos", GetRunButton): the file's
+    ''' item line is put in the item grid, as the loaded loan's items would be, and the button pressed.
+    ''' Its pop-up menu opens, but offers only its title (#1276121275): the import entry (#1276121473)
+    ''' is offered only for a record that exists, and that check's table and field names are hidden
+    ''' strings (SQL error), so the import is never reached.
+    ''' </summary>
+    <Fact>
+    Public Sub ImportForm_ImportaArquivoPequenoPeloBotao_ParaNoMenu()
+        Dim sessao As String = AbrirSessao()
+        Dim arquivo As String = Path.Combine(Path.GetTempPath(), "g8m-import-" & Guid.NewGuid().ToString("N") & ".txt")
+        Try
+            File.WriteAllText(arquivo, "PARAFUSO;;Parafuso 6mm;UN;;2;0,50;1,00;0;1" & vbLf)
+            DespachoRecusa("#1276646547", "ImportForm")
+            Dim tela As ImportForm = Quadatro.Recursos.My.MyProject.Forms.ImportForm
+            Abrir(tela)
+            Dim naUi As New List(Of Exception)
+            Mostrar(Sub()
+                        tela.FilterBox.Text = "1"
+                        For Each linha As String In File.ReadAllLines(arquivo)
+                            Dim campos() As String = linha.Split(";"c)
+                            Dim i As Integer = tela.ItemGrid.AddRow()
+                            For c As Integer = 0 To campos.Length - 1
+                                tela.ItemGrid.SetValue(i, c, campos(c))
+                            Next
+                        Next
+                    End Sub, naUi)
+            Assert.Equal(1, tela.ItemGrid.Rows)
+            Dim caixas As List(Of String) = Mostrar(Sub() tela.GetRunButton.PerformClick(), naUi)
+            saida.WriteLine("botão Eventos: " & String.Join(" / ", caixas) & " | " & String.Join(" // ", naUi.Select(Function(x) x.Message)))
+            Assert.Empty(naUi)
+            ' The record's existence check: SQL made of hidden names.
+            Assert.Contains(caixas, Function(t) t.Contains("unrecognized token: ""#"""))
+            ' The menu: its title only, no import entry.
+            Dim menu As String = caixas.Single(Function(t) t.StartsWith("menu:"))
+            Assert.Equal("menu:#1276121275", menu)
+            ' Nothing went on to RecordMaintenanceForm3 (the return the import would fill).
+            Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) f.GetType().Name = "RecordMaintenanceForm3")
+        Finally
+            FecharSessao(sessao)
+            Try : File.Delete(arquivo) : Catch : End Try
+        End Try
+    End Sub
+
+End Class
