@@ -1202,11 +1202,6 @@ Partial Public Class RecordForm8
     End Function
 End Class
 
-' --- RecordSearchForm2 (group 8, left out)
-Partial Public Class RecordSearchForm2
-    Inherits System.Windows.Forms.Form
-End Class
-
 ' --- SettingsForm (group 1: SettingsForm.2-.6 are left out of the build)
 Partial Public NotInheritable Class SettingsForm
     Public Shared Function GetDisplayText(ParamArray args() As Object) As Object

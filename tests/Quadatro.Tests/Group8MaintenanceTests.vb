@@ -170,4 +170,34 @@ Public Class Group8MaintenanceTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' RecordSearchForm2 (dispatcher code #1276646656) on a batch written in the test: the code typed
+    ''' and "search" pressed. The lookup stops at its first step, the batch's existence check, whose
+    ''' table and field names are hidden strings (SQL error): the screen answers "not found"
+    ''' (#1275786871) and lists nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordSearchForm2_ProcuraLoteGravadoNoTeste_ParaNaTabelaOculta()
+        Dim sessao As String = AbrirSessao()
+        Try
+            Executar(AppSession.GetDatabase(), "CREATE TABLE LOTE (CODIGO INTEGER PRIMARY KEY, DESCRICAO VARCHAR(60))", "INSERT INTO LOTE VALUES (7, 'Lote de teste')")
+            DespachoRecusa("#1276646656", "RecordSearchForm2")
+            Dim tela As RecordSearchForm2 = Quadatro.Recursos.My.MyProject.Forms.RecordSearchForm2
+            Abrir(tela)
+            Assert.Equal("#1275786804", tela.DescriptionTextBox.Text)
+            Dim naUi As New List(Of Exception)
+            Dim caixas As List(Of String) = Mostrar(Sub()
+                                                        tela.CodeInput.Text = "7"
+                                                        tela.SearchButton.PerformClick()
+                                                    End Sub, naUi)
+            saida.WriteLine("procurar 7: " & String.Join(" / ", caixas) & " | " & tela.DescriptionTextBox.Text & " | " & String.Join(" // ", naUi.Select(Function(x) x.Message)))
+            Assert.Empty(naUi)
+            Assert.Contains(caixas, Function(t) t.Contains("SQL logic error"))
+            Assert.Equal("#1275786871", tela.DescriptionTextBox.Text)
+            Assert.Equal(0, tela.RecordList.Items.Count)
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
 End Class
