@@ -35,4 +35,9 @@ Partial Public NotInheritable Class LicenseManager
         Return CheckAccess(Tarefa, Venda)
     End Function
 
+    ' RecordMaintenanceForm3 reads SMTP, Senha, Email from it: the same e-mail settings as GetEmailConfig.
+    Public Function GetEmailSettings() As NORRARA.Rede.Mail.AcessoEmails
+        Return GetEmailConfig()
+    End Function
+
 End Class

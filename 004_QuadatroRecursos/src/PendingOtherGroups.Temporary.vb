@@ -1088,63 +1088,6 @@ Partial Public Class RecordForm6
     End Function
 End Class
 
-' --- RecordMaintenanceForm3 (group 8, left out)
-Partial Public Class RecordMaintenanceForm3
-    Inherits System.Windows.Forms.Form
-    Public Function BranchBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.BranchBox: left out of the build (group 8)")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.LoadRecord: left out of the build (group 8)")
-    End Function
-    ' called by ImportForm (its return copies the loan into a new record here)
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.Initialize: left out of the build (group 8)")
-    End Function
-    Public Function NewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.NewRecord: left out of the build (group 8)")
-    End Function
-    Public Function EndDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.EndDatePicker: left out of the build (group 8)")
-    End Function
-    Public Function ResponsibleBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.ResponsibleBox: left out of the build (group 8)")
-    End Function
-    Public Function QuantityBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.QuantityBox: left out of the build (group 8)")
-    End Function
-    Public Function FileNameBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.FileNameBox: left out of the build (group 8)")
-    End Function
-    Public Function SelectorCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.SelectorCombo: left out of the build (group 8)")
-    End Function
-    Public Function SearchNameBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.SearchNameBox: left out of the build (group 8)")
-    End Function
-    Public Function LookupBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.LookupBox: left out of the build (group 8)")
-    End Function
-    Public Function DocumentBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.DocumentBox: left out of the build (group 8)")
-    End Function
-    Public Function ObservationBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.ObservationBox: left out of the build (group 8)")
-    End Function
-    Public Function RegistrationBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.RegistrationBox: left out of the build (group 8)")
-    End Function
-    Public Function AddOrUpdateRow(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.AddOrUpdateRow: left out of the build (group 8)")
-    End Function
-    Public Function RecalculateTotals(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.RecalculateTotals: left out of the build (group 8)")
-    End Function
-    Public Function MainTabs(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm3.MainTabs: left out of the build (group 8)")
-    End Function
-End Class
-
 ' --- RecordForm8 (group 8, left out)
 Partial Public Class RecordForm8
     Inherits System.Windows.Forms.Form

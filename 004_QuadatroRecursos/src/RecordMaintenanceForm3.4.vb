@@ -1,5 +1,5 @@
 Imports NORRARA.Geral
-Imports NORRARA.Visual.VisualBasic6
+Imports NORRARA.Visual.Forms
 Imports NORRARA.Numeros
 Imports NORRARA.Dados
 Imports NORRARA.Coordenadas

@@ -25,4 +25,27 @@ Partial Class RecordMaintenanceForm3
     Friend WithEvents historyLinkLabel As NORRARA.Visual.LinkLabel
     Friend WithEvents labelOwner As System.Windows.Forms.Label
     Friend WithEvents labelKind As System.Windows.Forms.Label
+    ' made in InitializeComponent (RecordMaintenanceForm3.2.vb) but declared in no designer: the type it makes them with
+    Friend WithEvents OkButton As System.Windows.Forms.Button
+    Friend WithEvents SelectorCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents SelectorLabel As System.Windows.Forms.Label
+    Friend WithEvents FinishDateBox As System.Windows.Forms.TextBox
+    ' ContractDateBox is the box PhoneBox names (see RecordMaintenanceForm3.Controls.vb)
+    Friend Property ContractDateBox() As System.Windows.Forms.TextBox
+        Get
+            Return PhoneBox
+        End Get
+        Set(ByVal value As System.Windows.Forms.TextBox)
+            PhoneBox = value
+        End Set
+    End Property
+    Friend WithEvents ClientCodeBox As NORRARA.Visual.TextBox
+    Friend WithEvents RecordNumberBox As System.Windows.Forms.TextBox
+    Friend WithEvents QuickSearchButton As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents SearchTextBox As NORRARA.Visual.TextBox
+    Friend WithEvents ReportLinkLabel As NORRARA.Visual.LinkLabel
+    Friend WithEvents StatusLabel As System.Windows.Forms.Label
+    Friend WithEvents ValueLabel As System.Windows.Forms.Label
+    Friend WithEvents StartDateLabel As System.Windows.Forms.Label
+    Friend WithEvents NoteLabel As System.Windows.Forms.Label
 End Class
