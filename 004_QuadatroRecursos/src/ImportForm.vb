@@ -112,7 +112,7 @@ Erros:
         ExibeErros(Err.GetException, String.Empty)
         Me.Enabled = True
     End Sub
-    Private Sub OnNumberLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReferenceText.DoubleClick
+    Private Sub OnNumberLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ConfirmButton.Click
         AppendLookupValue(ReferenceText, False, True)
     End Sub
     Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

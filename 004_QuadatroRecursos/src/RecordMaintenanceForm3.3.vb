@@ -7,7 +7,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
     ''' Builds the action menu; the selected key decides the action, and a key with no matching case
     ''' does nothing.
     ''' </summary>
-    Private Sub ShowActionMenu(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ShowActionMenu(ByVal sender As Object, ByVal e As System.EventArgs) Handles OkButton.Click
         Dim menu As New NORRARA.Visual.PopUpMenu : menu.Title = StringResources.GetCachedString(1276129994)
         ' Items are offered only when the grid has rows, so an empty grid gives an empty menu.
         If Me.ResultGrid.Rows > 0 Then
@@ -39,7 +39,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
         menu = Nothing
     End Sub
 
-    Private Sub ClearSearchBox(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ClearSearchBox(ByVal sender As Object, ByVal e As System.EventArgs) Handles OpenFileButton.Click
         Dim box As System.Windows.Forms.TextBox = Me.FileNameBox : FormStateHelpers.AppendLookupValue(box, False, True) : Me.FileNameBox = box
     End Sub
 
@@ -49,7 +49,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
         Dim tabs As System.Windows.Forms.TabControl = Me.MainTabs : FormStateHelpers.SaveSelectedTab(tabs) : Me.MainTabs = tabs
     End Sub
 
-    Private Sub RefreshOnClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RefreshOnClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeleteButton.Click
         Me.DeleteRecord(True)
     End Sub
 

@@ -11,19 +11,19 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
 
 #Region "Eventos Diversos"
 
-    Private Sub OnMovementType0Click(sender As Object, e As EventArgs)
+    Private Sub OnMovementType0Click(sender As Object, e As EventArgs) Handles FirstButton.Click
         RegisterMovement(TiposMov.Entrada)
     End Sub
 
-    Private Sub OnMovementType1Click(sender As Object, e As EventArgs)
+    Private Sub OnMovementType1Click(sender As Object, e As EventArgs) Handles PreviousButton.Click
         RegisterMovement(TiposMov.Saida)
     End Sub
 
-    Private Sub OnMovementType2Click(sender As Object, e As EventArgs)
+    Private Sub OnMovementType2Click(sender As Object, e As EventArgs) Handles NextButton.Click
         RegisterMovement(TiposMov.Transferencia)
     End Sub
 
-    Private Sub OnMovementType3Click(sender As Object, e As EventArgs)
+    Private Sub OnMovementType3Click(sender As Object, e As EventArgs) Handles LastButton.Click
         RegisterMovement(TiposMov.Devolucao)
     End Sub
 
@@ -35,7 +35,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
         End With
     End Sub
 
-    Public Sub NewRecord(sender As Object, e As EventArgs)
+    Public Sub NewRecord(sender As Object, e As EventArgs) Handles NewButton.Click
         Dim codeBox As NORRARA.Visual.TextBox = BranchBox
         With AppSession.GetDatabase()
             ' The box is filled with a newly generated code, then focused. The info flag is set to
@@ -46,15 +46,15 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
         GetInfoFlag.Signal(InfoFlag.Flags.Novo)
     End Sub
 
-    Private Sub OnRecordLookupClick(sender As Object, e As EventArgs)
+    Private Sub OnRecordLookupClick(sender As Object, e As EventArgs) Handles ProductLookupButton.Click
         FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645522), QuantityBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
 
-    Private Sub OnItemLookupClick(sender As Object, e As EventArgs)
+    Private Sub OnItemLookupClick(sender As Object, e As EventArgs) Handles ResponsibleLookupButton.Click
         FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646232), ResponsibleBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
 
-    Private Sub OnOwnerLookupClick(sender As Object, e As EventArgs)
+    Private Sub OnOwnerLookupClick(sender As Object, e As EventArgs) Handles BranchLookupButton.Click
         FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646625), BranchBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
 
@@ -80,17 +80,17 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
         End If
     End Sub
 
-    Private Sub OnCodeLookupClick(sender As Object, e As EventArgs)
+    Private Sub OnCodeLookupClick(sender As Object, e As EventArgs) Handles QuickSearchButton.Click
         FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646155), GetSearchTextBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
 
-    Private Sub LoadFieldFromTable(sender As Object, e As EventArgs)
+    Private Sub LoadFieldFromTable(sender As Object, e As EventArgs) Handles SearchTextBox.TextChanged
         ' The search text goes through Val before it joins the condition, so non-numeric input
         ' looks up code 0.
         GetRecordNumberBox.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276694838), StringResources.GetCachedString(1276644309) & Val(GetSearchTextBox.Text), False)
     End Sub
 
-    Public Sub OnFirstLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Public Sub OnFirstLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles ActionLinkLabel.LinkClicked
         ' The code is copied into the other form only when it was shown or activated. Otherwise
         ' its CodeBox is left untouched.
         If FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditForm7, False, False, True, True, StringResources.GetCachedString(1276646155), DialogMode.Normal, DialogResult.None) Then
@@ -191,7 +191,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
 
     End Sub
 
-    Public Sub OnSecondLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Public Sub OnSecondLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles ReportLinkLabel.LinkClicked
         ' The current value of QuantityBox is copied only after the customer form opens
         ' successfully.
         If FormStateHelpers.ShowOrActivateForm(My.Forms.CustomerForm2, False, False, True, True, StringResources.GetCachedString(1276645522), DialogMode.Normal, DialogResult.None) Then
@@ -199,14 +199,14 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
         End If
     End Sub
 
-    Public Sub OnThirdLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Public Sub OnThirdLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles HistoryLinkLabel.LinkClicked
         ' The current value of ResponsibleBox is copied only after the editor opens successfully.
         If FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditorForm5, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.Normal, DialogResult.None) Then
             My.Forms.RecordEditorForm5.CodeBox.Text = ResponsibleBox.Text
         End If
     End Sub
 
-    Public Sub OnFourthLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Public Sub OnFourthLinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles ChangeLink.LinkClicked
         ' The current value of ClientBox is copied only after the customer form opens
         ' successfully.
         If FormStateHelpers.ShowOrActivateForm(My.Forms.CustomerForm, False, False, True, True, StringResources.GetCachedString(1276645901), DialogMode.Normal, DialogResult.None) Then
@@ -214,7 +214,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
         End If
     End Sub
 
-    Private Sub LoadLabelFromTable(sender As Object, e As EventArgs)
+    Private Sub LoadLabelFromTable(sender As Object, e As EventArgs) Handles QuantityBox.TextChanged
         ' The same numeric conversion applies here: blank quantity text reads the row for code 0.
         UnitBox.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276790512), StringResources.GetCachedString(1276644309) & Val(QuantityBox.Text), False)
     End Sub
@@ -226,7 +226,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
     ''' <summary>
     ''' Reloads the whole record from BranchBox.
     ''' </summary>
-    Private Sub RefreshDetails()
+    Private Sub RefreshDetails() Handles BranchBox.TextChangedTimer
         LoadRecord()
     End Sub
 
@@ -363,7 +363,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
         End With
     End Sub
 
-    Private Sub HighlightStatus(sender As Object, e As EventArgs)
+    Private Sub HighlightStatus(sender As Object, e As EventArgs) Handles PriceBox.TextChanged
         ' The text tests ignore case. The first two markers take precedence and give yellow; the
         ' third gives red only when neither of the first two is present.
         If InStr(1, PriceBox.Text, StringResources.GetCachedString(1276122363), CompareMethod.Text) > 0 Or InStr(1, PriceBox.Text, StringResources.GetCachedString(1276122309), CompareMethod.Text) > 0 Then
@@ -377,7 +377,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
         End If
     End Sub
 
-    Private Sub OnSearchChanged(sender As Object, e As EventArgs)
+    Private Sub OnSearchChanged(sender As Object, e As EventArgs) Handles ResponsibleBox.TextChanged
         Dim record As Recordset = Nothing
 
         With AppSession.GetDatabase()

@@ -88,7 +88,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
 		End If
 	End Sub
 
-	Private Sub HandlePrintClick(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub HandlePrintClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintPreviewButton.Click
 		PrintRecords(False, False)
 	End Sub
 
@@ -154,7 +154,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
 		End If
 	End Sub
 
-	Private Sub OnPreviewClick(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub OnPreviewClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintButton.Click
 		' Output goes direct for this one print call and is then set back to screen.
 		AppSession.OutputMode = NORRARA.Visual.TiposSaida.Direto
 		HandlePrintClick(Me.PrintButton, New System.EventArgs)
@@ -301,34 +301,34 @@ Errozao:
 		ExibeErros(Err.GetException)
 	End Sub
 
-	Public Sub OnLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+	Public Sub OnLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ReportLink.LinkClicked
 		Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm2, False, False, True, True, "Fornecedor", DialogMode.Normal, DialogResult.None)
 		If opened Then
 			AppHost.AppSession.RecordEditorForm2.CodeTextBox.Text = SearchNameBox.Text
 		End If
 	End Sub
 
-	Private Sub RefreshNameLabel(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub RefreshNameLabel(ByVal sender As Object, ByVal e As System.EventArgs) Handles SearchNameBox.TextChanged
 		Me.SearchCodeBox.Text = AppSession.GetDatabase().TBLerCampoTabela("PedidoCompra_Status", "Status", "idcliente=" & Val(Me.SearchNameBox.Text), False)
 	End Sub
 
-	Private Sub UpdateAlertState()
+	Private Sub UpdateAlertState() Handles ResponsibleBox.TextChangedTimer
 		FormStateHelpers.SetAlertButtonIcon(Me.GetAlertButton, CInt(Val(ResponsibleBox.Text)))
 	End Sub
 
-	Private Sub RefreshCodeLabel(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub RefreshCodeLabel(ByVal sender As Object, ByVal e As System.EventArgs) Handles ClientCodeBox.TextChanged
 		Me.ContactBox.Text = AppSession.GetDatabase().TBLerCampoTabela("Pessoal", "Telefone_Contato", "idcliente=" & Val(Me.ClientCodeBox.Text), False)
 	End Sub
 
-	Private Sub OnFieldEditClick(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub OnFieldEditClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ClientLookupButton.Click
 		FormStateHelpers.ShowLookupDialog("cliente", Me.ClientCodeBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.Nulo, String.Empty)
 	End Sub
 
-	Private Sub OnSecondaryEditClick(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub OnSecondaryEditClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SearchLookupButton.Click
 		FormStateHelpers.ShowLookupDialog("Fornecedor", Me.SearchNameBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.Nulo, String.Empty)
 	End Sub
 
-	Private Sub EditSelectedRow(ByVal row As Integer, ByVal col As Integer)
+	Private Sub EditSelectedRow(ByVal row As Integer, ByVal col As Integer) Handles HistoryGrid.DblClick
 		If HistoryGrid.Rows > 0 Then
 			' The grid's current row is used; the row and col arguments are ignored.
 			Dim selectedRow As Integer = HistoryGrid.Row

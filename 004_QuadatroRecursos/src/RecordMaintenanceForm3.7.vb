@@ -151,7 +151,7 @@ ErrorHandler:
         Me.RecalculateTotals()
     End Sub
 
-    Private Sub EditRowField(ByVal row As Integer, ByVal col As Integer, ByRef cancel As Boolean)
+    Private Sub EditRowField(ByVal row As Integer, ByVal col As Integer, ByRef cancel As Boolean) Handles ResultGrid.ButtonClick
 
         If row < 0 Then Exit Sub
 
@@ -200,7 +200,7 @@ ErrorHandler:
 
     End Sub
 
-    Private Sub LoadRowDetails(ByVal row As Integer, ByVal col As Integer, ByVal recalculate As Boolean)
+    Private Sub LoadRowDetails(ByVal row As Integer, ByVal col As Integer, ByVal recalculate As Boolean) Handles ResultGrid.Change
 
         Dim records As NORRARA.Dados.Recordset = Nothing
         Dim details As NORRARA.Dados.Recordset = Nothing
@@ -279,7 +279,7 @@ ErrorHandler:
 
     End Sub
 
-    Private Sub OpenRowEditor(ByVal row As Integer, ByVal col As Integer, ByVal columnName As String)
+    Private Sub OpenRowEditor(ByVal row As Integer, ByVal col As Integer, ByVal columnName As String) Handles ResultGrid.MenuClick
 
         ' The column name is trimmed and lower-cased, so each case value must be lower-case to
         ' match.
@@ -370,7 +370,7 @@ ErrorHandler:
 
     End Sub
 
-    Private Sub ShowDetailDialog()
+    Private Sub ShowDetailDialog() Handles AlertButton.Click
         ' The report opens only when the alert button's Tag parses to 1.
         If Val(Me.GetAlertButton.Tag) = 1 Then
             If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.ReportForm3, False, False, True, True, "Relação de movimentos do caixa", DialogMode.Report, DialogResult.None) Then
@@ -386,7 +386,7 @@ ErrorHandler:
         End If
     End Sub
 
-    Private Sub OnTypeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnTypeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles SelectorCombo.SelectedIndexChanged
         ' Type 9 disables and clears the document field. Every other type re-enables it, but keeps
         ' whatever text it has.
         If Val(Me.GetSelectorCombo.Text) = 9 Then

@@ -200,4 +200,79 @@ Public Class Group8MaintenanceTests
         End Try
     End Sub
 
+    ''' <summary>Pumps the window messages for a while (the screens' key boxes load after a 500 ms timer).</summary>
+    Private Shared Sub Esperar(ms As Integer)
+        Dim fim As Date = Now.AddMilliseconds(ms)
+        While Now < fim
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' RecordMaintenanceForm3 (dispatcher code #1276646625) on records written in the test. The client
+    ''' code box shows the client's contact phone (plain SQL in the screen: TBLerCampoTabela("Pessoal",
+    ''' "Telefone_Contato", ...), field Pessoal of table Telefone_Contato by 001's argument order); the
+    ''' record number (BranchBox) loads the record: its own SQL is a hidden string (SQL error, the
+    ''' screen starts a new record), then its alert history (table Alertas_Caixa, plain SQL) is listed
+    ''' and summed. Its save button stops at the access check (area #1276646625, edition message).
+    ''' </summary>
+    <Fact>
+    Public Sub RecordMaintenanceForm3_ProcuraRegistrosGravadosNoTeste()
+        Dim sessao As String = AbrirSessao()
+        Try
+            Executar(AppSession.GetDatabase(),
+                     "CREATE TABLE Telefone_Contato (idcliente INTEGER PRIMARY KEY, Pessoal VARCHAR(20))",
+                     "INSERT INTO Telefone_Contato VALUES (5, '3333-4444')")
+            DespachoRecusa("#1276646625", "RecordMaintenanceForm3")
+            Dim tela As RecordMaintenanceForm3 = Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm3
+            Dim naUi As New List(Of Exception)
+            Dim caixas As List(Of String) = Mostrar(Sub() FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None), naUi)
+            saida.WriteLine("aberta: " & String.Join(" / ", caixas) & " | " & String.Join(" // ", naUi.Select(Function(x) x.ToString())))
+            Assert.True(tela.Visible)
+            ' Its set-up stops at the item grid's list column, which it gives no items: 001's
+            ' FlexGrid.AddColumnCombo takes UBound of Nothing (ArgumentNullException).
+            Assert.Contains(naUi, Function(x) TypeOf x Is ArgumentNullException AndAlso x.StackTrace.Contains("AddColumnCombo") AndAlso x.StackTrace.Contains("RecordMaintenanceForm3.Initialize"))
+            Executar(AppSession.GetDatabase(),
+                     "CREATE TABLE Alertas_Caixa (nrcaixa INTEGER, Item INTEGER, Descricao VARCHAR(40), Valor REAL)",
+                     "INSERT INTO Alertas_Caixa VALUES (12, 1, 'Troca de peça', 10.5)",
+                     "INSERT INTO Alertas_Caixa VALUES (12, 2, 'Revisão', 4.5)",
+                     "INSERT INTO Alertas_Caixa VALUES (13, 1, 'Outro caixa', 99)")
+            naUi.Clear()
+            Mostrar(Sub() tela.ClientCodeBox.Text = "5", naUi)
+            Assert.Equal("3333-4444", tela.ContactBox.Text)
+            Mostrar(Sub() tela.ClientCodeBox.Text = "6", naUi)
+            Assert.Equal(String.Empty, tela.ContactBox.Text)
+            Assert.Empty(naUi)
+
+            ' As ReportFilterForm4 and ItemSelectionForm open a record here: the number, then LoadRecord.
+            Dim falha As Exception = Nothing
+            caixas = Mostrar(Sub()
+                                 Try
+                                     tela.BranchBox.Text = "12"
+                                     tela.LoadRecord()
+                                 Catch ex As Exception
+                                     falha = ex
+                                 End Try
+                             End Sub, naUi)
+            saida.WriteLine("registro 12: " & String.Join(" / ", caixas) & " | histórico: " & tela.HistoryGrid.Rows & " | total: " & tela.ReferenceBox.Text & " | " & If(falha Is Nothing, "-", falha.ToString()) & " | " & String.Join(" // ", naUi.Select(Function(x) x.Message)))
+            ' The record's own SQL (#1276133150) and its items' SQL (#1276133212) are hidden strings.
+            Assert.Contains(caixas, Function(t) t.Contains("#127613315012"))
+            Assert.Contains(caixas, Function(t) t.Contains("#127613321212"))
+            ' Then the alert history of record 12 is read from the test's table (no SQL error), and
+            ' under Mono the grid stops while it makes the columns for those rows (001's FlexGrid.AddSql:
+            ' DataGridView.AutoResizeColumns, the Mono fault listed in the g8 notes).
+            Assert.DoesNotContain(caixas, Function(t) t.Contains("Alertas_Caixa"))
+            Assert.IsType(Of ArgumentOutOfRangeException)(falha)
+            Assert.Contains("FlexGrid.AddSql", falha.StackTrace)
+            Assert.Contains("RecordMaintenanceForm3.UpdateSummaryTotals", falha.StackTrace)
+
+            caixas = Mostrar(Sub() tela.SaveButton.PerformClick(), naUi)
+            saida.WriteLine("gravar: " & String.Join(" / ", caixas))
+            Assert.Contains(caixas, Function(t) t.Contains("#1276683099"))
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
 End Class

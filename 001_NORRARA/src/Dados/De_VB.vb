@@ -198,10 +198,11 @@ Namespace Dados
         Lst = Ultimo
         Inicio = Primeiro
         Fim = Ultimo
-        Entrada = 4
-        Saida = 5
-        Transferencia = 6
-        Devolucao = 7
+        ' RecordMaintenanceForm3's four navigation handlers (0-3, as ImportForm's RunMovement0-3) hand these to TBMovimenta.
+        Entrada = Primeiro
+        Saida = Anterior
+        Transferencia = Proximo
+        Devolucao = Ultimo
     End Enum
 End Namespace
 
