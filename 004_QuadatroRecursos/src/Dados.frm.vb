@@ -264,7 +264,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
     ''' until the box holds some other character. AddressBox controls GetTextBoxValue and
     ''' GetLabelDate.
     ''' </summary>
-    Private Sub UpdateFirstFilterVisibility(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateFirstFilterVisibility(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddressBox.TextChanged
         GetTextBoxValue.Visible = Trim(AddressBox.Text) <> String.Empty
         GetLabelDate.Visible = Trim(AddressBox.Text) <> String.Empty
     End Sub
@@ -272,7 +272,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
     ''' <summary>
     ''' GetTextBoxSearch controls GetTextBoxNotes and GetLabelAmount.
     ''' </summary>
-    Private Sub UpdateSecondFilterVisibility(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateSecondFilterVisibility(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxSearch.TextChanged
         GetTextBoxNotes.Visible = Trim(GetTextBoxSearch.Text) <> String.Empty
         GetLabelAmount.Visible = Trim(GetTextBoxSearch.Text) <> String.Empty
     End Sub
@@ -280,7 +280,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
     ''' <summary>
     ''' GetTextBoxFilter controls GetTextBoxDescription and GetLabelFilter.
     ''' </summary>
-    Private Sub UpdateThirdFilterVisibility(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateThirdFilterVisibility(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxFilter.TextChanged
         GetTextBoxDescription.Visible = Trim(GetTextBoxFilter.Text) <> String.Empty
         GetLabelFilter.Visible = Trim(GetTextBoxFilter.Text) <> String.Empty
     End Sub
@@ -288,7 +288,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
     ''' <summary>
     ''' GetTextBoxTitle controls GetTextBoxName and GetLabelValue.
     ''' </summary>
-    Private Sub UpdateFourthFilterVisibility(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateFourthFilterVisibility(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxTitle.TextChanged
         GetTextBoxName.Visible = Trim(GetTextBoxTitle.Text) <> String.Empty
         GetLabelValue.Visible = Trim(GetTextBoxTitle.Text) <> String.Empty
     End Sub
@@ -296,7 +296,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
     ''' <summary>
     ''' GetTextBoxAmount controls GetTextBoxCode and GetLabelDescription.
     ''' </summary>
-    Private Sub UpdateFifthFilterVisibility(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdateFifthFilterVisibility(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxAmount.TextChanged
         GetTextBoxCode.Visible = Trim(GetTextBoxAmount.Text) <> String.Empty
         GetLabelDescription.Visible = Trim(GetTextBoxAmount.Text) <> String.Empty
     End Sub

@@ -960,38 +960,6 @@ Partial Public Class PrintSelectionForm2
 End Class
 
 ' ===== group 8 (issue 14): classes of group 8 still left out of the build (see the vbproj) =====
-' --- RecordMaintenanceForm4 (group 8, left out)
-Partial Public Class RecordMaintenanceForm4
-    Inherits System.Windows.Forms.Form
-    Public Function TextBoxPessoa(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxPessoa: left out of the build (group 8)")
-    End Function
-    Public Function TextBoxParticipacao(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxParticipacao: left out of the build (group 8)")
-    End Function
-    Public Function ProductCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.ProductCodeBox: left out of the build (group 8)")
-    End Function
-    Public Function QuantityBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.QuantityBox: left out of the build (group 8)")
-    End Function
-    Public Function DescriptionTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.DescriptionTextBox: left out of the build (group 8)")
-    End Function
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.CodeTextBox: left out of the build (group 8)")
-    End Function
-    Public Function SubCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.SubCodeTextBox: left out of the build (group 8)")
-    End Function
-    Public Function txtDesc(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.txtDesc: group 8 not in the build yet")
-    End Function
-    Public Function txtID(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordMaintenanceForm4.txtID: group 8 not in the build yet")
-    End Function
-End Class
-
 ' --- RecordForm6 (group 8, left out)
 Partial Public Class RecordForm6
     Inherits System.Windows.Forms.Form

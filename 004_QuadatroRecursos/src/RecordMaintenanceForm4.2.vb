@@ -35,7 +35,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
     ''' Val of an empty type code is 0, which falls into every Case Else below. Limits and the
     ''' special-type flag follow the type code only while TypeCheckBox is checked.
     ''' </summary>
-    Private Sub ApplyTypeVisibility(sender As Object, e As EventArgs)
+    Private Sub ApplyTypeVisibility(sender As Object, e As EventArgs) Handles TypeCodeTextBox.TextChanged
         If TypeCheckBox.Checked Then
             Select Case Val(TypeCodeTextBox.Text)
                 Case 10, 30, 60, 70, 90, 201, 202, 203, 500, 900
@@ -96,26 +96,26 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
         UpdateControlVisibility()
     End Sub
 
-    Private Sub ToggleRateVisibility(sender As Object, e As EventArgs)
+    Private Sub ToggleRateVisibility(sender As Object, e As EventArgs) Handles InterestCheckBox.CheckedChanged
         InterestTextBox.Visible = InterestCheckBox.Checked
     End Sub
 
-    Private Sub ToggleFeeVisibility(sender As Object, e As EventArgs)
+    Private Sub ToggleFeeVisibility(sender As Object, e As EventArgs) Handles FeeCheckBox.CheckedChanged
         FeeTextBox.Visible = FeeCheckBox.Checked
     End Sub
 
-    Private Sub OnTypeCheckChanged(sender As Object, e As EventArgs)
+    Private Sub OnTypeCheckChanged(sender As Object, e As EventArgs) Handles TypeCheckBox.CheckedChanged
         TypeCodeTextBox.Visible = TypeCheckBox.Checked
         ' The code box visibility is set first, then the field layout is reapplied for the current
         ' checkbox state.
         ApplyTypeVisibility(TypeCodeTextBox, New EventArgs())
     End Sub
 
-    Private Sub ToggleNoteVisibility(sender As Object, e As EventArgs)
+    Private Sub ToggleNoteVisibility(sender As Object, e As EventArgs) Handles NoteCheckBox.CheckedChanged
         NoteCodeTextBox.Visible = NoteCheckBox.Checked
     End Sub
 
-    Private Sub ShowDefaultCaptions(sender As Object, e As EventArgs)
+    Private Sub ShowDefaultCaptions(sender As Object, e As EventArgs) Handles LimitsDefaultButton.Click
         FirstLimitTextBox.Text = StringResources.GetCachedString(1277086333)
         SecondLimitTextBox.Text = StringResources.GetCachedString(1277086284)
     End Sub
@@ -123,11 +123,11 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
     ''' <summary>
     ''' Stores the current tab of TabControlMain when the form closes.
     ''' </summary>
-    Private Overloads Sub OnFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Overloads Sub OnFormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         FormStateHelpers.SaveSelectedTab(TabControlMain)
     End Sub
 
-    Private Sub DeleteRecord(sender As Object, e As EventArgs)
+    Private Sub DeleteRecord(sender As Object, e As EventArgs) Handles ButtonDelete.Click
         If AccessControl.CheckAccess(StringResources.GetCachedString(1276646599), StringResources.GetCachedString(1276644140), DialogMode.Delete, True, String.Empty, False) Then
             ' The form stays disabled while the database call runs, so no second click or edit
             ' reaches it until the result is known.
@@ -141,7 +141,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
         End If
     End Sub
 
-    Private Sub SaveRecord(sender As Object, e As EventArgs)
+    Private Sub SaveRecord(sender As Object, e As EventArgs) Handles ButtonSave.Click
         If AccessControl.CheckAccess(StringResources.GetCachedString(1276646599), StringResources.GetCachedString(1276644140), DialogMode.Edit, True, String.Empty, False) Then
             Dim saved As Boolean
             Dim fields, values As Array
@@ -309,19 +309,19 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
         End If
     End Sub
 
-    Private Sub RecordEntryMovement(sender As Object, e As EventArgs)
+    Private Sub RecordEntryMovement(sender As Object, e As EventArgs) Handles ButtonFirst.Click
         RecordMovement(NORRARA.Dados.TiposMov.Primeiro)
     End Sub
 
-    Private Sub RecordExitMovement(sender As Object, e As EventArgs)
+    Private Sub RecordExitMovement(sender As Object, e As EventArgs) Handles ButtonPrevious.Click
         RecordMovement(NORRARA.Dados.TiposMov.Anterior)
     End Sub
 
-    Private Sub RecordTransferMovement(sender As Object, e As EventArgs)
+    Private Sub RecordTransferMovement(sender As Object, e As EventArgs) Handles ButtonNext.Click
         RecordMovement(NORRARA.Dados.TiposMov.Proximo)
     End Sub
 
-    Private Sub RecordAdjustmentMovement(sender As Object, e As EventArgs)
+    Private Sub RecordAdjustmentMovement(sender As Object, e As EventArgs) Handles ButtonLast.Click
         RecordMovement(NORRARA.Dados.TiposMov.Ultimo)
     End Sub
 
@@ -336,24 +336,24 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
     ''' The key number is cleared and the flag set to gray. A failed save or delete afterwards then
     ''' keeps the flag gray instead of turning it red or green.
     ''' </summary>
-    Private Sub NewCode(sender As Object, e As EventArgs)
+    Private Sub NewCode(sender As Object, e As EventArgs) Handles ButtonNew.Click
         KeyCodeTextBox.Text = AppSession.GetDatabase().TBNovoCodigo(StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276644844), String.Empty, False, True, False, String.Empty, String.Empty)
         KeyNumberTextBox.Text = String.Empty
         NORRARA.Visual.Forms.Foco(KeyCodeTextBox, True, True)
         InfoFlag.Signal(NORRARA.Visual.InfoFlag.Flags.Gray)
     End Sub
 
-    Private Sub OpenLookup(sender As Object, e As EventArgs)
+    Private Sub OpenLookup(sender As Object, e As EventArgs) Handles btnPesqRapida.Click
         FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646599), New NORRARA.Visual.TextBox() {KeyCodeTextBox, KeyNumberTextBox}, String.Empty, String.Empty, AddressSearchForm.FieldSlot.Default, String.Empty)
     End Sub
 
-    Private Sub OnFormLoad(sender As Object, e As EventArgs)
+    Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
         AppHost.AppSession.GetWindowTracker().Track(Text, Me.Name, False)
         Initialize(False)
     End Sub
 
-    Private Overloads Sub OnFormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
+    Private Overloads Sub OnFormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         AppHost.AppSession.GetWindowTracker().Track(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub

@@ -10,7 +10,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
 
 #Region "Eventos internos"
 
-    Private Sub LoadFormData(sender As System.Object, e As System.EventArgs)
+    Private Sub LoadFormData(sender As System.Object, e As System.EventArgs) Handles ComboBox11.TextChanged
 
         Dim rs As Recordset = Nothing
         If Not CheckBox5.Checked Then
@@ -207,7 +207,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
 
     End Sub
 
-    Private Sub OnCodeChanged2(sender As System.Object, e As System.EventArgs)
+    Private Sub OnCodeChanged2(sender As System.Object, e As System.EventArgs) Handles ComboBox4.TextChanged
 
         LoadFormData(Me.ComboBox4, New EventArgs)
 

@@ -57,4 +57,70 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
     Friend WithEvents LabelStatusUser As System.Windows.Forms.Label
     Friend WithEvents LabelStatusTime As System.Windows.Forms.Label
     Friend WithEvents LabelStatusHint As System.Windows.Forms.Label
+
+    ' The constructor the form lacked: it builds the form with InitializeComponents (RecordMaintenanceForm4.vb).
+    Public Sub New()
+        InitializeComponents()
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+    ' made in InitializeComponents but declared in no designer: the type it makes them with
+    Friend WithEvents CheckBox3 As NORRARA.Visual.CheckBox
+    Friend WithEvents CheckBox4 As NORRARA.Visual.CheckBox
+    Friend WithEvents CheckBox5 As NORRARA.Visual.CheckBox
+    Friend WithEvents CheckBox6 As NORRARA.Visual.CheckBox
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBox3 As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBox4 As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBoxDivider As System.Windows.Forms.GroupBox
+    Friend WithEvents HintLabel As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents btnAcao As System.Windows.Forms.Button
+    Friend WithEvents btnPesqRapida As NORRARA.Visual.ButtonPesqRapida
+    Friend WithEvents chbColuna1 As NORRARA.Visual.CheckBox
+    Friend WithEvents chbColuna2 As NORRARA.Visual.CheckBox
+    Friend WithEvents chbGridLinha3 As NORRARA.Visual.CheckBox
+    Friend WithEvents chbLinha1 As NORRARA.Visual.CheckBox
+    Friend WithEvents chbLinha2 As NORRARA.Visual.CheckBox
+    Friend WithEvents chbLinha3 As NORRARA.Visual.CheckBox
+    Friend WithEvents cmbColuna1 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbColuna2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbEndosso As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLinha2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbLinha3 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPagamento As System.Windows.Forms.ComboBox
+    Friend WithEvents gpbTotais As System.Windows.Forms.GroupBox
+    Friend WithEvents rbGerente As System.Windows.Forms.RadioButton
+    Friend WithEvents rbMine As System.Windows.Forms.RadioButton
+    Friend WithEvents rbTabela As System.Windows.Forms.RadioButton
+    Friend WithEvents txtApolice As System.Windows.Forms.TextBox
+    Friend WithEvents txtCod2 As NORRARA.Visual.TextBox
+    Friend WithEvents txtCod3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtEmissao As System.Windows.Forms.TextBox
+    Friend WithEvents txtP0 As NORRARA.Visual.TextBox
+    Friend WithEvents txtP1 As NORRARA.Visual.TextBox
+    Friend WithEvents txtP2 As NORRARA.Visual.TextBox
+    Friend WithEvents txtP3 As NORRARA.Visual.TextBox
+    Friend WithEvents txtP4 As NORRARA.Visual.TextBox
+    Friend WithEvents txtP5 As NORRARA.Visual.TextBox
+    Friend WithEvents txtRevenda As NORRARA.Visual.TextBox
+    Friend WithEvents txtSeguradora As NORRARA.Visual.TextBox
 End Class

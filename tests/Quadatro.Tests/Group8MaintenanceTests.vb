@@ -143,8 +143,12 @@ Public Class Group8MaintenanceTests
             Dim tela As ImportForm = Quadatro.Recursos.My.MyProject.Forms.ImportForm
             Abrir(tela)
             Dim naUi As New List(Of Exception)
+            ' The record number first: its 500 ms timer reloads the record (hidden SQL) and empties the grid.
             Mostrar(Sub()
                         tela.FilterBox.Text = "1"
+                        Esperar(1000)
+                    End Sub, naUi)
+            Mostrar(Sub()
                         For Each linha As String In File.ReadAllLines(arquivo)
                             Dim campos() As String = linha.Split(";"c)
                             Dim i As Integer = tela.ItemGrid.AddRow()
@@ -269,6 +273,50 @@ Public Class Group8MaintenanceTests
 
             caixas = Mostrar(Sub() tela.SaveButton.PerformClick(), naUi)
             saida.WriteLine("gravar: " & String.Join(" / ", caixas))
+            Assert.Contains(caixas, Function(t) t.Contains("#1276683099"))
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' RecordMaintenanceForm4 (dispatcher code #1276646599, beside its query screen ConsultationForm): made by
+    ''' its InitializeComponents and shown. A key number typed loads the record: its SQL (#1277091938 ...) is a
+    ''' hidden string and finds nothing, so the screen sets a new record's defaults, which stop at the first
+    ''' list it selects (ComboBox38): no file makes that list or fills it (declared with the type its use
+    ''' shows, empty). Its save button stops at the access check (edition message).
+    ''' </summary>
+    <Fact>
+    Public Sub RecordMaintenanceForm4_ProcuraRegistro_ParaNaListaSemItens()
+        Dim sessao As String = AbrirSessao()
+        Try
+            DespachoRecusa("#1276646599", "RecordMaintenanceForm4")
+            Dim tela As RecordMaintenanceForm4 = Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm4
+            Dim naUi As New List(Of Exception)
+            Dim caixas As List(Of String) = Mostrar(Sub() FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None), naUi)
+            saida.WriteLine("aberta: " & String.Join(" / ", caixas) & " | " & String.Join(" // ", naUi.Select(Function(x) x.ToString())))
+            Assert.True(tela.Visible)
+            Assert.Empty(naUi)
+            ' Its set-up ran: the lists it fills have their entries.
+            Assert.Equal(9, tela.DigitsComboBox.Items.Count)
+
+            Dim falha As Exception = Nothing
+            caixas = Mostrar(Sub()
+                                 Try
+                                     tela.ComboBox11.Text = "1"
+                                 Catch ex As Exception
+                                     falha = ex
+                                 End Try
+                             End Sub, naUi)
+            saida.WriteLine("chave 1: " & String.Join(" / ", caixas) & " | " & If(falha Is Nothing, "-", falha.ToString()))
+            Assert.Contains(caixas, Function(t) t.Contains("#1277091938"))
+            Assert.IsType(Of ArgumentOutOfRangeException)(falha)
+            Assert.Contains("RecordMaintenanceForm4.LoadFormData", falha.StackTrace)
+            Assert.Equal(0, tela.ComboBox38.Items.Count)
+
+            tela.Enabled = True
+            caixas = Mostrar(Sub() tela.ButtonSave.PerformClick(), naUi)
+            saida.WriteLine("gravar: " & String.Join(" / ", caixas) & " | " & String.Join(" // ", naUi.Select(Function(x) x.ToString())))
             Assert.Contains(caixas, Function(t) t.Contains("#1276683099"))
         Finally
             FecharSessao(sessao)
