@@ -567,9 +567,14 @@ Public Class Group8Tests
             Assert.True(tela.Visible)
             Assert.Contains(abrir, Function(t) t.Contains("#1276122639"))
             Dim erro As Exception = Nothing
+            ' The record number first: its 500 ms timer (wired since i14b) reloads the record and empties the grid.
+            Mensagens(Sub()
+                          tela.FilterBox.Text = "1"
+                          Dim fim As Date = Now.AddSeconds(1)
+                          While Now < fim : Application.DoEvents() : Threading.Thread.Sleep(10) : End While
+                      End Sub)
             Dim caixas As List(Of String) = Mensagens(Sub() naUi = NaTela(Sub()
                                                                                Try
-                                                                                   tela.FilterBox.Text = "1"
                                                                                    Dim linhas() As String = File.ReadAllLines(arquivo)
                                                                                    tela.ItemGrid.Rows = linhas.Length
                                                                                    For i As Integer = 0 To linhas.Length - 1
