@@ -71,12 +71,9 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
     Friend WithEvents CheckBox10 As New NORRARA.Visual.CheckBox
     Friend WithEvents CheckBox16 As New NORRARA.Visual.CheckBox
     Friend WithEvents CheckBox17 As New NORRARA.Visual.CheckBox
-    Friend WithEvents CheckBox20 As New NORRARA.Visual.CheckBox
     Friend WithEvents CheckBox23 As New NORRARA.Visual.CheckBox
     Friend WithEvents CheckBox32 As New NORRARA.Visual.CheckBox
     Friend WithEvents CheckBox49 As New NORRARA.Visual.CheckBox
-    Friend WithEvents CheckBox51 As New NORRARA.Visual.CheckBox
-    Friend WithEvents CheckBox52 As New NORRARA.Visual.CheckBox
     Friend WithEvents CheckBox57 As New NORRARA.Visual.CheckBox
     Friend WithEvents ComboBox11 As New System.Windows.Forms.ComboBox
     Friend WithEvents ComboBox110 As New System.Windows.Forms.ComboBox
@@ -181,4 +178,22 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
         End Get
     End Property
 
+    ' The load sets CheckBox20 and calls TypeCheckBox's handler with CheckBox20 as sender: the same box.
+    Friend ReadOnly Property CheckBox20() As NORRARA.Visual.CheckBox
+        Get
+            Return TypeCheckBox
+        End Get
+    End Property
+    ' The load sets CheckBox51 and calls FeeCheckBox's handler with CheckBox51 as sender: the same box.
+    Friend ReadOnly Property CheckBox51() As NORRARA.Visual.CheckBox
+        Get
+            Return FeeCheckBox
+        End Get
+    End Property
+    ' The load sets CheckBox52 and calls InterestCheckBox's handler with CheckBox52 as sender: the same box.
+    Friend ReadOnly Property CheckBox52() As NORRARA.Visual.CheckBox
+        Get
+            Return InterestCheckBox
+        End Get
+    End Property
 End Class
