@@ -297,6 +297,10 @@ Partial Public Class RecordEditorForm5
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CodeBox: left out of the build (group 7)")
     End Function
+    ' called by RecordForm8 (group 8)
+    Public Function MainTabs(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.MainTabs: left out of the build (group 7)")
+    End Function
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: left out of the build (group 7)")
     End Function
@@ -910,6 +914,13 @@ Partial Public Class ReportForm3
     Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5, left out of the build for now")
     End Function
+    ' called by RecordForm8 (group 8); ReportForm3.designer.vb declares both
+    Public Function CategoryComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.CategoryComboBox: group 5, left out of the build for now")
+    End Function
+    Public Function MinValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.MinValueTextBox: group 5, left out of the build for now")
+    End Function
 End Class
 
 ' --- ReportGridForm2 (group 5, left out for now: see notes g5)
@@ -1142,63 +1153,6 @@ Partial Public Class RecordMaintenanceForm3
     End Function
     Public Function MainTabs(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm3.MainTabs: left out of the build (group 8)")
-    End Function
-End Class
-
-' --- RecordForm8 (group 8, left out)
-Partial Public Class RecordForm8
-    Inherits System.Windows.Forms.Form
-    Public Structure ItemRecord
-        Public Code As String
-        Public Description As String
-        Public Unit As String
-        Public Price As Double
-        Public Total As Double
-        Public Quantity As Integer
-        Public Position As Integer
-        Public Value As String
-    End Structure
-    Public Function SelectItemsByCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.SelectItemsByCode: left out of the build (group 8)")
-    End Function
-    Public Function ProductBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.ProductBox: left out of the build (group 8)")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.LoadRecord: left out of the build (group 8)")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.Initialize: left out of the build (group 8)")
-    End Function
-    Public Function OnNewClicked(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.OnNewClicked: left out of the build (group 8)")
-    End Function
-    Public Function DatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.DatePicker: left out of the build (group 8)")
-    End Function
-    Public Function ClientBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.ClientBox: left out of the build (group 8)")
-    End Function
-    Public Function ClientNameBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.ClientNameBox: left out of the build (group 8)")
-    End Function
-    Public Function ObservationBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.ObservationBox: left out of the build (group 8)")
-    End Function
-    Public Function GetSearchBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.GetSearchBox: left out of the build (group 8)")
-    End Function
-    Public Function NotesBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.NotesBox: left out of the build (group 8)")
-    End Function
-    Public Function AddGridRow(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.AddGridRow: left out of the build (group 8)")
-    End Function
-    Public Function RecalculateTotal(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.RecalculateTotal: left out of the build (group 8)")
-    End Function
-    Public Function MainTabs(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.MainTabs: left out of the build (group 8)")
     End Function
 End Class
 

@@ -334,7 +334,7 @@ Partial Public NotInheritable Class RecordForm8
         Dim aValores() As String
         Dim oRSDados As Recordset
         Dim lMultiplos As Boolean
-        Dim nModo As PaymentMode
+        Dim nModo As InstallmentData.PaymentMode
         Dim lImportou As Boolean
         Dim nLimite As Integer
         Dim nQuantidadeCfg As Integer
@@ -489,7 +489,7 @@ Partial Public NotInheritable Class RecordForm8
                         oSelecao.GetComplementTextBox.Text = String.Empty
                     End If
 
-                    nModo = PaymentMode.None
+                    nModo = InstallmentData.PaymentMode.None
 
                     If AppSession.Session.FeatureFlags.IsEnabled() Then
 
@@ -499,12 +499,12 @@ Partial Public NotInheritable Class RecordForm8
                         ' The cash mode selects the configured limit and the installments mode the
                         ' configured count, both in the same combo. A value of 0 or less leaves
                         ' the combo unchanged.
-                        If nLimite > 0 AndAlso nModo = PaymentMode.Cash Then
+                        If nLimite > 0 AndAlso nModo = InstallmentData.PaymentMode.Cash Then
                             oSelecao.GetFilterComboBox.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(oSelecao.GetFilterComboBox, CStr(nLimite), True, True, -1)
                         End If
 
                         nQuantidadeCfg = InstallmentData.GetConfiguredCount()
-                        If nQuantidadeCfg > 0 AndAlso nModo = PaymentMode.Installments Then
+                        If nQuantidadeCfg > 0 AndAlso nModo = InstallmentData.PaymentMode.Installments Then
                             oSelecao.GetFilterComboBox.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(oSelecao.GetFilterComboBox, CStr(nQuantidadeCfg), True, True, -1)
                         End If
 
