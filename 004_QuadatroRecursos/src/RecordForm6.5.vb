@@ -86,7 +86,7 @@ Partial Public NotInheritable Class RecordForm6
                         secondText =
                         builder.BuildReport(GetNotesTextBox().Text,
                                 GetDescriptionTextBox().Text,
-                                Val(GetSearchTextBox().Text),
+                                CInt(Val(GetSearchTextBox().Text)),
                                 False,
                                 ModosImpressao.NaTela)
 
@@ -108,14 +108,14 @@ Partial Public NotInheritable Class RecordForm6
                         firstText =
                         builder.BuildReport(GetNotesTextBox().Text,
                                 GetDescriptionTextBox().Text,
-                                Val(GetSearchTextBox().Text),
+                                CInt(Val(GetSearchTextBox().Text)),
                                 False,
                                 ModosImpressao.NaImpressora)
 
                         secondText =
                         builder.BuildReport(GetNotesTextBox().Text,
                                 GetDescriptionTextBox().Text,
-                                Val(GetSearchTextBox().Text),
+                                CInt(Val(GetSearchTextBox().Text)),
                                 True,
                                 ModosImpressao.NaImpressora)
 
@@ -165,9 +165,9 @@ Partial Public NotInheritable Class RecordForm6
                 ' Declining the dialog cancels the edit.
                 If FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276643783),
                        item, "",
-                       "") Then
+                       "", AddressSearchForm.FieldSlot.None, String.Empty) Then
 
-                    GetHistoryGrid().set_TextMatrix(row, 3, item.Text)
+                    GetHistoryGrid().TextMatrix(row, 3) = item.Text
                 Else
                     cancel = True
                 End If
@@ -189,13 +189,13 @@ Partial Public NotInheritable Class RecordForm6
                                   Val(GetSearchTextBox().Text),
                                   False))
 
-                If Trim(GetHistoryGrid().get_TextMatrix(row, 1)) = vbNullString Then
+                If Trim(GetHistoryGrid().TextMatrix(row, 1)) = vbNullString Then
                     GetHistoryGrid().SetValue(row, 1, "Norma LC")
                 End If
 
                 ' Val returns 0 for a blank or non-numeric cell, and that 0 equals Nothing here,
                 ' so the expense code is filled in only when column 3 holds no usable number.
-                If Val(GetHistoryGrid().get_TextMatrix(row, 3)) = Nothing Then
+                If Val(GetHistoryGrid().TextMatrix(row, 3)) = Nothing Then
                     GetHistoryGrid().SetValue(row, 3,
                                   BillingCalculator.GetPendingCount(False, 0))
 
@@ -207,7 +207,7 @@ Partial Public NotInheritable Class RecordForm6
                 GetHistoryGrid().SetValue(row, 5,
                        AppSession.GetDatabase().TBLerCampoTabela("FORMULA_CALCULO", StringResources.GetCachedString(1276706590),
                         StringResources.GetCachedString(1276644309) _
-                        & Val(GetHistoryGrid().get_TextMatrix(row, 3)),
+                        & Val(GetHistoryGrid().TextMatrix(row, 3)),
                                             False))
         End Select
     End Sub
@@ -228,19 +228,19 @@ Partial Public NotInheritable Class RecordForm6
         Select Case commandText
             Case StringResources.GetCachedString(1276643783)
                 If FormStateHelpers.ShowOrActivateForm(My.Forms.ControlHandle, False, False, True, True,
-                       StringResources.GetCachedString(1276643783)) Then
+                       StringResources.GetCachedString(1276643783), 0, DialogResult.None) Then
 
                     If row >= 0 Then
                         My.Forms.ControlHandle.GetCodeTextBox().Text =
-                        GetHistoryGrid().get_TextMatrix(row, 3)
+                        GetHistoryGrid().TextMatrix(row, 3)
                     End If
                 End If
             Case StringResources.GetCachedString(1276643792)
                 If FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditForm10, False, False, True, True,
-                       StringResources.GetCachedString(1276643792)) Then
+                       StringResources.GetCachedString(1276643792), 0, DialogResult.None) Then
 
                     If row >= 0 Then
-                        If IsDate(GetHistoryGrid().get_TextMatrix(row, 0)) Then
+                        If IsDate(GetHistoryGrid().TextMatrix(row, 0)) Then
                             ' clientCode starts at 0 on every call. A non-date in column 0 leaves
                             ' it at 0, and the edit form's client box is left alone.
                             clientCode =
@@ -252,7 +252,7 @@ Partial Public NotInheritable Class RecordForm6
                                         & StringResources.GetCachedString(1276506537) _
                                         & 2 _
                                         & StringResources.GetCachedString(1276527304) _
-                                        & AppSession.GetDatabase().CDataDB(GetHistoryGrid().get_TextMatrix(row, 0), True) _
+                                        & AppSession.GetDatabase().CDataDB(GetHistoryGrid().TextMatrix(row, 0), True) _
                                         & " AND ANO = " _
                                         & Val(GetSearchTextBox().Text), False))
                         End If
@@ -276,16 +276,16 @@ Partial Public NotInheritable Class RecordForm6
                     GetHistoryGrid().Row < GetHistoryGrid().Rows Then
 
                     My.Forms.EntryForm.seriesBox().Text =
-                    GetHistoryGrid().get_TextMatrix(GetHistoryGrid().Row, 3)
+                    GetHistoryGrid().TextMatrix(GetHistoryGrid().Row, 3)
 
                     My.Forms.EntryForm.accountCodeBox().Text =
-                    GetHistoryGrid().get_TextMatrix(GetHistoryGrid().Row, 6)
+                    GetHistoryGrid().TextMatrix(GetHistoryGrid().Row, 6)
 
                     My.Forms.EntryForm.LoadRecord()
                 End If
 
                 FormStateHelpers.ShowOrActivateForm(My.Forms.EntryForm, False, False, True, True,
-                    StringResources.GetCachedString(1276647086))
+                    StringResources.GetCachedString(1276647086), 0, DialogResult.None)
                 Exit Sub
             Case "valor pago"
                 If ValEx(GetPhoneTextBox().Text) <= 0 Then
@@ -306,7 +306,7 @@ Partial Public NotInheritable Class RecordForm6
                 New ItemText("", "", "")
 
                 If FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276643783),
-                       item, "", "") = False Then
+                       item, "", "", AddressSearchForm.FieldSlot.None, String.Empty) = False Then
                     item = Nothing
                     Exit Sub
                 End If
@@ -343,7 +343,7 @@ Partial Public NotInheritable Class RecordForm6
                            ValEx(GetPhoneTextBox().Text))
 
                 FormStateHelpers.ShowOrActivateForm(My.Forms.EntryForm, False, False, True, True,
-                    StringResources.GetCachedString(1276647086))
+                    StringResources.GetCachedString(1276647086), 0, DialogResult.None)
             Case "ir"
                 total =
                 Nothing
@@ -352,7 +352,7 @@ Partial Public NotInheritable Class RecordForm6
                 ' question shows two decimals, while the copy receives the unrounded total.
                 For rowIndex = 0 To GetHistoryGrid().Rows - 1
                     total +=
-                    ValEx(GetHistoryGrid().get_TextMatrix(rowIndex, 2))
+                    ValEx(GetHistoryGrid().TextMatrix(rowIndex, 2))
                 Next
 
                 ' A zero or negative total offers no copy.
@@ -565,7 +565,7 @@ Partial Public NotInheritable Class RecordForm6
                    item, " A PARTIR DO EXERCÍCIO " _
                    & GetNotesTextBox().Text _
                    & " PARA A DÍVIDA NO ANO " _
-                   & Val(GetSearchTextBox().Text), "") Then
+                   & Val(GetSearchTextBox().Text), "", AddressSearchForm.FieldSlot.None, String.Empty) Then
 
                     GetItemsGrid().SetValue(row, 0, GetNotesTextBox().Text)
                     GetItemsGrid().SetValue(row, 1, item.Text)
@@ -589,7 +589,7 @@ Partial Public NotInheritable Class RecordForm6
             Case 0, 1
                 ' A declaration number of zero or less clears the date and percentage cells
                 ' instead of querying.
-                If Val(GetItemsGrid().get_TextMatrix(row, 1)) <= 0 Then
+                If Val(GetItemsGrid().TextMatrix(row, 1)) <= 0 Then
                     GetItemsGrid().SetValue(row, 3, String.Empty)
                     GetItemsGrid().SetValue(row, 4, String.Empty)
                 Else
@@ -597,12 +597,12 @@ Partial Public NotInheritable Class RecordForm6
                         ' A blank code cell falls back to the notes text, so a row entered without
                         ' a code still resolves against this record.
                         sql = StringResources.GetCachedString(1276530995) _
-                              & Replace(If(GetItemsGrid().get_TextMatrix(row, 0) =
+                              & Replace(If(GetItemsGrid().TextMatrix(row, 0) =
                                     vbNullString,
                                     GetNotesTextBox().Text,
-                                    GetItemsGrid().get_TextMatrix(row, 0)), "'", "''") _
+                                    GetItemsGrid().TextMatrix(row, 0)), "'", "''") _
                               & " AND DECLARACAO = " _
-                              & Val(GetItemsGrid().get_TextMatrix(row, 1)) _
+                              & Val(GetItemsGrid().TextMatrix(row, 1)) _
                               & " AND ANO = " _
                               & Val(GetSearchTextBox().Text)
 
@@ -629,16 +629,16 @@ Partial Public NotInheritable Class RecordForm6
         ' The command is lowercased and trimmed, so any casing of "resgates" matches.
         If LCase(Trim(command)) = "resgates" Then
             If FormStateHelpers.ShowOrActivateForm(My.Forms.ItemSelectionForm, False, False, True, True,
-                "VALOR PAGO NO ANO") = True Then
+                "VALOR PAGO NO ANO", 0, DialogResult.None) = True Then
 
                 If row >= 0 Then
                     My.Forms.ItemSelectionForm.GetVisualTextBox04().Text =
-                    If(Trim(GetItemsGrid().get_TextMatrix(row, 0)) = vbNullString,
+                    If(Trim(GetItemsGrid().TextMatrix(row, 0)) = vbNullString,
                         GetNotesTextBox().Text,
-                        GetItemsGrid().get_TextMatrix(row, 0))
+                        GetItemsGrid().TextMatrix(row, 0))
 
                     My.Forms.ItemSelectionForm.GetVisualTextBox05().Text =
-                    Val(GetItemsGrid().get_TextMatrix(row, 1))
+                    Val(GetItemsGrid().TextMatrix(row, 1))
 
                     My.Forms.ItemSelectionForm.GetVisualTextBox01().Text =
                     GetSearchTextBox().Text
@@ -682,7 +682,7 @@ Partial Public NotInheritable Class RecordForm6
 
     Public Sub ChooseLinkTarget(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         If FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditForm19, False, False, True, True,
-                   "VALOR PAGO LANÇADO NO AJUSTE") = True Then
+                   "VALOR PAGO LANÇADO NO AJUSTE", 0, DialogResult.None) = True Then
             My.Forms.RecordEditForm19.CodeTextBox().Text =
             GetBalanceTextBox().Text
         End If
@@ -693,7 +693,7 @@ Partial Public NotInheritable Class RecordForm6
 
         ' Whatever the variable holds after the dialog is stored back. The cast requires it to
         ' still be a NORRARA.Visual.TextBox.
-        FormStateHelpers.ShowLookupDialog("VALOR PAGO LANÇADO NO AJUSTE", balanceBox, String.Empty, String.Empty)
+        FormStateHelpers.ShowLookupDialog("VALOR PAGO LANÇADO NO AJUSTE", balanceBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
         SetBalanceTextBox(CType(balanceBox, NORRARA.Visual.TextBox))
     End Sub
 End Class
