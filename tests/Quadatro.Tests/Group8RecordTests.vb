@@ -1,0 +1,171 @@
+Imports Quadatro.Recursos
+
+''' <summary>
+''' 004 group 8: RecordForm8 (document items, F_doc.ItensDocumento) and RecordForm6 (the record of
+''' three keys), through the program's own code, behind the licence check (session as the login
+''' leaves it, no licence restored). Table, field and SQL texts are hidden strings (StringResources
+''' placeholders): each lookup reaches the database with a "#key" text and the tests show how far
+''' it gets.
+''' </summary>
+Public Class Group8RecordTests
+
+    Private ReadOnly saida As Abstractions.ITestOutputHelper
+
+    Public Sub New(saida As Abstractions.ITestOutputHelper)
+        Me.saida = saida
+    End Sub
+
+    ''' <summary>Writes a record in a new table of the session's database.</summary>
+    Private Shared Sub GravarRegistro(ParamArray comandos() As String)
+        For Each comando As String In comandos
+            Dim rs As NORRARA.Dados.Recordset = Nothing
+            Dim erro As String = String.Empty
+            AppSession.GetDatabase().TBExecutaSql(comando, rs, erro, False)
+            Assert.True(erro = String.Empty, erro)
+        Next
+    End Sub
+
+    Private Shared Sub Fechar()
+        AppSession.GetDatabase().DBFechar()
+        AppSession.SetDatabase(Nothing)
+        AppSession.CurrentState.Logger = Nothing
+        AppSession.CurrentState.FieldValues = Nothing
+        AppSession.CurrentState.Issuer = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' The dispatcher's code for RecordForm8 (#1276647273, not in query mode): the catalogue does
+    ''' not list it, so the access check lets it through and the dispatcher opens the screen.
+    ''' Initialize runs: the "new" handler proposes a number (001's next-number query is made of
+    ''' hidden strings and falls back to 1) and, with no licence, the note column (6) is hidden.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordForm8_DoDespacho_AbreNumNovoDocumento()
+        Using caixas As New FechaMensagens()
+            AbrirSessao(UserRole.Mestre)
+            Dim tela As RecordForm8 = Nothing
+            Try
+                caixas.Textos.Clear()
+                FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276647273))
+                saida.WriteLine("ao abrir: " & String.Join(" // ", caixas.Textos))
+                tela = Application.OpenForms.OfType(Of RecordForm8)().FirstOrDefault()
+                Assert.NotNull(tela)
+                Assert.True(tela.Visible)
+                Assert.False(tela.ItemGrid.ColVisible(6))
+                Assert.Equal("1", tela.ProductBox.Text)
+            Finally
+                ' Disposed, not closed: its FormClosing handler waits on a pop-up menu.
+                If tela IsNot Nothing Then tela.Dispose()
+                Fechar()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A document written in the test looked up the way SearchForm hands a row to its editor
+    ''' (AppSession.vmw: ProductBox, then LoadRecord). The record's SQL is a hidden key followed by
+    ''' the number typed (#1276158093 &amp; 7): SQLite refuses it, the screen takes the "new document"
+    ''' branch (today's date, empty boxes) and the items' SQL (#1276157980 &amp; 7) fails the same way;
+    ''' the stored observation never reaches the screen.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordForm8_ProcuraDocumentoGravado_ParaNoSqlOculto()
+        Using caixas As New FechaMensagens()
+            AbrirSessao(UserRole.Mestre)
+            Dim tela As RecordForm8 = Nothing
+            Try
+                GravarRegistro("CREATE TABLE Documento (Numero INTEGER PRIMARY KEY, Obs VARCHAR(60), Cliente INTEGER)",
+                               "INSERT INTO Documento VALUES (7, 'Entregue', 3)")
+                tela = AppHost.AppSession.vmw
+                FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None)
+                tela.DatePicker.Value = #1/2/2020#
+                caixas.Textos.Clear()
+
+                AppHost.AppSession.vmw.ProductBox.Text = "7"
+                AppHost.AppSession.vmw.LoadRecord()
+                saida.WriteLine("procura: " & String.Join(" // ", caixas.Textos))
+
+                Assert.Contains(caixas.Textos, Function(t) t.Contains(StringResources.GetCachedString(1276158093) & "7"))
+                Assert.Contains(caixas.Textos, Function(t) t.Contains(StringResources.GetCachedString(1276157980) & "7"))
+                Assert.Equal(Date.Today, tela.DatePicker.Value.Date)
+                Assert.Equal(String.Empty, tela.ObservationBox.Text)
+                Assert.Equal(String.Empty, tela.ClientBox.Text)
+                Assert.Equal(0, tela.ItemGrid.Rows)
+                Assert.True(tela.Enabled)
+            Finally
+                If tela IsNot Nothing Then tela.Dispose()
+                Fechar()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The dispatcher's code for RecordForm6 (#1276643702): refused by the licence check. Opened as
+    ''' the dispatcher opens it after the check, Initialize runs: the "new" handler fills the code key
+    ''' (next-number fallback 1) and the data tab, gated by the licence (ShowDataTab), is left out.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordForm6_DoDespacho_AbreNumNovoRegistro()
+        Using caixas As New FechaMensagens()
+            AbrirSessao(UserRole.Mestre)
+            Try
+                caixas.Textos.Clear()
+                FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276643702))
+                Assert.Contains(caixas.Textos, Function(t) t.Contains(StringResources.GetCachedString(1276683099)))
+                Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is RecordForm6)
+
+                Dim f6 As Form = Quadatro.Recursos.My.MyProject.Forms.RecordForm6
+                Dim tela As RecordForm6 = DirectCast(f6, RecordForm6)
+                Assert.True(FormStateHelpers.ShowOrActivateForm(f6, False, False, True, True, String.Empty, 0, DialogResult.None))
+                Assert.True(tela.Visible)
+                Assert.Equal("1", tela.GetDescriptionTextBox().Text)
+                Assert.False(tela.TabControl.TabPages.Contains(tela.DataTab))
+                tela.Close()
+                Assert.True(tela.IsDisposed)
+            Finally
+                Fechar()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A record written in the test looked up the way QueryForm14 hands a row to RecordForm6
+    ''' (AppSession.vnq(): the three key boxes, then fzy). The record's SQL is a hidden key
+    ''' (#1276531389) with the keys typed: SQLite refuses it and the screen clears its boxes for a
+    ''' new record; the load then stops in BillingCalculator.LookupNumericValue, whose own SQL is a
+    ''' hidden key too and which reads a field of the result it did not get (NullReferenceException).
+    ''' </summary>
+    <Fact>
+    Public Sub RecordForm6_ProcuraRegistroGravado_ParaNoSqlOculto()
+        Using caixas As New FechaMensagens()
+            AbrirSessao(UserRole.Mestre)
+            Dim tela As RecordForm6 = Nothing
+            Try
+                GravarRegistro("CREATE TABLE Registro (Conta VARCHAR(20), Patrimonio VARCHAR(20), Ano INTEGER, Codigo INTEGER, Obs VARCHAR(60))",
+                               "INSERT INTO Registro VALUES ('11', 'P1', 2024, 5, 'Quitado')")
+                tela = AppHost.AppSession.vnq()
+                FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None)
+                tela.CodeTextBox.Text = "99"
+                tela.StartDatePicker.Value = #1/2/2020#
+                caixas.Textos.Clear()
+
+                AppHost.AppSession.vnq().GetNotesTextBox().Text = "P1"
+                AppHost.AppSession.vnq().GetDescriptionTextBox().Text = "11"
+                AppHost.AppSession.vnq().GetSearchTextBox().Text = "2024"
+                Dim falha As Exception = Record.Exception(Sub() AppHost.AppSession.vnq().fzy())
+                saida.WriteLine("procura: " & String.Join(" // ", caixas.Textos) & " | " & If(falha Is Nothing, "", falha.ToString()))
+
+                Assert.Contains(caixas.Textos, Function(t) t.Contains(StringResources.GetCachedString(1276531389) & "11"))
+                Assert.Equal(String.Empty, tela.CodeTextBox.Text)
+                Assert.Equal(Date.Today, tela.StartDatePicker.Value.Date)
+                Assert.Equal(String.Empty, tela.MemoTextBox.Text)
+                Assert.IsType(Of NullReferenceException)(falha)
+                Assert.Contains("LookupNumericValue", falha.StackTrace)
+            Finally
+                If tela IsNot Nothing AndAlso Not tela.IsDisposed Then tela.Dispose()
+                Fechar()
+            End Try
+        End Using
+    End Sub
+
+End Class
