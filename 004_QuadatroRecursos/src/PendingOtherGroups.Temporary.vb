@@ -297,6 +297,10 @@ Partial Public Class RecordEditorForm5
     Public Function CodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CodeBox: left out of the build (group 7)")
     End Function
+    ' called by RecordForm8 (group 8)
+    Public Function MainTabs(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm5.MainTabs: left out of the build (group 7)")
+    End Function
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: left out of the build (group 7)")
     End Function
@@ -890,6 +894,13 @@ Partial Public Class ReportForm3
     Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5, left out of the build for now")
     End Function
+    ' called by RecordForm8 (group 8); ReportForm3.designer.vb declares both
+    Public Function CategoryComboBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.CategoryComboBox: group 5, left out of the build for now")
+    End Function
+    Public Function MinValueTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("ReportForm3.MinValueTextBox: group 5, left out of the build for now")
+    End Function
 End Class
 
 ' --- ReportGridForm2 (group 5, left out for now: see notes g5)
@@ -940,159 +951,6 @@ Partial Public Class PrintSelectionForm2
 End Class
 
 ' ===== group 8 (issue 14): classes of group 8 still left out of the build (see the vbproj) =====
-' --- RecordForm6 (group 8, left out)
-Partial Public Class RecordForm6
-    Inherits System.Windows.Forms.Form
-    Public Function SaveClick(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.SaveClick: left out of the build (group 8)")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.Initialize: left out of the build (group 8)")
-    End Function
-    Public Function GetStartDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetStartDatePicker: left out of the build (group 8)")
-    End Function
-    Public Function GetSearchTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetSearchTextBox: left out of the build (group 8)")
-    End Function
-    Public Function GetNotesTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetNotesTextBox: left out of the build (group 8)")
-    End Function
-    Public Function GetEndDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetEndDatePicker: left out of the build (group 8)")
-    End Function
-    Public Function GetEmailTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetEmailTextBox: left out of the build (group 8)")
-    End Function
-    Public Function GetDescriptionTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetDescriptionTextBox: left out of the build (group 8)")
-    End Function
-    Public Function GetCodeTextBox2(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetCodeTextBox2: left out of the build (group 8)")
-    End Function
-    Public Function CodigoEntidadeVinculo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.CodigoEntidadeVinculo: left out of the build (group 8)")
-    End Function
-    Public Property Saved As Boolean
-        Get
-            Throw New NotSupportedException("RecordForm6.Saved: left out of the build (group 8)")
-        End Get
-        Set(value As Boolean)
-            Throw New NotSupportedException("RecordForm6.Saved: left out of the build (group 8)")
-        End Set
-    End Property
-    Public Property IsProcessing As Boolean
-        Get
-            Throw New NotSupportedException("RecordForm6.IsProcessing: left out of the build (group 8)")
-        End Get
-        Set(value As Boolean)
-            Throw New NotSupportedException("RecordForm6.IsProcessing: left out of the build (group 8)")
-        End Set
-    End Property
-    Public Function RecalculateInstallments(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.RecalculateInstallments: left out of the build (group 8)")
-    End Function
-    Public Function IniciaVistoria(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.IniciaVistoria: left out of the build (group 8)")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.LoadRecord: left out of the build (group 8)")
-    End Function
-    Public Function RunSearch(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.RunSearch: left out of the build (group 8)")
-    End Function
-    Public Function VerificaBase(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.VerificaBase: left out of the build (group 8)")
-    End Function
-    Public Function GetExpiryDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetExpiryDatePicker: left out of the build (group 8)")
-    End Function
-    Public Function GetLockButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetLockButton: left out of the build (group 8)")
-    End Function
-    Public Function __nea2edfd006e24fca43b50fd0(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.__nea2edfd006e24fca43b50fd0: left out of the build (group 8)")
-    End Function
-    Public Function fzy(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.fzy: left out of the build (group 8)")
-    End Function
-    Public Function AddNewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.AddNewRecord: group 8 not in the build yet")
-    End Function
-    Public Function ClearItemsIfConfirmed(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.ClearItemsIfConfirmed: group 8 not in the build yet")
-    End Function
-    Public Function ConfirmAndCommit(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.ConfirmAndCommit: group 8 not in the build yet")
-    End Function
-    Public Function GetHistoryGrid(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.GetHistoryGrid: group 8 not in the build yet")
-    End Function
-    Public Function SetPaused(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.SetPaused: group 8 not in the build yet")
-    End Function
-    Public Function SetPeriodTitle(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm6.SetPeriodTitle: group 8 not in the build yet")
-    End Function
-End Class
-
-' --- RecordForm8 (group 8, left out)
-Partial Public Class RecordForm8
-    Inherits System.Windows.Forms.Form
-    Public Structure ItemRecord
-        Public Code As String
-        Public Description As String
-        Public Unit As String
-        Public Price As Double
-        Public Total As Double
-        Public Quantity As Integer
-        Public Position As Integer
-        Public Value As String
-    End Structure
-    Public Function SelectItemsByCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.SelectItemsByCode: left out of the build (group 8)")
-    End Function
-    Public Function ProductBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.ProductBox: left out of the build (group 8)")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.LoadRecord: left out of the build (group 8)")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.Initialize: left out of the build (group 8)")
-    End Function
-    Public Function OnNewClicked(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.OnNewClicked: left out of the build (group 8)")
-    End Function
-    Public Function DatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.DatePicker: left out of the build (group 8)")
-    End Function
-    Public Function ClientBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.ClientBox: left out of the build (group 8)")
-    End Function
-    Public Function ClientNameBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.ClientNameBox: left out of the build (group 8)")
-    End Function
-    Public Function ObservationBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.ObservationBox: left out of the build (group 8)")
-    End Function
-    Public Function GetSearchBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.GetSearchBox: left out of the build (group 8)")
-    End Function
-    Public Function NotesBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.NotesBox: left out of the build (group 8)")
-    End Function
-    Public Function AddGridRow(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.AddGridRow: left out of the build (group 8)")
-    End Function
-    Public Function RecalculateTotal(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.RecalculateTotal: left out of the build (group 8)")
-    End Function
-    Public Function MainTabs(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordForm8.MainTabs: left out of the build (group 8)")
-    End Function
-End Class
-
 ' --- SettingsForm (group 1: SettingsForm.2-.6 are left out of the build)
 Partial Public NotInheritable Class SettingsForm
     Public Shared Function GetDisplayText(ParamArray args() As Object) As Object
