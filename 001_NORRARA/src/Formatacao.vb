@@ -1550,6 +1550,8 @@ Partial Public NotInheritable Class Formatacao
         ' Names 004 uses (group 8): year-month-day and day/month/two-digit year (time not shown).
         AAMMDD = Japones
         DD_MM_AA_HH_MM = dd_mm_aa
+        ' Name 004's ReportForm3 (group 5) uses in its period captions: the abbreviated date.
+        DataAbreviada = dd_mm_aa
     End Enum
 
     ''' <summary>Names 004 uses (group 6): the date of a field as text, plain or in a given format.</summary>

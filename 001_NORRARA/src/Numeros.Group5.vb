@@ -18,6 +18,10 @@ Partial Public NotInheritable Class Numeros
         Return ValorCampo(Valor)
     End Function
 
+    Public Shared Function ValorCalculo(Valor As Object) As Double
+        Return ValorCampo(Valor)
+    End Function
+
     Public Shared Function ValorDouble(Valor As Object) As Double
         Return ValorCampo(Valor)
     End Function

@@ -6,6 +6,21 @@ Partial Friend NotInheritable Class AppHost
         ' report builders add pages to (AddPage, ConfigureSource: PrintPreviewForm's members);
         ' ClosePreview(Nothing) drops the preview's default instance, as ReleasePrintPreview.
 
+        ' Names ReportForm3 (group 5) opens its lookup screens by (the same screens as the names
+        ' groups 4 and 6 use: RecordEditForm17, vkv, vlm).
+        Public Function GetRecordEditForm17() As RecordEditForm17
+            Return My.Forms.RecordEditForm17
+        End Function
+        Public Function GetRecordEditForm8() As RecordEditForm8
+            Return My.Forms.RecordEditForm8
+        End Function
+        Public Function GetRecordEditForm19() As RecordEditForm19
+            Return My.Forms.RecordEditForm19
+        End Function
+        Public Function GetCategoryLookupForm() As CategoryLookupForm
+            Return My.Forms.CategoryLookupForm
+        End Function
+
         Public Sub ClosePreview(ByVal value As PrintPreviewForm)
             Me.ReleasePrintPreview(value)
         End Sub

@@ -141,6 +141,12 @@ Partial Public Class RecordEditForm3
     Public Function RecordCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.RecordCodeBox: left out of the build (group 7)")
     End Function
+    Public Function ProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.ProductCodeBox: left out of the build (group 7)")
+    End Function
+    Public Function SecondaryCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SecondaryCodeBox: left out of the build (group 7)")
+    End Function
     Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.LoadRecord: left out of the build (group 7)")
     End Function
@@ -892,23 +898,6 @@ Partial Public Class ReportForm
     End Function
     Public Function ReportComboBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("ReportForm.ReportComboBox: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- ReportForm3 (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm3
-    Inherits System.Windows.Forms.Form
-    Public Function GetCategoryComboBox(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("ReportForm3.GetCategoryComboBox: group 5, left out of the build for now")
-    End Function
-    Public Function RefreshLayout(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.RefreshLayout: group 5, left out of the build for now")
-    End Function
-    Public Function ResetFilters(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.ResetFilters: group 5, left out of the build for now")
-    End Function
-    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5, left out of the build for now")
     End Function
 End Class
 

@@ -1,15 +1,10 @@
 Partial Class ReportForm3
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents periodSearchButton As NORRARA.Visual.ButtonPesqRapida
-    Friend WithEvents filterGroup As System.Windows.Forms.GroupBox
     Friend WithEvents fieldCombo As System.Windows.Forms.ComboBox
     Friend WithEvents fieldLabel As System.Windows.Forms.Label
-    Friend WithEvents datePanel As System.Windows.Forms.Panel
     Friend WithEvents operatorCombo As System.Windows.Forms.ComboBox
-    Friend WithEvents fromDatePicker As System.Windows.Forms.DateTimePicker
     Friend WithEvents endDatePicker2 As System.Windows.Forms.DateTimePicker
-    Friend WithEvents monthComboBox As System.Windows.Forms.ComboBox
 
     ''' <summary>
     ''' Public entry point that hands off to DisableQuickSearch, so outside callers reach
@@ -41,7 +36,7 @@ Partial Class ReportForm3
         End If
     End Sub
 
-    Private Sub OnValueComboChanged(sender As Object, e As EventArgs) Handles monthComboBox.SelectedIndexChanged
+    Private Sub OnValueComboChanged(sender As Object, e As EventArgs) Handles ValueCombo.SelectedIndexChanged
         ApplyFilterLayout()
     End Sub
 

@@ -104,7 +104,7 @@ Partial Public NotInheritable Class ReportForm3
         lookupTarget = GetReferenceTextBox()
         ' With a supplier, the lookup is restricted to it and fills only the reference box.
         FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276643831), lookupTarget, StringResources.GetCachedString(1276526326) & Val(GetSupplierTextBox().Text), String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
-        SetEndCodeTextBox(CType(lookupTarget, NORRARA.Visual.TextBox))
+        SetReferenceTextBox(CType(lookupTarget, NORRARA.Visual.TextBox))
     End Sub
 
     Private Sub RunSummaryReport()

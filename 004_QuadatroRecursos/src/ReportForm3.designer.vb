@@ -64,6 +64,9 @@ Partial Public NotInheritable Class ReportForm3
         Me.StartDatePicker2 = New System.Windows.Forms.DateTimePicker
         Me.EndDatePicker2 = New System.Windows.Forms.DateTimePicker
         Me.ValueCombo = New System.Windows.Forms.ComboBox
+        Me.NameListComboBox = New System.Windows.Forms.ComboBox
+        Me.ExtraFilterControl = New System.Windows.Forms.Control
+        Me.DocumentTextBox = New System.Windows.Forms.TextBox
         CType(Me.ResultGrid, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.FilterGroupBox.SuspendLayout()
         Me.DetailGroupBox.SuspendLayout()
@@ -717,4 +720,8 @@ Partial Public NotInheritable Class ReportForm3
     Friend WithEvents ValuePanel As System.Windows.Forms.Panel
     Friend WithEvents StartDatePicker2 As System.Windows.Forms.DateTimePicker
     Friend WithEvents ValueCombo As System.Windows.Forms.ComboBox
+    ' Controls the code uses and no designer builds (type from their use).
+    Friend WithEvents NameListComboBox As System.Windows.Forms.ComboBox
+    Friend WithEvents ExtraFilterControl As System.Windows.Forms.Control
+    Friend WithEvents DocumentTextBox As System.Windows.Forms.TextBox
 End Class

@@ -46,13 +46,10 @@ Partial Public NotInheritable Class ReportForm3
     Public HintToolTip As System.Windows.Forms.ToolTip
     Friend WithEvents codeSearchButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents codeTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents descriptionTextBox As System.Windows.Forms.TextBox
-    Friend WithEvents startCodeTextBox As System.Windows.Forms.TextBox
     Friend WithEvents endCodeTextBox As System.Windows.Forms.TextBox
     Friend WithEvents descriptionSearchButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents branchComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents statusComboBox As System.Windows.Forms.ComboBox
-    Friend WithEvents typeComboBox As System.Windows.Forms.ComboBox
     Friend WithEvents activeCheckBox As NORRARA.Visual.CheckBox
     Friend WithEvents productSearchButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents productCodeTextBox As System.Windows.Forms.TextBox
@@ -77,7 +74,6 @@ Partial Public NotInheritable Class ReportForm3
     Friend WithEvents closeButton As NORRARA.Visual.ButtonFechar
     Friend WithEvents filterGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents referenceTextBox As NORRARA.Visual.TextBox
-    Friend WithEvents observationTextBox As NORRARA.Visual.TextBox
     Friend WithEvents optionsCheckedListBox As System.Windows.Forms.CheckedListBox
     Friend WithEvents clearLinkLabel As NORRARA.Visual.LinkLabel
     Friend WithEvents startDateLabel As System.Windows.Forms.Label

@@ -334,6 +334,8 @@ Namespace Visual
         Cancelar = Nenhum
         mCancelar = Nenhum
         ImprimirCancelar = Nenhum
+        ' Name 004's ReportForm3 (group 5) compares with when the print-mode choice is cancelled.
+        NaoImprimir = Nenhum
         Abortar = Nenhum
         Fechado = Nenhum
         Null = Nenhum
@@ -445,6 +447,12 @@ Namespace Visual
         NaoDisponivel = Processando
         NaoAplicavel = Processando
         SomaScalar = Processando
+        ' Names 004's ReportForm3 (group 5) uses: the style off / on when the report type changes
+        ' (ApplyQueryStatusStyle's Desativada / Ativa), and its load / after-query pair.
+        Desabilitada = Desativada
+        Habilitada = Ativa
+        JaListado = Desatualizada
+        ListandoAgora = Pronta
         ' Names 004's consulta screens use (group 8). Each screen has its own pair: the state it
         ' sets while the criteria are new or changed (here Desatualizada) and the state after the
         ' query ran (Pronta); the screens only compare with the first of their pair.
@@ -630,6 +638,8 @@ Namespace Visual
         dbDouble = Decimais
         Marcacao = Check
         Associado_CodigoOuNome = NumerosLetras
+        ' Name 004's ReportForm3 (group 5) gives its reference box (a code quoted as text).
+        ListaValida = Texto
         Natureza_CodigoOuNome = NumerosLetras
         ' Names 004's record/consulta screens use (group 8).
         TextBox = Texto

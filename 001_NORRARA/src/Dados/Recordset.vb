@@ -274,6 +274,11 @@ Namespace Dados
       Return FieldIndex(FieldName) >= 0
     End Function
 
+    ''' <summary>The rows whose field equals the value (added for 004, group 5: ReportForm3), as ExtrairRecordset.</summary>
+    Public Function SubSet(ByVal CampoTestar As String, ByVal ValorTestar As Object, Optional ByVal CampoRetornar As String = "") As Recordset
+      Return ExtrairRecordset(CampoTestar, ValorTestar, CampoRetornar)
+    End Function
+
     ''' <summary>
     ''' Retorna um array de bytes de uma coluna (campo) de acordo com o respectivo índice.
     ''' </summary>
