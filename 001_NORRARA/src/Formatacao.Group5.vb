@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Names 004's report engine (group 5) uses (added for 004): FormataDatas, FormatoData and FormatData
-''' are FormataData (a field value as a date, empty when there is none); FormatoNumero and bgk are
+''' and Formata are FormataData (a field value as a date, empty when there is none); FormatoNumero and bgk are
 ''' Formata_Numeros; Formata_Moeda with a number of decimals formats with that many.
 ''' </summary>
 Partial Public NotInheritable Class Formatacao
@@ -14,6 +14,10 @@ Partial Public NotInheritable Class Formatacao
     End Function
 
     Public Shared Function FormatData(ByVal Valor As Object, Optional ByVal Tipo As FormatoDatas = FormatoDatas.Padrao) As String
+        Return FormataData(Valor, Tipo)
+    End Function
+
+    Public Shared Function Formata(ByVal Valor As Object, Optional ByVal Tipo As FormatoDatas = FormatoDatas.Padrao) As String
         Return FormataData(Valor, Tipo)
     End Function
 

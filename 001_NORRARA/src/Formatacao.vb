@@ -1552,6 +1552,8 @@ Partial Public NotInheritable Class Formatacao
         DD_MM_AA_HH_MM = dd_mm_aa
         ' Name 004's ReportForm3 (group 5) uses in its period captions: the abbreviated date.
         DataAbreviada = dd_mm_aa
+        ' Name 004's ReportGridForm2 (group 5) uses: day/month/year, as Data.
+        Datas = Brasil
     End Enum
 
     ''' <summary>Names 004 uses (group 6): the date of a field as text, plain or in a given format.</summary>

@@ -9,3 +9,21 @@ Partial Public NotInheritable Class AccessProfile
     End Function
 
 End Class
+
+''' <summary>
+''' The names group 5's ReportGridForm2 reads and writes the user's values by: WriteEntry(section,
+''' name, value, updateCache, lowerCase) stores what ReadSetting(section, name, lowerCase) reads
+''' back (SetSetting); ReadSetting(field) reads the field GetField reads (the same key,
+''' #1276682548, is read with GetField by another piece of the screen).
+''' </summary>
+Partial Public NotInheritable Class AccessProfile
+
+    Public Sub WriteEntry(ByVal section As String, ByVal name As String, ByVal value As String, ByVal updateCache As Boolean, ByVal lowerCase As Boolean)
+        SetSetting(section, name, value, updateCache, lowerCase)
+    End Sub
+
+    Public Function ReadSetting(ByVal fieldName As String) As String
+        Return GetField(fieldName)
+    End Function
+
+End Class

@@ -51,4 +51,20 @@ Partial Public NotInheritable Class LicenseManager
         Return Me.CheckDefaultAccess()
     End Function
 
+    ' ReportGridForm2: Compras_v2 = Compras (the purchases flag group 8 names); IsModuleEnabled() =
+    ' IsModuleEnabled(False, False), the same check with its arguments at their plain value;
+    ' IsLicensed (gates the pending-items report) = CheckDefaultAccess (a guess, as above).
+
+    Public Function Compras_v2() As Boolean
+        Return Me.Compras()
+    End Function
+
+    Public Function IsModuleEnabled() As Boolean
+        Return Me.CheckAccess(False, False)
+    End Function
+
+    Public Function IsLicensed() As Boolean
+        Return Me.CheckDefaultAccess()
+    End Function
+
 End Class

@@ -901,38 +901,6 @@ Partial Public Class ReportForm
     End Function
 End Class
 
-' --- ReportGridForm2 (group 5, left out for now: see notes g5)
-Partial Public Class ReportGridForm2
-    Inherits System.Windows.Forms.Form
-    Public Function RunSearch(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.RunSearch: group 5, left out of the build for now")
-    End Function
-    Public Function GetTextBoxCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetTextBoxCode: group 5, left out of the build for now")
-    End Function
-    Public Function GetShowDetailsCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetShowDetailsCheck: group 5, left out of the build for now")
-    End Function
-    Public Function GetSelectAllCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetSelectAllCheckBox: group 5, left out of the build for now")
-    End Function
-    Public Function GetReferenceDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetReferenceDatePicker: group 5, left out of the build for now")
-    End Function
-    Public Function GetIncludeCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetIncludeCheckBox: group 5, left out of the build for now")
-    End Function
-    Public Function GetExportCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetExportCheck: group 5, left out of the build for now")
-    End Function
-    Public Function GetActiveOnlyCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetActiveOnlyCheck: group 5, left out of the build for now")
-    End Function
-    Public Function GetActiveCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetActiveCheckBox: group 5, left out of the build for now")
-    End Function
-End Class
-
 ' --- PrintSelectionForm2 (no class in the sources; ReportHelper.ShowPrintOptions (group 5) shows it
 ' through My.Forms: Initialize, printerList, ShowPrinterSelection).
 Partial Public Class PrintSelectionForm2

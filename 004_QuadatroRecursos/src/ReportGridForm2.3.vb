@@ -91,7 +91,7 @@ Partial Public NotInheritable Class ReportGridForm2
                 My.Forms.InquiryForm.Initialize(True)
                 ' Val reads only leading digits, so "12abc" gives 12 and a non-numeric code gives
                 ' 0.
-                My.Forms.InquiryForm.Code = CInt(Val(TextBoxCode.Text))
+                My.Forms.InquiryForm.Code.Text = CInt(Val(TextBoxCode.Text))
                 My.Forms.InquiryForm.ShowAll = False
                 My.Forms.InquiryForm.Caption = StringResources.GetCachedString(1276684804)
                 My.Forms.InquiryForm.Filter = String.Empty

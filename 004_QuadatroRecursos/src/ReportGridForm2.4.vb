@@ -333,14 +333,14 @@ Partial Public NotInheritable Class ReportGridForm2
   ''' The row and col arguments are ignored. The action uses the grid's current row and a fixed
   ''' column 11, which only has to be zero or more.
   ''' </summary>
-  Private Sub OnGridDoubleClick(row As Integer, col As Integer)
+  Private Sub OnGridDoubleClick(row As Integer, col As Short, ByRef cancel As Boolean)
     ExecuteGridMenuAction(GridResults.Row, 11, StringResources.GetCachedString(1276646325))
   End Sub
 
   ''' <summary>
   ''' As above, for GridSummary with column 1.
   ''' </summary>
-  Private Sub OnSecondGridDoubleClick(row As Integer, col As Integer)
+  Private Sub OnSecondGridDoubleClick(row As Integer, col As Short, checked As Boolean)
     ExecuteSecondGridMenuAction(GridSummary.Row, 1, StringResources.GetCachedString(1276472441))
   End Sub
 

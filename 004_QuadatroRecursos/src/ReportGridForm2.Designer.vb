@@ -85,6 +85,56 @@ Partial Public NotInheritable Class ReportGridForm2
         Me.LabelStatus = New System.Windows.Forms.Label()
         Me.LinkLabelHelp = New NORRARA.Visual.LinkLabel()
         Me.grpRecebimento = New System.Windows.Forms.GroupBox()
+        Me.Grid1 = New NORRARA.Visual.FlexGrid()
+        Me.GridEntries = New NORRARA.Visual.FlexGrid()
+        Me.GridReport = New NORRARA.Visual.FlexGrid()
+        Me.MainGrid = New NORRARA.Visual.FlexGrid()
+        Me.SecondGrid = New NORRARA.Visual.FlexGrid()
+        Me.GridHistory = New NORRARA.Visual.FlexGrid()
+        Me.grid1_chk_Faturamento = New NORRARA.Visual.CheckBox()
+        Me.grid1_chk_GerarDiferenciado = New NORRARA.Visual.CheckBox()
+        Me.grid1_chk_Obs = New NORRARA.Visual.CheckBox()
+        Me.grid1_chk_Reposicao = New NORRARA.Visual.CheckBox()
+        Me.grid1_chk_SugerirSomenteComSaldoFornecedor = New NORRARA.Visual.CheckBox()
+        Me.grid1_chk_TrazerBonificacao = New NORRARA.Visual.CheckBox()
+        Me.grid1_chk_TrazerMaterialConsumo = New NORRARA.Visual.CheckBox()
+        Me.CheckSimulatePayment = New NORRARA.Visual.CheckBox()
+        Me.CheckSplitEntries = New NORRARA.Visual.CheckBox()
+        Me.CheckCompactColumns = New NORRARA.Visual.CheckBox()
+        Me.CheckBoxTags = New NORRARA.Visual.CheckBox()
+        Me.CheckBoxInclude = New NORRARA.Visual.CheckBox()
+        Me.CheckBoxDateFilter = New NORRARA.Visual.CheckBox()
+        Me.grid1_dtp_Data = New System.Windows.Forms.DateTimePicker()
+        Me.DatePickerMain = New System.Windows.Forms.DateTimePicker()
+        Me.FilterDatePicker = New System.Windows.Forms.DateTimePicker()
+        Me.grid1_num_DiasEstoque = New System.Windows.Forms.NumericUpDown()
+        Me.grid1_txt_Pesquisa = New System.Windows.Forms.TextBox()
+        Me.TextBoxComment = New System.Windows.Forms.TextBox()
+        Me.FirstLookupTextBox = New System.Windows.Forms.TextBox()
+        Me.SecondLookupTextBox = New System.Windows.Forms.TextBox()
+        Me.ComboBoxPeriod = New System.Windows.Forms.ComboBox()
+        Me.LabelAddress = New System.Windows.Forms.Label()
+        Me.LabelBirthDate = New System.Windows.Forms.Label()
+        Me.LabelCard = New System.Windows.Forms.Label()
+        Me.LabelDateCaption = New System.Windows.Forms.Label()
+        Me.LabelDetails = New System.Windows.Forms.Label()
+        Me.LabelDistrict = New System.Windows.Forms.Label()
+        Me.LabelMother = New System.Windows.Forms.Label()
+        Me.LabelPhone = New System.Windows.Forms.Label()
+        Me.LabelRace = New System.Windows.Forms.Label()
+        Me.LabelRegistrationDate = New System.Windows.Forms.Label()
+        Me.LabelRemarks = New System.Windows.Forms.Label()
+        Me.LabelResponsible = New System.Windows.Forms.Label()
+        Me.LabelSex = New System.Windows.Forms.Label()
+        Me.LinkPhone1 = New NORRARA.Visual.LinkLabel()
+        Me.LinkPhone2 = New NORRARA.Visual.LinkLabel()
+        Me.LinkWebsite = New NORRARA.Visual.LinkLabel()
+        Me.PanelMessage = New System.Windows.Forms.Panel()
+        Me.PanelTotals = New System.Windows.Forms.Panel()
+        Me.ModuleBar = New System.Windows.Forms.Panel()
+        Me.ButtonCheck = New System.Windows.Forms.Button()
+        Me.ButtonOptions = New System.Windows.Forms.Button()
+        Me.LabelTotal = New System.Windows.Forms.Label()
         Me.TabControlMain.SuspendLayout()
         Me.TabPageResults.SuspendLayout()
         CType(Me.GridResults, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -1085,4 +1135,54 @@ Partial Public NotInheritable Class ReportGridForm2
     Friend WithEvents btnVisImpresao As NORRARA.Visual.ButtonVisImpressao
     Friend WithEvents btnImprimir As NORRARA.Visual.ButtonImprimir
     Friend WithEvents grpRecebimento As System.Windows.Forms.GroupBox
+    ' Controls the code uses and no designer builds (type from their use; see notes/i11b.md).
+    Friend WithEvents Grid1 As NORRARA.Visual.FlexGrid
+    Friend WithEvents GridEntries As NORRARA.Visual.FlexGrid
+    Friend WithEvents GridReport As NORRARA.Visual.FlexGrid
+    Friend WithEvents MainGrid As NORRARA.Visual.FlexGrid
+    Friend WithEvents SecondGrid As NORRARA.Visual.FlexGrid
+    Friend WithEvents GridHistory As NORRARA.Visual.FlexGrid
+    Friend WithEvents grid1_chk_Faturamento As NORRARA.Visual.CheckBox
+    Friend WithEvents grid1_chk_GerarDiferenciado As NORRARA.Visual.CheckBox
+    Friend WithEvents grid1_chk_Obs As NORRARA.Visual.CheckBox
+    Friend WithEvents grid1_chk_Reposicao As NORRARA.Visual.CheckBox
+    Friend WithEvents grid1_chk_SugerirSomenteComSaldoFornecedor As NORRARA.Visual.CheckBox
+    Friend WithEvents grid1_chk_TrazerBonificacao As NORRARA.Visual.CheckBox
+    Friend WithEvents grid1_chk_TrazerMaterialConsumo As NORRARA.Visual.CheckBox
+    Friend WithEvents CheckSimulatePayment As NORRARA.Visual.CheckBox
+    Friend WithEvents CheckSplitEntries As NORRARA.Visual.CheckBox
+    Friend WithEvents CheckCompactColumns As NORRARA.Visual.CheckBox
+    Friend WithEvents CheckBoxTags As NORRARA.Visual.CheckBox
+    Friend WithEvents CheckBoxInclude As NORRARA.Visual.CheckBox
+    Friend WithEvents CheckBoxDateFilter As NORRARA.Visual.CheckBox
+    Friend WithEvents grid1_dtp_Data As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DatePickerMain As System.Windows.Forms.DateTimePicker
+    Friend WithEvents FilterDatePicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents grid1_num_DiasEstoque As System.Windows.Forms.NumericUpDown
+    Friend WithEvents grid1_txt_Pesquisa As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxComment As System.Windows.Forms.TextBox
+    Friend WithEvents FirstLookupTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents SecondLookupTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ComboBoxPeriod As System.Windows.Forms.ComboBox
+    Friend WithEvents LabelAddress As System.Windows.Forms.Label
+    Friend WithEvents LabelBirthDate As System.Windows.Forms.Label
+    Friend WithEvents LabelCard As System.Windows.Forms.Label
+    Friend WithEvents LabelDateCaption As System.Windows.Forms.Label
+    Friend WithEvents LabelDetails As System.Windows.Forms.Label
+    Friend WithEvents LabelDistrict As System.Windows.Forms.Label
+    Friend WithEvents LabelMother As System.Windows.Forms.Label
+    Friend WithEvents LabelPhone As System.Windows.Forms.Label
+    Friend WithEvents LabelRace As System.Windows.Forms.Label
+    Friend WithEvents LabelRegistrationDate As System.Windows.Forms.Label
+    Friend WithEvents LabelRemarks As System.Windows.Forms.Label
+    Friend WithEvents LabelResponsible As System.Windows.Forms.Label
+    Friend WithEvents LabelSex As System.Windows.Forms.Label
+    Friend WithEvents LinkPhone1 As NORRARA.Visual.LinkLabel
+    Friend WithEvents LinkPhone2 As NORRARA.Visual.LinkLabel
+    Friend WithEvents LinkWebsite As NORRARA.Visual.LinkLabel
+    Friend WithEvents PanelMessage As System.Windows.Forms.Panel
+    Friend WithEvents PanelTotals As System.Windows.Forms.Panel
+    Friend WithEvents ModuleBar As System.Windows.Forms.Panel
+    Friend WithEvents ButtonCheck As System.Windows.Forms.Button
+    Friend WithEvents ButtonOptions As System.Windows.Forms.Button
 End Class

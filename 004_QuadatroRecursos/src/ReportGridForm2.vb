@@ -35,7 +35,6 @@ Partial Public NotInheritable Class ReportGridForm2
     Friend WithEvents ButtonSearch As NORRARA.Visual.ButtonPesquisar
     Friend WithEvents ButtonClose As NORRARA.Visual.ButtonFechar
     Friend WithEvents ButtonPreview As NORRARA.Visual.ButtonVisImpressao
-    Friend WithEvents ButtonPrint As NORRARA.Visual.ButtonImprimir
     Friend WithEvents GroupBoxFilters As System.Windows.Forms.GroupBox
     Friend WithEvents ButtonAlert As NORRARA.Visual.ButtonAlerta
     Friend WithEvents LabelStart As System.Windows.Forms.Label
@@ -86,7 +85,6 @@ Partial Public NotInheritable Class ReportGridForm2
     Friend WithEvents CheckBoxSent As NORRARA.Visual.CheckBox
     Friend WithEvents GroupBoxOptions As GroupBox
     Friend WithEvents SecondTab As TabPage
-    Friend WithEvents GridExtra As NORRARA.Visual.FlexGrid
     Friend WithEvents LayoutPanel As TableLayoutPanel
     Friend WithEvents LabelFirst As Label
     Friend WithEvents FooterLabel As Label

@@ -640,6 +640,11 @@ Namespace Visual
         Associado_CodigoOuNome = NumerosLetras
         ' Name 004's ReportForm3 (group 5) gives its reference box (a code quoted as text).
         ListaValida = Texto
+        ' Names 004's ReportGridForm2 (group 5) uses: a value/quantity column (decimals), whole
+        ' numbers, and a code box for a general search (code or name, as Associado_CodigoOuNome).
+        VlrQtd = Decimais
+        NumericoInteiros = Inteiros
+        Parametro_BuscaGeral = NumerosLetras
         Natureza_CodigoOuNome = NumerosLetras
         ' Names 004's record/consulta screens use (group 8).
         TextBox = Texto

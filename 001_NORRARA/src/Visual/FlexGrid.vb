@@ -384,6 +384,18 @@ Public Class FlexGrid
         Return Row
     End Function
 
+    ''' <summary>
+    ''' Insere logo abaixo da linha dada uma cópia dela (o texto de cada coluna) e devolve o índice
+    ''' da cópia (added for 004, group 5: ReportGridForm2 splits a row in two).
+    ''' </summary>
+    Public Function DuplicateRow(ByVal Row As Integer) As Integer
+        Dim copia As Integer = Me.InsertRow(Row + 1)
+        For c As Integer = 0 To Me.Cols - 1
+            Me.TextMatrix(copia, CShort(c)) = Me.TextMatrix(Row, CShort(c))
+        Next
+        Return copia
+    End Function
+
     Public Sub RemoveRow(ByVal Row As Integer)
         MyBase.Rows.RemoveAt(Row)
     End Sub
