@@ -142,4 +142,52 @@ Public Class Group5GridTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' ReportGridForm2 (a product's movements, details and history in one screen) opens from the
+    ''' dispatch: OpenScreenByCode with its code (#1276646573). Its Load runs Initialize to the end
+    ''' (the twelve result columns, the period list). Then the search is asked for as QueryForm8
+    ''' asks it (the product's code in the code box, RunSearch). The first check of RunSearch, that
+    ''' the product is registered, reads a hidden table with a hidden criterion: the database
+    ''' refuses it, so the product counts as not registered, the screen says so (#1277005273) and
+    ''' the grids stay empty. That is as far as the job gets here.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportGridForm2_AbrePeloDespachoEProcuraOProduto()
+        Dim arquivo As String = AbrirSessao(
+            "CREATE TABLE Produtos (Codigo INTEGER, Descricao VARCHAR(40), Ativo INTEGER)",
+            "INSERT INTO Produtos VALUES (7, 'Parafuso sextavado', 1)")
+        Try
+            Dim tela As ReportGridForm2 = Nothing
+            Dim erros As New List(Of Exception)
+            Dim vistas As List(Of String) = CaixasMenos(
+                Sub()
+                    FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276646573))
+                    tela = System.Windows.Forms.Application.OpenForms.OfType(Of ReportGridForm2)().FirstOrDefault(Function(f) f.Visible)
+                End Sub, erros, GetType(ReportGridForm2))
+            Mostra(vistas, erros)
+            saida.WriteLine("ReportGridForm2 shown: " & (tela IsNot Nothing) & " columns: " & If(tela Is Nothing, 0, tela.GridResults.Cols))
+            Assert.NotNull(tela)
+            Assert.Empty(erros)
+            Assert.Empty(vistas)
+            Assert.Equal(12, CInt(tela.GridResults.Cols))
+            Assert.Equal(3, tela.ComboBoxPeriod.Items.Count)
+            erros.Clear()
+            vistas = CaixasMenos(
+                Sub()
+                    tela.GetTextBoxCode().Text = "7"
+                    tela.RunSearch()
+                End Sub, erros, GetType(ReportGridForm2))
+            Mostra(vistas, erros)
+            saida.WriteLine("rows: " & tela.GridResults.Rows & " enabled: " & tela.Enabled)
+            Assert.Empty(erros)
+            Assert.Equal(2, vistas.Count)
+            Assert.Contains("unrecognized token: ""#""", vistas(0))
+            Assert.Contains("#1277005273", vistas(1))
+            Assert.Equal(0, tela.GridResults.Rows)
+            Assert.True(tela.Enabled)
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
 End Class
