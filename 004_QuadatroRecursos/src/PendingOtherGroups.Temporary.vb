@@ -141,6 +141,12 @@ Partial Public Class RecordEditForm3
     Public Function RecordCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.RecordCodeBox: left out of the build (group 7)")
     End Function
+    Public Function ProductCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.ProductCodeBox: left out of the build (group 7)")
+    End Function
+    Public Function SecondaryCodeBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditForm3.SecondaryCodeBox: left out of the build (group 7)")
+    End Function
     Public Function LoadRecord(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditForm3.LoadRecord: left out of the build (group 7)")
     End Function
@@ -876,62 +882,6 @@ End Class
 Partial Public Class TimeEntryForm
     Public Function ReferenceCodeBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("TimeEntryForm.ReferenceCodeBox: not joined to a control of the form yet")
-    End Function
-End Class
-
-' --- ReportForm3 (group 5, left out for now: see notes g5)
-Partial Public Class ReportForm3
-    Inherits System.Windows.Forms.Form
-    Public Function GetCategoryComboBox(ParamArray args() As Object) As System.Windows.Forms.ComboBox
-        Throw New NotSupportedException("ReportForm3.GetCategoryComboBox: group 5, left out of the build for now")
-    End Function
-    Public Function RefreshLayout(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.RefreshLayout: group 5, left out of the build for now")
-    End Function
-    Public Function ResetFilters(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.ResetFilters: group 5, left out of the build for now")
-    End Function
-    Public Function GetMinValueTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.GetMinValueTextBox: group 5, left out of the build for now")
-    End Function
-    ' called by RecordForm8 (group 8); ReportForm3.designer.vb declares both
-    Public Function CategoryComboBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.CategoryComboBox: group 5, left out of the build for now")
-    End Function
-    Public Function MinValueTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportForm3.MinValueTextBox: group 5, left out of the build for now")
-    End Function
-End Class
-
-' --- ReportGridForm2 (group 5, left out for now: see notes g5)
-Partial Public Class ReportGridForm2
-    Inherits System.Windows.Forms.Form
-    Public Function RunSearch(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.RunSearch: group 5, left out of the build for now")
-    End Function
-    Public Function GetTextBoxCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetTextBoxCode: group 5, left out of the build for now")
-    End Function
-    Public Function GetShowDetailsCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetShowDetailsCheck: group 5, left out of the build for now")
-    End Function
-    Public Function GetSelectAllCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetSelectAllCheckBox: group 5, left out of the build for now")
-    End Function
-    Public Function GetReferenceDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetReferenceDatePicker: group 5, left out of the build for now")
-    End Function
-    Public Function GetIncludeCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetIncludeCheckBox: group 5, left out of the build for now")
-    End Function
-    Public Function GetExportCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetExportCheck: group 5, left out of the build for now")
-    End Function
-    Public Function GetActiveOnlyCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetActiveOnlyCheck: group 5, left out of the build for now")
-    End Function
-    Public Function GetActiveCheckBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportGridForm2.GetActiveCheckBox: group 5, left out of the build for now")
     End Function
 End Class
 
