@@ -10,7 +10,7 @@ Public NotInheritable Class AccessKeyBuilder
     Public Overrides Function GetFieldText(prefixo As String, sequencia As Integer) As String
         ' Day and month are two digits each and the sequence is four digits. For example, day 5,
         ' month 3 and sequence 12 give "0503" and "0012" after the prefix part.
-        Return Left(prefixo, 6) + StringResources.GetCachedString(1276967754) + Formatacao.ImpZeros(CStr(Day(Today)), 2) + Formatacao.ImpZeros(CStr(Month(Today)), 2) + Formatacao.ImpZeros(CStr(sequencia), 4)
+        Return Left(prefixo, 6) + StringResources.GetCachedString(1276967754) + Formatacao.ImpZeros(CStr(Microsoft.VisualBasic.Day(Today)), 2) + Formatacao.ImpZeros(CStr(Month(Today)), 2) + Formatacao.ImpZeros(CStr(sequencia), 4)
     End Function
     Public Overrides Function GetSourceName() As String
         Return StringResources.GetCachedString(1275691953)

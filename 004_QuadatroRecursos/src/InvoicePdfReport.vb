@@ -133,7 +133,7 @@ Public NotInheritable Class InvoicePdfReport
                 block = New DocumentPart
                 block.Document = dadosPDF
                 block.SourceXml = vetFilePDF(Contador)
-                block.Kind = block.Document.Header.jey
+                block.Kind = block.Document.Header.EmissionKind
                 Dim codigoInicio As String = String.Empty
                 Dim codigoFim As String = String.Empty
 
@@ -258,9 +258,9 @@ Public NotInheritable Class InvoicePdfReport
         Me.Creator.SetOrientation(NORRARA.PDF.PDFCreator.PDFOrientation.Portrait)
 
         If Me.parts.Count <= 1 Then
-            Me.Creator.PDFTitle = StringResources.GetCachedString(1276418094) & Me.CurrentDocument.Header.jeb & StringResources.GetCachedString(1276877337) & Me.CurrentDocument.Header.jea
+            Me.Creator.PDFTitle = StringResources.GetCachedString(1276418094) & Me.CurrentDocument.Header.Environment & StringResources.GetCachedString(1276877337) & Me.CurrentDocument.Header.StateCode
         Else
-            Me.Creator.PDFTitle = StringResources.GetCachedString(1276418050) & Me.CurrentDocument.Header.jea & StringResources.GetCachedString(1276418065) & Me.parts.Item(0).Document.Header.jeb & StringResources.GetCachedString(1277059770) & Me.parts.Item(Me.parts.Count - 1).Document.Header.jeb
+            Me.Creator.PDFTitle = StringResources.GetCachedString(1276418050) & Me.CurrentDocument.Header.StateCode & StringResources.GetCachedString(1276418065) & Me.parts.Item(0).Document.Header.Environment & StringResources.GetCachedString(1277059770) & Me.parts.Item(Me.parts.Count - 1).Document.Header.Environment
         End If
 
         Me.Creator.PDFBeginDoc()
@@ -371,9 +371,9 @@ Public NotInheritable Class InvoicePdfReport
         Me.Creator.SetOrientation(NORRARA.PDF.PDFCreator.PDFOrientation.Portrait)
 
         If Me.parts.Count <= 1 Then
-            Me.Creator.PDFTitle = StringResources.GetCachedString(1276418172) & Me.CurrentDocument.Header.jeb & StringResources.GetCachedString(1276877337) & Me.CurrentDocument.Header.jea
+            Me.Creator.PDFTitle = StringResources.GetCachedString(1276418172) & Me.CurrentDocument.Header.Environment & StringResources.GetCachedString(1276877337) & Me.CurrentDocument.Header.StateCode
         Else
-            Me.Creator.PDFTitle = StringResources.GetCachedString(1276418133) & Me.CurrentDocument.Header.jea & StringResources.GetCachedString(1276418065) & Me.parts.Item(0).Document.Header.jeb & StringResources.GetCachedString(1277059770) & Me.parts.Item(Me.parts.Count - 1).Document.Header.jeb
+            Me.Creator.PDFTitle = StringResources.GetCachedString(1276418133) & Me.CurrentDocument.Header.StateCode & StringResources.GetCachedString(1276418065) & Me.parts.Item(0).Document.Header.Environment & StringResources.GetCachedString(1277059770) & Me.parts.Item(Me.parts.Count - 1).Document.Header.Environment
         End If
 
         Me.Creator.PDFBeginDoc()
@@ -419,22 +419,22 @@ Public NotInheritable Class InvoicePdfReport
 
                 ' The item text is changed in place on the document entry. Both runs walk the same
                 ' entries, and the prefix check below stops the separator from being added twice.
-                Me.CurrentDocument.Entries(rowCont).Product.jju = Replace(Me.CurrentDocument.Entries(rowCont).Product.jju, StringResources.GetCachedString(1277152209), StringResources.GetCachedString(1276644135))
+                Me.CurrentDocument.Entries(rowCont).Product.FullDescription = Replace(Me.CurrentDocument.Entries(rowCont).Product.FullDescription, StringResources.GetCachedString(1277152209), StringResources.GetCachedString(1276644135))
 
-                If Trim(Me.CurrentDocument.Entries(rowCont).Product.jju) <> String.Empty Then
+                If Trim(Me.CurrentDocument.Entries(rowCont).Product.FullDescription) <> String.Empty Then
                     ' This comparison takes two characters, so it only matches a two-character
                     ' prefix. The notes trimming in DrawStandardPage strips the same length.
-                    If Left(Me.CurrentDocument.Entries(rowCont).Product.jju, 2) <> StringResources.GetCachedString(1276644135) Then
-                        Me.CurrentDocument.Entries(rowCont).Product.jju = StringResources.GetCachedString(1276644135) & Me.CurrentDocument.Entries(rowCont).Product.jju
+                    If Left(Me.CurrentDocument.Entries(rowCont).Product.FullDescription, 2) <> StringResources.GetCachedString(1276644135) Then
+                        Me.CurrentDocument.Entries(rowCont).Product.FullDescription = StringResources.GetCachedString(1276644135) & Me.CurrentDocument.Entries(rowCont).Product.FullDescription
                     End If
                 End If
 
-                If Trim(Me.CurrentDocument.Entries(rowCont).Product.jkd) <> String.Empty Then
-                    Me.CurrentDocument.Entries(rowCont).Product.jju = If(Right(Me.CurrentDocument.Entries(rowCont).Product.jju, 2) <> StringResources.GetCachedString(1276644135), StringResources.GetCachedString(1276644135), String.Empty) & StringResources.GetCachedString(1276418482) & Me.CurrentDocument.Entries(rowCont).Product.jkd
+                If Trim(Me.CurrentDocument.Entries(rowCont).Product.Manufacture) <> String.Empty Then
+                    Me.CurrentDocument.Entries(rowCont).Product.FullDescription = If(Right(Me.CurrentDocument.Entries(rowCont).Product.FullDescription, 2) <> StringResources.GetCachedString(1276644135), StringResources.GetCachedString(1276644135), String.Empty) & StringResources.GetCachedString(1276418482) & Me.CurrentDocument.Entries(rowCont).Product.Manufacture
                 End If
 
-                If Trim(Me.CurrentDocument.Entries(rowCont).Product.jke) <> String.Empty Then
-                    Me.CurrentDocument.Entries(rowCont).Product.jju = If(Right(Me.CurrentDocument.Entries(rowCont).Product.jju, 2) <> StringResources.GetCachedString(1276644135), StringResources.GetCachedString(1276644135), String.Empty) & StringResources.GetCachedString(1276418437) & Me.CurrentDocument.Entries(rowCont).Product.jke
+                If Trim(Me.CurrentDocument.Entries(rowCont).Product.Order) <> String.Empty Then
+                    Me.CurrentDocument.Entries(rowCont).Product.FullDescription = If(Right(Me.CurrentDocument.Entries(rowCont).Product.FullDescription, 2) <> StringResources.GetCachedString(1276644135), StringResources.GetCachedString(1276644135), String.Empty) & StringResources.GetCachedString(1276418437) & Me.CurrentDocument.Entries(rowCont).Product.Order
                 End If
 
                 ' Height of one line for the 7-point item font: the text height minus 4 mm.
@@ -442,15 +442,15 @@ Public NotInheritable Class InvoicePdfReport
 
                 ' Height the description needs once wrapped to the column width. Long descriptions
                 ' make the row taller.
-                Height_DscProduto = Me.Creator.CalculaAlturaTextoPDF(Me.CurrentDocument.Entries(rowCont).Product.jjh & Me.CurrentDocument.Entries(rowCont).Product.jju,
+                Height_DscProduto = Me.Creator.CalculaAlturaTextoPDF(Me.CurrentDocument.Entries(rowCont).Product.Ncm & Me.CurrentDocument.Entries(rowCont).Product.FullDescription,
                                                                      Math.Round(Me.Creator.CalcOnScaleMM(lar_dscProd), 4),
                                                                      7,
                                                                      True,
                                                                      3)
 
-                ' A second unit line is printed when jjl is set and differs from jji, with its
+                ' A second unit line is printed when Barcode is set and differs from Name, with its
                 ' quantity and price on the line below. The row is then at least two lines tall.
-                Dim bDoisItens As Boolean = Not String.IsNullOrWhiteSpace(Me.CurrentDocument.Entries(rowCont).Product.jjl) AndAlso Me.CurrentDocument.Entries(rowCont).Product.jjl <> Me.CurrentDocument.Entries(rowCont).Product.jji
+                Dim bDoisItens As Boolean = Not String.IsNullOrWhiteSpace(Me.CurrentDocument.Entries(rowCont).Product.Barcode) AndAlso Me.CurrentDocument.Entries(rowCont).Product.Barcode <> Me.CurrentDocument.Entries(rowCont).Product.Name
                 If bDoisItens Then
                     Height_DscProduto = Math.Max(Height_DscProduto, row_Number * 2)
                 End If
@@ -484,35 +484,35 @@ Public NotInheritable Class InvoicePdfReport
 
                 ' Every cell in the row shares PointerPos and row_Number. The X values follow the
                 ' grid lines and captions drawn in DrawStandardPage.
-                Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Product.jjf,
+                Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Product.Number,
                                    Width_Generico + 1 + 1.5,
                                    PointerPos,
                                    30,
                                    row_Number)
 
-                Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Product.jjh &
-                                   Me.CurrentDocument.Entries(rowCont).Product.jju,
+                Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Product.Ncm &
+                                   Me.CurrentDocument.Entries(rowCont).Product.FullDescription,
                                    Width_Generico + 1 + 21.5,
                                    PointerPos,
                                    lar_dscProd,
                                    row_Number)
 
                 If Me.ShowDetails() AndAlso
-                   Not String.IsNullOrWhiteSpace(Me.CurrentDocument.Entries(rowCont).Product.jjg) Then
-                    Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Product.jjg,
+                   Not String.IsNullOrWhiteSpace(Me.CurrentDocument.Entries(rowCont).Product.Code) Then
+                    Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Product.Code,
                                        Width_Generico + 1 + 21.5 + lar_dscProd,
                                        PointerPos,
                                        lar_useExec,
                                        row_Number)
                 End If
 
-                Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Product.jjv,
+                Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Product.Source,
                                    Width_Generico + 1 + 75,
                                    PointerPos,
                                    18,
                                    row_Number)
 
-                Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Values.jfd & Me.CurrentDocument.Entries(rowCont).Values.jfa,
+                Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Values.CstOrigin & Me.CurrentDocument.Entries(rowCont).Values.Code,
                                    Width_Generico + 1 + 87.5,
                                    PointerPos,
                                    9,
@@ -524,14 +524,14 @@ Public NotInheritable Class InvoicePdfReport
                                    10,
                                    row_Number)
 
-                Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Product.jji,
+                Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Product.Name,
                                    Width_Generico + 1 + 100.5,
                                    PointerPos,
                                    10,
                                    row_Number)
 
                 If bDoisItens Then
-                    Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Product.jjl,
+                    Me.Creator.PDFCell(Me.CurrentDocument.Entries(rowCont).Product.Barcode,
                                        Width_Generico + 1 + 100.5,
                                        PointerPos + row_Number,
                                        10,
@@ -542,14 +542,14 @@ Public NotInheritable Class InvoicePdfReport
                 ' of them so the next text cell is unaffected.
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Right)
                 ' Decimal places for this column come from settings.Port.
-                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Product.jjj, CShort(Me.settings.Port)),
+                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Product.Quantity, CShort(Me.settings.Port)),
                                    Width_Generico - 1 + 106.5,
                                    PointerPos,
                                    18,
                                    row_Number)
 
                 If bDoisItens Then
-                    Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Product.jjm, CShort(Me.settings.Port)),
+                    Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Product.Weight, CShort(Me.settings.Port)),
                                        Width_Generico - 1 + 106.5,
                                        PointerPos + row_Number,
                                        18,
@@ -561,14 +561,14 @@ Public NotInheritable Class InvoicePdfReport
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Right)
                 ' Decimal places for this value come from NfceUtilities.GetDecimalWidth with
                 ' settings.TimeoutSeconds.
-                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Product.jjk, NfceUtilities.GetDecimalWidth(Me.CurrentDocument.Entries(rowCont).Product.jjk, Me.settings.TimeoutSeconds)),
+                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Product.UnitValue, NfceUtilities.GetDecimalWidth(Me.CurrentDocument.Entries(rowCont).Product.UnitValue, Me.settings.TimeoutSeconds)),
                                    Width_Generico - 1 + 120.5,
                                    PointerPos,
                                    18,
                                    row_Number)
 
                 If bDoisItens Then
-                    Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Product.jjn, NfceUtilities.GetDecimalWidth(Me.CurrentDocument.Entries(rowCont).Product.jjn, Me.settings.TimeoutSeconds)),
+                    Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Product.Volume, NfceUtilities.GetDecimalWidth(Me.CurrentDocument.Entries(rowCont).Product.Volume, Me.settings.TimeoutSeconds)),
                                        Width_Generico - 1 + 120.5,
                                        PointerPos + row_Number,
                                        18,
@@ -578,7 +578,7 @@ Public NotInheritable Class InvoicePdfReport
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Left)
 
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Right)
-                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Product.jjs, 2),
+                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Product.Discount, 2),
                                    Width_Generico - 1 + 134.5,
                                    PointerPos,
                                    18,
@@ -586,7 +586,7 @@ Public NotInheritable Class InvoicePdfReport
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Left)
 
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Right)
-                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Values.jfg, 2),
+                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Values.IcmsBase, 2),
                                    Width_Generico - 1 + 148.5,
                                    PointerPos,
                                    18,
@@ -594,7 +594,7 @@ Public NotInheritable Class InvoicePdfReport
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Left)
 
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Right)
-                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Values.jfh, 2),
+                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Values.IcmsAmount, 2),
                                    Width_Generico - 1 + 162.5,
                                    PointerPos,
                                    17,
@@ -602,7 +602,7 @@ Public NotInheritable Class InvoicePdfReport
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Left)
 
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Right)
-                Me.Creator.PDFCell(Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Values.jfv, 2)),
+                Me.Creator.PDFCell(Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Values.FuelTax, 2)),
                                    Width_Generico - 1 + 175.5,
                                    PointerPos,
                                    17,
@@ -610,7 +610,7 @@ Public NotInheritable Class InvoicePdfReport
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Left)
 
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Right)
-                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Values.jfi, 2),
+                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Values.IpiRate, 2),
                                    Width_Generico - 1 + 189.5,
                                    PointerPos,
                                    11,
@@ -618,7 +618,7 @@ Public NotInheritable Class InvoicePdfReport
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Left)
 
                 Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Right)
-                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Values.jfw, 2),
+                Me.Creator.PDFCell(Formatacao.Formata_Numeros(Me.CurrentDocument.Entries(rowCont).Values.ExemptRate, 2),
                                    Width_Generico - 1 + 197.5,
                                    PointerPos,
                                    11,
@@ -722,11 +722,11 @@ Public NotInheritable Class InvoicePdfReport
         xmlDataBinaryForDS = NORRARA.Conversoes.ConverteDeBase64(xmls_pdf)
 
         If base64_imagem.Length <= 0 AndAlso xmls_pdf.Length <= 0 Then
-            Throw New Exception(StringResources.GetCachedString(1276418554) & Me.CurrentPart.Document.Header.jeb & StringResources.GetCachedString(1276877337) & Me.CurrentPart.Document.Header.jea & StringResources.GetCachedString(1276418501))
+            Throw New Exception(StringResources.GetCachedString(1276418554) & Me.CurrentPart.Document.Header.Environment & StringResources.GetCachedString(1276877337) & Me.CurrentPart.Document.Header.StateCode & StringResources.GetCachedString(1276418501))
         End If
 
         If base64_imagem.Length <= 0 AndAlso xmls_pdf.Length > 0 AndAlso xmlDataBinaryForDS.Length <= 0 Then
-            Throw New Exception(StringResources.GetCachedString(1276418554) & Me.CurrentPart.Document.Header.jeb & StringResources.GetCachedString(1276877337) & Me.CurrentPart.Document.Header.jea & StringResources.GetCachedString(1276418350))
+            Throw New Exception(StringResources.GetCachedString(1276418554) & Me.CurrentPart.Document.Header.Environment & StringResources.GetCachedString(1276877337) & Me.CurrentPart.Document.Header.StateCode & StringResources.GetCachedString(1276418350))
         End If
 
         Dim vet_xmlDataBinaryForDS As Byte()
@@ -754,7 +754,7 @@ Public NotInheritable Class InvoicePdfReport
 
                 'adiciona o arquivo no vetor de PDFs
                 Me.mergeFiles.Add(New NORRARA.PDF.PDFSplit.PdfBookmarkInfo With {.File = xmlFileTemporario,
-                                                                               .Id = CStr(Me.CurrentDocument.Header.jeb)})
+                                                                               .Id = CStr(Me.CurrentDocument.Header.Environment)})
             End If
         Else
 
@@ -773,7 +773,7 @@ Public NotInheritable Class InvoicePdfReport
                     Me.Creator.PDFImage(fileJpegTemp, 1, 1, lar_img)
                     ' Here only the cancellation flag triggers the overlay. Once called,
                     ' DrawWatermark also draws the test or other-issuer notice when those apply.
-                    If Me.CurrentPart.Document.Header.jev.jny = FiscalTextWriter.ProtocolFlag.Cancelamento Then
+                    If Me.CurrentPart.Document.Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Cancelamento Then
                         Me.DrawWatermark()
                     End If
                 End If
@@ -783,11 +783,11 @@ Public NotInheritable Class InvoicePdfReport
             End If
 
             ' A single part is bookmarked by its page number within the part. Several parts are
-            ' bookmarked by each document's jeb.
+            ' bookmarked by each document's Environment.
             If Me.parts.Count <= 1 Then
                 Me.Creator.SetBookmark(StringResources.GetCachedString(1277073241) & CStr(Me.Creator.PDFPageNumber - Me.CurrentPart.FirstPage), 1)
             Else
-                Me.Creator.SetBookmark(CStr(Me.CurrentDocument.Header.jeb), 1)
+                Me.Creator.SetBookmark(CStr(Me.CurrentDocument.Header.Environment), 1)
             End If
 
         End If
@@ -855,24 +855,24 @@ Public NotInheritable Class InvoicePdfReport
             PointerPos_Y += 3
             PointerPos_X = 4 - 1
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 5, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
-            Me.Creator.PDFTextOut(StringResources.GetCachedString(1276418381) & UCase(Me.CurrentDocument.Sender.jnh) & StringResources.GetCachedString(1276421793), PointerPos_X + 1, PointerPos_Y)
+            Me.Creator.PDFTextOut(StringResources.GetCachedString(1276418381) & UCase(Me.CurrentDocument.Sender.Email) & StringResources.GetCachedString(1276421793), PointerPos_X + 1, PointerPos_Y)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 8, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
-            Me.Creator.PDFTextOut(Me.CurrentDocument.Receiver.jnh, PointerPos_X + 1, PointerPos_Y + 4)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.Receiver.Email, PointerPos_X + 1, PointerPos_Y + 4)
 
-            Retorno = StringResources.GetCachedString(1276421864) & Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdp, 2))
+            Retorno = StringResources.GetCachedString(1276421864) & Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.PaidTotal, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X + 1 + 168 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y + 4)
 
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 5, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1277135306), PointerPos_X + 182, PointerPos_Y + 1)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 8, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
-            Me.Creator.PDFTextOut(StringResources.GetCachedString(1277070032) & Format(Me.CurrentDocument.Header.jeb, StringResources.GetCachedString(1276421887)), PointerPos_X + 170 + 1, PointerPos_Y + 5)
+            Me.Creator.PDFTextOut(StringResources.GetCachedString(1277070032) & Format(Me.CurrentDocument.Header.Environment, StringResources.GetCachedString(1276421887)), PointerPos_X + 170 + 1, PointerPos_Y + 5)
 
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 5, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
             PointerPos_Y += 7
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421837), PointerPos_X + 1, PointerPos_Y)
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421675), PointerPos_X + 60 + 1, PointerPos_Y)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 8, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
-            Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421653) & Me.CurrentDocument.Header.jea, PointerPos_X + 170 + 1, PointerPos_Y + 2)
+            Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421653) & Me.CurrentDocument.Header.StateCode, PointerPos_X + 170 + 1, PointerPos_Y + 2)
 
             ' Moves back up to the top of the strip so its boxes enclose the text just written.
             PointerPos_Y -= 9
@@ -898,7 +898,7 @@ Public NotInheritable Class InvoicePdfReport
         ' The logo is drawn only when the issuer's digits match those of settings.Endpoint. The
         ' file path comes from settings.Username, and the file must exist and have the expected
         ' extension.
-        If Formatacao.So_Numeros(Me.CurrentDocument.Sender.jnf, False) = Formatacao.So_Numeros(Me.settings.Endpoint, False) Then
+        If Formatacao.So_Numeros(Me.CurrentDocument.Sender.Name, False) = Formatacao.So_Numeros(Me.settings.Endpoint, False) Then
             Dim logoFile As String = Me.settings.Username
             If Trim(logoFile) <> String.Empty Then
                 Width_Generico = 25
@@ -917,7 +917,7 @@ Public NotInheritable Class InvoicePdfReport
         PointerPos_Y += Me.Creator.PDFTextHeight - 4
         Width_Generico = 64
         Height_Generico = 12
-        Retorno = UCase(Trim(Me.CurrentDocument.Sender.jnh))
+        Retorno = UCase(Trim(Me.CurrentDocument.Sender.Email))
         Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Center)
         Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 12, NORRARA.PDF.PDFCreator.PDFFontStl.BoldItalic)
         Me.Creator.PDFCell(Retorno, PointerPos_X, PointerPos_Y, Width_Generico, Height_Generico, String.Empty, 4)
@@ -928,12 +928,12 @@ Public NotInheritable Class InvoicePdfReport
         Width_Generico = 83
         Height_Generico = 12
         Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Center)
-        Retorno = NORRARA.Enderecos.MontaEndereco(Me.CurrentDocument.Sender.jni.jcv, Me.CurrentDocument.Sender.jni.jcw, Me.CurrentDocument.Sender.jni.jcx, StringResources.GetCachedString(1276647805)) &
-                  If(Trim(Me.CurrentDocument.Sender.jni.jcy) = String.Empty, String.Empty, StringResources.GetCachedString(1276641789) & Me.CurrentDocument.Sender.jni.jcy) &
-                  StringResources.GetCachedString(1276647805) & Me.CurrentDocument.Sender.jni.jcz & StringResources.GetCachedString(1276651139) &
-                  Me.CurrentDocument.Sender.jni.jdb & StringResources.GetCachedString(1276330421) & Formatacao.Formata_CEP(Me.CurrentDocument.Sender.jni.jdc) &
-                  If(Trim(Me.CurrentDocument.Sender.jni.jdf) = String.Empty, String.Empty, StringResources.GetCachedString(1276421734) & Me.CurrentDocument.Sender.jni.jdf) &
-                  If(Trim(Me.CurrentDocument.Sender.jns) = String.Empty, String.Empty, StringResources.GetCachedString(1276421749) & LCase(Trim(Me.CurrentDocument.Sender.jns)))
+        Retorno = NORRARA.Enderecos.MontaEndereco(Me.CurrentDocument.Sender.Address.Street, Me.CurrentDocument.Sender.Address.StateRegistration, Me.CurrentDocument.Sender.Address.Complement, StringResources.GetCachedString(1276647805)) &
+                  If(Trim(Me.CurrentDocument.Sender.Address.Neighborhood) = String.Empty, String.Empty, StringResources.GetCachedString(1276641789) & Me.CurrentDocument.Sender.Address.Neighborhood) &
+                  StringResources.GetCachedString(1276647805) & Me.CurrentDocument.Sender.Address.ZipCode & StringResources.GetCachedString(1276651139) &
+                  Me.CurrentDocument.Sender.Address.City & StringResources.GetCachedString(1276330421) & Formatacao.Formata_CEP(Me.CurrentDocument.Sender.Address.State) &
+                  If(Trim(Me.CurrentDocument.Sender.Address.Phone) = String.Empty, String.Empty, StringResources.GetCachedString(1276421734) & Me.CurrentDocument.Sender.Address.Phone) &
+                  If(Trim(Me.CurrentDocument.Sender.Country) = String.Empty, String.Empty, StringResources.GetCachedString(1276421749) & LCase(Trim(Me.CurrentDocument.Sender.Country)))
         Me.Creator.PDFCell(Retorno, PointerPos_X, PointerPos_Y, Width_Generico, Height_Generico, String.Empty, 3)
         Me.Creator.SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Left)
         PointerPos_X = 90
@@ -951,9 +951,9 @@ Public NotInheritable Class InvoicePdfReport
         Me.Creator.PDFTextOut(StringResources.GetCachedString(1276422045), PointerPos_X + 4, PointerPos_Y)
         PointerPos_Y += Me.Creator.PDFTextHeight - 2
         Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 10, NORRARA.PDF.PDFCreator.PDFFontStl.BoldItalic)
-        Me.Creator.PDFTextOut(StringResources.GetCachedString(1277070032) & Format(Me.CurrentDocument.Header.jeb, StringResources.GetCachedString(1276421887)), PointerPos_X + 5, PointerPos_Y)
+        Me.Creator.PDFTextOut(StringResources.GetCachedString(1277070032) & Format(Me.CurrentDocument.Header.Environment, StringResources.GetCachedString(1276421887)), PointerPos_X + 5, PointerPos_Y)
         PointerPos_Y += Me.Creator.PDFTextHeight - 6
-        Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421653) & Me.CurrentDocument.Header.jea, PointerPos_X + 8, PointerPos_Y)
+        Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421653) & Me.CurrentDocument.Header.StateCode, PointerPos_X + 8, PointerPos_Y)
         PointerPos_Y += Me.Creator.PDFTextHeight - 6
         ' Prints "page x of y" with both numbers zero-padded to two digits. y is the PageCount
         ' stored during the counting run.
@@ -969,24 +969,24 @@ Public NotInheritable Class InvoicePdfReport
         Me.Creator.PDFTextOut(Me.FormatAccessKey(), PointerPos_X + 2, PointerPos_Y)
         Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 8, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
 
-        If Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.Dpec Then
+        If Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.Dpec Then
             PointerPos_Y += Me.Creator.PDFTextHeight - 4
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421929), PointerPos_X + 1, PointerPos_Y)
             PointerPos_Y += Me.Creator.PDFTextHeight - 5
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421987), PointerPos_X + 1, PointerPos_Y)
             PointerPos_Y += Me.Creator.PDFTextHeight - 5
-        ElseIf Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.ContingenciaFs Or Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.ContingenciaFsda Then
-            ' Contingency data is built from: a 2-digit jdu, a 2-digit jek, the issuer's digits
-            ' zero-padded to 14, jdp as 16 digits with 2 implied decimals, two flags (1 when jmp
-            ' or jmr is above zero, otherwise 2), and the 2-digit day of jec. That makes
+        ElseIf Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.ContingenciaFs Or Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.ContingenciaFsda Then
+            ' Contingency data is built from: a 2-digit Series, a 2-digit Situation, the issuer's digits
+            ' zero-padded to 14, PaidTotal as 16 digits with 2 implied decimals, two flags (1 when IcmsValue
+            ' or IcmsStValue is above zero, otherwise 2), and the 2-digit day of IssueDate. That makes
             ' 2+2+14+16+1+1+2 = 38 characters.
-            auxLinha = Formatacao.ImpZeros(CStr(Me.CurrentDocument.Header.jdu), 2, False, True, False) &
-                       Formatacao.ImpZeros(CStr(Me.CurrentDocument.Header.jek), 2, False, True, False) &
-                       Formatacao.ImpZeros(Formatacao.So_Numeros(Me.CurrentDocument.Sender.jnf, False), 14, False, True, False) &
-                       Me.FormatBarcodeNumber(Me.CurrentDocument.Totals.jdp, 14, 2, True) &
-                       CStr(If(Me.CurrentDocument.Totals.jdh.jmp > 0, 1, 2)) &
-                       CStr(If(Me.CurrentDocument.Totals.jdh.jmr > 0, 1, 2)) &
-                       Formatacao.ImpZeros(CStr(Me.CurrentDocument.Header.jec.Day), 2, False, True, False)
+            auxLinha = Formatacao.ImpZeros(CStr(Me.CurrentDocument.Header.Series), 2, False, True, False) &
+                       Formatacao.ImpZeros(CStr(Me.CurrentDocument.Header.Situation), 2, False, True, False) &
+                       Formatacao.ImpZeros(Formatacao.So_Numeros(Me.CurrentDocument.Sender.Name, False), 14, False, True, False) &
+                       Me.FormatBarcodeNumber(Me.CurrentDocument.Totals.PaidTotal, 14, 2, True) &
+                       CStr(If(Me.CurrentDocument.Totals.Summary.IcmsValue > 0, 1, 2)) &
+                       CStr(If(Me.CurrentDocument.Totals.Summary.IcmsStValue > 0, 1, 2)) &
+                       Formatacao.ImpZeros(CStr(Me.CurrentDocument.Header.IssueDate.Day), 2, False, True, False)
             ' The barcode image is built from those 38 characters. The check digit is appended
             ' afterwards, so only the printed text further down carries it.
             bufBarcode = NORRARA.Barcode.EAN128C(auxLinha, 238, 9, False)
@@ -1019,9 +1019,9 @@ Public NotInheritable Class InvoicePdfReport
         Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 6, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
         Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421358), PointerPos_X + 1, PointerPos_Y)
 
-        If Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.Dpec Then
+        If Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.Dpec Then
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421317), PointerPos_X + 124 + 1, PointerPos_Y + 0.5)
-        ElseIf Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.ContingenciaFs Or Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.ContingenciaFsda Then
+        ElseIf Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.ContingenciaFs Or Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.ContingenciaFsda Then
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421159), PointerPos_X + 124 + 1, PointerPos_Y)
         Else
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421179), PointerPos_X + 124 + 1, PointerPos_Y)
@@ -1030,19 +1030,19 @@ Public NotInheritable Class InvoicePdfReport
         Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
 
         PointerPos_Y += Me.Creator.PDFTextHeight - 5
-        Me.Creator.PDFTextOut(Me.CurrentDocument.Header.jdw, PointerPos_X + 1, PointerPos_Y - 0.2)
+        Me.Creator.PDFTextOut(Me.CurrentDocument.Header.AccessKey, PointerPos_X + 1, PointerPos_Y - 0.2)
         Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.BoldItalic)
 
-        If Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.ContingenciaFs Or Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.ContingenciaFsda Then
+        If Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.ContingenciaFs Or Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.ContingenciaFsda Then
             Me.Creator.PDFTextOut(auxLinha, PointerPos_X + 138 + 1, PointerPos_Y - 0.2)
-        ElseIf Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.Dpec Then
-            Me.Creator.PDFTextOut(Me.CurrentDocument.Cancellation.jky & StringResources.GetCachedString(1276641789) & Formatacao.Formata_Data(Me.CurrentDocument.Cancellation.Data) & StringResources.GetCachedString(1276644595) & Formatacao.Formata_Hora(Me.CurrentDocument.Cancellation.Hora), PointerPos_X + 138 + 1, PointerPos_Y - 0.2)
+        ElseIf Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.Dpec Then
+            Me.Creator.PDFTextOut(Me.CurrentDocument.Cancellation.Justification & StringResources.GetCachedString(1276641789) & Formatacao.Formata_Data(Me.CurrentDocument.Cancellation.Data) & StringResources.GetCachedString(1276644595) & Formatacao.Formata_Hora(Me.CurrentDocument.Cancellation.Hora), PointerPos_X + 138 + 1, PointerPos_Y - 0.2)
         Else
             ' The result is resized to exactly two elements, so index 1 exists even when the text
             ' has no separator (it is then Nothing). Anything after the second piece is dropped.
-            vet_Protocolo = Split(Me.CurrentDocument.Header.jev.jnu, StringResources.GetCachedString(1276871444), -1, CompareMethod.Text)
+            vet_Protocolo = Split(Me.CurrentDocument.Header.Identity.Signature, StringResources.GetCachedString(1276871444), -1, CompareMethod.Text)
             ReDim Preserve vet_Protocolo(1)
-            Me.Creator.PDFTextOut(Me.CurrentDocument.Header.jev.Protocolo & StringResources.GetCachedString(1276641789) & Formatacao.Formata_Data(vet_Protocolo(0)) & StringResources.GetCachedString(1276644595) & Formatacao.Formata_Hora(vet_Protocolo(1)), PointerPos_X + 138 + 1, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.Header.Identity.Protocolo & StringResources.GetCachedString(1276641789) & Formatacao.Formata_Data(vet_Protocolo(0)) & StringResources.GetCachedString(1276644595) & Formatacao.Formata_Hora(vet_Protocolo(1)), PointerPos_X + 138 + 1, PointerPos_Y - 0.2)
         End If
 
         Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
@@ -1057,8 +1057,8 @@ Public NotInheritable Class InvoicePdfReport
         Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421149), PointerPos_X + 1, PointerPos_Y)
         Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421242), PointerPos_X + 60 + 1, PointerPos_Y)
 
-        ' jng selects the CPF caption and format for the issuer instead of the CNPJ ones.
-        If Me.CurrentDocument.Sender.jng Then
+        ' IsCompany selects the CPF caption and format for the issuer instead of the CNPJ ones.
+        If Me.CurrentDocument.Sender.IsCompany Then
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276837341), PointerPos_X + 124 + 1, PointerPos_Y)
         Else
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276896832), PointerPos_X + 124 + 1, PointerPos_Y)
@@ -1067,13 +1067,13 @@ Public NotInheritable Class InvoicePdfReport
         Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
 
         PointerPos_Y += Me.Creator.PDFTextHeight - 5
-        Me.Creator.PDFTextOut(Me.CurrentDocument.Sender.jnj, PointerPos_X + 1, PointerPos_Y - 0.2)
-        Me.Creator.PDFTextOut(Me.CurrentDocument.Sender.jnn, PointerPos_X + 60 + 1, PointerPos_Y - 0.2)
+        Me.Creator.PDFTextOut(Me.CurrentDocument.Sender.Complement, PointerPos_X + 1, PointerPos_Y - 0.2)
+        Me.Creator.PDFTextOut(Me.CurrentDocument.Sender.Document, PointerPos_X + 60 + 1, PointerPos_Y - 0.2)
 
-        If Me.CurrentDocument.Sender.jng Then
-            Me.Creator.PDFTextOut(Formatacao.Formata_CPF(Formatacao.So_Numeros(Me.CurrentDocument.Sender.jnf, False)), PointerPos_X + 124 + 1, PointerPos_Y - 0.2)
+        If Me.CurrentDocument.Sender.IsCompany Then
+            Me.Creator.PDFTextOut(Formatacao.Formata_CPF(Formatacao.So_Numeros(Me.CurrentDocument.Sender.Name, False)), PointerPos_X + 124 + 1, PointerPos_Y - 0.2)
         Else
-            Me.Creator.PDFTextOut(Formatacao.Formata_CNPJ(Formatacao.So_Numeros(Me.CurrentDocument.Sender.jnf, False)), PointerPos_X + 124 + 1, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Formatacao.Formata_CNPJ(Formatacao.So_Numeros(Me.CurrentDocument.Sender.Name, False)), PointerPos_X + 124 + 1, PointerPos_Y - 0.2)
         End If
 
         PointerPos_Y -= 8
@@ -1083,9 +1083,9 @@ Public NotInheritable Class InvoicePdfReport
         Me.Creator.PDFDrawRectangle(PointerPos_X + 60, PointerPos_Y, 64, 8)
         Me.Creator.PDFDrawRectangle(PointerPos_X + 124, PointerPos_Y, 80, 8)
 
-        ' The access-key barcode is built from jev.jnv and saved beside the contingency image
+        ' The access-key barcode is built from Identity.Issuer and saved beside the contingency image
         ' under its own suffix.
-        bufBarcode = NORRARA.Barcode.EAN128C(Me.CurrentDocument.Header.jev.jnv, 277, 10, False)
+        bufBarcode = NORRARA.Barcode.EAN128C(Me.CurrentDocument.Header.Identity.Issuer, 277, 10, False)
         If bufBarcode IsNot Nothing Then
             arquivoChave = NORRARA.Arquivos.RetornaPastaTemp(StringResources.GetCachedString(1276642015)) & NORRARA.Arquivos.RetornaNomeArquivo(Me.Creator.FileName) & StringResources.GetCachedString(1276421539)
             bufBarcode.Save(arquivoChave, System.Drawing.Imaging.ImageFormat.Jpeg)
@@ -1106,7 +1106,7 @@ Public NotInheritable Class InvoicePdfReport
 
         Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 10, NORRARA.PDF.PDFCreator.PDFFontStl.BoldItalic)
 
-        If Me.CurrentDocument.Header.jeg Then
+        If Me.CurrentDocument.Header.IsOnline Then
             Retorno = StringResources.GetCachedString(1276648305)
         Else
             Retorno = StringResources.GetCachedString(1276651315)
@@ -1140,7 +1140,7 @@ Public NotInheritable Class InvoicePdfReport
             PointerPos_Y = 79
             PointerPos_X = 3
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 5, NORRARA.PDF.PDFCreator.PDFFontStl.BoldItalic)
-            Me.Creator.PDFTextOut(If(Me.CurrentDocument.Header.jeg, StringResources.GetCachedString(1276421510), StringResources.GetCachedString(1276421555)), PointerPos_X + 1, PointerPos_Y + 0.5)
+            Me.Creator.PDFTextOut(If(Me.CurrentDocument.Header.IsOnline, StringResources.GetCachedString(1276421510), StringResources.GetCachedString(1276421555)), PointerPos_X + 1, PointerPos_Y + 0.5)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 8, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
             PointerPos_Y += Me.Creator.PDFTextHeight - 4
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 6, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
@@ -1149,15 +1149,15 @@ Public NotInheritable Class InvoicePdfReport
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421614), PointerPos_X + 1 + 165, PointerPos_Y)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
             PointerPos_Y += Me.Creator.PDFTextHeight - 5
-            Me.Creator.PDFTextOut(Me.CurrentDocument.Receiver.jnh & If(Me.CurrentDocument.Receiver.jnm > 0, StringResources.GetCachedString(1276641789) & CStr(Me.CurrentDocument.Receiver.jnm), String.Empty), PointerPos_X + 1, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.Receiver.Email & If(Me.CurrentDocument.Receiver.AddressNumber > 0, StringResources.GetCachedString(1276641789) & CStr(Me.CurrentDocument.Receiver.AddressNumber), String.Empty), PointerPos_X + 1, PointerPos_Y - 0.2)
 
-            If Me.CurrentDocument.Receiver.jng Then
-                Me.Creator.PDFTextOut(Formatacao.Formata_CPF(Me.CurrentDocument.Receiver.jnf), PointerPos_X + 1 + 124, PointerPos_Y - 0.2)
+            If Me.CurrentDocument.Receiver.IsCompany Then
+                Me.Creator.PDFTextOut(Formatacao.Formata_CPF(Me.CurrentDocument.Receiver.Name), PointerPos_X + 1 + 124, PointerPos_Y - 0.2)
             Else
-                Me.Creator.PDFTextOut(Formatacao.Formata_CNPJ(Me.CurrentDocument.Receiver.jnf), PointerPos_X + 1 + 124, PointerPos_Y - 0.2)
+                Me.Creator.PDFTextOut(Formatacao.Formata_CNPJ(Me.CurrentDocument.Receiver.Name), PointerPos_X + 1 + 124, PointerPos_Y - 0.2)
             End If
 
-            Me.Creator.PDFTextOut(Formatacao.Formata_Data(Me.CurrentDocument.Header.jec), PointerPos_X + 1 + 165, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Formatacao.Formata_Data(Me.CurrentDocument.Header.IssueDate), PointerPos_X + 1 + 165, PointerPos_Y - 0.2)
             PointerPos_Y -= 8
             PointerPos_Y += 1
             Me.Creator.SetLineWidth(0.1)
@@ -1174,14 +1174,14 @@ Public NotInheritable Class InvoicePdfReport
 
             ' Dates at or before the cutoff literal are left blank, and that includes an unset
             ' DateTime.
-            If Me.CurrentDocument.Header.jee > #1/1/1753# Then
-                Me.Creator.PDFTextOut(Formatacao.Formata_Data(Me.CurrentDocument.Header.jee), PointerPos_X + 1 + 165, PointerPos_Y + Me.Creator.PDFTextHeight - 5 - 0.2)
+            If Me.CurrentDocument.Header.CancelDate > #1/1/1753# Then
+                Me.Creator.PDFTextOut(Formatacao.Formata_Data(Me.CurrentDocument.Header.CancelDate), PointerPos_X + 1 + 165, PointerPos_Y + Me.Creator.PDFTextHeight - 5 - 0.2)
             End If
 
             PointerPos_Y += Me.Creator.PDFTextHeight - 5
-            Me.Creator.PDFTextOut(NORRARA.Enderecos.MontaEndereco(Me.CurrentDocument.Receiver.jni.jcv, Me.CurrentDocument.Receiver.jni.jcw, Me.CurrentDocument.Receiver.jni.jcx, StringResources.GetCachedString(1276647805)), PointerPos_X + 1, PointerPos_Y - 0.2)
-            Me.Creator.PDFTextOut(Me.CurrentDocument.Receiver.jni.jcy, PointerPos_X + 1 + 90, PointerPos_Y)
-            Me.Creator.PDFTextOut(Formatacao.Formata_CEP(Me.CurrentDocument.Receiver.jni.jdc), PointerPos_X + 1 + 144, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(NORRARA.Enderecos.MontaEndereco(Me.CurrentDocument.Receiver.Address.Street, Me.CurrentDocument.Receiver.Address.StateRegistration, Me.CurrentDocument.Receiver.Address.Complement, StringResources.GetCachedString(1276647805)), PointerPos_X + 1, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.Receiver.Address.Neighborhood, PointerPos_X + 1 + 90, PointerPos_Y)
+            Me.Creator.PDFTextOut(Formatacao.Formata_CEP(Me.CurrentDocument.Receiver.Address.State), PointerPos_X + 1 + 144, PointerPos_Y - 0.2)
             PointerPos_Y -= 8
             PointerPos_Y += 1
             Me.Creator.SetLineWidth(0.1)
@@ -1198,15 +1198,15 @@ Public NotInheritable Class InvoicePdfReport
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421472), PointerPos_X + 1 + 165, PointerPos_Y)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
 
-            If Me.CurrentDocument.Header.jee > #1/1/1753# AndAlso Trim(Me.CurrentDocument.Header.jef) <> String.Empty Then
-                Me.Creator.PDFTextOut(Left(Trim(Me.CurrentDocument.Header.jef), 5), PointerPos_X + 1 + 165, PointerPos_Y + Me.Creator.PDFTextHeight - 5 - 0.2)
+            If Me.CurrentDocument.Header.CancelDate > #1/1/1753# AndAlso Trim(Me.CurrentDocument.Header.CancelTime) <> String.Empty Then
+                Me.Creator.PDFTextOut(Left(Trim(Me.CurrentDocument.Header.CancelTime), 5), PointerPos_X + 1 + 165, PointerPos_Y + Me.Creator.PDFTextHeight - 5 - 0.2)
             End If
 
             PointerPos_Y += Me.Creator.PDFTextHeight - 5
-            Me.Creator.PDFTextOut(Me.CurrentDocument.Receiver.jni.jcz, PointerPos_X + 1, PointerPos_Y - 0.2)
-            Me.Creator.PDFTextOut(Me.CurrentDocument.Receiver.jni.jdf, PointerPos_X + 1 + 60, PointerPos_Y - 0.2)
-            Me.Creator.PDFTextOut(UCase(Me.CurrentDocument.Receiver.jni.jdb), PointerPos_X + 1 + 90, PointerPos_Y - 0.2)
-            Me.Creator.PDFTextOut(Me.CurrentDocument.Receiver.jnj, PointerPos_X + 1 + 100, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.Receiver.Address.ZipCode, PointerPos_X + 1, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.Receiver.Address.Phone, PointerPos_X + 1 + 60, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(UCase(Me.CurrentDocument.Receiver.Address.City), PointerPos_X + 1 + 90, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.Receiver.Complement, PointerPos_X + 1 + 100, PointerPos_Y - 0.2)
             PointerPos_Y -= 8
             PointerPos_Y += 1
             Me.Creator.SetLineWidth(0.1)
@@ -1228,7 +1228,7 @@ Public NotInheritable Class InvoicePdfReport
 
             ' With no instalments, one row of fixed text is printed so the box still has one line
             ' of height.
-            If Me.CurrentDocument.PaymentSummary.jjc <= 0 Then
+            If Me.CurrentDocument.PaymentSummary.InstallmentCount <= 0 Then
                 Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421449), PointerPos_X + 1, PointerPos_Y)
                 Height_Generico += 1
             Else
@@ -1236,7 +1236,7 @@ Public NotInheritable Class InvoicePdfReport
                 ' starts a row adds one to Height_Generico, which sets the box height. Example: 7
                 ' instalments start rows at 0, 3 and 6, giving 3 rows. The Case lists name indices
                 ' up to 49.
-                For Counter_Generico = 0 To Me.CurrentDocument.PaymentSummary.jjc - 1
+                For Counter_Generico = 0 To Me.CurrentDocument.PaymentSummary.InstallmentCount - 1
                     Select Case Counter_Generico
                         Case 0, 3, 6, 9, 12, 15, 18, 21, 24, 27, 30, 33, 36, 39, 42, 45, 48
                             Height_Generico += 1
@@ -1252,29 +1252,29 @@ Public NotInheritable Class InvoicePdfReport
                     Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 6, NORRARA.PDF.PDFCreator.PDFFontStl.BoldItalic)
                     Me.Creator.PDFTextOut(CStr(Counter_Generico + 1) & StringResources.GetCachedString(1276421470), Width_Generico, PointerPos_Y - 0.5)
                     Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
-                    ' Due date text: when jnd is set, one fixed text. A date equal to the issue
+                    ' Due date text: when IsPrimary is set, one fixed text. A date equal to the issue
                     ' date gets another fixed text. Any other date is formatted. A value that is
                     ' not a date gets a third fixed text.
-                    If IsDate(Me.CurrentDocument.PaymentSummary.jjb(Counter_Generico).jnc) Then
-                        If Me.CurrentDocument.PaymentSummary.jjb(Counter_Generico).jnd Then
+                    If IsDate(Me.CurrentDocument.PaymentSummary.Installments(Counter_Generico).DueDate) Then
+                        If Me.CurrentDocument.PaymentSummary.Installments(Counter_Generico).IsPrimary Then
                             Retorno = StringResources.GetCachedString(1276420775)
-                        ElseIf Me.CurrentDocument.PaymentSummary.jjb(Counter_Generico).jnc = Me.CurrentDocument.Header.jec Then
+                        ElseIf Me.CurrentDocument.PaymentSummary.Installments(Counter_Generico).DueDate = Me.CurrentDocument.Header.IssueDate Then
                             Retorno = StringResources.GetCachedString(1276420788)
                         Else
-                            Retorno = Formatacao.Formata_Data(Me.CurrentDocument.PaymentSummary.jjb(Counter_Generico).jnc)
+                            Retorno = Formatacao.Formata_Data(Me.CurrentDocument.PaymentSummary.Installments(Counter_Generico).DueDate)
                         End If
                     Else
                         Retorno = StringResources.GetCachedString(1277081044)
                     End If
                     jjb_jna = String.Empty
-                    ' jja.jax is put in front of each instalment's jna, unless either is blank or
-                    ' jna already contains it.
-                    If Not String.IsNullOrWhiteSpace(Me.CurrentDocument.PaymentSummary.jja.jax) AndAlso
-                        Not String.IsNullOrWhiteSpace(Me.CurrentDocument.PaymentSummary.jjb(Counter_Generico).jna) AndAlso
-                        Not NORRARA.Texto.FindStr(Me.CurrentDocument.PaymentSummary.jjb(Counter_Generico).jna, Me.CurrentDocument.PaymentSummary.jja.jax, True) Then
-                        jjb_jna = Me.CurrentDocument.PaymentSummary.jja.jax & StringResources.GetCachedString(1276641573) & Me.CurrentDocument.PaymentSummary.jjb(Counter_Generico).jna
+                    ' Change.Description is put in front of each instalment's Number, unless either is blank or
+                    ' Number already contains it.
+                    If Not String.IsNullOrWhiteSpace(Me.CurrentDocument.PaymentSummary.Change.Description) AndAlso
+                        Not String.IsNullOrWhiteSpace(Me.CurrentDocument.PaymentSummary.Installments(Counter_Generico).Number) AndAlso
+                        Not NORRARA.Texto.FindStr(Me.CurrentDocument.PaymentSummary.Installments(Counter_Generico).Number, Me.CurrentDocument.PaymentSummary.Change.Description, True) Then
+                        jjb_jna = Me.CurrentDocument.PaymentSummary.Change.Description & StringResources.GetCachedString(1276641573) & Me.CurrentDocument.PaymentSummary.Installments(Counter_Generico).Number
                     Else
-                        jjb_jna = Me.CurrentDocument.PaymentSummary.jjb(Counter_Generico).jna
+                        jjb_jna = Me.CurrentDocument.PaymentSummary.Installments(Counter_Generico).Number
                     End If
                     Me.Creator.PDFTextOut(Replace(Replace(jjb_jna,
                         StringResources.GetCachedString(1276644857), StringResources.GetCachedString(1276641573)),
@@ -1282,7 +1282,7 @@ Public NotInheritable Class InvoicePdfReport
                         StringResources.GetCachedString(1276685624) &
                         Retorno &
                         StringResources.GetCachedString(1276685624) &
-                        Formatacao.Formata_Numeros(Me.CurrentDocument.PaymentSummary.jjb(Counter_Generico).jnb, 2), Width_Generico + 3, PointerPos_Y)
+                        Formatacao.Formata_Numeros(Me.CurrentDocument.PaymentSummary.Installments(Counter_Generico).Amount, 2), Width_Generico + 3, PointerPos_Y)
                 Next Counter_Generico
             End If
             PointerPos_Y = Pointer_Topo
@@ -1305,19 +1305,19 @@ Public NotInheritable Class InvoicePdfReport
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
             PointerPos_Y += Me.Creator.PDFTextHeight - 5
 
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdh.jmo, 2))
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Summary.IcmsBase, 2))
             ' Subtracting the measured width from the right edge right-aligns the value in its box
             ' (the edge is X + 40 - 1 here). Widths are measured with Helvetica 8 metrics. The
             ' same pattern is used for every value in these rows.
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 40 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdh.jmp, 2))
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Summary.IcmsValue, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 80 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdh.jmq, 2))
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Summary.IcmsStBase, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 120 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdh.jmr, 2))
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Summary.IcmsStValue, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 160 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.BoldItalic)
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdh.jms, 2))
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Summary.ProductsTotal, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 204 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
             PointerPos_Y -= 8
@@ -1339,18 +1339,18 @@ Public NotInheritable Class InvoicePdfReport
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
             PointerPos_Y += Me.Creator.PDFTextHeight - 5
 
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdl, 2))
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.DiscountTotal, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 27 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdm, 2))
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.FreightTotal, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 54 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdn, 2))
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.InsuranceTotal, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 80 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdo, 2))
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.OtherTotal, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 120 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdg.joa, 2))
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Reform.IbsTotal, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 160 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.BoldItalic)
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdp, 2))
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.PaidTotal, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 204 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
             PointerPos_Y -= 8
@@ -1378,9 +1378,9 @@ Public NotInheritable Class InvoicePdfReport
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276919404), PointerPos_X + 1 + 165, PointerPos_Y)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
             PointerPos_Y += Me.Creator.PDFTextHeight - 5
-            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.jbc, PointerPos_X + 1, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.Document, PointerPos_X + 1, PointerPos_Y - 0.2)
 
-            Select Case Me.CurrentDocument.TransportInfo.jbd
+            Select Case Me.CurrentDocument.TransportInfo.Modality
                 Case FiscalTextWriter.ModalityKind.PorContaDestinatario
                     Retorno = StringResources.GetCachedString(1276420885)
                 Case FiscalTextWriter.ModalityKind.PorContaTerceiros
@@ -1396,14 +1396,14 @@ Public NotInheritable Class InvoicePdfReport
             End Select
 
             Me.Creator.PDFTextOut(Retorno, PointerPos_X + 1 + 91, PointerPos_Y - 0.2)
-            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.jbq, PointerPos_X + 1 + 115, PointerPos_Y - 0.2)
-            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.jbe, PointerPos_X + 1 + 135, PointerPos_Y)
-            Me.Creator.PDFTextOut(UCase(Me.CurrentDocument.TransportInfo.jbf), PointerPos_X + 1 + 157, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.Notes, PointerPos_X + 1 + 115, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.Uf, PointerPos_X + 1 + 135, PointerPos_Y)
+            Me.Creator.PDFTextOut(UCase(Me.CurrentDocument.TransportInfo.PostalCode), PointerPos_X + 1 + 157, PointerPos_Y - 0.2)
 
-            If Me.CurrentDocument.TransportInfo.jbb Then
-                Me.Creator.PDFTextOut(Formatacao.Formata_CPF(Me.CurrentDocument.TransportInfo.jba), PointerPos_X + 1 + 165, PointerPos_Y - 0.2)
+            If Me.CurrentDocument.TransportInfo.IsTrailer Then
+                Me.Creator.PDFTextOut(Formatacao.Formata_CPF(Me.CurrentDocument.TransportInfo.Plate), PointerPos_X + 1 + 165, PointerPos_Y - 0.2)
             Else
-                Me.Creator.PDFTextOut(Formatacao.Formata_CNPJ(Me.CurrentDocument.TransportInfo.jba), PointerPos_X + 1 + 165, PointerPos_Y - 0.2)
+                Me.Creator.PDFTextOut(Formatacao.Formata_CNPJ(Me.CurrentDocument.TransportInfo.Plate), PointerPos_X + 1 + 165, PointerPos_Y - 0.2)
             End If
 
             PointerPos_Y -= 8
@@ -1423,10 +1423,10 @@ Public NotInheritable Class InvoicePdfReport
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276421149), PointerPos_X + 1 + 165, PointerPos_Y)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
             PointerPos_Y += Me.Creator.PDFTextHeight - 5
-            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.jbg, PointerPos_X + 1, PointerPos_Y - 0.2)
-            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.jbh, PointerPos_X + 1 + 90, PointerPos_Y - 0.2)
-            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.jbi, PointerPos_X + 1 + 157, PointerPos_Y - 0.2)
-            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.jbj, PointerPos_X + 1 + 165, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.Rntc, PointerPos_X + 1, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.Rntrc, PointerPos_X + 1 + 90, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.City, PointerPos_X + 1 + 157, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.Route, PointerPos_X + 1 + 165, PointerPos_Y - 0.2)
             PointerPos_Y -= 8
             PointerPos_Y += 1
             Me.Creator.SetLineWidth(0.1)
@@ -1444,15 +1444,15 @@ Public NotInheritable Class InvoicePdfReport
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276420138), PointerPos_X + 1 + 165, PointerPos_Y)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 9, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
             PointerPos_Y += Me.Creator.PDFTextHeight - 5
-            ' A zero jbk prints as blank rather than 0.
-            Retorno = If(Me.CurrentDocument.TransportInfo.jbk = 0, String.Empty, CStr(Me.CurrentDocument.TransportInfo.jbk))
+            ' A zero Volumes prints as blank rather than 0.
+            Retorno = If(Me.CurrentDocument.TransportInfo.Volumes = 0, String.Empty, CStr(Me.CurrentDocument.TransportInfo.Volumes))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 30 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
-            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.jbl, PointerPos_X + 1 + 30, PointerPos_Y - 0.2)
-            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.jbm, PointerPos_X + 1 + 60, PointerPos_Y - 0.2)
-            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.jbn, PointerPos_X + 1 + 90, PointerPos_Y - 0.2)
-            Retorno = Formatacao.Formata_Numeros(Me.CurrentDocument.TransportInfo.jbo, 3)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.Brand, PointerPos_X + 1 + 30, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.Species, PointerPos_X + 1 + 60, PointerPos_Y - 0.2)
+            Me.Creator.PDFTextOut(Me.CurrentDocument.TransportInfo.Numbering, PointerPos_X + 1 + 90, PointerPos_Y - 0.2)
+            Retorno = Formatacao.Formata_Numeros(Me.CurrentDocument.TransportInfo.GrossWeight, 3)
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 165 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
-            Retorno = Formatacao.Formata_Numeros(Me.CurrentDocument.TransportInfo.jbp, 3)
+            Retorno = Formatacao.Formata_Numeros(Me.CurrentDocument.TransportInfo.NetWeight, 3)
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 204 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 0.2)
             PointerPos_Y -= 8
             PointerPos_Y += 1
@@ -1471,87 +1471,87 @@ Public NotInheritable Class InvoicePdfReport
 
             Width_Generico = 100
             Height_Generico = 39
-            ' A jnw equal to the placeholder resource counts as empty.
-            If Trim(Me.CurrentDocument.Header.jev.jnw) = StringResources.GetCachedString(1276641373) Then
+            ' A Operator equal to the placeholder resource counts as empty.
+            If Trim(Me.CurrentDocument.Header.Identity.Operator) = StringResources.GetCachedString(1276641373) Then
                 Retorno = String.Empty
             Else
-                Retorno = Me.CurrentDocument.Header.jev.jnw
+                Retorno = Me.CurrentDocument.Header.Identity.Operator
             End If
 
-            If Me.CurrentDocument.PaymentSummary.jjd > 0 Then
-                Retorno &= StringResources.GetCachedString(1276420098) & Formatacao.Formata_Numeros(Me.CurrentDocument.PaymentSummary.jjd, 2) & StringResources.GetCachedString(1276641373)
+            If Me.CurrentDocument.PaymentSummary.PaidAmount > 0 Then
+                Retorno &= StringResources.GetCachedString(1276420098) & Formatacao.Formata_Numeros(Me.CurrentDocument.PaymentSummary.PaidAmount, 2) & StringResources.GetCachedString(1276641373)
             End If
 
             If Me.CurrentDocument.LastEvent.Sequencial > 0 And Me.CurrentDocument.LastEvent.Protocolo <> String.Empty Then
                 Retorno &= StringResources.GetCachedString(1276420125) & Formatacao.CDataBrasil(Me.CurrentDocument.LastEvent.Data, False, StringResources.GetCachedString(1276649005)) & StringResources.GetCachedString(1276644595) & Me.CurrentDocument.LastEvent.Hora & StringResources.GetCachedString(1276420189) & CStr(Me.CurrentDocument.LastEvent.Sequencial) & StringResources.GetCachedString(1276420535) & Me.CurrentDocument.LastEvent.Protocolo & StringResources.GetCachedString(1276420488) & Me.CurrentDocument.LastEvent.Correcao & StringResources.GetCachedString(1276420576)
             End If
 
-            If Me.CurrentDocument.Totals.jds.jhl > 0 Or Me.CurrentDocument.Totals.jds.jhk > 0 Then
+            If Me.CurrentDocument.Totals.Amounts.Discount > 0 Or Me.CurrentDocument.Totals.Amounts.Gross > 0 Then
                 Retorno &= StringResources.GetCachedString(1276644135)
-                If Me.CurrentDocument.Totals.jds.jhk > 0 Then
-                    Retorno &= StringResources.GetCachedString(1276420585) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jds.jhk, 2) & StringResources.GetCachedString(1276641373)
+                If Me.CurrentDocument.Totals.Amounts.Gross > 0 Then
+                    Retorno &= StringResources.GetCachedString(1276420585) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Amounts.Gross, 2) & StringResources.GetCachedString(1276641373)
                 End If
-                If Me.CurrentDocument.Totals.jds.jhl > 0 Then
-                    Retorno &= StringResources.GetCachedString(1276420562) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jds.jhl, 2) & StringResources.GetCachedString(1276641373)
+                If Me.CurrentDocument.Totals.Amounts.Discount > 0 Then
+                    Retorno &= StringResources.GetCachedString(1276420562) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Amounts.Discount, 2) & StringResources.GetCachedString(1276641373)
                 End If
             End If
 
-            If Me.CurrentDocument.Totals.jdt.jig > 0 Then
-                Retorno &= StringResources.GetCachedString(1276644135) & NfceUtilities.BuildValueTag(Me.CurrentDocument.Totals.jdt.jif, Me.CurrentDocument.Totals.jdt.jig, Me.CurrentDocument.Totals.jdt.jih, False)
+            If Me.CurrentDocument.Totals.Discount.Amount > 0 Then
+                Retorno &= StringResources.GetCachedString(1276644135) & NfceUtilities.BuildValueTag(Me.CurrentDocument.Totals.Discount.Description, Me.CurrentDocument.Totals.Discount.Amount, Me.CurrentDocument.Totals.Discount.Reason, False)
             End If
 
-            ' The two notes are mutually exclusive. The first applies when any of jmx, jmy or jmz
-            ' is positive while jmv and jmw are both zero. Otherwise the second applies when any
-            ' of jmx, jmv or jmw is positive.
-            If (Me.CurrentDocument.Totals.jdh.jmx > 0 OrElse
-                Me.CurrentDocument.Totals.jdh.jmy > 0 OrElse
-                Me.CurrentDocument.Totals.jdh.jmz > 0) AndAlso
-               Me.CurrentDocument.Totals.jdh.jmv = 0 AndAlso
-               Me.CurrentDocument.Totals.jdh.jmw = 0 Then
+            ' The two notes are mutually exclusive. The first applies when any of IpiTotal, PisTotal or CofinsTotal
+            ' is positive while DiscountTotal and OtherTotal are both zero. Otherwise the second applies when any
+            ' of IpiTotal, DiscountTotal or OtherTotal is positive.
+            If (Me.CurrentDocument.Totals.Summary.IpiTotal > 0 OrElse
+                Me.CurrentDocument.Totals.Summary.PisTotal > 0 OrElse
+                Me.CurrentDocument.Totals.Summary.CofinsTotal > 0) AndAlso
+               Me.CurrentDocument.Totals.Summary.DiscountTotal = 0 AndAlso
+               Me.CurrentDocument.Totals.Summary.OtherTotal = 0 Then
 
                 Retorno &= StringResources.GetCachedString(1276420410) &
-                           Formatacao.EnumerarTexto({If(Me.CurrentDocument.Totals.jdh.jmx > 0, StringResources.GetCachedString(1276420357) &
-                                                                                               Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdh.jmx, 2),
+                           Formatacao.EnumerarTexto({If(Me.CurrentDocument.Totals.Summary.IpiTotal > 0, StringResources.GetCachedString(1276420357) &
+                                                                                               Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Summary.IpiTotal, 2),
                                                                                                String.Empty),
-                                                     If(Me.CurrentDocument.Totals.jdh.jmy > 0, StringResources.GetCachedString(1276420377) &
-                                                                                               Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdh.jmy, 2),
+                                                     If(Me.CurrentDocument.Totals.Summary.PisTotal > 0, StringResources.GetCachedString(1276420377) &
+                                                                                               Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Summary.PisTotal, 2),
                                                                                                String.Empty),
-                                                     If(Me.CurrentDocument.Totals.jdh.jmz > 0, StringResources.GetCachedString(1276420464) &
-                                                                                               Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdh.jmz, 2),
+                                                     If(Me.CurrentDocument.Totals.Summary.CofinsTotal > 0, StringResources.GetCachedString(1276420464) &
+                                                                                               Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Summary.CofinsTotal, 2),
                                                                                                String.Empty)},
                                                     StringResources.GetCachedString(1276647805)) &
                            StringResources.GetCachedString(1276420435)
 
-            ElseIf Me.CurrentDocument.Totals.jdh.jmx > 0 OrElse
-                   Me.CurrentDocument.Totals.jdh.jmv > 0 OrElse
-                   Me.CurrentDocument.Totals.jdh.jmw > 0 Then
+            ElseIf Me.CurrentDocument.Totals.Summary.IpiTotal > 0 OrElse
+                   Me.CurrentDocument.Totals.Summary.DiscountTotal > 0 OrElse
+                   Me.CurrentDocument.Totals.Summary.OtherTotal > 0 Then
 
                 Dim obs_icms_uti As Double
-                ' This sums jgo.jkg over all entries. A document with no entries gives 0.
+                ' This sums Breakdown.IcmsBase over all entries. A document with no entries gives 0.
                 obs_icms_uti = (From EachItem As FiscalTextWriter.ItemEntry In Me.CurrentDocument.Entries
-                                Select EachItem.Values.jgo.jkg).Sum
+                                Select EachItem.Values.Breakdown.IcmsBase).Sum
                 Retorno &= StringResources.GetCachedString(1276420440) &
                            Formatacao.Formata_Numeros(obs_icms_uti, 2) &
                            StringResources.GetCachedString(1276423811) &
-                           Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdh.jmx, 2) &
+                           Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Summary.IpiTotal, 2) &
                            StringResources.GetCachedString(1276423839) &
-                           Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdh.jmv, 2) &
+                           Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Summary.DiscountTotal, 2) &
                            StringResources.GetCachedString(1276423873) &
-                           Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdh.jmw, 2) &
+                           Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Summary.OtherTotal, 2) &
                            StringResources.GetCachedString(1276420435)
 
             End If
 
-            ' jnx is added only when it is neither blank nor the placeholder resource.
-            If Trim(Me.CurrentDocument.Header.jev.jnx) <> String.Empty And Trim(Me.CurrentDocument.Header.jev.jnx) <> StringResources.GetCachedString(1276641373) Then
-                Retorno &= StringResources.GetCachedString(1276423721) & Me.CurrentDocument.Header.jev.jnx
+            ' Contact is added only when it is neither blank nor the placeholder resource.
+            If Trim(Me.CurrentDocument.Header.Identity.Contact) <> String.Empty And Trim(Me.CurrentDocument.Header.Identity.Contact) <> StringResources.GetCachedString(1276641373) Then
+                Retorno &= StringResources.GetCachedString(1276423721) & Me.CurrentDocument.Header.Identity.Contact
             End If
 
             ' The contingency line is added only outside Normal. The situation label and its
             ' suffix are added only for the situations listed below.
-            If Me.CurrentDocument.Header.jek <> FiscalTextWriter.Situation.Normal Then
+            If Me.CurrentDocument.Header.Situation <> FiscalTextWriter.Situation.Normal Then
                 tipoImpr = String.Empty
-                Select Case Me.CurrentDocument.Header.jek
+                Select Case Me.CurrentDocument.Header.Situation
                     Case FiscalTextWriter.Situation.Scan
                         tipoImpr = StringResources.GetCachedString(1277122435)
                     Case FiscalTextWriter.Situation.ContingenciaFsda
@@ -1571,11 +1571,11 @@ Public NotInheritable Class InvoicePdfReport
                 End If
 
                 Retorno &= StringResources.GetCachedString(1276423793) & tipoImpr &
-                           Me.CurrentDocument.Header.jew.jhr &
+                           Me.CurrentDocument.Header.Receipt.Status &
                            StringResources.GetCachedString(1276949010) &
-                           Formatacao.Formata_Data(Me.CurrentDocument.Header.jew.Data) &
+                           Formatacao.Formata_Data(Me.CurrentDocument.Header.Receipt.Data) &
                            StringResources.GetCachedString(1276644595) &
-                           Me.CurrentDocument.Header.jew.Hora & StringResources.GetCachedString(1276641373)
+                           Me.CurrentDocument.Header.Receipt.Hora & StringResources.GetCachedString(1276641373)
             End If
 
             ' The notes box height comes from wrapping the notes at 100 mm, with a floor of 39 mm.
@@ -1608,12 +1608,12 @@ Public NotInheritable Class InvoicePdfReport
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276424136), PointerPos_X + 1 + 153, PointerPos_Y)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 8, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
             PointerPos_Y += Me.Creator.PDFTextHeight - 5
-            Me.Creator.PDFTextOut(Me.CurrentDocument.Sender.jnk, PointerPos_X + 1, PointerPos_Y)
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdi.jbr, 2))
+            Me.Creator.PDFTextOut(Me.CurrentDocument.Sender.Phone, PointerPos_X + 1, PointerPos_Y)
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Services.IssBase, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 102 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 1)
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdi.jbu, 2))
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Services.PisTotal, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 153 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 1)
-            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdi.jbt, 2))
+            Retorno = Trim(Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Services.IssValue, 2))
             Me.Creator.PDFTextOut(Retorno, PointerPos_X - 1 + 204 - Me.Creator.PDFGetStringWidthMM(Retorno, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.NormalTrueType, 8), PointerPos_Y - 1)
             PointerPos_Y -= 6
             Me.Creator.SetLineWidth(0.1)
@@ -1677,8 +1677,8 @@ Public NotInheritable Class InvoicePdfReport
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276423320), PointerPos_X + 1 + 56, PointerPos_Y)
         End If
         Me.Creator.PDFTextOut(StringResources.GetCachedString(1276423401), PointerPos_X + 1 + 75, PointerPos_Y)
-        If Me.CurrentDocument.Sender.jnq AndAlso
-           Not Me.CurrentDocument.Sender.jnr Then
+        If Me.CurrentDocument.Sender.IsCanceled AndAlso
+           Not Me.CurrentDocument.Sender.IsForeign Then
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1276402626), PointerPos_X + 1 + 85.4, PointerPos_Y)
         Else
             Me.Creator.PDFTextOut(StringResources.GetCachedString(1277130739), PointerPos_X + 1 + 86.4, PointerPos_Y)
@@ -1723,17 +1723,17 @@ Public NotInheritable Class InvoicePdfReport
         Me.Creator.PDFDrawLineVer(PointerPos_X + 196, PointerPos_Y, Height_Generico)
 
         ' One bookmark per page. With a single part it is the page number within the part, and
-        ' with several parts it is jeb plus that page number.
+        ' with several parts it is Environment plus that page number.
         If Me.parts.Count <= 1 Then
             Me.Creator.SetBookmark(StringResources.GetCachedString(1277073241) & CStr(Me.Creator.PDFPageNumber - Me.CurrentPart.FirstPage), 1)
         Else
-            Me.Creator.SetBookmark(CStr(Me.CurrentDocument.Header.jeb) & StringResources.GetCachedString(1276423175) & CStr(Me.Creator.PDFPageNumber - Me.CurrentPart.FirstPage), 1)
+            Me.Creator.SetBookmark(CStr(Me.CurrentDocument.Header.Environment) & StringResources.GetCachedString(1276423175) & CStr(Me.Creator.PDFPageNumber - Me.CurrentPart.FirstPage), 1)
         End If
 
     End Sub
 
     ''' <summary>
-    ''' Splits the access key jev.jnv into blocks of four joined by a separator. The end is padded
+    ''' Splits the access key Identity.Issuer into blocks of four joined by a separator. The end is padded
     ''' with a resource string until the length is a multiple of four. Example: a 44-character key
     ''' gets no padding and gives 11 blocks with 10 separators. An empty key gives an empty string.
     ''' </summary>
@@ -1742,7 +1742,7 @@ Public NotInheritable Class InvoicePdfReport
         Dim auxLinha As String
         Dim somenteNumeros As String
         auxLinha = String.Empty
-        somenteNumeros = Me.CurrentDocument.Header.jev.jnv
+        somenteNumeros = Me.CurrentDocument.Header.Identity.Issuer
         While Len(somenteNumeros) Mod 4 <> 0
             somenteNumeros &= StringResources.GetCachedString(1276648305)
         End While
@@ -1765,15 +1765,15 @@ Public NotInheritable Class InvoicePdfReport
 
         Dim tipoImpr As String
         Dim Retorno As String
-        Dim visu_usuExec As Boolean = Formatacao.So_Numeros(Me.CurrentDocument.Sender.jnf, False) <> Formatacao.So_Numeros(Me.settings.Endpoint, False)
+        Dim visu_usuExec As Boolean = Formatacao.So_Numeros(Me.CurrentDocument.Sender.Name, False) <> Formatacao.So_Numeros(Me.settings.Endpoint, False)
         Dim PosicaoY As Integer
-        Dim visu_cabcTestes As Boolean = (Me.CurrentDocument.Header.jen = FiscalTextWriter.DocumentModelKind.Homologacao)
+        Dim visu_cabcTestes As Boolean = (Me.CurrentDocument.Header.DocumentModel = FiscalTextWriter.DocumentModelKind.Homologacao)
 
         tipoImpr = StringResources.GetCachedString(1277135306)
-        ' jem chooses which resource label begins the status line.
-        If Me.CurrentDocument.Header.jem = 98 Then
+        ' Model chooses which resource label begins the status line.
+        If Me.CurrentDocument.Header.Model = 98 Then
             tipoImpr = StringResources.GetCachedString(1277135313)
-        ElseIf Me.CurrentDocument.Header.jem = 65 Then
+        ElseIf Me.CurrentDocument.Header.Model = 65 Then
             tipoImpr = StringResources.GetCachedString(1276985379)
         End If
 
@@ -1811,7 +1811,7 @@ Public NotInheritable Class InvoicePdfReport
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 8, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
         End If
 
-        If Me.CurrentDocument.Header.jev.jny = FiscalTextWriter.ProtocolFlag.Cancelamento Then
+        If Me.CurrentDocument.Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Cancelamento Then
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 32, NORRARA.PDF.PDFCreator.PDFFontStl.BoldItalic)
             Me.Creator.SetTextColor(11579568)
             Me.Creator.SetRotation(90)
@@ -1821,7 +1821,7 @@ Public NotInheritable Class InvoicePdfReport
             Me.Creator.SetRotation(0)
             Me.Creator.SetTextColor(0)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 8, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
-        ElseIf Me.CurrentDocument.Header.jev.jny = FiscalTextWriter.ProtocolFlag.Inutilizacao Then
+        ElseIf Me.CurrentDocument.Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Inutilizacao Then
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 32, NORRARA.PDF.PDFCreator.PDFFontStl.BoldItalic)
             Me.Creator.SetTextColor(11579568)
             Me.Creator.SetRotation(90)
@@ -1831,7 +1831,7 @@ Public NotInheritable Class InvoicePdfReport
             Me.Creator.SetRotation(0)
             Me.Creator.SetTextColor(0)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 8, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
-        ElseIf Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.ContingenciaFs Or Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.ContingenciaFsda Then
+        ElseIf Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.ContingenciaFs Or Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.ContingenciaFsda Then
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 32, NORRARA.PDF.PDFCreator.PDFFontStl.BoldItalic)
             Me.Creator.SetTextColor(11579568)
             Me.Creator.SetRotation(90)
@@ -1843,7 +1843,7 @@ Public NotInheritable Class InvoicePdfReport
             Me.Creator.SetRotation(0)
             Me.Creator.SetTextColor(0)
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 8, NORRARA.PDF.PDFCreator.PDFFontStl.Normal)
-        ElseIf Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.Dpec Then
+        ElseIf Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.Dpec Then
             Me.Creator.SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Arial, 32, NORRARA.PDF.PDFCreator.PDFFontStl.BoldItalic)
             Me.Creator.SetTextColor(11579568)
             Me.Creator.SetRotation(90)
@@ -1869,13 +1869,13 @@ Public NotInheritable Class InvoicePdfReport
         Dim Retorno As String
         Dim PosicaoY As Single
         Dim tipoImpr As String
-        Dim visu_usuExec As Boolean = Formatacao.So_Numeros(Me.CurrentDocument.Sender.jnf, False) <> Formatacao.So_Numeros(Me.settings.Endpoint, False)
-        Dim visu_cabcTestes As Boolean = (Me.CurrentDocument.Header.jen = FiscalTextWriter.DocumentModelKind.Homologacao)
+        Dim visu_usuExec As Boolean = Formatacao.So_Numeros(Me.CurrentDocument.Sender.Name, False) <> Formatacao.So_Numeros(Me.settings.Endpoint, False)
+        Dim visu_cabcTestes As Boolean = (Me.CurrentDocument.Header.DocumentModel = FiscalTextWriter.DocumentModelKind.Homologacao)
 
         tipoImpr = StringResources.GetCachedString(1277135306)
-        If Me.CurrentDocument.Header.jem = 98 Then
+        If Me.CurrentDocument.Header.Model = 98 Then
             tipoImpr = StringResources.GetCachedString(1277135313)
-        ElseIf Me.CurrentDocument.Header.jem = 65 Then
+        ElseIf Me.CurrentDocument.Header.Model = 65 Then
             tipoImpr = StringResources.GetCachedString(1276985379)
         End If
 
@@ -1907,24 +1907,24 @@ Public NotInheritable Class InvoicePdfReport
             PosicaoY = pedit.PageSize.Height * 0.4
         End If
 
-        If Me.CurrentDocument.Header.jev.jny = FiscalTextWriter.ProtocolFlag.Cancelamento Then
+        If Me.CurrentDocument.Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Cancelamento Then
             Retorno = StringResources.GetCachedString(1276423668)
             pedit.DrawString(Retorno, (pedit.PageSize.Width - pedit.MeasureString(Retorno).Width) / 2, PosicaoY)
             Retorno = tipoImpr & StringResources.GetCachedString(1276423641)
             pedit.DrawString(Retorno, (pedit.PageSize.Width - pedit.MeasureString(Retorno).Width) / 2, PosicaoY + pedit.FontHeight + 3)
-        ElseIf Me.CurrentDocument.Header.jev.jny = FiscalTextWriter.ProtocolFlag.Inutilizacao Then
+        ElseIf Me.CurrentDocument.Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Inutilizacao Then
             Retorno = StringResources.GetCachedString(1276423668)
             pedit.DrawString(Retorno, (pedit.PageSize.Width - pedit.MeasureString(Retorno).Width) / 2, PosicaoY)
             Retorno = tipoImpr & StringResources.GetCachedString(1276423470)
             pedit.DrawString(Retorno, (pedit.PageSize.Width - pedit.MeasureString(Retorno).Width) / 2, PosicaoY + pedit.FontHeight + 3)
-        ElseIf Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.ContingenciaFs Or Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.ContingenciaFsda Then
+        ElseIf Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.ContingenciaFs Or Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.ContingenciaFsda Then
             Retorno = StringResources.GetCachedString(1276423486)
             pedit.DrawString(Retorno, (pedit.PageSize.Width - pedit.MeasureString(Retorno).Width) / 2, PosicaoY)
             Retorno = StringResources.GetCachedString(1276423450)
             pedit.DrawString(Retorno, (pedit.PageSize.Width - pedit.MeasureString(Retorno).Width) / 2, PosicaoY + pedit.FontHeight + 3)
             Retorno = StringResources.GetCachedString(1276423547)
             pedit.DrawString(Retorno, (pedit.PageSize.Width - pedit.MeasureString(Retorno).Width) / 2, PosicaoY + pedit.FontHeight + 3 + pedit.FontHeight + 3)
-        ElseIf Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.Dpec Then
+        ElseIf Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.Dpec Then
             Retorno = StringResources.GetCachedString(1276423504)
             pedit.DrawString(Retorno, (pedit.PageSize.Width - pedit.MeasureString(Retorno).Width) / 2, PosicaoY)
             Retorno = StringResources.GetCachedString(1276422837)
@@ -2025,9 +2025,9 @@ Public NotInheritable Class InvoicePdfReport
         Dim pagamento As FiscalTextWriter.PaymentEntry
 
         If Me.parts.Count <= 1 Then
-            titulo = StringResources.GetCachedString(1276422911) & Me.CurrentDocument.Header.jeb & StringResources.GetCachedString(1276877337) & EncodeHtml(Me.CurrentDocument.Header.jea)
+            titulo = StringResources.GetCachedString(1276422911) & Me.CurrentDocument.Header.Environment & StringResources.GetCachedString(1276877337) & EncodeHtml(Me.CurrentDocument.Header.StateCode)
         Else
-            titulo = StringResources.GetCachedString(1276422869) & EncodeHtml(Me.CurrentDocument.Header.jea) & StringResources.GetCachedString(1276418065) & Me.parts(0).Document.Header.jeb & StringResources.GetCachedString(1277059770) & Me.parts(Me.parts.Count - 1).Document.Header.jeb
+            titulo = StringResources.GetCachedString(1276422869) & EncodeHtml(Me.CurrentDocument.Header.StateCode) & StringResources.GetCachedString(1276418065) & Me.parts(0).Document.Header.Environment & StringResources.GetCachedString(1277059770) & Me.parts(Me.parts.Count - 1).Document.Header.Environment
         End If
 
         logoSistema = String.Empty
@@ -2049,7 +2049,7 @@ Public NotInheritable Class InvoicePdfReport
         End If
 
         ' The issuer logo is left out when the issuer's digits differ from settings.Endpoint.
-        If Formatacao.So_Numeros(Me.CurrentDocument.Sender.jnf, False) <> Formatacao.So_Numeros(Me.settings.Endpoint, False) Then
+        If Formatacao.So_Numeros(Me.CurrentDocument.Sender.Name, False) <> Formatacao.So_Numeros(Me.settings.Endpoint, False) Then
             logoEmitente = String.Empty
         End If
 
@@ -2059,7 +2059,7 @@ Public NotInheritable Class InvoicePdfReport
 
             ' A Normal document gives only copy 0. Any other situation gives copies 0 and 1, and
             ' primeiraVia picks the texts for each.
-            For copia = 0 To If(Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.Normal, 0S, 1S)
+            For copia = 0 To If(Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.Normal, 0S, 1S)
 
                 ' For parts after the first, the separator goes before every copy.
                 If Contador > 0 Then
@@ -2093,34 +2093,34 @@ Public NotInheritable Class InvoicePdfReport
                 modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276423093), StringResources.GetCachedString(1276423048) & logoSistema, 1, -1, CompareMethod.Text)
                 modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276423141), StringResources.GetCachedString(1276647454) & extensaoLogo & StringResources.GetCachedString(1276647532) & logoEmitente, 1, -1, CompareMethod.Text)
                 modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276423156), If(logoEmitente = String.Empty, StringResources.GetCachedString(1276423113), String.Empty))
-                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276422949), EncodeHtml(Me.CurrentDocument.Sender.jnh.ToUpper()), 1, -1, CompareMethod.Text)
+                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276422949), EncodeHtml(Me.CurrentDocument.Sender.Email.ToUpper()), 1, -1, CompareMethod.Text)
 
                 emitenteDoc = String.Empty
-                If Me.CurrentDocument.Sender.jng Then
-                    emitenteDoc = StringResources.GetCachedString(1276681681) & EncodeHtml(Formatacao.Formata_CPF(Me.CurrentDocument.Sender.jnf))
+                If Me.CurrentDocument.Sender.IsCompany Then
+                    emitenteDoc = StringResources.GetCachedString(1276681681) & EncodeHtml(Formatacao.Formata_CPF(Me.CurrentDocument.Sender.Name))
                 Else
-                    emitenteDoc = StringResources.GetCachedString(1276681517) & EncodeHtml(Formatacao.Formata_CNPJ(Me.CurrentDocument.Sender.jnf))
+                    emitenteDoc = StringResources.GetCachedString(1276681517) & EncodeHtml(Formatacao.Formata_CNPJ(Me.CurrentDocument.Sender.Name))
                 End If
-                If Me.CurrentDocument.Sender.jnj <> String.Empty Then
-                    emitenteDoc = emitenteDoc & StringResources.GetCachedString(1276422964) & EncodeHtml(Me.CurrentDocument.Sender.jnj)
+                If Me.CurrentDocument.Sender.Complement <> String.Empty Then
+                    emitenteDoc = emitenteDoc & StringResources.GetCachedString(1276422964) & EncodeHtml(Me.CurrentDocument.Sender.Complement)
                 End If
-                If Me.CurrentDocument.Sender.jnk <> String.Empty Then
-                    emitenteDoc = emitenteDoc & StringResources.GetCachedString(1276422934) & EncodeHtml(Me.CurrentDocument.Sender.jnk)
+                If Me.CurrentDocument.Sender.Phone <> String.Empty Then
+                    emitenteDoc = emitenteDoc & StringResources.GetCachedString(1276422934) & EncodeHtml(Me.CurrentDocument.Sender.Phone)
                 End If
                 modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276423025), emitenteDoc, 1, -1, CompareMethod.Text)
 
-                enderecoEmit = EncodeHtml(NORRARA.Enderecos.MontaEndereco(Me.CurrentDocument.Sender.jni.jcv, Me.CurrentDocument.Sender.jni.jcw, Me.CurrentDocument.Sender.jni.jcx, StringResources.GetCachedString(1276647805))) &
-                               If(Trim(Me.CurrentDocument.Sender.jni.jcy) = String.Empty, String.Empty, StringResources.GetCachedString(1276641789) & EncodeHtml(Me.CurrentDocument.Sender.jni.jcy)) &
-                               StringResources.GetCachedString(1276647805) & EncodeHtml(Me.CurrentDocument.Sender.jni.jcz) & StringResources.GetCachedString(1276651139) &
-                               EncodeHtml(Me.CurrentDocument.Sender.jni.jdb) & StringResources.GetCachedString(1276422985) & EncodeHtml(Formatacao.Formata_CEP(Me.CurrentDocument.Sender.jni.jdc)) &
-                               If(Trim(Me.CurrentDocument.Sender.jni.jdf) = String.Empty, String.Empty, StringResources.GetCachedString(1276421734) & EncodeHtml(Me.CurrentDocument.Sender.jni.jdf)) &
-                               If(Trim(Me.CurrentDocument.Sender.jns) = String.Empty, String.Empty, StringResources.GetCachedString(1276421749) & EncodeHtml(LCase(Trim(Me.CurrentDocument.Sender.jns))))
+                enderecoEmit = EncodeHtml(NORRARA.Enderecos.MontaEndereco(Me.CurrentDocument.Sender.Address.Street, Me.CurrentDocument.Sender.Address.StateRegistration, Me.CurrentDocument.Sender.Address.Complement, StringResources.GetCachedString(1276647805))) &
+                               If(Trim(Me.CurrentDocument.Sender.Address.Neighborhood) = String.Empty, String.Empty, StringResources.GetCachedString(1276641789) & EncodeHtml(Me.CurrentDocument.Sender.Address.Neighborhood)) &
+                               StringResources.GetCachedString(1276647805) & EncodeHtml(Me.CurrentDocument.Sender.Address.ZipCode) & StringResources.GetCachedString(1276651139) &
+                               EncodeHtml(Me.CurrentDocument.Sender.Address.City) & StringResources.GetCachedString(1276422985) & EncodeHtml(Formatacao.Formata_CEP(Me.CurrentDocument.Sender.Address.State)) &
+                               If(Trim(Me.CurrentDocument.Sender.Address.Phone) = String.Empty, String.Empty, StringResources.GetCachedString(1276421734) & EncodeHtml(Me.CurrentDocument.Sender.Address.Phone)) &
+                               If(Trim(Me.CurrentDocument.Sender.Country) = String.Empty, String.Empty, StringResources.GetCachedString(1276421749) & EncodeHtml(LCase(Trim(Me.CurrentDocument.Sender.Country))))
                 modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276423003), enderecoEmit, 1, -1, CompareMethod.Text)
 
-                avisos = If(Me.CurrentDocument.Header.jek = FiscalTextWriter.Situation.Normal, StringResources.GetCachedString(1276422381), StringResources.GetCachedString(1276422327)) &
-                         If(Me.CurrentDocument.Header.jen = FiscalTextWriter.DocumentModelKind.Homologacao, StringResources.GetCachedString(1276422342), String.Empty) &
-                         If(Me.CurrentDocument.Header.jev.jny = FiscalTextWriter.ProtocolFlag.Cancelamento, StringResources.GetCachedString(1276422148), String.Empty) &
-                         If(Me.CurrentDocument.Header.jev.jny = FiscalTextWriter.ProtocolFlag.Inutilizacao, StringResources.GetCachedString(1276422222), String.Empty)
+                avisos = If(Me.CurrentDocument.Header.Situation = FiscalTextWriter.Situation.Normal, StringResources.GetCachedString(1276422381), StringResources.GetCachedString(1276422327)) &
+                         If(Me.CurrentDocument.Header.DocumentModel = FiscalTextWriter.DocumentModelKind.Homologacao, StringResources.GetCachedString(1276422342), String.Empty) &
+                         If(Me.CurrentDocument.Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Cancelamento, StringResources.GetCachedString(1276422148), String.Empty) &
+                         If(Me.CurrentDocument.Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Inutilizacao, StringResources.GetCachedString(1276422222), String.Empty)
                 modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276422547), avisos, 1, -1, CompareMethod.Text)
 
                 sbItens = New System.Text.StringBuilder
@@ -2128,21 +2128,21 @@ Public NotInheritable Class InvoicePdfReport
                 For Each item In Me.CurrentDocument.Entries
                     sbItens.Append(StringResources.GetCachedString(1276680178))
                     sbItens.Append(StringResources.GetCachedString(1276885811) & CStr(numItem) & StringResources.GetCachedString(1276679197))
-                    sbItens.Append(StringResources.GetCachedString(1276885811) & EncodeHtml(item.Product.jjf) & StringResources.GetCachedString(1276679197))
-                    sbItens.Append(StringResources.GetCachedString(1276885811) & EncodeHtml(item.Product.jjh) &
-                                   If(item.Product.jju = String.Empty, String.Empty, StringResources.GetCachedString(1276679749) & EncodeHtml(item.Product.jju)) &
-                                   If(Me.ShowDetails() AndAlso Not String.IsNullOrWhiteSpace(item.Product.jjg), StringResources.GetCachedString(1276422629) & EncodeHtml(item.Product.jjg), String.Empty) &
+                    sbItens.Append(StringResources.GetCachedString(1276885811) & EncodeHtml(item.Product.Number) & StringResources.GetCachedString(1276679197))
+                    sbItens.Append(StringResources.GetCachedString(1276885811) & EncodeHtml(item.Product.Ncm) &
+                                   If(item.Product.FullDescription = String.Empty, String.Empty, StringResources.GetCachedString(1276679749) & EncodeHtml(item.Product.FullDescription)) &
+                                   If(Me.ShowDetails() AndAlso Not String.IsNullOrWhiteSpace(item.Product.Code), StringResources.GetCachedString(1276422629) & EncodeHtml(item.Product.Code), String.Empty) &
                                    StringResources.GetCachedString(1276679197))
-                    sbItens.Append(StringResources.GetCachedString(1276422594) & Formatacao.Formata_Numeros(item.Product.jjj, CShort(Me.settings.Port)) & StringResources.GetCachedString(1276679197))
-                    sbItens.Append(StringResources.GetCachedString(1276422436) & EncodeHtml(item.Product.jji) & StringResources.GetCachedString(1276679197))
-                    sbItens.Append(StringResources.GetCachedString(1276422594) & Formatacao.Formata_Numeros(item.Product.jjk, NfceUtilities.GetDecimalWidth(item.Product.jjk, Me.settings.TimeoutSeconds)) & StringResources.GetCachedString(1276679197))
-                    sbItens.Append(StringResources.GetCachedString(1276422594) & Formatacao.Formata_Numeros(item.Product.jjs, 2) & StringResources.GetCachedString(1276679197))
+                    sbItens.Append(StringResources.GetCachedString(1276422594) & Formatacao.Formata_Numeros(item.Product.Quantity, CShort(Me.settings.Port)) & StringResources.GetCachedString(1276679197))
+                    sbItens.Append(StringResources.GetCachedString(1276422436) & EncodeHtml(item.Product.Name) & StringResources.GetCachedString(1276679197))
+                    sbItens.Append(StringResources.GetCachedString(1276422594) & Formatacao.Formata_Numeros(item.Product.UnitValue, NfceUtilities.GetDecimalWidth(item.Product.UnitValue, Me.settings.TimeoutSeconds)) & StringResources.GetCachedString(1276679197))
+                    sbItens.Append(StringResources.GetCachedString(1276422594) & Formatacao.Formata_Numeros(item.Product.Discount, 2) & StringResources.GetCachedString(1276679197))
                     sbItens.Append(StringResources.GetCachedString(1276680144))
                     numItem += 1
                 Next
 
                 ' Extra rows after the items, shown only when their totals are above zero.
-                If Me.CurrentDocument.Totals.jdg.joa > 0 Then
+                If Me.CurrentDocument.Totals.Reform.IbsTotal > 0 Then
                     sbItens.Append(StringResources.GetCachedString(1276680178))
                     sbItens.Append(StringResources.GetCachedString(1276422415))
                     sbItens.Append(StringResources.GetCachedString(1276422428))
@@ -2150,11 +2150,11 @@ Public NotInheritable Class InvoicePdfReport
                     sbItens.Append(StringResources.GetCachedString(1276885372))
                     sbItens.Append(StringResources.GetCachedString(1276885372))
                     sbItens.Append(StringResources.GetCachedString(1276885372))
-                    sbItens.Append(StringResources.GetCachedString(1276422594) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdg.joa, 2) & StringResources.GetCachedString(1276679197))
+                    sbItens.Append(StringResources.GetCachedString(1276422594) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Reform.IbsTotal, 2) & StringResources.GetCachedString(1276679197))
                     sbItens.Append(StringResources.GetCachedString(1276680144))
                 End If
 
-                If Me.CurrentDocument.Totals.jdh.jmr > 0 Then
+                If Me.CurrentDocument.Totals.Summary.IcmsStValue > 0 Then
                     sbItens.Append(StringResources.GetCachedString(1276680178))
                     sbItens.Append(StringResources.GetCachedString(1276422415))
                     sbItens.Append(StringResources.GetCachedString(1276422517))
@@ -2162,7 +2162,7 @@ Public NotInheritable Class InvoicePdfReport
                     sbItens.Append(StringResources.GetCachedString(1276885372))
                     sbItens.Append(StringResources.GetCachedString(1276885372))
                     sbItens.Append(StringResources.GetCachedString(1276885372))
-                    sbItens.Append(StringResources.GetCachedString(1276422594) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdh.jmr, 2) & StringResources.GetCachedString(1276679197))
+                    sbItens.Append(StringResources.GetCachedString(1276422594) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.Summary.IcmsStValue, 2) & StringResources.GetCachedString(1276679197))
                     sbItens.Append(StringResources.GetCachedString(1276680144))
                 End If
 
@@ -2170,26 +2170,26 @@ Public NotInheritable Class InvoicePdfReport
                 sbItens = Nothing
 
                 modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425893), CStr(Me.CurrentDocument.Entries.Length), 1, -1, CompareMethod.Text)
-                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425919), Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdq, 2), 1, -1, CompareMethod.Text)
+                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425919), Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.ChangeTotal, 2), 1, -1, CompareMethod.Text)
 
-                If Me.CurrentDocument.Totals.jdn > 0 Then
+                If Me.CurrentDocument.Totals.InsuranceTotal > 0 Then
                     modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425872), StringResources.GetCachedString(1276425956), 1, -1, CompareMethod.Text)
-                    modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425981), Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdn, 2), 1, -1, CompareMethod.Text)
+                    modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425981), Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.InsuranceTotal, 2), 1, -1, CompareMethod.Text)
                 Else
                     modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425872), String.Empty, 1, -1, CompareMethod.Text)
                     modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425981), String.Empty, 1, -1, CompareMethod.Text)
                 End If
 
-                If Me.CurrentDocument.Totals.jdl + Me.CurrentDocument.Totals.jdm + Me.CurrentDocument.Totals.jdo > 0 Then
+                If Me.CurrentDocument.Totals.DiscountTotal + Me.CurrentDocument.Totals.FreightTotal + Me.CurrentDocument.Totals.OtherTotal > 0 Then
                     descontos = String.Empty
-                    If Me.CurrentDocument.Totals.jdl > 0 Then
-                        descontos = descontos & StringResources.GetCachedString(1276425946) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdl, 2)
+                    If Me.CurrentDocument.Totals.DiscountTotal > 0 Then
+                        descontos = descontos & StringResources.GetCachedString(1276425946) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.DiscountTotal, 2)
                     End If
-                    If Me.CurrentDocument.Totals.jdm > 0 Then
-                        descontos = descontos & StringResources.GetCachedString(1276425765) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdm, 2)
+                    If Me.CurrentDocument.Totals.FreightTotal > 0 Then
+                        descontos = descontos & StringResources.GetCachedString(1276425765) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.FreightTotal, 2)
                     End If
-                    If Me.CurrentDocument.Totals.jdo > 0 Then
-                        descontos = descontos & StringResources.GetCachedString(1276425781) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdo, 2)
+                    If Me.CurrentDocument.Totals.OtherTotal > 0 Then
+                        descontos = descontos & StringResources.GetCachedString(1276425781) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.OtherTotal, 2)
                     End If
                     modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425737), StringResources.GetCachedString(1276425826), 1, -1, CompareMethod.Text)
                     modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425846), descontos, 1, -1, CompareMethod.Text)
@@ -2198,79 +2198,79 @@ Public NotInheritable Class InvoicePdfReport
                     modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425846), String.Empty, 1, -1, CompareMethod.Text)
                 End If
 
-                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425807), Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdp, 2), 1, -1, CompareMethod.Text)
+                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425807), Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.PaidTotal, 2), 1, -1, CompareMethod.Text)
 
                 pagamentos = String.Empty
-                ' Without payment entries, one line with the total jdp is shown. The change line
+                ' Without payment entries, one line with the total PaidTotal is shown. The change line
                 ' is always added after it.
-                If Me.CurrentDocument.Header.jdy IsNot Nothing AndAlso Me.CurrentDocument.Header.jdy.Length > 0 Then
-                    For Each pagamento In Me.CurrentDocument.Header.jdy
-                        descricaoPagamento = FiscalTextWriter.PaymentEntry.jiz(pagamento.Method)
+                If Me.CurrentDocument.Header.Payments IsNot Nothing AndAlso Me.CurrentDocument.Header.Payments.Length > 0 Then
+                    For Each pagamento In Me.CurrentDocument.Header.Payments
+                        descricaoPagamento = QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util.EstruturaNFe.NFCeFormasPgto.RetornaFormaPgtoNFCe(pagamento.Method)
                         pagamentos = pagamentos & StringResources.GetCachedString(1276426144) & descricaoPagamento & StringResources.GetCachedString(1276426115) & Formatacao.Formata_Numeros(pagamento.Amount, 2) & StringResources.GetCachedString(1276681040)
                     Next
                 Else
-                    pagamentos = pagamentos & StringResources.GetCachedString(1276426222) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.jdp, 2) & StringResources.GetCachedString(1276681040)
+                    pagamentos = pagamentos & StringResources.GetCachedString(1276426222) & Formatacao.Formata_Numeros(Me.CurrentDocument.Totals.PaidTotal, 2) & StringResources.GetCachedString(1276681040)
                 End If
                 pagamentos = pagamentos & StringResources.GetCachedString(1276426037) & Formatacao.Formata_Numeros(Me.CurrentDocument.GetChangeAmount(), 2) & StringResources.GetCachedString(1276681040)
                 modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276426048), pagamentos, 1, -1, CompareMethod.Text)
 
                 valorTag = String.Empty
-                If Me.CurrentDocument.Totals.jdt.jig > 0 Then
+                If Me.CurrentDocument.Totals.Discount.Amount > 0 Then
                     valorTag &= StringResources.GetCachedString(1276426068)
-                    valorTag &= EncodeHtml(NfceUtilities.BuildValueTag(Me.CurrentDocument.Totals.jdt.jif, Me.CurrentDocument.Totals.jdt.jig, Me.CurrentDocument.Totals.jdt.jih, False))
+                    valorTag &= EncodeHtml(NfceUtilities.BuildValueTag(Me.CurrentDocument.Totals.Discount.Description, Me.CurrentDocument.Totals.Discount.Amount, Me.CurrentDocument.Totals.Discount.Reason, False))
                 End If
                 modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425445), valorTag, 1, -1, CompareMethod.Text)
 
-                observacoes = Me.CurrentDocument.Header.jev.jnw
+                observacoes = Me.CurrentDocument.Header.Identity.Operator
                 If observacoes = StringResources.GetCachedString(1276641373) Then
                     observacoes = String.Empty
                 End If
                 observacoes = EncodeHtml(observacoes)
-                If Trim(Me.CurrentDocument.Header.jev.jnx) <> String.Empty And Trim(Me.CurrentDocument.Header.jev.jnx) <> StringResources.GetCachedString(1276641373) Then
-                    observacoes = observacoes & If(observacoes = String.Empty, String.Empty, StringResources.GetCachedString(1276679749)) & StringResources.GetCachedString(1276425426) & EncodeHtml(Me.CurrentDocument.Header.jev.jnx)
+                If Trim(Me.CurrentDocument.Header.Identity.Contact) <> String.Empty And Trim(Me.CurrentDocument.Header.Identity.Contact) <> StringResources.GetCachedString(1276641373) Then
+                    observacoes = observacoes & If(observacoes = String.Empty, String.Empty, StringResources.GetCachedString(1276679749)) & StringResources.GetCachedString(1276425426) & EncodeHtml(Me.CurrentDocument.Header.Identity.Contact)
                 End If
                 modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425224), observacoes, 1, -1, CompareMethod.Text)
 
-                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425242), If(Me.CurrentDocument.Header.jen = FiscalTextWriter.DocumentModelKind.Homologacao, StringResources.GetCachedString(1276425325), String.Empty), 1, -1, CompareMethod.Text)
-                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425653), CStr(Me.CurrentDocument.Header.jeb), 1, -1, CompareMethod.Text)
-                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425608), EncodeHtml(Me.CurrentDocument.Header.jea), 1, -1, CompareMethod.Text)
-                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425630), Formatacao.Formata_Data(Me.CurrentDocument.Header.jec) & StringResources.GetCachedString(1276644595) & EncodeHtml(Me.CurrentDocument.Header.jed), 1, -1, CompareMethod.Text)
-                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425711), EncodeHtml(Me.CurrentDocument.Sender.jni.jdb.ToLower()), 1, -1, CompareMethod.Text)
+                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425242), If(Me.CurrentDocument.Header.DocumentModel = FiscalTextWriter.DocumentModelKind.Homologacao, StringResources.GetCachedString(1276425325), String.Empty), 1, -1, CompareMethod.Text)
+                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425653), CStr(Me.CurrentDocument.Header.Environment), 1, -1, CompareMethod.Text)
+                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425608), EncodeHtml(Me.CurrentDocument.Header.StateCode), 1, -1, CompareMethod.Text)
+                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425630), Formatacao.Formata_Data(Me.CurrentDocument.Header.IssueDate) & StringResources.GetCachedString(1276644595) & EncodeHtml(Me.CurrentDocument.Header.IssueTime), 1, -1, CompareMethod.Text)
+                modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425711), EncodeHtml(Me.CurrentDocument.Sender.Address.City.ToLower()), 1, -1, CompareMethod.Text)
                 modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425720), EncodeHtml(Me.FormatAccessKey()), 1, -1, CompareMethod.Text)
 
                 ' Same two-element split as in DrawStandardPage, so index 1 can be read even
                 ' without a separator.
-                vet_Protocolo = Split(Me.CurrentDocument.Header.jev.jnu, StringResources.GetCachedString(1276871444), -1, CompareMethod.Text)
+                vet_Protocolo = Split(Me.CurrentDocument.Header.Identity.Signature, StringResources.GetCachedString(1276871444), -1, CompareMethod.Text)
                 ReDim Preserve vet_Protocolo(1)
                 protocoloTexto = String.Empty
-                If Me.CurrentDocument.Header.jev.Protocolo <> String.Empty Then
-                    protocoloTexto = StringResources.GetCachedString(1277155017) & EncodeHtml(Me.CurrentDocument.Header.jev.Protocolo) & StringResources.GetCachedString(1276641789) & EncodeHtml(Formatacao.Formata_Data(vet_Protocolo(0))) & StringResources.GetCachedString(1276644595) & EncodeHtml(Formatacao.Formata_Hora(vet_Protocolo(1)))
+                If Me.CurrentDocument.Header.Identity.Protocolo <> String.Empty Then
+                    protocoloTexto = StringResources.GetCachedString(1277155017) & EncodeHtml(Me.CurrentDocument.Header.Identity.Protocolo) & StringResources.GetCachedString(1276641789) & EncodeHtml(Formatacao.Formata_Data(vet_Protocolo(0))) & StringResources.GetCachedString(1276644595) & EncodeHtml(Formatacao.Formata_Hora(vet_Protocolo(1)))
                 End If
                 modeloPagina = Replace(modeloPagina, StringResources.GetCachedString(1276425678), protocoloTexto, 1, -1, CompareMethod.Text)
 
                 destinatario = String.Empty
-                ' The recipient is shown as jno when present, otherwise as a CPF or CNPJ, followed
+                ' The recipient is shown as Reference when present, otherwise as a CPF or CNPJ, followed
                 ' by the name. When all of these are empty, a fixed text is used.
-                If Me.CurrentDocument.Receiver.jno <> String.Empty Then
-                    destinatario = StringResources.GetCachedString(1276425506) & EncodeHtml(Me.CurrentDocument.Receiver.jno)
-                ElseIf Me.CurrentDocument.Receiver.jnf <> String.Empty Then
-                    If Me.CurrentDocument.Receiver.jng Then
-                        destinatario = StringResources.GetCachedString(1276681681) & EncodeHtml(Formatacao.Formata_CPF(Me.CurrentDocument.Receiver.jnf))
+                If Me.CurrentDocument.Receiver.Reference <> String.Empty Then
+                    destinatario = StringResources.GetCachedString(1276425506) & EncodeHtml(Me.CurrentDocument.Receiver.Reference)
+                ElseIf Me.CurrentDocument.Receiver.Name <> String.Empty Then
+                    If Me.CurrentDocument.Receiver.IsCompany Then
+                        destinatario = StringResources.GetCachedString(1276681681) & EncodeHtml(Formatacao.Formata_CPF(Me.CurrentDocument.Receiver.Name))
                     Else
-                        destinatario = StringResources.GetCachedString(1276681517) & EncodeHtml(Formatacao.Formata_CNPJ(Me.CurrentDocument.Receiver.jnf))
+                        destinatario = StringResources.GetCachedString(1276681517) & EncodeHtml(Formatacao.Formata_CNPJ(Me.CurrentDocument.Receiver.Name))
                     End If
                 End If
-                destinatario = destinatario & If(destinatario = String.Empty, String.Empty, StringResources.GetCachedString(1276641789)) & EncodeHtml(Me.CurrentDocument.Receiver.jnh)
+                destinatario = destinatario & If(destinatario = String.Empty, String.Empty, StringResources.GetCachedString(1276641789)) & EncodeHtml(Me.CurrentDocument.Receiver.Email)
                 If destinatario = String.Empty Then
                     destinatario = StringResources.GetCachedString(1276425525)
                 End If
 
-                enderecoDest = EncodeHtml(NORRARA.Enderecos.MontaEndereco(Me.CurrentDocument.Receiver.jni.jcv, Me.CurrentDocument.Receiver.jni.jcw, Me.CurrentDocument.Receiver.jni.jcx, StringResources.GetCachedString(1276647805)))
-                If Me.CurrentDocument.Receiver.jni.jcz <> String.Empty Then
-                    enderecoDest = enderecoDest & If(enderecoDest = String.Empty, String.Empty, StringResources.GetCachedString(1276641789)) & EncodeHtml(Me.CurrentDocument.Receiver.jni.jcz) & StringResources.GetCachedString(1276685616) & EncodeHtml(Me.CurrentDocument.Receiver.jni.jdb) & StringResources.GetCachedString(1276681772) & EncodeHtml(Formatacao.Formata_CEP(Me.CurrentDocument.Receiver.jni.jdc))
+                enderecoDest = EncodeHtml(NORRARA.Enderecos.MontaEndereco(Me.CurrentDocument.Receiver.Address.Street, Me.CurrentDocument.Receiver.Address.StateRegistration, Me.CurrentDocument.Receiver.Address.Complement, StringResources.GetCachedString(1276647805)))
+                If Me.CurrentDocument.Receiver.Address.ZipCode <> String.Empty Then
+                    enderecoDest = enderecoDest & If(enderecoDest = String.Empty, String.Empty, StringResources.GetCachedString(1276641789)) & EncodeHtml(Me.CurrentDocument.Receiver.Address.ZipCode) & StringResources.GetCachedString(1276685616) & EncodeHtml(Me.CurrentDocument.Receiver.Address.City) & StringResources.GetCachedString(1276681772) & EncodeHtml(Formatacao.Formata_CEP(Me.CurrentDocument.Receiver.Address.State))
                 End If
-                If Me.CurrentDocument.Receiver.jni.jdf <> String.Empty Then
-                    enderecoDest = enderecoDest & If(enderecoDest = String.Empty, String.Empty, StringResources.GetCachedString(1276641789)) & StringResources.GetCachedString(1276681707) & EncodeHtml(Me.CurrentDocument.Receiver.jni.jdf)
+                If Me.CurrentDocument.Receiver.Address.Phone <> String.Empty Then
+                    enderecoDest = enderecoDest & If(enderecoDest = String.Empty, String.Empty, StringResources.GetCachedString(1276641789)) & StringResources.GetCachedString(1276681707) & EncodeHtml(Me.CurrentDocument.Receiver.Address.Phone)
                 End If
                 If enderecoDest <> String.Empty Then
                     enderecoDest = StringResources.GetCachedString(1276425499) & enderecoDest

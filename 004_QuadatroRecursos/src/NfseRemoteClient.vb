@@ -96,12 +96,12 @@ Public NotInheritable Class NfseRemoteClient
             Dim rt As New BoletoBarcode
             ' Reset before the number is built, so a value from an earlier attempt is not carried
             ' into it.
-            Nota.Header.DigitoVerificador = 0
-            Nota.Header.SituacaoEnvio = 0
-            Nota.Header.Nfse.Numero = rt.BuildPaymentLine(CodigoMunicipio, Nota.Header.DataEmissao, Nota.Sender.Cnpj, CStr(Nota.Header.TipoRps), Nota.Header.SerieRps, Nota.Header.NumeroRps, Nota.Header.Modelo, Nota.Header.DigitoVerificador)
+            Nota.Header.NumericCode = 0
+            Nota.Header.CheckDigit = 0
+            Nota.Header.Identity.Issuer = rt.BuildPaymentLine(CodigoMunicipio, Nota.Header.IssueDate, Nota.Sender.TaxId, CStr(Nota.Header.Model), Nota.Header.Series, Nota.Header.Number, Nota.Header.EmissionType, Nota.Header.NumericCode)
             rt = Nothing
-            Numero_nota = Nota.Header.Nfse.Numero
-            Nota.Header.SituacaoEnvio = 0
+            Numero_nota = Nota.Header.Identity.Issuer
+            Nota.Header.CheckDigit = 0
             Dim Protocolo As String = FiscalTextWriter.BuildCompactText(Nota, Erro)
 
             ' An empty text stops the submission; Erro holds whatever BuildCompactText left in it.
@@ -121,7 +121,7 @@ Public NotInheritable Class NfseRemoteClient
             ' Each part is zero-padded, e.g. month 3 becomes 03 and hour 9 becomes 09; the
             ' separators come from resources.
             Dim DataHora As String = NORRARA.Formatacao.ImpZeros(Now.Year, 4) & StringResources.GetCachedString(1276641573) & NORRARA.Formatacao.ImpZeros(Now.Month, 2) & StringResources.GetCachedString(1276641573) & NORRARA.Formatacao.ImpZeros(Now.Day, 2) & StringResources.GetCachedString(1276644595) & NORRARA.Formatacao.ImpZeros(Now.Hour, 2) & StringResources.GetCachedString(1276841046) & NORRARA.Formatacao.ImpZeros(Now.Minute, 2) & StringResources.GetCachedString(1276841046) & NORRARA.Formatacao.ImpZeros(Now.Second, 2)
-            lote = StringResources.GetCachedString(1276430849) & Nota.Sender.Cnpj & StringResources.GetCachedString(1276430930) & DataHora & StringResources.GetCachedString(1276431269) & Protocolo & StringResources.GetCachedString(1276431290)
+            lote = StringResources.GetCachedString(1276430849) & Nota.Sender.TaxId & StringResources.GetCachedString(1276430930) & DataHora & StringResources.GetCachedString(1276431269) & Protocolo & StringResources.GetCachedString(1276431290)
 
             lote = Trim$(ExchangeViaTempFile(StringResources.GetCachedString(1276431241), StringResources.GetCachedString(1277135313), lote, Senha, Erro))
 
@@ -196,7 +196,7 @@ Public NotInheritable Class NfseRemoteClient
         Try
             '' Prepara as duas entradas 
             '' a) LoteRps - classe lista_rps - subclasse LoteRps - atributos e valores
-            Dim lote As String = StringResources.GetCachedString(1276431129) & Nota.Sender.Cnpj & StringResources.GetCachedString(1276430509) & Status_processamento & StringResources.GetCachedString(1276430470)
+            Dim lote As String = StringResources.GetCachedString(1276431129) & Nota.Sender.TaxId & StringResources.GetCachedString(1276430509) & Status_processamento & StringResources.GetCachedString(1276430470)
             lote = Trim$(ExchangeViaTempFile(StringResources.GetCachedString(1276430564), String.Empty, lote, Senha, Erro))
 
             If lote = String.Empty Then
@@ -229,20 +229,20 @@ Public NotInheritable Class NfseRemoteClient
             ' Se for sucesso
             If Status = 100 Then
                 ' The stored date is today's local date, not a date from the response.
-                Nota.Header.Nfse.Data = NORRARA.Formatacao.Formata_Data(Today, CType(3, NORRARA.Formatacao.FormatoDatas))
+                Nota.Header.Identity.Signature = NORRARA.Formatacao.Formata_Data(Today, CType(3, NORRARA.Formatacao.FormatoDatas))
                 ' The protocol is taken from the message text, not from its own tag, so a change
                 ' in the message wording changes what is stored.
-                Nota.Header.Nfse.Protocolo = CStr(NORRARA.Numeros.ValRight(Replace(Mensagem, StringResources.GetCachedString(1276641373), String.Empty)))
+                Nota.Header.Identity.Protocolo = CStr(NORRARA.Numeros.ValRight(Replace(Mensagem, StringResources.GetCachedString(1276641373), String.Empty)))
                 Erro = String.Empty
                 '
-                Nota.Header.Nfse.SituacaoProtocolo = FiscalTextWriter.ProtocolFlag.Protocolado
+                Nota.Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Protocolado
                 '
                 Dim bn As New NfseSender
                 Dim Arquivo As String = String.Empty
                 Dim Mensagem_cancelamento As String = String.Empty
                 ' A failure here is only shown; the method still returns True, because the note is
                 ' already marked as having a protocol.
-                If Not bn.TrySubmit(CodigoMunicipio, Usuario, Nota.Sender.Cnpj, Nota.Sender.InscricaoMunicipal, Nota.Header.Nfse.Numero, Homologacao, Senha, Erro, Arquivo, Mensagem_cancelamento) Then
+                If Not bn.TrySubmit(CodigoMunicipio, Usuario, Nota.Sender.TaxId, Nota.Sender.Phone, Nota.Header.Identity.Issuer, Homologacao, Senha, Erro, Arquivo, Mensagem_cancelamento) Then
                     NORRARA.Geral.ExibeErros(StringResources.GetCachedString(1276428956) & Erro)
                 End If
                 ' SUCESSO
@@ -252,7 +252,7 @@ Public NotInheritable Class NfseRemoteClient
                 ' Erro, de sistema, fora esquema, erro local, erro município
                 Dim Detalhes As String = String.Empty
                 ' Detalhes, as left by WriteLogEntry, is appended to the error below.
-                NfceUtilities.WriteLogEntry(StringResources.GetCachedString(1276430550) & CStr(Nota.Header.NumeroRps) & StringResources.GetCachedString(1276644595) & Nota.Header.SerieRps & StringResources.GetCachedString(1276641359) & CStr(Status) & StringResources.GetCachedString(1276645201) & Mensagem & StringResources.GetCachedString(1276430378) & arq_entrada, Status, True, Detalhes)
+                NfceUtilities.WriteLogEntry(StringResources.GetCachedString(1276430550) & CStr(Nota.Header.Number) & StringResources.GetCachedString(1276644595) & Nota.Header.Series & StringResources.GetCachedString(1276641359) & CStr(Status) & StringResources.GetCachedString(1276645201) & Mensagem & StringResources.GetCachedString(1276430378) & arq_entrada, Status, True, Detalhes)
                 Erro = StringResources.GetCachedString(1276427390) & CStr(Status) & StringResources.GetCachedString(1276645201) & Mensagem & StringResources.GetCachedString(1276430391) & Detalhes & StringResources.GetCachedString(1276641373)
                 Return False
             End If

@@ -229,6 +229,8 @@ Namespace PDF
         Zapfdingbats
         ' There is no narrow face: the narrow name draws Helvetica.
         Narrow = Helvetica
+        ' Arial is not one of the PDF base fonts: it draws Helvetica, its standard stand-in.
+        Arial = Helvetica
     End Enum
 
     ''' <summary>
@@ -241,6 +243,7 @@ Namespace PDF
         Bold
         BoldItalic
         Underline
+        Italico = Italic
 
     End Enum
 
