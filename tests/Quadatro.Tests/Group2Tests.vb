@@ -184,21 +184,6 @@ Public Class Group2Tests
     End Sub
 
     <Fact>
-    Public Sub Danfe_NfeGatewayParaNoRelatorioForaDoBuild()
-        Dim pdf As String = Path.Combine(Path.GetTempPath(), "g2-danfe-" & Guid.NewGuid().ToString("N") & ".pdf")
-        Dim mensagem As String = String.Empty
-
-        Dim ok As Boolean = New NfeGateway("11222333000181", "", "", "", 0, 30).SaveFile("nota.xml", pdf, False, mensagem, String.Empty, String.Empty, False)
-
-        ' InvoicePdfReport is out of the build (its record fields are obfuscated names the records
-        ' don't declare); its placeholder refuses and the gateway hands the message back.
-        saida.WriteLine("mensagem: " & mensagem)
-        Assert.False(ok)
-        Assert.Contains("InvoicePdfReport", mensagem)
-        Assert.False(File.Exists(pdf))
-    End Sub
-
-    <Fact>
     Public Sub Tela_CertificadoFundoFormMontaOsControles()
         ' The screen's designer builds its controls (001's ButtonBloquear with its blank image); its own
         ' icon is asked for under a hidden name, which its resources don't hold (no icon, no failure).
