@@ -230,6 +230,8 @@ Namespace PDF
         Zapfdingbats
         ' There is no narrow face: the narrow name draws Helvetica.
         Narrow = Helvetica
+        ' Arial is not one of the PDF base fonts: it draws Helvetica, its standard stand-in.
+        Arial = Helvetica
     End Enum
 
     ''' <summary>
@@ -242,6 +244,7 @@ Namespace PDF
         Bold
         BoldItalic
         Underline
+        Italico = Italic
 
     End Enum
 
