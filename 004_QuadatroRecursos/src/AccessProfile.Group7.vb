@@ -25,6 +25,11 @@ Partial Public NotInheritable Class AccessProfile
         Return GetModuleName()
     End Function
 
+    ' RecordEditForm3 compares it with the record's field 1276682506, as RecordEditForm4 does with CurrentUserId.
+    Public Function GetUnitCode() As String
+        Return CurrentUserId()
+    End Function
+
     Public Function GetUserKey() As String
         Return GetModuleName()
     End Function

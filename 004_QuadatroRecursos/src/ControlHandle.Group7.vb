@@ -5,5 +5,11 @@ Partial Class ControlHandle
     Friend WithEvents TB_CodigoPesq As New NORRARA.Visual.TextBox
     Friend WithEvents NumberBox As New NORRARA.Visual.TextBox
     Friend WithEvents CodeBox As New NORRARA.Visual.TextBox
+    Friend WithEvents LoteNumeroBox As New NORRARA.Visual.TextBox
+    Friend WithEvents GroupEntryBox As New NORRARA.Visual.TextBox
+
+    Friend Function GetGroupEntryBox() As NORRARA.Visual.TextBox
+        Return GroupEntryBox
+    End Function
 
 End Class

@@ -317,7 +317,7 @@ Partial Public NotInheritable Class RecordEditForm3
                 dateSelector.ConfiguraForm(StringResources.GetCachedString(1276523254), StringResources.GetCachedString(1276523229), False, False)
                 dateSelector.GridSelecao.AddColText(StringResources.GetCachedString(1277126978), TiposDados.Texto, 0, True, String.Empty, 2, True, KnownColor.Transparent, KnownColor.Transparent, True, DataGridViewContentAlignment.NotSet)
                 dateSelector.GridSelecao.AddColText(StringResources.GetCachedString(1276916672), TiposDados.Texto, 0, True, String.Empty, 2, True, KnownColor.Transparent, KnownColor.Transparent, True, DataGridViewContentAlignment.NotSet)
-                dateSelector.GridSelecao.AddColDate(StringResources.GetCachedString(1276921529), DateTimePickerFormat.Short, String.Empty, False, String.Empty, KnownColor.Transparent, KnownColor.Transparent, True, DataGridViewContentAlignment.NotSet, False)
+                dateSelector.GridSelecao.AddColumnDate(StringResources.GetCachedString(1276921529), DateTimePickerFormat.Short, String.Empty, False, String.Empty, KnownColor.Transparent, KnownColor.Transparent, True, DataGridViewContentAlignment.NotSet, False)
                 dateSelector.GridSelecao.AddColText(StringResources.GetCachedString(1276651479), TiposDados.Double, 10, False, String.Empty, 2, True, KnownColor.Transparent, KnownColor.Transparent, True, DataGridViewContentAlignment.NotSet)
 
                 ' Coloca os valores para editar.

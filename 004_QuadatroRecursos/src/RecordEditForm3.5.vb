@@ -125,7 +125,7 @@ Partial Public Class RecordEditForm3
 
                 Dim returnCode As Integer = Val(GetTotalTextBox.Text)
 
-                If Not AccountingRules.ValidateRecordStatusByTable(returnCode, False, True, TriState.UseDefault) Then
+                If Not AccountingRules.ValidateRecordStatusByTable(returnCode, False, True, TriState.UseDefault, String.Empty) Then
                     Call Forms.Foco(GetTotalTextBox, True, True)
                     Exit Sub
                 End If

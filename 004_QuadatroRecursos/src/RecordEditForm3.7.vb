@@ -126,10 +126,10 @@ Partial Public NotInheritable Class RecordEditForm3
             GetPrintHeaderCheck.Checked = Not Val(record.Value(StringResources.GetCachedString(1276527693))) = 0
             If GetPrintHeaderCheck.Checked Then GetPrintHeaderCheck.Visible = True
             ' One field drives two boxes. Its value 0 clears both, 1 sets only KeyTypeCheck, and 2
-            ' sets both. GetAllItemsCheck is assigned after OnKeyTypeCheckChanged, so the record's
+            ' sets both. GetAllItemsCheck is assigned after OnOptionsCheckChanged, so the record's
             ' value is what remains.
             KeyTypeCheck.Checked = Val(record.Value(StringResources.GetCachedString(1276122800))) > 0
-            OnKeyTypeCheckChanged(KeyTypeCheck, New System.EventArgs())
+            OnOptionsCheckChanged(KeyTypeCheck, New System.EventArgs())
             GetAllItemsCheck.Checked = (Val(record.Value(StringResources.GetCachedString(1276122800))) = 2)
             GetPrintDetailsCheck.Checked = Not Val(record.Value(StringResources.GetCachedString(1276527763))) = 0
             GetPrintTotalsCheck.Checked = Not Val(record.Value(StringResources.GetCachedString(1276527858))) = 0
@@ -138,8 +138,8 @@ Partial Public NotInheritable Class RecordEditForm3
             ' has raises no CheckedChanged event. Without these calls, dependent controls could
             ' keep the state of the previous record.
             OnExportCheckChanged(GetExportCheck, New EventArgs())
-            OnSecondOptionCheckChanged(SecondOptionCheck, New EventArgs())
-            OnThirdOptionCheckChanged(ThirdOptionCheck, New EventArgs())
+            OnDueCheckChanged(SecondOptionCheck, New EventArgs())
+            OnIssueCheckChanged(ThirdOptionCheck, New EventArgs())
             OnPrintDetailsCheckChanged(GetPrintDetailsCheck, New EventArgs())
             OnPrintTotalsCheckChanged(GetPrintTotalsCheck, New EventArgs())
 
@@ -189,14 +189,14 @@ Partial Public NotInheritable Class RecordEditForm3
             GetIssueDatePicker.Value = #1/1/1753#
             GetStatusFilterText.Text = String.Empty
             KeyTypeCheck.Checked = False
-            OnKeyTypeCheckChanged(KeyTypeCheck, New System.EventArgs())
+            OnOptionsCheckChanged(KeyTypeCheck, New System.EventArgs())
             GetPrintDetailsCheck.Checked = False
             GetPeriodEndPicker.Value = #1/1/1753#
             GetPrintTotalsCheck.Checked = False
             GetPeriodDuePicker.Value = #1/1/1753#
             OnExportCheckChanged(GetExportCheck, New System.EventArgs())
-            OnSecondOptionCheckChanged(SecondOptionCheck, New System.EventArgs())
-            OnThirdOptionCheckChanged(ThirdOptionCheck, New System.EventArgs())
+            OnDueCheckChanged(SecondOptionCheck, New System.EventArgs())
+            OnIssueCheckChanged(ThirdOptionCheck, New System.EventArgs())
             OnPrintDetailsCheckChanged(GetPrintDetailsCheck, New System.EventArgs())
             OnPrintTotalsCheckChanged(GetPrintTotalsCheck, New System.EventArgs())
             RefreshTotals(True)
@@ -276,7 +276,7 @@ Partial Public NotInheritable Class RecordEditForm3
             GetRecordGrid.TextMatrix(row, 0) = entryDate
             GetRecordGrid.TextMatrix(row, 1) = value
             GetRecordGrid.TextMatrix(row, 2) = BillingCalculator.GetPendingCount(False, 0)
-            UpdateRecordGridRow(row, 4, False)
+            grd_CalculaOutros(row, 4, False)
         End If
     End Sub
 

@@ -36,7 +36,7 @@ Partial Public NotInheritable Class RecordEditForm3
         End If
         ' An item code of zero or less is replaced by the pending count for the class code.
         If itemCode <= 0 Then itemCode = BillingCalculator.GetPendingCount(True, Val(GetClassCodeBox().Text))
-        If amount > 0 Then RegisterEntry(entryDate, amount, description, itemCode, ChoiceMode.None)
+        If amount > 0 Then grd1_AdicionaOutros(entryDate, amount, description, itemCode, ChoiceMode.None)
         IsPreviewOn = True
         ' This is reset first so that a True left over from an earlier save is not returned.
         IsConfirmed = False

@@ -87,7 +87,6 @@ Partial Public NotInheritable Class RecordEditForm3
     Friend WithEvents InactiveCheck As New NORRARA.Visual.CheckBox
     Friend WithEvents IssueCheck As New NORRARA.Visual.CheckBox
     Friend WithEvents ItemCodeBox As New NORRARA.Visual.TextBox
-    Friend WithEvents KeyTypeCheck As New NORRARA.Visual.CheckBox
     Friend WithEvents LastAccessCheck As New NORRARA.Visual.CheckBox
     Friend WithEvents LastUpdatePicker As New NORRARA.Visual.DatePicker
     Friend WithEvents LoadLockCheck As New NORRARA.Visual.CheckBox
@@ -99,13 +98,9 @@ Partial Public NotInheritable Class RecordEditForm3
     Friend WithEvents PlanCodeBox As New NORRARA.Visual.TextBox
     Friend WithEvents PrintPreviewButton As NORRARA.Visual.ButtonVisImpressao
     Friend WithEvents PrintReportButton As New System.Windows.Forms.Button
-    Friend WithEvents PrintableGrid1 As New NORRARA.Visual.FlexGrid
-    Friend WithEvents PrintableGrid2 As New NORRARA.Visual.FlexGrid
     Friend WithEvents QuickSearchButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents RangeLabel As System.Windows.Forms.Label
     Friend WithEvents RecordGrid As NORRARA.Visual.FlexGrid
-    Friend WithEvents RecordNumberBox As New NORRARA.Visual.TextBox
-    Friend WithEvents RecordNumberText As New NORRARA.Visual.TextBox
     Friend WithEvents RecordTabPage As System.Windows.Forms.TabPage
     Friend WithEvents ReferenceBox As New NORRARA.Visual.TextBox
     Friend WithEvents RemarksTextBox As NORRARA.Visual.TextBox
@@ -123,9 +118,7 @@ Partial Public NotInheritable Class RecordEditForm3
     Friend WithEvents SearchLinkLabel2 As NORRARA.Visual.LinkLabel
     Friend WithEvents SearchResultsGrid As NORRARA.Visual.FlexGrid
     Friend WithEvents SearchTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents SecondOptionCheck As New NORRARA.Visual.CheckBox
     Friend WithEvents SelectedTotalBox As New NORRARA.Visual.TextBox
-    Friend WithEvents SequenceText As New NORRARA.Visual.TextBox
     Friend WithEvents StartDatePicker2 As System.Windows.Forms.DateTimePicker
     Friend WithEvents StartTimeBox As New NORRARA.Visual.DatePicker
     Friend WithEvents StatusLabel1 As System.Windows.Forms.Label
@@ -141,7 +134,6 @@ Partial Public NotInheritable Class RecordEditForm3
     Friend WithEvents StatusNoteLabel As New System.Windows.Forms.Label
     Friend WithEvents StatusTextBox As NORRARA.Visual.TextBox
     Friend WithEvents TabCloseButton As System.Windows.Forms.Button
-    Friend WithEvents ThirdOptionCheck As New NORRARA.Visual.CheckBox
     Friend WithEvents TotalLinkLabel As New NORRARA.Visual.LinkLabel
     Friend WithEvents TotalTextBox As NORRARA.Visual.TextBox
     Friend WithEvents TradeNameLabel As New System.Windows.Forms.Label
@@ -374,11 +366,11 @@ Partial Public NotInheritable Class RecordEditForm3
     Friend Function GetPrintTotalsCheck() As NORRARA.Visual.CheckBox
         Return _PrintTotalsCheck
     End Function
-    Friend Function GetPrintableGrid1() As NORRARA.Visual.FlexGrid
-        Return PrintableGrid1
+    Friend Function GetPrintableGrid1() As NORRARA.Visual.ButtonVisImpressao
+        Return PrintPreviewButton
     End Function
-    Friend Function GetPrintableGrid2() As NORRARA.Visual.FlexGrid
-        Return PrintableGrid2
+    Friend Function GetPrintableGrid2() As NORRARA.Visual.ButtonImprimir
+        Return CType(_PrintButton, NORRARA.Visual.ButtonImprimir)
     End Function
     Friend Function GetProductCodeBox() As NORRARA.Visual.TextBox
         Return _ProductCodeBox
