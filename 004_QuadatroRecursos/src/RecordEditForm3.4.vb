@@ -27,7 +27,7 @@ Partial Public NotInheritable Class RecordEditForm3
         SetMainTabControl(tabs)
     End Sub
 
-    Private Sub OnSaveClick(am As Object, an As EventArgs)
+    Private Sub OnSaveClick(am As Object, an As EventArgs) Handles _deleteButton.Click
         If AccessControl.CheckAccess(StringResources.GetCachedString(1276643613), StringResources.GetCachedString(1276644140), DialogMode.Incompleto, True, String.Empty, False) Then
             ' Doubling apostrophes keeps the product code inside one quoted literal. A matching
             ' existing record stops the delete before anything changes.

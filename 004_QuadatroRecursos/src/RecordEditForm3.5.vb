@@ -9,7 +9,7 @@ Partial Public Class RecordEditForm3
     ''' save changes nothing. The save steps follow in a fixed order: the agreement row, its
     ''' discount rows, the old advance headers, the scheduled entries, then the supplier stamp.
     ''' </summary>
-    Public Sub SaveRecord(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub SaveRecord(ByVal sender As Object, ByVal e As System.EventArgs) Handles _saveButton.Click
         If AccessControl.CheckAccess("Rotina estável.", "Já fale.", CType(1, DialogMode), True, String.Empty, False) Then
             Dim camposForms() As String = {"Tempo compromisso", "Descontos fornecedor"}
             ' The labels and the text boxes are paired by position. The first label belongs to

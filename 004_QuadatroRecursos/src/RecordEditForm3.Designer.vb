@@ -1,7 +1,7 @@
 Partial Public NotInheritable Class RecordEditForm3
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents _periodDuePicker As System.Windows.Forms.DateTimePicker
+    Friend WithEvents _periodDuePicker As New System.Windows.Forms.DateTimePicker
     Friend WithEvents _searchLabel1 As System.Windows.Forms.Label
     Friend WithEvents _endDateLabel As System.Windows.Forms.Label
     Friend WithEvents _dueDateLabel As System.Windows.Forms.Label
@@ -78,7 +78,6 @@ Partial Public NotInheritable Class RecordEditForm3
     Friend WithEvents ExportDatePicker As New NORRARA.Visual.DatePicker
     Friend WithEvents ExtraDiscountTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents ExtraInfoCheck As NORRARA.Visual.CheckBox
-    Friend WithEvents FieldNameBox As New NORRARA.Visual.TextBox
     Friend WithEvents FinancialUpdatePicker As New NORRARA.Visual.DatePicker
     Friend WithEvents FourthOptionCheck As New NORRARA.Visual.CheckBox
     Friend WithEvents HeaderDatePicker As New NORRARA.Visual.DatePicker

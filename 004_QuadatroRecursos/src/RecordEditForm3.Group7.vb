@@ -36,6 +36,12 @@ Partial Public NotInheritable Class RecordEditForm3
         End Get
     End Property
 
+    Friend ReadOnly Property FieldNameBox As NORRARA.Visual.TextBox
+        Get
+            Return MainCodeBox
+        End Get
+    End Property
+
     Friend ReadOnly Property RecordNumberBox As NORRARA.Visual.TextBox
         Get
             Return MainCodeBox
