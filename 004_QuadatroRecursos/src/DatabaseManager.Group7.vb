@@ -38,6 +38,14 @@ Partial Public NotInheritable Class DatabaseManager
         Throw Desconhecido("AtualizarCodigo")
     End Sub
 
+    Public Sub CarregaComboTabelaPreco()
+        Throw Desconhecido("CarregaComboTabelaPreco")
+    End Sub
+
+    Public Sub LiberarJanela(ByVal codigo As Integer, ByVal todos As Boolean)
+        Throw Desconhecido("LiberarJanela")
+    End Sub
+
     Public Sub RefreshList()
         Throw Desconhecido("RefreshList")
     End Sub

@@ -137,132 +137,6 @@ Partial Public Class RecordEditorForm2
     End Function
 End Class
 
-' --- RecordEditorForm5 (group 7)
-Partial Public Class RecordEditorForm5
-    Inherits System.Windows.Forms.Form
-    Public Function GetSupplierEntryBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetSupplierEntryBox: left out of the build (group 7)")
-    End Function
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CodeBox: left out of the build (group 7)")
-    End Function
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: left out of the build (group 7)")
-    End Function
-    Public Function NewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.NewRecord: left out of the build (group 7)")
-    End Function
-    Public Function SearchBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.SearchBox: left out of the build (group 7)")
-    End Function
-    Public Function SortModeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: left out of the build (group 7)")
-    End Function
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetCodeBox: left out of the build (group 7)")
-    End Function
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetDatabaseCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetDatabaseCodeBox: left out of the build (group 7)")
-    End Function
-    Public Function Id(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.Id: left out of the build (group 7)")
-    End Function
-    Public Function NameText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.NameText: left out of the build (group 7)")
-    End Function
-    Public Function TB_CodigoPesq(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.TB_CodigoPesq: left out of the build (group 7)")
-    End Function
-    Public Function Tex_Des(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.Tex_Des: left out of the build (group 7)")
-    End Function
-    Public Function CustomerCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: left out of the build (group 7)")
-    End Function
-    Public Function SearchCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.SearchCodeBox: group 7 not in the build yet")
-    End Function
-    Public Function TelefoneProdutor(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
-    End Function
-    Public Function GetNewButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetNewButton: group 7 not in the build yet")
-    End Function
-    Public Function MainTabControl(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
-    End Function
-    Public Function ReferenceTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.ReferenceTextBox: group 7 not in the build yet")
-    End Function
-    Public Function CustomerBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CustomerBox: group 7 not in the build yet")
-    End Function
-    Public Function IdTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.IdTextBox: group 7 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.Initialize: group 7 not in the build yet")
-    End Function
-    Public Function PartnerCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.PartnerCodeBox: group 7 not in the build yet")
-    End Function
-    Public Function RecordCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.RecordCodeBox: group 7 not in the build yet")
-    End Function
-    Public Function __ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
-    End Function
-    Public Function txtCodEmpresa(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.txtCodEmpresa: group 7 not in the build yet")
-    End Function
-    Public Function txtCodigo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.txtCodigo: group 7 not in the build yet")
-    End Function
-    Public Function Code(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.Code: group 7 not in the build yet")
-    End Function
-    Public Property CodigoBox As Object
-        Get
-            Throw New NotSupportedException("RecordEditorForm5.CodigoBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditorForm5.CodigoBox: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property CodigoRegistro As Object
-        Get
-            Throw New NotSupportedException("RecordEditorForm5.CodigoRegistro: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditorForm5.CodigoRegistro: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function RecordCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.RecordCode: group 7 not in the build yet")
-    End Function
-    Public Property TextBoxCode As Object
-        Get
-            Throw New NotSupportedException("RecordEditorForm5.TextBoxCode: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditorForm5.TextBoxCode: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
-    End Function
-    Public Function txtContratoFin(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.txtContratoFin: group 7 not in the build yet")
-    End Function
-    ' called by ImportForm (group 8)
-    Public Function NumberText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.NumberText: left out of the build (group 7)")
-    End Function
-End Class
-
 ' --- RecordForm16 (no class in the sources)
 Partial Public Class RecordForm16
     Inherits System.Windows.Forms.Form
@@ -812,6 +686,16 @@ End Class
 ' --- RecordMaintenanceForm4 (group 8, left out)
 Partial Public Class RecordMaintenanceForm4
     Inherits System.Windows.Forms.Form
+    Public ReadOnly Property txtnumhcl As Object
+        Get
+            Throw New NotSupportedException("RecordMaintenanceForm4.txtnumhcl: left out of the build (group 8)")
+        End Get
+    End Property
+    Public ReadOnly Property lblNome As Object
+        Get
+            Throw New NotSupportedException("RecordMaintenanceForm4.lblNome: left out of the build (group 8)")
+        End Get
+    End Property
     Public Function TextBoxPessoa(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm4.TextBoxPessoa: left out of the build (group 8)")
     End Function
@@ -940,6 +824,11 @@ End Class
 ' --- RecordMaintenanceForm3 (group 8, left out)
 Partial Public Class RecordMaintenanceForm3
     Inherits System.Windows.Forms.Form
+    Public ReadOnly Property NewButton As Object
+        Get
+            Throw New NotSupportedException("RecordMaintenanceForm3.NewButton: left out of the build (group 8)")
+        End Get
+    End Property
     Public Function BranchBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordMaintenanceForm3.BranchBox: left out of the build (group 8)")
     End Function

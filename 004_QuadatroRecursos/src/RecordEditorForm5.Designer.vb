@@ -253,7 +253,6 @@ Partial Public NotInheritable Class RecordEditorForm5
     Friend WithEvents HistoryTabPage As New System.Windows.Forms.TabPage
     Friend WithEvents ImportLinkLabel As New NORRARA.Visual.LinkLabel
     Friend WithEvents InactiveRadioButton As New System.Windows.Forms.RadioButton
-    Friend WithEvents KeyCodeBox As New NORRARA.Visual.TextBox
     Friend WithEvents LinkLabelSlot06 As New NORRARA.Visual.LinkLabel
     Friend WithEvents LinkLabelSlot29 As New NORRARA.Visual.LinkLabel
     Friend WithEvents MSH As New NORRARA.Visual.FlexGrid
@@ -297,7 +296,6 @@ Partial Public NotInheritable Class RecordEditorForm5
     Friend WithEvents TextBoxSlot65 As New NORRARA.Visual.TextBox
     Friend WithEvents chkelêtrica As New NORRARA.Visual.CheckBox
     Friend WithEvents pnRelatorioEletrica As New System.Windows.Forms.GroupBox
-    Friend WithEvents txtF_IDTabelaPreco As New System.Windows.Forms.TextBox
     Friend Function GetActiveRadioButton() As System.Windows.Forms.RadioButton
         Return ActiveRadioButton
     End Function
