@@ -12,10 +12,13 @@ Partial Public NotInheritable Class RecordEditorForm5
         Me.HelpTips = New System.Windows.Forms.ToolTip(Me._components)
         Dim painel As New System.Windows.Forms.FlowLayoutPanel() With {.Dock = System.Windows.Forms.DockStyle.Top, .Height = 200, .AutoScroll = True}
         Dim campos = Me.GetType().GetProperties(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly)
-        For Each campo In campos.Where(Function(p) p.CanWrite AndAlso p.GetIndexParameters().Length = 0 AndAlso GetType(System.ComponentModel.Component).IsAssignableFrom(p.PropertyType))
+        Dim controles = campos.Where(Function(p) p.CanWrite AndAlso p.GetIndexParameters().Length = 0 AndAlso GetType(System.ComponentModel.Component).IsAssignableFrom(p.PropertyType)).ToList()
+        For Each campo In controles
             If campo.GetValue(Me, Nothing) Is Nothing Then
                 campo.SetValue(Me, If(campo.PropertyType Is GetType(System.Windows.Forms.ImageList), New System.Windows.Forms.ImageList(Me._components), Activator.CreateInstance(campo.PropertyType)), Nothing)
             End If
+        Next
+        For Each campo In controles
             Dim controle = TryCast(campo.GetValue(Me, Nothing), System.Windows.Forms.Control)
             If controle Is Nothing OrElse controle Is Me.MainTabs OrElse controle.Parent IsNot Nothing Then Continue For
             If TypeOf controle Is System.Windows.Forms.TabPage Then

@@ -23,10 +23,14 @@ Public Class Group7EditorTests
     End Function
 
     Private Shared Sub FecharSessao(arquivo As String)
-        For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            Try : janela.Close() : Catch : End Try
-            Try : janela.Dispose() : Catch : End Try
-        Next
+        ' Closing runs the screens' closing handlers, which may show boxes of their own.
+        Dim falhas As List(Of Exception) = Nothing
+        Rodar(Sub()
+                  For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                      Try : janela.Close() : Catch : End Try
+                      Try : janela.Dispose() : Catch : End Try
+                  Next
+              End Sub, falhas)
         FecharBancoDaSessao(arquivo)
     End Sub
 
@@ -73,7 +77,7 @@ Public Class Group7EditorTests
     End Function
 
     Private Sub Anotar(passo As String, textos As List(Of String), falhas As List(Of Exception))
-        saida.WriteLine(passo & ": " & String.Join(" || ", textos) & " / falhas: " & String.Join(" || ", falhas.Select(Function(x) x.GetType().Name & " " & x.Message)))
+        saida.WriteLine(passo & ": " & String.Join(" || ", textos) & " / falhas: " & String.Join(" || ", falhas.Select(Function(x) x.GetType().Name & " " & x.Message & If(x.InnerException Is Nothing, "", " <- " & x.InnerException.Message))))
     End Sub
 
     ''' <summary>
@@ -128,6 +132,64 @@ Public Class Group7EditorTests
             Assert.Contains("DatePicker.SetTime", falhas(0).StackTrace)
 
             textos = Rodar(Sub() tela._deleteButton.PerformClick(), falhas)
+            Anotar("apagar", textos, falhas)
+            Assert.Empty(falhas)
+            Assert.Equal(1, textos.Count)
+            Assert.Contains("#1276683099", textos(0))
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' RecordEditorForm5 (dispatcher code #1276646232, the register other screens open to show a
+    ''' code): the dispatcher refuses it at the licence; opened as the dispatcher opens it once access
+    ''' passes (the InitializeComponent written for it), it is shown. Save and delete (the buttons
+    ''' wired to OnSaveClicked and OnSaveClick) stop at the same licence check (#1276683099). Read:
+    ''' the code a caller puts in (CustomerCodeBox, as RateCalculatorForm does) is the key the load
+    ''' sends in SQL of hidden words ("#1276122324" & 7); nothing is found and, clearing the form, the
+    ''' load stops selecting the first item of a combo that no code fills (the form's set-up is in no
+    ''' piece).
+    ''' </summary>
+    <Fact>
+    Public Sub RecordEditorForm5_DespachoGravarLerApagar()
+        Dim sessao As String = AbrirSessao()
+        Try
+            Dim falhas As List(Of Exception) = Nothing
+            Dim codigo As String = StringResources.GetCachedString(1276646232)
+            Dim textos = Rodar(Sub() FormStateHelpers.OpenScreenByCode(False, codigo), falhas)
+            Anotar("despacho", textos, falhas)
+            Assert.Empty(falhas)
+            Assert.Contains(textos, Function(t) t.Contains("#1276683099"))
+            Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is RecordEditorForm5)
+
+            Dim tela As RecordEditorForm5 = Nothing
+            textos = Rodar(Sub()
+                               tela = Quadatro.Recursos.My.MyProject.Forms.RecordEditorForm5
+                               FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None)
+                           End Sub, falhas)
+            Anotar("abrir", textos, falhas)
+            Assert.Empty(falhas)
+            Assert.True(tela.Visible)
+
+            textos = Rodar(Sub()
+                               tela.CustomerCodeBox.Text = "7"
+                               tela.NoteBox.Text = "Cliente"
+                               tela.SaveButton.PerformClick()
+                           End Sub, falhas)
+            Anotar("gravar", textos, falhas)
+            Assert.Empty(falhas)
+            Assert.Equal(1, textos.Count)
+            Assert.Contains("#1276683099", textos(0))
+
+            textos = Rodar(Sub() GetType(RecordEditorForm5).GetMethod("ReloadRecord", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tela, Nothing), falhas)
+            Anotar("ler", textos, falhas)
+            Assert.Contains(textos, Function(t) t.Contains("#12761223247"))
+            Assert.Single(falhas)
+            Assert.IsType(Of ArgumentOutOfRangeException)(falhas(0).InnerException)
+            Assert.Contains("ComboBox", falhas(0).InnerException.StackTrace)
+
+            textos = Rodar(Sub() tela.DeleteButton.PerformClick(), falhas)
             Anotar("apagar", textos, falhas)
             Assert.Empty(falhas)
             Assert.Equal(1, textos.Count)
