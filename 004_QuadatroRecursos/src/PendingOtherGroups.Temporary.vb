@@ -61,69 +61,6 @@ Partial Public Class QueryForm26
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- RecordEditForm2 (group 7)
-Partial Public Class RecordEditForm2
-    Inherits System.Windows.Forms.Form
-    Public Function GetCityComboBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetCityComboBox: left out of the build (group 7)")
-    End Function
-    Public Function GetComplementTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetComplementTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetItemsGrid(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetItemsGrid: left out of the build (group 7)")
-    End Function
-    Public Function GetLockButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetLockButton: left out of the build (group 7)")
-    End Function
-    Public Function GetNeighborhoodTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetNeighborhoodTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetNonExactSearchOption(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetNonExactSearchOption: left out of the build (group 7)")
-    End Function
-    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetStreetTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetStreetTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetZipCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetZipCodeTextBox: left out of the build (group 7)")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.Initialize: left out of the build (group 7)")
-    End Function
-    Public Function NewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.NewRecord: left out of the build (group 7)")
-    End Function
-    Public Function OnSaveClick(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.OnSaveClick: left out of the build (group 7)")
-    End Function
-    Public Property IsDirty As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm2.IsDirty: left out of the build (group 7)")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm2.IsDirty: left out of the build (group 7)")
-        End Set
-    End Property
-    Public Property IsBusy As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
-        End Set
-    End Property
-    Public Function GetNewButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetNewButton: group 7 not in the build yet")
-    End Function
-    Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.ItemCodeTextBox: group 7 not in the build yet")
-    End Function
-End Class
-
 ' --- RecordEditForm20 (no class in the sources)
 Partial Public Class RecordEditForm20
     Inherits System.Windows.Forms.Form
@@ -395,6 +332,9 @@ End Class
 
 ' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
 Partial Public NotInheritable Class AccountForm
+    Public Function GetFilterNameTextBox() As System.Windows.Forms.TextBox
+        Throw New NotSupportedException("AccountForm.GetFilterNameTextBox: no such field in the build yet")
+    End Function
     Public ReadOnly Property CodeBox As System.Windows.Forms.TextBox
         Get
             Throw New NotSupportedException("AccountForm.CodeBox: no such field in the build yet")
@@ -420,6 +360,9 @@ End Class
 
 ' --- DayCalendar (no class in the sources; named by groups 4, 5, 7)
 Partial Public Class DayCalendar
+    Public Function Process(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DayCalendar.Process: no class in the sources")
+    End Function
     Public Shared Function PrintReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
     End Function
@@ -587,6 +530,9 @@ Partial Public Class RecordEditorForm3
 End Class
 
 Partial Public Class RecordEditorForm7
+    Public Function GetFilterNameTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm7.GetFilterNameTextBox: not joined to a control of the form yet")
+    End Function
     Public Function txtPermutaID(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm7.txtPermutaID: not joined to a control of the form yet")
     End Function

@@ -124,7 +124,7 @@ Partial Public NotInheritable Class RecordEditForm2
             DueDayTextBox.Text = String.Empty
             IssuerLabel.Text = StringResources.GetCachedString(1277020752)
             BirthDatePicker.CustomFormat = StringResources.GetCachedString(1277007637)
-            Call MontaListaColecao(CityComboBox, InstallmentData.GetShortFieldNames(), False, StringResources.GetCachedString(1276644933))
+            Call NORRARA.Visual.Forms.MontaListaColecao(CityComboBox, InstallmentData.GetShortFieldNames(), False, StringResources.GetCachedString(1276644933))
             NumberLabel.Visible = False
             PhoneTextBox.Visible = False
             PhoneTextBox.Text = String.Empty
@@ -167,7 +167,7 @@ Partial Public NotInheritable Class RecordEditForm2
             EndDateLabel.Text = StringResources.GetCachedString(1277006748)
             EndDatePicker.ShowCheckBox = False
             EndDatePicker.CustomFormat = StringResources.GetCachedString(1277007637)
-            Call MontaListaColecao(CityComboBox, InstallmentData.GetFullFieldNames(), False, StringResources.GetCachedString(1276644933))
+            Call NORRARA.Visual.Forms.MontaListaColecao(CityComboBox, InstallmentData.GetFullFieldNames(), False, StringResources.GetCachedString(1276644933))
             ' The list is rebuilt first, so this selection by value 1 applies to the new items.
             CityComboBox.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(CityComboBox, CStr(1), True, True, -1)
             ReceiptCheckBox.Visible = True

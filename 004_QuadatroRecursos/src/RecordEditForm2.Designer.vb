@@ -28,6 +28,11 @@ Partial Public NotInheritable Class RecordEditForm2
     Friend WithEvents historyLinkLabel As NORRARA.Visual.LinkLabel
 
     ' Controls and accessors the code uses that no designer declared (group 7).
+    Friend WithEvents QuickLinkValue As New NORRARA.Visual.LinkLabel
+    Friend WithEvents NonExactSearchOption As New NORRARA.Visual.CheckBox
+    Friend Function GetNonExactSearchOption() As NORRARA.Visual.CheckBox
+        Return NonExactSearchOption
+    End Function
     Friend WithEvents AccountCodeTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents AccountingCodeTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents AccountingLinkLabel As New NORRARA.Visual.LinkLabel
@@ -156,7 +161,7 @@ Partial Public NotInheritable Class RecordEditForm2
     Friend Function GetDependentCheckBox() As NORRARA.Visual.CheckBox
         Return DependentCheckBox
     End Function
-    Friend Function GetDescriptionTextBox() As NORRARA.Visual.TextBox
+    Friend Function GetDescriptionTextBox() As System.Windows.Forms.TextBox
         Return _DescriptionTextBox
     End Function
     Friend Function GetDistrictTextBox() As NORRARA.Visual.TextBox

@@ -2,36 +2,14 @@
 ' evidence for each join is in /work/wt/notes/i13.md.
 Partial Public NotInheritable Class RecordEditorForm5
 
-    ' Written for group 7 (the sources hold no InitializeComponent for this form): makes every control
-    ' field the code uses that is still empty, puts the tab pages in their tab controls (InnerTabOne/Two
-    ' in InnerTabs, the others in MainTabs) and the other controls in one scrolling panel, and wires the
-    ' save and delete buttons to the handlers whose bodies save (OnSaveClicked) and delete (OnSaveClick)
-    ' this screen's record (screen #1276646232).
+    ' Written for group 7 (the sources hold no InitializeComponent for this form): the controls are
+    ' made and placed by MissingDesigners.MakeControls (InnerTabOne/Two in InnerTabs); the save and
+    ' delete buttons go to the handlers whose bodies save (OnSaveClicked) and delete (OnSaveClick) this
+    ' screen's record (screen #1276646232).
     Private Sub InitializeComponent()
         Me._components = New System.ComponentModel.Container()
         Me.HelpTips = New System.Windows.Forms.ToolTip(Me._components)
-        Dim painel As New System.Windows.Forms.FlowLayoutPanel() With {.Dock = System.Windows.Forms.DockStyle.Top, .Height = 200, .AutoScroll = True}
-        Dim campos = Me.GetType().GetProperties(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.DeclaredOnly)
-        Dim controles = campos.Where(Function(p) p.CanWrite AndAlso p.GetIndexParameters().Length = 0 AndAlso GetType(System.ComponentModel.Component).IsAssignableFrom(p.PropertyType)).ToList()
-        For Each campo In controles
-            If campo.GetValue(Me, Nothing) Is Nothing Then
-                campo.SetValue(Me, If(campo.PropertyType Is GetType(System.Windows.Forms.ImageList), New System.Windows.Forms.ImageList(Me._components), Activator.CreateInstance(campo.PropertyType)), Nothing)
-            End If
-        Next
-        For Each campo In controles
-            Dim controle = TryCast(campo.GetValue(Me, Nothing), System.Windows.Forms.Control)
-            If controle Is Nothing OrElse controle Is Me.MainTabs OrElse controle.Parent IsNot Nothing Then Continue For
-            If TypeOf controle Is System.Windows.Forms.TabPage Then
-                If controle Is Me.InnerTabOne OrElse controle Is Me.InnerTabTwo Then Me.InnerTabs.TabPages.Add(CType(controle, System.Windows.Forms.TabPage)) Else Me.MainTabs.TabPages.Add(CType(controle, System.Windows.Forms.TabPage))
-            Else
-                painel.Controls.Add(controle)
-            End If
-        Next
-        Me.MainTabs.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.Controls.Add(Me.MainTabs)
-        Me.Controls.Add(painel)
-        Me.ClientSize = New System.Drawing.Size(800, 560)
-        Me.Name = "RecordEditorForm5"
+        MissingDesigners.MakeControls(Me, Me._components, "MainTabs", "InnerTabs", {"InnerTabOne", "InnerTabTwo"})
         AddHandler Me.SaveButton.Click, AddressOf Me.OnSaveClicked
         AddHandler Me.DeleteButton.Click, AddressOf Me.OnSaveClick
     End Sub
@@ -186,6 +164,10 @@ Partial Public NotInheritable Class RecordEditorForm5
             Return RecordKeyBox
         End Get
     End Property
+
+    Public Function GetFilterNameTextBox() As NORRARA.Visual.TextBox
+        Return RecordKeyBox
+    End Function
 
     Public Function __ne1df2de1f8a5f074dfad31ab() As NORRARA.Visual.TextBox
         Return RecordKeyBox

@@ -77,7 +77,7 @@ Public Class Group7EditorTests
     End Function
 
     Private Sub Anotar(passo As String, textos As List(Of String), falhas As List(Of Exception))
-        saida.WriteLine(passo & ": " & String.Join(" || ", textos) & " / falhas: " & String.Join(" || ", falhas.Select(Function(x) x.GetType().Name & " " & x.Message & If(x.InnerException Is Nothing, "", " <- " & x.InnerException.Message))))
+        saida.WriteLine(passo & ": " & String.Join(" || ", textos) & " / falhas: " & String.Join(" || ", falhas.Select(Function(x) x.GetType().Name & " " & x.Message & If(x.InnerException Is Nothing, "", " <- " & x.InnerException.Message) & " @ " & If(x.InnerException, x).StackTrace)))
     End Sub
 
     ''' <summary>
@@ -194,6 +194,35 @@ Public Class Group7EditorTests
             Assert.Empty(falhas)
             Assert.Equal(1, textos.Count)
             Assert.Contains("#1276683099", textos(0))
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RecordEditForm2_DespachoGravarLerApagar()
+        Dim sessao As String = AbrirSessao()
+        Try
+            Dim falhas As List(Of Exception) = Nothing
+            Dim codigo As String = StringResources.GetCachedString(1276646869)
+            Dim textos = Rodar(Sub() FormStateHelpers.OpenScreenByCode(False, codigo), falhas)
+            Anotar("despacho", textos, falhas)
+            Dim tela As RecordEditForm2 = Nothing
+            textos = Rodar(Sub()
+                               tela = Quadatro.Recursos.My.MyProject.Forms.RecordEditForm2
+                               FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None)
+                           End Sub, falhas)
+            Anotar("abrir", textos, falhas)
+            saida.WriteLine("visivel " & tela.Visible)
+            textos = Rodar(Sub()
+                               tela.GetQuickSearchTextBox().Text = "9"
+                               tela.saveButton.PerformClick()
+                           End Sub, falhas)
+            Anotar("gravar", textos, falhas)
+            textos = Rodar(Sub() GetType(RecordEditForm2).GetMethod("LoadRecord", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tela, New Object() {Nothing, EventArgs.Empty}), falhas)
+            Anotar("ler", textos, falhas)
+            textos = Rodar(Sub() tela.deleteButton.PerformClick(), falhas)
+            Anotar("apagar", textos, falhas)
         Finally
             FecharSessao(sessao)
         End Try

@@ -178,6 +178,21 @@ Public Class FlexGrid
     End Sub
 
     ''' <summary>
+    ''' Acrescenta uma linha com os valores dados, um por coluna; um Boolean marca ou desmarca a célula
+    ''' (added for 004, group 7: RecordEditForm2 fills a selection grid with it).
+    ''' </summary>
+    Public Sub SetRow(ByVal Valores() As Object)
+        Dim Linha As Integer = Me.AddRow()
+        For Coluna As Integer = 0 To Valores.Length - 1
+            If TypeOf Valores(Coluna) Is Boolean Then
+                Me.CellChecked(Linha, CShort(Coluna)) = CBool(Valores(Coluna))
+            Else
+                Me.SetValue(Linha, Coluna, Valores(Coluna))
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Acrescenta um item ao menu de contexto (monta o menu se ainda não houver).
     ''' </summary>
     Public Sub AddMenu(ByVal Caption As String, ByVal KeyName As String, Optional ByVal ToolTipText As String = "")
