@@ -1,7 +1,8 @@
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 7: the editors brought into the build by issue 13 (RecordEditForm3), through the
+''' 004 group 7: the editors brought into the build by issue 13 (RecordEditForm3, RecordEditorForm5,
+''' RecordEditForm2), through the
 ''' program's own code, on a SQLite database made here as the session's database.
 ''' </summary>
 Public Class Group7EditorTests
@@ -77,7 +78,7 @@ Public Class Group7EditorTests
     End Function
 
     Private Sub Anotar(passo As String, textos As List(Of String), falhas As List(Of Exception))
-        saida.WriteLine(passo & ": " & String.Join(" || ", textos) & " / falhas: " & String.Join(" || ", falhas.Select(Function(x) x.GetType().Name & " " & x.Message & If(x.InnerException Is Nothing, "", " <- " & x.InnerException.Message) & " @ " & If(x.InnerException, x).StackTrace)))
+        saida.WriteLine(passo & ": " & String.Join(" || ", textos) & " / falhas: " & String.Join(" || ", falhas.Select(Function(x) x.GetType().Name & " " & x.Message & If(x.InnerException Is Nothing, "", " <- " & x.InnerException.Message))))
     End Sub
 
     ''' <summary>
@@ -199,6 +200,16 @@ Public Class Group7EditorTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' RecordEditForm2 (dispatcher code #1276646869): the dispatcher refuses it at the licence;
+    ''' opened as the dispatcher opens it once access passes (the InitializeComponent written for it),
+    ''' it is shown and its set-up (Initialize, from the load handler) stops writing a category into
+    ''' a grid whose columns no code made. Save and delete (the buttons wired to OnSaveClick and
+    ''' DeleteRecord) stop at the licence check (#1276683099). Read: the code callers put in
+    ''' (GetQuickSearchTextBox, as SelectionForm does) is the key LoadRecord sends in SQL of hidden
+    ''' words ("#1277018317" & 9); it then stops converting to a date a text joined from hidden
+    ''' strings.
+    ''' </summary>
     <Fact>
     Public Sub RecordEditForm2_DespachoGravarLerApagar()
         Dim sessao As String = AbrirSessao()
@@ -207,22 +218,41 @@ Public Class Group7EditorTests
             Dim codigo As String = StringResources.GetCachedString(1276646869)
             Dim textos = Rodar(Sub() FormStateHelpers.OpenScreenByCode(False, codigo), falhas)
             Anotar("despacho", textos, falhas)
+            Assert.Empty(falhas)
+            Assert.Contains(textos, Function(t) t.Contains("#1276683099"))
+            Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is RecordEditForm2)
+
             Dim tela As RecordEditForm2 = Nothing
             textos = Rodar(Sub()
                                tela = Quadatro.Recursos.My.MyProject.Forms.RecordEditForm2
                                FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None)
                            End Sub, falhas)
             Anotar("abrir", textos, falhas)
-            saida.WriteLine("visivel " & tela.Visible)
+            Assert.True(tela.Visible)
+            Assert.Single(falhas)
+            Assert.Contains("SetGridCategory", falhas(0).StackTrace)
+
             textos = Rodar(Sub()
                                tela.GetQuickSearchTextBox().Text = "9"
                                tela.saveButton.PerformClick()
                            End Sub, falhas)
             Anotar("gravar", textos, falhas)
+            Assert.Empty(falhas)
+            Assert.Equal(1, textos.Count)
+            Assert.Contains("#1276683099", textos(0))
+
             textos = Rodar(Sub() GetType(RecordEditForm2).GetMethod("LoadRecord", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tela, New Object() {Nothing, EventArgs.Empty}), falhas)
             Anotar("ler", textos, falhas)
+            Assert.Contains(textos, Function(t) t.Contains("#12770183179"))
+            Assert.Single(falhas)
+            Assert.IsType(Of InvalidCastException)(falhas(0).InnerException)
+            Assert.Contains("#1276828391", falhas(0).InnerException.Message)
+
             textos = Rodar(Sub() tela.deleteButton.PerformClick(), falhas)
             Anotar("apagar", textos, falhas)
+            Assert.Empty(falhas)
+            Assert.Equal(1, textos.Count)
+            Assert.Contains("#1276683099", textos(0))
         Finally
             FecharSessao(sessao)
         End Try
