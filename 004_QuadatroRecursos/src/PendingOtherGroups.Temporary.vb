@@ -61,232 +61,9 @@ Partial Public Class QueryForm26
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- RecordEditForm2 (group 7)
-Partial Public Class RecordEditForm2
-    Inherits System.Windows.Forms.Form
-    Public Function GetCityComboBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetCityComboBox: left out of the build (group 7)")
-    End Function
-    Public Function GetComplementTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetComplementTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetItemsGrid(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetItemsGrid: left out of the build (group 7)")
-    End Function
-    Public Function GetLockButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetLockButton: left out of the build (group 7)")
-    End Function
-    Public Function GetNeighborhoodTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetNeighborhoodTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetNonExactSearchOption(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetNonExactSearchOption: left out of the build (group 7)")
-    End Function
-    Public Function GetQuickSearchTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetQuickSearchTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetStreetTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetStreetTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetZipCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetZipCodeTextBox: left out of the build (group 7)")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.Initialize: left out of the build (group 7)")
-    End Function
-    Public Function NewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.NewRecord: left out of the build (group 7)")
-    End Function
-    Public Function OnSaveClick(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.OnSaveClick: left out of the build (group 7)")
-    End Function
-    Public Property IsDirty As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm2.IsDirty: left out of the build (group 7)")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm2.IsDirty: left out of the build (group 7)")
-        End Set
-    End Property
-    Public Property IsBusy As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm2.IsBusy: left out of the build (group 7)")
-        End Set
-    End Property
-    Public Function GetNewButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.GetNewButton: group 7 not in the build yet")
-    End Function
-    Public Function ItemCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm2.ItemCodeTextBox: group 7 not in the build yet")
-    End Function
-End Class
-
 ' --- RecordEditForm20 (no class in the sources)
 Partial Public Class RecordEditForm20
     Inherits System.Windows.Forms.Form
-End Class
-
-' --- RecordEditForm3 (group 7)
-Partial Public Class RecordEditForm3
-    Inherits System.Windows.Forms.Form
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetCodeTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetProductCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetProductCodeBox: left out of the build (group 7)")
-    End Function
-    Public Function RecordCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.RecordCodeBox: left out of the build (group 7)")
-    End Function
-    Public Function ProductCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.ProductCodeBox: left out of the build (group 7)")
-    End Function
-    Public Function SecondaryCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.SecondaryCodeBox: left out of the build (group 7)")
-    End Function
-    Public Function LoadRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.LoadRecord: left out of the build (group 7)")
-    End Function
-    Public Function ReferenceBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.ReferenceBox: left out of the build (group 7)")
-    End Function
-    Public Function QuantityBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.QuantityBox: group 7 not in the build yet")
-    End Function
-    Public Function SetLoading(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.SetLoading: group 7 not in the build yet")
-    End Function
-    Public Function GetQuantityBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetQuantityBox: group 7 not in the build yet")
-    End Function
-    Public Function AddGridRow(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.AddGridRow: group 7 not in the build yet")
-    End Function
-    Public Function GetRecordGrid(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetRecordGrid: group 7 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.Initialize: group 7 not in the build yet")
-    End Function
-    Public Property IsPreviewOn As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm3.IsPreviewOn: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function SaveItem(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.SaveItem: group 7 not in the build yet")
-    End Function
-    Public Function SaveRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.SaveRecord: group 7 not in the build yet")
-    End Function
-    Public Function TableNameBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.TableNameBox: group 7 not in the build yet")
-    End Function
-    Public Function __nab73f14bbae8a94564ed70ab(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.__nab73f14bbae8a94564ed70ab: group 7 not in the build yet")
-    End Function
-    Public Function __ncec3870dee350148b12dbf69(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.__ncec3870dee350148b12dbf69: group 7 not in the build yet")
-    End Function
-    Public Function AddNewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.AddNewRecord: group 7 not in the build yet")
-    End Function
-    Public Function AddPayment(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.AddPayment: group 7 not in the build yet")
-    End Function
-    Public Function ClearItems(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.ClearItems: group 7 not in the build yet")
-    End Function
-    Public Property DocumentBox As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm3.DocumentBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm3.DocumentBox: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function GetBankBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetBankBox: group 7 not in the build yet")
-    End Function
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetCodeBox: group 7 not in the build yet")
-    End Function
-    Public Function GetConfirmCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetConfirmCheck: group 7 not in the build yet")
-    End Function
-    Public Function GetDueDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetDueDatePicker: group 7 not in the build yet")
-    End Function
-    Public Function GetExemptDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetExemptDatePicker: group 7 not in the build yet")
-    End Function
-    Public Function GetExportCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetExportCheck: group 7 not in the build yet")
-    End Function
-    Public Function GetFilterCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetFilterCheck: group 7 not in the build yet")
-    End Function
-    Public Function GetIssueDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetIssueDatePicker: group 7 not in the build yet")
-    End Function
-    Public Function GetPartnerCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetPartnerCheck: group 7 not in the build yet")
-    End Function
-    Public Function GetPaymentDatePicker(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetPaymentDatePicker: group 7 not in the build yet")
-    End Function
-    Public Function GetPeriodTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetPeriodTextBox: group 7 not in the build yet")
-    End Function
-    Public Function GetPrintHeaderCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetPrintHeaderCheck: group 7 not in the build yet")
-    End Function
-    Public Function GetProductNoteText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetProductNoteText: group 7 not in the build yet")
-    End Function
-    Public Function GetRecordCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetRecordCodeBox: group 7 not in the build yet")
-    End Function
-    Public Function GetRetainedCheck(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetRetainedCheck: group 7 not in the build yet")
-    End Function
-    Public Function GetStartDatePicker2(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetStartDatePicker2: group 7 not in the build yet")
-    End Function
-    Public Function GetStatusFilterText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetStatusFilterText: group 7 not in the build yet")
-    End Function
-    Public Function GetSubgroupNameBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.GetSubgroupNameBox: group 7 not in the build yet")
-    End Function
-    Public Function HasPendingItems(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.HasPendingItems: group 7 not in the build yet")
-    End Function
-    Public Property IsConfirmed As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm3.IsConfirmed: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm3.IsConfirmed: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property IsLocked As Object
-        Get
-            Throw New NotSupportedException("RecordEditForm3.IsLocked: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditForm3.IsLocked: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function SetPaused(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm3.SetPaused: group 7 not in the build yet")
-    End Function
 End Class
 
 ' --- RecordEditorForm2 (group 7)
@@ -294,133 +71,6 @@ Partial Public Class RecordEditorForm2
     Inherits System.Windows.Forms.Form
     Public Function CodeTextBox(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm2.CodeTextBox: left out of the build (group 7)")
-    End Function
-End Class
-
-' --- RecordEditorForm5 (group 7)
-Partial Public Class RecordEditorForm5
-    Inherits System.Windows.Forms.Form
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CodeBox: left out of the build (group 7)")
-    End Function
-    ' called by RecordForm8 (group 8)
-    Public Function MainTabs(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.MainTabs: left out of the build (group 7)")
-    End Function
-    Public Function CodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CodeTextBox: left out of the build (group 7)")
-    End Function
-    Public Function NewRecord(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.NewRecord: left out of the build (group 7)")
-    End Function
-    Public Function SearchBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.SearchBox: left out of the build (group 7)")
-    End Function
-    Public Function SortModeCombo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.SortModeCombo: left out of the build (group 7)")
-    End Function
-    Public Function GetCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetCodeBox: left out of the build (group 7)")
-    End Function
-    Public Function GetCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetCodeTextBox: left out of the build (group 7)")
-    End Function
-    Public Function GetDatabaseCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetDatabaseCodeBox: left out of the build (group 7)")
-    End Function
-    Public Function Id(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.Id: left out of the build (group 7)")
-    End Function
-    Public Function NameText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.NameText: left out of the build (group 7)")
-    End Function
-    Public Function TB_CodigoPesq(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.TB_CodigoPesq: left out of the build (group 7)")
-    End Function
-    Public Function Tex_Des(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.Tex_Des: left out of the build (group 7)")
-    End Function
-    Public Function CustomerCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CustomerCodeBox: left out of the build (group 7)")
-    End Function
-    Public Function SearchCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.SearchCodeBox: group 7 not in the build yet")
-    End Function
-    Public Function TelefoneProdutor(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.TelefoneProdutor: group 7 not in the build yet")
-    End Function
-    Public Function GetNewButton(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.GetNewButton: group 7 not in the build yet")
-    End Function
-    Public Function MainTabControl(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.MainTabControl: group 7 not in the build yet")
-    End Function
-    Public Function ReferenceTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.ReferenceTextBox: group 7 not in the build yet")
-    End Function
-    Public Function CustomerBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.CustomerBox: group 7 not in the build yet")
-    End Function
-    Public Function IdTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.IdTextBox: group 7 not in the build yet")
-    End Function
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.Initialize: group 7 not in the build yet")
-    End Function
-    Public Function PartnerCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.PartnerCodeBox: group 7 not in the build yet")
-    End Function
-    Public Function RecordCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.RecordCodeBox: group 7 not in the build yet")
-    End Function
-    Public Function __ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
-    End Function
-    Public Function txtCodEmpresa(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.txtCodEmpresa: group 7 not in the build yet")
-    End Function
-    Public Function txtCodigo(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.txtCodigo: group 7 not in the build yet")
-    End Function
-    Public Function Code(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.Code: group 7 not in the build yet")
-    End Function
-    Public Property CodigoBox As Object
-        Get
-            Throw New NotSupportedException("RecordEditorForm5.CodigoBox: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditorForm5.CodigoBox: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Property CodigoRegistro As Object
-        Get
-            Throw New NotSupportedException("RecordEditorForm5.CodigoRegistro: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditorForm5.CodigoRegistro: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function RecordCode(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.RecordCode: group 7 not in the build yet")
-    End Function
-    Public Property TextBoxCode As Object
-        Get
-            Throw New NotSupportedException("RecordEditorForm5.TextBoxCode: group 7 not in the build yet")
-        End Get
-        Set(value As Object)
-            Throw New NotSupportedException("RecordEditorForm5.TextBoxCode: group 7 not in the build yet")
-        End Set
-    End Property
-    Public Function ne1df2de1f8a5f074dfad31ab(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.ne1df2de1f8a5f074dfad31ab: group 7 not in the build yet")
-    End Function
-    Public Function txtContratoFin(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.txtContratoFin: group 7 not in the build yet")
-    End Function
-    ' called by ImportForm (group 8)
-    Public Function NumberText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm5.NumberText: left out of the build (group 7)")
     End Function
 End Class
 
@@ -538,6 +188,9 @@ End Class
 
 ' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
 Partial Public NotInheritable Class AccountForm
+    Public Function GetFilterNameTextBox() As System.Windows.Forms.TextBox
+        Throw New NotSupportedException("AccountForm.GetFilterNameTextBox: no such field in the build yet")
+    End Function
     Public ReadOnly Property CodeBox As System.Windows.Forms.TextBox
         Get
             Throw New NotSupportedException("AccountForm.CodeBox: no such field in the build yet")
@@ -563,6 +216,9 @@ End Class
 
 ' --- DayCalendar (no class in the sources; named by groups 4, 5, 7)
 Partial Public Class DayCalendar
+    Public Function Process(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("DayCalendar.Process: no class in the sources")
+    End Function
     Public Shared Function PrintReport(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DayCalendar.PrintReport: no class in the sources; named by groups 4, 5, 7 not in the build yet")
     End Function
@@ -730,6 +386,9 @@ Partial Public Class RecordEditorForm3
 End Class
 
 Partial Public Class RecordEditorForm7
+    Public Function GetFilterNameTextBox(ParamArray args() As Object) As Object
+        Throw New NotSupportedException("RecordEditorForm7.GetFilterNameTextBox: not joined to a control of the form yet")
+    End Function
     Public Function txtPermutaID(ParamArray args() As Object) As Object
         Throw New NotSupportedException("RecordEditorForm7.txtPermutaID: not joined to a control of the form yet")
     End Function

@@ -167,6 +167,17 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
     Friend WithEvents TextBoxPessoa As New System.Windows.Forms.TextBox
     Friend WithEvents TextBoxParticipacao As New System.Windows.Forms.TextBox
 
+    ' RecordEditorForm5 fills the same key pair of the lookup #1276646599 as txtnumhcl/lblNome.
+    Friend ReadOnly Property txtnumhcl() As System.Windows.Forms.TextBox
+        Get
+            Return KeyCodeTextBox
+        End Get
+    End Property
+    Friend ReadOnly Property lblNome() As System.Windows.Forms.TextBox
+        Get
+            Return KeyNumberTextBox
+        End Get
+    End Property
     Friend ReadOnly Property txtDesc() As System.Windows.Forms.TextBox
         Get
             Return KeyCodeTextBox
