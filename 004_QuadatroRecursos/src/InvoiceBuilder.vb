@@ -156,7 +156,7 @@ Public NotInheritable Class InvoiceBuilder
                 line = New InvoiceLine()
                 line.Installments = New List(Of PaymentInstallment)
                 If checker.LoadDocument(CStr(rs.Value(StringResources.GetCachedString(1276846295))), CInt(Val(rs.Value(StringResources.GetCachedString(1276647699)))), line.Record, message, True, True) Then
-                    line.IsFiltered = line.Record.Header.Authorization.AccessKey <> String.Empty Or line.Record.Header.Authorization.Protocolo <> String.Empty
+                    line.IsFiltered = line.Record.Header.Identity.AccessKey <> String.Empty Or line.Record.Header.Identity.Protocolo <> String.Empty
                     difference = 0
                     If line.Record.Entries IsNot Nothing Then
                         difference = line.Record.Entries.Select(Function(item) item.Values.Amount).Sum()
@@ -189,11 +189,11 @@ Public NotInheritable Class InvoiceBuilder
                     End If
 
                     If Val(rs.Value(StringResources.GetCachedString(1277111908))) = 2 Then
-                        line.Record.Header.Authorization.ProtocolStatus = FiscalTextWriter.ProtocolFlag.Canceled
+                        line.Record.Header.Identity.ProtocolStatus = FiscalTextWriter.ProtocolFlag.Canceled
                     ElseIf Val(rs.Value(StringResources.GetCachedString(1277111908))) = 1 Then
-                        line.Record.Header.Authorization.ProtocolStatus = FiscalTextWriter.ProtocolFlag.Denied
+                        line.Record.Header.Identity.ProtocolStatus = FiscalTextWriter.ProtocolFlag.Denied
                     Else
-                        line.Record.Header.Authorization.ProtocolStatus = FiscalTextWriter.ProtocolFlag.Normal
+                        line.Record.Header.Identity.ProtocolStatus = FiscalTextWriter.ProtocolFlag.Normal
                     End If
 
                     If line.Record.Header.References IsNot Nothing Then
@@ -250,7 +250,7 @@ Public NotInheritable Class InvoiceBuilder
                     inboundLine = New InvoiceLine()
                     inboundLine.Installments = New List(Of PaymentInstallment)
                     If checker.LoadDocument(CInt(Val(rs.Value(StringResources.GetCachedString(1276685264)))), CStr(rs.Value(StringResources.GetCachedString(1276846295))), CInt(Val(rs.Value(StringResources.GetCachedString(1276647699)))), inboundLine.Record, message, True) Then
-                        inboundLine.IsFiltered = inboundLine.Record.Header.Authorization.AccessKey <> String.Empty Or inboundLine.Record.Header.Authorization.Protocolo <> String.Empty Or inboundLine.Record.Header.Model = StringResources.GetCachedString(1276393550) Or inboundLine.Record.Header.Model = StringResources.GetCachedString(1276393592) Or inboundLine.Record.Header.Model = StringResources.GetCachedString(1275710241)
+                        inboundLine.IsFiltered = inboundLine.Record.Header.Identity.AccessKey <> String.Empty Or inboundLine.Record.Header.Identity.Protocolo <> String.Empty Or inboundLine.Record.Header.Model = StringResources.GetCachedString(1276393550) Or inboundLine.Record.Header.Model = StringResources.GetCachedString(1276393592) Or inboundLine.Record.Header.Model = StringResources.GetCachedString(1275710241)
                         difference = 0
                         If inboundLine.Record.Entries IsNot Nothing Then
                             difference = inboundLine.Record.Entries.Select(Function(item) item.Values.Amount).Sum()

@@ -688,13 +688,6 @@ Partial Public NotInheritable Class ContractForm
     End Property
 End Class
 
-' --- FiscalNoteService: a member group 4 names (group 2; FiscalNoteService.6.vb, which holds ImportXmlFile, is left out)
-Partial Public NotInheritable Class FiscalNoteService
-    Public Function ImportXmlFile(ParamArray args() As Object) As Boolean
-        Throw New NotSupportedException("FiscalNoteService.ImportXmlFile: FiscalNoteService.6.vb is not in the build yet")
-    End Function
-End Class
-
 ' --- DayCalendar (no class in the sources; named by groups 4, 5, 7)
 Partial Public Class DayCalendar
     Public Shared Function PrintReport(ParamArray args() As Object) As Object
@@ -764,44 +757,7 @@ Partial Public Class ItemDetailForm
     End Function
 End Class
 
-' --- ReportExporter (group 5)
-Public Class ReportExporter
-    Public Sub AddProgressChanged(ByVal handler As Action(Of Integer, String))
-        Throw New NotSupportedException("ReportExporter.AddProgressChanged: group 5 not in the build yet")
-    End Sub
-    Public Sub AddMessage(ByVal handler As Action(Of String))
-        Throw New NotSupportedException("ReportExporter.AddMessage: group 5 not in the build yet")
-    End Sub
-    Public Sub AddCompleted(ByVal handler As Action)
-        Throw New NotSupportedException("ReportExporter.AddCompleted: group 5 not in the build yet")
-    End Sub
-    Public Sub AddCountChanged(ByVal handler As Action(Of Integer))
-        Throw New NotSupportedException("ReportExporter.AddCountChanged: group 5 not in the build yet")
-    End Sub
-    Public Sub AddStarted(ByVal handler As Action)
-        Throw New NotSupportedException("ReportExporter.AddStarted: group 5 not in the build yet")
-    End Sub
-    Public Sub AddStopped(ByVal handler As Action)
-        Throw New NotSupportedException("ReportExporter.AddStopped: group 5 not in the build yet")
-    End Sub
-    Public Function ExportCsv(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportExporter.ExportCsv: group 5 not in the build yet")
-    End Function
-    Public Function ExportWorkbook(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportExporter.ExportWorkbook: group 5 not in the build yet")
-    End Function
-    Public Function ExportTextFile(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportExporter.ExportTextFile: group 5 not in the build yet")
-    End Function
-    Public Function ExportXml(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportExporter.ExportXml: group 5 not in the build yet")
-    End Function
-    Public Function ExportDocument(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ReportExporter.ExportDocument: group 5 not in the build yet")
-    End Function
-End Class
-
-' --- FiscalTextExporter (group 2; left out of the build by group 2)
+' --- FiscalTextExporter (group 2, left out of the build: written against another InvoiceBuilder and another RecordBuilder; see notes i8a). ReportExporter and ReportFilterForm6 name it.
 Public Class FiscalTextExporter
     ' The layouts ReportFilterForm6 names (the file's own enum names lfLayout40/50/60).
     Public Enum ExportLayout
@@ -809,6 +765,38 @@ Public Class FiscalTextExporter
         Grouped = 1
         Detailed = 2
     End Enum
+    Public Delegate Sub CfopResolverHandler(ByVal series As String, ByVal number As Integer, ByVal participantCode As Integer, ByVal isInput As Boolean, ByVal cfop As String, ByVal isDocument As Boolean, ByRef accountCode As String)
+    Public Delegate Sub ProductCodeResolverHandler(ByVal productCode As String, ByRef accountCode As String)
+    Public Event ProductCodeResolver As ProductCodeResolverHandler
+    Public Event CfopResolver As CfopResolverHandler
+    Public Function GenerateDocument(ByRef data As InvoiceBuilder.InvoiceData, ByVal layout As ExportLayout, ByVal includeInventory As Boolean, ByVal accountCode As String, ByVal archiveName As String, ByVal ignoreMissingAccounts As Boolean, ByVal summaryOnly As Boolean, ByVal positiveOnly As Boolean, ByRef message As String, ByVal includeAllRecords As Boolean) As Boolean
+        Throw New NotSupportedException("FiscalTextExporter.GenerateDocument: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- TextReportWriter (group 5 file on group 2's data, left out of the build: written against another InvoiceBuilder; see notes i8a). ReportExporter names it.
+Public Class TextReportWriter
+    Public Event IdentificarCodCli As NameResolver
+    Public Event IdentificarValorSubTrib As DetailResolver
+    Public Delegate Sub DetailResolver(ByVal Serie As String, ByVal Numero As Integer, ByVal Participante As Integer, ByVal Saida As Boolean, ByVal CFOP As String, ByVal Primeiro As Boolean, ByRef Codigo As String)
+    Public Delegate Sub NameResolver(ByVal CodProc As String, ByRef CodCli As String)
+    Public Function Generate(ByRef Dados As InvoiceBuilder.InvoiceData, ByRef Mensagem As String, ByVal Filial As String, ByVal Excluido As Boolean, ByVal Razao As String, ByVal CodPadrao As String, ByVal IsEntrada As Boolean, ByVal Destino As String, ByVal ApenasItens As Boolean) As Boolean
+        Throw New NotSupportedException("TextReportWriter.Generate: left out of the build (group 5/2)")
+    End Function
+End Class
+
+' --- FiscalReportExporter (group 2, left out of the build: written against other versions of the records; see notes i8a). ReportExporter names it.
+Public Class FiscalReportExporter
+    Public Function WriteFiscalReport(ByRef oS As InvoiceBuilder.InvoiceData, ByVal cNome As String, ByVal dInicio As Date, ByVal dFim As Date, cEstado As String, ByVal lFixaICMS As Boolean, ByRef cResultado As String, ByVal lConsC As Boolean, ByVal lUnicaC As Boolean) As Boolean
+        Throw New NotSupportedException("FiscalReportExporter.WriteFiscalReport: left out of the build (group 2)")
+    End Function
+End Class
+
+' --- FiscalReportExporter2 (group 2, left out of the build: written against another InvoiceBuilder.PaymentRecord; see notes i8a). ReportExporter names it.
+Public Class FiscalReportExporter2
+    Public Function Generate(ByRef data As InvoiceBuilder.InvoiceData, ByRef message As String, ByVal filePrefix As String) As Boolean
+        Throw New NotSupportedException("FiscalReportExporter2.Generate: left out of the build (group 2)")
+    End Function
 End Class
 
 ' --- Names that group 6's screens call on group 7's forms and that those forms declare under no name known yet (both groups are in; the join is open)

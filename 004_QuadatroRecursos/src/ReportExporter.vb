@@ -1,4 +1,4 @@
-Public NotInheritable Class ReportExporter
+Partial Public NotInheritable Class ReportExporter
 
 #Region "Eventos"
 
@@ -99,8 +99,8 @@ Public NotInheritable Class ReportExporter
             Dim grafica As New TextReportWriter
             ' Both events bind to ObtemPeriodoCondominio, each to the overload whose parameters
             ' match that event's delegate.
-            AddHandler grafica.DetailResolver, AddressOf ObtemPeriodoCondominio
-            AddHandler grafica.NameResolver, AddressOf ObtemPeriodoCondominio
+            AddHandler grafica.IdentificarValorSubTrib, AddressOf ObtemPeriodoCondominio
+            AddHandler grafica.IdentificarCodCli, AddressOf ObtemPeriodoCondominio
             Return grafica.Generate(p_Result, Msg, BaseLocal, Exibicao, BaseRemota, QUsuarios, ContraSenha, Arquivo, Email)
         Catch ex As Exception
             ' Failure is reported through Msg with the full exception text and a False return,
