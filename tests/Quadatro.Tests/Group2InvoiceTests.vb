@@ -1,0 +1,214 @@
+Imports System.Reflection
+Imports Quadatro.Recursos
+
+''' <summary>
+''' 004 group 2, the fiscal exports built on InvoiceBuilder, through the program's own path: the
+''' fiscal export screen (ReportFilterForm6, opened by the dispatch) hands the period to
+''' ReportExporter, which has InvoiceBuilder gather the period's documents and then writes the file
+''' of the chosen mode. The tests begin behind the licence check (its stand-in always refuses):
+''' they set up what the login would have set (the session's database, a SQLite file made here
+''' holding a sale, the licence object with no licence restored, the progress popup).
+''' </summary>
+Public Class Group2InvoiceTests
+
+    Private ReadOnly saida As Abstractions.ITestOutputHelper
+
+    Public Sub New(saida As Abstractions.ITestOutputHelper)
+        Me.saida = saida
+    End Sub
+
+    Private Shared ReadOnly Inicio As New Date(2026, 12, 1)
+    Private Shared ReadOnly Fim As New Date(2026, 12, 31)
+
+    ''' <summary>The session as the login leaves it, on a database holding one sale of the period.</summary>
+    Private Shared Function AbrirSessao() As String
+        Dim arquivo As String = AbrirBancoDaSessao("g2i")
+        Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
+        Caixas(Sub() AppSession.CurrentState.Logger = New AccessProfile(db, StringResources.GetCachedString(1276645231), UserRole.Dba))
+        Dim licenca As New LicenseManager(db, AppSession.CurrentState.FieldValues)
+        Dim campo As FieldInfo = GetType(LicenseManager).GetField("BDL", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim dados As NORRARA.Licencas.Lorrania.LicencasQuadatro = CType(campo.GetValue(licenca), NORRARA.Licencas.Lorrania.LicencasQuadatro)
+        dados.Versao_Sistema = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Plus
+        dados.Nome = "Empresa de Teste"
+        campo.SetValue(licenca, dados)
+        AppSession.CurrentState.Issuer = licenca
+        AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
+        ' The sale: one NF-e of two items to a customer, in the period.
+        Dim rs As NORRARA.Dados.Recordset = Nothing
+        db.TBExecutaSql("CREATE TABLE NotasFiscais (Serie VARCHAR(3), Numero INTEGER, Emissao DATE, Cliente INTEGER, Chave VARCHAR(44), Total DOUBLE)", rs, "", False, "", False)
+        db.TBExecutaSql("INSERT INTO NotasFiscais VALUES ('1', 123, '2026-12-14', 7, '35261211222333000181550010000001231123456780', 100)", rs, "", False, "", False)
+        db.TBExecutaSql("CREATE TABLE ItensNota (Serie VARCHAR(3), Numero INTEGER, Item INTEGER, Produto VARCHAR(10), CFOP VARCHAR(4), Quantidade DOUBLE, Unitario DOUBLE)", rs, "", False, "", False)
+        db.TBExecutaSql("INSERT INTO ItensNota VALUES ('1', 123, 1, 'P1', '5102', 2, 50)", rs, "", False, "", False)
+        Return arquivo
+    End Function
+
+    Private Shared Sub FecharSessao(arquivo As String)
+        For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            Try : janela.Close() : janela.Dispose() : Catch : End Try
+        Next
+        FecharBancoDaSessao(arquivo)
+        AppSession.ProgressPopup = Nothing
+    End Sub
+
+    ''' <summary>A window's type, title and every text its controls show.</summary>
+    Private Shared Function Texto(janela As Form) As String
+        Dim t As String = janela.GetType().Name & ": " & janela.Text
+        Dim pilha As New Stack(Of Control)(janela.Controls.Cast(Of Control)())
+        While pilha.Count > 0
+            Dim c As Control = pilha.Pop()
+            If c.Text <> "" Then t &= " | " & c.Text
+            For Each f As Control In c.Controls : pilha.Push(f) : Next
+        End While
+        ' Mono's message box draws its text: it is read from the box's own fields.
+        For Each campo As FieldInfo In janela.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).Where(Function(f) f.FieldType Is GetType(String))
+            Dim v As String = CStr(campo.GetValue(janela))
+            If Not String.IsNullOrEmpty(v) AndAlso v <> janela.Text Then t &= " | " & v
+        Next
+        Return t
+    End Function
+
+    ''' <summary>Janelas.Caixas, keeping each box's whole text (Texto).</summary>
+    Private Shared Function CaixasComTexto(acao As Action) As List(Of String)
+        Dim vistas As New List(Of String)
+        Using relogio As New Timer() With {.Interval = 100}
+            AddHandler relogio.Tick, Sub()
+                                         For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                             vistas.Add(Texto(janela))
+                                             janela.Close()
+                                         Next
+                                     End Sub
+            relogio.Start()
+            acao()
+            relogio.Stop()
+        End Using
+        Return vistas
+    End Function
+
+    ''' <summary>
+    ''' NF-e XML of the period's sales (the screen's mode 4): ReportExporter.ExportXml has
+    ''' InvoiceBuilder gather the documents as the program calls it (BuildReport, a new builder whose
+    ''' events ReportExporter forwards), then hands them to FiscalReportExporter. The builder runs
+    ''' every step to its end (the statuses it reports, each a hidden text), but the sale written
+    ''' here never reaches it: its query of the period's documents is a hidden string
+    ''' (#1275710689 ...), so no document line comes back, and the company's own data (read under
+    ''' hidden keys) stays empty. The file itself stops at FiscalReportExporter, left out of the
+    ''' build (it names record fields whose meaning the code can't show).
+    ''' </summary>
+    <Fact>
+    Public Sub NotaFiscal_XmlDaVenda_InvoiceBuilderParaNaConsultaOculta()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim rs As NORRARA.Dados.Recordset = Nothing
+            Assert.Equal(1, AppSession.GetDatabase().TBExecutaSql("SELECT * FROM NotasFiscais", rs, "", True, "", False))
+            Dim exportador As New ReportExporter()
+            Dim passos As New List(Of String)
+            exportador.AddProgressChanged(Sub(p, s) passos.Add(p & ":" & s))
+            exportador.AddMessage(Sub(s) passos.Add(s))
+            Dim dados As InvoiceBuilder.InvoiceData = Nothing
+            Dim caixas As List(Of String) = CaixasComTexto(Sub() dados = exportador.BuildReport(Inicio, Fim, False, False, False, False, New String() {}))
+            For Each p In passos : saida.WriteLine("step: " & p) : Next
+            For Each c In caixas : saida.WriteLine("box: " & c) : Next
+            ' Every step of the builder, in its order, up to the export batches (its last step).
+            Dim esperados As String() = {"10:" & StringResources.GetCachedString(1275711318), StringResources.GetCachedString(1276780757),
+                                         StringResources.GetCachedString(1275710637), StringResources.GetCachedString(1275710073),
+                                         StringResources.GetCachedString(1275713348), StringResources.GetCachedString(1275713373),
+                                         StringResources.GetCachedString(1275712839), StringResources.GetCachedString(1275712506),
+                                         StringResources.GetCachedString(1276672514), StringResources.GetCachedString(1276669876)}
+            Assert.Equal(esperados, passos.Where(Function(p) esperados.Contains(p)).ToArray())
+            ' The query of the period's sales is hidden: SQLite refuses it, so the sale is never read.
+            Assert.Contains(caixas, Function(c) c.Contains("near ""#1275710689"""))
+            Assert.Equal(Inicio, dados.PeriodStart)
+            Assert.Equal(Fim, dados.PeriodEnd)
+            Assert.Empty(dados.ItemSet.Lines)
+            Assert.Empty(dados.ProductSetData.Lines)
+            Assert.Empty(dados.ItemRecords)
+            Assert.True(String.IsNullOrEmpty(dados.Header.CompanyName))
+            Assert.NotNull(dados.Export.Statements)
+            ' The XML file of the mode: the builder's data go to FiscalReportExporter (out of the build).
+            Dim msg As String = ""
+            Dim erro As Exception = Record.Exception(Sub() Janelas.Caixas(Sub() exportador.ExportXml(Inicio, Fim, "", "", False, msg, False, True, False)))
+            saida.WriteLine("ExportXml: " & erro.Message)
+            Assert.IsType(Of NotSupportedException)(erro)
+            Assert.Contains("FiscalReportExporter", erro.Message)
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The fiscal text files from the screen: the dispatch opens ReportFilterForm6 (code
+    ''' #1276643437; edition Plus: the licence catalog asks more than Pro, and myg lets only Pro and
+    ''' Plus in; its Load stops in Initialize at a date read under a hidden key, after the modes are
+    ''' listed). Mode 5 (ReportExporter.ExportTextFile) runs InvoiceBuilder on the period (each
+    ''' step's status shows in the progress window, each hidden query in an error box) and hands its
+    ''' data to FiscalReportExporter2, left out of the build (it reads payment records of another
+    ''' InvoiceBuilder): the screen shows that refusal in its error box. Mode 3
+    ''' (ReportExporter.ExportDocument, FiscalTextExporter's file) first lists the items to export
+    ''' with a hidden query (#1275722132 ...), then runs the builder and stops at FiscalTextExporter,
+    ''' left out of the build.
+    ''' </summary>
+    <Fact>
+    Public Sub TextoFiscal_PelaTelaDoDespacho_ParaNoArquivoForaDoBuild()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim vistas As New List(Of String)
+            Dim erros As New List(Of Exception)
+            Dim modos As New Queue(Of String)({"5", "3"})
+            Dim clicando As Boolean = False
+            Dim aoErro As System.Threading.ThreadExceptionEventHandler = Sub(o, e) erros.Add(e.Exception)
+            AddHandler Application.ThreadException, aoErro
+            Using relogio As New Timer() With {.Interval = 100}
+                AddHandler relogio.Tick,
+                    Sub()
+                        For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                            Dim tela As ReportFilterForm6 = TryCast(janela, ReportFilterForm6)
+                            If tela IsNot Nothing Then
+                                If clicando OrElse Not tela.Enabled Then Continue For
+                                If modos.Count = 0 Then tela.Close() : Continue For
+                                Dim modo As String = modos.Dequeue()
+                                tela.StartDatePicker.Value = Inicio
+                                tela.EndDatePicker.Value = Fim
+                                ' The mode is the item whose text starts with its number (the screen reads Val of it).
+                                tela.ModeSelector.SelectedIndex = tela.ModeSelector.Items.Cast(Of Object)().ToList().FindIndex(Function(i) CStr(i).StartsWith(modo))
+                                vistas.Add("mode " & modo)
+                                clicando = True
+                                ' The click runs from the message loop, so this timer keeps closing the boxes it opens.
+                                tela.BeginInvoke(New Action(Sub()
+                                                                Try
+                                                                    tela.GenerateButton.PerformClick()
+                                                                Catch ex As Exception
+                                                                    erros.Add(ex)
+                                                                    tela.Enabled = True
+                                                                End Try
+                                                                clicando = False
+                                                            End Sub))
+                                Continue For
+                            End If
+                            vistas.Add(Texto(janela))
+                            janela.Close()
+                        Next
+                    End Sub
+                relogio.Start()
+                FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276643437))
+                Application.DoEvents()
+                relogio.Stop()
+            End Using
+            RemoveHandler Application.ThreadException, aoErro
+            For Each v In vistas : saida.WriteLine("box: " & v) : Next
+            For Each e In erros
+                saida.WriteLine("exception: " & e.GetType().Name & ": " & e.Message)
+                saida.WriteLine(String.Join(vbLf, If(e.StackTrace, "").Split(CChar(vbLf)).Where(Function(l) l.Contains("Quadatro.Recursos")).Take(3)))
+            Next
+            Assert.Empty(modos)
+            Dim depois5 As List(Of String) = vistas.SkipWhile(Function(v) v <> "mode 5").Skip(1).TakeWhile(Function(v) v <> "mode 3").ToList()
+            Assert.Contains(depois5, Function(v) v.Contains("FiscalReportExporter2.Generate") AndAlso v.Contains("left out of the build"))
+            Dim depois3 As List(Of String) = vistas.SkipWhile(Function(v) v <> "mode 3").Skip(1).ToList()
+            Assert.Contains(depois3, Function(v) v.Contains("near ""#1275722132"""))
+            Assert.Contains(depois3, Function(v) v.Contains(StringResources.GetCachedString(1276669876)))
+            Assert.Contains(erros, Function(e) TypeOf e Is NotSupportedException AndAlso e.Message.StartsWith("FiscalTextExporter.GenerateDocument"))
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+End Class
