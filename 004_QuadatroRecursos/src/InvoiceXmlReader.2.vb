@@ -183,7 +183,7 @@ Partial Public NotInheritable Class InvoiceXmlReader
             End If
             ' Handlers receive the final Name, but none of the sender fields read after this
             ' point.
-            RaiseEvent MessageReceived(.Name, .AddressNumber)
+            _messageReceived?.Invoke(.Name, .AddressNumber)
 
 
             ' ID da empresa
@@ -226,7 +226,7 @@ Partial Public NotInheritable Class InvoiceXmlReader
                 .Name = So_Numeros(FindNode(StringResources.GetCachedString(1276837341), campos, String.Empty, False, False))
                 .IsCompany = True ' É passaporte
             End If
-            RaiseEvent MessageReceived(.Name, .AddressNumber)
+            _messageReceived?.Invoke(.Name, .AddressNumber)
 
             ' ID da empresa
             .Email = Trim(FindNode(StringResources.GetCachedString(1276395926), campos, String.Empty, False, False))
@@ -352,7 +352,7 @@ Partial Public NotInheritable Class InvoiceXmlReader
 
             ' Handlers see Plate, Document and Count, but not the route or address fields read
             ' below.
-            RaiseEvent ProgressChanged(.Plate, .Document, .Count)
+            _progressChanged?.Invoke(.Plate, .Document, .Count)
 
             .Route = Trim(FindNode(StringResources.GetCachedString(1276969030), campos, String.Empty, False, False))
 

@@ -162,7 +162,7 @@ Partial Public NotInheritable Class InvoiceXmlReader
         _rootNode = Nothing
 
         If (denied) Then
-            document.Header.Protocol.Flag = FiscalTextWriter.ProtocolFlag.Denied
+            document.Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Denied
         Else
             protocolDoc = Nothing
             ' A blank or unparseable protocol file is treated as absent. The load error is
@@ -267,7 +267,7 @@ Partial Public NotInheritable Class InvoiceXmlReader
                 _rootNode = Nothing
 
                 If (cancelled) Then
-                    document.Header.Protocol.Flag = FiscalTextWriter.ProtocolFlag.Cancelled
+                    document.Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Cancelled
                 End If
 
                 protocolDoc = Nothing

@@ -168,24 +168,6 @@ Partial Public Class AccessChecker2
     End Function
 End Class
 
-' --- InvoiceXmlReader (group 2, left out of the build: its pieces name fields FiscalTextWriter's
-' records don't declare, see notes g2). NfeGateway names it.
-Partial Public Class InvoiceXmlReader
-    Public Delegate Sub IndexedCallback(text As String, ByRef index As Integer)
-    Public Delegate Sub FieldCallback(name As String, value As String, ByRef index As Integer)
-    Public Sub New(ByVal documentKey As String)
-    End Sub
-    Public Function AddMessageReceived(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InvoiceXmlReader.AddMessageReceived: left out of the build (group 2)")
-    End Function
-    Public Function AddProgressChanged(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("InvoiceXmlReader.AddProgressChanged: left out of the build (group 2)")
-    End Function
-    Public Function ParseResponse(ParamArray args() As Object) As Boolean
-        Throw New NotSupportedException("InvoiceXmlReader.ParseResponse: left out of the build (group 2)")
-    End Function
-End Class
-
 ' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
 Partial Public NotInheritable Class AccountForm
     Public Function GetFilterNameTextBox() As System.Windows.Forms.TextBox
