@@ -22,6 +22,15 @@ Public NotInheritable Class DocumentRecord
     Public Number As Integer
     Public Series As Integer
     Public RoundingDigits As Integer
+    ''' <summary>SettingsForm's name for Number: it writes both fields from the two options it saves, in the order the login reads them into Number and RoundingDigits.</summary>
+    Public Property MessageTrigger As Integer
+        Get
+            Return Number
+        End Get
+        Set(value As Integer)
+            Number = value
+        End Set
+    End Property
     Public UnitRoundingDigits As Integer
     Public QuantityDigits As Integer
     Public jrk As Integer

@@ -416,9 +416,3 @@ Partial Public Class PrintSelectionForm2
 End Class
 
 ' ===== group 8 (issue 14): classes of group 8 still left out of the build (see the vbproj) =====
-' --- SettingsForm (group 1: SettingsForm.2-.6 are left out of the build)
-Partial Public NotInheritable Class SettingsForm
-    Public Shared Function GetDisplayText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("SettingsForm.GetDisplayText: group 1 left it out of the build")
-    End Function
-End Class

@@ -5,7 +5,6 @@ Partial NotInheritable Class SettingsForm
     Private _components As System.ComponentModel.IContainer
 
     Public HelpToolTip As System.Windows.Forms.ToolTip
-    Friend WithEvents _userTextBox As System.Windows.Forms.TextBox
     Friend WithEvents _versionLabel As System.Windows.Forms.Label
     Friend WithEvents _ignoreCheck As NORRARA.Visual.CheckBox
     Friend WithEvents _widthTextBox As NORRARA.Visual.TextBox
@@ -102,6 +101,7 @@ Partial NotInheritable Class SettingsForm
     <DebuggerNonUserCode()>
     Public Sub New()
         InitializeComponent()
+        CreateMissingControls()
     End Sub
 
     <DebuggerNonUserCode()>

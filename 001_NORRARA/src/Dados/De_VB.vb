@@ -31,6 +31,8 @@ Namespace Dados
         [Default] = Access
         ' Name 004 uses for a local Access file (added for 004).
         Local_MDB = Access
+        ' Name 004's SettingsForm uses for SQL Server (group 1).
+        MSSQLServer = SqlServer
     End Enum
 
     ''' <summary>
@@ -116,6 +118,8 @@ Namespace Dados
         ' Names 004's record screens use (group 8).
         Gravacao = Gravar
         Sistema = Outros
+        ' Name 004's SettingsForm uses (group 1).
+        Diversos = Outros
     End Enum
 
     Public Enum TiposMov
