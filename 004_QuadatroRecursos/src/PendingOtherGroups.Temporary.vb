@@ -186,27 +186,6 @@ Partial Public Class InvoiceXmlReader
     End Function
 End Class
 
-' --- AccountForm: a member group 4 names (group 3; ProductForm.7 copies an account code into CodeBox)
-Partial Public NotInheritable Class AccountForm
-    Public Function GetFilterNameTextBox() As System.Windows.Forms.TextBox
-        Throw New NotSupportedException("AccountForm.GetFilterNameTextBox: no such field in the build yet")
-    End Function
-    Public ReadOnly Property CodeBox As System.Windows.Forms.TextBox
-        Get
-            Throw New NotSupportedException("AccountForm.CodeBox: no such field in the build yet")
-        End Get
-    End Property
-End Class
-
-' --- ContractForm: a member group 4 names (group 3; SearchForm4.21 types a contract number into tn_Busca)
-Partial Public NotInheritable Class ContractForm
-    Public ReadOnly Property tn_Busca As System.Windows.Forms.TextBox
-        Get
-            Throw New NotSupportedException("ContractForm.tn_Busca: no such field in the build yet")
-        End Get
-    End Property
-End Class
-
 ' --- FiscalNoteService: a member group 4 names (group 2; FiscalNoteService.6.vb, which holds ImportXmlFile, is left out)
 Partial Public NotInheritable Class FiscalNoteService
     Public Function ImportXmlFile(ParamArray args() As Object) As Boolean
@@ -331,73 +310,6 @@ Public Class FiscalTextExporter
         Grouped = 1
         Detailed = 2
     End Enum
-End Class
-
-' --- Names that group 6's screens call on group 7's forms and that those forms declare under no name known yet (both groups are in; the join is open)
-Partial Public Class CustomerForm2
-    Public Function CustomerCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.CustomerCodeBox: not joined to a control of the form yet")
-    End Function
-    Public Function CustomerCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.CustomerCodeTextBox: not joined to a control of the form yet")
-    End Function
-    Public Function IdTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.IdTextBox: not joined to a control of the form yet")
-    End Function
-    Public Function NameBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("CustomerForm2.NameBox: not joined to a control of the form yet")
-    End Function
-End Class
-
-Partial Public Class RecordEditForm14
-    Public Function CodeText(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm14.CodeText: not joined to a control of the form yet")
-    End Function
-End Class
-
-Partial Public Class RecordEditForm7
-    Public Function RegistroATUAL(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm7.RegistroATUAL: not joined to a control of the form yet")
-    End Function
-    Public Function __n7038e54ee5d47378e49faac5(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm7.__n7038e54ee5d47378e49faac5: not joined to a control of the form yet")
-    End Function
-End Class
-
-Partial Public Class RecordEditForm8
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm8.CodeBox: not joined to a control of the form yet")
-    End Function
-    Public Function __n1468e43124befd82f1a15d69(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditForm8.__n1468e43124befd82f1a15d69: not joined to a control of the form yet")
-    End Function
-End Class
-
-Partial Public Class RecordEditorForm
-    Public Function GetCodigoTipoBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm.GetCodigoTipoBox: not joined to a control of the form yet")
-    End Function
-End Class
-
-Partial Public Class RecordEditorForm3
-    Public Function SupplierCodeTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm3.SupplierCodeTextBox: not joined to a control of the form yet")
-    End Function
-End Class
-
-Partial Public Class RecordEditorForm7
-    Public Function GetFilterNameTextBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm7.GetFilterNameTextBox: not joined to a control of the form yet")
-    End Function
-    Public Function txtPermutaID(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("RecordEditorForm7.txtPermutaID: not joined to a control of the form yet")
-    End Function
-End Class
-
-Partial Public Class TimeEntryForm
-    Public Function ReferenceCodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("TimeEntryForm.ReferenceCodeBox: not joined to a control of the form yet")
-    End Function
 End Class
 
 ' --- PrintSelectionForm2 (no class in the sources; ReportHelper.ShowPrintOptions (group 5) shows it
