@@ -1,0 +1,384 @@
+Imports Quadatro.Recursos
+
+''' <summary>
+''' Names other screens fill on a screen after opening it (key boxes joined by JoinTests' issue:
+''' CustomerForm2, RecordEditForm7/8/14, RecordEditorForm/3/7, TimeEntryForm, AccountForm,
+''' ContractForm), driven through the callers' own code, on a SQLite database made here.
+''' </summary>
+Public Class JoinTests
+
+    Private ReadOnly saida As Abstractions.ITestOutputHelper
+
+    Public Sub New(saida As Abstractions.ITestOutputHelper)
+        Me.saida = saida
+    End Sub
+
+    Private Shared Function AbrirSessao() As String
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+        Dim arquivo As String = AbrirBancoDaSessao("jn")
+        Caixas(Sub()
+                   AppSession.CurrentState.Logger = New AccessProfile(AppSession.GetDatabase(), "teste", UserRole.Mestre)
+                   AppSession.CurrentState.Issuer = New LicenseManager(AppSession.GetDatabase(), AppSession.CurrentState.Status)
+               End Sub)
+        Return arquivo
+    End Function
+
+    Private Shared Sub FecharSessao(arquivo As String)
+        Dim falhas As List(Of Exception) = Nothing
+        Rodar(Sub()
+                  For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                      Try : janela.Close() : Catch : End Try
+                      Try : janela.Dispose() : Catch : End Try
+                  Next
+              End Sub, falhas)
+        FecharBancoDaSessao(arquivo)
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action while a timer closes the message boxes and dialogs it opens; returns their
+    ''' texts and, in falhas, what the action or a window message threw.
+    ''' </summary>
+    Private Shared Function Rodar(acao As Action, ByRef falhas As List(Of Exception)) As List(Of String)
+        Dim lista As New List(Of Exception)
+        Dim vistas As New List(Of String)
+        Dim guarda As Threading.ThreadExceptionEventHandler = Sub(o, ev) lista.Add(ev.Exception)
+        AddHandler Application.ThreadException, guarda
+        Using relogio As New Timer() With {.Interval = 50}
+            AddHandler relogio.Tick,
+                Sub()
+                    For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                        If janela.GetType().Name.Contains("MessageBox") Then
+                            Dim texto As String = janela.Text
+                            For Each campo In janela.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                If campo.FieldType Is GetType(String) Then texto &= " | " & CStr(campo.GetValue(janela))
+                            Next
+                            vistas.Add(texto)
+                            janela.Close()
+                        ElseIf janela.Modal Then
+                            vistas.Add("modal:" & janela.GetType().Name)
+                            janela.Close()
+                        End If
+                    Next
+                End Sub
+            relogio.Start()
+            Try
+                acao()
+                Application.DoEvents()
+            Catch ex As Exception
+                lista.Add(ex)
+            Finally
+                relogio.Stop()
+                RemoveHandler Application.ThreadException, guarda
+            End Try
+        End Using
+        falhas = lista
+        Return vistas
+    End Function
+
+    Private Sub Anotar(passo As String, textos As List(Of String), falhas As List(Of Exception))
+        saida.WriteLine(passo & ": " & String.Join(" || ", textos) & " / falhas: " & String.Join(" || ", falhas.Select(Function(x) x.GetType().Name & " " & x.Message & If(x.InnerException Is Nothing, "", " <- " & x.InnerException.Message) & " @ " & x.StackTrace)))
+    End Sub
+
+    Private Shared Sub Executar(ParamArray comandos() As String)
+        For Each comando As String In comandos
+            Dim rs As NORRARA.Dados.Recordset = Nothing
+            Dim erro As String = String.Empty
+            AppSession.GetDatabase().TBExecutaSql(comando, rs, erro, False)
+            Assert.True(erro = String.Empty, comando & ": " & erro)
+        Next
+    End Sub
+
+    Private Shared Sub Chamar(alvo As Object, metodo As String, ParamArray args() As Object)
+        alvo.GetType().GetMethod(metodo, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).Invoke(alvo, args)
+    End Sub
+
+    Private Shared ReadOnly Link As New LinkLabelLinkClickedEventArgs(Nothing)
+
+    Private Const Impressoras As String = "CREATE TABLE CADASTROIMPRESSORAS (CODIGO INTEGER, MODELO INTEGER, SERIE TEXT, DEFEITOS TEXT, CODIGOLEITURA INTEGER, NF TEXT, REVENDA TEXT, MODELOUNIDADE TEXT, MARCAUNIDADE TEXT, TELEFONEUNIDADE TEXT, TELEFONECONTATO TEXT, CODIGOPESSOA TEXT, SALTOPAGINAS INTEGER, DESABILITADO INTEGER)"
+
+    ''' <summary>Puts one row, its code in column 0, in a query screen's grid (stands in for its query).</summary>
+    Private Shared Sub UmaLinha(grade As NORRARA.Visual.FlexGrid, codigo As String)
+        If grade.Cols = 0 Then grade.AddColText("Codigo")
+        grade.Rows = 1
+        grade.SetValue(0, 0, codigo)
+        grade.Row = 0
+    End Sub
+
+    ''' <summary>
+    ''' The callers stop at the licence: each asks access with the screen's hidden code, which the
+    ''' licence catalogue knows, and edition 0 answers with the edition message (#1276683099); the
+    ''' screen is not shown, so no key is handed in.
+    ''' </summary>
+    Private Sub ParamNaLicenca(tela As Func(Of Form), ParamArray chamadas() As Action)
+        For Each chamada As Action In chamadas
+            Dim falhas As List(Of Exception) = Nothing
+            Dim textos = Rodar(chamada, falhas)
+            Anotar("chamador", textos, falhas)
+            Assert.Empty(falhas)
+            Assert.Equal(1, textos.Count)
+            Assert.Contains("#1276683099", textos(0))
+            Assert.False(tela().Visible)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Opens the screen as the dispatcher opens it once access passes, puts the key in through the
+    ''' name the callers use and returns what its load showed: the load's SQL is made of hidden words,
+    ''' so it stops at SQLite with the key right after the first hidden word.
+    ''' </summary>
+    Private Function Carga(tela As Form, poe As Action(Of String), chave As String) As List(Of String)
+        Dim falhas As List(Of Exception) = Nothing
+        If Not tela.Visible Then Rodar(Sub() FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None), falhas)
+        Dim textos = Rodar(Sub() poe(chave), falhas)
+        Anotar("carga " & chave, textos, falhas)
+        Assert.Empty(falhas)
+        Return textos
+    End Function
+
+    Private Shared Sub Viu(textos As List(Of String), trecho As String)
+        Assert.Contains(textos, Function(t) t.Contains("SQL") AndAlso t.Contains(trecho))
+    End Sub
+
+    ''' <summary>
+    ''' ConsultaForm9, RecordEditForm8's query screen (its own query is malformed, so the row is put
+    ''' in its grid here): the double click asks access with a plain name (passes), shows
+    ''' RecordEditForm8 and hands it column 0 through __n1468e43124befd82f1a15d69; the editor loads
+    ''' the printer written here (its SQL is plain).
+    ''' </summary>
+    <Fact>
+    Public Sub ConsultaForm9_LinhaCarregaRecordEditForm8()
+        Dim sessao As String = AbrirSessao()
+        Try
+            Executar(Impressoras, "INSERT INTO CADASTROIMPRESSORAS VALUES (5, 5, 'SX-99', 'toner', 33, '123', '', '', '', '', '', '', 1, 0)")
+            Dim falhas As List(Of Exception) = Nothing
+            Dim consulta As ConsultaForm9 = Quadatro.Recursos.My.MyProject.Forms.ConsultaForm9
+            ' Its set-up stops at a hidden member name (ApplyQueryStatusStyle's CallByName).
+            Rodar(Sub() FormStateHelpers.ShowOrActivateForm(consulta, False, False, True, True, String.Empty, 0, DialogResult.None), falhas)
+            Assert.Contains(falhas, Function(x) TypeOf x Is MissingMemberException AndAlso x.Message.Contains("#1276643883"))
+            Dim textos = Rodar(Sub()
+                                   UmaLinha(consulta.flgPreview, "5")
+                                   Chamar(consulta, "SaidaConsultas", 0, 1)
+                               End Sub, falhas)
+            Anotar("linha", textos, falhas)
+            Assert.Empty(falhas)
+            Dim editor As RecordEditForm8 = Quadatro.Recursos.My.MyProject.Forms.RecordEditForm8
+            Assert.True(editor.Visible)
+            Assert.Equal("5", editor.CodeTextBox.Text)
+            Assert.Equal("SX-99", editor.TitleTextBox.Text)
+            Assert.Equal("toner", editor.NotesTextBox.Text)
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' ReportSearchForm's unit link hands RecordEditForm8 the unit code through CodeBox before it asks
+    ''' access: the printer written here is loaded; the access check (hidden code #1276643818) then
+    ''' refuses at the licence and the caller drops the screen.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportSearchForm_UnidadeCarregaRecordEditForm8()
+        Dim sessao As String = AbrirSessao()
+        Try
+            Executar(Impressoras, "INSERT INTO CADASTROIMPRESSORAS VALUES (8, 8, 'LZ-8', 'papel', 33, '', '', '', '', '', '', '', 1, 0)")
+            Dim falhas As List(Of Exception) = Nothing
+            Dim busca As ReportSearchForm = Quadatro.Recursos.My.MyProject.Forms.ReportSearchForm
+            Dim editor As RecordEditForm8 = Quadatro.Recursos.My.MyProject.Forms.RecordEditForm8
+            Dim titulos As New List(Of String)
+            AddHandler editor.TitleTextBox.TextChanged, Sub() titulos.Add(editor.TitleTextBox.Text)
+            Dim textos = Rodar(Sub()
+                                   busca.UnitCombo.Items.Add("8 - Unidade")
+                                   busca.UnitCombo.SelectedIndex = busca.UnitCombo.Items.Count - 1
+                                   busca.OpenUnitForm(Nothing, Link)
+                               End Sub, falhas)
+            Anotar("unidade", textos, falhas)
+            Assert.Empty(falhas)
+            Assert.Contains("LZ-8", titulos)
+            Assert.Contains("#1276683099", textos.Last())
+            Assert.False(editor.Visible)
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' PrintQueryForm2, RecordEditorForm7's query screen: the double click asks access with a plain
+    ''' name (passes), shows the editor and hands it column 0 through txtPermutaID; the editor's load
+    ''' sends it in SQL of hidden words ("#1277027768" and 7) and stops there.
+    ''' </summary>
+    <Fact>
+    Public Sub PrintQueryForm2_LinhaChegaARecordEditorForm7()
+        Dim sessao As String = AbrirSessao()
+        Try
+            Dim falhas As List(Of Exception) = Nothing
+            Dim consulta As PrintQueryForm2 = Quadatro.Recursos.My.MyProject.Forms.PrintQueryForm2
+            Rodar(Sub() FormStateHelpers.ShowOrActivateForm(consulta, False, False, True, True, String.Empty, 0, DialogResult.None), falhas)
+            Dim textos = Rodar(Sub()
+                                   UmaLinha(consulta.DetailGrid, "7")
+                                   Chamar(consulta, "ShowDetail", 0, 0)
+                               End Sub, falhas)
+            Anotar("linha", textos, falhas)
+            Assert.Empty(falhas)
+            Assert.True(Quadatro.Recursos.My.MyProject.Forms.RecordEditorForm7.Visible)
+            Viu(textos, "#12770277687")
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' CustomerForm2: ReportFilterForm, ReportQueryForm4, ReportQueryForm2 and QueryForm23 stop at the
+    ''' licence; each name they use is the key box its load sends ("#1275796397" and the key).
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerForm2_NomesDosChamadores()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .CustomerForm2,
+                               Sub() .ReportFilterForm.OnClientLinkClicked(Nothing, Link),
+                               Sub() .ReportQueryForm4.OnCustomerLookupClicked(Nothing, Link),
+                               Sub() .ReportQueryForm2.OpenItemLookupLink(Nothing, Link),
+                               Sub() .QueryForm23.OnPickThirdLinkClicked(Nothing, Link))
+                Dim tela As CustomerForm2 = .CustomerForm2
+                Viu(Carga(tela, Sub(k) tela.CustomerCodeBox.Text = k, "71"), "#127579639771")
+                Viu(Carga(tela, Sub(k) tela.CustomerCodeTextBox.Text = k, "72"), "#127579639772")
+                Viu(Carga(tela, Sub(k) tela.IdTextBox.Text = k, "73"), "#127579639773")
+                Viu(Carga(tela, Sub(k) tela.NameBox().Text = k, "74"), "#127579639774")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>RecordEditForm14: its query screen ReportSearchForm6 stops at the licence; CodeText is the key its load sends.</summary>
+    <Fact>
+    Public Sub RecordEditForm14_LinhaDeReportSearchForm6()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .RecordEditForm14, Sub() Chamar(.ReportSearchForm6, "Ajuda", 0, 0))
+                Dim tela As RecordEditForm14 = .RecordEditForm14
+                Viu(Carga(tela, Sub(k) tela.CodeText.Text = k, "7"), "#12764840687")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' RecordEditForm7: QueryListForm (its query screen; the row is put in its grid here) and
+    ''' ReportFilterForm7's name link ask access with the hidden code #1276646155, which the licence
+    ''' lets through; each shows the editor and hands it the code (RegistroATUAL,
+    ''' __n7038e54ee5d47378e49faac5): its load sends it in SQL of hidden words ("#1276627965" and the
+    ''' code) and stops there.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordEditForm7_NomesDosChamadores()
+        Dim sessao As String = AbrirSessao()
+        Try
+            Dim falhas As List(Of Exception) = Nothing
+            With Quadatro.Recursos.My.MyProject.Forms
+                Dim consulta As QueryListForm = .QueryListForm
+                Rodar(Sub() FormStateHelpers.ShowOrActivateForm(consulta, False, False, True, True, String.Empty, 0, DialogResult.None), falhas)
+                Dim textos = Rodar(Sub()
+                                       UmaLinha(consulta.DetailGrid, "7")
+                                       Chamar(consulta, "RotinaDuploClick", 0, 0)
+                                   End Sub, falhas)
+                Anotar("linha", textos, falhas)
+                Assert.Empty(falhas)
+                Assert.True(.RecordEditForm7.Visible)
+                Viu(textos, "#12766279657")
+                Dim filtro As ReportFilterForm7 = .ReportFilterForm7
+                textos = Rodar(Sub()
+                                   filtro.SecondCodeTextBox.Text = "8"
+                                   filtro.OpenNameLookup(Nothing, Link)
+                               End Sub, falhas)
+                Anotar("nome", textos, falhas)
+                Assert.Empty(falhas)
+                Viu(textos, "#12766279658")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>RecordEditorForm: its query screen ReportFilterForm7 stops at the licence; GetCodigoTipoBox is the key its load sends.</summary>
+    <Fact>
+    Public Sub RecordEditorForm_LinhaDeReportFilterForm7()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .RecordEditorForm, Sub() Chamar(.ReportFilterForm7, "ResultGrid_DblClick", 0, 0))
+                Dim tela As RecordEditorForm = .RecordEditorForm
+                Viu(Carga(tela, Sub(k) tela.GetCodigoTipoBox.Text = k, "7"), "#12755980257")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>RecordEditorForm3: ReportQueryForm4's supplier link stops at the licence; SupplierCodeTextBox is the key its load sends.</summary>
+    <Fact>
+    Public Sub RecordEditorForm3_FornecedorDeReportQueryForm4()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .RecordEditorForm3, Sub() .ReportQueryForm4.OnSupplierLookupClicked(Nothing, Link))
+                Dim tela As RecordEditorForm3 = .RecordEditorForm3
+                Viu(Carga(tela, Sub(k) tela.SupplierCodeTextBox.Text = k, "7"), "#12757486737")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>RecordEditorForm7: RecordEditForm2's person link stops at the licence; GetFilterNameTextBox is the key its load sends.</summary>
+    <Fact>
+    Public Sub RecordEditorForm7_PessoaDeRecordEditForm2()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .RecordEditorForm7, Sub() .RecordEditForm2.OpenPersonLookup(Nothing, Link))
+                Dim tela As RecordEditorForm7 = .RecordEditorForm7
+                Viu(Carga(tela, Sub(k) tela.GetFilterNameTextBox().Text = k, "7"), "#12770277687")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>TimeEntryForm: its query screen ReportFilterForm stops at the licence; ReferenceCodeBox is the key its load sends.</summary>
+    <Fact>
+    Public Sub TimeEntryForm_LinhaDeReportFilterForm()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .TimeEntryForm, Sub() Chamar(.ReportFilterForm, "DataGrid_DblClick", 0, 0))
+                Dim tela As TimeEntryForm = .TimeEntryForm
+                Viu(Carga(tela, Sub(k) tela.ReferenceCodeBox.Text = k, "7"), "#12768249077")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>AccountForm: ProductForm and RecordEditForm2 stop at the licence; CodeBox and GetFilterNameTextBox are the key its load sends.</summary>
+    <Fact>
+    Public Sub AccountForm_NomesDosChamadores()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .AccountForm,
+                               Sub() .ProductForm.PickSecondaryFromWindow(Nothing, Link),
+                               Sub() .RecordEditForm2.OpenAccountLookup(Nothing, Link))
+                Dim tela As AccountForm = .AccountForm
+                Viu(Carga(tela, Sub(k) tela.CodeBox.Text = k, "7"), "#12770320887")
+                Viu(Carga(tela, Sub(k) tela.GetFilterNameTextBox().Text = k, "8"), "#12770320888")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+End Class
