@@ -248,23 +248,6 @@ Partial Public Class DailySummaryForm
     End Function
 End Class
 
-' --- ItemDetailForm (no class in the sources; ReportSearchForm uses it)
-Partial Public Class ItemDetailForm
-    Inherits System.Windows.Forms.Form
-    Public Function Initialize(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemDetailForm.Initialize: no class not in the build yet")
-    End Function
-    Public Function CodeBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemDetailForm.CodeBox: no class not in the build yet")
-    End Function
-    Public Function NumberBox(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemDetailForm.NumberBox: no class not in the build yet")
-    End Function
-    Public Function LoadData(ParamArray args() As Object) As Object
-        Throw New NotSupportedException("ItemDetailForm.LoadData: no class not in the build yet")
-    End Function
-End Class
-
 ' --- ReportExporter (group 5)
 Public Class ReportExporter
     Public Sub AddProgressChanged(ByVal handler As Action(Of Integer, String))

@@ -736,15 +736,15 @@ Public NotInheritable Class ReportSearchForm
             Case StringResources.GetCachedString(1275703364)
                 ' The detail form opens only when AccessControl.CheckAccess allows it.
                 If AccessControl.CheckAccess(StringResources.GetCachedString(1276643613), StringResources.GetCachedString(1276644140), CType(0, DialogMode), True, String.Empty, False) Then
-                    My.Forms.ItemDetailForm.Initialize(False)
-                    My.Forms.ItemDetailForm.Visible = False
-                    ' A negative row leaves the code and number empty before LoadData runs.
+                    My.Forms.RecordEditForm3.Initialize(False)
+                    My.Forms.RecordEditForm3.Visible = False
+                    ' A negative row leaves the code and number empty before LoadRecord runs.
                     If coRow >= 0 Then
-                        My.Forms.ItemDetailForm.CodeBox.Text = ItemsGrid.TextMatrix(coRow, 1)
-                        My.Forms.ItemDetailForm.NumberBox.Text = ItemsGrid.TextMatrix(coRow, 2)
+                        My.Forms.RecordEditForm3.GetProductCodeBox.Text = ItemsGrid.TextMatrix(coRow, 1)
+                        My.Forms.RecordEditForm3.GetRecordCodeBox.Text = ItemsGrid.TextMatrix(coRow, 2)
                     End If
-                    My.Forms.ItemDetailForm.LoadData()
-                    My.Forms.ItemDetailForm.ShowDialog()
+                    My.Forms.RecordEditForm3.LoadRecord()
+                    My.Forms.RecordEditForm3.ShowDialog()
                 End If
 
             Case StringResources.GetCachedString(1276992767)
