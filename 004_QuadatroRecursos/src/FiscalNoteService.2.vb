@@ -55,8 +55,8 @@ Partial Public NotInheritable Class FiscalNoteService
       companyInfo = New AccessChecker2().GetCompanyInfo(supplierCode, number)
       If Not String.IsNullOrWhiteSpace(companyInfo.Document) AndAlso Not String.IsNullOrWhiteSpace(companyInfo.Serial) Then
         reader = New InvoiceXmlReader(AppSession.CurrentState.FieldValues.GetValue("Easy.Usuarios.NomeAcesso"))
-        reader.AddMessageReceived(New InvoiceXmlReader.IndexedCallback(AddressOf OnReaderMessage))
-        reader.AddProgressChanged(New InvoiceXmlReader.FieldCallback(AddressOf OnReaderField))
+        reader.AddMessageReceived(New InvoiceXmlReader.IndexedCallback(AddressOf ReadTableInt))
+        reader.AddProgressChanged(New InvoiceXmlReader.FieldCallback(AddressOf ReadTableIntWithFallback))
         If Not String.IsNullOrWhiteSpace(companyInfo.Document) Then
           errorText = String.Empty
           If reader.ParseResponse(companyInfo.Document, document, errorText, False, String.Empty, String.Empty) Then
@@ -93,9 +93,9 @@ Partial Public NotInheritable Class FiscalNoteService
       .Header.UsesPayableScheme = usesPayableScheme
       isConsumerInvoice = NORRARA.Numeros.Val(invoice.Value("NotaFiscalDeAlgumTipodeServico")) = 3
       If isConsumerInvoice Then
-        .Header.Processing = FiscalTextWriter.ProcessingKind.EntregaDomicilio
+        .Header.ProcessingMode = FiscalTextWriter.ProcessingKind.EntregaDomicilio
       Else
-        .Header.Processing = FiscalTextWriter.ProcessingKind.Presencial
+        .Header.ProcessingMode = FiscalTextWriter.ProcessingKind.Presencial
       End If
       If NORRARA.Numeros.Val(supplierCode) >= 900 Then
         .Header.Situation = FiscalTextWriter.Situation.ContingenciaScan
@@ -110,7 +110,7 @@ Partial Public NotInheritable Class FiscalNoteService
         .Header.Situation = FiscalTextWriter.Situation.Normal
       End If
       .Header.Model = If(isBlocked, FiscalTextWriter.DocumentModelKind.Ecf, FiscalTextWriter.DocumentModelKind.Nfe)
-      .Header.Output = NORRARA.Numeros.Val(invoice.Value("NotaFiscalDeAlgumTipodeServico"))
+      .Header.EmissionKind = NORRARA.Numeros.Val(invoice.Value("NotaFiscalDeAlgumTipodeServico"))
       If NORRARA.Numeros.Val(invoice.Value("ModalidadeFrete")) = 8 Or
        NORRARA.Numeros.Val(invoice.Value("ModalidadeFrete")) = 9 Then
         .Header.Operation = FiscalTextWriter.OperationKind.Venda
@@ -132,23 +132,23 @@ Partial Public NotInheritable Class FiscalNoteService
       If NORRARA.Numeros.Val(invoice.Value("CODIGOTipodeNotaEntrada")) <= 0 Then
         Select Case .Header.Operation
           Case FiscalTextWriter.OperationKind.Devolucao, FiscalTextWriter.OperationKind.Transferencia, FiscalTextWriter.OperationKind.Remessa
-            .Header.Regime = FiscalTextWriter.RegimeKind.Nenhum
+            .Header.TaxRegime = FiscalTextWriter.RegimeKind.Nenhum
           Case Else
             If invoice.ValueInteger("CODIGOSubTipodeEntrada") = 9 OrElse Trim(invoice.Value("NumeroDeIdentificacaoConveniado")) = String.Empty Then
               If .Header.Issuance = FiscalTextWriter.IssuanceMode.ComIpi Then
-                .Header.Regime = FiscalTextWriter.RegimeKind.Contribuinte
+                .Header.TaxRegime = FiscalTextWriter.RegimeKind.Contribuinte
               Else
-                .Header.Regime = FiscalTextWriter.RegimeKind.NaoContribuinte
+                .Header.TaxRegime = FiscalTextWriter.RegimeKind.NaoContribuinte
               End If
             Else
-              .Header.Regime = FiscalTextWriter.RegimeKind.NaoContribuinte
+              .Header.TaxRegime = FiscalTextWriter.RegimeKind.NaoContribuinte
             End If
             If NORRARA.Numeros.Val(invoice.Value("NotaFiscalDeAlgumTipodeServico")) = 3 AndAlso NORRARA.Numeros.Val(invoice.Value("CODIGOSubTipodeEntrada")) <> 9 Then
-              .Header.Regime = FiscalTextWriter.RegimeKind.ConsumidorFinal
+              .Header.TaxRegime = FiscalTextWriter.RegimeKind.ConsumidorFinal
             End If
         End Select
       Else
-        .Header.Regime = NORRARA.Numeros.Val(invoice.Value("CODIGOTipodeNotaEntrada"))
+        .Header.TaxRegime = NORRARA.Numeros.Val(invoice.Value("CODIGOTipodeNotaEntrada"))
       End If
       If invoice.ValueStr("CODIGOEspeciedeTransporte") <> String.Empty AndAlso
          invoice.ValueStr("CODIGOEspeciedeTransporte") <> "0" Then
@@ -161,8 +161,8 @@ Partial Public NotInheritable Class FiscalNoteService
           .Header.VehiclePlate = invoice.ValueStr("CPFPlacadoAutomovel")
           .Header.VehicleUf = invoice.ValueStr("UF")
         End If
-      ElseIf .Header.Regime = FiscalTextWriter.RegimeKind.Isento OrElse
-              .Header.Regime = FiscalTextWriter.RegimeKind.Exterior Then
+      ElseIf .Header.TaxRegime = FiscalTextWriter.RegimeKind.Isento OrElse
+              .Header.TaxRegime = FiscalTextWriter.RegimeKind.Exterior Then
         If invoice.ValueStr("CODIGOEspeciedeTransporte") = String.Empty OrElse
           invoice.ValueStr("CODIGOEspeciedeTransporte") = "0" Then
           .Header.VehicleState = Microsoft.VisualBasic.TriState.False
@@ -172,8 +172,8 @@ Partial Public NotInheritable Class FiscalNoteService
       Else
         .Header.VehicleState = Microsoft.VisualBasic.TriState.UseDefault
       End If
-      .Header.Status = FiscalTextWriter.StatusKind.Normal
-      .Header.UfCode = CShort(NfceUtilities.ParseUfCode(UCase(Trim(AppSession.CurrentState.FieldValues.GetValue("Easy.SystemUF")))))
+      .Header.StatusFlag = FiscalTextWriter.StatusKind.Normal
+      .Header.StateCode = CShort(NfceUtilities.ParseUfCode(UCase(Trim(AppSession.CurrentState.FieldValues.GetValue("Easy.SystemUF")))))
       .Header.CFOP = invoice.Value("CODIGOCFOP")
       .Header.OperationNature = NfceUtilities.CleanText(CStr(invoice.Value("DataEntrada")), False, False, False, False)
       If .Header.Situation <> FiscalTextWriter.Situation.Normal Then
@@ -188,29 +188,29 @@ Partial Public NotInheritable Class FiscalNoteService
           Case 2 : .Header.ModelNumber = 98
           Case Else : .Header.ModelNumber = 0
         End Select
-        .Header.Info.AccessKey = String.Empty
+        .Header.Identity.AccessKey = String.Empty
         .Header.CheckDigit = 0
         If NORRARA.Numeros.Val(invoice.Value("SituacaoConhecimento")) = 2 Then
-          .Header.Info.Protocol = FiscalTextWriter.ProtocolFlag.Cancelado
+          .Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Cancelado
         ElseIf NORRARA.Numeros.Val(invoice.Value("SituacaoConhecimento")) = 1 Then
-          .Header.Info.Protocol = FiscalTextWriter.ProtocolFlag.Autorizado
+          .Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Autorizado
         Else
-          .Header.Info.Protocol = FiscalTextWriter.ProtocolFlag.Pendente
+          .Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Pendente
         End If
       Else
         Select Case NORRARA.Numeros.Val(invoice.Value("NotaFiscalDeAlgumTipodeServico"))
           Case 2
             .Header.ModelNumber = 98
-            .Header.Info.AccessKey = New BoletoBarcode().BuildPaymentLine(CStr(.Header.UfCode), invoice.ValueDate("DataS"), NORRARA.Formatacao.So_Numeros(AppSession.CurrentState.FieldValues.GetValue("Easy.SystemCNPJ")), CStr(.Header.ModelNumber), CStr(invoice.Value("SerieConhecimentoTerceiros")), CInt(NORRARA.Numeros.Val(invoice.Value("NotaFiscal"))), .Header.Situation, .Header.NumericCode)
+            .Header.Identity.AccessKey = New BoletoBarcode().BuildPaymentLine(CStr(.Header.StateCode), invoice.ValueDate("DataS"), NORRARA.Formatacao.So_Numeros(AppSession.CurrentState.FieldValues.GetValue("Easy.SystemCNPJ")), CStr(.Header.ModelNumber), CStr(invoice.Value("SerieConhecimentoTerceiros")), CInt(NORRARA.Numeros.Val(invoice.Value("NotaFiscal"))), .Header.Situation, .Header.NumericCode)
             .Header.CheckDigit = 0
           Case 3
             .Header.ModelNumber = 65
-            .Header.Info.AccessKey = New BoletoBarcode().BuildBarcode(CStr(.Header.UfCode), invoice.ValueDate("DataS"), NORRARA.Formatacao.So_Numeros(AppSession.CurrentState.FieldValues.GetValue("Easy.SystemCNPJ")), CStr(.Header.ModelNumber), CStr(invoice.Value("SerieConhecimentoTerceiros")), CInt(NORRARA.Numeros.Val(invoice.Value("NotaFiscal"))), .Header.Situation, .Header.NumericCode)
-            .Header.CheckDigit = NORRARA.Numeros.Val(Right(.Header.Info.AccessKey, 1))
+            .Header.Identity.AccessKey = New BoletoBarcode().BuildBarcode(CStr(.Header.StateCode), invoice.ValueDate("DataS"), NORRARA.Formatacao.So_Numeros(AppSession.CurrentState.FieldValues.GetValue("Easy.SystemCNPJ")), CStr(.Header.ModelNumber), CStr(invoice.Value("SerieConhecimentoTerceiros")), CInt(NORRARA.Numeros.Val(invoice.Value("NotaFiscal"))), .Header.Situation, .Header.NumericCode)
+            .Header.CheckDigit = NORRARA.Numeros.Val(Right(.Header.Identity.AccessKey, 1))
           Case Else
             .Header.ModelNumber = 55
-            .Header.Info.AccessKey = New BoletoBarcode().BuildBarcode(CStr(.Header.UfCode), invoice.ValueDate("DataS"), NORRARA.Formatacao.So_Numeros(AppSession.CurrentState.FieldValues.GetValue("Easy.SystemCNPJ")), CStr(.Header.ModelNumber), CStr(invoice.Value("SerieConhecimentoTerceiros")), CInt(NORRARA.Numeros.Val(invoice.Value("NotaFiscal"))), .Header.Situation, .Header.NumericCode)
-            .Header.CheckDigit = NORRARA.Numeros.Val(Right(.Header.Info.AccessKey, 1))
+            .Header.Identity.AccessKey = New BoletoBarcode().BuildBarcode(CStr(.Header.StateCode), invoice.ValueDate("DataS"), NORRARA.Formatacao.So_Numeros(AppSession.CurrentState.FieldValues.GetValue("Easy.SystemCNPJ")), CStr(.Header.ModelNumber), CStr(invoice.Value("SerieConhecimentoTerceiros")), CInt(NORRARA.Numeros.Val(invoice.Value("NotaFiscal"))), .Header.Situation, .Header.NumericCode)
+            .Header.CheckDigit = NORRARA.Numeros.Val(Right(.Header.Identity.AccessKey, 1))
         End Select
       End If
       emissionFlag = 2
@@ -307,7 +307,7 @@ Partial Public NotInheritable Class FiscalNoteService
                                        "WHERE TMOV.CODIGOFornecedor = " & NORRARA.Numeros.Val(invoice.Value("CODIGOFo")), False))
             reference.Code = text
         End Select
-        If Not .Header.HasReference(reference.Code) Then
+        If Not .Header.ContainsItem(reference.Code) Then
           FiscalTextWriter.Product.Grow(.Header.References)
           .Header.References(.Header.References.Count - 1) = reference
         End If
@@ -319,7 +319,7 @@ Partial Public NotInheritable Class FiscalNoteService
             If Trim(routes.Value("NumerodeIdentificacaoDestinatario")) <> String.Empty Then
               Dim routeReference As New FiscalTextWriter.Product
               routeReference.Code = Trim(routes.Value("NumerodeIdentificacaoDestinatario"))
-              If Not .Header.HasReference(routeReference.Code) Then
+              If Not .Header.ContainsItem(routeReference.Code) Then
                 FiscalTextWriter.Product.Grow(.Header.References)
                 .Header.References(UBound(.Header.References)) = routeReference
               End If
@@ -540,7 +540,7 @@ Partial Public NotInheritable Class FiscalNoteService
       .Totals.Freight.Value = CDbl(ReportHelper.FormatTwoDecimals(NORRARA.Numeros.ValExStr(invoice.Value("ValorSeguroFreteTotal")), String.Empty))
       .Totals.DuplicatesTotal = CDbl(ReportHelper.FormatTwoDecimals(NORRARA.Numeros.ValExStr(invoice.Value("TotalDuplicata")), String.Empty))
       .Totals.NetTotal = CDbl(ReportHelper.FormatTwoDecimals(NORRARA.Numeros.ValExStr(invoice.Value("VTot")), String.Empty))
-      .Totals.Discount = CDbl(ReportHelper.FormatTwoDecimals(NORRARA.Numeros.ValExStr(invoice.Value("ValorDescontoTotal")), String.Empty))
+      .Totals.Discount.Amount = CDbl(ReportHelper.FormatTwoDecimals(NORRARA.Numeros.ValExStr(invoice.Value("ValorDescontoTotal")), String.Empty))
       .Totals.AccessoryExpenses = CDbl(ReportHelper.FormatTwoDecimals(NORRARA.Numeros.ValExStr(invoice.Value("SeguroDespesasAcessorias")), String.Empty))
       .Totals.SubstitutionTax.Base = CDbl(ReportHelper.FormatTwoDecimals(NORRARA.Numeros.ValExStr(invoice.Value("VBCST")), String.Empty))
       .Totals.SubstitutionTax.OriginalValue = Trim(invoice.Value("VALORSTRETIDOORIGINAL"))
@@ -561,7 +561,7 @@ Partial Public NotInheritable Class FiscalNoteService
           Next
         End If
       End If
-      If .Header.Output = OutputKind.Ecf Then
+      If .Header.EmissionKind = OutputKind.Ecf Then
         If NORRARA.Numeros.ValExStr(invoice.Value("ValorICMSINTERNOPARTILHA")) > 0 OrElse
            NORRARA.Numeros.ValExStr(invoice.Value("ValorICMSINTERNOANTECI")) > 0 Then
           .Totals.InvoiceTotal -= .Totals.InternalIcms
@@ -605,22 +605,22 @@ Partial Public NotInheritable Class FiscalNoteService
       .TransportInfo.Species = NfceUtilities.CleanText(CStr(invoice.Value("RelacaoDtControle1")), False, False, False, False)
       .TransportInfo.SealNumber = NfceUtilities.CleanText(CStr(invoice.Value("NumeroLacre")), False, False, False, False)
       .TransportInfo.Brand = NfceUtilities.CleanText(CStr(invoice.Value("MarcaVolume")), False, False, False, False)
-      .TransportInfo.GrossWeight = Math.Round(NORRARA.Numeros.ValExStr(invoice.Value("PESOBRUTOENTRADA")), 3)
-      .TransportInfo.NetWeight = Math.Round(NORRARA.Numeros.ValExStr(invoice.Value("PESOLIQUIDOENTRADA")), 3)
+      .TransportInfo.GrossWeight = Math.Round(CDbl(NORRARA.Numeros.ValExStr(invoice.Value("PESOBRUTOENTRADA"))), 3)
+      .TransportInfo.NetWeight = Math.Round(CDbl(NORRARA.Numeros.ValExStr(invoice.Value("PESOLIQUIDOENTRADA"))), 3)
       If isConsumerInvoice = False AndAlso NORRARA.Numeros.Val(invoice.Value("SpedDuplCadas")) = 1 Then
         .PaymentSummary.InstallmentCount = NORRARA.Numeros.Val(invoice.Value("NumeroParcelaDuplicatas"))
         installmentsTotal = 0
         For index = 1 To CInt(NORRARA.Numeros.Val(invoice.Value("NumeroParcelaDuplicatas")))
           If index > 12 Then
-            installmentsTotal += NORRARA.Numeros.ValExStr(Math.Round(NORRARA.Numeros.ValExStr(extraInvoice.Value("Valor" & index)), 2))
+            installmentsTotal += NORRARA.Numeros.ValExStr(Math.Round(CDbl(NORRARA.Numeros.ValExStr(extraInvoice.Value("Valor" & index))), 2))
           Else
-            installmentsTotal += NORRARA.Numeros.ValExStr(Math.Round(NORRARA.Numeros.ValExStr(invoice.Value("Valor" & index)), 2))
+            installmentsTotal += NORRARA.Numeros.ValExStr(Math.Round(CDbl(NORRARA.Numeros.ValExStr(invoice.Value("Valor" & index))), 2))
           End If
         Next
-        If .Header.Output = OutputKind.Ecf Then
+        If .Header.EmissionKind = OutputKind.Ecf Then
           .PaymentSummary.Invoice.Number = CStr(NORRARA.Numeros.Val(invoice.Value("TotalFatura")))
           .PaymentSummary.Invoice.Amount = Math.Round(installmentsTotal, 2)
-        ElseIf .Header.Output = OutputKind.Nfe Then
+        ElseIf .Header.EmissionKind = OutputKind.Nfe Then
           .PaymentSummary.Invoice.Number = CStr(NORRARA.Numeros.Val(invoice.Value("TotalFatura")))
           .PaymentSummary.Invoice.Amount = Math.Round(installmentsTotal, 2)
         Else
@@ -747,8 +747,8 @@ Partial Public NotInheritable Class FiscalNoteService
       fiscoNotes = Left(NfceUtilities.CleanText(Trim(Replace(CStr(invoice.Value("ObeservacoesNotaFiscaldeEntr")), ", ", ";") & ";" & retainedNote & ";" & internetNote & ";" & expenseNote), False, False, False, False), 1200)
       AccountingRules.ReplaceDecimalPlaceholders(taxpayerNotes, document)
       AccountingRules.ReplaceDecimalPlaceholders(fiscoNotes, document)
-      .Header.Info.FiscoNotes = NfceUtilities.CleanText(fiscoNotes, False, False, False, False)
-      .Header.Info.TaxpayerNotes = NfceUtilities.CleanText(taxpayerNotes, False, False, False, False)
+      .Header.Identity.FiscoNotes = NfceUtilities.CleanText(fiscoNotes, False, False, False, False)
+      .Header.Identity.TaxpayerNotes = NfceUtilities.CleanText(taxpayerNotes, False, False, False, False)
     End With
     invoice = Nothing
     extraInvoice = Nothing

@@ -126,9 +126,9 @@ Partial Public NotInheritable Class FiscalNoteService
                 End If
                 document.Entries(index).Product.Unit = unitText
                 document.Entries(index).Product.CFOP = operationCode
-                document.Entries(index).Product.TaxBarcode = UCase(If(Trim(items.Value(StringResources.GetCachedString(1276843879))) = String.Empty, StringResources.GetCachedString(1276641373), Trim(items.Value(StringResources.GetCachedString(1276843879)))))
+                document.Entries(index).Product.Name = UCase(If(Trim(items.Value(StringResources.GetCachedString(1276843879))) = String.Empty, StringResources.GetCachedString(1276641373), Trim(items.Value(StringResources.GetCachedString(1276843879)))))
                 document.Entries(index).Product.Quantity = ReportHelper.FormatUnitCell(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276847112))), String.Empty, True)
-                document.Entries(index).Product.UnitPrice = ReportHelper.FormatQuantityCell(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276854141))), String.Empty, True)
+                document.Entries(index).Product.UnitValue = ReportHelper.FormatQuantityCell(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276854141))), String.Empty, True)
                 If items.ValueStr(StringResources.GetCachedString(1277124632)) <> String.Empty Then
                     document.Entries(index).Product.TaxUnit = UCase(items.ValueStr(StringResources.GetCachedString(1277124632)))
                     document.Entries(index).Product.TaxQuantity = ReportHelper.FormatUnitCell(items.ValueStr(StringResources.GetCachedString(1277124718)), String.Empty, True)
@@ -169,9 +169,9 @@ Partial Public NotInheritable Class FiscalNoteService
                     document.Entries(index).Additional.ClearanceState = UCase(Trim(source.Value(StringResources.GetCachedString(1277123964))))
                     document.Entries(index).Additional.ClearanceDate = source.ValueDate(StringResources.GetCachedString(1277123864))
                     document.Entries(index).Additional.ExporterCode = CInt(NORRARA.Numeros.Val(source.Value(StringResources.GetCachedString(1276685264))))
-                    document.Entries(index).Additional.TransportMode = CType(CInt(NORRARA.Numeros.Val(source.Value(StringResources.GetCachedString(1277123244)))), FiscalTextWriter.TransportMode)
+                    document.Entries(index).Additional.Transport = CType(CInt(NORRARA.Numeros.Val(source.Value(StringResources.GetCachedString(1277123244)))), FiscalTextWriter.TransportMode)
                     document.Entries(index).Additional.MarineFreightFee = source.ValueDouble(StringResources.GetCachedString(1277123210), 9)
-                    document.Entries(index).Additional.ImportType = CType(CInt(NORRARA.Numeros.Val(source.Value(StringResources.GetCachedString(1277123297)))), FiscalTextWriter.ImportType)
+                    document.Entries(index).Additional.Import = CType(CInt(NORRARA.Numeros.Val(source.Value(StringResources.GetCachedString(1277123297)))), FiscalTextWriter.ImportType)
                     document.Entries(index).Additional.AdditionNumber = 1
                     document.Entries(index).Additional.AdditionSequence = 1
                     document.Entries(index).Additional.ManufacturerCode = CInt(NORRARA.Numeros.Val(source.Value(StringResources.GetCachedString(1276685264))))
@@ -387,36 +387,36 @@ Partial Public NotInheritable Class FiscalNoteService
                         End If
                         Select Case csosn
                             Case 101
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276382099)
-                                document.Entries(index).Values.CreditRate = ReportHelper.FormatFourDecimalsMasked(simpleCreditRate, String.Empty)
-                                document.Entries(index).Values.CreditValue = ReportHelper.FormatTwoDecimals(simpleCreditValue, String.Empty)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276382099)
+                                document.Entries(index).Values.ConvertedQuantity = ReportHelper.FormatFourDecimalsMasked(simpleCreditRate, String.Empty)
+                                document.Entries(index).Values.ConvertedAmount = ReportHelper.FormatTwoDecimals(simpleCreditValue, String.Empty)
                             Case 102, 103, 300, 400
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = CStr(csosn)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = CStr(csosn)
                             Case 201
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276382105)
-                                document.Entries(index).Values.StBaseMode = StringResources.GetCachedString(1276963833)
-                                document.Entries(index).Values.StMarginRate = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
-                                document.Entries(index).Values.StReductionRate = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276382105)
+                                document.Entries(index).Values.Gtin = StringResources.GetCachedString(1276963833)
+                                document.Entries(index).Values.IpiBase = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
+                                document.Entries(index).Values.IcmsStBase = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
                                 document.Entries(index).Values.StBase = ReportHelper.FormatTwoDecimals(stBaseAmount, String.Empty)
                                 document.Entries(index).Values.StRate = ReportHelper.FormatTwoDecimals(stPercent, String.Empty)
                                 document.Entries(index).Values.StValue = ReportHelper.FormatTwoDecimals(stAmount, String.Empty)
-                                document.Entries(index).Values.CreditRate = ReportHelper.FormatFourDecimalsMasked(simpleCreditRate, String.Empty)
-                                document.Entries(index).Values.CreditValue = ReportHelper.FormatTwoDecimals(simpleCreditValue, String.Empty)
+                                document.Entries(index).Values.ConvertedQuantity = ReportHelper.FormatFourDecimalsMasked(simpleCreditRate, String.Empty)
+                                document.Entries(index).Values.ConvertedAmount = ReportHelper.FormatTwoDecimals(simpleCreditValue, String.Empty)
                             Case 202, 203
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = CStr(csosn)
-                                document.Entries(index).Values.StBaseMode = StringResources.GetCachedString(1276963833)
-                                document.Entries(index).Values.StMarginRate = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
-                                document.Entries(index).Values.StReductionRate = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = CStr(csosn)
+                                document.Entries(index).Values.Gtin = StringResources.GetCachedString(1276963833)
+                                document.Entries(index).Values.IpiBase = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
+                                document.Entries(index).Values.IcmsStBase = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
                                 document.Entries(index).Values.StBase = ReportHelper.FormatTwoDecimals(stBaseAmount, String.Empty)
                                 document.Entries(index).Values.StRate = ReportHelper.FormatTwoDecimals(stPercent, String.Empty)
                                 document.Entries(index).Values.StValue = ReportHelper.FormatTwoDecimals(stAmount, String.Empty)
                             Case 500
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276380290)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276380290)
                                 document.Entries(index).Values.StBase = ReportHelper.FormatTwoDecimals(stBaseAmount, String.Empty)
                                 document.Entries(index).Values.StValue = ReportHelper.FormatTwoDecimals(stAmount, String.Empty)
                                 document.Entries(index).Values.StRate = ReportHelper.FormatTwoDecimals(stPercent, String.Empty)
@@ -428,87 +428,87 @@ Partial Public NotInheritable Class FiscalNoteService
                                     document.Entries(index).Values.EffectiveValue = NORRARA.Numeros.CalculaPercentual(document.Entries(index).Values.EffectiveBase, document.Entries(index).Values.EffectiveRate, False, False)
                                 End If
                             Case 900
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276382183)
-                                document.Entries(index).Values.BaseMode = icmsModality
-                                document.Entries(index).Values.Base = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276382183)
+                                document.Entries(index).Values.Ncm = icmsModality
+                                document.Entries(index).Values.IcmsBase = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
                                 document.Entries(index).Values.Rate = ReportHelper.FormatTwoDecimals(icmsPercent, String.Empty)
-                                document.Entries(index).Values.Value = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
-                                document.Entries(index).Values.StBaseMode = StringResources.GetCachedString(1276963833)
-                                document.Entries(index).Values.StMarginRate = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
-                                document.Entries(index).Values.StReductionRate = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
+                                document.Entries(index).Values.IcmsAmount = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
+                                document.Entries(index).Values.Gtin = StringResources.GetCachedString(1276963833)
+                                document.Entries(index).Values.IpiBase = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
+                                document.Entries(index).Values.IcmsStBase = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
                                 document.Entries(index).Values.StBase = ReportHelper.FormatTwoDecimals(stBaseAmount, String.Empty)
                                 document.Entries(index).Values.StRate = ReportHelper.FormatTwoDecimals(stPercent, String.Empty)
                                 document.Entries(index).Values.StValue = ReportHelper.FormatTwoDecimals(stAmount, String.Empty)
-                                document.Entries(index).Values.CreditRate = ReportHelper.FormatFourDecimalsMasked(simpleCreditRate, String.Empty)
-                                document.Entries(index).Values.CreditValue = ReportHelper.FormatTwoDecimals(simpleCreditValue, String.Empty)
+                                document.Entries(index).Values.ConvertedQuantity = ReportHelper.FormatFourDecimalsMasked(simpleCreditRate, String.Empty)
+                                document.Entries(index).Values.ConvertedAmount = ReportHelper.FormatTwoDecimals(simpleCreditValue, String.Empty)
                         End Select
                     ElseIf hasIcms Or hasSt Then
                         Select Case icmsCst
                             Case 0
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276676991)
-                                document.Entries(index).Values.BaseMode = icmsModality
-                                document.Entries(index).Values.Base = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276676991)
+                                document.Entries(index).Values.Ncm = icmsModality
+                                document.Entries(index).Values.IcmsBase = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
                                 document.Entries(index).Values.Rate = ReportHelper.FormatTwoDecimals(icmsPercent, String.Empty)
-                                document.Entries(index).Values.Value = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
+                                document.Entries(index).Values.IcmsAmount = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
                             Case 10
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276962854)
-                                document.Entries(index).Values.BaseMode = icmsModality
-                                document.Entries(index).Values.Base = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276962854)
+                                document.Entries(index).Values.Ncm = icmsModality
+                                document.Entries(index).Values.IcmsBase = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
                                 document.Entries(index).Values.Rate = ReportHelper.FormatTwoDecimals(icmsPercent, String.Empty)
-                                document.Entries(index).Values.Value = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
-                                document.Entries(index).Values.StBaseMode = StringResources.GetCachedString(1276963833)
-                                document.Entries(index).Values.StMarginRate = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
-                                document.Entries(index).Values.StReductionRate = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
+                                document.Entries(index).Values.IcmsAmount = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
+                                document.Entries(index).Values.Gtin = StringResources.GetCachedString(1276963833)
+                                document.Entries(index).Values.IpiBase = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
+                                document.Entries(index).Values.IcmsStBase = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
                                 document.Entries(index).Values.StBase = ReportHelper.FormatTwoDecimals(stBaseAmount, String.Empty)
                                 document.Entries(index).Values.StRate = ReportHelper.FormatTwoDecimals(stPercent, String.Empty)
                                 document.Entries(index).Values.StValue = ReportHelper.FormatTwoDecimals(stAmount, String.Empty)
                                 document.Entries(index).Values.StReductionComplement = ReportHelper.FormatTwoDecimals(100 - stReduction, String.Empty)
                             Case 20
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276382189)
-                                document.Entries(index).Values.BaseMode = icmsModality
-                                document.Entries(index).Values.Base = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276382189)
+                                document.Entries(index).Values.Ncm = icmsModality
+                                document.Entries(index).Values.IcmsBase = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
                                 document.Entries(index).Values.Rate = ReportHelper.FormatTwoDecimals(icmsPercent, String.Empty)
-                                document.Entries(index).Values.Value = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
-                                document.Entries(index).Values.ReductionComplement = ReportHelper.FormatTwoDecimals(100 - icmsReduction, String.Empty)
+                                document.Entries(index).Values.IcmsAmount = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
+                                document.Entries(index).Values.IcmsRate = ReportHelper.FormatTwoDecimals(100 - icmsReduction, String.Empty)
                             Case 30
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276382202)
-                                document.Entries(index).Values.BaseMode = icmsModality
-                                document.Entries(index).Values.StMarginRate = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
-                                document.Entries(index).Values.StReductionRate = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276382202)
+                                document.Entries(index).Values.Ncm = icmsModality
+                                document.Entries(index).Values.IpiBase = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
+                                document.Entries(index).Values.IcmsStBase = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
                                 document.Entries(index).Values.StBase = ReportHelper.FormatTwoDecimals(stBaseAmount, String.Empty)
                                 document.Entries(index).Values.StRate = ReportHelper.FormatTwoDecimals(stPercent, String.Empty)
                                 document.Entries(index).Values.StValue = ReportHelper.FormatTwoDecimals(stAmount, String.Empty)
                                 document.Entries(index).Values.StReductionComplement = ReportHelper.FormatTwoDecimals(100 - stReduction, String.Empty)
                             Case 40
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276382147)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276382147)
                             Case 41
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1277137807)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1277137807)
                             Case 50
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276382152)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276382152)
                             Case 51
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276382161)
-                                document.Entries(index).Values.BaseMode = icmsModality
-                                document.Entries(index).Values.ReductionRate = ReportHelper.FormatTwoDecimals(icmsReduction, String.Empty)
-                                document.Entries(index).Values.Base = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276382161)
+                                document.Entries(index).Values.Ncm = icmsModality
+                                document.Entries(index).Values.UnitValue = ReportHelper.FormatTwoDecimals(icmsReduction, String.Empty)
+                                document.Entries(index).Values.IcmsBase = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
                                 document.Entries(index).Values.Rate = ReportHelper.FormatTwoDecimals(icmsPercent, String.Empty)
-                                document.Entries(index).Values.Value = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
-                                document.Entries(index).Values.ReductionComplement = ReportHelper.FormatTwoDecimals(100 - icmsReduction, String.Empty)
+                                document.Entries(index).Values.IcmsAmount = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
+                                document.Entries(index).Values.IcmsRate = ReportHelper.FormatTwoDecimals(100 - icmsReduction, String.Empty)
                                 document.Entries(index).Values.DeferralRate = ReportHelper.FormatFourDecimalsMasked(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1277086191))), String.Empty)
                                 If document.Entries(index).Values.DeferralRate <= 0 OrElse document.Entries(index).Values.DeferralRate > 100 Then
                                     document.Entries(index).Values.DeferralRate = 100
                                 End If
                             Case 60
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276380296)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276380296)
                                 document.Entries(index).Values.StBase = ReportHelper.FormatTwoDecimals(stBaseAmount, String.Empty)
                                 document.Entries(index).Values.StValue = ReportHelper.FormatTwoDecimals(stAmount, String.Empty)
                                 document.Entries(index).Values.StRate = ReportHelper.FormatTwoDecimals(stPercent, String.Empty)
@@ -520,41 +520,41 @@ Partial Public NotInheritable Class FiscalNoteService
                                     document.Entries(index).Values.EffectiveValue = NORRARA.Numeros.CalculaPercentual(document.Entries(index).Values.EffectiveBase, document.Entries(index).Values.EffectiveRate, False, False)
                                 End If
                             Case 70
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276382174)
-                                document.Entries(index).Values.BaseMode = icmsModality
-                                document.Entries(index).Values.ReductionRate = ReportHelper.FormatTwoDecimals(icmsReduction, String.Empty)
-                                document.Entries(index).Values.Base = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276382174)
+                                document.Entries(index).Values.Ncm = icmsModality
+                                document.Entries(index).Values.UnitValue = ReportHelper.FormatTwoDecimals(icmsReduction, String.Empty)
+                                document.Entries(index).Values.IcmsBase = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
                                 document.Entries(index).Values.Rate = ReportHelper.FormatTwoDecimals(icmsPercent, String.Empty)
-                                document.Entries(index).Values.Value = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
-                                document.Entries(index).Values.StBaseMode = stModality
-                                document.Entries(index).Values.StMarginRate = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
-                                document.Entries(index).Values.StReductionRate = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
+                                document.Entries(index).Values.IcmsAmount = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
+                                document.Entries(index).Values.Gtin = stModality
+                                document.Entries(index).Values.IpiBase = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
+                                document.Entries(index).Values.IcmsStBase = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
                                 document.Entries(index).Values.StBase = ReportHelper.FormatTwoDecimals(stBaseAmount, String.Empty)
                                 document.Entries(index).Values.StRate = ReportHelper.FormatTwoDecimals(stPercent, String.Empty)
                                 document.Entries(index).Values.StValue = ReportHelper.FormatTwoDecimals(stAmount, String.Empty)
-                                document.Entries(index).Values.ReductionComplement = ReportHelper.FormatTwoDecimals(100 - icmsReduction, String.Empty)
+                                document.Entries(index).Values.IcmsRate = ReportHelper.FormatTwoDecimals(100 - icmsReduction, String.Empty)
                                 document.Entries(index).Values.StReductionComplement = ReportHelper.FormatTwoDecimals(100 - stReduction, String.Empty)
                             Case 90
-                                document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                                document.Entries(index).Values.Cst = StringResources.GetCachedString(1276381991)
-                                document.Entries(index).Values.BaseMode = icmsModality
-                                document.Entries(index).Values.ReductionRate = ReportHelper.FormatTwoDecimals(icmsReduction, String.Empty)
-                                document.Entries(index).Values.Base = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
+                                document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                                document.Entries(index).Values.Code = StringResources.GetCachedString(1276381991)
+                                document.Entries(index).Values.Ncm = icmsModality
+                                document.Entries(index).Values.UnitValue = ReportHelper.FormatTwoDecimals(icmsReduction, String.Empty)
+                                document.Entries(index).Values.IcmsBase = ReportHelper.FormatTwoDecimals(icmsBaseAmount, String.Empty)
                                 document.Entries(index).Values.Rate = ReportHelper.FormatTwoDecimals(icmsPercent, String.Empty)
-                                document.Entries(index).Values.Value = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
-                                document.Entries(index).Values.StBaseMode = stModality
-                                document.Entries(index).Values.StMarginRate = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
-                                document.Entries(index).Values.StReductionRate = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
+                                document.Entries(index).Values.IcmsAmount = ReportHelper.FormatTwoDecimals(icmsAmount, String.Empty)
+                                document.Entries(index).Values.Gtin = stModality
+                                document.Entries(index).Values.IpiBase = ReportHelper.FormatTwoDecimals(stMargin, String.Empty)
+                                document.Entries(index).Values.IcmsStBase = ReportHelper.FormatTwoDecimals(stReduction, String.Empty)
                                 document.Entries(index).Values.StBase = ReportHelper.FormatTwoDecimals(stBaseAmount, String.Empty)
                                 document.Entries(index).Values.StRate = ReportHelper.FormatTwoDecimals(stPercent, String.Empty)
                                 document.Entries(index).Values.StValue = ReportHelper.FormatTwoDecimals(stAmount, String.Empty)
-                                document.Entries(index).Values.ReductionComplement = ReportHelper.FormatTwoDecimals(100 - icmsReduction, String.Empty)
+                                document.Entries(index).Values.IcmsRate = ReportHelper.FormatTwoDecimals(100 - icmsReduction, String.Empty)
                                 document.Entries(index).Values.StReductionComplement = ReportHelper.FormatTwoDecimals(100 - stReduction, String.Empty)
                         End Select
                     Else
-                        document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                        document.Entries(index).Values.Cst = CStr(If(icmsCst = 0, StringResources.GetCachedString(1277137807), CObj(icmsCst)))
+                        document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                        document.Entries(index).Values.Code = CStr(If(icmsCst = 0, StringResources.GetCachedString(1277137807), CObj(icmsCst)))
                     End If
                     If isSimpleNational And Not document.Header.ForceIpiGroup And Not keepRegularTaxes Then
                         document.Entries(index).Values.IpiCst = String.Empty
@@ -563,8 +563,8 @@ Partial Public NotInheritable Class FiscalNoteService
                             document.Entries(index).Values.IpiCst = NORRARA.Formatacao.ImpZeros(CStr(ipiCode), 2, False, True, False)
                             document.Entries(index).Values.IpiValue = ReportHelper.FormatTwoDecimals(ipiAmount, String.Empty)
                             document.Entries(index).Values.IpiRate = ReportHelper.FormatTwoDecimals(ipiPercent, String.Empty)
-                            document.Entries(index).Values.IpiByUnit = (NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276842590))) = 1)
-                            document.Entries(index).Values.IpiUnitValue = ReportHelper.FormatTwoDecimals(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276842891))), String.Empty)
+                            document.Entries(index).Values.UsesUnitQuantity = (NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276842590))) = 1)
+                            document.Entries(index).Values.ExemptRate = ReportHelper.FormatTwoDecimals(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276842891))), String.Empty)
                         Else
                             document.Entries(index).Values.IpiCst = NORRARA.Formatacao.ImpZeros(CStr(ipiCode), 2, False, True, False)
                         End If
@@ -581,15 +581,15 @@ Partial Public NotInheritable Class FiscalNoteService
                         document.Entries(index).Values.DeferredValue = items.ValueDouble(StringResources.GetCachedString(1277128321), 9)
                     End If
                 ElseIf isSimpleNational AndAlso Not forceRegular Then
-                    document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                    document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
                     If operationCode = StringResources.GetCachedString(1277130777) OrElse operationCode = StringResources.GetCachedString(1277130852) Then
-                        document.Entries(index).Values.Cst = CStr(icmsCst)
+                        document.Entries(index).Values.Code = CStr(icmsCst)
                     Else
-                        document.Entries(index).Values.Cst = CStr(400)
+                        document.Entries(index).Values.Code = CStr(400)
                     End If
                 Else
-                    document.Entries(index).Values.Origin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
-                    document.Entries(index).Values.Cst = StringResources.GetCachedString(1277137807)
+                    document.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276650324))))
+                    document.Entries(index).Values.Code = StringResources.GetCachedString(1277137807)
                 End If
                 If NORRARA.Numeros.Val(source.Value(StringResources.GetCachedString(1277123919))) > 0 And index = 0 Then
                     document.Entries(index).Additional.CustomsBase = ReportHelper.FormatTwoDecimals(NORRARA.Numeros.Val(source.Value(StringResources.GetCachedString(1277124178))), String.Empty)
@@ -686,15 +686,15 @@ Partial Public NotInheritable Class FiscalNoteService
                     document.Entries(index).Tax.ImportTaxRate = ReportHelper.FormatTwoDecimals(importRate, String.Empty)
                 End If
                 fcpNote = String.Empty
-                needsInterstate = NfceUtilities.NeedsContingencyCheck(document, document.Entries(index).Values.Cst)
+                needsInterstate = NfceUtilities.NeedsContingencyCheck(document, document.Entries(index).Values.Code)
                 If items.ValueInteger(StringResources.GetCachedString(1277128357)) = 1 AndAlso source.ValueDouble(StringResources.GetCachedString(1277122675), 9) > 0 AndAlso source.ValueDouble(StringResources.GetCachedString(1277122685), 9) + source.ValueDouble(StringResources.GetCachedString(1277122636), 9) > 0 AndAlso Not needsInterstate Then
-                    If document.Entries(index).Values.Base > 0 AndAlso document.Entries(index).Values.StBase <= 0 Then
+                    If document.Entries(index).Values.IcmsBase > 0 AndAlso document.Entries(index).Values.StBase <= 0 Then
                         document.Entries(index).Values.FcpRate = source.ValueDouble(StringResources.GetCachedString(1277122675), 9)
-                        document.Entries(index).Values.FcpBase = document.Entries(index).Values.Base
+                        document.Entries(index).Values.FcpBase = document.Entries(index).Values.IcmsBase
                         document.Entries(index).Values.FcpValue = Math.Round(NORRARA.Numeros.CalculaPercentual(document.Entries(index).Values.FcpBase, document.Entries(index).Values.FcpRate, False, False), 2)
                     End If
                     If document.Entries(index).Values.StBase > 0 Then
-                        Select Case document.Entries(index).Values.Cst
+                        Select Case document.Entries(index).Values.Code
                             Case StringResources.GetCachedString(1276380296), StringResources.GetCachedString(1276380290)
                                 document.Entries(index).Values.FcpRetainedRate = source.ValueDouble(StringResources.GetCachedString(1277122675), 9)
                                 document.Entries(index).Values.FcpRetainedBase = document.Entries(index).Values.StBase
@@ -718,12 +718,12 @@ Partial Public NotInheritable Class FiscalNoteService
                     If document.Sender.IsSimpleNational AndAlso Not document.Sender.ExceedsSublimit Then
                         document.Entries(index).Values.Interstate.DestinationBase = 0
                     Else
-                        document.Entries(index).Values.Interstate.DestinationBase = document.Entries(index).Values.Base
+                        document.Entries(index).Values.Interstate.DestinationBase = document.Entries(index).Values.IcmsBase
                     End If
                     document.Entries(index).Values.Interstate.DestinationFcpRate = FiscalItemRules.GetGlobalValue(document.Receiver.Address.State)
                     document.Entries(index).Values.Interstate.DestinationRate = FiscalItemRules.GetFieldValue(document.Receiver.Address.State, True)
                     interRate = 12
-                    Select Case NORRARA.Numeros.Val(CStr(document.Entries(index).Values.Origin))
+                    Select Case NORRARA.Numeros.Val(CStr(document.Entries(index).Values.CstOrigin))
                         Case 1, 2, 3, 6, 7, 8
                             interRate = 4
                         Case Else
@@ -761,9 +761,9 @@ Partial Public NotInheritable Class FiscalNoteService
                 hasIssqn = NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276843162))) <> 1 And serviceValue > 0 And serviceItem
                 isIssService = items.ValueInteger(StringResources.GetCachedString(1277128374)) = 1
                 If serviceItem Then
-                    document.Entries(index).Values.IssqnType = If(isIssService, StringResources.GetCachedString(1276381367), StringResources.GetCachedString(1277018737))
+                    document.Entries(index).Values.Classification = If(isIssService, StringResources.GetCachedString(1276381367), StringResources.GetCachedString(1277018737))
                 Else
-                    document.Entries(index).Values.IssqnType = String.Empty
+                    document.Entries(index).Values.Classification = String.Empty
                 End If
                 If isIssService Then
                     hasService = True
@@ -771,11 +771,11 @@ Partial Public NotInheritable Class FiscalNoteService
                     document.Entries(index).Tax.IssRate = ReportHelper.FormatTwoDecimals(serviceRate, String.Empty)
                     document.Entries(index).Tax.IssValue = ReportHelper.FormatTwoDecimals(serviceValue, String.Empty)
                 ElseIf hasIssqn Then
-                    document.Entries(index).Values.IssqnBase = ReportHelper.FormatTwoDecimals(serviceBase, String.Empty)
-                    document.Entries(index).Values.IssqnRate = ReportHelper.FormatTwoDecimals(serviceRate, String.Empty)
-                    document.Entries(index).Values.IssqnValue = ReportHelper.FormatTwoDecimals(serviceValue, String.Empty)
-                    document.Entries(index).Values.IssqnCityCode = serviceCityCode
-                    document.Entries(index).Values.IssqnType = StringResources.GetCachedString(1276989734)
+                    document.Entries(index).Values.ImportTax = ReportHelper.FormatTwoDecimals(serviceBase, String.Empty)
+                    document.Entries(index).Values.ImportBase = ReportHelper.FormatTwoDecimals(serviceRate, String.Empty)
+                    document.Entries(index).Values.ImportRate = ReportHelper.FormatTwoDecimals(serviceValue, String.Empty)
+                    document.Entries(index).Values.ItemOrder = serviceCityCode
+                    document.Entries(index).Values.Classification = StringResources.GetCachedString(1276989734)
                 End If
                 index += 1
                 document.ItemCount = index

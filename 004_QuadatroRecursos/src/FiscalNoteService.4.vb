@@ -91,26 +91,26 @@ Partial Public NotInheritable Class FiscalNoteService
             Nota.Sender.IsIdentified = (Nota.ReportKind = FiscalTextWriter.ReportKind.Product) Or (Nota.ReportKind = FiscalTextWriter.ReportKind.Mixed)
             Nota.Sender.IsAlternate = (Nota.ReportKind = FiscalTextWriter.ReportKind.Mixed)
             Nota.Header.IsTest = ModoTeste
-            Nota.Header.Processing = FiscalTextWriter.ProcessingKind.Standard
+            Nota.Header.ProcessingMode = FiscalTextWriter.ProcessingKind.Standard
             Nota.Header.Situation = FiscalTextWriter.Situation.Active
             Nota.Header.Model = If(UsarModeloAlternativo, FiscalTextWriter.DocumentModelKind.Alternative, FiscalTextWriter.DocumentModelKind.Standard)
             Nota.Header.Operation = FiscalTextWriter.OperationKind.Outbound
             Nota.Header.Issuance = FiscalTextWriter.IssuanceMode.Normal
-            Nota.Header.Regime = FiscalTextWriter.RegimeKind.Normal
-            Nota.Header.Status = FiscalTextWriter.StatusKind.Pending
+            Nota.Header.TaxRegime = FiscalTextWriter.RegimeKind.Normal
+            Nota.Header.StatusFlag = FiscalTextWriter.StatusKind.Pending
             ' A value of 5 in the entry field maps to purpose 7; every other value maps to 0.
             Nota.Header.Purpose = CShort(If(Numeros.Val(CStr(Registro.Value(StringResources.GetCachedString(1277086658)))) = 5, 7, 0))
             ' The header state code is parsed from the company state, uppercased and trimmed.
             Nota.Header.StateCode = CShort(NfceUtilities.ParseUfCode(UCase(Trim(AppSession.Session.FieldValues.ReadValue(StringResources.GetCachedString(1276647743))))))
             ' The protocol flag is Secondary for 2, Primary for 1, and None for any other value.
             If Numeros.Val(CStr(Registro.Value(StringResources.GetCachedString(1277111908)))) = 2 Then
-                Nota.Header.Notes.Protocol = FiscalTextWriter.ProtocolFlag.Secondary
+                Nota.Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Secondary
             ElseIf Numeros.Val(CStr(Registro.Value(StringResources.GetCachedString(1277111908)))) = 1 Then
-                Nota.Header.Notes.Protocol = FiscalTextWriter.ProtocolFlag.Primary
+                Nota.Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.Primary
             Else
-                Nota.Header.Notes.Protocol = FiscalTextWriter.ProtocolFlag.None
+                Nota.Header.Identity.Flag = FiscalTextWriter.ProtocolFlag.None
             End If
-            Nota.Header.Notes.Reference = String.Empty
+            Nota.Header.Identity.Reference = String.Empty
             Nota.Header.Sequence = 0
             Nota.Header.OperationName = NfceUtilities.CleanText(CStr(Registro.Value(StringResources.GetCachedString(1276325777))), False, False, False, False)
 
@@ -139,13 +139,13 @@ Partial Public NotInheritable Class FiscalNoteService
             Nota.Header.Number = Texto
             Nota.Header.Series = Serie
             Nota.Header.IssueDate = Registro.ValueDate(StringResources.GetCachedString(1276822729))
-            Nota.Header.Key = String.Empty
+            Nota.Header.AccessKey = String.Empty
             Nota.Header.IsFinalConsumer = Numeros.Val(CStr(Registro.Value(StringResources.GetCachedString(1276966801)))) = 1
             ' The header city code comes from the client address keyed by Ficha. Unlike the two
             ' address codes below, it is not checked for a value of zero or less.
             CodigoMunicipio = AppSession.Session.FieldValues.GetAddressService().ResolveCodigoIbgeById(EnderecoService.GetCodigoNumerico(Ficha, EnderecoService.TipoEntidade.Cliente, EnderecoService.TipoRegistro.Principal))
             Nota.Header.CityCode = CodigoMunicipio
-            Nota.Header.Products = New FiscalTextWriter.Product() {}
+            Nota.Header.Items = New FiscalTextWriter.Product() {}
 
             'Referências do lançamento
             Referencias = Nothing
@@ -158,8 +158,8 @@ Partial Public NotInheritable Class FiscalNoteService
                     If Trim(CStr(Referencias.Value(StringResources.GetCachedString(1277111829)))) <> "" Then
                         Dim Produto As New FiscalTextWriter.Product
                         Produto.Code = Trim(CStr(Referencias.Value(StringResources.GetCachedString(1277111829))))
-                        FiscalTextWriter.Product.Grow(Nota.Header.Products)
-                        Nota.Header.Products(UBound(Nota.Header.Products, 1)) = Produto
+                        FiscalTextWriter.Product.Grow(Nota.Header.Items)
+                        Nota.Header.Items(UBound(Nota.Header.Items, 1)) = Produto
                     End If
                     Referencias.MoveNext()
                 Loop
@@ -315,7 +315,7 @@ Partial Public NotInheritable Class FiscalNoteService
                     Nota.Totals.ServiceTotal = 0
                     Nota.Totals.OtherTotal = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(Numeros), StringResources.GetCachedString(1276825081), New Object() {Registro.Value(StringResources.GetCachedString(1277124216))}, Nothing, Nothing, Nothing)), String.Empty))
                     Nota.Totals.PaidTotal = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(Numeros), StringResources.GetCachedString(1276825081), New Object() {Registro.Value(StringResources.GetCachedString(1277124178))}, Nothing, Nothing, Nothing)), String.Empty))
-                    Nota.Totals.Discount.Value = 0
+                    Nota.Totals.Discount.Amount = 0
                     Nota.Totals.Discount.Code = String.Empty
                     Nota.Totals.Discount.Description = String.Empty
                     Nota.Totals.Services.Amount = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(Numeros), StringResources.GetCachedString(1276825081), New Object() {Registro.Value(StringResources.GetCachedString(1277120734))}, Nothing, Nothing, Nothing)), String.Empty))
@@ -399,8 +399,8 @@ Partial Public NotInheritable Class FiscalNoteService
                     Observacao = Observacao & StringResources.GetCachedString(1276644595) & Replace(CStr(Registro.Value(StringResources.GetCachedString(1276644303))), StringResources.GetCachedString(1276644135), StringResources.GetCachedString(1276644595))
                     ' Observations are capped at 5000 characters and contributor info at 1200.
                     Observacao = Trim(Left(Trim(Observacao), 5000))
-                    Nota.Header.Notes.ContributorInfo = Left(NfceUtilities.CleanText(Trim(Replace(CStr(Registro.Value(StringResources.GetCachedString(1276979151))), StringResources.GetCachedString(1276644135), StringResources.GetCachedString(1276644595))), False, False, False, False), 1200)
-                    Nota.Header.Notes.FiscalInfo = NfceUtilities.CleanText(Observacao, False, False, False, False)
+                    Nota.Header.Identity.ContributorInfo = Left(NfceUtilities.CleanText(Trim(Replace(CStr(Registro.Value(StringResources.GetCachedString(1276979151))), StringResources.GetCachedString(1276644135), StringResources.GetCachedString(1276644595))), False, False, False, False), 1200)
+                    Nota.Header.Identity.FiscalInfo = NfceUtilities.CleanText(Observacao, False, False, False, False)
                     ' The recordset is released only on the two paths that end the build after it
                     ' was read.
                     Registro = Nothing

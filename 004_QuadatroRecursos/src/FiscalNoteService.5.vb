@@ -80,37 +80,37 @@ Partial Public NotInheritable Class FiscalNoteService
                 description = Trim(description)
                 ' The description is cut to 500 characters before the final Trim. As a result, the
                 ' stored value can be shorter than 500 but never longer.
-                invoice.Entries(index).Product.jju = Trim(Left(description, 500))
+                invoice.Entries(index).Product.FullDescription = Trim(Left(description, 500))
                 description = String.Empty
 
                 ' Fallback rows are always treated as goods, even when no service flag was read.
                 If usedFallback Then
                     isService = False
-                    invoice.Entries(index).Product.jjf = StringResources.GetCachedString(1276384542)
+                    invoice.Entries(index).Product.Number = StringResources.GetCachedString(1276384542)
                 Else
                     isService = (NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1277124824)))) = 1)
-                    invoice.Entries(index).Product.jjf = CStr(items.Value(StringResources.GetCachedString(1276684478)))
+                    invoice.Entries(index).Product.Number = CStr(items.Value(StringResources.GetCachedString(1276684478)))
                 End If
 
-                invoice.Entries(index).Product.jka = isService
+                invoice.Entries(index).Product.IsFree = isService
 
                 If isService Then
-                    invoice.Entries(index).Tax.jkz = CInt(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1277125448)))))
-                    invoice.Entries(index).Tax.jla = CInt(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1277125464)))))
+                    invoice.Entries(index).Tax.ServiceListCode = CInt(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1277125448)))))
+                    invoice.Entries(index).Tax.CityCode = CInt(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1277125464)))))
                 Else
-                    invoice.Entries(index).Tax.jkz = 0
-                    invoice.Entries(index).Tax.jla = 0
+                    invoice.Entries(index).Tax.ServiceListCode = 0
+                    invoice.Entries(index).Tax.CityCode = 0
                 End If
 
                 If Trim(CStr(items.Value(StringResources.GetCachedString(1276842962)))) <> String.Empty Then
-                    invoice.Entries(index).Product.jjg = NORRARA.Formatacao.So_Numeros(Trim(CStr(items.Value(StringResources.GetCachedString(1276842962)))), False)
+                    invoice.Entries(index).Product.Code = NORRARA.Formatacao.So_Numeros(Trim(CStr(items.Value(StringResources.GetCachedString(1276842962)))), False)
                 ElseIf Trim(CStr(items.Value(StringResources.GetCachedString(1276842785)))) <> String.Empty Then
-                    invoice.Entries(index).Product.jjg = NORRARA.Formatacao.So_Numeros(Trim(CStr(items.Value(StringResources.GetCachedString(1276842785)))), False)
+                    invoice.Entries(index).Product.Code = NORRARA.Formatacao.So_Numeros(Trim(CStr(items.Value(StringResources.GetCachedString(1276842785)))), False)
                 Else
-                    invoice.Entries(index).Product.jjg = String.Empty
+                    invoice.Entries(index).Product.Code = String.Empty
                 End If
 
-                invoice.Entries(index).Product.jjh = CStr(items.Value(StringResources.GetCachedString(1276857142)))
+                invoice.Entries(index).Product.Ncm = CStr(items.Value(StringResources.GetCachedString(1276857142)))
                 itemCode = AccountingRules.SplitCodeSuffix(Trim(CStr(items.Value(StringResources.GetCachedString(1276842564)))), codeSuffix)
 
                 ' A blank code is replaced only for services or in fallback mode. A standard goods
@@ -124,36 +124,36 @@ Partial Public NotInheritable Class FiscalNoteService
                     End If
                 End If
 
-                invoice.Entries(index).Product.jjv = itemCode
+                invoice.Entries(index).Product.Source = itemCode
                 invoice.Entries(index).Product.CFOP = fiscalCode
-                invoice.Entries(index).Product.jji = UCase(If(Trim(CStr(items.Value(StringResources.GetCachedString(1276843879)))) = String.Empty, StringResources.GetCachedString(1276641373), Trim(CStr(items.Value(StringResources.GetCachedString(1276843879))))))
+                invoice.Entries(index).Product.Name = UCase(If(Trim(CStr(items.Value(StringResources.GetCachedString(1276843879)))) = String.Empty, StringResources.GetCachedString(1276641373), Trim(CStr(items.Value(StringResources.GetCachedString(1276843879))))))
                 ' These values are formatted to text and parsed back with CDbl, which uses the
                 ' current culture. The helper's output must therefore parse under the same
                 ' culture.
-                invoice.Entries(index).Product.jjj = CDbl(ReportHelper.FormatUnitCell(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276847112))}, Nothing, Nothing, Nothing)), String.Empty, True))
-                invoice.Entries(index).Product.jjk = CDbl(ReportHelper.FormatQuantityCell(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276854141))}, Nothing, Nothing, Nothing)), String.Empty, True))
-                invoice.Entries(index).Product.jjo = String.Empty
-                invoice.Entries(index).Product.jjp = String.Empty
-                invoice.Entries(index).Product.jjq = String.Empty
-                invoice.Entries(index).Product.jjr = String.Empty
-                invoice.Entries(index).Product.jjs = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276893796))}, Nothing, Nothing, Nothing)), String.Empty))
-                invoice.Entries(index).Values.jgn.jig = 0.0
-                invoice.Entries(index).Product.jjw = True
-                invoice.Entries(index).Product.jjx = 0.0
-                invoice.Entries(index).Product.jjy = 0.0
+                invoice.Entries(index).Product.Quantity = CDbl(ReportHelper.FormatUnitCell(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276847112))}, Nothing, Nothing, Nothing)), String.Empty, True))
+                invoice.Entries(index).Product.UnitValue = CDbl(ReportHelper.FormatQuantityCell(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276854141))}, Nothing, Nothing, Nothing)), String.Empty, True))
+                invoice.Entries(index).Product.Unit = String.Empty
+                invoice.Entries(index).Product.Brand = String.Empty
+                invoice.Entries(index).Product.Category = String.Empty
+                invoice.Entries(index).Product.Supplier = String.Empty
+                invoice.Entries(index).Product.Discount = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276893796))}, Nothing, Nothing, Nothing)), String.Empty))
+                invoice.Entries(index).Values.Discount.Amount = 0.0
+                invoice.Entries(index).Product.IsService = True
+                invoice.Entries(index).Product.IcmsRate = 0.0
+                invoice.Entries(index).Product.IpiRate = 0.0
 
                 ' A sale-level discount percentage is applied to each item's value. The discount
                 ' is subtracted from jjs only when the header output kind is NetTotal; otherwise
                 ' jjs keeps the gross amount and jjt carries the discount on its own. jjs must
                 ' already be set (above) before this subtraction.
                 If NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {sale.Value(StringResources.GetCachedString(1277121366))}, Nothing, Nothing, Nothing) > 0 Then
-                    invoice.Entries(index).Product.jjt = CDbl(ReportHelper.FormatTwoDecimals(CStr(NORRARA.Numeros.CalculaPercentual(CDbl(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276893796))}, Nothing, Nothing, Nothing)), CDbl(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {sale.Value(StringResources.GetCachedString(1277121366))}, Nothing, Nothing, Nothing)), False, True)), String.Empty))
-                    If invoice.Header.jey = OutputKind.NetTotal Then invoice.Entries(index).Product.jjs -= invoice.Entries(index).Product.jjt
+                    invoice.Entries(index).Product.Surcharge = CDbl(ReportHelper.FormatTwoDecimals(CStr(NORRARA.Numeros.CalculaPercentual(CDbl(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276893796))}, Nothing, Nothing, Nothing)), CDbl(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {sale.Value(StringResources.GetCachedString(1277121366))}, Nothing, Nothing, Nothing)), False, True)), String.Empty))
+                    If invoice.Header.EmissionKind = OutputKind.NetTotal Then invoice.Entries(index).Product.Discount -= invoice.Entries(index).Product.Surcharge
                 Else
-                    invoice.Entries(index).Product.jjt = 0.0
+                    invoice.Entries(index).Product.Surcharge = 0.0
                 End If
 
-                invoice.Entries(index).Product.jjz = 0.0
+                invoice.Entries(index).Product.PisRate = 0.0
                 taxCode = CInt(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1277124671)))))
 
                 ' The tax variables are declared outside the loop, so each goods item resets them
@@ -350,248 +350,248 @@ Partial Public NotInheritable Class FiscalNoteService
 
                         Select Case selectedCode
                             Case 101
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276382099)
-                                invoice.Entries(index).Values.jgl = CDbl(ReportHelper.FormatTwoDecimals(CStr(simpleRate), String.Empty))
-                                invoice.Entries(index).Values.jgm = CDbl(ReportHelper.FormatTwoDecimals(CStr(simpleValue), String.Empty))
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276382099)
+                                invoice.Entries(index).Values.ConvertedQuantity = CDbl(ReportHelper.FormatTwoDecimals(CStr(simpleRate), String.Empty))
+                                invoice.Entries(index).Values.ConvertedAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(simpleValue), String.Empty))
 
                             Case 102, 103, 300, 400
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = CStr(selectedCode)
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = CStr(selectedCode)
 
                             Case 201
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276382105)
-                                invoice.Entries(index).Values.jfc = StringResources.GetCachedString(1276963833)
-                                invoice.Entries(index).Values.jfr = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
-                                invoice.Entries(index).Values.jfk = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
-                                invoice.Entries(index).Values.jfm = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
-                                invoice.Entries(index).Values.jfq = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
-                                invoice.Entries(index).Values.jfn = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276382105)
+                                invoice.Entries(index).Values.Gtin = StringResources.GetCachedString(1276963833)
+                                invoice.Entries(index).Values.IpiBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
+                                invoice.Entries(index).Values.IcmsStBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
+                                invoice.Entries(index).Values.PisBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
+                                invoice.Entries(index).Values.CofinsRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
+                                invoice.Entries(index).Values.PisAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
                                 ' The complement of the margin is stored, e.g. stMargin 35 gives
                                 ' 65.
-                                invoice.Entries(index).Values.jfl = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
-                                invoice.Entries(index).Values.jgl = CDbl(ReportHelper.FormatTwoDecimals(CStr(simpleRate), String.Empty))
-                                invoice.Entries(index).Values.jgm = CDbl(ReportHelper.FormatTwoDecimals(CStr(simpleValue), String.Empty))
+                                invoice.Entries(index).Values.PisRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
+                                invoice.Entries(index).Values.ConvertedQuantity = CDbl(ReportHelper.FormatTwoDecimals(CStr(simpleRate), String.Empty))
+                                invoice.Entries(index).Values.ConvertedAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(simpleValue), String.Empty))
 
                             Case 202, 203
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = CStr(selectedCode)
-                                invoice.Entries(index).Values.jfc = StringResources.GetCachedString(1276963833)
-                                invoice.Entries(index).Values.jfr = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
-                                invoice.Entries(index).Values.jfk = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
-                                invoice.Entries(index).Values.jfm = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
-                                invoice.Entries(index).Values.jfq = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
-                                invoice.Entries(index).Values.jfn = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
-                                invoice.Entries(index).Values.jfl = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = CStr(selectedCode)
+                                invoice.Entries(index).Values.Gtin = StringResources.GetCachedString(1276963833)
+                                invoice.Entries(index).Values.IpiBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
+                                invoice.Entries(index).Values.IcmsStBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
+                                invoice.Entries(index).Values.PisBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
+                                invoice.Entries(index).Values.CofinsRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
+                                invoice.Entries(index).Values.PisAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
+                                invoice.Entries(index).Values.PisRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
 
                             Case 500
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276380290)
-                                invoice.Entries(index).Values.jfm = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
-                                invoice.Entries(index).Values.jfn = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276380290)
+                                invoice.Entries(index).Values.PisBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
+                                invoice.Entries(index).Values.PisAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
                                 ' hasPriorSt is only ever set to True here and at code 60, never
                                 ' cleared. Once one item sets it, it stays set for the caller.
                                 hasPriorSt = True
 
                             Case 900
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276382183)
-                                invoice.Entries(index).Values.jfb = originCode
-                                invoice.Entries(index).Values.jfg = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
-                                invoice.Entries(index).Values.jfi = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
-                                invoice.Entries(index).Values.jfh = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
-                                invoice.Entries(index).Values.jfc = StringResources.GetCachedString(1276963833)
-                                invoice.Entries(index).Values.jfr = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
-                                invoice.Entries(index).Values.jfk = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
-                                invoice.Entries(index).Values.jfm = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
-                                invoice.Entries(index).Values.jfq = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
-                                invoice.Entries(index).Values.jfn = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
-                                invoice.Entries(index).Values.jfl = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
-                                invoice.Entries(index).Values.jgl = CDbl(ReportHelper.FormatTwoDecimals(CStr(simpleRate), String.Empty))
-                                invoice.Entries(index).Values.jgm = CDbl(ReportHelper.FormatTwoDecimals(CStr(simpleValue), String.Empty))
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276382183)
+                                invoice.Entries(index).Values.Ncm = originCode
+                                invoice.Entries(index).Values.IcmsBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
+                                invoice.Entries(index).Values.IpiRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
+                                invoice.Entries(index).Values.IcmsAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
+                                invoice.Entries(index).Values.Gtin = StringResources.GetCachedString(1276963833)
+                                invoice.Entries(index).Values.IpiBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
+                                invoice.Entries(index).Values.IcmsStBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
+                                invoice.Entries(index).Values.PisBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
+                                invoice.Entries(index).Values.CofinsRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
+                                invoice.Entries(index).Values.PisAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
+                                invoice.Entries(index).Values.PisRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
+                                invoice.Entries(index).Values.ConvertedQuantity = CDbl(ReportHelper.FormatTwoDecimals(CStr(simpleRate), String.Empty))
+                                invoice.Entries(index).Values.ConvertedAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(simpleValue), String.Empty))
                         End Select
                     ElseIf hasIcms Or hasSt Then
                         Select Case taxCode
                             Case 0
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276676991)
-                                invoice.Entries(index).Values.jfb = originCode
-                                invoice.Entries(index).Values.jfg = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
-                                invoice.Entries(index).Values.jfi = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
-                                invoice.Entries(index).Values.jfh = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276676991)
+                                invoice.Entries(index).Values.Ncm = originCode
+                                invoice.Entries(index).Values.IcmsBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
+                                invoice.Entries(index).Values.IpiRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
+                                invoice.Entries(index).Values.IcmsAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
 
                             Case 10
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276962854)
-                                invoice.Entries(index).Values.jfb = originCode
-                                invoice.Entries(index).Values.jfg = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
-                                invoice.Entries(index).Values.jfi = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
-                                invoice.Entries(index).Values.jfh = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
-                                invoice.Entries(index).Values.jfc = StringResources.GetCachedString(1276963833)
-                                invoice.Entries(index).Values.jfr = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
-                                invoice.Entries(index).Values.jfk = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
-                                invoice.Entries(index).Values.jfm = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
-                                invoice.Entries(index).Values.jfq = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
-                                invoice.Entries(index).Values.jfn = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
-                                invoice.Entries(index).Values.jff = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - baseReduction), String.Empty))
-                                invoice.Entries(index).Values.jfl = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276962854)
+                                invoice.Entries(index).Values.Ncm = originCode
+                                invoice.Entries(index).Values.IcmsBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
+                                invoice.Entries(index).Values.IpiRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
+                                invoice.Entries(index).Values.IcmsAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
+                                invoice.Entries(index).Values.Gtin = StringResources.GetCachedString(1276963833)
+                                invoice.Entries(index).Values.IpiBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
+                                invoice.Entries(index).Values.IcmsStBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
+                                invoice.Entries(index).Values.PisBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
+                                invoice.Entries(index).Values.CofinsRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
+                                invoice.Entries(index).Values.PisAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
+                                invoice.Entries(index).Values.IcmsRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - baseReduction), String.Empty))
+                                invoice.Entries(index).Values.PisRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
 
                             Case 20
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276382189)
-                                invoice.Entries(index).Values.jfb = originCode
-                                invoice.Entries(index).Values.jfg = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
-                                invoice.Entries(index).Values.jfi = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
-                                invoice.Entries(index).Values.jfh = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
-                                invoice.Entries(index).Values.jff = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - baseReduction), String.Empty))
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276382189)
+                                invoice.Entries(index).Values.Ncm = originCode
+                                invoice.Entries(index).Values.IcmsBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
+                                invoice.Entries(index).Values.IpiRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
+                                invoice.Entries(index).Values.IcmsAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
+                                invoice.Entries(index).Values.IcmsRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - baseReduction), String.Empty))
 
                             Case 30
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276382202)
-                                invoice.Entries(index).Values.jfb = originCode
-                                invoice.Entries(index).Values.jfr = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
-                                invoice.Entries(index).Values.jfk = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
-                                invoice.Entries(index).Values.jfm = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
-                                invoice.Entries(index).Values.jfq = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
-                                invoice.Entries(index).Values.jfn = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
-                                invoice.Entries(index).Values.jfl = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276382202)
+                                invoice.Entries(index).Values.Ncm = originCode
+                                invoice.Entries(index).Values.IpiBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
+                                invoice.Entries(index).Values.IcmsStBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
+                                invoice.Entries(index).Values.PisBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
+                                invoice.Entries(index).Values.CofinsRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
+                                invoice.Entries(index).Values.PisAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
+                                invoice.Entries(index).Values.PisRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
 
                             Case 40
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276382147)
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276382147)
 
                             Case 41
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1277137807)
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1277137807)
 
                             Case 50
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276382152)
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276382152)
 
                             Case 51
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276382161)
-                                invoice.Entries(index).Values.jfb = originCode
-                                invoice.Entries(index).Values.jfe = CDbl(ReportHelper.FormatTwoDecimals(CStr(baseReduction), String.Empty))
-                                invoice.Entries(index).Values.jfg = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
-                                invoice.Entries(index).Values.jfi = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
-                                invoice.Entries(index).Values.jfh = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
-                                invoice.Entries(index).Values.jff = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - baseReduction), String.Empty))
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276382161)
+                                invoice.Entries(index).Values.Ncm = originCode
+                                invoice.Entries(index).Values.UnitValue = CDbl(ReportHelper.FormatTwoDecimals(CStr(baseReduction), String.Empty))
+                                invoice.Entries(index).Values.IcmsBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
+                                invoice.Entries(index).Values.IpiRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
+                                invoice.Entries(index).Values.IcmsAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
+                                invoice.Entries(index).Values.IcmsRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - baseReduction), String.Empty))
 
                             Case 60
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276380296)
-                                invoice.Entries(index).Values.jfm = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
-                                invoice.Entries(index).Values.jfn = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276380296)
+                                invoice.Entries(index).Values.PisBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
+                                invoice.Entries(index).Values.PisAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
                                 hasPriorSt = True
 
                             Case 70
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276382174)
-                                invoice.Entries(index).Values.jfb = originCode
-                                invoice.Entries(index).Values.jfe = CDbl(ReportHelper.FormatTwoDecimals(CStr(baseReduction), String.Empty))
-                                invoice.Entries(index).Values.jfg = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
-                                invoice.Entries(index).Values.jfi = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
-                                invoice.Entries(index).Values.jfh = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
-                                invoice.Entries(index).Values.jfc = stModality
-                                invoice.Entries(index).Values.jfr = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
-                                invoice.Entries(index).Values.jfk = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
-                                invoice.Entries(index).Values.jfm = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
-                                invoice.Entries(index).Values.jfq = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
-                                invoice.Entries(index).Values.jfn = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
-                                invoice.Entries(index).Values.jff = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - baseReduction), String.Empty))
-                                invoice.Entries(index).Values.jfl = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276382174)
+                                invoice.Entries(index).Values.Ncm = originCode
+                                invoice.Entries(index).Values.UnitValue = CDbl(ReportHelper.FormatTwoDecimals(CStr(baseReduction), String.Empty))
+                                invoice.Entries(index).Values.IcmsBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
+                                invoice.Entries(index).Values.IpiRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
+                                invoice.Entries(index).Values.IcmsAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
+                                invoice.Entries(index).Values.Gtin = stModality
+                                invoice.Entries(index).Values.IpiBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
+                                invoice.Entries(index).Values.IcmsStBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
+                                invoice.Entries(index).Values.PisBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
+                                invoice.Entries(index).Values.CofinsRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
+                                invoice.Entries(index).Values.PisAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
+                                invoice.Entries(index).Values.IcmsRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - baseReduction), String.Empty))
+                                invoice.Entries(index).Values.PisRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
 
                             Case 90
-                                invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                                invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1276381991)
-                                invoice.Entries(index).Values.jfb = originCode
-                                invoice.Entries(index).Values.jfe = CDbl(ReportHelper.FormatTwoDecimals(CStr(baseReduction), String.Empty))
-                                invoice.Entries(index).Values.jfg = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
-                                invoice.Entries(index).Values.jfi = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
-                                invoice.Entries(index).Values.jfh = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
-                                invoice.Entries(index).Values.jfc = stModality
-                                invoice.Entries(index).Values.jfr = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
-                                invoice.Entries(index).Values.jfk = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
-                                invoice.Entries(index).Values.jfm = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
-                                invoice.Entries(index).Values.jfq = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
-                                invoice.Entries(index).Values.jfn = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
-                                invoice.Entries(index).Values.jff = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - baseReduction), String.Empty))
-                                invoice.Entries(index).Values.jfl = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
+                                invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                                invoice.Entries(index).Values.Code = StringResources.GetCachedString(1276381991)
+                                invoice.Entries(index).Values.Ncm = originCode
+                                invoice.Entries(index).Values.UnitValue = CDbl(ReportHelper.FormatTwoDecimals(CStr(baseReduction), String.Empty))
+                                invoice.Entries(index).Values.IcmsBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsBase), String.Empty))
+                                invoice.Entries(index).Values.IpiRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsRate), String.Empty))
+                                invoice.Entries(index).Values.IcmsAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(icmsValue), String.Empty))
+                                invoice.Entries(index).Values.Gtin = stModality
+                                invoice.Entries(index).Values.IpiBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRetained), String.Empty))
+                                invoice.Entries(index).Values.IcmsStBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stMargin), String.Empty))
+                                invoice.Entries(index).Values.PisBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(stBase), String.Empty))
+                                invoice.Entries(index).Values.CofinsRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(stRate), String.Empty))
+                                invoice.Entries(index).Values.PisAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(stValue), String.Empty))
+                                invoice.Entries(index).Values.IcmsRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - baseReduction), String.Empty))
+                                invoice.Entries(index).Values.PisRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(100 - stMargin), String.Empty))
                         End Select
                     Else
-                        invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                        invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
                         ' Code 0 maps to a fixed code string; any other code is written as its
                         ' number in text form.
-                        invoice.Entries(index).Values.jfa = CStr(If(taxCode = 0, StringResources.GetCachedString(1277137807), CObj(taxCode)))
+                        invoice.Entries(index).Values.Code = CStr(If(taxCode = 0, StringResources.GetCachedString(1277137807), CObj(taxCode)))
                     End If
 
                     ' The credit group is cleared under the simplified regime. The full group
                     ' (rate, base and flags) is written only for codes 0, 49, 50 and 99; every
                     ' other code writes only the padded code.
                     If isSimpleRegime Then
-                        invoice.Entries(index).Values.jfs = String.Empty
+                        invoice.Entries(index).Values.CstCode = String.Empty
                     ElseIf hasCredit Then
-                        invoice.Entries(index).Values.jfx = CInt(StringResources.GetCachedString(1276957535))
+                        invoice.Entries(index).Values.BenefitCode = CInt(StringResources.GetCachedString(1276957535))
 
                         If creditCode = 0 OrElse creditCode = 49 OrElse creditCode = 50 OrElse creditCode = 99 Then
-                            invoice.Entries(index).Values.jfs = NORRARA.Formatacao.ImpZeros(CStr(creditCode), 2, False, True, False)
-                            invoice.Entries(index).Values.jfv = CDbl(ReportHelper.FormatTwoDecimals(CStr(creditRate), String.Empty))
-                            invoice.Entries(index).Values.jft = CDbl(ReportHelper.FormatTwoDecimals(CStr(creditBase), String.Empty))
+                            invoice.Entries(index).Values.CstCode = NORRARA.Formatacao.ImpZeros(CStr(creditCode), 2, False, True, False)
+                            invoice.Entries(index).Values.FuelTax = CDbl(ReportHelper.FormatTwoDecimals(CStr(creditRate), String.Empty))
+                            invoice.Entries(index).Values.IcmsDeferred = CDbl(ReportHelper.FormatTwoDecimals(CStr(creditBase), String.Empty))
                             ' The flag is True only when the item column is exactly 1.
-                            invoice.Entries(index).Values.jfu = (NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276842590)))) = 1)
-                            invoice.Entries(index).Values.jfw = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276842891))}, Nothing, Nothing, Nothing)), String.Empty))
+                            invoice.Entries(index).Values.UsesUnitQuantity = (NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276842590)))) = 1)
+                            invoice.Entries(index).Values.ExemptRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276842891))}, Nothing, Nothing, Nothing)), String.Empty))
                         Else
-                            invoice.Entries(index).Values.jfs = NORRARA.Formatacao.ImpZeros(CStr(creditCode), 2, False, True, False)
+                            invoice.Entries(index).Values.CstCode = NORRARA.Formatacao.ImpZeros(CStr(creditCode), 2, False, True, False)
                         End If
                     Else
-                        invoice.Entries(index).Values.jfs = StringResources.GetCachedString(1276384635)
+                        invoice.Entries(index).Values.CstCode = StringResources.GetCachedString(1276384635)
                     End If
                 ElseIf isSimpleRegime Then
-                    invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                    invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
 
                     If fiscalCode = StringResources.GetCachedString(1277130777) OrElse fiscalCode = StringResources.GetCachedString(1277130852) Then
-                        invoice.Entries(index).Values.jfa = CStr(taxCode)
+                        invoice.Entries(index).Values.Code = CStr(taxCode)
                     Else
-                        invoice.Entries(index).Values.jfa = CStr(400)
+                        invoice.Entries(index).Values.Code = CStr(400)
                     End If
                 Else
-                    invoice.Entries(index).Values.jfd = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
-                    invoice.Entries(index).Values.jfa = StringResources.GetCachedString(1277137807)
+                    invoice.Entries(index).Values.CstOrigin = CShort(NORRARA.Numeros.Val(CStr(items.Value(StringResources.GetCachedString(1276650324)))))
+                    invoice.Entries(index).Values.Code = StringResources.GetCachedString(1277137807)
                 End If
 
                 ' The group is filled when the item amount is positive. Under the simplified
                 ' regime it is also filled with a different marker when the amount is zero;
                 ' otherwise only the marker is written.
                 If NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1277121432))}, Nothing, Nothing, Nothing) > 0 Then
-                    invoice.Entries(index).Values.jfy = StringResources.GetCachedString(1277098514)
-                    invoice.Entries(index).Values.jfz = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1277125038))}, Nothing, Nothing, Nothing)), String.Empty))
-                    invoice.Entries(index).Values.jgb = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {sale.Value(StringResources.GetCachedString(1277123671))}, Nothing, Nothing, Nothing)), String.Empty))
-                    invoice.Entries(index).Values.jga = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1277121432))}, Nothing, Nothing, Nothing)), String.Empty))
+                    invoice.Entries(index).Values.SimpleNationalCode = StringResources.GetCachedString(1277098514)
+                    invoice.Entries(index).Values.StBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1277125038))}, Nothing, Nothing, Nothing)), String.Empty))
+                    invoice.Entries(index).Values.StRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {sale.Value(StringResources.GetCachedString(1277123671))}, Nothing, Nothing, Nothing)), String.Empty))
+                    invoice.Entries(index).Values.StValue = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1277121432))}, Nothing, Nothing, Nothing)), String.Empty))
                 ElseIf isSimpleRegime Then
-                    invoice.Entries(index).Values.jfy = StringResources.GetCachedString(1276966439)
-                    invoice.Entries(index).Values.jga = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1277121432))}, Nothing, Nothing, Nothing)), String.Empty))
-                    invoice.Entries(index).Values.jfz = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1277125038))}, Nothing, Nothing, Nothing)), String.Empty))
-                    invoice.Entries(index).Values.jgb = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {sale.Value(StringResources.GetCachedString(1277123671))}, Nothing, Nothing, Nothing)), String.Empty))
+                    invoice.Entries(index).Values.SimpleNationalCode = StringResources.GetCachedString(1276966439)
+                    invoice.Entries(index).Values.StValue = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1277121432))}, Nothing, Nothing, Nothing)), String.Empty))
+                    invoice.Entries(index).Values.StBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1277125038))}, Nothing, Nothing, Nothing)), String.Empty))
+                    invoice.Entries(index).Values.StRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {sale.Value(StringResources.GetCachedString(1277123671))}, Nothing, Nothing, Nothing)), String.Empty))
                 Else
-                    invoice.Entries(index).Values.jfy = StringResources.GetCachedString(1276382005)
+                    invoice.Entries(index).Values.SimpleNationalCode = StringResources.GetCachedString(1276382005)
                 End If
 
                 ' This follows the same rule as the group above, applied to a different pair of
                 ' item columns and a different sale column.
                 If NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276379493))}, Nothing, Nothing, Nothing) > 0 Then
-                    invoice.Entries(index).Values.jgc = StringResources.GetCachedString(1277098514)
-                    invoice.Entries(index).Values.jgd = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1277125053))}, Nothing, Nothing, Nothing)), String.Empty))
-                    invoice.Entries(index).Values.jgf = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {sale.Value(StringResources.GetCachedString(1277124001))}, Nothing, Nothing, Nothing)), String.Empty))
-                    invoice.Entries(index).Values.jge = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276379493))}, Nothing, Nothing, Nothing)), String.Empty))
+                    invoice.Entries(index).Values.IpiCode = StringResources.GetCachedString(1277098514)
+                    invoice.Entries(index).Values.IpiUnitRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1277125053))}, Nothing, Nothing, Nothing)), String.Empty))
+                    invoice.Entries(index).Values.IpiDeductible = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {sale.Value(StringResources.GetCachedString(1277124001))}, Nothing, Nothing, Nothing)), String.Empty))
+                    invoice.Entries(index).Values.IpiValue = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276379493))}, Nothing, Nothing, Nothing)), String.Empty))
                 ElseIf isSimpleRegime Then
-                    invoice.Entries(index).Values.jgc = StringResources.GetCachedString(1276966439)
-                    invoice.Entries(index).Values.jge = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276379493))}, Nothing, Nothing, Nothing)), String.Empty))
-                    invoice.Entries(index).Values.jgd = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1277125053))}, Nothing, Nothing, Nothing)), String.Empty))
-                    invoice.Entries(index).Values.jgf = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {sale.Value(StringResources.GetCachedString(1277124001))}, Nothing, Nothing, Nothing)), String.Empty))
+                    invoice.Entries(index).Values.IpiCode = StringResources.GetCachedString(1276966439)
+                    invoice.Entries(index).Values.IpiValue = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1276379493))}, Nothing, Nothing, Nothing)), String.Empty))
+                    invoice.Entries(index).Values.IpiUnitRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {items.Value(StringResources.GetCachedString(1277125053))}, Nothing, Nothing, Nothing)), String.Empty))
+                    invoice.Entries(index).Values.IpiDeductible = CDbl(ReportHelper.FormatTwoDecimals(CStr(NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {sale.Value(StringResources.GetCachedString(1277124001))}, Nothing, Nothing, Nothing)), String.Empty))
                 Else
-                    invoice.Entries(index).Values.jgc = StringResources.GetCachedString(1276382005)
+                    invoice.Entries(index).Values.IpiCode = StringResources.GetCachedString(1276382005)
                 End If
 
                 ' The IPI base is zero for goods and for items whose flag column is 1; only
@@ -604,17 +604,17 @@ Partial Public NotInheritable Class FiscalNoteService
 
                 ' This default is written first so that the hasIpi branch below can overwrite it.
                 If isService Then
-                    invoice.Entries(index).Values.jgg = StringResources.GetCachedString(1276381367)
+                    invoice.Entries(index).Values.Classification = StringResources.GetCachedString(1276381367)
                 Else
-                    invoice.Entries(index).Values.jgg = String.Empty
+                    invoice.Entries(index).Values.Classification = String.Empty
                 End If
 
                 If hasIpi Then
-                    invoice.Entries(index).Values.jgi = CDbl(ReportHelper.FormatTwoDecimals(CStr(ipiBase), String.Empty))
-                    invoice.Entries(index).Values.jgh = CDbl(ReportHelper.FormatTwoDecimals(CStr(ipiRate), String.Empty))
-                    invoice.Entries(index).Values.jgj = CDbl(ReportHelper.FormatTwoDecimals(CStr(ipiValue), String.Empty))
-                    invoice.Entries(index).Values.jgk = ipiClass
-                    invoice.Entries(index).Values.jgg = StringResources.GetCachedString(1276989734)
+                    invoice.Entries(index).Values.ImportTax = CDbl(ReportHelper.FormatTwoDecimals(CStr(ipiBase), String.Empty))
+                    invoice.Entries(index).Values.ImportBase = CDbl(ReportHelper.FormatTwoDecimals(CStr(ipiRate), String.Empty))
+                    invoice.Entries(index).Values.ImportRate = CDbl(ReportHelper.FormatTwoDecimals(CStr(ipiValue), String.Empty))
+                    invoice.Entries(index).Values.ItemOrder = ipiClass
+                    invoice.Entries(index).Values.Classification = StringResources.GetCachedString(1276989734)
                 End If
 
                 ' ItemCount is updated after each entry, so it always matches the entries filled

@@ -2170,6 +2170,9 @@ Partial Public NotInheritable Class FiscalTextWriter
         TipoECF = 3
         ''Conhecimento eletrônico de transporte
         TipoCTe = 4
+        ''Veiculo referenciado (nomes de FiscalNoteService.2)
+        VeiculoATerceiro = 5
+        VeiculoDoEmitente = 6
     End Enum
     Public Structure TaxSummary
         Public IcmsBase As Double
