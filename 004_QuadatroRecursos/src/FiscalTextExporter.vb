@@ -4,6 +4,11 @@ Public NotInheritable Class FiscalTextExporter
         lfLayout40 = 0
         lfLayout50 = 1
         lfLayout60 = 2
+        ' ReportFilterForm6's names: it picks Grouped under the same hidden key (1276679631) that
+        ' this file writes as lfLayout50's profile, Detailed under lfLayout60's (1276871452).
+        Standard = lfLayout40
+        Grouped = lfLayout50
+        Detailed = lfLayout60
     End Enum
 
     ''' <summary>

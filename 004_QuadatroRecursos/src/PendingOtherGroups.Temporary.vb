@@ -279,48 +279,6 @@ Partial Public Class ItemDetailForm
     End Function
 End Class
 
-' --- FiscalTextExporter (group 2, left out of the build: written against another InvoiceBuilder and another RecordBuilder; see notes i8a). ReportExporter and ReportFilterForm6 name it.
-Public Class FiscalTextExporter
-    ' The layouts ReportFilterForm6 names (the file's own enum names lfLayout40/50/60).
-    Public Enum ExportLayout
-        Standard = 0
-        Grouped = 1
-        Detailed = 2
-    End Enum
-    Public Delegate Sub CfopResolverHandler(ByVal series As String, ByVal number As Integer, ByVal participantCode As Integer, ByVal isInput As Boolean, ByVal cfop As String, ByVal isDocument As Boolean, ByRef accountCode As String)
-    Public Delegate Sub ProductCodeResolverHandler(ByVal productCode As String, ByRef accountCode As String)
-    Public Event ProductCodeResolver As ProductCodeResolverHandler
-    Public Event CfopResolver As CfopResolverHandler
-    Public Function GenerateDocument(ByRef data As InvoiceBuilder.InvoiceData, ByVal layout As ExportLayout, ByVal includeInventory As Boolean, ByVal accountCode As String, ByVal archiveName As String, ByVal ignoreMissingAccounts As Boolean, ByVal summaryOnly As Boolean, ByVal positiveOnly As Boolean, ByRef message As String, ByVal includeAllRecords As Boolean) As Boolean
-        Throw New NotSupportedException("FiscalTextExporter.GenerateDocument: left out of the build (group 2)")
-    End Function
-End Class
-
-' --- TextReportWriter (group 5 file on group 2's data, left out of the build: written against another InvoiceBuilder; see notes i8a). ReportExporter names it.
-Public Class TextReportWriter
-    Public Event IdentificarCodCli As NameResolver
-    Public Event IdentificarValorSubTrib As DetailResolver
-    Public Delegate Sub DetailResolver(ByVal Serie As String, ByVal Numero As Integer, ByVal Participante As Integer, ByVal Saida As Boolean, ByVal CFOP As String, ByVal Primeiro As Boolean, ByRef Codigo As String)
-    Public Delegate Sub NameResolver(ByVal CodProc As String, ByRef CodCli As String)
-    Public Function Generate(ByRef Dados As InvoiceBuilder.InvoiceData, ByRef Mensagem As String, ByVal Filial As String, ByVal Excluido As Boolean, ByVal Razao As String, ByVal CodPadrao As String, ByVal IsEntrada As Boolean, ByVal Destino As String, ByVal ApenasItens As Boolean) As Boolean
-        Throw New NotSupportedException("TextReportWriter.Generate: left out of the build (group 5/2)")
-    End Function
-End Class
-
-' --- FiscalReportExporter (group 2, left out of the build: written against other versions of the records; see notes i8a). ReportExporter names it.
-Public Class FiscalReportExporter
-    Public Function WriteFiscalReport(ByRef oS As InvoiceBuilder.InvoiceData, ByVal cNome As String, ByVal dInicio As Date, ByVal dFim As Date, cEstado As String, ByVal lFixaICMS As Boolean, ByRef cResultado As String, ByVal lConsC As Boolean, ByVal lUnicaC As Boolean) As Boolean
-        Throw New NotSupportedException("FiscalReportExporter.WriteFiscalReport: left out of the build (group 2)")
-    End Function
-End Class
-
-' --- FiscalReportExporter2 (group 2, left out of the build: written against another InvoiceBuilder.PaymentRecord; see notes i8a). ReportExporter names it.
-Public Class FiscalReportExporter2
-    Public Function Generate(ByRef data As InvoiceBuilder.InvoiceData, ByRef message As String, ByVal filePrefix As String) As Boolean
-        Throw New NotSupportedException("FiscalReportExporter2.Generate: left out of the build (group 2)")
-    End Function
-End Class
-
 ' --- Names that group 6's screens call on group 7's forms and that those forms declare under no name known yet (both groups are in; the join is open)
 Partial Public Class CustomerForm2
     Public Function CustomerCodeBox(ParamArray args() As Object) As Object

@@ -1,0 +1,157 @@
+Partial Public NotInheritable Class FiscalTextWriter
+
+    ' Fields the fiscal exports (FiscalTextExporter, TextReportWriter, FiscalReportExporter) read
+    ' under names of another version of these records. No code shows which declared field holds
+    ' the same thing, so each is its own field (notes/i8d.md); the builders of this version leave
+    ' them empty.
+
+    Partial Public Structure Address
+        Public Number As String
+        Public District As String
+        Public PostalCode As String
+    End Structure
+
+    Partial Public Structure ChangeInfo
+        Public Amount As String
+        Public Total As String
+        Public Number As String
+        Public Reference As String
+    End Structure
+
+    Partial Public Structure Document
+        Public Seller As Party
+        Public Buyer As Party
+        Public Identification As DocumentIdentification
+        Public Items As ItemEntry()
+    End Structure
+
+    Public Structure DocumentIdentification
+        Public Series As String
+        Public Number As Integer
+        Public IssueDate As Date
+        Public Issuer As IssuerInfo
+    End Structure
+
+    Public Structure IssuerInfo
+        Public Protocol As ProtocolFlag
+    End Structure
+
+    Partial Public Structure Installment
+        Public IsCash As Boolean
+    End Structure
+
+    Partial Public Structure InvoiceHeader
+        Public EntryDate As Date
+        Public HasWithholding As Boolean
+        Public IsOwnIssue As Boolean
+        Public UfCode As Integer
+        Public Protocol As ProtocolInfo
+    End Structure
+
+    Public Structure ProtocolInfo
+        Public Flag As ProtocolFlag
+        Public AccessKey As String
+        Public PrimaryCode As String
+        Public SecondaryCode As String
+        Public Complement As String
+        Public Observation As String
+    End Structure
+
+    Partial Public Structure ItemValues
+        Public Cst As String
+        Public IcmsSituation As String
+        Public IssSituation As String
+        Public PisSituation As String
+        Public TaxSituation As String
+        Public IssServiceCode As Integer
+        Public BaseReduction As Double
+        Public CreditValue As Double
+        Public IcmsDebit As Double
+        Public IcmsReduction As Double
+        Public IcmsValue As Double
+        Public IpiAmount As Double
+        Public IssRate As Double
+        Public IssValue As Double
+        Public OtherValue As Double
+        Public PisDue As Double
+        Public PisValue As Double
+        Public PresumedBase As Double
+    End Structure
+
+    Partial Public Structure Party
+        Public Code As Integer
+        Public Cnpj As String
+        Public DocumentNumber As String
+        Public IsPerson As Boolean
+        Public PostalCode As String
+        Public MunicipalRegistration As String
+    End Structure
+
+    Partial Public Structure ProductInfo
+        Public Description As String
+        Public AdditionalInfo As String
+        Public Complement As String
+        Public AverageCost As Double
+        Public UnitCost As Double
+        Public DiscountAmount As Double
+        Public FreightAmount As Double
+        Public InsuranceAmount As Double
+        Public OtherAmount As Double
+        Public TotalAmount As Double
+        Public TotalPrice As Double
+        Public TotalValue As Double
+        Public UnitPrice As Double
+        Public Classification As String
+        Public NcmCode As String
+    End Structure
+
+    Partial Public Structure ReformTotals
+        Public IpiValue As Double
+    End Structure
+
+    Partial Public Structure ServiceTotals
+        Public Amount As Double
+        Public ServiceValue As Double
+        Public TaxAmount As Double
+        Public TaxBase As Double
+    End Structure
+
+    Partial Public Structure Shipment
+        Public Kind As Integer
+        Public Delivery As Party
+        Public DeliveryLocation As Party
+        Public Pickup As Party
+        Public PickupLocation As Party
+    End Structure
+
+    Partial Public Structure TaxAmounts
+        Public PisAmount As Double
+        Public PisValue As Double
+        Public CofinsAmount As Double
+        Public CofinsValue As Double
+    End Structure
+
+    Partial Public Structure TaxSummary
+        Public Base As Double
+        Public Value As Double
+        Public TaxBase As Double
+        Public TaxAmount As Double
+        Public StValue As Double
+        Public FcpValue As Double
+        Public FcpOrigin As Double
+        Public FcpDestination As Double
+    End Structure
+
+    Partial Public Structure TaxValues
+        Public ServiceItem As String
+    End Structure
+
+    Partial Public Structure Totals
+        Public GrossTotal As Double
+        Public Freight As Double
+        Public Insurance As Double
+        Public OtherExpenses As Double
+        Public Ipi As TaxSummary
+    End Structure
+
+End Class
