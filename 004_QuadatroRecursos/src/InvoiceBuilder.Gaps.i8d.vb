@@ -78,10 +78,26 @@ Partial Public NotInheritable Class InvoiceBuilder
     End Structure
 
     ''' <summary>FiscalTextExporter reads Contact.Name/Document; FiscalReportExporter reads Contact
-    ''' as text (a name: blank is replaced by a fixed name), which is its Name.</summary>
+    ''' as text (a name: blank is replaced by a fixed name), which is its Name. Unset, both are
+    ''' empty text (the writers take their Length).</summary>
     Public Structure ContactInfo
-        Public Name As String
-        Public Document As String
+        Private _name, _document As String
+        Public Property Name As String
+            Get
+                Return If(_name, String.Empty)
+            End Get
+            Set(ByVal value As String)
+                _name = value
+            End Set
+        End Property
+        Public Property Document As String
+            Get
+                Return If(_document, String.Empty)
+            End Get
+            Set(ByVal value As String)
+                _document = value
+            End Set
+        End Property
         Public Shared Widening Operator CType(ByVal contact As ContactInfo) As String
             Return contact.Name
         End Operator
@@ -121,8 +137,17 @@ Partial Public NotInheritable Class InvoiceBuilder
         End Property
     End Structure
 
+    ' Unset (this version's builder fills only Payables and Receivables), it is an empty list.
     Partial Public Structure ItemGroups
-        Public Items As PaymentRecord()
+        Private _items As PaymentRecord()
+        Public Property Items As PaymentRecord()
+            Get
+                Return If(_items, New PaymentRecord() {})
+            End Get
+            Set(ByVal value As PaymentRecord())
+                _items = value
+            End Set
+        End Property
     End Structure
 
     Partial Public Structure PaymentRecord
