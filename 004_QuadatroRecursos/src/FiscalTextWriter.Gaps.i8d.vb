@@ -5,10 +5,34 @@ Partial Public NotInheritable Class FiscalTextWriter
     ' the same thing, so each is its own field (notes/i8d.md); the builders of this version leave
     ' them empty.
 
+    ' InvoiceBuilder fills the company's Address from EnderecoService: StateRegistration =
+    ' Numero, Neighborhood = Bairro, State = CEP (BuildDocumentText writes them as nro, xBairro
+    ' and CEP, notes/g2.md); the exporters read them as Number, District and PostalCode.
     Partial Public Structure Address
-        Public Number As String
-        Public District As String
-        Public PostalCode As String
+        Public Property Number As String
+            Get
+                Return StateRegistration
+            End Get
+            Set(ByVal value As String)
+                StateRegistration = value
+            End Set
+        End Property
+        Public Property District As String
+            Get
+                Return Neighborhood
+            End Get
+            Set(ByVal value As String)
+                Neighborhood = value
+            End Set
+        End Property
+        Public Property PostalCode As String
+            Get
+                Return State
+            End Get
+            Set(ByVal value As String)
+                State = value
+            End Set
+        End Property
     End Structure
 
     Partial Public Structure ChangeInfo
@@ -45,12 +69,20 @@ Partial Public NotInheritable Class FiscalTextWriter
         Public HasWithholding As Boolean
         Public IsOwnIssue As Boolean
         Public UfCode As Integer
-        Public Protocol As ProtocolInfo
+        ''' <summary>Identity: the exporters read Protocol.Flag (Authorized/Canceled/Denied) where
+        ''' InvoiceBuilder sets the document's status, Identity.Flag (ProtocolStatus), the
+        ''' header's only ProtocolFlag; Protocol.AccessKey is Identity's AccessKey.</summary>
+        Public Property Protocol As Identity
+            Get
+                Return Identity
+            End Get
+            Set(ByVal value As Identity)
+                Identity = value
+            End Set
+        End Property
     End Structure
 
-    Public Structure ProtocolInfo
-        Public Flag As ProtocolFlag
-        Public AccessKey As String
+    Partial Public Structure Identity
         Public PrimaryCode As String
         Public SecondaryCode As String
         Public Complement As String
@@ -79,10 +111,28 @@ Partial Public NotInheritable Class FiscalTextWriter
     End Structure
 
     Partial Public Structure Party
-        Public Code As Integer
+        ''' <summary>AddressNumber: the party's code (InvoiceBuilder makes it ItemEntry.PartyId,
+        ''' the code the exporters write as ItemEntry.Code and look documents' parties up by).</summary>
+        Public Property Code As Integer
+            Get
+                Return AddressNumber
+            End Get
+            Set(ByVal value As Integer)
+                AddressNumber = value
+            End Set
+        End Property
+        ''' <summary>Not IsCompany: the exporters leave the CNPJ field blank when IsPerson;
+        ''' BuildDocumentText picks the CNPJ element when IsCompany.</summary>
+        Public Property IsPerson As Boolean
+            Get
+                Return Not IsCompany
+            End Get
+            Set(ByVal value As Boolean)
+                IsCompany = Not value
+            End Set
+        End Property
         Public Cnpj As String
         Public DocumentNumber As String
-        Public IsPerson As Boolean
         Public PostalCode As String
         Public MunicipalRegistration As String
     End Structure

@@ -39,7 +39,7 @@ Partial Public NotInheritable Class InvoiceBuilder
             Return ProtocolValues(skipFiltered, Function(p) p.SecondaryCode)
         End Function
 
-        Private Function ProtocolValues(ByVal skipFiltered As Boolean, ByVal field As Func(Of FiscalTextWriter.ProtocolInfo, String)) As String()
+        Private Function ProtocolValues(ByVal skipFiltered As Boolean, ByVal field As Func(Of FiscalTextWriter.Identity, String)) As String()
             Return AllLines(skipFiltered).Select(Function(line) Trim(field(line.Record.Header.Protocol))).Where(Function(value) value <> String.Empty).Distinct().ToArray()
         End Function
 
@@ -69,7 +69,16 @@ Partial Public NotInheritable Class InvoiceBuilder
     Partial Public Structure InvoiceHeader
         Public Name As String
         Public Cnpj As String
-        Public DocumentNumber As String
+        ''' <summary>Document: TextReportWriter writes DocumentNumber where FiscalTextExporter
+        ''' writes Document, in the CNPJ/CPF place of the same opening record (key 1276676932).</summary>
+        Public Property DocumentNumber As String
+            Get
+                Return Document
+            End Get
+            Set(ByVal value As String)
+                Document = value
+            End Set
+        End Property
         Public IsPerson As Boolean
         Public IsClient As Boolean
         Public PostalCode As String
@@ -104,7 +113,17 @@ Partial Public NotInheritable Class InvoiceBuilder
     End Structure
 
     Partial Public Structure InvoiceItemRecord
-        Public Item As FiscalTextWriter.ItemEntry
+        ''' <summary>Entry: the exporters use record.Unit and record.Item.Product.Unit as one
+        ''' thing (the unit they write, the unit they match groups by), and InvoiceBuilder sets
+        ''' record.Unit from record.Entry.Product.Unit.</summary>
+        Public Property Item As FiscalTextWriter.ItemEntry
+            Get
+                Return Entry
+            End Get
+            Set(ByVal value As FiscalTextWriter.ItemEntry)
+                Entry = value
+            End Set
+        End Property
         Public EntryNumber As Integer
         Public EntryType As Integer
         Public Sequence As Integer
@@ -120,7 +139,16 @@ Partial Public NotInheritable Class InvoiceBuilder
     End Structure
 
     Partial Public Structure ItemEntry
-        Public Code As Integer
+        ''' <summary>PartyId: InvoiceBuilder sets it to the party's code (AddressNumber, the
+        ''' carrier's Count); both exporters write Code as the participant's code.</summary>
+        Public Property Code As Integer
+            Get
+                Return PartyId
+            End Get
+            Set(ByVal value As Integer)
+                PartyId = value
+            End Set
+        End Property
         Public IsClient As Boolean
         Public IsSupplier As Boolean
         Public IsActive As Boolean
