@@ -39,6 +39,8 @@ Public Class Group2InvoiceTests
         db.TBExecutaSql("INSERT INTO NotasFiscais VALUES ('1', 123, '2026-12-14', 7, '35261211222333000181550010000001231123456780', 100)", rs, "", False, "", False)
         db.TBExecutaSql("CREATE TABLE ItensNota (Serie VARCHAR(3), Numero INTEGER, Item INTEGER, Produto VARCHAR(10), CFOP VARCHAR(4), Quantidade DOUBLE, Unitario DOUBLE)", rs, "", False, "", False)
         db.TBExecutaSql("INSERT INTO ItensNota VALUES ('1', 123, 1, 'P1', '5102', 2, 50)", rs, "", False, "", False)
+        ' The writers put their files on the desktop.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         Return arquivo
     End Function
 
@@ -91,8 +93,9 @@ Public Class Group2InvoiceTests
     ''' every step to its end (the statuses it reports, each a hidden text), but the sale written
     ''' here never reaches it: its query of the period's documents is a hidden string
     ''' (#1275710689 ...), so no document line comes back, and the company's own data (read under
-    ''' hidden keys) stays empty. The file itself stops at FiscalReportExporter, left out of the
-    ''' build (it names record fields whose meaning the code can't show).
+    ''' hidden keys) stays empty. FiscalReportExporter then writes its file on the desktop up to
+    ''' the closing TT record, whose hidden record codes overflow its padding (ArgumentException from
+    ''' Space; Group5ExportTests shows the file).
     ''' </summary>
     <Fact>
     Public Sub NotaFiscal_XmlDaVenda_InvoiceBuilderParaNaConsultaOculta()
@@ -124,13 +127,14 @@ Public Class Group2InvoiceTests
             Assert.Empty(dados.ItemRecords)
             Assert.True(String.IsNullOrEmpty(dados.Header.CompanyName))
             Assert.NotNull(dados.Export.Statements)
-            ' The XML file of the mode: the builder's data go to FiscalReportExporter (out of the build).
+            ' The file of the mode: the builder's data go to FiscalReportExporter, which stops at its TT record.
             Dim msg As String = ""
             Dim erro As Exception = Record.Exception(Sub() Janelas.Caixas(Sub() exportador.ExportXml(Inicio, Fim, "", "", False, msg, False, True, False)))
-            saida.WriteLine("ExportXml: " & erro.Message)
-            Assert.IsType(Of NotSupportedException)(erro)
-            Assert.Contains("FiscalReportExporter", erro.Message)
+            saida.WriteLine("ExportXml: " & If(erro Is Nothing, "-", erro.ToString()))
+            Assert.IsType(Of ArgumentException)(erro)
+            Assert.Contains("FiscalReportExporter.WriteFiscalReport", erro.StackTrace)
         Finally
+            Try : IO.File.Delete(NORRARA.Arquivos.RetornaPastaDesktop() & "_20261201_20261231.txt") : Catch : End Try
             FecharSessao(arquivo)
         End Try
     End Sub
@@ -141,14 +145,14 @@ Public Class Group2InvoiceTests
     ''' Plus in; its Load stops in Initialize at a date read under a hidden key, after the modes are
     ''' listed). Mode 5 (ReportExporter.ExportTextFile) runs InvoiceBuilder on the period (each
     ''' step's status shows in the progress window, each hidden query in an error box) and hands its
-    ''' data to FiscalReportExporter2, left out of the build (it reads payment records of another
-    ''' InvoiceBuilder): the screen shows that refusal in its error box. Mode 3
-    ''' (ReportExporter.ExportDocument, FiscalTextExporter's file) first lists the items to export
-    ''' with a hidden query (#1275722132 ...), then runs the builder and stops at FiscalTextExporter,
-    ''' left out of the build.
+    ''' data to FiscalReportExporter2, which finds no payment entry to export (the builder read
+    ''' none) and writes nothing: the screen shows its failure text (#1275715809) in its error box.
+    ''' Mode 3 (ReportExporter.ExportDocument, FiscalTextExporter's file) first lists the items to
+    ''' export with a hidden query (#1275722132 ...), then runs the builder, and FiscalTextExporter
+    ''' writes the period's file and zips it on the desktop: the screen names the zip in its message.
     ''' </summary>
     <Fact>
-    Public Sub TextoFiscal_PelaTelaDoDespacho_ParaNoArquivoForaDoBuild()
+    Public Sub TextoFiscal_PelaTelaDoDespacho_Modo5SemEntradasModo3ZipaOArquivo()
         Dim arquivo As String = AbrirSessao()
         Try
             Dim vistas As New List(Of String)
@@ -201,12 +205,17 @@ Public Class Group2InvoiceTests
             Next
             Assert.Empty(modos)
             Dim depois5 As List(Of String) = vistas.SkipWhile(Function(v) v <> "mode 5").Skip(1).TakeWhile(Function(v) v <> "mode 3").ToList()
-            Assert.Contains(depois5, Function(v) v.Contains("FiscalReportExporter2.Generate") AndAlso v.Contains("left out of the build"))
+            Assert.Contains(depois5, Function(v) v.Contains(StringResources.GetCachedString(1275715809)))
             Dim depois3 As List(Of String) = vistas.SkipWhile(Function(v) v <> "mode 3").Skip(1).ToList()
             Assert.Contains(depois3, Function(v) v.Contains("near ""#1275722132"""))
             Assert.Contains(depois3, Function(v) v.Contains(StringResources.GetCachedString(1276669876)))
-            Assert.Contains(erros, Function(e) TypeOf e Is NotSupportedException AndAlso e.Message.StartsWith("FiscalTextExporter.GenerateDocument"))
+            Dim zip As String = CStr(AppSession.Session.FeatureFlags.myd()) & " - 01.12.2026 #31.12.2026.ZIP"
+            Assert.Contains(depois3, Function(v) v.Contains(StringResources.GetCachedString(1275720981) & zip & StringResources.GetCachedString(1276641638)))
+            Assert.True(IO.File.Exists(NORRARA.Arquivos.RetornaPastaDesktop() & zip))
+            ' The only exception is the Load's (above); the exports raise none.
+            Assert.DoesNotContain(erros, Function(e) If(e.StackTrace, "").Contains("Export"))
         Finally
+            Try : IO.File.Delete(NORRARA.Arquivos.RetornaPastaDesktop() & CStr(AppSession.Session.FeatureFlags.myd()) & " - 01.12.2026 #31.12.2026.ZIP") : Catch : End Try
             FecharSessao(arquivo)
         End Try
     End Sub
