@@ -1,9 +1,9 @@
 Partial Public NotInheritable Class FiscalTextWriter
 
     ' Fields the fiscal exports (FiscalTextExporter, TextReportWriter, FiscalReportExporter) read
-    ' under names of another version of these records. No code shows which declared field holds
-    ' the same thing, so each is its own field (notes/i8d.md); the builders of this version leave
-    ' them empty.
+    ' under names of another version of these records (notes/i8d.md). Joined where the code shows
+    ' the declared field holding the same thing (said at each); the rest are own fields, which the
+    ' builders of this version leave empty.
 
     ' InvoiceBuilder fills the company's Address from EnderecoService: StateRegistration =
     ' Numero, Neighborhood = Bairro, State = CEP (BuildDocumentText writes them as nro, xBairro
@@ -46,7 +46,16 @@ Partial Public NotInheritable Class FiscalTextWriter
         Public Seller As Party
         Public Buyer As Party
         Public Identification As DocumentIdentification
-        Public Items As ItemEntry()
+        ''' <summary>Entries: the document's items, its only ItemEntry list (TextReportWriter
+        ''' writes Record.Entries where FiscalReportExporter reads Record.Items).</summary>
+        Public Property Items As ItemEntry()
+            Get
+                Return Entries
+            End Get
+            Set(ByVal value As ItemEntry())
+                Entries = value
+            End Set
+        End Property
     End Structure
 
     Public Structure DocumentIdentification
