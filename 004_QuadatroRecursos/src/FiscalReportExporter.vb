@@ -222,7 +222,7 @@ Public NotInheritable Class FiscalReportExporter
                                           & If(iQue = 2, "S", "N")
                                     cNote += LogFileWriter.FormatZeroPaddedNumber(oCF.Totals.Icms.StBase, 13, 2, False) _
                                         & LogFileWriter.FormatZeroPaddedNumber(oCF.Totals.Icms.StValue, 13, 2, False) _
-                                        & LogFileWriter.FormatZeroPaddedNumber(oCF.Totals.OtherExpenses + oCF.Totals.Insurance + oCF.Totals.Freight, 13, 2, False) _
+                                        & LogFileWriter.FormatZeroPaddedNumber(oCF.Totals.OtherExpenses + oCF.Totals.Insurance + oCF.Totals.Freight.Value, 13, 2, False) _
                                         & If(oNF.Record.Identification.Issuer.Protocol <> FiscalTextWriter.ProtocolFlag.TP_OP_SN_SIMPLES, "N", "1") _
                                         & Space(30)
                                     oSintegra.WriteLine(cNote)

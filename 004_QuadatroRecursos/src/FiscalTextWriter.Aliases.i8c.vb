@@ -38,10 +38,7 @@ Partial Public NotInheritable Class FiscalTextWriter
             End Set
         End Property
         ' Own fields of the reader.
-        Public Number As String
-        Public District As String
         Public CityName As String
-        Public PostalCode As String
         Public CountryName As String
         Public Reference As String
     End Structure

@@ -68,7 +68,7 @@ Partial Public NotInheritable Class FiscalTextWriter
     End Structure
 
     Partial Public Structure Party
-        Public Code, RegistrationIndicator As Integer
+        Public RegistrationIndicator As Integer
         Public IsIndividual, IsSimpleNational, ExceedsSublimit, FeatureEnabled, SubModeEnabled, IsIdentified, IsAlternate As Boolean
         Public ActivityCode, MunicipalRegistration, SuframaCode, SuframaRegistration, OriginCountry, RegionalCode, ExtraRegistration As String
     End Structure
