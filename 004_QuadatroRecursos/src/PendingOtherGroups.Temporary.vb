@@ -91,6 +91,7 @@ End Class
 
 ' --- AccessChecker2 (no class in the sources; named by groups 2, 3, 4, 6, 7 and 8: the fiscal
 ' document store - loads/saves documents, company info, imports). Members fail until it is written.
+' LoadDocument(record, number, series, ...) hands on to FiscalNoteService.FillDocument (AccessChecker2.FillDocument.vb).
 Partial Public Class AccessChecker2
     Public Enum ImportMode
         [Complete] = 0
