@@ -1229,11 +1229,4 @@ Partial Class CustomerForm2
     Friend WithEvents IssuerLabel As Label
     Friend WithEvents Notes3Label As Label
     Friend WithEvents Notes3TextBox As TextBox
-
-    ' Controls and accessors the code uses that no designer declared (group 7).
-    Friend WithEvents CodeBox As New NORRARA.Visual.TextBox
-    ' Boxes other editors fill under these names (group 7).
-    Friend WithEvents Id As New NORRARA.Visual.TextBox
-    ' Names other screens use on this form (group 7).
-    Friend WithEvents NumberTextBox As New NORRARA.Visual.TextBox
 End Class

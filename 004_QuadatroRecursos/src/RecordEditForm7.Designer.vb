@@ -330,15 +330,8 @@ Partial Class RecordEditForm7
 
     End Sub
 
-    ' Controls and accessors the code uses that no designer declared (group 7).
-    Friend WithEvents CodeTextBox As New NORRARA.Visual.TextBox
-    Friend WithEvents CodigoTextBox As New NORRARA.Visual.TextBox
-    Friend WithEvents NotesTextBox As New NORRARA.Visual.TextBox
-    ' Boxes other editors fill under these names (group 7).
-    Friend WithEvents CodeField As New NORRARA.Visual.TextBox
     ' Names other screens use on this form (group 7).
     Friend Function GetCodeTextBox() As NORRARA.Visual.TextBox
         Return CodeTextBox
     End Function
-    Friend WithEvents LinkedTextBox As New NORRARA.Visual.TextBox
 End Class

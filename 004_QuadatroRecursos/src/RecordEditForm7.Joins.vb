@@ -1,5 +1,10 @@
 ' Names QueryListForm (this screen's query screen, #1276646155) and ReportFilterForm7 (a box its lookup
 ' #1276646155 fills) hand a code in: CodeBox, the key of TBMovimenta, whose TextChanged loads the record.
+' Also CodeTextBox (RecordEditForm6, RecordEditForm2, MovementEditForm, SearchForm4, ItemSelectionForm),
+' CodigoTextBox (RecordEditorForm), NotesTextBox (ClientRecordForm), CodeField (GridEditForm), LinkedTextBox
+' (SelectionForm): each opens this screen with #1276646155 and then hands one code, as BalanceAdjustmentForm,
+' DocumentLinkForm and RecordMaintenanceForm3 do to CodeBox. ClientRecordForm reads its box's code from table
+' #1276694838 with criterion #1276644309, the table and criterion this form deletes by with CodeBox.
 Partial Public Class RecordEditForm7
 
     Public Function RegistroATUAL() As NORRARA.Visual.TextBox
@@ -7,6 +12,26 @@ Partial Public Class RecordEditForm7
     End Function
 
     Public Function __n7038e54ee5d47378e49faac5() As NORRARA.Visual.TextBox
+        Return CodeBox
+    End Function
+
+    Public Function CodeTextBox() As NORRARA.Visual.TextBox
+        Return CodeBox
+    End Function
+
+    Public Function CodigoTextBox() As NORRARA.Visual.TextBox
+        Return CodeBox
+    End Function
+
+    Public Function NotesTextBox() As NORRARA.Visual.TextBox
+        Return CodeBox
+    End Function
+
+    Public Function CodeField() As NORRARA.Visual.TextBox
+        Return CodeBox
+    End Function
+
+    Public Function LinkedTextBox() As NORRARA.Visual.TextBox
         Return CodeBox
     End Function
 

@@ -619,11 +619,4 @@ Partial Class RecordEditForm8
         Me.PerformLayout()
 
     End Sub
-
-    ' Controls and accessors the code uses that no designer declared (group 7).
-    Friend WithEvents CodeEntryBox As New NORRARA.Visual.TextBox
-    Friend WithEvents GetCodeTextBox As New NORRARA.Visual.TextBox
-    Friend WithEvents GetReferenceCodeBox As New NORRARA.Visual.TextBox
-    ' Names other screens use on this form (group 7).
-    Friend WithEvents SearchCodeBox As New NORRARA.Visual.TextBox
 End Class

@@ -865,10 +865,4 @@ Partial Class RecordEditorForm3
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents Label13 As System.Windows.Forms.Label
-
-    ' Controls and accessors the code uses that no designer declared (group 7).
-    Friend WithEvents CodeTextBox As New NORRARA.Visual.TextBox
-    ' Boxes other editors fill under these names (group 7).
-    Friend WithEvents Id As New NORRARA.Visual.TextBox
-    Friend WithEvents CodeBox As New NORRARA.Visual.TextBox
 End Class
