@@ -381,4 +381,167 @@ Public Class JoinTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Runs a caller's handler after putting the code in the caller's box; the screen's access
+    ''' passes, so the caller hands the code through its name and the load's SQL shows it.
+    ''' </summary>
+    Private Function Chega(passo As String, chamada As Action) As List(Of String)
+        Dim falhas As List(Of Exception) = Nothing
+        Dim textos = Rodar(chamada, falhas)
+        Anotar(passo, textos, falhas)
+        Assert.Empty(falhas)
+        Return textos
+    End Function
+
+    ''' <summary>
+    ''' RecordEditForm7 (#1276646155, which the licence lets through): the links of RecordEditForm6,
+    ''' RecordEditForm2, MovementEditForm, SearchForm4, ItemSelectionForm (CodeTextBox/GetCodeTextBox),
+    ''' RecordEditorForm (CodigoTextBox), ClientRecordForm (NotesTextBox), GridEditForm (CodeField) and
+    ''' SelectionForm (LinkedTextBox) show the editor and hand it their code: its load sends it in SQL
+    ''' of hidden words ("#1276627965" and the code) and stops there.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordEditForm7_OutrosChamadores()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                Viu(Chega("RecordEditForm6", Sub()
+                                                 .RecordEditForm6.QuantityTextBox.Text = "21"
+                                                 .RecordEditForm6.PickItemLookup(Nothing, Link)
+                                             End Sub), "#127662796521")
+                Assert.True(.RecordEditForm7.Visible)
+                Viu(Chega("RecordEditForm2", Sub()
+                                                 .RecordEditForm2.AccountingCodeTextBox.Text = "22"
+                                                 .RecordEditForm2.OnSelectLinkClicked(Nothing, Link)
+                                             End Sub), "#127662796522")
+                Viu(Chega("MovementEditForm", Sub()
+                                                  .MovementEditForm.ThirdCodeTextBox.Text = "23"
+                                                  .MovementEditForm.OpenCodeLookup(Nothing, Link)
+                                              End Sub), "#127662796523")
+                Viu(Chega("SearchForm4", Sub()
+                                             .SearchForm4.TextBoxCode.Text = "24"
+                                             .SearchForm4.OnLinkSelectClicked(Nothing, Link)
+                                         End Sub), "#127662796524")
+                Viu(Chega("ItemSelectionForm", Sub()
+                                                   .ItemSelectionForm.GetLookupCodeInput.Text = "25"
+                                                   .ItemSelectionForm.OnCodeLinkClicked(Nothing, Link)
+                                               End Sub), "#127662796525")
+                Viu(Chega("RecordEditorForm", Sub()
+                                                  .RecordEditorForm.ContaBox.Text = "26"
+                                                  .RecordEditorForm.OpenLinkedRecord(Nothing, Link)
+                                              End Sub), "#127662796526")
+                Viu(Chega("ClientRecordForm", Sub()
+                                                  .ClientRecordForm.SearchTextBox.Text = "27"
+                                                  .ClientRecordForm.OnSearchLinkClicked(Nothing, Link)
+                                              End Sub), "#127662796527")
+                Viu(Chega("GridEditForm", Sub()
+                                              .GridEditForm.CodeBox.Text = "28"
+                                              .GridEditForm.OpenConfigLink(Nothing, Link)
+                                          End Sub), "#127662796528")
+                Viu(Chega("SelectionForm", Sub()
+                                               .SelectionForm.NoticeTextBox.Text = "29"
+                                               .SelectionForm.RecordEditLink_LinkClicked(Nothing, Link)
+                                           End Sub), "#127662796529")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' CustomerForm2 (#1276645522): the other callers stop at the licence; CodeBox, Id and
+    ''' NumberTextBox are the key box its load sends ("#1275796397" and the key).
+    ''' </summary>
+    <Fact>
+    Public Sub CustomerForm2_OutrosChamadores()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .CustomerForm2,
+                               Sub() .RecordEditForm4.EditPrimaryLink(Nothing, Link),
+                               Sub() .RecordEntryForm2.OpenDescriptionLink(Nothing, Link),
+                               Sub() .TaskForm.LookupLinkLabel_LinkClicked(Nothing, Link),
+                               Sub() .CalendarReportForm.OnHelpLinkClicked(Nothing, Link),
+                               Sub() .FreightReportForm.lbCliente_LinkClicked(Nothing, Link),
+                               Sub() .ConfigForm.OpenLinkedFormOne(Nothing, Link),
+                               Sub() Chamar(.ReportSearchForm5, "fgPanorama_DblClick", 0, 0),
+                               Sub() .ReportQueryForm3.OnSecondLinkClicked(Nothing, Link),
+                               Sub() Chamar(.RecordEditorForm6, "ItemsGrid_MenuClick", 0, 0, "#1276645522"),
+                               Sub() .RecordMaintenanceForm3.OnSecondLinkClicked(Nothing, Link),
+                               Sub() .RecordForm8.OnFirstLinkClicked(Nothing, Link),
+                               Sub() .EntryEditForm.OnSecondCodeLinkClicked(Nothing, Link),
+                               Sub() .QueryForm11.OnCodeLookupLinkClicked(Nothing, Link))
+                Dim tela As CustomerForm2 = .CustomerForm2
+                Viu(Carga(tela, Sub(k) tela.CodeBox.Text = k, "81"), "#127579639781")
+                Viu(Carga(tela, Sub(k) tela.Id.Text = k, "82"), "#127579639782")
+                Viu(Carga(tela, Sub(k) tela.NumberTextBox.Text = k, "83"), "#127579639783")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' RecordEditorForm3 (#1276646052): ClientRecordForm, RecordEditForm6, QueryForm2, FreightReportForm,
+    ''' RecordEditorForm6's menu and EntryEditForm stop at the licence; CodeTextBox, CodeBox and Id are the
+    ''' key its load sends ("#1275748673" and the key).
+    ''' </summary>
+    <Fact>
+    Public Sub RecordEditorForm3_OutrosChamadores()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .RecordEditorForm3,
+                               Sub() .ClientRecordForm.OpenFirstLookupLinkClick(Nothing, Link),
+                               Sub() .RecordEditForm6.PickHourCodeLookup(Nothing, Link),
+                               Sub() Chamar(.QueryForm2, "GetResultGrid_DblClick", 0, 0),
+                               Sub() .FreightReportForm.OpenCodeLookup(Nothing, Link),
+                               Sub() Chamar(.RecordEditorForm6, "ItemsGrid_MenuClick", 0, 0, "#1276646052"),
+                               Sub() .EntryEditForm.OnCodeLinkClicked(Nothing, Link))
+                Dim tela As RecordEditorForm3 = .RecordEditorForm3
+                Viu(Carga(tela, Sub(k) tela.CodeTextBox.Text = k, "81"), "#127574867381")
+                Viu(Carga(tela, Sub(k) tela.CodeBox.Text = k, "82"), "#127574867382")
+                Viu(Carga(tela, Sub(k) tela.Id.Text = k, "83"), "#127574867383")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' RecordEditForm8 (#1276643818): RecordEditorForm8, RecordEditForm15, ReportForm3, ItemSearchForm and
+    ''' RecordEditForm3 stop at the licence; CodeEntryBox, GetCodeTextBox, GetReferenceCodeBox and
+    ''' SearchCodeBox are the key box: each loads the printer written here (plain SQL).
+    ''' </summary>
+    <Fact>
+    Public Sub RecordEditForm8_OutrosChamadores()
+        Dim sessao As String = AbrirSessao()
+        Try
+            Executar(Impressoras,
+                     "INSERT INTO CADASTROIMPRESSORAS VALUES (41, 5, 'A-41', '', 33, '', '', '', '', '', '', '', 1, 0)",
+                     "INSERT INTO CADASTROIMPRESSORAS VALUES (42, 5, 'B-42', '', 33, '', '', '', '', '', '', '', 1, 0)",
+                     "INSERT INTO CADASTROIMPRESSORAS VALUES (43, 5, 'C-43', '', 33, '', '', '', '', '', '', '', 1, 0)",
+                     "INSERT INTO CADASTROIMPRESSORAS VALUES (44, 5, 'D-44', '', 33, '', '', '', '', '', '', '', 1, 0)")
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .RecordEditForm8,
+                               Sub() .RecordEditorForm8.SelectShortCode(Nothing, Link),
+                               Sub() .RecordEditForm15.EditTitle(Nothing, EventArgs.Empty),
+                               Sub() .ReportForm3.PickThirdFilter(Nothing, Link),
+                               Sub() .ItemSearchForm.OnItemLinkClicked(Nothing, Link),
+                               Sub() .RecordEditForm3.OnThirdLinkClicked(Nothing, Link))
+                Dim tela As RecordEditForm8 = .RecordEditForm8
+                Carga(tela, Sub(k) tela.CodeEntryBox.Text = k, "41")
+                Assert.Equal("A-41", tela.TitleTextBox.Text)
+                Carga(tela, Sub(k) tela.GetCodeTextBox.Text = k, "42")
+                Assert.Equal("B-42", tela.TitleTextBox.Text)
+                Carga(tela, Sub(k) tela.GetReferenceCodeBox().Text = k, "43")
+                Assert.Equal("C-43", tela.TitleTextBox.Text)
+                Carga(tela, Sub(k) tela.SearchCodeBox.Text = k, "44")
+                Assert.Equal("D-44", tela.TitleTextBox.Text)
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
 End Class
