@@ -291,7 +291,4 @@ Partial Class RecordEditForm11
     Friend WithEvents NotesLabel As System.Windows.Forms.Label
     Friend WithEvents DescriptionLabel As System.Windows.Forms.Label
     Friend WithEvents CodeLabel As System.Windows.Forms.Label
-
-    ' Controls and accessors the code uses that no designer declared (group 7).
-    Friend WithEvents GetCodeTextBox As New NORRARA.Visual.TextBox
 End Class

@@ -273,7 +273,4 @@ Partial Public NotInheritable Class RecordEditForm16
         Me.PerformLayout()
 
     End Sub
-
-    ' Controls and accessors the code uses that no designer declared (group 7).
-    Friend WithEvents GetCodeBox As New NORRARA.Visual.TextBox
 End Class

@@ -549,7 +549,4 @@ Partial Class RecordEditForm17
     Friend WithEvents ActiveCheck As NORRARA.Visual.CheckBox
     Friend WithEvents OptionsGroup As System.Windows.Forms.GroupBox
 
-
-    ' Controls and accessors the code uses that no designer declared (group 7).
-    Friend WithEvents GetCodeBox As New NORRARA.Visual.TextBox
 End Class

@@ -101,7 +101,6 @@ Partial Public NotInheritable Class RecordEditForm3
     Friend WithEvents RangeLabel As System.Windows.Forms.Label
     Friend WithEvents RecordGrid As NORRARA.Visual.FlexGrid
     Friend WithEvents RecordTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents ReferenceBox As New NORRARA.Visual.TextBox
     Friend WithEvents RemarksTextBox As NORRARA.Visual.TextBox
     Friend WithEvents RepresentativeTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents ResultsLabel As System.Windows.Forms.Label

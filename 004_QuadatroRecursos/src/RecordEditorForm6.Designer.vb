@@ -304,7 +304,4 @@ Partial Class RecordEditorForm6
     Friend WithEvents GridHintLabel As System.Windows.Forms.Label
     Friend WithEvents NameLabel As System.Windows.Forms.Label
     Friend WithEvents CodeLabel As System.Windows.Forms.Label
-
-    ' Controls and accessors the code uses that no designer declared (group 7).
-    Friend WithEvents GetCodeBox As New NORRARA.Visual.TextBox
 End Class

@@ -751,7 +751,4 @@ Partial Class RecordEntryForm2
 
     End Sub
 
-
-    ' Controls and accessors the code uses that no designer declared (group 7).
-    Friend WithEvents GetCodeBox As New NORRARA.Visual.TextBox
 End Class
