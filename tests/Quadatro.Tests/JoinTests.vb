@@ -544,4 +544,146 @@ Public Class JoinTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' RecordEditForm17 (#1276646650): SearchForm4, RecordForm10, RecordEditForm3, SearchReportForm,
+    ''' RecordEditForm, ItemSelectionForm and QueryForm14 stop at the licence; GetCodeBox is the key its
+    ''' load sends ("#1276168369" and the key).
+    ''' </summary>
+    <Fact>
+    Public Sub RecordEditForm17_GetCodeBox()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .RecordEditForm17,
+                               Sub() .SearchForm4.OnStreetLinkClicked(Nothing, Link),
+                               Sub() .RecordForm10.lk_codigo_LinkClicked(Nothing, Link),
+                               Sub() .RecordEditForm3.OnSecondLinkClicked(Nothing, Link),
+                               Sub() .SearchReportForm.OpenCustomerLookup(Nothing, Link),
+                               Sub() .RecordEditForm.OpenNameLookup(Nothing, Link),
+                               Sub() .ItemSelectionForm.ApplyTitleLink(Nothing, Link),
+                               Sub() .QueryForm14.OpenListSearch(Nothing, Link))
+                Dim tela As RecordEditForm17 = .RecordEditForm17
+                Viu(Carga(tela, Sub(k) tela.GetCodeBox.Text = k, "91"), "#127616836991")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>RecordEditForm11 (#1276646251): QueryForm20 stops at the licence; GetCodeTextBox is the key its load sends ("#1275594048" and the key).</summary>
+    <Fact>
+    Public Sub RecordEditForm11_GetCodeTextBox()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .RecordEditForm11, Sub() .QueryForm20.PickFirstFilter(Nothing, Link))
+                Dim tela As RecordEditForm11 = .RecordEditForm11
+                Viu(Carga(tela, Sub(k) tela.GetCodeTextBox.Text = k, "91"), "#127559404891")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>RecordEditorForm6 (#1276646775): ClientRecordForm and FreightReportForm stop at the licence; GetCodeBox is the key its load sends ("#1275737973" and the key).</summary>
+    <Fact>
+    Public Sub RecordEditorForm6_GetCodeBox()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .RecordEditorForm6,
+                               Sub() .ClientRecordForm.OpenFilteredLookupLinkClick(Nothing, Link),
+                               Sub() .FreightReportForm.lbRegistro6_LinkClicked(Nothing, Link))
+                Dim tela As RecordEditorForm6 = .RecordEditorForm6
+                Viu(Carga(tela, Sub(k) tela.GetCodeBox.Text = k, "91"), "#127573797391")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' RecordEntryForm2 (#1276645601; its callers RecordEditForm10, ReportForm4, BatchGenerationForm and
+    ''' DocumentSearchForm ask access with it first): GetCodeBox is the key its load sends ("#1275794571"
+    ''' and the key).
+    ''' </summary>
+    <Fact>
+    Public Sub RecordEntryForm2_GetCodeBox()
+        Dim sessao As String = AbrirSessao()
+        Try
+            Dim tela As RecordEntryForm2 = Quadatro.Recursos.My.MyProject.Forms.RecordEntryForm2
+            Viu(Carga(tela, Sub(k) tela.GetCodeBox.Text = k, "91"), "#127579457191")
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>RecordEditForm16 (#1276646098): RecordEditor stops at the licence; GetCodeBox loads the row written here (plain SQL).</summary>
+    <Fact>
+    Public Sub RecordEditForm16_GetCodeBox()
+        Dim sessao As String = AbrirSessao()
+        Try
+            Executar("CREATE TABLE T00096 (Codigo INTEGER, Nome TEXT, Email TEXT)",
+                     "INSERT INTO T00096 VALUES (91, 'Noventa e um', 'n@x')")
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .RecordEditForm16, Sub() .RecordEditor.OpenSecondaryLink(Nothing, Link))
+                Dim tela As RecordEditForm16 = .RecordEditForm16
+                Carga(tela, Sub(k) tela.GetCodeBox.Text = k, "91")
+                Assert.Equal("Noventa e um", tela.TitleTextBox.Text)
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' ControlHandle (#1276643783): EntryForm and RecordEntryForm2 stop at the licence; TB_CodigoPesq,
+    ''' NumberBox, CodeBox, LoteNumeroBox and GetGroupEntryBox are the key its load sends ("#1276512165"
+    ''' and the key).
+    ''' </summary>
+    <Fact>
+    Public Sub ControlHandle_NomesDosChamadores()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                ParamNaLicenca(Function() .ControlHandle,
+                               Sub() .EntryForm.OnNewItemLinkClicked(Nothing, Link),
+                               Sub() .RecordEntryForm2.OpenCategoryLink(Nothing, Link))
+                Dim tela As ControlHandle = .ControlHandle
+                Viu(Carga(tela, Sub(k) tela.TB_CodigoPesq.Text = k, "91"), "#127651216591")
+                Viu(Carga(tela, Sub(k) tela.NumberBox.Text = k, "92"), "#127651216592")
+                Viu(Carga(tela, Sub(k) tela.CodeBox.Text = k, "93"), "#127651216593")
+                Viu(Carga(tela, Sub(k) tela.LoteNumeroBox.Text = k, "94"), "#127651216594")
+                Viu(Carga(tela, Sub(k) tela.GetGroupEntryBox().Text = k, "95"), "#127651216595")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' RecordEditForm3 as RecordEditForm10's case 1 fills it (GetProductCodeBox, ReferenceBox, LoadRecord):
+    ''' the load sends ReferenceBox's number as the record number ("#1276526782" and the number); with
+    ''' no row it goes on to reset a time from a hidden text (DatePicker.SetTime, FormatException).
+    ''' </summary>
+    <Fact>
+    Public Sub RecordEditForm3_ReferenceBox()
+        Dim sessao As String = AbrirSessao()
+        Try
+            Dim tela As RecordEditForm3 = Quadatro.Recursos.My.MyProject.Forms.RecordEditForm3
+            Dim falhas As List(Of Exception) = Nothing
+            Rodar(Sub() FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None), falhas)
+            Dim textos = Rodar(Sub()
+                                   tela.GetProductCodeBox.Text = "7"
+                                   tela.ReferenceBox.Text = "91"
+                                   tela.LoadRecord()
+                               End Sub, falhas)
+            Anotar("carga", textos, falhas)
+            Viu(textos, "#127652678291")
+            Assert.True(falhas.All(Function(x) TypeOf x Is FormatException AndAlso x.StackTrace.Contains("SetTime")))
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
 End Class
