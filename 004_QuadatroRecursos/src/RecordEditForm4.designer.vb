@@ -104,10 +104,8 @@ Partial NotInheritable Class RecordEditForm4
     Friend WithEvents ExtraCharge3TextBox As New NORRARA.Visual.TextBox
     Friend WithEvents FilterComboBox As New System.Windows.Forms.ComboBox
     Friend WithEvents FreightTextBox As New NORRARA.Visual.TextBox
-    Friend WithEvents GetCodeTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents GrandTotalTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents HeaderPictureBox As New System.Windows.Forms.PictureBox
-    Friend WithEvents IdTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents InfoTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents InsuranceTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents IssueDatePicker As New NORRARA.Visual.DatePicker

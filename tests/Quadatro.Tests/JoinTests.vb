@@ -686,4 +686,40 @@ Public Class JoinTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' RecordEditForm4 (#1276647384): InquiryForm, its query screen, stops at the licence (it would put
+    ''' column 0 in CodeTextBox and call LoadRecord); RecordEditorForm8 does the same through
+    ''' GetCodeTextBox. The load (which reads IdTextBox) sends that code ("#1276126583" and the code).
+    ''' </summary>
+    <Fact>
+    Public Sub RecordEditForm4_LinhaDeInquiryForm()
+        Dim sessao As String = AbrirSessao()
+        Try
+            With Quadatro.Recursos.My.MyProject.Forms
+                Dim falhas As List(Of Exception) = Nothing
+                Dim consulta As InquiryForm = .InquiryForm
+                Rodar(Sub() FormStateHelpers.ShowOrActivateForm(consulta, False, False, True, True, String.Empty, 0, DialogResult.None), falhas)
+                Dim textos = Rodar(Sub()
+                                       UmaLinha(consulta.ResultGrid, "91")
+                                       Chamar(consulta, "pDefaultSelcionar", 0, 0)
+                                   End Sub, falhas)
+                Anotar("linha", textos, falhas)
+                Dim tela As RecordEditForm4 = .RecordEditForm4
+                Assert.Empty(falhas)
+                Assert.False(tela.Visible)
+                Assert.Contains("#1276683099", textos.Last())
+                Viu(Carga(tela, Sub(k)
+                                    tela.CodeTextBox.Text = k
+                                    tela.LoadRecord()
+                                End Sub, "91"), "#127612658391")
+                Viu(Carga(tela, Sub(k)
+                                    tela.GetCodeTextBox.Text = k
+                                    tela.LoadRecord()
+                                End Sub, "92"), "#127612658392")
+            End With
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
 End Class
