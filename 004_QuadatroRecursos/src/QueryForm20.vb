@@ -13,7 +13,7 @@ Partial Public NotInheritable Class QueryForm20
     Friend WithEvents ToLabel As System.Windows.Forms.Label
     Friend WithEvents ReferenceText As NORRARA.Visual.TextBox
     Friend WithEvents ReferenceLabel As System.Windows.Forms.Label
-    Friend WithEvents IncludeCancelledCheck As NORRARA.Visual.CheckBox
+    Friend WithEvents IncludeCancelledCheck As New NORRARA.Visual.CheckBox
     Private _printMode As NORRARA.Visual.ModosImpressao
     Private _previewMode As Boolean
     Private _reportViewer As GridBinder
