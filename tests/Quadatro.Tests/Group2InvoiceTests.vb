@@ -22,17 +22,9 @@ Public Class Group2InvoiceTests
 
     ''' <summary>The session as the login leaves it, on a database holding one sale of the period.</summary>
     Private Shared Function AbrirSessao() As String
-        Dim arquivo As String = AbrirBancoDaSessao("g2i")
-        Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
-        Caixas(Sub() AppSession.CurrentState.Logger = New AccessProfile(db, StringResources.GetCachedString(1276645231), UserRole.Dba))
-        Dim licenca As New LicenseManager(db, AppSession.CurrentState.FieldValues)
-        Dim campo As FieldInfo = GetType(LicenseManager).GetField("BDL", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim dados As NORRARA.Licencas.Lorrania.LicencasQuadatro = CType(campo.GetValue(licenca), NORRARA.Licencas.Lorrania.LicencasQuadatro)
-        dados.Versao_Sistema = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Plus
-        dados.Nome = "Empresa de Teste"
-        campo.SetValue(licenca, dados)
-        AppSession.CurrentState.Issuer = licenca
+        Dim arquivo As String = AbrirSessaoLicenciada("g2i", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Plus)
         AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
+        Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
         ' The sale: one NF-e of two items to a customer, in the period.
         Dim rs As NORRARA.Dados.Recordset = Nothing
         db.TBExecutaSql("CREATE TABLE NotasFiscais (Serie VARCHAR(3), Numero INTEGER, Emissao DATE, Cliente INTEGER, Chave VARCHAR(44), Total DOUBLE)", rs, "", False, "", False)
@@ -45,11 +37,7 @@ Public Class Group2InvoiceTests
     End Function
 
     Private Shared Sub FecharSessao(arquivo As String)
-        For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            Try : janela.Close() : janela.Dispose() : Catch : End Try
-        Next
-        FecharBancoDaSessao(arquivo)
-        AppSession.ProgressPopup = Nothing
+        FecharJanelasESessao(arquivo)
     End Sub
 
     ''' <summary>A window's type, title and every text its controls show.</summary>

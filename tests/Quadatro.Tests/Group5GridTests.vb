@@ -18,17 +18,9 @@ Public Class Group5GridTests
 
     ''' <summary>The session as the login leaves it, on a SQLite file holding the rows of the report.</summary>
     Private Shared Function AbrirSessao(ParamArray linhas As String()) As String
-        Dim arquivo As String = AbrirBancoDaSessao("g5grid")
-        Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
-        Caixas(Sub() AppSession.CurrentState.Logger = New AccessProfile(db, StringResources.GetCachedString(1276645231), UserRole.Dba))
-        Dim licenca As New LicenseManager(db, AppSession.CurrentState.FieldValues)
-        Dim campo As FieldInfo = GetType(LicenseManager).GetField("BDL", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim dados As NORRARA.Licencas.Lorrania.LicencasQuadatro = CType(campo.GetValue(licenca), NORRARA.Licencas.Lorrania.LicencasQuadatro)
-        dados.Versao_Sistema = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Ultra
-        dados.Nome = "Empresa de Teste"
-        campo.SetValue(licenca, dados)
-        AppSession.CurrentState.Issuer = licenca
+        Dim arquivo As String = AbrirSessaoLicenciada("g5grid", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Ultra)
         AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
+        Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
         Dim rs As NORRARA.Dados.Recordset = Nothing
         For Each comando In linhas
             db.TBExecutaSql(comando, rs, "", False, "", False)
@@ -37,11 +29,7 @@ Public Class Group5GridTests
     End Function
 
     Private Shared Sub FecharSessao(arquivo As String)
-        For Each janela As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
-            Try : janela.Close() : janela.Dispose() : Catch : End Try
-        Next
-        FecharBancoDaSessao(arquivo)
-        AppSession.ProgressPopup = Nothing
+        FecharJanelasESessao(arquivo)
     End Sub
 
     ''' <summary>

@@ -16,17 +16,9 @@ Public Class Group5ReportFormTests
     End Sub
 
     Private Shared Function AbrirSessao() As String
-        Dim arquivo As String = AbrirBancoDaSessao("g5rf")
-        Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
-        Caixas(Sub() AppSession.CurrentState.Logger = New AccessProfile(db, StringResources.GetCachedString(1276645231), UserRole.Dba))
+        Dim arquivo As String = AbrirSessaoLicenciada("g5rf", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Ultra)
         AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
-        Dim licenca As New LicenseManager(db, AppSession.CurrentState.FieldValues)
-        Dim campo As FieldInfo = GetType(LicenseManager).GetField("BDL", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim dados As NORRARA.Licencas.Lorrania.LicencasQuadatro = CType(campo.GetValue(licenca), NORRARA.Licencas.Lorrania.LicencasQuadatro)
-        dados.Versao_Sistema = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Ultra
-        dados.Nome = "Empresa de Teste"
-        campo.SetValue(licenca, dados)
-        AppSession.CurrentState.Issuer = licenca
+        Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
         ' The rows a report of the screen (readers and their registration dates) would be built from.
         Dim rs As NORRARA.Dados.Recordset = Nothing
         db.TBExecutaSql("CREATE TABLE Leitores (Codigo INTEGER, Nome VARCHAR(40), Cadastro DATE)", rs, "", False, "", False)

@@ -280,17 +280,7 @@ Public Class Group5Tests
     ''' the program itself has no way around the check), so the dispatch lets the screen open.
     ''' </summary>
     Private Shared Function AbrirSessaoTelas(Optional edicao As NORRARA.Licencas.Lorrania.EdicoesQuadatro = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Ultra) As String
-        Dim arquivo As String = AbrirSessao()
-        Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
-        Caixas(Sub() AppSession.CurrentState.Logger = New AccessProfile(db, StringResources.GetCachedString(1276645231), UserRole.Dba))
-        Dim licenca As New LicenseManager(db, AppSession.CurrentState.FieldValues)
-        Dim campo As FieldInfo = GetType(LicenseManager).GetField("BDL", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim dados As NORRARA.Licencas.Lorrania.LicencasQuadatro = CType(campo.GetValue(licenca), NORRARA.Licencas.Lorrania.LicencasQuadatro)
-        dados.Versao_Sistema = edicao
-        dados.Nome = "Empresa de Teste"
-        campo.SetValue(licenca, dados)
-        AppSession.CurrentState.Issuer = licenca
-        Return arquivo
+        Return AbrirSessaoLicenciada("g5", edicao)
     End Function
 
     Private Shared Sub FecharTelas(arquivo As String)

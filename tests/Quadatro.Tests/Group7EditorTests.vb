@@ -14,13 +14,7 @@ Public Class Group7EditorTests
     End Sub
 
     Private Shared Function AbrirSessao() As String
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
-        Dim arquivo As String = AbrirBancoDaSessao("g7e")
-        Caixas(Sub()
-                   AppSession.CurrentState.Logger = New AccessProfile(AppSession.GetDatabase(), "teste", UserRole.Mestre)
-                   AppSession.CurrentState.Issuer = New LicenseManager(AppSession.GetDatabase(), AppSession.CurrentState.Status)
-               End Sub)
-        Return arquivo
+        Return AbrirSessaoSemLicenca("g7e")
     End Function
 
     Private Shared Sub FecharSessao(arquivo As String)

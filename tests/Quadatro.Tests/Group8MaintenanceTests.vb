@@ -17,13 +17,7 @@ Public Class Group8MaintenanceTests
 
     ''' <summary>The session as the login leaves it, on a new SQLite database.</summary>
     Private Shared Function AbrirSessao() As String
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
-        Dim arquivo As String = AbrirBancoDaSessao("g8m")
-        Caixas(Sub()
-                   AppSession.CurrentState.Logger = New AccessProfile(AppSession.GetDatabase(), "teste", UserRole.Mestre)
-                   AppSession.CurrentState.Issuer = New LicenseManager(AppSession.GetDatabase(), AppSession.CurrentState.Status)
-               End Sub)
-        Return arquivo
+        Return AbrirSessaoSemLicenca("g8m")
     End Function
 
     Private Shared Sub FecharSessao(arquivo As String)

@@ -43,6 +43,45 @@ Friend Module Janelas
         Return arquivo
     End Function
 
+    ''' <summary>
+    ''' The session of a licensed login of the given edition on a new SQLite database: the DBA profile
+    ''' and the licence manager holding a restored licence (set behind the check: its server stand-in
+    ''' always refuses).
+    ''' </summary>
+    Public Function AbrirSessaoLicenciada(prefixo As String, edicao As NORRARA.Licencas.Lorrania.EdicoesQuadatro) As String
+        Dim arquivo As String = AbrirBancoDaSessao(prefixo)
+        Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
+        Caixas(Sub() AppSession.CurrentState.Logger = New AccessProfile(db, StringResources.GetCachedString(1276645231), UserRole.Dba))
+        Dim licenca As New LicenseManager(db, AppSession.CurrentState.FieldValues)
+        Dim campo As Reflection.FieldInfo = GetType(LicenseManager).GetField("BDL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim dados As NORRARA.Licencas.Lorrania.LicencasQuadatro = CType(campo.GetValue(licenca), NORRARA.Licencas.Lorrania.LicencasQuadatro)
+        dados.Versao_Sistema = edicao
+        dados.Nome = "Empresa de Teste"
+        campo.SetValue(licenca, dados)
+        AppSession.CurrentState.Issuer = licenca
+        Return arquivo
+    End Function
+
+    ''' <summary>The session of the master user with no licence restored (pt-BR culture), on a new SQLite database.</summary>
+    Public Function AbrirSessaoSemLicenca(prefixo As String) As String
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+        Dim arquivo As String = AbrirBancoDaSessao(prefixo)
+        Caixas(Sub()
+                   AppSession.CurrentState.Logger = New AccessProfile(AppSession.GetDatabase(), "teste", UserRole.Mestre)
+                   AppSession.CurrentState.Issuer = New LicenseManager(AppSession.GetDatabase(), AppSession.CurrentState.Status)
+               End Sub)
+        Return arquivo
+    End Function
+
+    ''' <summary>Closes and disposes every open window, then the session (and the progress popup the tests made).</summary>
+    Public Sub FecharJanelasESessao(arquivo As String)
+        For Each janela As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
+            Try : janela.Close() : janela.Dispose() : Catch : End Try
+        Next
+        FecharBancoDaSessao(arquivo)
+        AppSession.ProgressPopup = Nothing
+    End Sub
+
     ''' <summary>Closes the session's database and clears what AbrirBancoDaSessao and the tests set.</summary>
     Public Sub FecharBancoDaSessao(arquivo As String)
         AppSession.GetDatabase.DBFechar()
