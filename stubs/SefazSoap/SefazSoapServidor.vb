@@ -1,16 +1,22 @@
 ' Substituto local dos web services SOAP 1.2 das autoridades fiscais (SEFAZ/SVRS/SVAN/AN: NF-e, NFC-e,
-' CT-e). Escuta em 127.0.0.1 numa porta livre e responde a cada pedido a partir do próprio pedido:
-' lê a mensagem enviada dentro do corpo SOAP e devolve o retorno correspondente do leiaute
-' (retConsStatServ, retConsSitNFe, retEnviNFe, retConsReciNFe, retEnvEvento, retInutNFe,
-' retDistDFeInt), com tpAmb, cUF, chaves e lotes ecoados. Os clientes do 003 chegam aqui pelo
-' endereço que as configurações (My.Settings do QUAVOTRA) lhes dão.
+' CT-e), só com as mensagens que os clientes do 003 enviam. Escuta em 127.0.0.1 numa porta livre; os
+' clientes chegam aqui pelo endereço que as configurações (My.Settings do QUAVOTRA) lhes dão.
+' Guarda o que recebe enquanto vive: cada lote enviado à autorização (enviNFe) fica sob o número de
+' recibo que devolve; a consulta do recibo (consReciNFe com nRec) responde cada nota do lote com o seu
+' protNFe (autorizada com protocolo, ou rejeitada quando o dígito da chave de acesso não confere pelo
+' ChavesNFe do 003); as notas autorizadas ficam pela chave, e a consulta da situação (consSitNFe, ou
+' consReciNFe com chNFe como o NFeConsultaNF do 003 a monta) responde a partir delas; um evento sobre
+' nota guardada é registrado (o cancelamento muda a situação), sobre chave desconhecida é recusado.
+' Status, inutilização e distribuição respondem a partir do pedido (não há documentos de terceiros).
 Option Strict Off
 Option Explicit On
 
+Imports System.Collections.Generic
 Imports System.Net
 Imports System.Text
 Imports System.Threading
 Imports System.Xml
+Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util
 
 Namespace SefazSoap
 
@@ -19,10 +25,26 @@ Namespace SefazSoap
 
         Private Const NsSoap12 As String = "http://www.w3.org/2003/05/soap-envelope"
         Private Const NsNFe As String = "http://www.portalfiscal.inf.br/nfe"
+        Private Const NsCTe As String = "http://www.portalfiscal.inf.br/cte"
+
+        ''' <summary>Nota recebida num lote: a sua resposta (protNFe) e, se autorizada, os eventos registrados.</summary>
+        Private NotInheritable Class Nota
+            Public Chave As String
+            Public Status As String
+            Public Motivo As String
+            Public Protocolo As String
+            Public Recebida As String
+            Public ProtNFe As String
+            Public ReadOnly Eventos As New List(Of String)
+            Public ReadOnly ChavesEventos As New HashSet(Of String)
+        End Class
 
         Private ReadOnly oListener As HttpListener
         Private ReadOnly oThread As Thread
         Private bAtivo As Boolean
+        Private ReadOnly oLotes As New Dictionary(Of String, List(Of Nota))
+        Private ReadOnly oNotas As New Dictionary(Of String, Nota)
+        Private lSequencia As Long
 
         ''' <summary>Endereço base (http://127.0.0.1:porta/) em que o substituto atende.</summary>
         Public ReadOnly Property Endereco As String
@@ -76,7 +98,7 @@ Namespace SefazSoap
         End Sub
 
         ''' <summary>Monta o envelope de resposta para o envelope recebido.</summary>
-        Public Shared Function Responder(ByVal sPedido As String, ByRef iStatus As Integer) As String
+        Private Function Responder(ByVal sPedido As String, ByRef iStatus As Integer) As String
             Dim oDoc As New XmlDocument()
             Try
                 oDoc.LoadXml(sPedido)
@@ -114,9 +136,10 @@ Namespace SefazSoap
             Return Envelope(sConteudo)
         End Function
 
+        ''' <summary>A mensagem do leiaute: o primeiro elemento que não é invólucro do WSDL (o eventoCTe vai sem namespace).</summary>
         Private Shared Function PrimeiraMensagem(ByVal oNo As XmlElement) As XmlElement
             If oNo Is Nothing Then Return Nothing
-            If oNo.NamespaceURI = NsNFe OrElse oNo.NamespaceURI.StartsWith("http://www.portalfiscal.inf.br/cte", StringComparison.Ordinal) AndAlso Not oNo.NamespaceURI.Contains("/wsdl/") Then Return oNo
+            If Not oNo.NamespaceURI.Contains("/wsdl/") Then Return oNo
             For Each oFilho As XmlNode In oNo.ChildNodes
                 If TypeOf oFilho Is XmlElement Then
                     Dim oAchado As XmlElement = PrimeiraMensagem(CType(oFilho, XmlElement))
@@ -131,28 +154,121 @@ Namespace SefazSoap
             Return If(oNo Is Nothing, String.Empty, oNo.InnerText)
         End Function
 
-        Private Shared Function Retorno(ByVal oMensagem As XmlElement) As String
+        ''' <summary>Próximo número da sequência do substituto (recibos, protocolos), com iDigitos dígitos.</summary>
+        Private Function Proximo(ByVal iDigitos As Integer) As String
+            lSequencia += 1
+            Return lSequencia.ToString(New String("0"c, iDigitos))
+        End Function
+
+        Private Function Retorno(ByVal oMensagem As XmlElement) As String
             Dim sAmb As String = Valor(oMensagem, "tpAmb")
             Dim sAgora As String = DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz")
             Dim sVersao As String = oMensagem.GetAttribute("versao")
+            Dim sCab As String = " versao=""" & sVersao & """ xmlns=""" & NsNFe & """><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic>"
             Select Case oMensagem.LocalName
                 Case "consStatServ"
-                    Return "<retConsStatServ versao=""" & sVersao & """ xmlns=""" & NsNFe & """><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cStat>107</cStat><xMotivo>Servico em Operacao</xMotivo><cUF>" & Valor(oMensagem, "cUF") & "</cUF><dhRecbto>" & sAgora & "</dhRecbto><tMed>1</tMed></retConsStatServ>"
-                Case "consSitNFe"
-                    Return "<retConsSitNFe versao=""" & sVersao & """ xmlns=""" & NsNFe & """><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cStat>100</cStat><xMotivo>Autorizado o uso da NF-e</xMotivo><cUF>" & Left(Valor(oMensagem, "chNFe"), 2) & "</cUF><chNFe>" & Valor(oMensagem, "chNFe") & "</chNFe><protNFe versao=""" & sVersao & """><infProt><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><chNFe>" & Valor(oMensagem, "chNFe") & "</chNFe><dhRecbto>" & sAgora & "</dhRecbto><nProt>1" & Right(Valor(oMensagem, "chNFe"), 14) & "</nProt><cStat>100</cStat><xMotivo>Autorizado o uso da NF-e</xMotivo></infProt></protNFe></retConsSitNFe>"
+                    Return "<retConsStatServ" & sCab & "<cStat>107</cStat><xMotivo>Servico em Operacao</xMotivo><cUF>" & Valor(oMensagem, "cUF") & "</cUF><dhRecbto>" & sAgora & "</dhRecbto><tMed>1</tMed></retConsStatServ>"
                 Case "enviNFe"
-                    Return "<retEnviNFe versao=""" & sVersao & """ xmlns=""" & NsNFe & """><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cStat>103</cStat><xMotivo>Lote recebido com sucesso</xMotivo><cUF>" & Left(Valor(oMensagem, "chNFe") & Valor(oMensagem, "cUF"), 2) & "</cUF><dhRecbto>" & sAgora & "</dhRecbto><infRec><nRec>" & Valor(oMensagem, "idLote").PadLeft(15, "0"c) & "</nRec><tMed>1</tMed></infRec></retEnviNFe>"
-                Case "consReciNFe"
-                    Return "<retConsReciNFe versao=""" & sVersao & """ xmlns=""" & NsNFe & """><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><nRec>" & Valor(oMensagem, "nRec") & "</nRec><cStat>104</cStat><xMotivo>Lote processado</xMotivo><dhRecbto>" & sAgora & "</dhRecbto></retConsReciNFe>"
+                    Return Autorizar(oMensagem, sCab, sAmb, sAgora)
+                Case "consReciNFe", "consSitNFe"
+                    ' O NFeConsultaNF do 003 pergunta a situação com consReciNFe e a chave.
+                    If oMensagem.LocalName = "consReciNFe" AndAlso Valor(oMensagem, "nRec") <> String.Empty Then Return Recibo(Valor(oMensagem, "nRec"), sCab, sAgora)
+                    Return Situacao(Valor(oMensagem, "chNFe"), sCab, sAgora)
                 Case "envEvento"
-                    Return "<retEnvEvento versao=""" & sVersao & """ xmlns=""" & NsNFe & """><idLote>" & Valor(oMensagem, "idLote") & "</idLote><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cOrgao>" & Valor(oMensagem, "cOrgao") & "</cOrgao><cStat>128</cStat><xMotivo>Lote de Evento Processado</xMotivo><retEvento versao=""" & sVersao & """><infEvento><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cOrgao>" & Valor(oMensagem, "cOrgao") & "</cOrgao><cStat>135</cStat><xMotivo>Evento registrado e vinculado a NF-e</xMotivo><chNFe>" & Valor(oMensagem, "chNFe") & "</chNFe><tpEvento>" & Valor(oMensagem, "tpEvento") & "</tpEvento><nSeqEvento>" & Valor(oMensagem, "nSeqEvento") & "</nSeqEvento><dhRegEvento>" & sAgora & "</dhRegEvento><nProt>1" & Right(Valor(oMensagem, "chNFe"), 14) & "</nProt></infEvento></retEvento></retEnvEvento>"
+                    Dim oRet As New StringBuilder("<retEnvEvento" & sCab.Replace("<tpAmb>", "<idLote>" & Valor(oMensagem, "idLote") & "</idLote><tpAmb>") & "<cOrgao>" & Valor(oMensagem, "cOrgao") & "</cOrgao><cStat>128</cStat><xMotivo>Lote de Evento Processado</xMotivo>")
+                    For Each oEvento As XmlNode In oMensagem.ChildNodes
+                        If TypeOf oEvento Is XmlElement AndAlso oEvento.LocalName <> "idLote" Then oRet.Append(Evento(CType(oEvento, XmlElement), "retEvento", "chNFe", sVersao, sAmb, sAgora))
+                    Next
+                    Return oRet.Append("</retEnvEvento>").ToString()
+                Case "eventoCTe"
+                    Return Evento(oMensagem, "retEventoCTe", "chCTe", sVersao, sAmb, sAgora)
                 Case "inutNFe"
-                    Return "<retInutNFe versao=""" & sVersao & """ xmlns=""" & NsNFe & """><infInut><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cStat>102</cStat><xMotivo>Inutilizacao de numero homologado</xMotivo><cUF>" & Valor(oMensagem, "cUF") & "</cUF><ano>" & Valor(oMensagem, "ano") & "</ano><CNPJ>" & Valor(oMensagem, "CNPJ") & "</CNPJ><mod>" & Valor(oMensagem, "mod") & "</mod><serie>" & Valor(oMensagem, "serie") & "</serie><nNFIni>" & Valor(oMensagem, "nNFIni") & "</nNFIni><nNFFin>" & Valor(oMensagem, "nNFFin") & "</nNFFin><dhRecbto>" & sAgora & "</dhRecbto></infInut></retInutNFe>"
+                    Return "<retInutNFe versao=""" & sVersao & """ xmlns=""" & NsNFe & """><infInut><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cStat>102</cStat><xMotivo>Inutilizacao de numero homologado</xMotivo><cUF>" & Valor(oMensagem, "cUF") & "</cUF><ano>" & Valor(oMensagem, "ano") & "</ano><CNPJ>" & Valor(oMensagem, "CNPJ") & "</CNPJ><mod>" & Valor(oMensagem, "mod") & "</mod><serie>" & Valor(oMensagem, "serie") & "</serie><nNFIni>" & Valor(oMensagem, "nNFIni") & "</nNFIni><nNFFin>" & Valor(oMensagem, "nNFFin") & "</nNFFin><dhRecbto>" & sAgora & "</dhRecbto><nProt>" & Proximo(15) & "</nProt></infInut></retInutNFe>"
                 Case "distDFeInt"
-                    Return "<retDistDFeInt versao=""" & sVersao & """ xmlns=""" & NsNFe & """><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cStat>137</cStat><xMotivo>Nenhum documento localizado</xMotivo><dhResp>" & sAgora & "</dhResp><ultNSU>" & Valor(oMensagem, "ultNSU").PadLeft(15, "0"c) & "</ultNSU><maxNSU>" & Valor(oMensagem, "ultNSU").PadLeft(15, "0"c) & "</maxNSU></retDistDFeInt>"
+                    Return "<retDistDFeInt" & sCab & "<cStat>137</cStat><xMotivo>Nenhum documento localizado</xMotivo><dhResp>" & sAgora & "</dhResp><ultNSU>" & Valor(oMensagem, "ultNSU").PadLeft(15, "0"c) & "</ultNSU><maxNSU>" & Valor(oMensagem, "ultNSU").PadLeft(15, "0"c) & "</maxNSU></retDistDFeInt>"
                 Case Else
                     Return Nothing
             End Select
+        End Function
+
+        ''' <summary>Guarda o lote sob um número de recibo novo; cada nota é julgada aqui e respondida na consulta do recibo.</summary>
+        Private Function Autorizar(ByVal oLote As XmlElement, ByVal sCab As String, ByVal sAmb As String, ByVal sAgora As String) As String
+            Dim oNotasLote As New List(Of Nota)
+            Dim oChaves As New ChavesNFe()
+            For Each oInf As XmlElement In oLote.SelectNodes(".//*[local-name()='infNFe']")
+                Dim oNota As New Nota With {.Chave = oInf.GetAttribute("Id").Replace("NFe", String.Empty), .Recebida = sAgora}
+                Dim oDigest As XmlNode = oInf.ParentNode.SelectSingleNode(".//*[local-name()='DigestValue']")
+                If oNota.Chave.Length <> 44 OrElse Not oChaves.VerificaChaveNFe(oNota.Chave) Then
+                    oNota.Status = "253" : oNota.Motivo = "Rejeicao: Digito Verificador da chave de acesso composta invalida"
+                ElseIf oNotas.ContainsKey(oNota.Chave) Then
+                    oNota.Status = "204" : oNota.Motivo = "Rejeicao: Duplicidade de NF-e [nProt:" & oNotas(oNota.Chave).Protocolo & "]"
+                Else
+                    oNota.Status = "100" : oNota.Motivo = "Autorizado o uso da NF-e"
+                    oNota.Protocolo = "1" & Left(oNota.Chave, 2) & Right(CStr(DateTime.Now.Year), 2) & Proximo(10)
+                    oNotas(oNota.Chave) = oNota
+                End If
+                oNota.ProtNFe = "<protNFe versao=""4.00""><infProt><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><chNFe>" & oNota.Chave & "</chNFe><dhRecbto>" & sAgora & "</dhRecbto>" &
+                    If(oNota.Protocolo Is Nothing, String.Empty, "<nProt>" & oNota.Protocolo & "</nProt>") &
+                    If(oDigest Is Nothing, String.Empty, "<digVal>" & oDigest.InnerText & "</digVal>") &
+                    "<cStat>" & oNota.Status & "</cStat><xMotivo>" & oNota.Motivo & "</xMotivo></infProt></protNFe>"
+                oNotasLote.Add(oNota)
+            Next
+            Dim sUF As String = If(oNotasLote.Count = 0, "00", Left(oNotasLote(0).Chave, 2))
+            Dim sRecibo As String = sUF & Proximo(13)
+            oLotes(sRecibo) = oNotasLote
+            Return "<retEnviNFe" & sCab & "<cStat>103</cStat><xMotivo>Lote recebido com sucesso</xMotivo><cUF>" & sUF & "</cUF><dhRecbto>" & sAgora & "</dhRecbto><infRec><nRec>" & sRecibo & "</nRec><tMed>1</tMed></infRec></retEnviNFe>"
+        End Function
+
+        Private Function Recibo(ByVal sRecibo As String, ByVal sCab As String, ByVal sAgora As String) As String
+            Dim oRet As New StringBuilder("<retConsReciNFe" & sCab & "<nRec>" & sRecibo & "</nRec>")
+            If Not oLotes.ContainsKey(sRecibo) Then
+                oRet.Append("<cStat>106</cStat><xMotivo>Lote nao localizado</xMotivo><cUF>" & Left(sRecibo, 2) & "</cUF><dhRecbto>" & sAgora & "</dhRecbto>")
+            Else
+                oRet.Append("<cStat>104</cStat><xMotivo>Lote processado</xMotivo><cUF>" & Left(sRecibo, 2) & "</cUF><dhRecbto>" & sAgora & "</dhRecbto>")
+                For Each oNota As Nota In oLotes(sRecibo)
+                    oRet.Append(oNota.ProtNFe)
+                Next
+            End If
+            Return oRet.Append("</retConsReciNFe>").ToString()
+        End Function
+
+        Private Function Situacao(ByVal sChave As String, ByVal sCab As String, ByVal sAgora As String) As String
+            Dim oRet As New StringBuilder("<retConsSitNFe" & sCab)
+            If Not oNotas.ContainsKey(sChave) Then
+                oRet.Append("<cStat>217</cStat><xMotivo>Rejeicao: NF-e nao consta na base de dados da SEFAZ</xMotivo><cUF>" & Left(sChave, 2) & "</cUF><dhRecbto>" & sAgora & "</dhRecbto><chNFe>" & sChave & "</chNFe>")
+            Else
+                Dim oNota As Nota = oNotas(sChave)
+                oRet.Append("<cStat>" & oNota.Status & "</cStat><xMotivo>" & oNota.Motivo & "</xMotivo><cUF>" & Left(sChave, 2) & "</cUF><dhRecbto>" & sAgora & "</dhRecbto><chNFe>" & sChave & "</chNFe>" & oNota.ProtNFe)
+                For Each sEvento As String In oNota.Eventos
+                    oRet.Append(sEvento)
+                Next
+            End If
+            Return oRet.Append("</retConsSitNFe>").ToString()
+        End Function
+
+        ''' <summary>Registra um evento (evento, cancNFe ou eventoCTe) sobre nota guardada; chave desconhecida ou evento repetido é recusado.</summary>
+        Private Function Evento(ByVal oEvento As XmlElement, ByVal sNomeRetorno As String, ByVal sTagChave As String, ByVal sVersao As String, ByVal sAmb As String, ByVal sAgora As String) As String
+            Dim sChave As String = Valor(oEvento, sTagChave)
+            ' O cancelamento do NFeCancelamentoNF vai como cancNFe, sem tpEvento.
+            Dim sTipo As String = If(oEvento.LocalName = "cancNFe", "110111", Valor(oEvento, "tpEvento"))
+            Dim sSeq As String = If(Valor(oEvento, "nSeqEvento") = String.Empty, "1", Valor(oEvento, "nSeqEvento"))
+            Dim sStatus As String, sMotivo As String, sProtocolo As String = String.Empty
+            Dim oNota As Nota = Nothing
+            If Not oNotas.TryGetValue(sChave, oNota) Then
+                sStatus = "494" : sMotivo = "Rejeicao: Chave de Acesso inexistente"
+            ElseIf oNota.ChavesEventos.Contains(sTipo & "-" & sSeq) Then
+                sStatus = "573" : sMotivo = "Rejeicao: Duplicidade de Evento"
+            Else
+                sStatus = "135" : sMotivo = "Evento registrado e vinculado a NF-e"
+                sProtocolo = "1" & Left(sChave, 2) & Right(CStr(DateTime.Now.Year), 2) & Proximo(10)
+            End If
+            Dim sRetEvento As String = "<" & sNomeRetorno & " versao=""" & sVersao & """ xmlns=""" & If(sTagChave = "chCTe", NsCTe, NsNFe) & """><infEvento><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cOrgao>" & If(oEvento.LocalName = "cancNFe", Valor(oEvento, "cUF"), Valor(oEvento, "cOrgao")) & "</cOrgao><cStat>" & sStatus & "</cStat><xMotivo>" & sMotivo & "</xMotivo><" & sTagChave & ">" & sChave & "</" & sTagChave & "><tpEvento>" & sTipo & "</tpEvento><nSeqEvento>" & sSeq & "</nSeqEvento><dhRegEvento>" & sAgora & "</dhRegEvento>" & If(sProtocolo = String.Empty, String.Empty, "<nProt>" & sProtocolo & "</nProt>") & "</infEvento></" & sNomeRetorno & ">"
+            If sStatus = "135" Then
+                oNota.ChavesEventos.Add(sTipo & "-" & sSeq)
+                oNota.Eventos.Add("<procEventoNFe versao=""" & sVersao & """ xmlns=""" & NsNFe & """>" & oEvento.OuterXml & sRetEvento & "</procEventoNFe>")
+                If sTipo = "110111" Then oNota.Status = "101" : oNota.Motivo = "Cancelamento de NF-e homologado"
+            End If
+            Return sRetEvento
         End Function
 
         Private Shared Function Envelope(ByVal sConteudo As String) As String

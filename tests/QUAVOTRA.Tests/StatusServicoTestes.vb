@@ -3,7 +3,7 @@ Imports QUAVOTRA.ws_nfe
 Public Class StatusServicoTestes
 
     ''' <summary>Aponta a configuração (My.Settings do QUAVOTRA) de um cliente SOAP para o substituto local.</summary>
-    Private Shared Sub ApontarConfiguracao(ByVal sNome As String, ByVal sEndereco As String)
+    Friend Shared Sub ApontarConfiguracao(ByVal sNome As String, ByVal sEndereco As String)
         Dim oTipo As Type = GetType(sp.NfeStatusServico.NFeStatusServico4).Assembly.GetType("QUAVOTRA.My.MySettings", True)
         Dim oConfiguracoes As Configuration.ApplicationSettingsBase = CType(oTipo.GetProperty("Default").GetValue(Nothing, Nothing), Configuration.ApplicationSettingsBase)
         oConfiguracoes(sNome) = sEndereco
