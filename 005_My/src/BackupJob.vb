@@ -1,7 +1,8 @@
 ''' <summary>
-''' Registra o horário de execução automática de um ponto de backup: uma linha no formato do
-''' cron ("MM HH * * * mono programa.exe N") gravada em &lt;dados comuns&gt;\Agenda\N.cron, que o
-''' agendador do sistema executa (o programa roda o ponto N e termina).
+''' Substituto do agendador do sistema em que o programa registra a execução automática de um ponto
+''' de backup (um hospedeiro que não é recompilado aqui). Guarda só o registro: uma linha no formato
+''' do cron ("MM HH * * * mono programa.exe N") em &lt;dados comuns&gt;\Agenda\N.cron, relida (e
+''' retirada) por Schedule(numero, ...). Nada instala nem executa essa linha: nenhuma execução no horário acontece.
 ''' </summary>
 Public NotInheritable Class BackupJob
 
