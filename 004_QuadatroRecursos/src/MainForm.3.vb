@@ -13,7 +13,7 @@ Partial Public NotInheritable Class MainForm
     If GetDetailsList.SelectedItem Is Nothing OrElse Not Me.Enabled Then Exit Sub
     Me.Enabled = False
 
-    ' 180 days before today; only the two DriverListForm cases use it as their start date.
+    ' 180 days before today; only the two DocumentSearchForm cases use it as their start date.
     Dim DtAtual As DateTime = Today.AddDays(-180)
     Dim SelArq As String = LCase(Trim(GetDetailsList.SelectedItem.SubItems(1).Text))
 
@@ -164,6 +164,12 @@ Partial Public NotInheritable Class MainForm
 
       Case StringResources.GetCachedString(1275820394)
 
+        ' These two cases were written against another name of DocumentSearchForm (DriverListForm,
+        ' declared in no file): they check its dispatcher code (#1276646930) and call what it holds
+        ' under other names: Initialize(Boolean); the kind combo (handler cbTipo_) and the status
+        ' combo, the two filters FillFilters presets to 1 or 2 (CboTipo, cboCategorias); the period's
+        ' pickers (handlers d1/d2: dtpInicial, dtpFinal); the search button's public handler
+        ' (OnExecuteClick).
         If Not AccessControl.CheckAccess(StringResources.GetCachedString(1276646930), StringResources.GetCachedString(1276644140), 0, True, String.Empty, False) Then
           Me.Enabled = True
           Exit Sub
@@ -171,20 +177,20 @@ Partial Public NotInheritable Class MainForm
 
         With My.Forms
 
-          .DriverListForm.Initialize(False)
+          .DocumentSearchForm.Initialize(False)
 
-          .DriverListForm.CboTipo.SelectedIndex = 1
-          .DriverListForm.cboCategorias.SelectedIndex = 2
+          .DocumentSearchForm.GetKindCombo.SelectedIndex = 1
+          .DocumentSearchForm.GetStatusCombo.SelectedIndex = 2
 
-          .DriverListForm.dtpInicial.Value = DtAtual
-          .DriverListForm.dtpFinal.Value = Today
+          .DocumentSearchForm.GetStartDatePicker.Value = DtAtual
+          .DocumentSearchForm.GetEndDatePicker.Value = Today
 
           ' Show then DoEvents lets the form appear and paint before OnExecuteClick starts the
           ' query.
-          .DriverListForm.Show()
+          .DocumentSearchForm.Show()
           NORRARA.Visual.Forms.DoEvents()
 
-          .DriverListForm.OnExecuteClick(Nothing, Nothing)
+          .DocumentSearchForm.OnSearchClicked(Nothing, Nothing)
 
         End With
 
@@ -198,18 +204,18 @@ Partial Public NotInheritable Class MainForm
 
         With My.Forms
 
-          .DriverListForm.Initialize(False)
+          .DocumentSearchForm.Initialize(False)
 
-          .DriverListForm.CboTipo.SelectedIndex = 1
-          .DriverListForm.cboCategorias.SelectedIndex = 1
+          .DocumentSearchForm.GetKindCombo.SelectedIndex = 1
+          .DocumentSearchForm.GetStatusCombo.SelectedIndex = 1
 
-          .DriverListForm.dtpInicial.Value = DtAtual
-          .DriverListForm.dtpFinal.Value = Today
+          .DocumentSearchForm.GetStartDatePicker.Value = DtAtual
+          .DocumentSearchForm.GetEndDatePicker.Value = Today
 
-          .DriverListForm.Show()
+          .DocumentSearchForm.Show()
           NORRARA.Visual.Forms.DoEvents()
 
-          .DriverListForm.OnExecuteClick(Nothing, Nothing)
+          .DocumentSearchForm.OnSearchClicked(Nothing, Nothing)
 
         End With
 

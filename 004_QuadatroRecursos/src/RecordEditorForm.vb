@@ -401,10 +401,16 @@ Public NotInheritable Class RecordEditorForm
         PopMenu.AddMenu(StringResources.GetCachedString(1275598297), StringResources.GetCachedString(1275598133), False, False, True, True, Nothing)
         Opcao = PopMenu.ShowPopupMenu(MenuButton)
         If Opcao = StringResources.GetCachedString(1275598133) Then
-            My.Forms.DailySummaryForm.Initialize(False)
-            My.Forms.DailySummaryForm.ReferenceDatePicker.Value = Date.Today
-            My.Forms.DailySummaryForm.LoadReport()
-            My.Forms.DailySummaryForm.ShowDialog(Me)
+            ' The balance screen under another name (DailySummaryForm, declared in no file):
+            ' BalanceAdjustmentForm, which nothing else opens, saves under this screen's code
+            ' (#1276646202), reads the same table and fields (#1276685106: #1276650351, #1276843879 by
+            ' #1276648071) and balances (AccountingRules.GetBalance), titles its menu alike
+            ' (#1275598278), and holds Initialize(Boolean), ReferenceDatePicker and RunSearch (the
+            ' load of the balances at that date: LoadReport).
+            My.Forms.BalanceAdjustmentForm.Initialize(False)
+            My.Forms.BalanceAdjustmentForm.ReferenceDatePicker.Value = Date.Today
+            My.Forms.BalanceAdjustmentForm.RunSearch()
+            My.Forms.BalanceAdjustmentForm.ShowDialog(Me)
         End If
     End Sub
 
