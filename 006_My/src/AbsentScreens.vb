@@ -1,8 +1,11 @@
 ' The screens below are opened by name (My.Forms) from MainForm's dispatch, the queries and the
-' searches, but no class of theirs is in this code: the client card (ChildForm), the document card
-' (DocumentView), their other versions, the users screen and the seller detail. Each is a plain
-' window that takes the code the caller hands it in its code box; the record screens themselves
-' are not here.
+' searches, and are in no file of the six parts: no class anywhere declares what their callers set
+' (DocumentosCliente_CLIENTE, Configure, Vendedor, ADD_new), this program's other forms are no
+' record card, and 004's record screens belong to that program. They are the client card
+' (ChildForm), the document card (DocumentView), the users screen (UsersForm) and the seller detail
+' (Vendedores_Detalhe). Each is a plain window that takes the code the caller hands it in its code
+' box; the record screens themselves are not here. The two cards' other versions are their query
+' screens, AuxiliaryQueryForm and brSalesAnalysis (see MainForm.SelectTreeNode).
 
 ''' <summary>A window showing a record code handed over by another screen.</summary>
 Public Class RecordCodeForm
@@ -45,18 +48,8 @@ Public Class ChildForm
     Inherits RecordCodeForm
 End Class
 
-''' <summary>Client card, other version.</summary>
-Public Class ChildForm2
-    Inherits RecordCodeForm
-End Class
-
 ''' <summary>Document card.</summary>
 Public Class DocumentView
-    Inherits RecordCodeForm
-End Class
-
-''' <summary>Document card, other version.</summary>
-Public Class DocumentView2
     Inherits RecordCodeForm
 End Class
 

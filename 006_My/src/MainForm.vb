@@ -321,9 +321,14 @@ Partial Public NotInheritable Class MainForm
             Case ResourceStrings.Lookup(735083195)
 
 
+                ' The alternate opened DocumentView2, in no file. The alternates of 735082618 and 735082523
+                ' are query screens (ConsultaForm2, ConsultaForm); brSalesAnalysis is one of them
+                ' (vConsultaOk, ApplyConsultaStatusStyle, ConsultaForm2's alert and list-caption texts
+                ' 735057595/735057469) whose grid double-click opens this case's DocumentView, captioned
+                ' 735083195, with the row's code.
                 If useAlternate Then
 
-                    Call FormHelpers.ShowFormWindow(My.Forms.DocumentView2, False, False, True, True, String.Empty, DialogResult.None)
+                    Call FormHelpers.ShowFormWindow(My.Forms.brSalesAnalysis, False, False, True, True, String.Empty, DialogResult.None)
 
                 Else
 
@@ -333,9 +338,12 @@ Partial Public NotInheritable Class MainForm
 
             Case ResourceStrings.Lookup(735082782)
 
+                ' The alternate opened ChildForm2, in no file: AuxiliaryQueryForm is a query screen like
+                ' brSalesAnalysis above (also ConsultaForm2's icon 735056216) whose grid double-click opens
+                ' this case's ChildForm, captioned 735082782, with the row's code.
                 If useAlternate Then
 
-                    Call FormHelpers.ShowFormWindow(My.Forms.ChildForm2, False, False, True, True, String.Empty, DialogResult.None)
+                    Call FormHelpers.ShowFormWindow(My.Forms.AuxiliaryQueryForm, False, False, True, True, String.Empty, DialogResult.None)
 
                 Else
 
