@@ -488,6 +488,9 @@ Partial Public NotInheritable Class Formatacao
 			Case FormatoDatas.dd_mm_aa
 				Return ImpZeros(Data.Day.ToString, 2) & "/" & ImpZeros(Data.Month.ToString, 2) & "/" & ImpZeros(Right(Data.Year.ToString, 2), 2)
 
+			Case FormatoDatas.ddmmyyyy
+				Return ImpZeros(Data.Day.ToString, 2) & "-" & ImpZeros(Data.Month.ToString, 2) & "-" & Data.Year
+
             Case FormatoDatas.DataLonga
                 Return Data.ToString(StringLookup.nw(-1217753006)) & " de " & Data.Year
 
@@ -528,6 +531,9 @@ Partial Public NotInheritable Class Formatacao
 
             Case FormatoDatas.MonthYear
                 Return ImpZeros(Data.Month.ToString, 2) & "/" & Data.Year
+
+            Case FormatoDatas.ddmmyyyy
+                Return ImpZeros(Data.Day.ToString, 2) & "-" & ImpZeros(Data.Month.ToString, 2) & "-" & Data.Year
 
             Case FormatoDatas.DataLonga
                 Return Data.ToString(StringLookup.nw(-1217753006)) & " de " & Data.Year
@@ -1504,9 +1510,9 @@ Partial Public NotInheritable Class Formatacao
         MonthYear
         DataLonga
         DD_Slash_MM_Slash_YYYY = Brasil
-        ' Nomes usados por 002/005.
-        ddmmyyyy = Brasil
-        BR_Numerico = Brasil
+        ' Nomes usados por 002/005: dia-mês-ano em dígitos, sem barra (vão em nomes de arquivo).
+        ddmmyyyy = 7
+        BR_Numerico = ddmmyyyy
         Personalizado_06 = Japones
         ' Names 003 uses: year-month-day (as in the NF-e XML) and day/month/two-digit year.
         FormatoAmericano = Japones

@@ -51,7 +51,7 @@ Public NotInheritable Class BackupSettings
 
 #Region "Funções de Apoio e compatibilidade"
     Public Shared Function GetCommonDataFolder() As String
-        Return Arquivos.RetornaWindowsDadosComuns(StringResolver.Lookup(1702743017))
+        Return Arquivos.RetornaWindowsDadosComuns(StringResolver.Lookup(1702743017), True)
     End Function
 
     Public Shared Function GetPrimaryIniPath() As String
