@@ -80,7 +80,7 @@ Public NotInheritable Class DatabaseSync
                 If (Linhas > 0) Then
                     ' The first failing table stops the loop, and the remaining tables are not
                     ' copied. Resultado stays True while Att_Enlace flags the failure.
-                    If (Not Sinc_Copia_ABA_Tab_BancoATE(Registro, LogSinc)) Then
+                    If (Not Sinc_Copia_ABA_Tab_BancoATE(Registro, Tabela, LogSinc)) Then
                         Logger.LogError(CabLog & StringTable.GetText(926515479) & Erro0, LogSinc, String.Empty)
                         Att_Enlace = True
                         Exit For
@@ -124,9 +124,9 @@ Public NotInheritable Class DatabaseSync
     ''' <summary>
     ''' Copies one recordset into a destination table of the same name, trimmed and lowercased.
     ''' </summary>
-    Private Function Sinc_Copia_ABA_Tab_BancoATE(ByVal Registro As NORRARA.Dados.Recordset, ByRef LogSinc As StringBuilder) As Boolean
+    Private Function Sinc_Copia_ABA_Tab_BancoATE(ByVal Registro As NORRARA.Dados.Recordset, ByVal Tabela As String, ByRef LogSinc As StringBuilder) As Boolean
         Dim CabLog As String = StringTable.GetText(926521297) & CStr(Empresa.GetRecord().Number) & StringTable.GetText(926522848)
-        Dim Tab As NORRARA.Dados.ITabelas.InfoTabela = Registro.GetTableInfo
+        Dim Tab As NORRARA.Dados.ITabelas.InfoTabela = Registro.GetTableInfo(Tabela)
 
         If (String.IsNullOrWhiteSpace(Tab.Nome) OrElse Tab.Campos Is Nothing OrElse Tab.Campos.Count <= 0) Then
             Logger.LogInfo(CabLog & StringTable.GetText(926515653), LogSinc, String.Empty)

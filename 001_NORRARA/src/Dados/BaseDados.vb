@@ -1619,7 +1619,7 @@ Public MustInherit Class BaseDados
 
     Friend Shared Function CarDataSql(ByVal Tipo As TiposDB) As String
 
-        Return If(Tipo = TiposDB.Access, "'", "#")
+        Return If(Tipo = TiposDB.Access, "#", "'")
 
     End Function
 

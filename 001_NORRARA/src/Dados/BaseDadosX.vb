@@ -496,7 +496,7 @@ Namespace Dados
 
                 Dim sErrosRetortno As String = String.Empty
 
-                TBExecutaSql("UPDATE " & NomeTabela & " SET " & CamposValores & " WHERE " & MontaCriteriosSql(Criterios), ExibirErros, RegistrosAfetados, , ObsLogEventos, sErrosRetortno)
+                TBExecutaSql("UPDATE " & NomeTabela & " SET " & CamposValores & MontaCriteriosSql(Criterios), ExibirErros, RegistrosAfetados, , ObsLogEventos, sErrosRetortno)
                 Return (sErrosRetortno Is Nothing OrElse sErrosRetortno.Length = 0) OrElse RegistrosAfetados > 0
 
             Catch ex As Exception

@@ -625,9 +625,9 @@ Namespace Dados
             Return If(AbsolutePosition, GetAbsolutePositionValues(), GetFieldValues(Fields))
         End Function
 
-        ''' <summary>Definição de tabela (nome da origem, campos, tipos e tamanhos) deste recordset.</summary>
-        Public Function GetTableInfo() As ITabelas.InfoTabela
-            Dim t As New ITabelas.InfoTabela With {.Nome = Me.SourceName, .Descricao = Me.SourceName}
+        ''' <summary>Definição da tabela dada (nome, e os campos, tipos e tamanhos deste recordset).</summary>
+        Public Function GetTableInfo(ByVal NomeTabela As String) As ITabelas.InfoTabela
+            Dim t As New ITabelas.InfoTabela With {.Nome = NomeTabela, .Descricao = NomeTabela}
             For i As Short = 0 To Me.FieldCount - 1
                 t.Campos.Add(ITabelas.InfoCampo.Criar(Me.FieldName(i), CType(CInt(Me.FieldType(i)), Dados.TiposDadosDB), Me.FieldSize(i)))
             Next

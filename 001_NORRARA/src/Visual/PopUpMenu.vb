@@ -152,9 +152,10 @@ Public NotInheritable Class PopUpMenu
             Forms.DoEvents()
         End While
 
-        ' Keys come back trimmed and lowercased, so callers must compare in lower case. An item
-        ' added without a Key returns an empty string, the same as closing without a choice.
-        Return Trim(_SelectedMenu).ToLower
+        ' The key comes back as it was added (as WinForms.PopUpMenu gives it): 002 and 004 compare
+        ' it with the key they added, 004 and 006 also lower-case it themselves. An item added
+        ' without a Key returns an empty string, the same as closing without a choice.
+        Return _SelectedMenu
     End Function
 
     Public Function GetMenu(ByVal Key As String) As PopUpMenuItem
