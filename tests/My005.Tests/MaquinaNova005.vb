@@ -39,9 +39,10 @@ Public Class MaquinaNova005
         End Try
     End Sub
 
-    ' Executar o ponto 2 com relatório pelo menu: o ponto não está ativo (o valor "ligado" é
-    ' oculto), a execução acusa o erro e o relatório é gravado no temporário com a data dd-MM-yyyy
-    ' no nome (antes: dd/MM/yyyy, caminho inexistente e nenhum relatório).
+    ' Executar o ponto 2 com relatório pelo item do menu (a janela não carregada deixa o item
+    ' habilitado: nenhum ponto lê como ativo, o valor "ligado" é oculto). A execução acusa o erro
+    ' e o relatório é gravado no temporário com a data dd-MM-yyyy no nome (antes: dd/MM/yyyy,
+    ' caminho inexistente e nenhum relatório).
     <Fact>
     Public Sub ExecutarPeloMenu_GravaORelatorio()
         BackupSettings.DeleteSlotFiles(2)
