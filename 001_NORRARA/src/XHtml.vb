@@ -10,7 +10,8 @@ Public NotInheritable Class XHtml
 
     Private Shared Function NomeTag(Tag As String) As String
         If Tag Is Nothing Then Return String.Empty
-        Return Tag.Trim.TrimStart("<"c).TrimEnd(">"c).Trim
+        ' Os chamadores dão a marca também na forma XPath "//marca" (ou "//marca[.]", o mesmo nó): vale o nome.
+        Return Regex.Replace(Tag.Trim.TrimStart("<"c).TrimEnd(">"c).Trim, "^//|\[\.\]$", String.Empty)
     End Function
 
 #Region "Tags"
