@@ -1,0 +1,106 @@
+Imports System.Security.Cryptography.X509Certificates
+Imports Org.BouncyCastle.Asn1.X509
+Imports Org.BouncyCastle.Crypto.Generators
+Imports Org.BouncyCastle.Crypto.Operators
+Imports Org.BouncyCastle.Security
+Imports Org.BouncyCastle.X509
+Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util
+Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.WebServices
+Imports QUAVOTRA.ws_nfe
+
+''' <summary>
+''' The NF-e situation query through 003's NFeConsultaNF.ConsultarNF (the key-only overload that NFeUtil.NFeConsultarNF
+''' calls, UF taken from the key) against the tax authorities' stand-in, with a certificate in the CurrentUser "MY" store.
+''' </summary>
+Public Class ConsultaSituacaoTests
+
+    Private Const NsNFe As String = "http://www.portalfiscal.inf.br/nfe"
+
+    Private Shared Function Mensagem(ByVal sXml As String) As XmlNode
+        Dim oDoc As New XmlDocument()
+        oDoc.LoadXml(sXml)
+        Return oDoc.DocumentElement
+    End Function
+
+    ''' <summary>
+    ''' Self-signed certificate of the emitter. 003 keeps only certificates whose chain validates; Mono checks it with
+    ''' BoringSSL, which takes a self-signed certificate as its own trust anchor only when it may sign certificates.
+    ''' </summary>
+    Private Shared Function Certificado(ByVal sNome As String) As X509Certificate2
+        Dim oAleatorio As New SecureRandom()
+        Dim oGerador As New RsaKeyPairGenerator()
+        oGerador.Init(New Org.BouncyCastle.Crypto.KeyGenerationParameters(oAleatorio, 2048))
+        Dim oChaves = oGerador.GenerateKeyPair()
+        Dim oCertificado As New X509V3CertificateGenerator()
+        oCertificado.SetSerialNumber(Org.BouncyCastle.Math.BigInteger.ValueOf(DateTime.UtcNow.Ticks))
+        oCertificado.SetIssuerDN(New X509Name("CN=" & sNome))
+        oCertificado.SetSubjectDN(New X509Name("CN=" & sNome))
+        oCertificado.SetNotBefore(DateTime.UtcNow.AddDays(-1))
+        oCertificado.SetNotAfter(DateTime.UtcNow.AddDays(30))
+        oCertificado.SetPublicKey(oChaves.Public)
+        oCertificado.AddExtension(X509Extensions.KeyUsage, True, New KeyUsage(KeyUsage.DigitalSignature Or KeyUsage.KeyCertSign))
+        Return New X509Certificate2(oCertificado.Generate(New Asn1SignatureFactory("SHA256WITHRSA", oChaves.Private, oAleatorio)).GetEncoded())
+    End Function
+
+    ''' <summary>
+    ''' Puts the certificate in (or takes it out of) the CurrentUser store that 003 opens ("MY") and the user's trusted
+    ''' roots that Mono's chain check reads (Mono.Security's new-format store; X509Store("Root") writes only the old one).
+    ''' </summary>
+    Private Shared Sub Instalar(ByVal oCertificado As X509Certificate2, ByVal bIncluir As Boolean)
+        Dim oLoja As New X509Store("MY", StoreLocation.CurrentUser)
+        oLoja.Open(OpenFlags.ReadWrite)
+        If bIncluir Then oLoja.Add(oCertificado) Else oLoja.Remove(oCertificado)
+        oLoja.Close()
+        Const MonoSecurity As String = ", Mono.Security, Version=4.0.0.0, Culture=neutral, PublicKeyToken=0738eb9f132ed756"
+        Dim oRaizes As Object = Type.GetType("Mono.Security.X509.X509StoreManager" & MonoSecurity, True).GetProperty("NewCurrentUser").GetValue(Nothing, Nothing).TrustedRoot
+        Dim oMono As Object = Activator.CreateInstance(Type.GetType("Mono.Security.X509.X509Certificate" & MonoSecurity, True), oCertificado.RawData)
+        If bIncluir Then oRaizes.Import(oMono) Else oRaizes.Remove(oMono)
+    End Sub
+
+    <Fact>
+    Public Sub ConsultarNF_NotaAutorizadaNoLoteVemComProtocolo_ChaveNuncaEnviadaFalha()
+        Dim oCertificado As X509Certificate2 = Certificado("Emitente Consulta " & Guid.NewGuid().ToString("N"))
+        Dim sChave As String = New ChavesNFe().GeraChaveNFe("SP", New Date(2024, 5, 10), "11222333000181", "55", "1", 4321, EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoNormal)
+        Using oServidor As New SefazSoap.SefazSoapServidor()
+            StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfe_sp_hom_NFeAutorizacao_NFeAutorizacao4", oServidor.Endereco & "ws/NFeAutorizacao4.asmx")
+            StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfe_sp_hom_NFeRetAutorizacao_NFeRetAutorizacao4", oServidor.Endereco & "ws/NFeRetAutorizacao4.asmx")
+            StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfe_sp_hom_NfeConsultaProtocolo_NFeConsultaProtocolo4", oServidor.Endereco & "ws/NFeConsultaProtocolo4.asmx")
+            Dim sRecibo As String = NORRARA.XHtml.LerTag("nRec", New sp.hom.NFeAutorizacao.NFeAutorizacao4().nfeAutorizacaoLote(
+                Mensagem("<enviNFe versao=""4.00"" xmlns=""" & NsNFe & """><idLote>1</idLote><indSinc>0</indSinc>" & NFeTestes.XmlNFeSemProtocolo(sChave) & "</enviNFe>")).OuterXml)
+            Dim sProtocoloLote As String = NORRARA.XHtml.LerTag("nProt", New sp.hom.NFeRetAutorizacao.NFeRetAutorizacao4().nfeRetAutorizacaoLote(
+                Mensagem("<consReciNFe versao=""4.00"" xmlns=""" & NsNFe & """><tpAmb>2</tpAmb><nRec>" & sRecibo & "</nRec></consReciNFe>")).OuterXml)
+            Assert.Equal(15, sProtocoloLote.Length)
+
+            Try
+                Instalar(oCertificado, True)
+                ' Without a certificate that 003 finds, ConsultarNF would stop at a message box.
+                Assert.True(oCertificado.Verify())
+                Dim sSujeito As String = oCertificado.Subject
+                Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty
+                Dim sProtocolo As String = String.Empty, sCancelamento As String = String.Empty
+                Dim vSituacao As EstruturaNFe.NFeSituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
+
+                Dim bOk As Boolean = New NFeConsultaNF().ConsultarNF("35", sChave, True, sSujeito, sErros, sDistribuicao, sProtocolo, sCancelamento, vSituacao)
+
+                Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoAutorizada, vSituacao)
+                Assert.Equal(sProtocoloLote, sProtocolo)
+                ' Then the distribution document stops where the reply's retCancNFe, absent from an authorised note's
+                ' answer, is read (NFeConsultaNF.vb, "RetornaNodeXML(xmlNo, "retCancNFe").OuterXml" after the Select).
+                Assert.False(bOk)
+                Assert.Equal(New NullReferenceException().Message.TrimEnd("."c), sErros.TrimEnd("."c))
+                Assert.Equal(String.Empty, sDistribuicao)
+
+                Dim sNuncaEnviada As String = New ChavesNFe().GeraChaveNFe("SP", New Date(2024, 5, 10), "11222333000181", "55", "1", 4322, EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoNormal)
+                sErros = String.Empty : sProtocolo = String.Empty : vSituacao = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
+
+                Assert.False(New NFeConsultaNF().ConsultarNF("35", sNuncaEnviada, True, sSujeito, sErros, sDistribuicao, sProtocolo, sCancelamento, vSituacao))
+                Assert.Contains("217 - Rejeicao: NF-e nao consta na base de dados da SEFAZ", sErros)
+                Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma, vSituacao)
+                Assert.Equal(String.Empty, sProtocolo)
+            Finally
+                Instalar(oCertificado, False)
+            End Try
+        End Using
+    End Sub
+
+End Class
