@@ -30,6 +30,13 @@ Namespace Licencas
         ''' <summary>
         ''' The values are not contiguous (there is no 1 or 4), so store or compare the numeric
         ''' value, never a position in a list.
+        ''' Where the numbers of 004's names come from (004's LicenseManager of the first commit):
+        ''' Pro is 3 (IsEditionThreeOrFive is Pro or Plus, IsEditionAtLeastThree is &gt;= Pro);
+        ''' Plus is 5 (IsEditionFive, IsEditionThreeOrFive) and Ultra 6 (IsEditionSix), the
+        ''' editions LicenseCatalog gives its Imobilizado (CType(5)) and Estoque (CType(6), equal
+        ''' only) screens and DatabaseSchema its tables (GetEdition() = 5, = 6). Business,
+        ''' Corporativo and Fiscal are named only by LicenseCatalog's entries (catalog edition
+        ''' &lt;= licensed edition) and no code gives their number: they keep the values set here.
         ''' </summary>
         Public Enum EdicoesQuadatro
             Nenhuma = 0
@@ -42,8 +49,8 @@ Namespace Licencas
             Business = 7
             Corporativo = 8
             Fiscal = 9
-            Plus = 10
-            Ultra = 11
+            Plus = 5
+            Ultra = 6
             PlantaoMedico = 12
             Terapeutica = 13
             Varejo = 14
