@@ -50,9 +50,20 @@ Partial Public NotInheritable Class LicenseManager
         Return Me.CheckAccess(tarefa, venda)
     End Function
 
-    ''' <summary>Faturamento area.</summary>
-    Public Function myd(Optional ByVal tarefa As Boolean = False, Optional ByVal venda As Boolean = False) As Boolean
+    ''' <summary>Faturamento area (every caller gives both arguments).</summary>
+    Public Function myd(ByVal tarefa As Boolean, ByVal venda As Boolean) As Boolean
         Return Me.CheckAccessLevel(tarefa, venda)
+    End Function
+
+    ''' <summary>
+    ''' The other member under this name: the text ReportFilterForm6 gives every fiscal export as
+    ''' its file's name (LogFileWriter.ArchivePeriodZip's prefix, ReportExporter3's fileNamePrefix,
+    ''' FiscalReportExporter2's filePrefix, FiscalReportExporter's cNome), which each writer puts
+    ''' after the desktop folder. It is the name AccessChecker.RetornaPasta gives the company's
+    ''' folder of exports (an absolute folder there would make a path that does not exist).
+    ''' </summary>
+    Public Function myd() As String
+        Return UCase(Trim(Me.GetAppName()))
     End Function
 
     Public Function Possui_ModuloComercial(ByVal tarefa As Boolean, ByVal venda As Boolean) As Boolean

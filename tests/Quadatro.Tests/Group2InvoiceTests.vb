@@ -3,7 +3,7 @@ Imports Quadatro.Recursos
 
 ''' <summary>
 ''' 004 group 2, the fiscal exports built on InvoiceBuilder, through the program's own path: the
-''' fiscal export screen (ReportFilterForm6, opened by the dispatch) hands the period to
+''' fiscal export screen (ReportFilterForm6, shown as the dispatch shows it) hands the period to
 ''' ReportExporter, which has InvoiceBuilder gather the period's documents and then writes the file
 ''' of the chosen mode. The tests begin behind the licence check (its stand-in always refuses):
 ''' they set up what the login would have set (the session's database, a SQLite file made here
@@ -128,10 +128,11 @@ Public Class Group2InvoiceTests
     End Sub
 
     ''' <summary>
-    ''' The fiscal text files from the screen: the dispatch opens ReportFilterForm6 (code
-    ''' #1276643437; edition Plus: the licence catalog asks more than Pro, and myg lets only Pro and
-    ''' Plus in; its Load stops in Initialize at a date read under a hidden key, after the modes are
-    ''' listed). Mode 5 (ReportExporter.ExportTextFile) runs InvoiceBuilder on the period (each
+    ''' The fiscal text files from the screen: ReportFilterForm6 shown as the dispatch shows it once
+    ''' its check has passed (code #1276643437: the dispatch lets only Pro and Plus in, myg, and the
+    ''' licence catalogue asks Corporativo, which neither reaches; edition Plus lists the modes; its
+    ''' Load stops in Initialize at a date read under a hidden key, after the modes are listed).
+    ''' Mode 5 (ReportExporter.ExportTextFile) runs InvoiceBuilder on the period (each
     ''' step's status shows in the progress window, each hidden query in an error box) and hands its
     ''' data to FiscalReportExporter2, which finds no payment entry to export (the builder read
     ''' none) and writes nothing: the screen shows its failure text (#1275715809) in its error box.
@@ -181,7 +182,7 @@ Public Class Group2InvoiceTests
                         Next
                     End Sub
                 relogio.Start()
-                FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276643437))
+                FormStateHelpers.ShowOrActivateForm(Quadatro.Recursos.My.MyProject.Forms.ReportFilterForm6, True, False, True, True, String.Empty, 0, DialogResult.None)
                 Application.DoEvents()
                 relogio.Stop()
             End Using

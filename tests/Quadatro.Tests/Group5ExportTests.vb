@@ -27,6 +27,11 @@ Public Class Group5ExportTests
     ''' <summary>The session as the login leaves it, on a database holding one sale of the period.</summary>
     Private Shared Function AbrirSessao() As String
         Dim arquivo As String = AbrirSessaoLicenciada("g5e", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Plus)
+        ' The licence's alias, which the screen passes as the files' name (FeatureFlags.myd()).
+        Dim campo As FieldInfo = GetType(LicenseManager).GetField("BDL", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim dados As NORRARA.Licencas.Lorrania.LicencasQuadatro = CType(campo.GetValue(AppSession.CurrentState.Issuer), NORRARA.Licencas.Lorrania.LicencasQuadatro)
+        dados.Alias = "g5e"
+        campo.SetValue(AppSession.CurrentState.Issuer, dados)
         AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
         Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
         Dim rs As NORRARA.Dados.Recordset = Nothing
