@@ -228,9 +228,9 @@ Public Class Group8MaintenanceTests
             Dim caixas As List(Of String) = Mostrar(Sub() FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None), naUi)
             saida.WriteLine("aberta: " & String.Join(" / ", caixas) & " | " & String.Join(" // ", naUi.Select(Function(x) x.ToString())))
             Assert.True(tela.Visible)
-            ' Its set-up stops at the item grid's list column, which it gives no items: 001's
-            ' FlexGrid.AddColumnCombo takes UBound of Nothing (ArgumentNullException).
-            Assert.Contains(naUi, Function(x) TypeOf x Is ArgumentNullException AndAlso x.StackTrace.Contains("AddColumnCombo") AndAlso x.StackTrace.Contains("RecordMaintenanceForm3.Initialize"))
+            ' Its set-up runs to its end (each column made recounts the totals, whose alert history
+            ' has no table yet: one SQL error box per column).
+            Assert.Empty(naUi)
             Executar(AppSession.GetDatabase(),
                      "CREATE TABLE Alertas_Caixa (nrcaixa INTEGER, Item INTEGER, Descricao VARCHAR(40), Valor REAL)",
                      "INSERT INTO Alertas_Caixa VALUES (12, 1, 'Troca de peça', 10.5)",

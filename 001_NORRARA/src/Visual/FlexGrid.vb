@@ -125,11 +125,22 @@ Public Class FlexGrid
     End Property
 
     Public Sub AddColText(ByVal HeaderText As String, Optional ByVal DataType As TiposDados = TiposDados.Texto, Optional ByVal MaxLenght As Short = 0, Optional ByVal ColumnReadOnly As Boolean = True, Optional ByVal ColumnNameKey As String = "", Optional ByVal Decimals As Short = 2, Optional ByVal AdjustColumnWidth As Boolean = True, Optional ByVal ColumnBackColor As KnownColor = KnownColor.Transparent, Optional ByVal ColumnForeColor As KnownColor = KnownColor.Transparent, Optional ByVal ColumnVisible As Boolean = True, Optional ByVal ColumnAlign As DataGridViewContentAlignment = DataGridViewContentAlignment.NotSet)
-        Me.AddColumnText(HeaderText, CType(DataType, Visual.WinForms.TiposDadosForms), MaxLenght, ColumnReadOnly, ColumnNameKey, Decimals, AdjustColumnWidth, ColumnBackColor, ColumnForeColor, ColumnVisible, ColumnAlign)
+        SemLinhaNova(Sub() Me.AddColumnText(HeaderText, CType(DataType, Visual.WinForms.TiposDadosForms), MaxLenght, ColumnReadOnly, ColumnNameKey, Decimals, AdjustColumnWidth, ColumnBackColor, ColumnForeColor, ColumnVisible, ColumnAlign))
     End Sub
 
     Public Sub AddColCheck(ByVal HeaderText As String, Optional ByVal ColumnReadOnly As Boolean = True, Optional ByVal ColumnNameKey As String = "", Optional ByVal ColumnBackColor As KnownColor = KnownColor.Transparent, Optional ByVal ColumnForeColor As KnownColor = KnownColor.Transparent, Optional ByVal ColumnVisible As Boolean = True, Optional ByVal ColumnAlign As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleCenter, Optional ByVal InsertAtBegin As Boolean = False)
-        Me.AddColumnCheck(HeaderText, ColumnReadOnly, ColumnNameKey, ColumnBackColor, ColumnForeColor, ColumnVisible, ColumnAlign, InsertAtBegin)
+        SemLinhaNova(Sub() Me.AddColumnCheck(HeaderText, ColumnReadOnly, ColumnNameKey, ColumnBackColor, ColumnForeColor, ColumnVisible, ColumnAlign, InsertAtBegin))
+    End Sub
+
+    ''' <summary>
+    ''' Adds a column with the new row left out, as ConfigCol does: Mono sizes a new column over the
+    ''' uncommitted new row before giving that row its cell (ArgumentOutOfRangeException).
+    ''' </summary>
+    Private Sub SemLinhaNova(ByVal Acrescentar As Action)
+        Dim NovaLinha As Boolean = Me.AllowUserToAddRows
+        Me.AllowUserToAddRows = False
+        Acrescentar()
+        Me.AllowUserToAddRows = NovaLinha
     End Sub
 
     Public Sub CheckAll(ByVal Col As Short, ByVal Checked As Boolean)
@@ -167,7 +178,17 @@ Public Class FlexGrid
     ''' Acrescenta uma coluna conforme o tipo de dados (ConfigCol).
     ''' </summary>
     Public Sub SetCol(ByVal Caption As String, Optional ByVal Format As String = "", Optional ByVal DataType As TiposDados = TiposDados.Texto, Optional ByVal Locked As Boolean = False, Optional ByVal MinWidth As Integer = 0, Optional ByVal ShowButton As Boolean = False, Optional ByVal ListaItems() As String = Nothing, Optional ByVal HideDefaultValue As Boolean = False)
+        ' A list kind given no items is a column the screens type into (RecordEditForm4's item code,
+        ' SearchForm4's column 12; the same columns are Memo, Nota or IDProprio on the sibling
+        ' screens): a text column. ConfigCol's list needs items.
+        If DataType = TiposDados.Combo AndAlso ListaItems Is Nothing Then DataType = TiposDados.Texto
         Me.ConfigCol(Caption, Format, CType(DataType, Visual.WinForms.TiposDadosForms), Locked, MinWidth, ShowButton, ListaItems, HideDefaultValue)
+        ' ShowButton gives every kind its button column, which the screens count (ConfigCol gives
+        ' none to dates, lists and checks): SelectionForm's ColVisible(37) is its last column only
+        ' with the buttons of its two date columns, and no screen reads a button's position.
+        If ShowButton AndAlso (DataType = TiposDados.Datas OrElse DataType = TiposDados.Combo OrElse DataType = TiposDados.Check) Then
+            SemLinhaNova(Sub() Me.AddColumnButton(Visual.WinForms.Grid.FlexGridButtonColumnType.ButtonDown))
+        End If
     End Sub
 
     ''' <summary>
@@ -435,7 +456,7 @@ Public Class FlexGrid
     End Sub
 
     Public Sub AddColButton(Optional ByVal ButtonType As ButtonColType = ButtonColType.Padrao, Optional ByVal ColumnNameKey As String = "", Optional ByVal ColumnBackColor As KnownColor = KnownColor.Transparent, Optional ByVal ColumnForeColor As KnownColor = KnownColor.Transparent, Optional ByVal ColumnVisible As Boolean = True, Optional ByVal ColumnAlign As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleCenter)
-        Me.AddColumnButton(CType(ButtonType, Visual.WinForms.Grid.FlexGridButtonColumnType), ColumnNameKey, ColumnBackColor, ColumnForeColor, ColumnVisible, ColumnAlign)
+        SemLinhaNova(Sub() Me.AddColumnButton(CType(ButtonType, Visual.WinForms.Grid.FlexGridButtonColumnType), ColumnNameKey, ColumnBackColor, ColumnForeColor, ColumnVisible, ColumnAlign))
     End Sub
 
 End Class
