@@ -288,7 +288,9 @@ Partial Public NotInheritable Class RecordEditForm2
     End Function
 
     Private Function GetGridCategory(row As Short) As String
-        GetGridCategory = UCase(Trim(ItemsGrid.TextMatrix(row, 0)))            ' Obtém o texto da coluna
+        ' The category grid (CategoryGrid: 12 preset rows whose column 0 is a list of exactly these
+        ' five values, RecordEditForm2.6 Initialize); ItemsGrid's column 0 is the item code.
+        GetGridCategory = UCase(Trim(CategoryGrid.TextMatrix(row, 0)))            ' Obtém o texto da coluna
         Select Case GetGridCategory
             ' This list of allowed values must stay identical to the one in SetGridCategory. A
             ' value that one list accepts and the other rejects would read back as the default.
@@ -310,7 +312,7 @@ Partial Public NotInheritable Class RecordEditForm2
             Case Else
                 value = StringResources.GetCachedString(1276641573)
         End Select
-        ItemsGrid.TextMatrix(row, 0) = value
+        CategoryGrid.TextMatrix(row, 0) = value
     End Sub
 
     Private Sub OnFormKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown

@@ -197,8 +197,7 @@ Public Class Group7EditorTests
     ''' <summary>
     ''' RecordEditForm2 (dispatcher code #1276646869): the dispatcher refuses it at the licence;
     ''' opened as the dispatcher opens it once access passes (the InitializeComponent written for it),
-    ''' it is shown and its set-up (Initialize, from the load handler) stops writing a category into
-    ''' a grid whose columns no code made. Save and delete (the buttons wired to OnSaveClick and
+    ''' it is shown and its set-up (Initialize, from the load handler) runs to its end. Save and delete (the buttons wired to OnSaveClick and
     ''' DeleteRecord) stop at the licence check (#1276683099). Read: the code callers put in
     ''' (GetQuickSearchTextBox, as SelectionForm does) is the key LoadRecord sends in SQL of hidden
     ''' words ("#1277018317" & 9); it then stops converting to a date a text joined from hidden
@@ -223,8 +222,7 @@ Public Class Group7EditorTests
                            End Sub, falhas)
             Anotar("abrir", textos, falhas)
             Assert.True(tela.Visible)
-            Assert.Single(falhas)
-            Assert.Contains("SetGridCategory", falhas(0).StackTrace)
+            Assert.Empty(falhas)
 
             textos = Rodar(Sub()
                                tela.GetQuickSearchTextBox().Text = "9"
