@@ -33,7 +33,6 @@ Namespace SefazSoap
             Public Status As String
             Public Motivo As String
             Public Protocolo As String
-            Public Recebida As String
             Public ProtNFe As String
             Public ReadOnly Eventos As New List(Of String)
             Public ReadOnly ChavesEventos As New HashSet(Of String)
@@ -160,6 +159,11 @@ Namespace SefazSoap
             Return lSequencia.ToString(New String("0"c, iDigitos))
         End Function
 
+        ''' <summary>Número de protocolo (15 dígitos) de uma autorização ou evento sobre a chave.</summary>
+        Private Function NovoProtocolo(ByVal sChave As String) As String
+            Return "1" & Left(sChave, 2) & Right(CStr(DateTime.Now.Year), 2) & Proximo(10)
+        End Function
+
         Private Function Retorno(ByVal oMensagem As XmlElement) As String
             Dim sAmb As String = Valor(oMensagem, "tpAmb")
             Dim sAgora As String = DateTime.Now.ToString("yyyy-MM-ddTHH:mm:sszzz")
@@ -196,7 +200,7 @@ Namespace SefazSoap
             Dim oNotasLote As New List(Of Nota)
             Dim oChaves As New ChavesNFe()
             For Each oInf As XmlElement In oLote.SelectNodes(".//*[local-name()='infNFe']")
-                Dim oNota As New Nota With {.Chave = oInf.GetAttribute("Id").Replace("NFe", String.Empty), .Recebida = sAgora}
+                Dim oNota As New Nota With {.Chave = oInf.GetAttribute("Id").Replace("NFe", String.Empty)}
                 Dim oDigest As XmlNode = oInf.ParentNode.SelectSingleNode(".//*[local-name()='DigestValue']")
                 If oNota.Chave.Length <> 44 OrElse Not oChaves.VerificaChaveNFe(oNota.Chave) Then
                     oNota.Status = "253" : oNota.Motivo = "Rejeicao: Digito Verificador da chave de acesso composta invalida"
@@ -204,7 +208,7 @@ Namespace SefazSoap
                     oNota.Status = "204" : oNota.Motivo = "Rejeicao: Duplicidade de NF-e [nProt:" & oNotas(oNota.Chave).Protocolo & "]"
                 Else
                     oNota.Status = "100" : oNota.Motivo = "Autorizado o uso da NF-e"
-                    oNota.Protocolo = "1" & Left(oNota.Chave, 2) & Right(CStr(DateTime.Now.Year), 2) & Proximo(10)
+                    oNota.Protocolo = NovoProtocolo(oNota.Chave)
                     oNotas(oNota.Chave) = oNota
                 End If
                 oNota.ProtNFe = "<protNFe versao=""4.00""><infProt><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><chNFe>" & oNota.Chave & "</chNFe><dhRecbto>" & sAgora & "</dhRecbto>" &
@@ -260,7 +264,7 @@ Namespace SefazSoap
                 sStatus = "573" : sMotivo = "Rejeicao: Duplicidade de Evento"
             Else
                 sStatus = "135" : sMotivo = "Evento registrado e vinculado a NF-e"
-                sProtocolo = "1" & Left(sChave, 2) & Right(CStr(DateTime.Now.Year), 2) & Proximo(10)
+                sProtocolo = NovoProtocolo(sChave)
             End If
             Dim sRetEvento As String = "<" & sNomeRetorno & " versao=""" & sVersao & """ xmlns=""" & If(sTagChave = "chCTe", NsCTe, NsNFe) & """><infEvento><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cOrgao>" & If(oEvento.LocalName = "cancNFe", Valor(oEvento, "cUF"), Valor(oEvento, "cOrgao")) & "</cOrgao><cStat>" & sStatus & "</cStat><xMotivo>" & sMotivo & "</xMotivo><" & sTagChave & ">" & sChave & "</" & sTagChave & "><tpEvento>" & sTipo & "</tpEvento><nSeqEvento>" & sSeq & "</nSeqEvento><dhRegEvento>" & sAgora & "</dhRegEvento>" & If(sProtocolo = String.Empty, String.Empty, "<nProt>" & sProtocolo & "</nProt>") & "</infEvento></" & sNomeRetorno & ">"
             If sStatus = "135" Then
