@@ -10,7 +10,8 @@ Imports Org.BouncyCastle.X509
 ''' <summary>Certificado A1 (PFX com senha) autoassinado, feito no teste.</summary>
 Friend NotInheritable Class CertificadoTeste
 
-    Public Shared Function Pfx(ByVal sNome As String, ByVal sSenha As String) As Byte()
+    ''' <param name="iUsos">Usos da chave (KeyUsage); com KeyCertSign o autoassinado serve de raiz confiável à cadeia que o Mono confere.</param>
+    Public Shared Function Pfx(ByVal sNome As String, ByVal sSenha As String, Optional ByVal iUsos As Integer = KeyUsage.DigitalSignature) As Byte()
         Dim oAleatorio As New SecureRandom()
         Dim oGerador As New RsaKeyPairGenerator()
         oGerador.Init(New KeyGenerationParameters(oAleatorio, 2048))
@@ -24,7 +25,7 @@ Friend NotInheritable Class CertificadoTeste
         oCertificado.SetNotBefore(DateTime.UtcNow.AddDays(-1))
         oCertificado.SetNotAfter(DateTime.UtcNow.AddDays(30))
         oCertificado.SetPublicKey(oChaves.Public)
-        oCertificado.AddExtension(X509Extensions.KeyUsage, True, New KeyUsage(KeyUsage.DigitalSignature))
+        oCertificado.AddExtension(X509Extensions.KeyUsage, True, New KeyUsage(iUsos))
         Dim oEmitido As X509Certificate = oCertificado.Generate(New Asn1SignatureFactory("SHA256WITHRSA", oChaves.Private, oAleatorio))
 
         Dim oArquivo As Pkcs12Store = New Pkcs12StoreBuilder().Build()

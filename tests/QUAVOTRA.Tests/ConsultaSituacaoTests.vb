@@ -1,12 +1,7 @@
 Imports System.Security.Cryptography.X509Certificates
 Imports Org.BouncyCastle.Asn1.X509
-Imports Org.BouncyCastle.Crypto.Generators
-Imports Org.BouncyCastle.Crypto.Operators
-Imports Org.BouncyCastle.Security
-Imports Org.BouncyCastle.X509
 Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util
 Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.WebServices
-Imports QUAVOTRA.ws_nfe
 
 ''' <summary>
 ''' The NF-e situation query through 003's NFeConsultaNF.ConsultarNF (the key-only overload that NFeUtil.NFeConsultarNF
@@ -14,32 +9,13 @@ Imports QUAVOTRA.ws_nfe
 ''' </summary>
 Public Class ConsultaSituacaoTests
 
-    Private Const NsNFe As String = "http://www.portalfiscal.inf.br/nfe"
-
-    Private Shared Function Mensagem(ByVal sXml As String) As XmlNode
-        Dim oDoc As New XmlDocument()
-        oDoc.LoadXml(sXml)
-        Return oDoc.DocumentElement
-    End Function
-
     ''' <summary>
     ''' Self-signed certificate of the emitter. 003 keeps only certificates whose chain validates; Mono checks it with
     ''' BoringSSL, which takes a self-signed certificate as its own trust anchor only when it may sign certificates.
     ''' </summary>
     Private Shared Function Certificado(ByVal sNome As String) As X509Certificate2
-        Dim oAleatorio As New SecureRandom()
-        Dim oGerador As New RsaKeyPairGenerator()
-        oGerador.Init(New Org.BouncyCastle.Crypto.KeyGenerationParameters(oAleatorio, 2048))
-        Dim oChaves = oGerador.GenerateKeyPair()
-        Dim oCertificado As New X509V3CertificateGenerator()
-        oCertificado.SetSerialNumber(Org.BouncyCastle.Math.BigInteger.ValueOf(DateTime.UtcNow.Ticks))
-        oCertificado.SetIssuerDN(New X509Name("CN=" & sNome))
-        oCertificado.SetSubjectDN(New X509Name("CN=" & sNome))
-        oCertificado.SetNotBefore(DateTime.UtcNow.AddDays(-1))
-        oCertificado.SetNotAfter(DateTime.UtcNow.AddDays(30))
-        oCertificado.SetPublicKey(oChaves.Public)
-        oCertificado.AddExtension(X509Extensions.KeyUsage, True, New KeyUsage(KeyUsage.DigitalSignature Or KeyUsage.KeyCertSign))
-        Return New X509Certificate2(oCertificado.Generate(New Asn1SignatureFactory("SHA256WITHRSA", oChaves.Private, oAleatorio)).GetEncoded())
+        ' Only the certificate goes into the stores (the query signs nothing), so no key file is left behind.
+        Return New X509Certificate2(New X509Certificate2(CertificadoTeste.Pfx(sNome, "senha", KeyUsage.DigitalSignature Or KeyUsage.KeyCertSign), "senha").Export(X509ContentType.Cert))
     End Function
 
     ''' <summary>
@@ -62,13 +38,8 @@ Public Class ConsultaSituacaoTests
         Dim oCertificado As X509Certificate2 = Certificado("Emitente Consulta " & Guid.NewGuid().ToString("N"))
         Dim sChave As String = New ChavesNFe().GeraChaveNFe("SP", New Date(2024, 5, 10), "11222333000181", "55", "1", 4321, EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoNormal)
         Using oServidor As New SefazSoap.SefazSoapServidor()
-            StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfe_sp_hom_NFeAutorizacao_NFeAutorizacao4", oServidor.Endereco & "ws/NFeAutorizacao4.asmx")
-            StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfe_sp_hom_NFeRetAutorizacao_NFeRetAutorizacao4", oServidor.Endereco & "ws/NFeRetAutorizacao4.asmx")
             StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfe_sp_hom_NfeConsultaProtocolo_NFeConsultaProtocolo4", oServidor.Endereco & "ws/NFeConsultaProtocolo4.asmx")
-            Dim sRecibo As String = NORRARA.XHtml.LerTag("nRec", New sp.hom.NFeAutorizacao.NFeAutorizacao4().nfeAutorizacaoLote(
-                Mensagem("<enviNFe versao=""4.00"" xmlns=""" & NsNFe & """><idLote>1</idLote><indSinc>0</indSinc>" & NFeTestes.XmlNFeSemProtocolo(sChave) & "</enviNFe>")).OuterXml)
-            Dim sProtocoloLote As String = NORRARA.XHtml.LerTag("nProt", New sp.hom.NFeRetAutorizacao.NFeRetAutorizacao4().nfeRetAutorizacaoLote(
-                Mensagem("<consReciNFe versao=""4.00"" xmlns=""" & NsNFe & """><tpAmb>2</tpAmb><nRec>" & sRecibo & "</nRec></consReciNFe>")).OuterXml)
+            Dim sProtocoloLote As String = NORRARA.XHtml.LerTag("nProt", SefazStandInTests.EnviarLote(oServidor, sChave).OuterXml)
             Assert.Equal(15, sProtocoloLote.Length)
 
             Try

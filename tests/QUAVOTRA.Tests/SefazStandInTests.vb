@@ -9,7 +9,7 @@ Public Class SefazStandInTests
 
     Private Const NsNFe As String = "http://www.portalfiscal.inf.br/nfe"
 
-    Private Shared Function Mensagem(ByVal sXml As String) As XmlNode
+    Friend Shared Function Mensagem(ByVal sXml As String) As XmlNode
         Dim oDoc As New XmlDocument()
         oDoc.LoadXml(sXml)
         Return oDoc.DocumentElement
@@ -28,7 +28,7 @@ Public Class SefazStandInTests
     End Function
 
     ''' <summary>Sends the notes in one lot and asks for its receipt; returns the receipt's answer.</summary>
-    Private Shared Function EnviarLote(ByVal oServidor As SefazSoap.SefazSoapServidor, ByVal ParamArray aChaves As String()) As XmlNode
+    Friend Shared Function EnviarLote(ByVal oServidor As SefazSoap.SefazSoapServidor, ByVal ParamArray aChaves As String()) As XmlNode
         StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfe_sp_hom_NFeAutorizacao_NFeAutorizacao4", oServidor.Endereco & "ws/NFeAutorizacao4.asmx")
         StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfe_sp_hom_NFeRetAutorizacao_NFeRetAutorizacao4", oServidor.Endereco & "ws/NFeRetAutorizacao4.asmx")
         Dim sLote As String = "<enviNFe versao=""4.00"" xmlns=""" & NsNFe & """><idLote>1</idLote><indSinc>0</indSinc>" &
