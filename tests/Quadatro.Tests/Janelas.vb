@@ -37,7 +37,7 @@ Friend Module Janelas
         Dim vistas As New List(Of String)
         Dim guarda As Threading.ThreadExceptionEventHandler = Sub(o, ev) falhas.Add(ev.Exception)
         AddHandler Application.ThreadException, guarda
-        Using relogio As New System.Windows.Forms.Timer() With {.Interval = 100}
+        Using relogio As New System.Windows.Forms.Timer() With {.Interval = 50}
             AddHandler relogio.Tick,
                 Sub()
                     For Each menu As ContextMenuStrip In MenusAbertos()
