@@ -15,9 +15,37 @@ Public Class CrashFollowUpTests
         Me.saida = saida
     End Sub
 
-    ''' <summary>Runs the dispatcher with the screen's code (Janelas.Rodar closes the boxes; the screen stays).</summary>
+    ''' <summary>
+    ''' Runs the dispatcher with the screen's code while a timer closes every message box (the screen
+    ''' stays); returns the boxes' texts and adds the exceptions of the screen's events to erros.
+    ''' </summary>
     Private Function Abrir(codigo As Integer, erros As List(Of Exception)) As List(Of String)
-        Dim vistas As List(Of String) = Rodar(Sub() FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(codigo)), erros)
+        Dim vistas As New List(Of String)
+        Dim aoErro As Threading.ThreadExceptionEventHandler = Sub(o, e) erros.Add(e.Exception)
+        AddHandler Application.ThreadException, aoErro
+        Using relogio As New Timer() With {.Interval = 100}
+            AddHandler relogio.Tick,
+                Sub()
+                    For Each caixa As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                        Dim texto As String = caixa.Text
+                        For Each campo In caixa.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String))
+                            texto &= " | " & CStr(campo.GetValue(caixa))
+                        Next
+                        vistas.Add(texto)
+                        caixa.Close()
+                    Next
+                End Sub
+            relogio.Start()
+            Try
+                FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(codigo))
+                Application.DoEvents()
+            Catch ex As Exception
+                erros.Add(ex)
+            Finally
+                relogio.Stop()
+                RemoveHandler Application.ThreadException, aoErro
+            End Try
+        End Using
         For Each v In vistas : saida.WriteLine(codigo & " caixa: " & v) : Next
         For Each e In erros : saida.WriteLine(codigo & " erro: " & e.ToString()) : Next
         Return vistas

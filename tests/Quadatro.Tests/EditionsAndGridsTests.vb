@@ -16,9 +16,42 @@ Public Class EditionsAndGridsTests
         Me.saida = saida
     End Sub
 
-    ''' <summary>Janelas.Rodar (boxes, dialogs and pop-up menus closed), with what it saw written out.</summary>
+    ''' <summary>
+    ''' Runs the action while a timer closes the message boxes, dialogs and pop-up menus the program
+    ''' shows (the screens stay); returns their texts and keeps the exceptions of the screens' events.
+    ''' </summary>
     Private Function Rodar(acao As Action, erros As List(Of Exception)) As List(Of String)
-        Dim vistas As List(Of String) = Janelas.Rodar(acao, erros)
+        Dim vistas As New List(Of String)
+        Dim aoErro As Threading.ThreadExceptionEventHandler = Sub(o, e) erros.Add(e.Exception)
+        AddHandler Application.ThreadException, aoErro
+        Using relogio As New Timer() With {.Interval = 100}
+            AddHandler relogio.Tick,
+                Sub()
+                    Dim menus As IEnumerable = TryCast(GetType(ToolStripManager).GetField("toolstrips", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing), IEnumerable)
+                    For Each item In menus.Cast(Of Object)().ToList()
+                        Dim menu As ContextMenuStrip = TryCast(If(TypeOf item Is WeakReference, DirectCast(item, WeakReference).Target, item), ContextMenuStrip)
+                        If menu IsNot Nothing AndAlso menu.Visible Then menu.Close()
+                    Next
+                    For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                        If Not janela.Modal AndAlso janela.GetType().Assembly Is GetType(AppSession).Assembly Then Continue For
+                        Dim texto As String = janela.GetType().Name & ": " & janela.Text
+                        For Each c In janela.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).Where(Function(f) f.FieldType Is GetType(String))
+                            texto &= " | " & CStr(c.GetValue(janela))
+                        Next
+                        vistas.Add(texto)
+                        janela.Close()
+                    Next
+                End Sub
+            relogio.Start()
+            Try
+                acao()
+                Application.DoEvents()
+            Catch ex As Exception
+                erros.Add(ex)
+            End Try
+            relogio.Stop()
+        End Using
+        RemoveHandler Application.ThreadException, aoErro
         For Each v In vistas : saida.WriteLine("box: " & v) : Next
         For Each e In erros : saida.WriteLine("exception: " & e.ToString()) : Next
         Return vistas

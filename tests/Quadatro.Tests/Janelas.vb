@@ -29,65 +29,6 @@ Friend Module Janelas
     End Function
 
     ''' <summary>
-    ''' Runs the action while a timer clicks the pop-up menu entry whose text is menuTexto, hands
-    ''' each dialog to aoVer before closing it and closes the message boxes; returns what it saw
-    ''' ("menu:", "modal:" and the class, the boxes' texts) and, in falhas, what was thrown.
-    ''' </summary>
-    Public Function Rodar(acao As Action, falhas As List(Of Exception), Optional menuTexto As String = Nothing, Optional aoVer As Action(Of Form) = Nothing) As List(Of String)
-        Dim vistas As New List(Of String)
-        Dim guarda As Threading.ThreadExceptionEventHandler = Sub(o, ev) falhas.Add(ev.Exception)
-        AddHandler Application.ThreadException, guarda
-        Using relogio As New System.Windows.Forms.Timer() With {.Interval = 50}
-            AddHandler relogio.Tick,
-                Sub()
-                    For Each menu As ContextMenuStrip In MenusAbertos()
-                        Dim item As ToolStripItem = menu.Items.Cast(Of ToolStripItem)().FirstOrDefault(Function(i) i.Text = menuTexto)
-                        vistas.Add("menu:" & String.Join("|", menu.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Text)))
-                        If item IsNot Nothing Then item.PerformClick() Else menu.Close()
-                    Next
-                    For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                        If janela.GetType().Name.Contains("MessageBox") Then
-                            Dim texto As String = janela.Text
-                            For Each campo In janela.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                                If campo.FieldType Is GetType(String) Then texto &= " | " & CStr(campo.GetValue(janela))
-                            Next
-                            vistas.Add(texto)
-                            janela.Close()
-                        ElseIf janela.Modal Then
-                            vistas.Add("modal:" & janela.GetType().Name)
-                            If aoVer IsNot Nothing Then aoVer(janela)
-                            janela.Close()
-                        End If
-                    Next
-                End Sub
-            relogio.Start()
-            Try
-                acao()
-                Application.DoEvents()
-            Catch ex As Exception
-                falhas.Add(ex)
-            Finally
-                relogio.Stop()
-                RemoveHandler Application.ThreadException, guarda
-            End Try
-        End Using
-        Return vistas
-    End Function
-
-    ''' <summary>The pop-up menus on screen (Mono's ToolStripManager keeps every tool strip made).</summary>
-    Private Function MenusAbertos() As List(Of ContextMenuStrip)
-        Dim campo = GetType(ToolStripManager).GetField("toolstrips", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
-        Dim lista As IEnumerable = If(campo Is Nothing, Nothing, TryCast(campo.GetValue(Nothing), IEnumerable))
-        Dim menus As New List(Of ContextMenuStrip)
-        If lista Is Nothing Then Return menus
-        For Each item In lista
-            Dim strip As Object = If(TypeOf item Is WeakReference, DirectCast(item, WeakReference).Target, item)
-            If TypeOf strip Is ContextMenuStrip AndAlso DirectCast(strip, ContextMenuStrip).Visible Then menus.Add(DirectCast(strip, ContextMenuStrip))
-        Next
-        Return menus
-    End Function
-
-    ''' <summary>
     ''' A new SQLite file (its name starts with prefixo) opened as the program's database
     ''' (AppSession.SetDatabase), and the company's stored values loaded as the login loads them
     ''' (their SQL is a placeholder, so they stay empty and the boxes the load shows are closed).
