@@ -157,6 +157,10 @@ Public Class EditionsAndGridsTests
     Public Sub ColunasDeLista_AsQuatroTelasAbremComOGrid(codigo As Integer, tela As String, grade As String, coluna As Integer, titulo As Integer)
         Dim arquivo As String = Sessao(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal)
         Try
+            ' The screen as the dispatcher makes it new: an earlier test's callers (ReportFilterForm4,
+            ' RecordEditorForm5...) may have left My.Forms' instance set up and its grid emptied.
+            Dim formas As Object = Quadatro.Recursos.My.MyProject.Forms
+            formas.GetType().GetProperty(tela).SetValue(formas, Nothing)
             Dim erros As New List(Of Exception)
             Dim aberta As Form = Despachar(codigo, False, erros)
             Assert.Equal(tela, aberta.GetType().Name)
