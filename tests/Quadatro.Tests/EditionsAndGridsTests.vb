@@ -158,9 +158,10 @@ Public Class EditionsAndGridsTests
         Dim arquivo As String = Sessao(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal)
         Try
             ' The screen as the dispatcher makes it new: an earlier test's callers (ReportFilterForm4,
-            ' RecordEditorForm5...) may have left My.Forms' instance set up and its grid emptied.
+            ' RecordEditorForm5...) may have left My.Forms' instance set up and its grid emptied. Its
+            ' disposal may show what its closing shows, so it runs under Rodar too.
             Dim formas As Object = Quadatro.Recursos.My.MyProject.Forms
-            formas.GetType().GetProperty(tela).SetValue(formas, Nothing)
+            Rodar(Sub() formas.GetType().GetProperty(tela).SetValue(formas, Nothing), New List(Of Exception))
             Dim erros As New List(Of Exception)
             Dim aberta As Form = Despachar(codigo, False, erros)
             Assert.Equal(tela, aberta.GetType().Name)
