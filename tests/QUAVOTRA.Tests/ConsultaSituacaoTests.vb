@@ -34,7 +34,7 @@ Public Class ConsultaSituacaoTests
     End Sub
 
     <Fact>
-    Public Sub ConsultarNF_NotaAutorizadaNoLoteVemComProtocolo_ChaveNuncaEnviadaFalha()
+    Public Sub ConsultarNF_NotaAutorizadaNoLoteVemComProtocoloEDistribuicao_ChaveNuncaEnviadaFalha()
         Dim oCertificado As X509Certificate2 = Certificado("Emitente Consulta " & Guid.NewGuid().ToString("N"))
         Dim sChave As String = New ChavesNFe().GeraChaveNFe("SP", New Date(2024, 5, 10), "11222333000181", "55", "1", 4321, EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoNormal)
         Using oServidor As New SefazSoap.SefazSoapServidor()
@@ -51,15 +51,18 @@ Public Class ConsultaSituacaoTests
                 Dim sProtocolo As String = String.Empty, sCancelamento As String = String.Empty
                 Dim vSituacao As EstruturaNFe.NFeSituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
 
-                Dim bOk As Boolean = New NFeConsultaNF().ConsultarNF("35", sChave, True, sSujeito, sErros, sDistribuicao, sProtocolo, sCancelamento, vSituacao)
-
+                Assert.True(New NFeConsultaNF().ConsultarNF("35", sChave, True, sSujeito, sErros, sDistribuicao, sProtocolo, sCancelamento, vSituacao), sErros)
                 Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoAutorizada, vSituacao)
                 Assert.Equal(sProtocoloLote, sProtocolo)
-                ' Then the distribution document stops where the reply's retCancNFe, absent from an authorised note's
-                ' answer, is read (NFeConsultaNF.vb, "RetornaNodeXML(xmlNo, "retCancNFe").OuterXml" after the Select).
-                Assert.False(bOk)
-                Assert.Equal(New NullReferenceException().Message.TrimEnd("."c), sErros.TrimEnd("."c))
-                Assert.Equal(String.Empty, sDistribuicao)
+                ' An authorised note's answer holds no retCancNFe: the document is its protNFe alone.
+                Assert.StartsWith("<nfeProc versao=""4.00"" xmlns=""http://www.portalfiscal.inf.br/nfe""><protNFe", sDistribuicao)
+                Assert.Equal(sChave, NORRARA.XHtml.LerTag("chNFe", sDistribuicao))
+                Assert.Equal(sProtocoloLote, NORRARA.XHtml.LerTag("nProt", sDistribuicao))
+
+                ' Given the emission XML, the document holds the note before its protNFe.
+                Dim sEmissao As String = NFeTestes.XmlNFeSemProtocolo(sChave)
+                Assert.True(New NFeConsultaNF().ConsultarNF("35", sChave, sEmissao, True, sSujeito, sErros, sDistribuicao), sErros)
+                Assert.StartsWith("<nfeProc versao=""4.00"" xmlns=""http://www.portalfiscal.inf.br/nfe"">" & sEmissao & "<protNFe", sDistribuicao)
 
                 Dim sNuncaEnviada As String = New ChavesNFe().GeraChaveNFe("SP", New Date(2024, 5, 10), "11222333000181", "55", "1", 4322, EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoNormal)
                 sErros = String.Empty : sProtocolo = String.Empty : vSituacao = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma

@@ -288,7 +288,8 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
             '   Processamento (ProcessamentoRetNFe? - /procNFe/protNFe)
             'Processamento (ProcessamentoCancNFe? - /procNFe/procCancNFe)
 
-            sExtensaoRetorno = RetornaNodeXML(xmlNo, "retCancNFe").OuterXml
+            sExtensaoRetorno = String.Empty
+            If Not RetornaNodeXML(xmlNo, "retCancNFe") Is Nothing Then sExtensaoRetorno &= RetornaNodeXML(xmlNo, "retCancNFe").OuterXml
             ' The distribution body is built in a fixed order: retCancNFe, then every procCancNFe
             ' child of the reply, then protNFe, with the emission XML prepended last. Changing
             ' this order changes the nfeProc content handed to the buyer.
