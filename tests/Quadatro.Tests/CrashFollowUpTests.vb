@@ -60,7 +60,7 @@ Public Class CrashFollowUpTests
     ''' </summary>
     <Fact>
     Public Sub Despacho_SearchResultsFormEEntryEditForm_AbremEParamNasStringsOcultas()
-        Dim arquivo As String = AbrirSessaoLicenciada("crash", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal)
+        Dim arquivo As String = AbrirSessaoLicenciada("crash", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Plus)
         AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
         Try
             Dim erros As New List(Of Exception)

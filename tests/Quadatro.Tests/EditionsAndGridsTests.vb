@@ -83,17 +83,29 @@ Public Class EditionsAndGridsTests
     End Function
 
     ''' <summary>
-    ''' The editions (20.1): Ultra opens the Estoque screens (catalogued as edition 6, equal only:
-    ''' RecordMaintenanceForm7, #1276646824), Plus the Imobilizado ones (edition 5 or less:
-    ''' RecordSearchForm2, #1276646656) and not Estoque's (the edition message #1276683099).
+    ''' The editions (20.1, 26): Ultra (Extintores, 6) opens the Estoque screens (catalogued as
+    ''' edition 6, equal only: RecordMaintenanceForm7, #1276646824) and the Cadastros (Fiscal's:
+    ''' QueryForm11, #1276643470), Plus the Imobilizado ones (edition 5 or less: RecordSearchForm2,
+    ''' #1276646656) and not Estoque's (the edition message #1276683099); Basica opens Administracao
+    ''' (Business's: QueryForm21, #1276645505) and is refused the fiscal export (#1276643437, Pro or
+    ''' Plus only: AccessControl's message #1276683106).
     ''' </summary>
     <Fact>
-    Public Sub Edicoes_UltraAbreOEstoque_PlusOImobilizado()
+    Public Sub Edicoes_UltraAbreOEstoqueEOsCadastros_PlusOImobilizado_BasicaAAdministracao()
         Dim erros As New List(Of Exception)
         Dim vistas As List(Of String) = Nothing
         Dim arquivo As String = Sessao(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Ultra)
         Try
             Assert.IsType(Of RecordMaintenanceForm7)(Despachar(1276646824, False, erros))
+            Assert.IsType(Of QueryForm11)(Despachar(1276643470, True, erros))
+        Finally
+            Fechar(arquivo)
+        End Try
+        arquivo = Sessao(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica)
+        Try
+            Assert.IsType(Of QueryForm21)(Despachar(1276645505, True, erros))
+            Assert.Null(Despachar(1276643437, False, erros, vistas))
+            Assert.Contains(vistas, Function(v) v.Contains("#1276683106"))
         Finally
             Fechar(arquivo)
         End Try
@@ -108,14 +120,14 @@ Public Class EditionsAndGridsTests
     End Sub
 
     ''' <summary>
-    ''' The fiscal export's mode 3 (20.2), from ReportFilterForm6's own button (shown as the
-    ''' dispatcher shows it: no edition passes both its dispatch gate, Pro or Plus, and its catalogue
-    ''' edition, Corporativo): the zip goes into the desktop folder under the licence's alias
+    ''' The fiscal export's mode 3 (20.2), from ReportFilterForm6's own button, the screen opened by
+    ''' the dispatcher for a Pro licence (26: its gate, Pro or Plus, and its catalogue edition,
+    ''' Corporativo, both pass): the zip goes into the desktop folder under the licence's alias
     ''' (FeatureFlags.myd()), not under the Boolean of the Faturamento flag ("True - ...").
     ''' </summary>
     <Fact>
     Public Sub ExportacaoFiscal_Modo3ZipaNaPastaComOAliasDaLicenca()
-        Dim arquivo As String = Sessao(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Plus)
+        Dim arquivo As String = Sessao(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Pro)
         Dim campo As FieldInfo = GetType(LicenseManager).GetField("BDL", BindingFlags.NonPublic Or BindingFlags.Instance)
         Dim dados As NORRARA.Licencas.Lorrania.LicencasQuadatro = CType(campo.GetValue(AppSession.CurrentState.Issuer), NORRARA.Licencas.Lorrania.LicencasQuadatro)
         dados.Alias = "Filial"
@@ -125,6 +137,10 @@ Public Class EditionsAndGridsTests
         Try
             If IO.File.Exists(zip) Then IO.File.Delete(zip)
             Dim erros As New List(Of Exception)
+            ' The dispatcher shows it modal (Rodar closes it); the test then shows it as before to use its button.
+            Dim vistasDespacho As List(Of String) = Nothing
+            Despachar(1276643437, False, erros, vistasDespacho)
+            Assert.Contains(vistasDespacho, Function(v) v.StartsWith("ReportFilterForm6: "))
             Dim tela As ReportFilterForm6 = Quadatro.Recursos.My.MyProject.Forms.ReportFilterForm6
             Rodar(Sub() FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None), erros)
             Dim vistas As List(Of String) = Rodar(Sub()
@@ -155,7 +171,7 @@ Public Class EditionsAndGridsTests
     <InlineData(1276646625, "RecordMaintenanceForm3", "ResultGrid", 18, 1277130721)>
     <InlineData(1276647384, "RecordEditForm4", "ItemsGrid", 14, 1277130644)>
     Public Sub ColunasDeLista_AsQuatroTelasAbremComOGrid(codigo As Integer, tela As String, grade As String, coluna As Integer, titulo As Integer)
-        Dim arquivo As String = Sessao(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal)
+        Dim arquivo As String = Sessao(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Pro)
         Try
             ' The screen as the dispatcher makes it new: an earlier test's callers (ReportFilterForm4,
             ' RecordEditorForm5...) may have left My.Forms' instance set up and its grid emptied. Its
@@ -204,7 +220,7 @@ Public Class EditionsAndGridsTests
     <InlineData(1276645593, False, "RecordForm14")>
     <InlineData(1276646610, True, "ReportForm")>
     Public Sub ColunasNovas_RecordForm14EReportFormAbremEFecham(codigo As Integer, consulta As Boolean, tela As String)
-        Dim arquivo As String = Sessao(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal)
+        Dim arquivo As String = Sessao(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica)
         Dim erros As New List(Of Exception)
         Try
             Assert.Equal(tela, Despachar(codigo, consulta, erros).GetType().Name)
@@ -220,7 +236,7 @@ Public Class EditionsAndGridsTests
     ''' </summary>
     <Fact>
     Public Sub SelectionForm_AbreComAColuna37()
-        Dim arquivo As String = Sessao(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal)
+        Dim arquivo As String = Sessao(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica)
         Try
             Dim erros As New List(Of Exception)
             Dim tela As SelectionForm = Assert.IsType(Of SelectionForm)(Despachar(1276647189, False, erros))

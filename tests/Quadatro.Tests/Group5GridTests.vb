@@ -18,7 +18,7 @@ Public Class Group5GridTests
 
     ''' <summary>The session as the login leaves it, on a SQLite file holding the rows of the report.</summary>
     Private Shared Function AbrirSessao(ParamArray linhas As String()) As String
-        Dim arquivo As String = AbrirSessaoLicenciada("g5grid", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal)
+        Dim arquivo As String = AbrirSessaoLicenciada("g5grid", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Pro)
         AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
         Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
         Dim rs As NORRARA.Dados.Recordset = Nothing

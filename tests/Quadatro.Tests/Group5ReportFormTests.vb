@@ -5,7 +5,7 @@ Imports Quadatro.Recursos
 ''' 004 group 5: ReportForm (the numbered reports screen), opened as the program's dispatch opens it,
 ''' behind the licence check (its stand-in always refuses): the session is set up as the login and a
 ''' restored activation would leave it (a SQLite file made here with the rows, the administrator with
-''' role Dba, edition Fiscal, which the catalogue asks of it). Where a hidden string stops the report,
+''' role Dba, edition Basica, which the catalogue asks of it). Where a hidden string stops the report,
 ''' the test shows how far it got.
 ''' </summary>
 Public Class Group5ReportFormTests
@@ -17,7 +17,7 @@ Public Class Group5ReportFormTests
     End Sub
 
     Private Shared Function AbrirSessao() As String
-        Dim arquivo As String = AbrirSessaoLicenciada("g5rf", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal)
+        Dim arquivo As String = AbrirSessaoLicenciada("g5rf", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica)
         AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
         Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
         ' The rows a report of the screen (readers and their registration dates) would be built from.

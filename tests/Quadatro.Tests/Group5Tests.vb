@@ -276,11 +276,11 @@ Public Class Group5Tests
 
     ''' <summary>
     ''' The session for the screens: as AbrirSessao, with the built-in administrator and the licence a
-    ''' restored activation would hold (edition Fiscal, which the catalogue asks of these screens: the
+    ''' restored activation would hold (edition Basica, which the catalogue asks of these screens: the
     ''' test sets what the login would have set; the program itself has no way around the check), so
     ''' the dispatch lets the screen open.
     ''' </summary>
-    Private Shared Function AbrirSessaoTelas(Optional edicao As NORRARA.Licencas.Lorrania.EdicoesQuadatro = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal) As String
+    Private Shared Function AbrirSessaoTelas(Optional edicao As NORRARA.Licencas.Lorrania.EdicoesQuadatro = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica) As String
         Return AbrirSessaoLicenciada("g5", edicao)
     End Function
 

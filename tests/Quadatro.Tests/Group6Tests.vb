@@ -22,7 +22,7 @@ Public Class Group6Tests
     ''' <summary>
     ''' The session as the login leaves it: database (AppSession.SetDatabase), stored values, the
     ''' built-in administrator (#1276645231, role Dba) and the licence RunLoginLoop restores (here
-    ''' edition Fiscal, as a restored activation would say: the test sets what the login would have
+    ''' edition Basica, as a restored activation would say: the test sets what the login would have
     ''' set; the program itself has no way around the check).
     ''' </summary>
     Private Shared Function AbrirSessao(Optional criar As Action(Of NORRARA.Dados.BaseDadosX) = Nothing) As String
@@ -39,7 +39,7 @@ Public Class Group6Tests
         Dim licenca As New LicenseManager(db, AppSession.CurrentState.FieldValues)
         Dim campo As FieldInfo = GetType(LicenseManager).GetField("BDL", BindingFlags.NonPublic Or BindingFlags.Instance)
         Dim dados As NORRARA.Licencas.Lorrania.LicencasQuadatro = CType(campo.GetValue(licenca), NORRARA.Licencas.Lorrania.LicencasQuadatro)
-        dados.Versao_Sistema = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal
+        dados.Versao_Sistema = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica
         dados.Nome = "Empresa de Teste"
         campo.SetValue(licenca, dados)
         AppSession.CurrentState.Issuer = licenca

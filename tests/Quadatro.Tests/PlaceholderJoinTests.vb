@@ -89,7 +89,7 @@ Public Class PlaceholderJoinTests
     ''' </summary>
     <Fact>
     Public Sub AvisoDaJanelaPrincipal_AbreDocumentSearchFormFiltrada()
-        Dim arquivo As String = AbrirSessaoLicenciada("pj", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal)
+        Dim arquivo As String = AbrirSessaoLicenciada("pj", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica)
         Dim janela As MainForm = Nothing
         Try
             Dim falhas As New List(Of Exception)
@@ -119,7 +119,7 @@ Public Class PlaceholderJoinTests
     ''' </summary>
     <Fact>
     Public Sub DespachoEmConsulta_DoCadastroDeClientes_AbreFreightReportForm()
-        Dim arquivo As String = AbrirSessaoLicenciada("pj", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal)
+        Dim arquivo As String = AbrirSessaoLicenciada("pj", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Plus)
         Try
             Dim falhas As New List(Of Exception)
             Dim vistas As List(Of String) = Rodar(Sub() FormStateHelpers.OpenScreenByCode(True, StringResources.GetCachedString(1276646129)), falhas)
@@ -139,7 +139,7 @@ Public Class PlaceholderJoinTests
     ''' </summary>
     <Fact>
     Public Sub MenuDoRecordEditorForm_MostraBalanceAdjustmentFormDeHoje()
-        Dim arquivo As String = AbrirSessaoLicenciada("pj", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal)
+        Dim arquivo As String = AbrirSessaoLicenciada("pj", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica)
         Try
             Dim falhas As New List(Of Exception)
             Dim vistas As List(Of String) = Rodar(Sub() FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276646202)), falhas)
@@ -168,7 +168,7 @@ Public Class PlaceholderJoinTests
     ''' <summary>ListViewerForm (#1276643515, in no file) opens from the dispatch as an empty dialog.</summary>
     <Fact>
     Public Sub Despacho_ListViewerFormEmNenhumArquivo_AbreVazia()
-        Dim arquivo As String = AbrirSessaoLicenciada("pj", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Fiscal)
+        Dim arquivo As String = AbrirSessaoLicenciada("pj", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica)
         Try
             Dim falhas As New List(Of Exception)
             Dim vistas As List(Of String) = Rodar(Sub() FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276643515)), falhas)

@@ -36,7 +36,12 @@ Namespace Licencas
         ''' editions LicenseCatalog gives its Imobilizado (CType(5)) and Estoque (CType(6), equal
         ''' only) screens and DatabaseSchema its tables (GetEdition() = 5, = 6). Business,
         ''' Corporativo and Fiscal are named only by LicenseCatalog's entries (catalog edition
-        ''' &lt;= licensed edition) and no code gives their number: they keep the values set here.
+        ''' &lt;= licensed edition, or equal when IsSpecial), so they are numbers above: Corporativo
+        ''' is Pro (3), as the gate that shows its entries, VisualizarModulosCorporativos, is
+        ''' IsAdvancedEdition (&gt;= Pro), its fiscal export opens only for Pro or Plus (myg) and its
+        ''' two special (equal only) ICMS entries for exactly that edition;
+        ''' Business and Fiscal stand on entries with no edition gate (Administracao, Cadastros),
+        ''' so they are Basica (2), the lowest edition CheckAccessLevel lets in.
         ''' </summary>
         Public Enum EdicoesQuadatro
             Nenhuma = 0
@@ -46,9 +51,9 @@ Namespace Licencas
             Extintores = 6
             Basico = Basica
             Pro = Profissional
-            Business = 7
-            Corporativo = 8
-            Fiscal = 9
+            Business = Basica
+            Corporativo = Profissional
+            Fiscal = Basica
             Plus = 5
             Ultra = 6
             PlantaoMedico = 12
