@@ -36,4 +36,36 @@ Friend NotInheritable Class CertificadoTeste
         End Using
     End Function
 
+    Private Const MonoSecurity As String = ", Mono.Security, Version=4.0.0.0, Culture=neutral, PublicKeyToken=0738eb9f132ed756"
+
+    ''' <summary>
+    ''' Certificate of the emitter with its key, put in the CurrentUser "MY" store that 003 searches (under Mono
+    ''' X509Store.Add keeps no key, so Mono.Security's store takes it) and in the user's trusted roots that Mono's chain
+    ''' check reads; KeyCertSign makes the self-signed certificate its own trust anchor.
+    ''' </summary>
+    Public Shared Function InstalarComChave(ByVal sNome As String) As System.Security.Cryptography.X509Certificates.X509Certificate2
+        Dim oCertificado As New System.Security.Cryptography.X509Certificates.X509Certificate2(Pfx(sNome, "senha", KeyUsage.DigitalSignature Or KeyUsage.KeyCertSign), "senha", System.Security.Cryptography.X509Certificates.X509KeyStorageFlags.Exportable)
+        Dim oMono As Object = CertificadoMono(oCertificado)
+        oMono.RSA = oCertificado.PrivateKey
+        Loja("CurrentUser").Open("MY", True).Import(oMono)
+        Loja("NewCurrentUser").TrustedRoot.Import(oMono)
+        Return oCertificado
+    End Function
+
+    ''' <summary>Takes the certificate out of both stores and deletes its key (kept under the certificate's hash).</summary>
+    Public Shared Sub Remover(ByVal oCertificado As System.Security.Cryptography.X509Certificates.X509Certificate2)
+        Loja("CurrentUser").Open("MY", True).Remove(CertificadoMono(oCertificado))
+        Loja("NewCurrentUser").TrustedRoot.Remove(CertificadoMono(oCertificado))
+        Dim oChave As New System.Security.Cryptography.RSACryptoServiceProvider(New System.Security.Cryptography.CspParameters() With {.KeyContainerName = BitConverter.ToString(CertificadoMono(oCertificado).Hash).Replace("-", String.Empty)}) With {.PersistKeyInCsp = False}
+        oChave.Clear()
+    End Sub
+
+    Private Shared Function CertificadoMono(ByVal oCertificado As System.Security.Cryptography.X509Certificates.X509Certificate2) As Object
+        Return Activator.CreateInstance(Type.GetType("Mono.Security.X509.X509Certificate" & MonoSecurity, True), oCertificado.RawData)
+    End Function
+
+    Private Shared Function Loja(ByVal sNome As String) As Object
+        Return Type.GetType("Mono.Security.X509.X509StoreManager" & MonoSecurity, True).GetProperty(sNome).GetValue(Nothing, Nothing)
+    End Function
+
 End Class
