@@ -7,7 +7,10 @@
 ' ChavesNFe do 003); as notas autorizadas ficam pela chave, e a consulta da situação (consSitNFe, ou
 ' consReciNFe com chNFe como o NFeConsultaNF do 003 a monta) responde a partir delas; um evento sobre
 ' nota guardada é registrado (o cancelamento muda a situação), sobre chave desconhecida é recusado.
-' Status, inutilização e distribuição respondem a partir do pedido (não há documentos de terceiros).
+' A distribuição (distDFeInt) entrega ao CNPJ pedido as notas guardadas de que é destinatário com NSU
+' (ordem da autorização) acima do ultNSU, cada uma em docZip (nfeProc em gzip e Base64); o downloadNFe
+' entrega a de uma chave guardada e recusa a chave desconhecida.
+' Status e inutilização respondem a partir do pedido.
 Option Strict Off
 Option Explicit On
 
@@ -34,6 +37,10 @@ Namespace SefazSoap
             Public Motivo As String
             Public Protocolo As String
             Public ProtNFe As String
+            ''' <summary>O elemento NFe enviado, o CNPJ do destinatário e o NSU (ordem da autorização), para a distribuição.</summary>
+            Public NFe As String
+            Public Destinatario As String
+            Public NSU As Long
             Public ReadOnly Eventos As New List(Of String)
             Public ReadOnly ChavesEventos As New HashSet(Of String)
         End Class
@@ -189,7 +196,9 @@ Namespace SefazSoap
                 Case "inutNFe"
                     Return "<retInutNFe versao=""" & sVersao & """ xmlns=""" & NsNFe & """><infInut><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cStat>102</cStat><xMotivo>Inutilizacao de numero homologado</xMotivo><cUF>" & Valor(oMensagem, "cUF") & "</cUF><ano>" & Valor(oMensagem, "ano") & "</ano><CNPJ>" & Valor(oMensagem, "CNPJ") & "</CNPJ><mod>" & Valor(oMensagem, "mod") & "</mod><serie>" & Valor(oMensagem, "serie") & "</serie><nNFIni>" & Valor(oMensagem, "nNFIni") & "</nNFIni><nNFFin>" & Valor(oMensagem, "nNFFin") & "</nNFFin><dhRecbto>" & sAgora & "</dhRecbto><nProt>" & Proximo(15) & "</nProt></infInut></retInutNFe>"
                 Case "distDFeInt"
-                    Return "<retDistDFeInt" & sCab & "<cStat>137</cStat><xMotivo>Nenhum documento localizado</xMotivo><dhResp>" & sAgora & "</dhResp><ultNSU>" & Valor(oMensagem, "ultNSU").PadLeft(15, "0"c) & "</ultNSU><maxNSU>" & Valor(oMensagem, "ultNSU").PadLeft(15, "0"c) & "</maxNSU></retDistDFeInt>"
+                    Return Distribuicao(Valor(oMensagem, "CNPJ"), CLng(Val(Valor(oMensagem, "ultNSU"))), sCab, sAgora)
+                Case "downloadNFe"
+                    Return Download(Valor(oMensagem, "chNFe"), sCab, sAgora)
                 Case Else
                     Return Nothing
             End Select
@@ -210,6 +219,10 @@ Namespace SefazSoap
                     oNota.Status = "100" : oNota.Motivo = "Autorizado o uso da NF-e"
                     oNota.Protocolo = NovoProtocolo(oNota.Chave)
                     oNotas(oNota.Chave) = oNota
+                    oNota.NSU = oNotas.Count
+                    oNota.NFe = oInf.ParentNode.OuterXml
+                    Dim oDest As XmlNode = oInf.SelectSingleNode("*[local-name()='dest']/*[local-name()='CNPJ']")
+                    oNota.Destinatario = If(oDest Is Nothing, String.Empty, oDest.InnerText)
                 End If
                 oNota.ProtNFe = "<protNFe versao=""4.00""><infProt><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><chNFe>" & oNota.Chave & "</chNFe><dhRecbto>" & sAgora & "</dhRecbto>" &
                     If(oNota.Protocolo Is Nothing, String.Empty, "<nProt>" & oNota.Protocolo & "</nProt>") &
@@ -234,6 +247,33 @@ Namespace SefazSoap
                 Next
             End If
             Return oRet.Append("</retConsReciNFe>").ToString()
+        End Function
+
+        ''' <summary>As notas guardadas de que o CNPJ é destinatário com NSU acima de lUltNSU (138), ou nenhuma (137).</summary>
+        Private Function Distribuicao(ByVal sCNPJ As String, ByVal lUltNSU As Long, ByVal sCab As String, ByVal sAgora As String) As String
+            Dim oDocs As List(Of Nota) = oNotas.Values.Where(Function(o) o.Destinatario = sCNPJ AndAlso o.NSU > lUltNSU).OrderBy(Function(o) o.NSU).ToList()
+            Dim lUltimo As Long = If(oDocs.Count = 0, lUltNSU, oDocs.Last().NSU)
+            Return "<retDistDFeInt" & sCab & If(oDocs.Count = 0, "<cStat>137</cStat><xMotivo>Nenhum documento localizado", "<cStat>138</cStat><xMotivo>Documento(s) localizado(s)") &
+                "</xMotivo><dhResp>" & sAgora & "</dhResp><ultNSU>" & lUltimo.ToString("D15") & "</ultNSU><maxNSU>" & Math.Max(lUltimo, oNotas.Count).ToString("D15") & "</maxNSU>" &
+                If(oDocs.Count = 0, String.Empty, "<loteDistDFeInt>" & String.Concat(oDocs.Select(AddressOf DocZip)) & "</loteDistDFeInt>") & "</retDistDFeInt>"
+        End Function
+
+        ''' <summary>A nota guardada sob a chave (138), ou a recusa da chave desconhecida (217).</summary>
+        Private Function Download(ByVal sChave As String, ByVal sCab As String, ByVal sAgora As String) As String
+            Dim oNota As Nota = Nothing
+            If Not oNotas.TryGetValue(sChave, oNota) Then Return "<retDistDFeInt" & sCab & "<cStat>217</cStat><xMotivo>Rejeicao: NF-e nao consta na base de dados da SEFAZ</xMotivo><dhResp>" & sAgora & "</dhResp></retDistDFeInt>"
+            Return "<retDistDFeInt" & sCab & "<cStat>138</cStat><xMotivo>Documento localizado</xMotivo><dhResp>" & sAgora & "</dhResp><loteDistDFeInt>" & DocZip(oNota) & "</loteDistDFeInt></retDistDFeInt>"
+        End Function
+
+        ''' <summary>O nfeProc da nota (NFe e protNFe) em gzip e Base64, com o seu NSU e esquema.</summary>
+        Private Shared Function DocZip(ByVal oNota As Nota) As String
+            Dim aXml As Byte() = Encoding.UTF8.GetBytes("<nfeProc versao=""4.00"" xmlns=""" & NsNFe & """>" & oNota.NFe & oNota.ProtNFe & "</nfeProc>")
+            Using oMemoria As New IO.MemoryStream()
+                Using oGzip As New IO.Compression.GZipStream(oMemoria, IO.Compression.CompressionMode.Compress)
+                    oGzip.Write(aXml, 0, aXml.Length)
+                End Using
+                Return "<docZip NSU=""" & oNota.NSU.ToString("D15") & """ schema=""procNFe_v4.00.xsd"">" & Convert.ToBase64String(oMemoria.ToArray()) & "</docZip>"
+            End Using
         End Function
 
         Private Function Situacao(ByVal sChave As String, ByVal sCab As String, ByVal sAgora As String) As String

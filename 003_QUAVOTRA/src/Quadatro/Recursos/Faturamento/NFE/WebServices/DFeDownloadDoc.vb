@@ -83,7 +83,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 xmotivo = XHtml.LerTag("xMotivo", sXMLRetorno, True)
                 ' Both bounds are inclusive: 138, 139 and 140 count as success.
                 If icstat >= 138 And icstat <= 140 Then
-                    xRetDocumentos = xRetDocumentos.SelectSingleNode(".//" & Node.ksResDoc)
+                    xRetDocumentos = xRetDocumentos.SelectSingleNode(".//*[local-name()='" & Node.ksResDoc & "']")
                     ' If the resDoc node is missing or is not the zipped XML element, an empty
                     ' payload is passed on, and UnGzip decides the outcome.
                     Dim sBase64 As String = If(xRetDocumentos Is Nothing OrElse xRetDocumentos.Name <> Node.kszipxml, String.Empty, xRetDocumentos.InnerText)

@@ -97,7 +97,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                     iTipoAmbiente = Val(NORRARA.XHtml.LerTag("tpAmb", sXML_Retorno, True, String.Empty, False))
                     sTexto_Ana = NORRARA.XHtml.LerTag("cStat", sXML_Retorno, True, String.Empty, False)
 
-                    If iTipoAmbiente = 138 Then
+                    If Val(sTexto_Ana) = 138 Then
                         sXmlRetornoLista = sXML_Retorno
                         Return True
                     End If
