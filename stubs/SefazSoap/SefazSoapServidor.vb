@@ -6,7 +6,12 @@
 ' protNFe (autorizada com protocolo, ou rejeitada quando o dígito da chave de acesso não confere pelo
 ' ChavesNFe do 003); as notas autorizadas ficam pela chave, e a consulta da situação (consSitNFe, ou
 ' consReciNFe com chNFe como o NFeConsultaNF do 003 a monta) responde a partir delas; um evento sobre
-' nota guardada é registrado (o cancelamento muda a situação), sobre chave desconhecida é recusado.
+' nota guardada é registrado (o cancelamento muda a situação, e a situação da nota cancelada leva
+' também o retCancNFe com o protocolo do cancelamento), sobre chave desconhecida é recusado; o lote de
+' eventos responde cada um com o seu retEvento e, em loteEvento, com o evento enviado seguido da resposta
+' (o NFeEventos do 003 lê ali); o pedido de prorrogação (eventoNFe) e o seu cancelamento são eventos assim,
+' respondidos na forma do lote. O CT-e é emitido pela transportadora e o substituto não o guarda: o
+' desacordo é aceito sobre chave de CT-e cujo dígito confere pelo ChavesNFe e recusado quando não confere.
 ' Status, inutilização e distribuição respondem a partir do pedido (não há documentos de terceiros).
 Option Strict Off
 Option Explicit On
@@ -178,12 +183,19 @@ Namespace SefazSoap
                     ' O NFeConsultaNF do 003 pergunta a situação com consReciNFe e a chave.
                     If oMensagem.LocalName = "consReciNFe" AndAlso Valor(oMensagem, "nRec") <> String.Empty Then Return Recibo(Valor(oMensagem, "nRec"), sCab, sAgora)
                     Return Situacao(Valor(oMensagem, "chNFe"), sCab, sAgora)
-                Case "envEvento"
+                Case "envEvento", "eventoNFe"
                     Dim oRet As New StringBuilder("<retEnvEvento" & sCab.Replace("<tpAmb>", "<idLote>" & Valor(oMensagem, "idLote") & "</idLote><tpAmb>") & "<cOrgao>" & Valor(oMensagem, "cOrgao") & "</cOrgao><cStat>128</cStat><xMotivo>Lote de Evento Processado</xMotivo>")
-                    For Each oEvento As XmlNode In oMensagem.ChildNodes
-                        If TypeOf oEvento Is XmlElement AndAlso oEvento.LocalName <> "idLote" Then oRet.Append(Evento(CType(oEvento, XmlElement), "retEvento", "chNFe", sVersao, sAmb, sAgora))
+                    ' O NFeEventos do 003 lê o resultado em loteEvento: cada evento enviado seguido da sua resposta.
+                    Dim oLoteEvento As New StringBuilder("<loteEvento>")
+                    ' O pedido de prorrogação do NFePedidoProrrogacao vem como eventoNFe, sem lote: é ele o evento.
+                    For Each oEvento As XmlNode In If(oMensagem.LocalName = "eventoNFe", New XmlNode() {oMensagem}, CType(oMensagem.ChildNodes, IEnumerable))
+                        If TypeOf oEvento Is XmlElement AndAlso oEvento.LocalName <> "idLote" Then
+                            Dim sRetEvento As String = Evento(CType(oEvento, XmlElement), "retEvento", "chNFe", sVersao, sAmb, sAgora)
+                            oRet.Append(sRetEvento)
+                            oLoteEvento.Append(oEvento.OuterXml & sRetEvento)
+                        End If
                     Next
-                    Return oRet.Append("</retEnvEvento>").ToString()
+                    Return oRet.Append(oLoteEvento.ToString()).Append("</loteEvento></retEnvEvento>").ToString()
                 Case "eventoCTe"
                     Return Evento(oMensagem, "retEventoCTe", "chCTe", sVersao, sAmb, sAgora)
                 Case "inutNFe"
@@ -243,6 +255,7 @@ Namespace SefazSoap
             Else
                 Dim oNota As Nota = oNotas(sChave)
                 oRet.Append("<cStat>" & oNota.Status & "</cStat><xMotivo>" & oNota.Motivo & "</xMotivo><cUF>" & Left(sChave, 2) & "</cUF><dhRecbto>" & sAgora & "</dhRecbto><chNFe>" & sChave & "</chNFe>" & oNota.ProtNFe)
+                If oCancelamentos.ContainsKey(sChave) Then oRet.Append(oCancelamentos(sChave))
                 For Each sEvento As String In oNota.Eventos
                     oRet.Append(sEvento)
                 Next
@@ -250,7 +263,7 @@ Namespace SefazSoap
             Return oRet.Append("</retConsSitNFe>").ToString()
         End Function
 
-        ''' <summary>Registra um evento (evento, cancNFe ou eventoCTe) sobre nota guardada; chave desconhecida ou evento repetido é recusado.</summary>
+        ''' <summary>Registra um evento (evento, cancNFe ou eventoNFe) sobre nota guardada; chave desconhecida ou evento repetido é recusado. Um eventoCTe (CT-e não guardado aqui) é aceito quando o dígito da chave confere.</summary>
         Private Function Evento(ByVal oEvento As XmlElement, ByVal sNomeRetorno As String, ByVal sTagChave As String, ByVal sVersao As String, ByVal sAmb As String, ByVal sAgora As String) As String
             Dim sChave As String = Valor(oEvento, sTagChave)
             ' O cancelamento do NFeCancelamentoNF vai como cancNFe, sem tpEvento.
@@ -258,7 +271,15 @@ Namespace SefazSoap
             Dim sSeq As String = If(Valor(oEvento, "nSeqEvento") = String.Empty, "1", Valor(oEvento, "nSeqEvento"))
             Dim sStatus As String, sMotivo As String, sProtocolo As String = String.Empty
             Dim oNota As Nota = Nothing
-            If Not oNotas.TryGetValue(sChave, oNota) Then
+            If sTagChave = "chCTe" Then
+                ' O CT-e é emitido pela transportadora e não está aqui: vale a chave cujo dígito confere pelo ChavesNFe.
+                If sChave.Length = 44 AndAlso New ChavesNFe().VerificaChaveNFe(sChave) Then
+                    sStatus = "135" : sMotivo = "Evento registrado e vinculado a CT-e"
+                    sProtocolo = NovoProtocolo(sChave)
+                Else
+                    sStatus = "236" : sMotivo = "Rejeicao: Chave de Acesso com digito verificador invalido"
+                End If
+            ElseIf Not oNotas.TryGetValue(sChave, oNota) Then
                 sStatus = "494" : sMotivo = "Rejeicao: Chave de Acesso inexistente"
             ElseIf oNota.ChavesEventos.Contains(sTipo & "-" & sSeq) Then
                 sStatus = "573" : sMotivo = "Rejeicao: Duplicidade de Evento"
@@ -267,13 +288,19 @@ Namespace SefazSoap
                 sProtocolo = NovoProtocolo(sChave)
             End If
             Dim sRetEvento As String = "<" & sNomeRetorno & " versao=""" & sVersao & """ xmlns=""" & If(sTagChave = "chCTe", NsCTe, NsNFe) & """><infEvento><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cOrgao>" & If(oEvento.LocalName = "cancNFe", Valor(oEvento, "cUF"), Valor(oEvento, "cOrgao")) & "</cOrgao><cStat>" & sStatus & "</cStat><xMotivo>" & sMotivo & "</xMotivo><" & sTagChave & ">" & sChave & "</" & sTagChave & "><tpEvento>" & sTipo & "</tpEvento><nSeqEvento>" & sSeq & "</nSeqEvento><dhRegEvento>" & sAgora & "</dhRegEvento>" & If(sProtocolo = String.Empty, String.Empty, "<nProt>" & sProtocolo & "</nProt>") & "</infEvento></" & sNomeRetorno & ">"
-            If sStatus = "135" Then
+            If sStatus = "135" AndAlso oNota IsNot Nothing Then
                 oNota.ChavesEventos.Add(sTipo & "-" & sSeq)
                 oNota.Eventos.Add("<procEventoNFe versao=""" & sVersao & """ xmlns=""" & NsNFe & """>" & oEvento.OuterXml & sRetEvento & "</procEventoNFe>")
-                If sTipo = "110111" Then oNota.Status = "101" : oNota.Motivo = "Cancelamento de NF-e homologado"
+                If sTipo = "110111" Then
+                    oNota.Status = "101" : oNota.Motivo = "Cancelamento de NF-e homologado"
+                    oCancelamentos(sChave) = "<retCancNFe versao=""" & sVersao & """><infCanc><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cStat>101</cStat><xMotivo>" & oNota.Motivo & "</xMotivo><cUF>" & Left(sChave, 2) & "</cUF><chNFe>" & sChave & "</chNFe><dhRecbto>" & sAgora & "</dhRecbto><nProt>" & sProtocolo & "</nProt></infCanc></retCancNFe>"
+                End If
             End If
             Return sRetEvento
         End Function
+
+        ''' <summary>O retCancNFe (infCanc: cStat 101, protocolo do cancelamento, chave) de cada nota cancelada, pela chave; a situação da nota o leva e o NFeConsultaNF do 003 o lê no caso 101.</summary>
+        Private ReadOnly oCancelamentos As New Dictionary(Of String, String)
 
         Private Shared Function Envelope(ByVal sConteudo As String) As String
             Return "<?xml version=""1.0"" encoding=""utf-8""?><soap12:Envelope xmlns:soap12=""" & NsSoap12 & """><soap12:Body>" & sConteudo & "</soap12:Body></soap12:Envelope>"

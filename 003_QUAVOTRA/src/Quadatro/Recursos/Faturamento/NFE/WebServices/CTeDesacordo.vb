@@ -118,9 +118,9 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 If Arquivos.ArquivoExiste(sArquivoTemp) Then Arquivos.ApagarArquivo(sArquivoTemp)
                 Arquivos.GravarArquivoTexto(sArquivoTemp, sXMLEnvio)
 
-                ' The signature is applied to the infEVENTO element. An empty signer error is
+                ' The signature is applied to the infEvento element. An empty signer error is
                 ' replaced with a fixed hint so the caller always gets a message.
-                If Not ass.NFeAssinarXml(sArquivoTemp, String.Empty, sIDSubjectCertificado, sErrosRetorno, "infEVENTO", Node.ksEnvEvento) Then
+                If Not ass.NFeAssinarXml(sArquivoTemp, String.Empty, sIDSubjectCertificado, sErrosRetorno, "eventoCTe", "infEvento") Then
                     If Trim(sErrosRetorno) = String.Empty Then sErrosRetorno = "Não foi possível assinar o documento XML. Verificar se o arquivo ""cfgSVC.ini"" existe e contém as configurações para o método RecepcaoEvento."
                     NORRARA.Visual.WinForms.Base.DoEvents()
                     If Arquivos.ArquivoExiste(sArquivoTemp) Then Arquivos.ApagarArquivo(sArquivoTemp)

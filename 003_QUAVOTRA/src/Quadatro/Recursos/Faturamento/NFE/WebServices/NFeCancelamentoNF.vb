@@ -191,7 +191,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
                     ' The signer works on the file in place and signs the infCanc element.
                     If Not oAssinaturaDigital.NFeAssinarXml(sRemessa,, sIDSubjectCertificado, _
-                                                            sErrosRetorno, "infCanc") Then
+                                                            sErrosRetorno, "cancNFe", "infCanc") Then
                         If Trim(sErrosRetorno) = String.Empty Then sErrosRetorno = ""
                         NORRARA.Visual.WinForms.Base.DoEvents()
                         If ArquivoExiste(sRemessa) Then ApagarArquivo(sRemessa)

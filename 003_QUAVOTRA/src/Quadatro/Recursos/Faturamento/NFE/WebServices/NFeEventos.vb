@@ -93,7 +93,7 @@ Retry:
 
 				' A message already set by the signer is kept. Only an empty message gets the
 				' generic text.
-				If Not oAssDigital.NFeAssinarXml(strArquivoTemp, String.Empty, sIDSubjectCertificado, sErrosRetorno, "infEvento", "id", String.Empty) Then
+				If Not oAssDigital.NFeAssinarXml(strArquivoTemp, String.Empty, sIDSubjectCertificado, sErrosRetorno, "evento", "infEvento", String.Empty) Then
 					If Trim(sErrosRetorno) = String.Empty Then sErrosRetorno = "Não foi possível gerar a assinatura do arquivo XML."
 					NORRARA.Visual.WinForms.Base.DoEvents()
 					If Arquivos.ArquivoExiste(strArquivoTemp, False) Then Arquivos.ApagarArquivo(strArquivoTemp, False, False, String.Empty)

@@ -105,15 +105,15 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
                 Arquivos.GravarArquivoTexto(sArquivoTemp, sXML, False, False)
 
-                ' The signature is applied to the infInut element, which it finds by its Id
+                ' The signature is applied to the infInut child of inutNFe, referenced by its Id
                 ' attribute. This is why the Id is built before the XML and kept in that
                 ' attribute.
                 If Not oAssinaturaDigital.NFeAssinarXml(sArquivoTemp,
                                                         "",
                                                         sIDSubjectCertificado,
                                                         sErrosRetorno,
+                                                        "inutNFe",
                                                         "infInut",
-                                                        "Id",
                                                         "") Then
 
 

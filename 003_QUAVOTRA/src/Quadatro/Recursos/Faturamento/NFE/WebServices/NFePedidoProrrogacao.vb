@@ -148,7 +148,7 @@ Public NotInheritable Class NFePedidoProrrogacao
                      String.Empty, _
                      sIDSubjectCertificado, _
                      sErrosRetorno, _
-                     "detPag", , String.Empty) Then
+                     "detPag", String.Empty, String.Empty) Then
                     ' The signer may fail without giving a message, so a generic one is set to
                     ' keep the caller from receiving False with no text.
                     If Trim(sErrosRetorno) = String.Empty Then
@@ -170,7 +170,7 @@ Public NotInheritable Class NFePedidoProrrogacao
                     Return False
                 End If
 
-                sArquivoXML = "<eventoNFe>" & sDataHoraEvento & "</eventoNFe>" & sArquivoXML & "</detPag>"
+                sArquivoXML = "<eventoNFe>" & sDataHoraEvento & sArquivoXML & "</eventoNFe>"
 
                 oRetornoEnvio.LoadXml(sArquivoXML)
 
@@ -395,7 +395,7 @@ roda:
                      String.Empty, _
                      sIDSubjectCertificado, _
                      sErrosRetorno, _
-                     "detPag", , String.Empty) Then
+                     "detPag", String.Empty, String.Empty) Then
                     ' This guarantees a message whenever signing fails.
                     If Trim(sErrosRetorno) = String.Empty Then
                         sErrosRetorno = "Não foi possível ler o arquivo XML de distribuição."
@@ -416,7 +416,7 @@ roda:
                     Return False
                 End If
 
-                sArquivoXML = "<eventoNFe>" & sDataHoraEvento & "</eventoNFe>" & sArquivoXML & "</detPag>"
+                sArquivoXML = "<eventoNFe>" & sDataHoraEvento & sArquivoXML & "</eventoNFe>"
 
                 oRetornoEnvio.LoadXml(sArquivoXML)
 
