@@ -44,7 +44,13 @@ Friend NotInheritable Class CertificadoTeste
     ''' check reads; KeyCertSign makes the self-signed certificate its own trust anchor.
     ''' </summary>
     Public Shared Function InstalarComChave(ByVal sNome As String) As System.Security.Cryptography.X509Certificates.X509Certificate2
-        Dim oCertificado As New System.Security.Cryptography.X509Certificates.X509Certificate2(Pfx(sNome, "senha", KeyUsage.DigitalSignature Or KeyUsage.KeyCertSign), "senha", System.Security.Cryptography.X509Certificates.X509KeyStorageFlags.Exportable)
+        Dim oCertificado As System.Security.Cryptography.X509Certificates.X509Certificate2
+        ' Mono's key store loses a key one of whose private numbers begins with a zero byte: such a key is made again.
+        Do
+            oCertificado = New System.Security.Cryptography.X509Certificates.X509Certificate2(Pfx(sNome, "senha", KeyUsage.DigitalSignature Or KeyUsage.KeyCertSign), "senha", System.Security.Cryptography.X509Certificates.X509KeyStorageFlags.Exportable)
+            Dim oNumeros As System.Security.Cryptography.RSAParameters = CType(oCertificado.PrivateKey, System.Security.Cryptography.RSA).ExportParameters(True)
+            If {oNumeros.D, oNumeros.P, oNumeros.Q, oNumeros.DP, oNumeros.DQ, oNumeros.InverseQ}.All(Function(a) a(0) <> 0 AndAlso a.Length * If(a Is oNumeros.D, 1, 2) = oNumeros.Modulus.Length) Then Exit Do
+        Loop
         Dim oMono As Object = CertificadoMono(oCertificado)
         oMono.RSA = oCertificado.PrivateKey
         Loja("CurrentUser").Open("MY", True).Import(oMono)
