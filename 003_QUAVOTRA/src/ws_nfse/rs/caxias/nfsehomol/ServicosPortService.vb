@@ -894,6 +894,60 @@ Namespace ws_nfse.rs.caxias.nfsehomol
         End Sub
         
         ''' <summary>
+        ''' The String forms of the operations that the NFS-e jobs call late-bound, as on the
+        ''' production client (ServicosBinding): RPC literal, the XML goes as the element "xml" and
+        ''' comes back in "return". MessageName tells each one apart from the typed form of the same name.
+        ''' </summary>
+        <System.Web.Services.WebMethodAttribute(MessageName:="enviarLoteNotas1"),  _
+         System.Web.Services.Protocols.SoapRpcMethodAttribute("", RequestElementName:="enviarLoteNotas", RequestNamespace:="http://ws.pc.gif.com.br/", ResponseElementName:="enviarLoteNotasResponse", ResponseNamespace:="http://ws.pc.gif.com.br/", Use:=System.Web.Services.Description.SoapBindingUse.Literal)>  _
+        Public Function enviarLoteNotas(ByVal xml As String) As <System.Xml.Serialization.XmlElementAttribute("return")> String
+            Dim results() As Object = Me.Invoke("enviarLoteNotas1", New Object() {xml})
+            Return CType(results(0),String)
+        End Function
+        
+        <System.Web.Services.WebMethodAttribute(MessageName:="obterReciboLote1"),  _
+         System.Web.Services.Protocols.SoapRpcMethodAttribute("", RequestElementName:="obterReciboLote", RequestNamespace:="http://ws.pc.gif.com.br/", ResponseElementName:="obterReciboLoteResponse", ResponseNamespace:="http://ws.pc.gif.com.br/", Use:=System.Web.Services.Description.SoapBindingUse.Literal)>  _
+        Public Function obterReciboLote(ByVal xml As String) As <System.Xml.Serialization.XmlElementAttribute("return")> String
+            Dim results() As Object = Me.Invoke("obterReciboLote1", New Object() {xml})
+            Return CType(results(0),String)
+        End Function
+        
+        <System.Web.Services.WebMethodAttribute(MessageName:="consultarNotaFiscal1"),  _
+         System.Web.Services.Protocols.SoapRpcMethodAttribute("", RequestElementName:="consultarNotaFiscal", RequestNamespace:="http://ws.pc.gif.com.br/", ResponseElementName:="consultarNotaFiscalResponse", ResponseNamespace:="http://ws.pc.gif.com.br/", Use:=System.Web.Services.Description.SoapBindingUse.Literal)>  _
+        Public Function consultarNotaFiscal(ByVal xml As String) As <System.Xml.Serialization.XmlElementAttribute("return")> String
+            Dim results() As Object = Me.Invoke("consultarNotaFiscal1", New Object() {xml})
+            Return CType(results(0),String)
+        End Function
+        
+        <System.Web.Services.WebMethodAttribute(MessageName:="cancelarNotaFiscal1"),  _
+         System.Web.Services.Protocols.SoapRpcMethodAttribute("", RequestElementName:="cancelarNotaFiscal", RequestNamespace:="http://ws.pc.gif.com.br/", ResponseElementName:="cancelarNotaFiscalResponse", ResponseNamespace:="http://ws.pc.gif.com.br/", Use:=System.Web.Services.Description.SoapBindingUse.Literal)>  _
+        Public Function cancelarNotaFiscal(ByVal xml As String) As <System.Xml.Serialization.XmlElementAttribute("return")> String
+            Dim results() As Object = Me.Invoke("cancelarNotaFiscal1", New Object() {xml})
+            Return CType(results(0),String)
+        End Function
+        
+        <System.Web.Services.WebMethodAttribute(MessageName:="inutilizacao1"),  _
+         System.Web.Services.Protocols.SoapRpcMethodAttribute("", RequestElementName:="inutilizacao", RequestNamespace:="http://ws.pc.gif.com.br/", ResponseElementName:="inutilizacaoResponse", ResponseNamespace:="http://ws.pc.gif.com.br/", Use:=System.Web.Services.Description.SoapBindingUse.Literal)>  _
+        Public Function inutilizacao(ByVal xml As String) As <System.Xml.Serialization.XmlElementAttribute("return")> String
+            Dim results() As Object = Me.Invoke("inutilizacao1", New Object() {xml})
+            Return CType(results(0),String)
+        End Function
+        
+        <System.Web.Services.WebMethodAttribute(MessageName:="obterNotaFiscalXml1"),  _
+         System.Web.Services.Protocols.SoapRpcMethodAttribute("", RequestElementName:="obterNotaFiscalXml", RequestNamespace:="http://ws.pc.gif.com.br/", ResponseElementName:="obterNotaFiscalXmlResponse", ResponseNamespace:="http://ws.pc.gif.com.br/", Use:=System.Web.Services.Description.SoapBindingUse.Literal)>  _
+        Public Function obterNotaFiscalXml(ByVal xml As String) As <System.Xml.Serialization.XmlElementAttribute("return")> String
+            Dim results() As Object = Me.Invoke("obterNotaFiscalXml1", New Object() {xml})
+            Return CType(results(0),String)
+        End Function
+        
+        <System.Web.Services.WebMethodAttribute(MessageName:="obterNotasEmPDF1"),  _
+         System.Web.Services.Protocols.SoapRpcMethodAttribute("", RequestElementName:="obterNotasEmPDF", RequestNamespace:="http://ws.pc.gif.com.br/", ResponseElementName:="obterNotasEmPDFResponse", ResponseNamespace:="http://ws.pc.gif.com.br/", Use:=System.Web.Services.Description.SoapBindingUse.Literal)>  _
+        Public Function obterNotasEmPDF(ByVal xml As String) As <System.Xml.Serialization.XmlElementAttribute("return")> String
+            Dim results() As Object = Me.Invoke("obterNotasEmPDF1", New Object() {xml})
+            Return CType(results(0),String)
+        End Function
+        
+        ''' <summary>
         ''' Cancels only the pending call that was started with this same userState object, matched
         ''' by identity. That call's Completed event then reports Cancelled instead of a result.
         ''' </summary>

@@ -1273,7 +1273,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
       If vNFe.Cabecalho.Info.SituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoCancelada Then
         XMLNFe.Append("<Canhoto>1</Canhoto>")
       End If
-      XMLNFe.Append("<Data_Prevista" & Chr(34) & "</Data_Prevista" & Chr(34))
+      XMLNFe.Append("<Data_Prevista></Data_Prevista>")
 
       XMLNFe.Append("<Ambiente>" & CStr(vNFe.Cabecalho.TipoAmbiente) & "</Ambiente>")
       ' Only the caller's structure changes here. Processo is not written into this XML.
@@ -1326,6 +1326,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
       Else
         XMLNFe.Append("<CNPJ>" & vNFe.Terceiro.DOC1 & "</CNPJ>")
       End If
+      XMLNFe.Append("</Tipo_Doc_Tomador>")
       XMLNFe.Append("<xNome>" & vNFe.Terceiro.Nome & "</xNome>")
       XMLNFe.Append("<Endereco_Prestador>")
       XMLNFe.Append("<xLgr>" & RemoveAcentos(vNFe.Terceiro.Endereco.Rua, False, False, False, False) & "</xLgr>")
@@ -1496,7 +1497,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
           XMLNFe.Append("</Iss_Retido_Fonte>")
         End If
 
-        XMLNFe.Append("</det>")
+        XMLNFe.Append("</lista></itens>")
       Next
 
       XMLNFe.Append("<total>")
@@ -1575,9 +1576,8 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
       ' is applied after this expansion.
       sTmp = Replace(sTmp, vbCrLf, Chr(13) & "&#13;")
       XMLNFe.Append("<infAdic>" & Left(If(sTmp = String.Empty, "", sTmp), 256) & "</infAdic>")
-      XMLNFe.Append("</Valores>")
 
-      XMLNFe.Append("</Rps>")
+      XMLNFe.Append("</Rps></infNFe>")
 
       sTmp = XMLNFe.ToString
       XMLNFe = Nothing

@@ -71,7 +71,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                                                         , String.Empty _
                                                         , sIDSubjectCertificado _
                                                         , sErrosRetorno _
-                                                        , "<p1:cancelarNfse xmlns:p1=""http://www.abrasf.org.br/nfse.xsd"">" _
+                                                        , "p1:cancelarNfse" _
                                                         , String.Empty, String.Empty)
 
                 ' If the signer fails without a message, a generic one is set so the caller always
@@ -94,7 +94,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                     End If
                 End If
 
-                sXML = "<soap:Envelope xmlns:soap=""http://schemas.xmlsoap.org/soap/envelope/"" xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"" xmlns:xsd=""http://www.w3.org/2001/XMLSchema"">  <soap:Body> " & sXML
+                sXML = "<soap:Envelope xmlns:soap=""http://schemas.xmlsoap.org/soap/envelope/"" xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"" xmlns:xsd=""http://www.w3.org/2001/XMLSchema"">  <soap:Body> " & sXML & "</soap:Body></soap:Envelope>"
                 oDoc.LoadXml(sXML)
 
                 ' Only Caxias do Sul in RS has an endpoint; anything else returns Nothing with a
@@ -112,9 +112,9 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                     .Proxy.Credentials = System.Net.CredentialCache.DefaultCredentials
                 End With
 
-                ' oSoapClient is typed Object, so Cancelar is bound at run time. This lets it work
+                ' oSoapClient is typed Object, so cancelarNotaFiscal is bound at run time. This lets it work
                 ' with either service class from SelecionarWebService.
-                Dim sXML_Retorno As String = oSoapClient.Cancelar(oDoc.DocumentElement.OuterXml)
+                Dim sXML_Retorno As String = oSoapClient.cancelarNotaFiscal(oDoc.DocumentElement.OuterXml)
                 oSoapClient = Nothing
 
                 ' A missing Situacao reads as 0 and falls into Case Else.

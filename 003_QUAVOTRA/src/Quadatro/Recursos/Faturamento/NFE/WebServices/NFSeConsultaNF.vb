@@ -39,7 +39,7 @@ Public NotInheritable Class NFSeConsultaNF
             Return False
         Else ' Formata o XML de consulta da NFe no padrão da SEFAZ
             Dim sXMLEnvioConsultaNFe As String = GeraXmlNFSe(vDadosNF, sErrosRetorno)
-            sXMLEnvioConsultaNFe = Trim(New NFSeRemessaNF().PreparaXMLAssinadoNFe("DADOSNFCON_FORMATADO", String.Empty, _
+            sXMLEnvioConsultaNFe = Trim(New NFSeRemessaNF().PreparaXMLAssinadoNFe("infNFe", String.Empty, _
                                                                                  sXMLEnvioConsultaNFe, sIDSubjectCertificado, sErrosRetorno))
             If sXMLEnvioConsultaNFe = String.Empty Then Return False
             If sChaveNFe = String.Empty Then
@@ -162,7 +162,7 @@ Public NotInheritable Class NFSeConsultaNF
                             sChaveNFe & """ />"
 
                 ' Prepara o XML para o envio
-                XMLString = Trim(New NFSeRemessaNF().PreparaXMLAssinadoNFe("CONSULTRESULT_NFSE", String.Empty, XMLString, sIDSubjectCertificado, sErrosRetorno))
+                XMLString = Trim(New NFSeRemessaNF().PreparaXMLAssinadoNFe("ConsDet", String.Empty, XMLString, sIDSubjectCertificado, sErrosRetorno))
                 ' An empty result means signing failed, and the method stops before any web
                 ' service is created.
                 If XMLString = String.Empty Then Return False
@@ -186,7 +186,7 @@ Public NotInheritable Class NFSeConsultaNF
                 End With
 
                 ' Envia os dados para o Web Service do SEFAZ
-                XMLString = ws.consultaStatus(XMLString)
+                XMLString = ws.consultarNotaFiscal(XMLString)
 
                 ' Libera o objeto de Web Service
                 ws = Nothing

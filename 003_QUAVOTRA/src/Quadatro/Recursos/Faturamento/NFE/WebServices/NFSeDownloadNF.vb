@@ -167,7 +167,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 If objWSNFSe Is Nothing Then
                     Return False
                 End If
-                ' objWSNFSe is declared As Object, so consulta_nota_detalhe_pdf is resolved at run
+                ' objWSNFSe is declared As Object, so obterNotasEmPDF is resolved at run
                 ' time. Every client class InstanciarObjetoWebService can return must expose that
                 ' method taking a string.
                 Dim objClientProtocol As System.Web.Services.Protocols.SoapHttpClientProtocol = CType(objWSNFSe, System.Web.Services.Protocols.SoapHttpClientProtocol)
@@ -183,7 +183,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 objClientProtocol.Proxy = New System.Net.WebProxy
                 objClientProtocol.Proxy.Credentials = System.Net.CredentialCache.DefaultCredentials
                 ' Only the signed root element is passed, as a string.
-                Dim sXMLRetorno As String = objWSNFSe.consulta_nota_detalhe_pdf(xmlDoc.DocumentElement.OuterXml)
+                Dim sXMLRetorno As String = objWSNFSe.obterNotasEmPDF(xmlDoc.DocumentElement.OuterXml)
                 objWSNFSe = Nothing
                 'tratamento do retorno
                 Dim iCodigoRetorno As Integer
@@ -273,8 +273,8 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 objClientProtocol.Proxy = New System.Net.WebProxy
                 objClientProtocol.Proxy.Credentials = System.Net.CredentialCache.DefaultCredentials
                 ' This is the XML variant of the query. The returned client must expose
-                ' consulta_nota_detalhe_xml taking a string.
-                Dim sXMLRetorno As String = objWSNFSe.consulta_nota_detalhe_xml(xmlDoc.DocumentElement.OuterXml)
+                ' obterNotaFiscalXml taking a string.
+                Dim sXMLRetorno As String = objWSNFSe.obterNotaFiscalXml(xmlDoc.DocumentElement.OuterXml)
                 objWSNFSe = Nothing
                 'tratamento do retorno
                 Dim iCodigoRetorno As Integer
@@ -355,7 +355,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 objClientProtocol.RequestEncoding = System.Text.Encoding.UTF8
                 objClientProtocol.Proxy = New System.Net.WebProxy
                 objClientProtocol.Proxy.Credentials = System.Net.CredentialCache.DefaultCredentials
-                Dim sXMLRetorno As String = objWSNFSe.consulta_nota_detalhe_pdf(xmlDoc.DocumentElement.OuterXml)
+                Dim sXMLRetorno As String = objWSNFSe.obterNotasEmPDF(xmlDoc.DocumentElement.OuterXml)
                 objWSNFSe = Nothing
                 'tratamento do retorno
                 Dim iCodigoRetorno As Integer

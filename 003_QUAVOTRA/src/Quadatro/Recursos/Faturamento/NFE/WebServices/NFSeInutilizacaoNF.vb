@@ -84,7 +84,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                     sXMLNotas &= "<numeroNota>" & i & "</numeroNota><serieNota>" & sSerieNF & "</serieNota>"
                 Next
                 'Cria o XML da Inutilização de NF (solicitação)
-                sXMLPedido = "<inutilizarNota>" & sNumeroNF & "<cnpjPrestador>" & sCNPJEmitente & "</cnpjPrestador><dataEmissao>" & sDataGeracao & "</dataEmissao><horaEmissao>" & sHoraGeracao & "</horaEmissao><itemListaServico></itemListaServico><listaNotaInutilizada>" & sXMLNotas & "</listaNotaInutilizada></inutilizarNota >"
+                sXMLPedido = "<inutilizarNota><cnpjPrestador>" & sCNPJEmitente & "</cnpjPrestador><dataEmissao>" & sDataGeracao & "</dataEmissao><horaEmissao>" & sHoraGeracao & "</horaEmissao><itemListaServico></itemListaServico><listaNotaInutilizada>" & sXMLNotas & "</listaNotaInutilizada></inutilizarNota >"
 
                 'Cria o arquivo temporário que será assinado
                 Dim sArquivoTemporarioParaAssinatura As String = RetornaNovoArquivoTemp(FuncoesNFe.TipoArquivoNFe.Inutilizacao, NORRARA.Arquivos.TipoExtensao.XML)
@@ -104,7 +104,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
                 ' Signing works on the file in place. When it fails without a message, a generic
                 ' one is set so the caller always gets a reason.
-                If Not oAssinaturaDigital.NFeAssinarXml(sArquivoTemporarioParaAssinatura, , sIDSubjectCertificado, sErrosRetorno, FuncoesNFe.NumeroNFe) Then
+                If Not oAssinaturaDigital.NFeAssinarXml(sArquivoTemporarioParaAssinatura, , sIDSubjectCertificado, sErrosRetorno, FuncoesNFe.NumeroNFe, String.Empty) Then
                     If Trim(sErrosRetorno) = String.Empty Then
                         sErrosRetorno = "Ocorreram erros indefinidos durante o processo de assinatura das mensagens da nota, sem controle definido."
                     End If
@@ -158,7 +158,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 End If
 
                 'Envia o XML e captura o retorno do Webservice
-                Dim sRetornoNotaFAT As String = Trim(oWebService.InutilizaNota(oXMLDocument.DocumentElement.OuterXml))
+                Dim sRetornoNotaFAT As String = Trim(oWebService.inutilizacao(oXMLDocument.DocumentElement.OuterXml))
                 oWebService = Nothing
 
                 'Libera a variável que contém o objeto do certificado digital

@@ -195,7 +195,7 @@ Public NotInheritable Class NFSeRemessaNF
             If xNFeCabMsg Is Nothing Then Return False
 
             ' The two generated proxy classes are unrelated types. That is why the client is held
-            ' as Object and RecepcionarLoteRps is called late-bound, and both classes must expose
+            ' as Object and enviarLoteNotas is called late-bound, and both classes must expose
             ' a method with that name.
             With CType(xNFeCabMsg, SoapHttpClientProtocol)
                 ' No array "ClientCertificates" você pode associar mais de um certificado.
@@ -209,7 +209,7 @@ Public NotInheritable Class NFSeRemessaNF
                 .Proxy.Credentials = System.Net.CredentialCache.DefaultCredentials
             End With
 
-            Dim sRetNFe As String = xNFeCabMsg.RecepcionarLoteRps(sXmlNFePorTempo)
+            Dim sRetNFe As String = xNFeCabMsg.enviarLoteNotas(sXmlNFePorTempo)
 
             xNFeCabMsg = Nothing
 
@@ -327,7 +327,7 @@ Public NotInheritable Class NFSeRemessaNF
             End With
 
             ' Retorna o XML :)
-            Dim sResult As String = xNFeRetRecepcao.ConsultarLoteRps(sXml)
+            Dim sResult As String = xNFeRetRecepcao.obterReciboLote(sXml)
 
             ' This is the only query made, with no retry, so a batch still being processed is
             ' reported as an error.

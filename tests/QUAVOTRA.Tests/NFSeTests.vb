@@ -1,0 +1,161 @@
+Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE
+Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util
+
+''' <summary>
+''' The NFS-e jobs of NFeUtil (TipoNFe NFSe) against the Caxias do Sul stand-in (stubs/NFSeCaxias), which both the
+''' homologation and the production client reach through their My.Settings addresses, with a certificate with its key in
+''' the store 003 searches. Each job names the UF and city its own code names: send RS/Caxias, query DF/Caxias, cancel
+''' and void RS/Caxias do Sul.
+''' </summary>
+Public Class NFSeTests
+
+    Private Const Prestador As String = "11222333000181"
+
+    Private Shared Sub Apontar(ByVal oServidor As NFSeCaxias.NFSeServidor)
+        StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfse_rs_caxias_nfsehomol_ServicosPortService", oServidor.Endereco & "homologacao/ServicosPort")
+        StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfse_rs_caxias_nfse_ServicosService", oServidor.Endereco & "portal/Servicos")
+    End Sub
+
+    ''' <summary>A service note with one item, filled with what the NFS-e builder (GeraXmlNFSe) reads.</summary>
+    Private Shared Function Nota(ByVal iNumero As Integer) As EstruturaNFe.NFeNotaFiscal
+        Dim vNota As New EstruturaNFe.NFeNotaFiscal()
+        vNota.Cabecalho.ModeloNF = 98
+        vNota.Cabecalho.SerieNF = "1"
+        vNota.Cabecalho.NumeroNF = iNumero
+        vNota.Cabecalho.DataEmissao = Today
+        vNota.Emitente.DOC1 = Prestador
+        vNota.Emitente.Nome = "Servicos Teste Ltda"
+        vNota.Terceiro.DOC1 = "12345678909"
+        vNota.Terceiro.TipoPF = True
+        vNota.Terceiro.Nome = "Cliente Teste"
+        vNota.TotalProdutos = 1
+        vNota.ListaProdutos = {New EstruturaNFe.NFeProdutosNF()}
+        vNota.ListaProdutos(0).Produto.Descricao = "Manutencao"
+        vNota.ListaProdutos(0).Produto.Quantidade = 1
+        vNota.ListaProdutos(0).Produto.ValorUnitario = 150
+        vNota.ListaProdutos(0).Produto.ValorTotal = 150
+        vNota.Totais.ValorTotalNF = 150
+        Return vNota
+    End Function
+
+    ''' <summary>
+    ''' Runs the job while a timer closes the message boxes it opens (modal: their loop runs the timer). The query passes
+    ''' its DF on to the download, which has no client for DF and says so in a box; the query stands.
+    ''' </summary>
+    Private Shared Sub FechandoCaixas(ByVal acao As Action)
+        Using oRelogio As New System.Windows.Forms.Timer() With {.Interval = 100}
+            AddHandler oRelogio.Tick, Sub()
+                                          For Each oJanela As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
+                                              oJanela.Close()
+                                          Next
+                                      End Sub
+            oRelogio.Start()
+            acao()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EnviarNF_ConsultarNF_NotaEnviadaVoltaAutorizadaComOProtocolo_ChaveNuncaEnviadaRecusada()
+        Dim oCertificado As System.Security.Cryptography.X509Certificates.X509Certificate2 = CertificadoTeste.InstalarComChave("Prestador NFSe " & Guid.NewGuid().ToString("N"))
+        Try
+            Using oServidor As New NFSeCaxias.NFSeServidor()
+                Apontar(oServidor)
+                Dim oUtil As New NFeUtil(Prestador, String.Empty, String.Empty, String.Empty, 2, 2)
+                Dim sSujeito As String = oCertificado.Subject
+                Dim vNota As EstruturaNFe.NFeNotaFiscal = Nota(101)
+                Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty, sChave As String = String.Empty
+                Dim bOk As Boolean
+
+                FechandoCaixas(Sub() bOk = oUtil.NFeEnviarNF("RS", vNota, True, sSujeito, sErros, sDistribuicao, sChave, False, "Caxias", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+                Assert.Equal(39, sChave.Length)
+                Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoAutorizada, vNota.Cabecalho.Info.SituacaoNF)
+                ' The lot's answer (with its protocol) and the note's detail are in the distribution document.
+                Dim sProtocolo As String = NORRARA.XHtml.LerTag("Protocolo", NORRARA.XHtml.LerTagXml("ConsultarLoteRpsResposta", sDistribuicao))
+                Assert.NotEqual(String.Empty, sProtocolo)
+                Assert.Contains("<cdretorno>100</cdretorno><chave>" & sChave & "</chave>", sDistribuicao)
+
+                Dim vSituacao As EstruturaNFe.NFeSituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
+                Dim sAutorizacao As String = String.Empty, sCancelamento As String = String.Empty
+                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("DF", sChave, vNota, True, sSujeito, sErros, sDistribuicao, vSituacao, sAutorizacao, sCancelamento, "Caxias", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+                Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoAutorizada, vSituacao)
+                Assert.Equal(sProtocolo, sAutorizacao)
+
+                ' By the key alone, in production.
+                vSituacao = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma : sAutorizacao = String.Empty
+                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("DF", sChave, False, sSujeito, sErros, sDistribuicao, vSituacao, sAutorizacao, sCancelamento, "Caxias", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+                Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoAutorizada, vSituacao)
+                Assert.Equal(sProtocolo, sAutorizacao)
+
+                ' A key the stand-in never received (its UF, DF, is the one the query names).
+                Dim sNuncaEnviada As String = New ChavesNFe().GeraChaveNFSe("DF", Today, Prestador, "98", "1", 102, EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoNormal)
+                vSituacao = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
+                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNFChave(sNuncaEnviada, True, sSujeito, sErros, sDistribuicao, vSituacao, TipoNFe:=TiposNFe.NFSe, Cidade:="Caxias"))
+                Assert.False(bOk)
+                Assert.Contains("217 - NFS-e nao consta na base de dados da prefeitura", sErros)
+                Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma, vSituacao)
+            End Using
+        Finally
+            CertificadoTeste.Remover(oCertificado)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CancelarNF_NotaEnviadaFicaCancelada_ChaveNuncaEnviadaRecusada()
+        Dim oCertificado As System.Security.Cryptography.X509Certificates.X509Certificate2 = CertificadoTeste.InstalarComChave("Prestador NFSe " & Guid.NewGuid().ToString("N"))
+        Try
+            Using oServidor As New NFSeCaxias.NFSeServidor()
+                Apontar(oServidor)
+                Dim oUtil As New NFeUtil(Prestador, String.Empty, String.Empty, String.Empty, 2, 2)
+                Dim sSujeito As String = oCertificado.Subject
+                Dim vNota As EstruturaNFe.NFeNotaFiscal = Nota(201)
+                Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty, sChave As String = String.Empty
+                Dim bOk As Boolean
+                FechandoCaixas(Sub() bOk = oUtil.NFeEnviarNF("RS", vNota, False, sSujeito, sErros, sDistribuicao, sChave, False, "Caxias", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+
+                FechandoCaixas(Sub() bOk = oUtil.NFeCancelarNF("RS", sChave, String.Empty, "Cancelado", False, sSujeito, sErros, sDistribuicao, False, "Caxias do Sul", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+                Dim vSituacao As EstruturaNFe.NFeSituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
+                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("DF", sChave, False, sSujeito, sErros, sDistribuicao, vSituacao, Cidade:="Caxias", TipoNFe:=TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+                Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoCancelada, vSituacao)
+
+                Dim sNuncaEnviada As String = New ChavesNFe().GeraChaveNFSe("RS", Today, Prestador, "98", "1", 202, EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoNormal)
+                FechandoCaixas(Sub() bOk = oUtil.NFeCancelarNF("RS", sNuncaEnviada, String.Empty, "Cancelado", True, sSujeito, sErros, sDistribuicao, False, "Caxias do Sul", TiposNFe.NFSe))
+                Assert.False(bOk)
+                Assert.Contains("NFS-e nao encontrada para a chave " & sNuncaEnviada, sErros)
+            End Using
+        Finally
+            CertificadoTeste.Remover(oCertificado)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub InutilizarNF_NumerosRegistradosEmHomologacaoEEmProducao()
+        Dim oCertificado As System.Security.Cryptography.X509Certificates.X509Certificate2 = CertificadoTeste.InstalarComChave("Prestador NFSe " & Guid.NewGuid().ToString("N"))
+        Try
+            Using oServidor As New NFSeCaxias.NFSeServidor()
+                Apontar(oServidor)
+                Dim oUtil As New NFeUtil(Prestador, String.Empty, String.Empty, String.Empty, 2, 2)
+                Dim sSujeito As String = oCertificado.Subject
+                Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty
+                Dim bOk As Boolean
+
+                FechandoCaixas(Sub() bOk = oUtil.NFeInutilizarNF("RS", Prestador, "1", 5, 6, String.Empty, True, sSujeito, sErros, sDistribuicao, "Caxias do Sul", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+                Assert.Contains("<situacao>100</situacao>", sDistribuicao)
+                Assert.Contains("<numeroNota>5</numeroNota><serieNota>1</serieNota><numeroNota>6</numeroNota><serieNota>1</serieNota>", NORRARA.XHtml.LerTag("retornoInutilizacao", sDistribuicao))
+
+                FechandoCaixas(Sub() bOk = oUtil.NFeInutilizarNF("RS", Prestador, "1", 7, 7, String.Empty, False, sSujeito, sErros, sDistribuicao, "Caxias do Sul", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+                Assert.Contains("<situacao>100</situacao>", sDistribuicao)
+            End Using
+        Finally
+            CertificadoTeste.Remover(oCertificado)
+        End Try
+    End Sub
+
+End Class
