@@ -26,7 +26,7 @@ Namespace NFSeCaxias
         Private Const NsSoap11 As String = "http://schemas.xmlsoap.org/soap/envelope/"
         Private Const NsSoap12 As String = "http://www.w3.org/2003/05/soap-envelope"
 
-        ''' <summary>Nota recebida num lote: o XML enviado, a situação (104 autorizada, 101 cancelada) e o protocolo.</summary>
+        ''' <summary>Nota recebida num lote: o XML enviado, a situação (104 autorizada, 101 cancelada: os códigos que o NFSeConsultaNF do 003 lê) e o protocolo.</summary>
         Private NotInheritable Class Nota
             Public Chave As String
             Public Xml As String

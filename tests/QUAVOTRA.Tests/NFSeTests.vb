@@ -39,20 +39,24 @@ Public Class NFSeTests
     End Function
 
     ''' <summary>
-    ''' Runs the job while a timer closes the message boxes it opens (modal: their loop runs the timer). The query passes
-    ''' its DF on to the download, which has no client for DF and says so in a box; the query stands.
+    ''' Runs the job while a timer closes the message boxes it opens (modal: their loop runs the timer) and returns how
+    ''' many it closed. The query passes its DF on to the download, which has no client for DF and says so in a box; the
+    ''' query stands.
     ''' </summary>
-    Private Shared Sub FechandoCaixas(ByVal acao As Action)
+    Private Shared Function FechandoCaixas(ByVal acao As Action) As Integer
+        Dim iCaixas As Integer = 0
         Using oRelogio As New System.Windows.Forms.Timer() With {.Interval = 100}
             AddHandler oRelogio.Tick, Sub()
                                           For Each oJanela As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
+                                              iCaixas += 1
                                               oJanela.Close()
                                           Next
                                       End Sub
             oRelogio.Start()
             acao()
         End Using
-    End Sub
+        Return iCaixas
+    End Function
 
     <Fact>
     Public Sub EnviarNF_ConsultarNF_NotaEnviadaVoltaAutorizadaComOProtocolo_ChaveNuncaEnviadaRecusada()
@@ -66,7 +70,8 @@ Public Class NFSeTests
                 Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty, sChave As String = String.Empty
                 Dim bOk As Boolean
 
-                FechandoCaixas(Sub() bOk = oUtil.NFeEnviarNF("RS", vNota, True, sSujeito, sErros, sDistribuicao, sChave, False, "Caxias", TiposNFe.NFSe))
+                ' No box: a download of the note's detail that fails says so in one.
+                Assert.Equal(0, FechandoCaixas(Sub() bOk = oUtil.NFeEnviarNF("RS", vNota, True, sSujeito, sErros, sDistribuicao, sChave, False, "Caxias", TiposNFe.NFSe)))
                 Assert.True(bOk, sErros)
                 Assert.Equal(39, sChave.Length)
                 Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoAutorizada, vNota.Cabecalho.Info.SituacaoNF)
