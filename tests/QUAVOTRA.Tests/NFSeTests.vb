@@ -77,7 +77,7 @@ Public Class NFSeTests
                 Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoAutorizada, vNota.Cabecalho.Info.SituacaoNF)
                 ' The lot's answer (with its protocol) and the note's detail are in the distribution document.
                 Dim sProtocolo As String = NORRARA.XHtml.LerTag("Protocolo", NORRARA.XHtml.LerTagXml("ConsultarLoteRpsResposta", sDistribuicao))
-                Assert.NotEqual(String.Empty, sProtocolo)
+                Assert.Equal(sProtocolo, vNota.Cabecalho.Info.Protocolo)
                 Assert.Contains("<cdretorno>100</cdretorno><chave>" & sChave & "</chave>", sDistribuicao)
 
                 Dim vSituacao As EstruturaNFe.NFeSituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma

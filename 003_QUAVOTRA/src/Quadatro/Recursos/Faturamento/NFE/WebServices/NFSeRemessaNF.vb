@@ -356,9 +356,9 @@ Public NotInheritable Class NFSeRemessaNF
                 ' response.
                 vDadosNF.Cabecalho.Info.DataProtocolo = NORRARA.Formatacao.Formata_Data(Today, NORRARA.Formatacao.FormatoDatas.ISO8601)
 
-                ' The protocol is derived from the Mensagem text with hyphens removed, not from a
-                ' protocol tag.
-                vDadosNF.Cabecalho.Info.Protocolo = NORRARA.Numeros.ValRight(Replace(sMotivo, "-", String.Empty))
+                ' The protocol is derived from the Mensagem text with hyphens (and the dots that
+                ' RetornaTextoTodasTags wraps it in) removed, not from a protocol tag.
+                vDadosNF.Cabecalho.Info.Protocolo = NORRARA.Numeros.ValRight(Replace(Replace(sMotivo, "-", String.Empty), ".", String.Empty))
 
                 sErrosRetorno = String.Empty
 
