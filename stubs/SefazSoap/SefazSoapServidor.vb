@@ -46,6 +46,8 @@ Namespace SefazSoap
             Public NFe As String
             Public Destinatario As String
             Public NSU As Long
+            ''' <summary>O retCancNFe (infCanc: cStat 101, protocolo do cancelamento, chave) da nota cancelada; a situação o leva e o NFeConsultaNF do 003 o lê no caso 101.</summary>
+            Public RetCancNFe As String
             Public ReadOnly Eventos As New List(Of String)
             Public ReadOnly ChavesEventos As New HashSet(Of String)
         End Class
@@ -295,7 +297,7 @@ Namespace SefazSoap
             Else
                 Dim oNota As Nota = oNotas(sChave)
                 oRet.Append("<cStat>" & oNota.Status & "</cStat><xMotivo>" & oNota.Motivo & "</xMotivo><cUF>" & Left(sChave, 2) & "</cUF><dhRecbto>" & sAgora & "</dhRecbto><chNFe>" & sChave & "</chNFe>" & oNota.ProtNFe)
-                If oCancelamentos.ContainsKey(sChave) Then oRet.Append(oCancelamentos(sChave))
+                oRet.Append(oNota.RetCancNFe)
                 For Each sEvento As String In oNota.Eventos
                     oRet.Append(sEvento)
                 Next
@@ -333,14 +335,11 @@ Namespace SefazSoap
                 oNota.Eventos.Add("<procEventoNFe versao=""" & sVersao & """ xmlns=""" & NsNFe & """>" & oEvento.OuterXml & sRetEvento & "</procEventoNFe>")
                 If sTipo = "110111" Then
                     oNota.Status = "101" : oNota.Motivo = "Cancelamento de NF-e homologado"
-                    oCancelamentos(sChave) = "<retCancNFe versao=""" & sVersao & """><infCanc><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cStat>101</cStat><xMotivo>" & oNota.Motivo & "</xMotivo><cUF>" & Left(sChave, 2) & "</cUF><chNFe>" & sChave & "</chNFe><dhRecbto>" & sAgora & "</dhRecbto><nProt>" & sProtocolo & "</nProt></infCanc></retCancNFe>"
+                    oNota.RetCancNFe = "<retCancNFe versao=""" & sVersao & """><infCanc><tpAmb>" & sAmb & "</tpAmb><verAplic>SEFAZ-LOCAL</verAplic><cStat>101</cStat><xMotivo>" & oNota.Motivo & "</xMotivo><cUF>" & Left(sChave, 2) & "</cUF><chNFe>" & sChave & "</chNFe><dhRecbto>" & sAgora & "</dhRecbto><nProt>" & sProtocolo & "</nProt></infCanc></retCancNFe>"
                 End If
             End If
             Return sRetEvento
         End Function
-
-        ''' <summary>O retCancNFe (infCanc: cStat 101, protocolo do cancelamento, chave) de cada nota cancelada, pela chave; a situação da nota o leva e o NFeConsultaNF do 003 o lê no caso 101.</summary>
-        Private ReadOnly oCancelamentos As New Dictionary(Of String, String)
 
         Private Shared Function Envelope(ByVal sConteudo As String) As String
             Return "<?xml version=""1.0"" encoding=""utf-8""?><soap12:Envelope xmlns:soap12=""" & NsSoap12 & """><soap12:Body>" & sConteudo & "</soap12:Body></soap12:Envelope>"

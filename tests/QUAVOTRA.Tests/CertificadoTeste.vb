@@ -60,9 +60,10 @@ Friend NotInheritable Class CertificadoTeste
 
     ''' <summary>Takes the certificate out of both stores and deletes its key (kept under the certificate's hash).</summary>
     Public Shared Sub Remover(ByVal oCertificado As System.Security.Cryptography.X509Certificates.X509Certificate2)
-        Loja("CurrentUser").Open("MY", True).Remove(CertificadoMono(oCertificado))
-        Loja("NewCurrentUser").TrustedRoot.Remove(CertificadoMono(oCertificado))
-        Dim oChave As New System.Security.Cryptography.RSACryptoServiceProvider(New System.Security.Cryptography.CspParameters() With {.KeyContainerName = BitConverter.ToString(CertificadoMono(oCertificado).Hash).Replace("-", String.Empty)}) With {.PersistKeyInCsp = False}
+        Dim oMono As Object = CertificadoMono(oCertificado)
+        Loja("CurrentUser").Open("MY", True).Remove(oMono)
+        Loja("NewCurrentUser").TrustedRoot.Remove(oMono)
+        Dim oChave As New System.Security.Cryptography.RSACryptoServiceProvider(New System.Security.Cryptography.CspParameters() With {.KeyContainerName = BitConverter.ToString(oMono.Hash).Replace("-", String.Empty)}) With {.PersistKeyInCsp = False}
         oChave.Clear()
     End Sub
 
