@@ -4,7 +4,7 @@ Imports QUAVOTRA.Quadatro.Recursos.Faturamento.NFE.Util
 ''' <summary>
 ''' The NFS-e jobs of NFeUtil (TipoNFe NFSe) against the Caxias do Sul stand-in (stubs/NFSeCaxias), which both the
 ''' homologation and the production client reach through their My.Settings addresses, with a certificate with its key in
-''' the store 003 searches. Each job names the UF and city its own code names: send RS/Caxias, query DF/Caxias, cancel
+''' the store 003 searches. Each job names the UF and city its own code names: send and query RS/Caxias, cancel
 ''' and void RS/Caxias do Sul.
 ''' </summary>
 Public Class NFSeTests
@@ -40,8 +40,7 @@ Public Class NFSeTests
 
     ''' <summary>
     ''' Runs the job while a timer closes the message boxes it opens (modal: their loop runs the timer) and returns how
-    ''' many it closed. The query passes its DF on to the download, which has no client for DF and says so in a box; the
-    ''' query stands.
+    ''' many it closed.
     ''' </summary>
     Private Shared Function FechandoCaixas(ByVal acao As Action) As Integer
         Dim iCaixas As Integer = 0
@@ -82,20 +81,22 @@ Public Class NFSeTests
 
                 Dim vSituacao As EstruturaNFe.NFeSituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
                 Dim sAutorizacao As String = String.Empty, sCancelamento As String = String.Empty
-                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("DF", sChave, vNota, True, sSujeito, sErros, sDistribuicao, vSituacao, sAutorizacao, sCancelamento, "Caxias", TiposNFe.NFSe))
+                Assert.Equal(0, FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("RS", sChave, vNota, True, sSujeito, sErros, sDistribuicao, vSituacao, sAutorizacao, sCancelamento, "Caxias", TiposNFe.NFSe)))
                 Assert.True(bOk, sErros)
                 Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoAutorizada, vSituacao)
                 Assert.Equal(sProtocolo, sAutorizacao)
+                ' The note's detail, from the download.
+                Assert.Contains("<cdretorno>100</cdretorno><chave>" & sChave & "</chave>", sDistribuicao)
 
                 ' By the key alone, in production.
                 vSituacao = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma : sAutorizacao = String.Empty
-                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("DF", sChave, False, sSujeito, sErros, sDistribuicao, vSituacao, sAutorizacao, sCancelamento, "Caxias", TiposNFe.NFSe))
+                Assert.Equal(0, FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNFChave(sChave, False, sSujeito, sErros, sDistribuicao, vSituacao, sAutorizacao, sCancelamento, TipoNFe:=TiposNFe.NFSe, Cidade:="Caxias")))
                 Assert.True(bOk, sErros)
                 Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoAutorizada, vSituacao)
                 Assert.Equal(sProtocolo, sAutorizacao)
 
-                ' A key the stand-in never received (its UF, DF, is the one the query names).
-                Dim sNuncaEnviada As String = New ChavesNFe().GeraChaveNFSe("DF", Today, Prestador, "98", "1", 102, EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoNormal)
+                ' A key the stand-in never received.
+                Dim sNuncaEnviada As String = New ChavesNFe().GeraChaveNFSe("RS", Today, Prestador, "98", "1", 102, EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoNormal)
                 vSituacao = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
                 FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNFChave(sNuncaEnviada, True, sSujeito, sErros, sDistribuicao, vSituacao, TipoNFe:=TiposNFe.NFSe, Cidade:="Caxias"))
                 Assert.False(bOk)
@@ -123,8 +124,9 @@ Public Class NFSeTests
 
                 FechandoCaixas(Sub() bOk = oUtil.NFeCancelarNF("RS", sChave, String.Empty, "Cancelado", False, sSujeito, sErros, sDistribuicao, False, "Caxias do Sul", TiposNFe.NFSe))
                 Assert.True(bOk, sErros)
+                Call New System.Xml.XmlDocument().LoadXml(sDistribuicao)
                 Dim vSituacao As EstruturaNFe.NFeSituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
-                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("DF", sChave, False, sSujeito, sErros, sDistribuicao, vSituacao, Cidade:="Caxias", TipoNFe:=TiposNFe.NFSe))
+                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("RS", sChave, False, sSujeito, sErros, sDistribuicao, vSituacao, Cidade:="Caxias", TipoNFe:=TiposNFe.NFSe))
                 Assert.True(bOk, sErros)
                 Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoCancelada, vSituacao)
 

@@ -122,7 +122,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 Dim sTextoRetorno As String = NFE.Util.FuncoesNFe.RetornaTextoTodasTags(sXML_Retorno, "Descricao")
                 Select Case iCodigoRetorno
                     Case 100
-                        sXMLDistribuicaoOk = "<ret" & oDoc.DocumentElement.OuterXml & NFE.Util.FuncoesNFe.RetornaOuterXml(sXML_Retorno) & "</ret>"
+                        sXMLDistribuicaoOk = "<ret>" & oDoc.DocumentElement.OuterXml & NFE.Util.FuncoesNFe.RetornaOuterXml(sXML_Retorno) & "</ret>"
 
                         sErrosRetorno = String.Empty
                         cr = Nothing

@@ -313,7 +313,7 @@ Public NotInheritable Class NFSeConsultaNF
 #Region " Rotinas / Funções Privadas "
 
     ''' <summary>
-    ''' Only UF DF with city CAXIAS maps to a service, with the class chosen by environment.
+    ''' Only UF RS with city CAXIAS maps to a service, with the class chosen by environment.
     ''' Anything else sets a message and returns Nothing.
     ''' </summary>
     Private Function CriaServicoWebNFe(ByVal cUF As Byte, ByVal sCidade As String, ByVal bAmbienteHomologacao As Boolean, _
@@ -321,7 +321,7 @@ Public NotInheritable Class NFSeConsultaNF
         Try
             ' The IBGE code is converted back to the UF abbreviation for the comparison.
             Dim sUF As String = UCase(Trim(FuncoesNFe.RetornaUFPeloCodigoIBGE(cUF)))
-            If sUF = "DF" Then
+            If sUF = "RS" Then
                 Dim sCidadeNFe As String = sCidade
                 Select Case sCidadeNFe
                     Case "CAXIAS"
