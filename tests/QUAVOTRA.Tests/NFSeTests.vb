@@ -11,9 +11,18 @@ Public Class NFSeTests
 
     Private Const Prestador As String = "11222333000181"
 
-    Private Shared Sub Apontar(ByVal oServidor As NFSeCaxias.NFSeServidor)
-        StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfse_rs_caxias_nfsehomol_ServicosPortService", oServidor.Endereco & "homologacao/ServicosPort")
-        StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfse_rs_caxias_nfse_ServicosService", oServidor.Endereco & "portal/Servicos")
+    ''' <summary>Runs the job with the stand-in started, both clients pointed at it and the prestador's certificate in the store.</summary>
+    Private Shared Sub NoServidor(ByVal acao As Action(Of NFeUtil, String))
+        Dim oCertificado As System.Security.Cryptography.X509Certificates.X509Certificate2 = CertificadoTeste.InstalarComChave("Prestador NFSe " & Guid.NewGuid().ToString("N"))
+        Try
+            Using oServidor As New NFSeCaxias.NFSeServidor()
+                StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfse_rs_caxias_nfsehomol_ServicosPortService", oServidor.Endereco & "homologacao/ServicosPort")
+                StatusServicoTestes.ApontarConfiguracao("QUAVOTRA_ws_nfse_rs_caxias_nfse_ServicosService", oServidor.Endereco & "portal/Servicos")
+                acao(New NFeUtil(Prestador, String.Empty, String.Empty, String.Empty, 2, 2), oCertificado.Subject)
+            End Using
+        Finally
+            CertificadoTeste.Remover(oCertificado)
+        End Try
     End Sub
 
     ''' <summary>A service note with one item, filled with what the NFS-e builder (GeraXmlNFSe) reads.</summary>
@@ -59,12 +68,7 @@ Public Class NFSeTests
 
     <Fact>
     Public Sub EnviarNF_ConsultarNF_NotaEnviadaVoltaAutorizadaComOProtocolo_ChaveNuncaEnviadaRecusada()
-        Dim oCertificado As System.Security.Cryptography.X509Certificates.X509Certificate2 = CertificadoTeste.InstalarComChave("Prestador NFSe " & Guid.NewGuid().ToString("N"))
-        Try
-            Using oServidor As New NFSeCaxias.NFSeServidor()
-                Apontar(oServidor)
-                Dim oUtil As New NFeUtil(Prestador, String.Empty, String.Empty, String.Empty, 2, 2)
-                Dim sSujeito As String = oCertificado.Subject
+        NoServidor(Sub(oUtil, sSujeito)
                 Dim vNota As EstruturaNFe.NFeNotaFiscal = Nota(101)
                 Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty, sChave As String = String.Empty
                 Dim bOk As Boolean
@@ -102,20 +106,12 @@ Public Class NFSeTests
                 Assert.False(bOk)
                 Assert.Contains("217 - NFS-e nao consta na base de dados da prefeitura", sErros)
                 Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma, vSituacao)
-            End Using
-        Finally
-            CertificadoTeste.Remover(oCertificado)
-        End Try
+                   End Sub)
     End Sub
 
     <Fact>
     Public Sub CancelarNF_NotaEnviadaFicaCancelada_ChaveNuncaEnviadaRecusada()
-        Dim oCertificado As System.Security.Cryptography.X509Certificates.X509Certificate2 = CertificadoTeste.InstalarComChave("Prestador NFSe " & Guid.NewGuid().ToString("N"))
-        Try
-            Using oServidor As New NFSeCaxias.NFSeServidor()
-                Apontar(oServidor)
-                Dim oUtil As New NFeUtil(Prestador, String.Empty, String.Empty, String.Empty, 2, 2)
-                Dim sSujeito As String = oCertificado.Subject
+        NoServidor(Sub(oUtil, sSujeito)
                 Dim vNota As EstruturaNFe.NFeNotaFiscal = Nota(201)
                 Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty, sChave As String = String.Empty
                 Dim bOk As Boolean
@@ -134,20 +130,12 @@ Public Class NFSeTests
                 FechandoCaixas(Sub() bOk = oUtil.NFeCancelarNF("RS", sNuncaEnviada, String.Empty, "Cancelado", True, sSujeito, sErros, sDistribuicao, False, "Caxias do Sul", TiposNFe.NFSe))
                 Assert.False(bOk)
                 Assert.Contains("NFS-e nao encontrada para a chave " & sNuncaEnviada, sErros)
-            End Using
-        Finally
-            CertificadoTeste.Remover(oCertificado)
-        End Try
+                   End Sub)
     End Sub
 
     <Fact>
     Public Sub InutilizarNF_NumerosRegistradosEmHomologacaoEEmProducao()
-        Dim oCertificado As System.Security.Cryptography.X509Certificates.X509Certificate2 = CertificadoTeste.InstalarComChave("Prestador NFSe " & Guid.NewGuid().ToString("N"))
-        Try
-            Using oServidor As New NFSeCaxias.NFSeServidor()
-                Apontar(oServidor)
-                Dim oUtil As New NFeUtil(Prestador, String.Empty, String.Empty, String.Empty, 2, 2)
-                Dim sSujeito As String = oCertificado.Subject
+        NoServidor(Sub(oUtil, sSujeito)
                 Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty
                 Dim bOk As Boolean
 
@@ -159,10 +147,7 @@ Public Class NFSeTests
                 FechandoCaixas(Sub() bOk = oUtil.NFeInutilizarNF("RS", Prestador, "1", 7, 7, String.Empty, False, sSujeito, sErros, sDistribuicao, "Caxias do Sul", TiposNFe.NFSe))
                 Assert.True(bOk, sErros)
                 Assert.Contains("<situacao>100</situacao>", sDistribuicao)
-            End Using
-        Finally
-            CertificadoTeste.Remover(oCertificado)
-        End Try
+                   End Sub)
     End Sub
 
 End Class
