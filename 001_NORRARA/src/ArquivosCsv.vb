@@ -50,9 +50,8 @@ Public NotInheritable Class ArquivosCsv
         '   Processa cabeçalho
         '
         For mCol = 0 To Colunas.Count - 1
-            ' Values are written unquoted, so a value holding SeparadorColunas or a line break
-            ' shifts columns when read back.
-            mStr.Append(If(mCol = 0, String.Empty, SeparadorColunas) & Colunas(mCol))
+            ' Values holding SeparadorColunas, quotes or line breaks are quoted as in RFC4180.
+            mStr.Append(If(mCol = 0, String.Empty, SeparadorColunas) & CampoCsv(Colunas(mCol)))
         Next
         mStr.AppendLine()
         '
@@ -62,7 +61,7 @@ Public NotInheritable Class ArquivosCsv
             ' Only Colunas.Count cells per row are written; cells stored beyond the header are
             ' dropped.
             For mCol = 0 To Colunas.Count - 1
-                mStr.Append(If(mCol = 0, String.Empty, SeparadorColunas) & Value(mLinha, mCol))
+                mStr.Append(If(mCol = 0, String.Empty, SeparadorColunas) & CampoCsv(Value(mLinha, mCol)))
             Next
             mStr.AppendLine()
         Next
@@ -133,6 +132,16 @@ Public NotInheritable Class ArquivosCsv
         Return True
     End Function
 
+
+    Private Function CampoCsv(Valor As String) As String
+        If Valor Is Nothing Then
+            Return String.Empty
+        End If
+        If Valor.IndexOfAny(New Char() {SeparadorColunas, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & Valor.Replace("""", """""") & """"
+        End If
+        Return Valor
+    End Function
 
     Private Function KeyLinhaColuna(Linha As Integer, Coluna As Integer) As String
         ' Row 3, column 12 gives key "3-12"; the dash keeps row 31, column 2 ("31-2") apart from
