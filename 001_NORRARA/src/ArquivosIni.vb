@@ -76,8 +76,8 @@ Partial Public NotInheritable Class ArquivosIni
 
             If ValidarBeginEndIni Then
 
-                ' The FormatException is raised only when both checks come back False.
-                If Not Texto.FindStr(TextoIni, "[begin]", False, True) AndAlso
+                ' The FormatException is raised when either check comes back False.
+                If Not Texto.FindStr(TextoIni, "[begin]", False, True) OrElse
                    Not Texto.FindStr(TextoIni, "[end]", False, True) Then
 
                     Throw New FormatException
@@ -374,7 +374,7 @@ Partial Public NotInheritable Class ArquivosIni
             If valor.EndsWith("∟") Then
 
                 'Converter de base64
-                valor = Conversoes.ConverteDeBase64(valor.Substring(0, valor.Length - 5), Nothing, Nothing)
+                valor = Conversoes.ConverteDeBase64(valor.Substring(0, valor.Length - 1), Nothing, Nothing)
 
             Else
 

@@ -34,4 +34,15 @@ Public Class ArquivosTests
         Assert.NotEqual("Olá, mundo", c.DesCriptografar(cifrado, "outra"))
     End Sub
 
+    ' Um valor com colchetes é gravado em Base64 com marcador de um caractere e volta igual (antes: cinco
+    ' caracteres cortados); um texto sem [end] é recusado (antes: aceito se só um dos dois faltava).
+    <Fact>
+    Public Sub IniTexto_ValorComColchetesVoltaIgualETextoSemFimRecusado()
+        Dim ini As New ArquivosIni
+        ini("consulta", "sql") = "select [nome] from clientes"
+        Assert.Equal("select [nome] from clientes", ini("consulta", "sql"))
+        Dim erros As String = ""
+        Assert.False(New ArquivosIni().CarregarIni(New String() {"[begin]", "[dados]", "nome=Ana"}, erros))
+    End Sub
+
 End Class
