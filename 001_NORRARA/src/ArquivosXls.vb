@@ -222,9 +222,11 @@ Public NotInheritable Class ArquivosXls : Implements IDisposable
                 SettingsConverte.HeaderFooterOption.ShowHeader = False
                 SettingsConverte.HeaderFooterOption.ShowFooter = True
             End If
-            TemplateDoc = ExcelToPdf.Convert(SettingsConverte)
+            Dim PdfGerado As Syncfusion.Pdf.PdfDocument = ExcelToPdf.Convert(SettingsConverte)
 
-            TemplateDoc.Save(Arquivo)
+            PdfGerado.Save(Arquivo)
+            PdfGerado.Close(True)
+            If TemplateDoc IsNot PdfGerado Then TemplateDoc.Close(True)
             Return True
         Catch ex As Exception
             ErrosRetorno = ex.Message : Return False
@@ -540,8 +542,8 @@ Public NotInheritable Class ArquivosXls : Implements IDisposable
     ''' <param name="ErrorMessage">Erros da operação. Vazio se Ok</param>
     Public Function Picture(Col As String, Row As Integer, Pic As Drawing.Image, Optional MaxWidthPx As Integer = 0, Optional MaxHeightPx As Integer = 0, Optional ByRef ErrorMessage As String = "") As Boolean
         Try
-            If (MaxWidthPx > 0 AndAlso Pic.Width > MaxWidthPx) AndAlso (MaxHeightPx > 0 AndAlso Pic.Height > MaxHeightPx) Then
-                Pic = GerarMiniaturaImagem(Pic, MaxWidthPx, MaxHeightPx, ErrorMessage, Drawing.KnownColor.White, True)
+            If (MaxWidthPx > 0 AndAlso Pic.Width > MaxWidthPx) OrElse (MaxHeightPx > 0 AndAlso Pic.Height > MaxHeightPx) Then
+                Pic = GerarMiniaturaImagem(Pic, If(MaxWidthPx > 0, MaxWidthPx, Pic.Width), If(MaxHeightPx > 0, MaxHeightPx, Pic.Height), ErrorMessage, Drawing.KnownColor.White, True)
             End If
             ' The column letter is turned into its column number, and the row number goes to
             ' AddPicture as given.
