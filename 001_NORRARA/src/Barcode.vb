@@ -97,7 +97,7 @@ Public NotInheritable Class Barcode
             ' BarrasBin and BarrasXML keep the caller's values.
             If Conteudo = String.Empty Then Return New Bitmap(Largura, Altura)
             Dim codigoBarras = New BarcodeLib.Barcode(Conteudo, Tipo)
-            codigoBarras.AspectRatio = CInt(Largura / Altura)
+            If Altura <> 0 Then codigoBarras.AspectRatio = CInt(Largura / Altura)
             codigoBarras.Width = Largura
             codigoBarras.Height = Altura
             codigoBarras.Alignment = BarcodeLib.AlignmentPositions.LEFT
@@ -188,12 +188,13 @@ Public NotInheritable Class Barcode
             Dim imagemQr As Bitmap = Nothing
             ' Makes up to four attempts to draw; exceptions from Draw are swallowed and the loop
             ' stops at the first image. If all attempts fail, nothing is saved, the result is
-            ' False and ErrosRetorno is left unchanged.
+            ' False and ErrosRetorno holds the message of the last draw error.
             For i As Integer = 0 To 3
                 If imagemQr Is Nothing Then
                     Try
                         imagemQr = codigoQr.Draw(0)
-                    Catch
+                    Catch exDesenho As Exception
+                        ErrosRetorno = exDesenho.Message
                     End Try
                 Else
                     Exit For
@@ -201,12 +202,13 @@ Public NotInheritable Class Barcode
             Next
             If imagemQr IsNot Nothing Then
                 imagemQr.Save(ArquivoImagem, System.Drawing.Imaging.ImageFormat.Png)
+                imagemQr.Dispose()
                 imagemQr = Nothing
                 codigoQr = Nothing
             End If
             Return Arquivos.ArquivoExiste(ArquivoImagem, False)
         Catch ex As Exception
-            ' Only exceptions raised outside the draw attempts reach ErrosRetorno.
+            ' Exceptions raised outside the draw attempts also reach ErrosRetorno.
             ErrosRetorno = ex.Message
             Return False
         End Try
