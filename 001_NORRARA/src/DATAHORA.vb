@@ -130,7 +130,7 @@ Public NotInheritable Class DataHora
         Dim semanasDoMes As Integer = Globalization.CultureInfo.CurrentUICulture.Calendar.GetWeekOfYear(primeiroDia, Globalization.CalendarWeekRule.FirstDay, DayOfWeek.Sunday)
 
         Dim semanasNoMes As Integer = Globalization.CultureInfo.CurrentUICulture.Calendar.GetWeekOfYear(New Date(Ano, Mes, RetornaUltimoDiaMes(primeiroDia)), Globalization.CalendarWeekRule.FirstDay, DayOfWeek.Sunday)
-        Return semanasNoMes - semanasDoMes
+        Return semanasNoMes - semanasDoMes + 1
 
     End Function
 
@@ -142,8 +142,9 @@ Public NotInheritable Class DataHora
 
     Public Shared Function RetornaUltimoDiaSemana(data As Date, Optional ByRef dataPrimeiroDia As Date = #1/1/1753#) As Date
 
-        dataPrimeiroDia = data.AddDays(1 - CInt(data.DayOfWeek))
-        Dim dataUltimoDia As Date = data.AddDays(7 - CInt(data.DayOfWeek))
+        Dim nDiaSemana As Integer = If(data.DayOfWeek = DayOfWeek.Sunday, 7, CInt(data.DayOfWeek))
+        dataPrimeiroDia = data.AddDays(1 - nDiaSemana)
+        Dim dataUltimoDia As Date = data.AddDays(7 - nDiaSemana)
 
         Return dataUltimoDia
 
@@ -199,7 +200,7 @@ Public NotInheritable Class DataHora
             If nDias > 23 Then
                 Dim nQtdDias As Integer = Numeros.ParteInteira(nDias / 24)
                 nDias -= (nQtdDias * 24)
-                nHora(0) = nQtdDias & " . " & nDias
+                nHora(0) = nQtdDias & "." & nDias
                 Hora = String.Join(":", nHora)
             End If
 
@@ -228,7 +229,7 @@ Public NotInheritable Class DataHora
             Dim nTS As TimeSpan = TimeSpan.FromHours(Hora)
 
             If UsarNotacaoDia AndAlso nTS.Days > 0 Then
-                Return If(ComSegundos = True, nTS.ToString("ddd . hh:mm:ss"), nTS.ToString("ddd . hh:mm"))
+                Return If(ComSegundos = True, nTS.ToString("ddd\ \.\ hh\:mm\:ss"), nTS.ToString("ddd\ \.\ hh\:mm"))
             Else
                 ' The hour field comes from TotalHours, not Hours, so it is not capped at 23: 26.5
                 ' gives 26:30:00.
@@ -256,7 +257,7 @@ Public NotInheritable Class DataHora
 
             Dim nHoras As Integer = Numeros.ParteInteira(vHora)
 
-            vHora = Numeros.ValEx("0." & Numeros.ParteDecimal(vHora * 60), Numeros.TiposNumerosValEx.ValExNumero)
+            vHora = Numeros.ParteDecimalNumero(vHora) * 60
 
             Dim nMinutos As Integer = 0
             Dim nSegundos As Integer = 0
@@ -370,9 +371,12 @@ Public NotInheritable Class DataHora
 
         nLista.Add(DadosFeriado.CriaFeriado(1, 5, "Dia do Trabalho", String.Empty, String.Empty, False))
 
-        nLista.Add(DadosFeriado.CriaFeriado(26, 5, "Corpus Christi", "PR", "Curitiba", False))
+        If VarFeriados Then
+            vOutroDia = vDiaPascoa.AddDays(60)
+            nLista.Add(DadosFeriado.CriaFeriado(vOutroDia.Day, vOutroDia.Month, "Corpus Christi", "PR", "Curitiba", True))
 
-        nLista.Add(DadosFeriado.CriaFeriado(26, 5, "Corpus Christi", "PR", "São José dos Pinhais", False))
+            nLista.Add(DadosFeriado.CriaFeriado(vOutroDia.Day, vOutroDia.Month, "Corpus Christi", "PR", "São José dos Pinhais", True))
+        End If
 
         nLista.Add(DadosFeriado.CriaFeriado(7, 9, "Independência do Brasil", String.Empty, String.Empty, False))
 
@@ -451,6 +455,7 @@ Public NotInheritable Class DataHora
         Dim nLista As New List(Of String)
         Dim nC As Integer = 1
         For Each Mes In meses
+            If String.IsNullOrEmpty(Mes) Then Continue For
             nLista.Add(nC.ToString & "-" & Mes)
             nC += 1
         Next

@@ -81,4 +81,11 @@ Public Class AlteracaoEDatasTests
         End Try
     End Sub
 
+    ' 5400 segundos são 01:30 e 3660 são 01:01 (antes: os minutos saíam da parte decimal de horas * 60).
+    <Fact>
+    Public Sub ConvSegundosHora_ContaOsMinutos()
+        Assert.Equal("01:30", DataHora.ConvSegundosHora(5400))
+        Assert.Equal("01:01", DataHora.ConvSegundosHora(3660))
+    End Sub
+
 End Class
