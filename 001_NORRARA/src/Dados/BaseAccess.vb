@@ -123,7 +123,7 @@ Namespace Dados
 
                     If Not parametrosSql Is Nothing Then
                         For Each vParametro As Common.DbParameter In parametrosSql
-                            vComando.Parameters.Add(vParametro)
+                            vComando.Parameters.Add(CType(CType(vParametro, ICloneable).Clone(), OleDbParameter))
                         Next
                     End If
 
@@ -201,9 +201,9 @@ Namespace Dados
                 vSQLCrIndice = String.Empty
 
                 If Primario Then
-                    vSQLCrIndice = "CREATE CONSTRAINT INDEX ON " & NomeIndice.ToLower & "." & NomeTabela.ToLower & " (" & CamposIndice.Replace(";"c, ","c) & ") WITH PRIMARY"
+                    vSQLCrIndice = "CREATE INDEX " & NomeIndice.ToLower & " ON " & NomeTabela.ToLower & " (" & CamposIndice.Replace(";"c, ","c) & ") WITH PRIMARY"
                 Else
-                    vSQLCrIndice = "CREATE INDEX " & NomeIndice.ToLower & "." & NomeTabela.ToLower & " ON (" & CamposIndice.Replace(";"c, ","c) & ")"
+                    vSQLCrIndice = "CREATE INDEX " & NomeIndice.ToLower & " ON " & NomeTabela.ToLower & " (" & CamposIndice.Replace(";"c, ","c) & ")"
                 End If
 
                 ' The result of TBExecutaSql is not checked. Failures show only in ErrosRetorno,
