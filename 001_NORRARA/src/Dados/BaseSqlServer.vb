@@ -39,7 +39,7 @@ Public NotInheritable Class BaseSqlServer
             If NomeBaseDados = String.Empty Then NomeBaseDados = "master"
             Dim csB As New Common.DbConnectionStringBuilder
             csB.Add("Connection Timeout", SegundosTimeOut)
-            csB.Add("Integrated Security", True)
+            csB.Add("Integrated Security", String.IsNullOrEmpty(Usuario))
             csB.Add("Data Source", Servidor)
             csB.Add("Initial Catalog", NomeBaseDados)
             csB.Add("User Id", Usuario)
@@ -133,12 +133,12 @@ Public NotInheritable Class BaseSqlServer
             cmd.Transaction = CType(TransacaoAtual, SqlTransaction)
             cmd.CommandType = CommandType.Text
             cmd.CommandText = SQLPosProcessada
-            ' Each parameter object is attached to this command as is. One already held by another
-            ' collection, or one that is not a SqlParameter, makes Add throw, and the call returns
-            ' -1.
+            ' Each parameter is attached to this command as a copy, so one held by another
+            ' collection can be passed. One that is not a SqlParameter makes the copy throw, and the
+            ' call returns -1.
             If parametrosSql IsNot Nothing Then
                 For Each param As Common.DbParameter In parametrosSql
-                    cmd.Parameters.Add(param)
+                    cmd.Parameters.Add(CType(CType(param, ICloneable).Clone(), SqlParameter))
                 Next
             End If
             Dim retorno As Integer = CInt(cmd.ExecuteNonQuery())
@@ -151,7 +151,7 @@ Public NotInheritable Class BaseSqlServer
 
     Friend Overrides Sub ApagarIndice(NomeTabela As String, NomeCampo As String)
         If vInfo.IsAzure Then
-            TBExecutaSql("ALTER TABLE " & NomeCampo.ToLower & " DROP CONSTRAINT " & NomeTabela.ToLower, , , Nothing, False)
+            TBExecutaSql("ALTER TABLE " & NomeTabela.ToLower & " DROP CONSTRAINT " & NomeCampo.ToLower, , , Nothing, False)
         Else
             TBExecutaSql("ALTER TABLE dbo." & NomeTabela.ToLower & " DROP CONSTRAINT " & NomeCampo.ToLower, , , Nothing, False)
         End If
@@ -162,7 +162,7 @@ Public NotInheritable Class BaseSqlServer
         Dim str As String = "select t1.name as Tabela1, t2.name as Tabela2, name as NomeChaveExtrangeira from sys.tables t1 INNER JOIN sys.foreign_keys fk ON t1.object_id = fk.parent_object_id LEFT JOIN sys.tables t2 ON fk.referenced_object_id = t2.object_id where parent_object_id = object_id('" & TextoSql(NomeTabela) & "') and referenced_object_id = object_id('" & TextoSql(NomeCampo) & "');"
         If TBExecutaSql(str, rst, , , Nothing, False) > 0 Then
             Do Until rst.EOF
-                TBExecutaSql("ALTER TABLE dbo." & NomeTabela & " DROP CONSTRAINT " & NomeCampo, , , Nothing, False)
+                TBExecutaSql("ALTER TABLE dbo." & NomeTabela & " DROP CONSTRAINT " & rst.Value("NomeChaveExtrangeira").ToString, , , Nothing, False)
                 rst.MoveNext()
             Loop
         End If
@@ -183,7 +183,7 @@ Public NotInheritable Class BaseSqlServer
             ' primary-key index even when Primario is False. Only Primario adds the PRIMARY
             ' keyword.
             Dim isIndicePK As Boolean = Primario OrElse Trim(NomeIndice).EndsWith("(pk)", StringComparison.InvariantCultureIgnoreCase)
-            If Primario Then strUniq = strUniq & "PRIMARY "
+            If Primario Then strUniq = strUniq & If(vInfo.IsAzure, "PRIMARY ", "UNIQUE ")
             If isIndicePK AndAlso vInfo.IsAzure Then
                 strUniq = strUniq & "CLUSTERED "
                 autoInd = " IDENTITY(1, 1) NOT NULL "
@@ -291,7 +291,7 @@ Public NotInheritable Class BaseSqlServer
                         If SQl.Length > 0 Then
                             ErrosRetorno = String.Empty
                             If SQl.StartsWith("ALTER TABLE") Then
-                                AplicaIndice(NomeTabela, Right(SQl, SQl.Length - 1), ErrosRetorno, listaIndicesApagados)
+                                AplicaIndice(NomeTabela, Right(SQl, SQl.Length - "ALTER TABLE".Length), ErrosRetorno, listaIndicesApagados)
                             Else
                                 TBExecutaSql(SQl, ErrosRetorno, , Nothing, False)
                             End If
