@@ -306,7 +306,7 @@ Public NotInheritable Class ExportaBaseDados
 
         RaiseEvent Processando("Processando tabela " & Status & "...")
 
-        If Arquivo.Length > 0 AndAlso Tabela.Length > 0 AndAlso Conteudo.Length > 0 Then
+        If Arquivo.Length > 0 AndAlso Tabela.Length > 0 AndAlso Tabela <> "inicio" AndAlso Conteudo.Length > 0 Then
           If Not tabelasBase.Contains(Tabela) Then
             ErrosRetorno = "Não é possível processar a tabela " & Tabela & " pois ela não existe na base de dados."
             Return False
@@ -379,14 +379,16 @@ Public NotInheritable Class ExportaBaseDados
             Next
 
             If ExigeInsertRegistroPorRegistro Then
-              p_BaseDados.TBGravaRegistro(Tabela, Chave, vlr_proc, String.Empty, True, ErrosRetorno)
+              If Not p_BaseDados.TBGravaRegistro(Tabela, Chave, vlr_proc, String.Empty, True, ErrosRetorno) Then Return False
             Else
               Dim strSqlDisplay As String = String.Empty
               p_BaseDados.TBGravaRegistro(Tabela, Chave, vlr_proc, String.Empty, True, ErrosRetorno, strSqlDisplay, String.Empty, String.Empty, True)
               cmdInsert &= Chr(10) & strSqlDisplay & ","
               If cmdInsert.Length > 500000 AndAlso cmdInsert.Length > 0 Then
                 cmdInsert = "INSERT INTO " & Tabela & " (" & Join(Chave, ",") & ")" & Instrucao_RegData & Left(cmdInsert, Len(cmdInsert) - 2)
+                ErrosRetorno = String.Empty
                 p_BaseDados.TBExecutaSql(cmdInsert, ErrosRetorno, String.Empty, Nothing, False)
+                If Not String.IsNullOrWhiteSpace(ErrosRetorno) Then Return False
                 cmdInsert = String.Empty
               End If
             End If
@@ -397,11 +399,15 @@ Public NotInheritable Class ExportaBaseDados
           Next
           If cmdInsert.Length > 0 Then
             cmdInsert = "INSERT INTO " & Tabela & " (" & Join(Chave, ",") & ")" & Instrucao_RegData & Left(cmdInsert, Len(cmdInsert) - 2)
+            ErrosRetorno = String.Empty
             p_BaseDados.TBExecutaSql(cmdInsert, ErrosRetorno, String.Empty, Nothing, False)
+            If Not String.IsNullOrWhiteSpace(ErrosRetorno) Then Return False
             cmdInsert = String.Empty
           End If
           Visual.WinForms.Base.DoEvents()
+          If rset IsNot Nothing Then rset.Dispose()
           rset = Nothing
+          rset_Principal.Dispose()
 
           RaiseEvent FinalizaProcesso2()
         End If
@@ -489,10 +495,8 @@ Public NotInheritable Class ExportaBaseDados
 
       'pPegando dados da tabela de destino
       Dim rsetDest As Recordset = Nothing
-      Dim ex As Exception = Nothing
       vBaseDados.TBExecutaSql("Select * From " & NomeTabela, rsetDest, ErrosRetorno)
-      If Not ex Is Nothing Then
-        ErrosRetorno = ex.Message
+      If Not String.IsNullOrWhiteSpace(ErrosRetorno) Then
         Return False
       End If
 
@@ -512,7 +516,7 @@ Public NotInheritable Class ExportaBaseDados
         subExibeProcessando.Invoke(Nothing, New NORRARA.Visual.ProgressoEventArgs(0, rsetDados.RecordCount, NORRARA.Visual.ProgressoEventArgs.StatusProgresso.Inicio))
       End If
 
-      If temCampoObjeto OrElse ImportarLinhaPorLinha Then
+      If temCampoObjeto OrElse ImportarLinhaPorLinha OrElse vBaseDados.Info.Tipo <> TiposBaseDados.SqlServer Then
         Dim lstCamposValidos() As String = If(IgnorarCamposInexistentesDestino, rsetDados.GetFieldNamesExists(rsetDest), rsetDados.GetFieldNames)
 
         Do Until rsetDados.EOF
@@ -555,8 +559,7 @@ Public NotInheritable Class ExportaBaseDados
             RegAfetados += 1
             If Qtde >= 100 Then
               vBaseDados.TBExecutaSql(InInsert & Chr(10) & SqlRegistros.ToString, ErrosRetorno, String.Empty, Nothing, False)
-              If ex IsNot Nothing Then
-                ErrosRetorno = ex.Message
+              If Not String.IsNullOrWhiteSpace(ErrosRetorno) Then
                 Return False
               End If
               SqlRegistros.Clear()
@@ -574,8 +577,7 @@ Public NotInheritable Class ExportaBaseDados
         'Grava o que restou um pouco mais demorado mas torna a manutencao do codigo mais simples
         If SqlRegistros.ToString.Trim.Length > 0 Then
           vBaseDados.TBExecutaSql(InInsert & Chr(10) & SqlRegistros.ToString, ErrosRetorno, String.Empty, Nothing, False)
-          If ex IsNot Nothing Then
-            ErrosRetorno = ex.Message
+          If Not String.IsNullOrWhiteSpace(ErrosRetorno) Then
             Return False
           End If
         End If
@@ -622,12 +624,12 @@ Public NotInheritable Class ExportaBaseDados
               If Valor Is Nothing Then
                 Valor = String.Empty
               Else
-                If Trim(Valor.ToString).Contains("'") Then
-                  Valor = SqlConverte.ProcessaApostrofe(Valor.ToString)
-                End If
                 Tamanho = CInt(Val(InfoCampos.Item(Campo.ToLower & ".tamanho")))
                 If Tamanho <> 0 AndAlso Tamanho < Valor.ToString.Length Then
                   Valor = Valor.ToString.Substring(0, CInt(Val(InfoCampos.Item(Campo.ToLower & ".tamanho"))))
+                End If
+                If Trim(Valor.ToString).Contains("'") Then
+                  Valor = SqlConverte.ProcessaApostrofe(Valor.ToString)
                 End If
               End If
 
@@ -653,7 +655,7 @@ Public NotInheritable Class ExportaBaseDados
               Valor = CInt(Val(Valor))
 
             Case IRecordset.TiposDadosDB.dbDouble
-              Valor = Numeros.ValExStr(Valor.ToString, True)
+              Valor = Numeros.ValExStr(If(Valor Is Nothing, "0", Valor.ToString), True)
 
             Case IRecordset.TiposDadosDB.dbObject
               ErrosRetorno = "Não é possível atualizar campo object em tabela"
