@@ -747,7 +747,7 @@ Namespace Dados
                     Do While Not Me.EOF
                         ' Text is compared trimmed and case-insensitively in the current culture.
                         ' This branch also handles dbObject and dbUndefined fields.
-                        If sProcura.Equals(Me.Value(nFieldIndex).ToString.Trim, StringComparison.CurrentCultureIgnoreCase) Then
+                        If sProcura.Equals(Convert.ToString(Me.Value(nFieldIndex)).Trim, StringComparison.CurrentCultureIgnoreCase) Then
                             Return True
                         End If
                         Me.MoveNext()
@@ -1117,7 +1117,7 @@ Namespace Dados
                                         If dValor <= #1/1/1753# Then bAddValor = False Else sValor = dValor.ToString("dd-MM-yyyy HH:mm:ss")
 
                                 End Select
-                                If bAddValor Then oIni(sSection, Me.FieldName(nIndexColuna)) = Me.Value(nIndexColuna).ToString
+                                If bAddValor Then oIni(sSection, Me.FieldName(nIndexColuna)) = sValor
                             End If
                         End If
                     Next
@@ -1216,7 +1216,7 @@ Namespace Dados
                 Me.AbsolutePosition = nOriginalPosition
             End If
             sb.Append("</Records>")
-            sb.Append("<ListName")
+            sb.Append("</File>")
             Return sb.ToString
         End Function
 
