@@ -86,4 +86,33 @@ Public Class BancoDadosTests
         End Try
     End Sub
 
+    ' Um erro ao ler as linhas (data zerada que o MySqlClient não converte) fecha o leitor do Recordset,
+    ' e a conexão segue aceitando comandos (antes: "There is already an open DataReader").
+    <Fact>
+    Public Sub MariaDB_ErroNaLeituraNaoPrendeAConexao()
+        If Environment.GetEnvironmentVariable("TEST_MYSQL") <> "1" Then Return
+        Dim nome = "norrara_" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim db As New BaseDadosX()
+        Assert.True(db.DBAbrir("mysql", "root", "test", False, "", "127.0.0.1", TiposDB.MySql))
+        db.TBExecutaSql("CREATE DATABASE " & nome, False)
+        db.DBFechar()
+        Assert.True(db.DBAbrir(nome, "root", "test", False, "", "127.0.0.1", TiposDB.MySql, False, True, "utf8"))
+        Try
+            Dim erros As String = ""
+            db.Conexao.TBExecutaSql("SET SESSION sql_mode = ''", erros, "", Nothing, False)
+            db.Conexao.TBExecutaSql("CREATE TABLE agenda (codigo integer, dia datetime)", erros, "", Nothing, False)
+            db.Conexao.TBExecutaSql("INSERT INTO agenda VALUES (1, '0000-00-00 00:00:00')", erros, "", Nothing, False)
+            Assert.Equal("", erros)
+            Dim rs As Recordset = Nothing
+            db.TBExecutaSql("select codigo, dia from agenda", rs, erros, False)
+            Assert.NotEqual("", erros)
+            erros = ""
+            Assert.Equal(1, db.TBExecutaSql("select codigo from agenda", rs, erros, False))
+            Assert.Equal("", erros)
+        Finally
+            db.TBExecutaSql("DROP DATABASE " & nome, False)
+            db.DBFechar()
+        End Try
+    End Sub
+
 End Class

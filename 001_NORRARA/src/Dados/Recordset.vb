@@ -51,7 +51,7 @@ Namespace Dados
       MyBase.New()
 
       ' Executa o comando SQL.
-      Dim dr As Data.Common.DbDataReader
+      Dim dr As Data.Common.DbDataReader = Nothing
       Dim dcm As Data.Common.DbCommand = Conexao.CreateCommand
       ' The query timeout reuses the connection timeout in seconds; a value of 0 makes the command
       ' wait without limit.
@@ -88,13 +88,20 @@ Namespace Dados
       ' Carrega os parametros.
       If parametrosSql IsNot Nothing Then
         For Each Parametro As DbParameter In parametrosSql
-          dcm.Parameters.Add(Parametro)
+          Dim copia As DbParameter = dcm.CreateParameter
+          copia.ParameterName = Parametro.ParameterName
+          copia.DbType = Parametro.DbType
+          copia.Direction = Parametro.Direction
+          copia.Size = Parametro.Size
+          copia.Value = Parametro.Value
+          dcm.Parameters.Add(copia)
         Next
       End If
 
 
       ' SequentialAccess requires each row's columns to be read in ascending order, once each. The
       ' loop below calls GetValue(i) exactly once for i = 0, 1, 2 and so on.
+      Try
       dr = dcm.ExecuteReader(Data.CommandBehavior.SequentialAccess)
 
       iColCount = dr.FieldCount
@@ -165,11 +172,13 @@ Namespace Dados
       ' Define as informações gerais.
       SetInfo(dr.FieldCount, fieldCnt)
 
-      dr.Close()
+      Finally
+      If dr IsNot Nothing Then dr.Close()
 
       dr = Nothing
       dcm.Dispose()
       dcm = Nothing
+      End Try
 
       MoveFirst()
     End Sub
@@ -462,11 +471,11 @@ Namespace Dados
       c.ReadOnly = True
 
       c = rdt.Columns.Add("ColumnSize", GetType(Integer))
-      c.Caption = "Key"
+      c.Caption = "ColumnSize"
       c.ReadOnly = True
 
       c = rdt.Columns.Add("DataType", GetType(Type))
-      c.Caption = "Key"
+      c.Caption = "DataType"
       c.ReadOnly = True
 
       ' With no fields, c1 is -1 and the table has no rows.
@@ -924,7 +933,7 @@ Namespace Dados
          (HasValue Xor (Value Is Nothing)) AndAlso (HasValue Xor String.Empty.Equals(Value)) Then
 
         If HasValue = (TypeOf Value Is Byte()) Then
-          ini.DadosObjeto(("row-" & CStr(iAbsolutePosition)), FieldIndex.ToString) = CType(Value, Byte())
+          ini.DadosObjeto(("row-" & CStr(Row)), FieldIndex.ToString) = CType(Value, Byte())
         Else
           ' Verifica de usaremos uma Data.
           If HasValue = (FieldType = TiposDadosDB.dbDate) Then
