@@ -273,7 +273,7 @@ Namespace Dados
                     TopPosFim += 1
                 End While
                 ' A count above 32767 does not fit in a Short.
-                Descricao.TopLimit = CShort(Numeros.ValInt(Digitos))
+                Descricao.TopLimit = CInt(Numeros.ValInt(Digitos))
                 posAfterSql = Math.Max(posAfterSql, TopPosFim)
             End If
             Select Case Descricao.Tipo
@@ -417,8 +417,8 @@ Namespace Dados
                     ' Strips only one outer parenthesis at each end.
                     If Instrucao.Sql.StartsWith(StringTable.PARENT_ABRE) Then Instrucao.Sql = Instrucao.Sql.Remove(0, 1)
                     If Instrucao.Sql.EndsWith(StringTable.PARENT_FECHA) Then Instrucao.Sql = Instrucao.Sql.Remove(Instrucao.Sql.Length - 1, 1)
-                    ' The next statement starts five characters past each GO position.
-                    Ini = Pos + 5
+                    ' The next statement starts just past each GO keyword.
+                    Ini = Pos + StringTable.GO.Length
                     lst.Add(Instrucao)
                 Next
             Else
