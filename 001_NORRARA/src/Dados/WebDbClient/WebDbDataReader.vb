@@ -97,10 +97,12 @@ Inherits System.Data.Common.DbDataReader
             BinData = Conversoes.ConverteStringParaBytes(pRecordset.Value(ordinal).ToString)
         End If
 
-        For I = CInt(dataOffset) To length - 1
-            buffer(bufferOffset + I) = BinData(I)
+        If buffer Is Nothing Then Return BinData.Length
+        Dim Total As Integer = Math.Min(length, Math.Max(0, BinData.Length - CInt(dataOffset)))
+        For I = 0 To Total - 1
+            buffer(bufferOffset + I) = BinData(CInt(dataOffset) + I)
         Next
-        Return length
+        Return Total
     End Function
 
     Public Overrides Function GetChar(ByVal ordinal As Integer) As Char
@@ -115,10 +117,12 @@ Inherits System.Data.Common.DbDataReader
     Public Overrides Function GetChars(ByVal ordinal As Integer, ByVal dataOffset As Long, ByVal buffer() As Char, ByVal bufferOffset As Integer, ByVal length As Integer) As Long
         Dim Result() As Char = CStr(pRecordset.Value(ordinal)).ToCharArray
         Dim i As Integer
-        For i = CInt(dataOffset) To length - 1
-            buffer(bufferOffset + i) = Result(i)
+        If buffer Is Nothing Then Return Result.Length
+        Dim Total As Integer = Math.Min(length, Math.Max(0, Result.Length - CInt(dataOffset)))
+        For i = 0 To Total - 1
+            buffer(bufferOffset + i) = Result(CInt(dataOffset) + i)
         Next
-        Return length
+        Return Total
     End Function
 
     Public Overrides Function GetDataTypeName(ByVal ordinal As Integer) As String
