@@ -140,7 +140,7 @@ Public NotInheritable Class WebDbParameter
             If (excp IsNot Nothing) Then Throw New Exception(excp.Message)
         Else
             ' A non-binary Value is stored as ToString() text, so its original type is not kept.
-            ini(Constantes.SecaoWebDbParameter, Constantes.Value) = Me.Value.ToString()
+            ini(Constantes.SecaoWebDbParameter, Constantes.Value) = If(Me.Value Is Nothing, String.Empty, Me.Value.ToString())
         End If
 
         Return ini.ToString()
@@ -163,7 +163,7 @@ Public NotInheritable Class WebDbParameter
         Me.SourceColumn = ini(Constantes.SecaoWebDbParameter, Constantes.SourceColumn)
         Me.SourceColumnNullMapping = (Val(ini(Constantes.SecaoWebDbParameter, Constantes.SourceColumnNullMapping)) = 1)
         Me.SourceVersion = Val(ini(Constantes.SecaoWebDbParameter, Constantes.SourceVersion))
-        If (Val(ini(Constantes.SecaoWebDbParameter, Constantes.IsBinary)) = 1) Then
+        If (Val(ini(Constantes.SecaoWebDbParameter, Constantes.IsBinary)) <> 0) Then
             Dim excp As Exception = Nothing
             Dim valueBase64 As String = ini(Constantes.SecaoWebDbParameter, Constantes.Value)
             Me.Value = Conversoes.ConverteStringParaBytes(Conversoes.ConverteDeBase64(valueBase64, excp))
