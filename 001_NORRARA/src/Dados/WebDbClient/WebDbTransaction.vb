@@ -57,6 +57,7 @@ Public NotInheritable Class WebDbTransaction
         command.CommandText = sql.ToString()
         command.Connection = _connection
         command.ExecuteNonQuery()
+        _commands.Clear()
     End Sub
 
     ''' <summary>
