@@ -41,7 +41,7 @@ Friend NotInheritable Class DateTextBoxCell
 
     Public Overrides ReadOnly Property ValueType As System.Type
         Get
-            Return TypeCode.String.GetType()
+            Return GetType(String)
         End Get
     End Property
 
