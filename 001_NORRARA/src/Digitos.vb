@@ -128,7 +128,7 @@ Public NotInheritable Class Digitos
 
             'Calcular o DV.'
             Select Case Resto
-                Case 0, 10
+                Case 0, 1
                     Return 0
                 Case Else
                     Return 11 - (somatoria Mod 11)
@@ -232,7 +232,7 @@ Public NotInheritable Class Digitos
         dv = 11 - resto
 
         Select Case dv
-            Case 0, 1 : Return 0
+            Case 10, 11 : Return 0
             Case Else : Return dv
         End Select
 
@@ -244,12 +244,12 @@ Public NotInheritable Class Digitos
         Dim x As Double
         Dim i As Integer
 
-        ' Exactly 13 characters are required; the prefix takes weight 1 as the first position.
+        ' Exactly 13 characters are required; the prefix takes weight 3 as the first position.
         If Numero13Digitos Is Nothing OrElse Numero13Digitos.Length <> 13 Then Return -1
 
         x = 0.0R
         For i = 1 To Numero13Digitos.Length
-            Dim peso As Integer = If(i / 2 <> CInt(i / 2), 1, 3)
+            Dim peso As Integer = If(i / 2 <> CInt(i / 2), 3, 1)
             x = x + (Numeros.ValInt(Numero13Digitos.Substring(i - 1, 1)) * peso)
         Next
         dv = (((x \ 10) + 1) * 10) - x
