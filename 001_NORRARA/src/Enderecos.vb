@@ -215,7 +215,7 @@
 
         ' Later groups may be empty, leaving the text ending in a group separator.
         If iParte.Trim.Length > 0 Then
-            While iParte.EndsWith(" - ") : iParte = iParte.Substring(0, iParte.Length - 2) : End While
+            While iParte.EndsWith(" - ") : iParte = iParte.Substring(0, iParte.Length - 3) : End While
         End If
 
         Return iParte
