@@ -78,7 +78,7 @@ Friend NotInheritable Class EntryEditDialog
             Dim O As ItemCheck
             Me.ItemList.Items.Clear()
             For Each O In VS
-                Me.ItemList.Items.Add(O.Text)
+                Me.ItemList.Items.Add(O.Text, O.Checked)
             Next
             If Me.ItemList.Items.Count > 0 Then
                 Me.ItemList.SelectedIndex = 0
