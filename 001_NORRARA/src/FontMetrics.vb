@@ -296,11 +296,13 @@ Partial Friend NotInheritable Class FontMetrics
         If stream Is Nothing Then
             Return Nothing
         End If
-        Dim b As New BinaryReader(stream)
-        ' The encoding is taken from a byte order mark when one is present.
-        Dim sr As New StreamReader(b.BaseStream, True)
+        Using b As New BinaryReader(stream)
+            ' The encoding is taken from a byte order mark when one is present.
+            Using sr As New StreamReader(b.BaseStream, True)
 
-        strContents = sr.ReadToEnd()
+                strContents = sr.ReadToEnd()
+            End Using
+        End Using
 
         Return strContents
     End Function
