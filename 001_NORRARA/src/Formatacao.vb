@@ -809,7 +809,7 @@ Partial Public NotInheritable Class Formatacao
                 If QuantEsp Mod 2 <> 0 Then
 
                     'Defino o espaço delta.
-                    FillEsquerda = Comprimento - (QuantEsp * 2)
+                    FillEsquerda = Comprimento - Linha.Length - (QuantEsp * 2)
 
                     'Retiro também o Esquerda inválido.
                     If FillEsquerda < 0 Then FillEsquerda = 0
@@ -1292,7 +1292,7 @@ Partial Public NotInheritable Class Formatacao
     Public Shared Function AjustaMargemDireita(ByVal Texto As String, ByVal MargemDireita As String, Optional ByVal Comprimento As Integer = 134) As String
 
         'Desfaço a última quebra de linha caso exista.
-        If Texto.EndsWith(vbLf) Then Texto = Texto.LeftStr(Texto.Length - 2)
+        If Texto.EndsWith(vbLf) Then Texto = Texto.LeftStr(Texto.Length - 1)
 
         'Pego as linhas originais.
         Dim SplitText As String() = Texto.SplitStr(vbLf, StringComparison.CurrentCultureIgnoreCase)
@@ -1361,22 +1361,22 @@ Partial Public NotInheritable Class Formatacao
 
             If Digito >= 0 AndAlso Digito <= 3 Then
                 ' 0, 1, 2, 3 
-                Resp = Resp.PadLeft(Valor + Len(Resp), Mid("IXCM", Contador, 1))
+                Resp = Resp.PadLeft(Valor + Len(Resp), Mid("IVXLCDM", Contador, 1))
 
             ElseIf Digito = 4 Then
 
                 ' 4 = 5 - 1 
-                Resp = Mid("IXCM", Contador, 2) & Resp
+                Resp = Mid("IVXLCDM", Contador, 2) & Resp
 
             ElseIf Digito >= 5 AndAlso Digito <= 8 Then
 
                 ' 5, 6, 7, 8 
-                Resp = Mid("IXCM", Contador + 1, 1) & Resp.PadLeft((Digito - 5) + Len(Resp), Mid("IXCM", Contador, 1))
+                Resp = Mid("IVXLCDM", Contador + 1, 1) & Resp.PadLeft((Digito - 5) + Len(Resp), Mid("IVXLCDM", Contador, 1))
 
             ElseIf Digito = 9 Then
 
                 ' 9 = 10 - 1 
-                Resp = Mid("IXCM", Contador, 1) & Mid("IXCM", Contador + 2, 1) & Resp
+                Resp = Mid("IVXLCDM", Contador, 1) & Mid("IVXLCDM", Contador + 2, 1) & Resp
             End If
 
             'Incrementa o Contador.
