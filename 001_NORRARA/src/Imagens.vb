@@ -31,11 +31,12 @@ Public NotInheritable Class Imagens
         Dim RetSize As Size
 
         Dim Perc As Double = 0
-        If Imagens.CalculaProporcaoImagem(Referencia, LarguraDesejada, Perc, ErrosRetorno) Then
-            ' Perc is the height percentage computed by the Size overload. The Integer
-            ' assignment rounds. Example: for 1920x1080, Perc is 56 (56.25 rounded), so the
-            ' height is 1080 * 56 / 100 = 604.8, which becomes 605.
-            Dim NovaAltura As Integer = (Referencia.Height * Perc) / 100
+        Dim PercLarg As Double = 0
+        If Imagens.CalculaProporcaoImagem(Referencia, PercLarg, Perc, ErrosRetorno) Then
+            ' The height follows the reference aspect ratio for the desired width. The Integer
+            ' assignment rounds. Example: for 1920x1080 and a width of 960, the height is
+            ' 960 * 1080 / 1920 = 540. A reference width of 0 gives a height of 0.
+            Dim NovaAltura As Integer = If(Referencia.Width = 0, 0, (CDbl(Referencia.Height) * LarguraDesejada) / Referencia.Width)
             RetSize = New Size(LarguraDesejada, NovaAltura)
         Else
             ' The Size overload returns False only when an exception occurs inside it.
@@ -72,7 +73,9 @@ Public NotInheritable Class Imagens
             If Perc < 1 Then
                 ' The Double sizes are rounded to Integer when passed. Height scales by the
                 ' same factor as width, so the aspect ratio is kept.
-                ImagemLida = Imagens.RedimensionaImagem(ImagemLida, ImagemLida.Width * Perc, ImagemLida.Height * Perc)
+                Dim ImagemRedimensionada As Image = Imagens.RedimensionaImagem(ImagemLida, ImagemLida.Width * Perc, ImagemLida.Height * Perc)
+                ImagemLida.Dispose()
+                ImagemLida = ImagemRedimensionada
             End If
 
             ' The output is always JPEG-encoded whatever the destination extension, so any
@@ -104,6 +107,7 @@ Public NotInheritable Class Imagens
         g.InterpolationMode = InterpolationMode.HighQualityBicubic
         Dim imgRectangle As New Rectangle(0, 0, LarguraFinal, AlturaFinal)
         g.DrawImage(vImagemOriginal, imgRectangle)
+        g.Dispose()
         Return img_redimensionada
     End Function
 
@@ -115,7 +119,9 @@ Public NotInheritable Class Imagens
                 ' A wide image gives RetLarg = 100 and RetAlt below 100.
                 If RetLarg = 100 And RetAlt < 100 Then
                     'carrega uma imagem temporária para que seja possível calcular a largura
-                    If Image.FromFile(ArquivoImagem) Is Nothing Then Return RetLarg
+                    Using ImagemTemp As Image = Image.FromFile(ArquivoImagem)
+                        If ImagemTemp Is Nothing Then Return RetLarg
+                    End Using
                     Dim NovaLarguraPerc As Double = 0
                     ' The loop stops only when the value from Numeros.CalculaPercentual
                     ' reaches AlturaDesejada. The result is therefore the first whole number
@@ -293,6 +299,7 @@ Public NotInheritable Class Imagens
             retornoSize = g.MeasureString(Texto, Fonte)
         End If
         g.Dispose() : g = Nothing
+        imaginaryBitmap.Dispose()
         Return retornoSize
     End Function
 
@@ -309,7 +316,7 @@ Public NotInheritable Class Imagens
 
             'testes manuais de tipos de fonte comuns
             Dim NomesFontesTamanhoFixoTeste As String() = New String() {"mono", "consol", "courier", "letra gothic", "lucidaconsole", "data" _
-                                        , "elite", "mincho", "Simplex"}
+                                        , "elite", "mincho", "simplex"}
             For Each fontcp In NomesFontesTamanhoFixoTeste
                 ' A name containing any listed fragment, compared after lower-casing the name,
                 ' is accepted without measuring.
@@ -320,7 +327,8 @@ Public NotInheritable Class Imagens
             ' that font is what gets measured.
             Dim testFont As New Font(NomeFonte, 11)
             Dim testChars As String() = New String() {"j", "i", "a", "t", "n", "g", "#", "@", " "}
-            Dim g As Graphics = Graphics.FromImage(New Bitmap(100, 100))
+            Dim bmpTeste As New Bitmap(100, 100)
+            Dim g As Graphics = Graphics.FromImage(bmpTeste)
             Dim referenceWidth As Single = g.MeasureString("E", testFont).Width
             Dim IsMonoFont As Boolean = True
             For Each testChar As Char In testChars
@@ -331,6 +339,7 @@ Public NotInheritable Class Imagens
                     Exit For
                 End If
             Next
+            g.Dispose() : bmpTeste.Dispose() : testFont.Dispose()
             Return IsMonoFont
         Catch ex As Exception
             ErrosRetorno = ex.Message
@@ -417,6 +426,7 @@ Public NotInheritable Class Imagens
             Dim imageToCrop As Image
             imageToCrop = New Bitmap(Width, Height)
             DrawResizedImage(imageToCrop, ImagemLida, New Size(Width, Height), calcSize, ImagemLida.Size, Background)
+            ImagemLida.Dispose()
             Return imageToCrop
         Catch ex As Exception
             ErrosRetorno = ex.Message
@@ -450,14 +460,14 @@ Public NotInheritable Class Imagens
                 If Width = 0 Then
                     Dim CalcLarg As Double = 0
                     If Quadrado = False AndAlso Imagens.CalculaProporcaoImagem(Imagem, CalcLarg, 0) Then
-                        Width = CInt(CalcLarg)
+                        Width = CInt(CDbl(Height) * Imagem.Width / Imagem.Height)
                     Else
                         Width = Height
                     End If
                 ElseIf Height = 0 Then
                     Dim CalcAlt As Double = 0
                     If Quadrado = False AndAlso Imagens.CalculaProporcaoImagem(Imagem, 0, CalcAlt) Then
-                        Height = CInt(CalcAlt)
+                        Height = CInt(CDbl(Width) * Imagem.Height / Imagem.Width)
                     Else
                         Height = Width
                     End If
@@ -558,8 +568,9 @@ Public NotInheritable Class Imagens
                                         , ByRef Height As Integer, Optional ByRef ErrosRetorno As String = "" _
                                         , Optional ByVal Background As KnownColor = KnownColor.White) As Boolean
 
+        Dim ImagemNova As Image = Nothing
         Try
-            Dim ImagemNova As Image = Imagens.GerarMiniaturaImagem(ArquivoImagem, Width, Height, ErrosRetorno, Background)
+            ImagemNova = Imagens.GerarMiniaturaImagem(ArquivoImagem, Width, Height, ErrosRetorno, Background)
             If ImagemNova Is Nothing Then Return False
             If Arquivos.ArquivoExiste(ArquivoMiniatura, False) Then Arquivos.ApagarArquivo(ArquivoMiniatura, False, False)
 
@@ -571,7 +582,7 @@ Public NotInheritable Class Imagens
                 Case Formatos.Imagem.Pjg
                     Return Imagens.GravarImagem(ArquivoMiniatura, ImagemNova, ImageFormat.Gif, False, ErrosRetorno)
                 Case Formatos.Imagem.Icone
-                    Return Imagens.GravarImagem(ArquivoMiniatura, ImagemNova, ImageFormat.Icon, False, ErrosRetorno)
+                    Return Imagens.GravarImagemIcone(ArquivoMiniatura, ImagemNova)
                 Case "png"
                     Return Imagens.GravarImagem(ArquivoMiniatura, ImagemNova, ImageFormat.Png, False, ErrosRetorno)
             End Select
@@ -581,6 +592,8 @@ Public NotInheritable Class Imagens
         Catch ex As Exception
             ErrosRetorno = ex.Message
             Return False
+        Finally
+            If ImagemNova IsNot Nothing Then ImagemNova.Dispose()
         End Try
     End Function
 
@@ -614,12 +627,32 @@ Public NotInheritable Class Imagens
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Function GravarImagemIcone(NomeArquivo As String, ByRef ConteudoImagem As Image) As Boolean
-        Return Imagens.GravarImagem(NomeArquivo, ConteudoImagem, System.Drawing.Imaging.ImageFormat.Icon, True)
+        Try
+            If Arquivos.ArquivoExiste(NomeArquivo, False) Then Arquivos.ApagarArquivo(NomeArquivo, False, True)
+            Using Icone As Icon = Imagens.ConverteImagemParaIcone(ConteudoImagem)
+                Using fs As New System.IO.FileStream(NomeArquivo, System.IO.FileMode.Create)
+                    Icone.Save(fs)
+                End Using
+            End Using
+            Return Arquivos.ArquivoExiste(NomeArquivo, False)
+        Catch ex As Exception
+            Geral.ExibeErros(ex, String.Empty)
+            Return False
+        End Try
     End Function
 
     Public Shared Function ConverteImagemParaIcone(Imagem As Image) As Icon
         Dim B As Bitmap = New Bitmap(Imagem)
-        Return Icon.FromHandle(B.GetHicon)
+        Dim hIcone As IntPtr = B.GetHicon
+        Dim Ret As Icon = CType(Icon.FromHandle(hIcone).Clone(), Icon)
+        ' user32 exists only on Windows; elsewhere the handle is not a native icon to destroy.
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(hIcone)
+        B.Dispose()
+        Return Ret
+    End Function
+
+    <System.Runtime.InteropServices.DllImport("user32.dll")>
+    Private Shared Function DestroyIcon(hIcon As IntPtr) As Boolean
     End Function
 
     ''' <summary>
@@ -975,7 +1008,8 @@ Public NotInheritable Class Imagens
             End If
             If ImagemNova Is Nothing Then Return String.Empty
             Dim Ret As String = ConverteImagemParaBase64Html(ImagemNova, False, String.Empty, Width, ComoPNG)
-            ImagemNova.Dispose() : ImagemNova = Nothing
+            If ImagemNova IsNot Imagem Then ImagemNova.Dispose()
+            ImagemNova = Nothing
             Return Ret
         Catch ex As Exception
             ErrosRetorno = ex.ToString
@@ -1032,9 +1066,12 @@ Public NotInheritable Class Imagens
 
         ' The result is always PNG-encoded whatever the extension of PngFile. Success is
         ' judged by whether the file exists afterwards.
-        Dim Bit As New Bitmap(Imagens.SVGToImage(SvgFile, Width, Height, ErrosRetorno, False))
+        Dim ImagemSvg As Image = Imagens.SVGToImage(SvgFile, Width, Height, ErrosRetorno, False)
+        Dim Bit As New Bitmap(ImagemSvg)
+        ImagemSvg.Dispose()
         If Bit IsNot Nothing Then
             Bit.Save(PngFile, ImageFormat.Png)
+            Bit.Dispose()
             Return Arquivos.ArquivoExiste(PngFile, False)
         Else
             Return False
