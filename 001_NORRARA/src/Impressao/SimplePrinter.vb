@@ -14,7 +14,7 @@ Namespace Impressao
         Private Structure PageItem
             Dim _text As String
             Dim _font As Font
-            Dim _brush As Brush
+            Dim _color As Color
         End Structure
 
         Public Sub New()
@@ -44,7 +44,7 @@ Namespace Impressao
             vInfo._font = Font
             ' The font is stored as a reference, so the caller must keep it undisposed until
             ' printing is finished.
-            vInfo._brush = New SolidBrush(Color.FromKnownColor(ForeColor))
+            vInfo._color = Color.FromKnownColor(ForeColor)
             mPages.Add(vInfo)
         End Sub
 
@@ -57,7 +57,9 @@ Namespace Impressao
                 ' fit is not carried over to another page.
                 Dim r As New RectangleF(0, 0, e.PageBounds.Width, e.PageBounds.Height)
 
-                e.Graphics.DrawString(vInfo._text, vInfo._font, vInfo._brush, r)
+                Using vBrush As New SolidBrush(vInfo._color)
+                    e.Graphics.DrawString(vInfo._text, vInfo._font, vBrush, r)
+                End Using
 
                 vInfo = Nothing
 
