@@ -27,6 +27,11 @@ Namespace Impressao
         Public Shared Function OpenPrinter(ByVal src As String, ByRef hPrinter As IntPtr, ByVal pd As Long) As Boolean
         End Function
 
+        <DllImport("winspool.Drv", EntryPoint:="OpenPrinterW", CharSet:=CharSet.Unicode, _
+           SetLastError:=True, ExactSpelling:=True, CallingConvention:=CallingConvention.StdCall)> _
+        Private Shared Function OpenPrinterPtr(ByVal src As String, ByRef hPrinter As IntPtr, ByVal pd As IntPtr) As Boolean
+        End Function
+
         ''' ***********************************
         ''' <summary>
         ''' Closes the printer Handle acquired with OpenPrinter().
@@ -196,8 +201,11 @@ Namespace Impressao
             ' SendBytesToPrinter returns and is freed right after.
             Dim nPtrToByteString As IntPtr = System.Runtime.InteropServices.Marshal.StringToCoTaskMemAnsi(TextToPrint)
 
-            SendBytesToPrinter(Me._sPrinterDeviceName, nPtrToByteString, bcByteCount)
+            Dim bPrinted As Boolean = SendBytesToPrinter(Me._sPrinterDeviceName, nPtrToByteString, bcByteCount)
             System.Runtime.InteropServices.Marshal.FreeCoTaskMem(nPtrToByteString)
+            If Not bPrinted Then
+                Throw New InvalidOperationException("Não foi possível imprimir na impressora " & Me._sPrinterDeviceName)
+            End If
         End Sub
 
         ''' --------------------------------------------------------------------------------
@@ -239,7 +247,7 @@ Namespace Impressao
 
             ' Assume abertura de falha.
             ' OpenPrinter associados uma lidar com uma impressora.
-            If OpenPrinter(szPrinterName, hPrinter, 0&) Then
+            If OpenPrinterPtr(szPrinterName, hPrinter, IntPtr.Zero) Then
 
                 ' StartDocPrinter iniciar o processo de impressão.
                 If StartDocPrinter(hPrinter, 1, di) Then
