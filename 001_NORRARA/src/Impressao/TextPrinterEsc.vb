@@ -405,9 +405,10 @@ Namespace Impressao
 
         ''' <summary>
         ''' Each entry is "from-to". ReDim Preserve pads a lone "from" to two elements, leaving the
-        ''' "to" part Nothing, and String.Replace with Nothing deletes every match. Example: the
-        ''' entry "ç" turns "aço" into "ao". An entry with an empty "from", e.g. "-x", makes Replace
-        ''' throw.
+        ''' "to" part Nothing, which is then filled with the "from" text without its diacritics.
+        ''' Example: the entry "ç" turns "aço" into "aco". An entry with no diacritics to drop,
+        ''' like "æ" or "..", keeps the "to" part Nothing, and String.Replace with Nothing deletes
+        ''' every match. An entry with an empty "from", e.g. "-x", makes Replace throw.
         ''' </summary>
         Private Shared Function ConverteAcentuacao(ByVal Texto As String, aLetras As String()) As String
             Dim aLetras2 As String()
@@ -420,11 +421,20 @@ Namespace Impressao
 
                 sI = aLetras2(0)
                 sJ = aLetras2(1)
+                If sJ Is Nothing AndAlso LetraSemAcento(sI) <> sI Then sJ = LetraSemAcento(sI)
 
                 Texto = Texto.Replace(sI, sJ)
             Next
 
             Return Texto
+        End Function
+
+        Private Shared Function LetraSemAcento(ByVal sLetra As String) As String
+            Dim sb As New System.Text.StringBuilder
+            For Each c As Char In sLetra.Normalize(System.Text.NormalizationForm.FormD)
+                If System.Globalization.CharUnicodeInfo.GetUnicodeCategory(c) <> System.Globalization.UnicodeCategory.NonSpacingMark Then sb.Append(c)
+            Next
+            Return sb.ToString
         End Function
 
     End Class
