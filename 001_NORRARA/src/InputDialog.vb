@@ -31,7 +31,9 @@ Friend NotInheritable Class InputDialog
             Dim newFontHeight As Integer
             ' Text is measured wrapped at 485 pixels; any extra height is added to the form so the
             ' label is not clipped. A label 54 high that measures 80 grows the form by 26.
-            newFontHeight = Me.MessageLabel.CreateGraphics.MeasureString(Me.MessageLabel.Text, Me.MessageLabel.Font, 485).Height
+            Using g As System.Drawing.Graphics = Me.MessageLabel.CreateGraphics
+                newFontHeight = g.MeasureString(Me.MessageLabel.Text, Me.MessageLabel.Font, 485).Height
+            End Using
             If newFontHeight > Me.MessageLabel.Height Then
                 Me.Height = Me.Height + (newFontHeight - Me.MessageLabel.Height)
             End If
@@ -80,14 +82,18 @@ Friend NotInheritable Class InputDialog
             Dim newTextWidthNOVO As Int32
             If xMax <= 0 OrElse xMax >= 254 Then
                 'Apuração do tamanho
-                newTextWidth = CInt(Me.ValueTextBox.CreateGraphics.MeasureString(StrDup(xMax, "A"), Me.ValueTextBox.Font).Width)
+                Using g As System.Drawing.Graphics = Me.ValueTextBox.CreateGraphics
+                    newTextWidth = CInt(g.MeasureString(StrDup(xMax, "A"), Me.ValueTextBox.Font).Width)
+                End Using
                 If newTextWidth > 480 Then ValueTextBox.Width = newTextWidth
 
                 If newTextWidth > ValueTextBox.Width Then
                     ValueTextBox.Width = newTextWidth
                 End If
             Else
-                newTextWidthNOVO = CInt(Me.ValueTextBox.CreateGraphics.MeasureString(StrDup(xMax, "A"), Me.ValueTextBox.Font).Width)
+                Using g As System.Drawing.Graphics = Me.ValueTextBox.CreateGraphics
+                    newTextWidthNOVO = CInt(g.MeasureString(StrDup(xMax, "A"), Me.ValueTextBox.Font).Width)
+                End Using
                 ' A width of 82 matches the date picker, so short limits still give a usable box.
                 If newTextWidthNOVO < 82 Then
                     newTextWidthNOVO = 82
