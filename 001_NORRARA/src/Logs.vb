@@ -27,7 +27,7 @@ Public NotInheritable Class Logs
             End If
 
             'grava entrada de Log de Eventos
-            Dim elog As New EventLog(PastaLog)
+            Using elog As New EventLog(PastaLog)
             elog.Source = ModuloOrigem
 
             ' Example: a 40000-character message keeps its first 32766 characters and the rest
@@ -37,6 +37,7 @@ Public NotInheritable Class Logs
             ' Obs travels as the entry's binary data, not in the message text, and the
             ' category is always 0.
             elog.WriteEntry(MensagemErro, TipoLog, CodigoErro, 0, Conversoes.ConverteStringParaBytes(Obs, Nothing, Nothing))
+            End Using
 
             Return True
         Catch ex As System.Security.SecurityException
@@ -60,12 +61,13 @@ Public NotInheritable Class Logs
                                              Optional ByVal CodigoErro As Integer = 0,
                                              Optional ByRef ErrosRetorno As String = "")
         Try
-            Dim elog As EventLog = New EventLog("NORRARA")
+            Using elog As EventLog = New EventLog("NORRARA")
             elog.Source = "NORRARA"
 
             If MensagemErro.Length > 32766 Then MensagemErro = Left(MensagemErro, 32766)
 
             elog.WriteEntry(MensagemErro, TipoLog, CodigoErro, 0, Conversoes.ConverteStringParaBytes(Obs, Nothing, Nothing))
+            End Using
         Catch ex As Exception
             ErrosRetorno = ex.Message
         End Try
@@ -93,7 +95,7 @@ Public NotInheritable Class Logs
             ' Single quotes are doubled so the names stay inside PowerShell's single-quoted
             ' strings, and Nothing becomes empty. Example: Mod'A is passed as 'Mod''A'.
             Dim Parametros As String = String.Format("/c New-EventLog -LogName '{0}' -Source '{1}'", If(targetLogName, String.Empty).Replace("'", "''"), If(sourceName, String.Empty).Replace("'", "''"))
-            Dim Prc As New Process
+            Using Prc As New Process
 
             NomeExe = "powershell.exe"
 
@@ -103,6 +105,7 @@ Public NotInheritable Class Logs
             Prc.Start()
             ' Waits so the source exists before the caller goes on to write the entry.
             Prc.WaitForExit()
+            End Using
         Catch ex As System.ComponentModel.Win32Exception
             'This is thrown when the user declines the UAC dialog.
             Exit Sub
