@@ -12,7 +12,7 @@ Friend NotInheritable Class ComboBoxCell
     ''' </summary>
     Public Overrides ReadOnly Property DefaultNewRowValue() As Object
         Get
-            Return "lblMensagem"
+            Return Nothing
         End Get
     End Property
 
