@@ -410,7 +410,7 @@ Partial Public NotInheritable Class Numeros
         Dim Sinal = ParteInteira(ValorTruncar)
         Dim [Decimal] = ParteDecimal(ValorTruncar)
         If [Decimal].Length = 0 Then Return Sinal
-        Return ValEx(Sinal & "." & Left([Decimal], CasasDecimais))
+        Return ValEx(Sinal & Geral.CurrentCulture().NumberFormat.NumberDecimalSeparator & Left([Decimal], CasasDecimais))
     End Function
 
     ''' <summary>
@@ -436,7 +436,7 @@ Partial Public NotInheritable Class Numeros
     End Function
 
     Public Shared Function RaizCubica(Numero As Double, Optional Decimais As Integer = 4) As Double
-        Return Numero ^ (1 / 3)
+        Return Math.Sign(Numero) * (Math.Abs(Numero) ^ (1 / 3))
     End Function
 
     ''' <summary>
@@ -470,13 +470,13 @@ Partial Public NotInheritable Class Numeros
             End If
 
             Dim vU As String() = {"", "UM", "DOIS", "TRÊS", "QUATRO", "CINCO", "SEIS", "SETE", "OITO",
-                                  "NOVE", "DEZ", "ONZE", "DOZE", "TREZE", "QUATORZE", "QUINZE", "DEZESEIS",
-                                  "DEZESSETE", "DEZOITO", "DENOVE"}
+                                  "NOVE", "DEZ", "ONZE", "DOZE", "TREZE", "QUATORZE", "QUINZE", "DEZESSEIS",
+                                  "DEZESSETE", "DEZOITO", "DEZENOVE"}
             Dim vE As String() = {"", "DEZ", "VINTE", "TRINTA", "QUARENTA", "CINQUENTA", "SESSENTA", "SETENTA", "OITENTA", "NOVENTA"}
             Dim vC As String() = {"", "CENTO", "DUZENTOS", "TREZENTOS", "QUATROCENTOS", "QUINHENTOS",
             "SEISCENTOS", "SETECENTOS", "OITOCENTOS", "NOVECENTOS"}
 
-            Dim Inteiro As Integer = ParteInteira(Valor)
+            Dim Inteiro As Long = CLng(Math.Truncate(ValEx(Valor)))
             Valor = Formatacao.ImpZeros(Inteiro.ToString, 12, False, True, False) & "." & Formatacao.ImpZeros(ParteDecimal(Valor), 2, False, True, True)
 
             ' The substrings assume 12 integer digits, the point at index 12 and two cent
@@ -505,11 +505,11 @@ Partial Public NotInheritable Class Numeros
                 End If
 
                 If catP = 3 Then
-                    If Not Texto.RightStr(catN, 2) = "10" Then
+                    If Not Texto.RightStr(catN, 2) = "00" Then
                         Resultado(i) &= vC(ValInt(Texto.LeftStr(catN, 1))) & " E "
                         catP = 2
                     Else
-                        Resultado(i) &= If(Texto.LeftStr(catN, 1) = "1", " CEM", vC(ValInt(Texto.LeftStr(catN, 1))))
+                        Resultado(i) &= If(Texto.LeftStr(catN, 1) = "1", "CEM", vC(ValInt(Texto.LeftStr(catN, 1))))
                     End If
                 End If
 
@@ -557,7 +557,7 @@ Partial Public NotInheritable Class Numeros
                     End If
                 End If
                 Numero_Extenso &= Resultado(3)
-                If RetornaMoeda Then Numero_Extenso &= If((ex(1) + ex(2) + ex(3)) = 1 Or ex(3) = 1, " REAL", " REAIS")
+                If RetornaMoeda Then Numero_Extenso &= If((ex(0) + ex(1) + ex(2)) = 0 And ex(3) = 1, " REAL", " REAIS")
                 Numero_Extenso &= If(ex(4) <> 0, If(RetornaMoeda,
                                                " E " & Resultado(4) & If(ex(4) = 1, " CENTAVO", " CENTAVOS"),
                                                " E " & Resultado(4)),
