@@ -473,7 +473,7 @@ Namespace PDF
         Public ReadOnly Property PDFNbPage As Integer
             Get
                 '/// Get the number of page in document *use only after ::PDFEndDoc
-                Return _pageContents.Count
+                Return _pageContents.Count - 1
             End Get
         End Property
         Public Property FileName As String  'Set the name file
@@ -546,7 +546,7 @@ Namespace PDF
             Dim Color As RgbColor
 
             If ColorHtml.Length = 0 Then
-                Color = KnownColorToRgb(System.Drawing.KnownColor.Black)
+                Color = PDFtoColorArgb(0)
             Else
                 ' Expects six hex digits RRGGBB. Only the last six characters are used, so a
                 ' leading # is dropped.
@@ -680,8 +680,8 @@ Namespace PDF
                 Dim k As Double
                 Select Case str_Unite
                     Case PDFUnitStr.UNIT_PT : k = _fontSize
-                    Case PDFUnitStr.UNIT_MM : k = _fontSize * 0.28346456692913385
-                    Case PDFUnitStr.UNIT_CM : k = _fontSize * 0.028346456692913385
+                    Case PDFUnitStr.UNIT_MM : k = _fontSize * 25.4 / 72
+                    Case PDFUnitStr.UNIT_CM : k = _fontSize * 2.54 / 72
                     Case Else : k = _fontSize
                 End Select
                 Return k
@@ -871,7 +871,7 @@ Namespace PDF
                 If ok = "Times" Then
                     ok = "Times-Italic"
                 Else
-                    ok = ok & "Oblique"
+                    ok = ok & "-Oblique"
                 End If
             End If
             If _italic AndAlso _bold Then
@@ -1014,7 +1014,7 @@ Namespace PDF
         ''' </summary>
         Public Sub PDFDrawLineHor(ByVal X As Double, ByVal Y As Double, ByVal W As Double)
             '// draw a Horizontal Line with width equal the length.
-            If Right(_lineColor, 2) = " rg" Then
+            If Right(_lineColor, 3) = " rg" Then
                 _drawColor = Left(_lineColor, Len(_lineColor) - 2) & " RG"
             Else
                 _drawColor = Left(_lineColor, Len(_lineColor) - 1) & " G"
@@ -1032,7 +1032,7 @@ Namespace PDF
         End Sub
         Public Sub PDFDrawLineVer(ByVal X As Double, ByVal Y As Double, ByVal h As Double)
             '// draw a vertical Line with height equal the length.
-            If Right(_lineColor, 2) = " rg" Then
+            If Right(_lineColor, 3) = " rg" Then
                 _drawColor = Left(_lineColor, Len(_lineColor) - 2) & " RG"
             Else
                 _drawColor = Left(_lineColor, Len(_lineColor) - 1) & " G"
@@ -1227,9 +1227,10 @@ Namespace PDF
                 ' Convert degre to radiant (rad = deg*2*PI/360 )
                 Angle = Angle * 3.1416 / 180
                 Dim s As Double
-                ' Init angle values
-                Dim c As Double = 0
-                s = Math.Sin(Angle)
+                ' Init angle values. Rounded to the five places written below, so a value next to
+                ' zero, such as the cosine of 90 degrees, is not passed on in E notation.
+                Dim c As Double = Math.Round(Math.Cos(Angle), 5)
+                s = Math.Round(Math.Sin(Angle), 5)
                 ' Prepare XY points of Rotation
                 Dim cx As Double = X * _scale
                 ' The matrix moves the origin to (X, Y) in PDF space, so the following text needs
@@ -1683,8 +1684,8 @@ Namespace PDF
             _imageWidth = W
             _imageHeight = h
             AddTextLink(URLLink, StringLookup.nw(-1217754783), X, Y)
-            _currentX = ((X + W) * _scale)
-            _currentY = ((Y + h) * _scale)
+            _currentX = X + W
+            _currentY = Y + h
         End Sub
         ' *** Fonction pour retirer Width et Height d'une Image JPEG ***
         Private Function ReadImageInfo(ByVal pFileName As String) As ImageInfo
@@ -1991,6 +1992,7 @@ Namespace PDF
             _streamStart = Len(_objectBuffer)
             AppendLine(_objectBuffer, StringLookup.nw(-1217727334))
 
+            _pageBuffer = String.Empty
             '/// Maybe there is something to add on the new page
             RaiseEvent StartNewPage()
         End Sub
@@ -2179,11 +2181,11 @@ Namespace PDF
 
             ' *** PDFView ***
             If (ZoomMode = PDFZoomMode.ZOOM_FULLPAGE) Then
-                AppendLine(_objectBuffer, "/OpenAction [" & CStr(_pagesObject) & " 0 R /Fit]")
+                AppendLine(_objectBuffer, "/OpenAction [" & CStr(_pageObjects(1)) & " 0 R /Fit]")
             ElseIf (ZoomMode = PDFZoomMode.ZOOM_FULLWIDTH) Then
-                AppendLine(_objectBuffer, "/OpenAction [" & CStr(_pagesObject) & " 0 R /FitH null]")
+                AppendLine(_objectBuffer, "/OpenAction [" & CStr(_pageObjects(1)) & " 0 R /FitH null]")
             ElseIf (ZoomMode = PDFZoomMode.ZOOM_REAL) Then
-                AppendLine(_objectBuffer, "/OpenAction [" & CStr(_pagesObject) & " 0 R /XYZ null null 1]")
+                AppendLine(_objectBuffer, "/OpenAction [" & CStr(_pageObjects(1)) & " 0 R /XYZ null null 1]")
             End If
 
             ' *** PDFLayout ***
@@ -2379,7 +2381,7 @@ Namespace PDF
         Public Function PDFGetStringWidthMM(ByVal text As String, Optional ByVal fontName As PDFCreatorFonts.PDFFontTypeName = PDFCreatorFonts.PDFFontTypeName.FONT_ARIAL, Optional ByVal fontStyle As PDFCreatorFonts.PDFFontesArquivos = PDFCreatorFonts.PDFFontesArquivos.PDF_FONT_NORMAL, Optional ByVal fontSize As Integer = 8) As Double
             '/// To extract the total width of a String
             _fonts.CarregaFonte(fontName, fontStyle)
-            Return _fonts.TextWidth(text, fontSize) / 2.54
+            Return _fonts.TextWidth(text, fontSize) / _scale
         End Function
         Private Function KnownColorToRgb(ByVal Color As System.Drawing.KnownColor) As RgbColor
             '/// Convert Known Color To RGB
@@ -2489,9 +2491,9 @@ Namespace PDF
             Dim i As Integer, firstObject As Integer
             Dim lastLevel() As Integer = Nothing
             Dim parent As Integer
-            Dim bookmarkTop As Integer = If(_bookmarks Is Nothing, 0, UBound(_bookmarks))
+            Dim bookmarkTop As Integer = If(_bookmarks Is Nothing, -1, UBound(_bookmarks))
             ' *** Determiner Hierarchy of Bookmarks ***
-            If bookmarkTop <> 0 Then
+            If bookmarkTop >= 0 Then
                 Dim oldLevel As Integer = 0
                 Dim prevIndex As Integer, pageObject As Integer
                 ' *** Enregistrer Information Parent ***
@@ -2514,7 +2516,7 @@ Namespace PDF
                         'Outline level 0 added to the last Parameter
                         _bookmarks(i)._parentIndex = bookmarkTop + 1
                     End If
-                    If _bookmarks(i)._level <= oldLevel And i > 1 Then
+                    If _bookmarks(i)._level <= oldLevel And i > 0 Then
                         ' *** Ajouter une Suite ***
                         prevIndex = lastLevel(_bookmarks(i)._level)
                         _bookmarks(prevIndex)._nextIndex = i
@@ -2571,7 +2573,7 @@ Namespace PDF
                 AppendLine(_pageBuffer, StringLookup.nw(-1217727046))
                 AppendLine(_objectBuffer, CStr(_objectNumber) & StringLookup.nw(-1217727025))
                 AppendLine(_objectBuffer, "<</Type/Outlines/First " & CStr(firstObject) & StringLookup.nw(-1217726694))
-                AppendLine(_objectBuffer, "/Last " & CStr(firstObject + Val(lastLevel(1))) & " 0 R>>")
+                AppendLine(_objectBuffer, "/Last " & CStr(firstObject + Val(lastLevel(0))) & " 0 R>>")
                 AppendLine(_objectBuffer, "endobj")
                 AppendLine(_pageBuffer, "endobj")
                 AddOffset(Len(_objectBuffer))
@@ -2649,7 +2651,7 @@ Namespace PDF
                     If c = " " Then
                         sb = si
                     End If
-                    cw += Math.Round(PDFGetStringWidth(c, _fontType, _fontFile, _fontSize), 4)
+                    cw += Math.Round(PDFGetStringWidth(c, _fontType, _fontFile, iSizeFont), 4)
                     If cw + Largura1Caracter() >= TailTEXT Then
                         '/// Text is to wide, count a new line
                         iLinhas += 1
