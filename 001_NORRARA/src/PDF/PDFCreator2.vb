@@ -640,8 +640,8 @@ Public NotInheritable Class PDFCreator2
     ''' </summary>
     Public ReadOnly Property PageCount() As Integer
         Get
-            ' _arrPagePosition is filled by PDF_Pages during EndDoc.
-            Return _arrPagePosition.Count
+            ' _arrPagePosition is filled by PDF_Pages during EndDoc; index 0 is not a page.
+            Return Math.Max(_arrPagePosition.Count - 1, 0)
         End Get
     End Property
 
@@ -1056,14 +1056,14 @@ Public NotInheritable Class PDFCreator2
         If sColor.Length > 6 Then ' eslim IO sadece renk codunu istiyoruz
             s = s.Substring(s.Length - 6, 6)
         ElseIf sColor.Length = 3 Then
-            ' The three characters are repeated as a whole: "B4F" becomes "B4FB4F", giving 180,
-            ' 251, 79.
-            s = s & s 'Hex ist eine 3er-Zahl, wir brauchen aber mindestens 24 Bit. Also alles verdoppeln.
+            ' Each of the three digits is doubled: "B4F" becomes "BB44FF", giving 187,
+            ' 68, 255.
+            s = New String(s(0), 2) & New String(s(1), 2) & New String(s(2), 2) 'Hex ist eine 3er-Zahl, wir brauchen aber mindestens 24 Bit. Also alles verdoppeln.
         ElseIf sColor.Length = 4 Then
-            ' Four characters lose the first one and are then repeated, so "#B4F" gives the same
+            ' Four characters lose the first one and each digit is then doubled, so "#B4F" gives the same
             ' as "B4F".
             s = s.Substring(s.Length - 3, 3)
-            s = s & s 'Hex ist eine 3er-Zahl, wir brauchen aber mindestens 24 Bit. Also alles verdoppeln.
+            s = New String(s(0), 2) & New String(s(1), 2) & New String(s(2), 2) 'Hex ist eine 3er-Zahl, wir brauchen aber mindestens 24 Bit. Also alles verdoppeln.
         ElseIf sColor.Length < 6 Then
             ' Five characters are left-padded with one zero: "12345" becomes "012345".
             s = s.PadLeft(6, "0"c)
@@ -1113,8 +1113,8 @@ Public NotInheritable Class PDFCreator2
         ' Otherwise Text is written and measured.
         If _linkatpos Then
             SetTextColor(ColorValue.Blue)
-            _w = _CellWidth
-            _h = _CellHeight
+            _w = _CellWidth * _unitToPointScalefactor
+            _h = _CellHeight * _unitToPointScalefactor
             DrawText(String.Empty, X, Y)
         Else
             Select Case _current_activeElement
@@ -1123,7 +1123,7 @@ Public NotInheritable Class PDFCreator2
                     _h = _currentfont.getfontsize()
                     DrawText(String.Empty, X, Y)
                 Case StringTable.Lookup(538243642)
-                    _w = _LinkWidth
+                    _w = _LinkWidth * _unitToPointScalefactor
                     _h = _currentfont.getfontsize()
                     DrawText(String.Empty, X, Y)
                 Case StringTable.Lookup(538243738)
@@ -1170,8 +1170,8 @@ Public NotInheritable Class PDFCreator2
         ' height for the bottom edge.
         d.posx = X * _unitToPointScalefactor
         d.posy = _hPt(_NumPage) - (Y * _unitToPointScalefactor)
-        d.cell_width = W * _unitToPointScalefactor
-        d.cell_Height = H * _unitToPointScalefactor
+        d.cell_width = W
+        d.cell_Height = H
         ' An explicit target wins over the text.
         If t.Length > 0 Then
             d.url = t
@@ -1204,7 +1204,7 @@ Private Sub PDF_RorateAt(Angle As Double, x As Double, y As Double)
         Angle = Angle * _pi / 180.0
         'Calculate Sinus
         Dim c, s As Double
-        c = 0.0
+        c = Math.Cos(Angle)
         s = Math.Sin(Angle)
 
         'Calculate points.
@@ -1309,15 +1309,15 @@ Public Sub DrawCell(ByVal Text As String, ByVal X As Double, ByVal Y As Double, 
         If UseThisTextHeight > 0 Then
             LineHeight = UseThisTextHeight
         Else
-            LineHeight = GetLineHeight()
+            LineHeight = GetLineHeightOnScaleMargins()
         End If
 
         Dim first_line As Boolean
         Dim _ls As Double
         Dim end_line As Boolean
         Dim _NewCellWidth As Double = W
-        _posy = Y + _CellMargin * _unitToPointScalefactor
-        H -= _CellMargin * _unitToPointScalefactor
+        _posy = Y + _CellMargin
+        H -= _CellMargin
         Dim _cstring, aLastBorder As String
         ' This is the text width in points inside both margins: a 50 mm cell with margin 1 gives
         ' 141.725 - 5.669 = 136.056 pt.
@@ -2456,10 +2456,10 @@ End Function
         Dim firstObj As Integer
         Dim lastLevel() As Integer = Nothing
         Dim parent As Integer
-        ' With exactly one bookmark, countBooks is 0 and no outline objects are written.
-        Dim countBooks As Integer = _Bookmarks.Length - 1
+        ' Without bookmarks, countBooks is -1 and no outline objects are written.
+        Dim countBooks As Integer = If(_Bookmarks Is Nothing, 0, _Bookmarks.Length) - 1
 
-        If countBooks <> 0 Then
+        If countBooks >= 0 Then
             Dim level As Integer = 0
             Dim prev, pageObj As Integer
 
@@ -2481,7 +2481,7 @@ End Function
                     _Bookmarks(i)._parent = countBooks + 1
                 End If
 
-                If _Bookmarks(i)._level <= level And i > 1 Then
+                If _Bookmarks(i)._level <= level And i > 0 Then
                     prev = lastLevel(_Bookmarks(i)._level)
                     _Bookmarks(prev)._next = i
                     _Bookmarks(prev)._hasNext = True
@@ -2505,7 +2505,11 @@ End Function
                 _buf = String.Empty
                 PDF_StrWrite(_str, StringTable.Lookup(538244617))
                 PDF_StrWrite(_buf, _NumObj & StringTable.Lookup(538244636))
-                PDF_StrWrite(_buf, StringTable.Lookup(538233851) & _Bookmarks(i)._title & StringTable.Lookup(538223309))
+                Dim _outTitle As String = If(_Bookmarks(i)._title, String.Empty).Replace(StringTable.Lookup(538224914), StringTable.Lookup(538229882))
+                _outTitle = _outTitle.Replace(StringTable.Lookup(538229882), StringTable.Lookup(538221568))
+                _outTitle = _outTitle.Replace(StringTable.Lookup(538229393), StringTable.Lookup(538243777))
+                _outTitle = _outTitle.Replace(StringTable.Lookup(538223309), StringTable.Lookup(538243786))
+                PDF_StrWrite(_buf, StringTable.Lookup(538233851) & _outTitle & StringTable.Lookup(538223309))
                 PDF_StrWrite(_buf, StringTable.Lookup(538233097) & (firstObj + _Bookmarks(i)._parent) & StringTable.Lookup(538244969))
                 If _Bookmarks(i)._hasPrev Then
                     PDF_StrWrite(_buf, StringTable.Lookup(538233868) & (firstObj + _Bookmarks(i)._prev) & StringTable.Lookup(538244969))
@@ -2537,7 +2541,7 @@ End Function
             PDF_StrWrite(_str, StringTable.Lookup(538244617))
             PDF_StrWrite(_buf, _NumObj & StringTable.Lookup(538244636))
             PDF_StrWrite(_buf, StringTable.Lookup(538233984) & firstObj & StringTable.Lookup(538244969))
-            PDF_StrWrite(_buf, StringTable.Lookup(538233908) & (firstObj + lastLevel(1)) & StringTable.Lookup(538234016))
+            PDF_StrWrite(_buf, StringTable.Lookup(538233908) & (firstObj + lastLevel(0)) & StringTable.Lookup(538234016))
             PDF_StrWrite(_buf, StringTable.Lookup(538244870))
             PDF_StrWrite(_str, StringTable.Lookup(538244883))
             PDF_AddOffset(_buf.Length)
