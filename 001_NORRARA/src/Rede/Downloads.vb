@@ -71,12 +71,13 @@ Namespace Rede
                 ' In sync mode the flag stays False, so the wait loop is skipped.
                 Me._DownloadInProgress = False
                 Me._Client.DownloadFile(sRemoteFileURL, sLocalFile)
+                Me._Failed = False
             End If
             While Me._DownloadInProgress
                 NORRARA.Visual.Forms.DoEvents()
             End While
-            ' Success is judged only by whether the local file exists after the transfer.
-            Me._Failed = Not Arquivos.ArquivoExiste(sLocalFile, False)
+            ' Success also requires the local file to exist after the transfer.
+            Me._Failed = Me._Failed OrElse Not Arquivos.ArquivoExiste(sLocalFile, False)
         Catch ex As Exception
             If bShowError Then Geral.ExibeErros(ex, String.Empty)
             Me._Failed = True
@@ -91,8 +92,8 @@ Namespace Rede
             If Not Me.FileAvailable(sRemoteFileURL) Then Return String.Empty
             RaiseEvent DownloadStart()
             ' This encoding stays on the shared client for later calls.
-            _Client.Encoding = Text.Encoding.ASCII
-            If ContentType <> String.Empty Then _Client.Headers.Add(Net.HttpRequestHeader.ContentType, ContentType)
+            _Client.Encoding = Text.Encoding.UTF8
+            If ContentType <> String.Empty Then _Client.Headers.Set(Net.HttpRequestHeader.ContentType, ContentType)
             Dim s As String = _Client.DownloadString(sRemoteFileURL)
             Me._Failed = False
             Return s
@@ -125,6 +126,7 @@ Namespace Rede
     End Sub
 
     Private Sub _Client_DownloadFileCompleted(ByVal sender As Object, ByVal e As ComponentModel.AsyncCompletedEventArgs) Handles _Client.DownloadFileCompleted
+        Me._Failed = e.Error IsNot Nothing OrElse e.Cancelled
         RaiseEvent DownloadCompleted(Me._BytesReceived, Me._Failed)
         Me.Reset()
     End Sub
