@@ -72,9 +72,12 @@ Public NotInheritable Class HttpTCP
         Dim pi As New System.Net.NetworkInformation.Ping
         ' A Nothing address throws ArgumentNullException, and this is not caught. Any non-Success
         ' status returns False.
-        Dim prr As System.Net.NetworkInformation.PingReply = pi.Send(sIPAddress)
-        Ping = prr.Status = System.Net.NetworkInformation.IPStatus.Success
-        pi.Dispose()
+        Try
+            Dim prr As System.Net.NetworkInformation.PingReply = pi.Send(sIPAddress)
+            Ping = prr.Status = System.Net.NetworkInformation.IPStatus.Success
+        Finally
+            pi.Dispose()
+        End Try
     End Function
     ''' <summary>Retorna TRUE se um Web site está respondendo.</summary>
     ''' <exception cref="ArgumentNullException"></exception>
@@ -96,6 +99,9 @@ Public NotInheritable Class HttpTCP
             ' raise WebException and count as offline.
             objWebRequest.GetResponse.Close()
             onLine = True
+        Catch wex As WebException
+            If wex.Response IsNot Nothing Then wex.Response.Close()
+            onLine = False
         Catch
             onLine = False
         End Try
@@ -117,6 +123,7 @@ Public NotInheritable Class HttpTCP
                                           Optional TimeOutMilisegundos As Integer = -1, Optional ByVal UsarEncodeUtf8 As Boolean = False, Optional ByVal ContentType As String = "",
                                           Optional Headers As Dictionary(Of String, String) = Nothing) As String
 
+        Dim objResponse1 As WebResponse = Nothing
         Try
             Dim webRequest1 As WebRequest
             Dim responseStream1 As Stream
@@ -151,7 +158,7 @@ Public NotInheritable Class HttpTCP
                 Next
             End If
 
-            Dim objResponse1 As WebResponse = webRequest1.GetResponse()
+            objResponse1 = webRequest1.GetResponse()
             responseStream1 = objResponse1.GetResponseStream()
             objReader1 = Nothing
 
@@ -173,8 +180,11 @@ Public NotInheritable Class HttpTCP
         Catch ex As Exception
             ' ErrosRetorno is written only on failure, and a value passed in stays as is on
             ' success. An empty body is also a valid result, so callers check ErrosRetorno.
+            If TypeOf ex Is WebException AndAlso CType(ex, WebException).Response IsNot Nothing Then CType(ex, WebException).Response.Close()
             ErrosRetorno = ex.Message
             Return String.Empty
+        Finally
+            If objResponse1 IsNot Nothing Then objResponse1.Close()
         End Try
     End Function
     ''' <summary>
@@ -184,6 +194,7 @@ Public NotInheritable Class HttpTCP
                                          Optional TimeOutMilisegundos As Integer = -1, Optional ByVal ContentType As String = "",
                                           Optional Headers As Dictionary(Of String, String) = Nothing) As Byte()
 
+        Dim objResponse1 As WebResponse = Nothing
         Try
             Dim webRequest1 As WebRequest
             Dim responseStream1 As MemoryStream
@@ -208,7 +219,7 @@ Public NotInheritable Class HttpTCP
                 Next
             End If
 
-            Dim objResponse1 As WebResponse = webRequest1.GetResponse()
+            objResponse1 = webRequest1.GetResponse()
             responseStream1 = New MemoryStream
             ' The whole body is buffered in memory before it is returned.
             objResponse1.GetResponseStream.CopyTo(responseStream1)
@@ -218,9 +229,12 @@ Public NotInheritable Class HttpTCP
             objResponse1.Close()
             Return bytes
         Catch ex As Exception
+            If TypeOf ex Is WebException AndAlso CType(ex, WebException).Response IsNot Nothing Then CType(ex, WebException).Response.Close()
             ErrosRetorno = ex.Message
             ' Failure returns Nothing, not an empty array.
             Return Nothing
+        Finally
+            If objResponse1 IsNot Nothing Then objResponse1.Close()
         End Try
     End Function
     ''' <summary>
@@ -234,6 +248,7 @@ Public NotInheritable Class HttpTCP
                                         Optional ByVal UsarEncodeUtf8 As Boolean = False, Optional ByVal ContentType As String = "application/x-www-form-urlencoded",
                                         Optional ByVal Dados As String = "", Optional Headers As Dictionary(Of String, String) = Nothing) As String
 
+        Dim webResponse1 As WebResponse = Nothing
         Try
             System.Net.WebRequest.DefaultWebProxy.Credentials = CredentialCache.DefaultCredentials
             Dim wb As WebRequest = WebRequest.Create(UrlArquivoRemoto)
@@ -275,7 +290,7 @@ Public NotInheritable Class HttpTCP
                 pr.Close()
             End If
 
-            Dim webResponse1 As WebResponse = wb.GetResponse()
+            webResponse1 = wb.GetResponse()
             Dim responseStream1 As Stream = webResponse1.GetResponseStream()
             Dim objReader1 As StreamReader = Nothing
 
@@ -291,8 +306,11 @@ Public NotInheritable Class HttpTCP
             webResponse1.Close()
             Return strRetorno
         Catch ex As Exception
+            If TypeOf ex Is WebException AndAlso CType(ex, WebException).Response IsNot Nothing Then CType(ex, WebException).Response.Close()
             ErrosRetorno = ex.Message
             Return String.Empty
+        Finally
+            If webResponse1 IsNot Nothing Then webResponse1.Close()
         End Try
     End Function
     ''' <summary>
