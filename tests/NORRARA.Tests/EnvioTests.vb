@@ -25,6 +25,19 @@ Public Class EnvioTests
         Assert.NotEqual("", erros)
     End Sub
 
+    <Fact>
+    Public Sub Smtp_EnvioRecusadoLiberaOAnexo()
+        Dim anexo = Path.Combine(Path.GetTempPath(), "norrara-" & Guid.NewGuid().ToString("N") & ".txt")
+        File.WriteAllText(anexo, "Relatorio")
+        Dim erros As String = ""
+        Dim smtp As New Rede.Mail.SmtpClientSSL
+        ' Nothing listens on port 1, so the server refuses the send.
+        Assert.False(smtp.EnviarEmailSmtp("127.0.0.1", "rotina@teste.example", "", "destino@teste.example", "Anexo", "Corpo", New List(Of String) From {anexo}, erros, 1, TriState.False, 10))
+        Using f As New FileStream(anexo, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+        End Using
+        File.Delete(anexo)
+    End Sub
+
     ''' <summary>
     ''' The PDF syntax that PDFCreator writes (objects, fonts, xref) comes from hidden strings, so the file is not a
     ''' readable PDF yet; the test shows the document written with the page text in it.

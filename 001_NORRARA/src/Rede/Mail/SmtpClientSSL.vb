@@ -155,19 +155,22 @@ Namespace Rede.Mail
                                                                                              Return policyErrors = SslPolicyErrors.None ' aceita apenas certificados válidos
                                                                                          End Function
                 End If
-                MailClient.Send(Mail)
+                Try
+                    MailClient.Send(Mail)
+                Finally
+                    Try
+                        ' Disposing releases the attachment file handles. Errors here are ignored so a
+                        ' message already sent still returns True.
+                        Mail.Attachments.Dispose()
+                        Mail.Attachments.Clear()
+
+                        Mail.Dispose()
+                        MailClient.Dispose()
+                    Catch
+                    End Try
+                End Try
 
                 DoEvents()
-
-                Try
-                    ' Disposing releases the attachment file handles. Errors here are ignored so a
-                    ' message already sent still returns True.
-                    Mail.Attachments.Dispose()
-                    Mail.Attachments.Clear()
-
-                    Mail.Dispose()
-                Catch
-                End Try
 
                 MailClient = Nothing
                 Mail = Nothing
