@@ -135,7 +135,7 @@ Namespace Rede
         End Function
         Public Shared Function VerificaURL(ByVal sEnderecoURL As String, Optional ByRef sMensagemErro As String = "") As String
             Try
-                If Not sEnderecoURL.StartsWith("http://") AndAlso Not sEnderecoURL.StartsWith("https://") Then
+                If Not sEnderecoURL.StartsWith("http://") AndAlso Not sEnderecoURL.StartsWith("https://") AndAlso Not sEnderecoURL.StartsWith("ftp://", StringComparison.InvariantCultureIgnoreCase) Then
                     If sEnderecoURL.StartsWith("www.", StringComparison.InvariantCultureIgnoreCase) OrElse sEnderecoURL.ToLower.Contains("www.") Then
                         If Not sEnderecoURL.StartsWith("http://", StringComparison.InvariantCultureIgnoreCase) Then
                             sEnderecoURL = "http://" & sEnderecoURL
@@ -190,7 +190,7 @@ Namespace Rede
             ResetUpload()
         End Sub
         Private Sub upWc_UploadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles upWc.UploadFileCompleted
-            RaiseEvent UploadCompleted(SendedBytes, _uploadfailed)
+            RaiseEvent UploadCompleted(SendedBytes, e.Error IsNot Nothing OrElse e.Cancelled)
             ResetUpload()
         End Sub
         Private Sub upWc_UploadStringCompleted(ByVal sender As Object, ByVal e As UploadStringCompletedEventArgs) Handles upWc.UploadStringCompleted
