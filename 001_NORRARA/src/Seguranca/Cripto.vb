@@ -175,8 +175,7 @@ Public NotInheritable Class CriptoAES
     End Sub
     Public Function Encrypt(ByVal Text As String, Optional ByRef ErrorReturns As String = "") As String
         Try
-            Dim pwGen As New Rfc2898DeriveBytes(mSecretKat, mSaltKat)
-            Dim myRijndael As New RijndaelManaged()
+            Using pwGen As New Rfc2898DeriveBytes(mSecretKat, mSaltKat), myRijndael As New RijndaelManaged()
             myRijndael.Key = pwGen.GetBytes(16)
             myRijndael.IV = pwGen.GetBytes(16)
 
@@ -192,6 +191,7 @@ Public NotInheritable Class CriptoAES
                 End Using
             End Using
             Return Conversoes.ConverteBytesParaString(EncrypBytes, Nothing, Nothing)
+            End Using
         Catch ex As Exception
             ErrorReturns = ex.Message
             Return Nothing
@@ -200,8 +200,7 @@ Public NotInheritable Class CriptoAES
     Public Function Decrypt(ByVal TextToDecript As String, Optional ByRef ErrorReturns As String = "") As String
         Try
             If TextToDecript Is Nothing OrElse TextToDecript.Trim().Length = 0 Then Return String.Empty
-            Dim pwGen As New Rfc2898DeriveBytes(mSecretKat, mSaltKat)
-            Dim myRijndael As New RijndaelManaged
+            Using pwGen As New Rfc2898DeriveBytes(mSecretKat, mSaltKat), myRijndael As New RijndaelManaged
             Dim encryptedBytes() As Byte = Conversoes.ConverteStringParaBytes(TextToDecript, Nothing, Nothing)
             myRijndael.Key = pwGen.GetBytes(16)
             myRijndael.IV = pwGen.GetBytes(16)
@@ -214,6 +213,7 @@ Public NotInheritable Class CriptoAES
                         Return New UnicodeEncoding().GetString(decryptedBytes)
                     End Using
                 End Using
+            End Using
             End Using
         Catch ex As Exception
             ErrorReturns = ex.Message
@@ -276,7 +276,7 @@ Public NotInheritable Class CriptoWeb
         fCripto = New CriptoDES
     End Sub
     Public Sub SetPassword(ByVal NewPassword As String, Optional ByVal IncludeDefaultPassword As Boolean = True)
-        fCripto.SetPassword(NewPassword, True)
+        fCripto.SetPassword(NewPassword, IncludeDefaultPassword)
     End Sub
     Public Function Encrypt(ByVal Text As String, Optional ByRef ErrorReturns As String = "") As String
         Text = fCripto.Encrypt(Text, ErrorReturns)
