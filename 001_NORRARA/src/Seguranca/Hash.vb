@@ -9,7 +9,7 @@ Public NotInheritable Class Hash
         Dim mMD5 As New MD5CryptoServiceProvider
         Dim ArrayOfByteHash As Byte() = mMD5.ComputeHash(Encoding.ASCII.GetBytes(TextToHash))
         AsByte = ArrayOfByteHash
-        AsHex = Conversoes.StringToHexa(Convert.ToBase64String(ArrayOfByteHash), False)
+        AsHex = BitConverter.ToString(ArrayOfByteHash).Replace("-", "")
         If ReturnAsBase64 Then
             Return Convert.ToBase64String(ArrayOfByteHash)
         Else
