@@ -70,8 +70,8 @@ Friend NotInheritable Class FlaggedComboCell
 
                 gr.X += bo.X
                 gr.Y += bo.Y
-                gr.Height -= bo.Height
-                gr.Width -= bo.Width
+                gr.Height -= bo.Y + bo.Height
+                gr.Width -= bo.X + bo.Width
                 ButtonRenderer.DrawButton(g, gr, System.Windows.Forms.VisualStyles.PushButtonState.Disabled)
             End If
         Else
@@ -106,7 +106,7 @@ Friend NotInheritable Class FlaggedComboCell
 
     Public Overrides ReadOnly Property ValueType() As Type
         Get
-            Return TypeCode.String.GetType
+            Return GetType(String)
         End Get
     End Property
 
@@ -148,7 +148,7 @@ Friend NotInheritable Class FlaggedComboCell
         For Each it As String In coluna.GetItems()
             cmboCont.Items.Add(it)
         Next
-        cmboCont.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(CType(Me.DataGridView.EditingControl, ComboBox), CStr(Me.Value), True, True, -1)
+        cmboCont.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(CType(Me.DataGridView.EditingControl, ComboBox), If(TypeOf Me.Value Is DBNull, String.Empty, CStr(Me.Value)), True, True, -1)
         cmboCont = Nothing
     End Sub
 End Class
