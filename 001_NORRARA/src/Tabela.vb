@@ -180,6 +180,10 @@ Public NotInheritable Class Tabela
 
       Dim qLin, qCol As Integer
 
+      For qCol = 0 To Me.TotalColunas - 1
+         If Me.NomeColuna(qCol) <> outraTabela.NomeColuna(qCol) Then Return False
+      Next
+
       For qLin = 0 To Me.TotalLinhas - 1
          For qCol = 0 To Me.TotalColunas - 1
 
