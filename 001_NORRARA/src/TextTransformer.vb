@@ -147,6 +147,7 @@ Friend NotInheritable Class TextTransformer
             ' Collects the first run of digits and stops at the character after it, so pos ends
             ' just past the run.
             Do
+                If pos >= text.Length Then Exit Do
                 Dim c As Char = text.Substring(pos, 1).ToCharArray()(0)
                 If Char.IsNumber(c) Then
                     digits &= CStr(c)
@@ -166,7 +167,7 @@ Friend NotInheritable Class TextTransformer
                 ' depth starts at 1 and follows the nesting markers; the count is written where
                 ' depth reaches 0.
                 depth = 1
-                For j = pos To text.Length - 1
+                For j = start To text.Length - 1
                     Dim ch As String = text.Substring(j, 1)
                     If ch = "" Then
                         depth += 1
