@@ -58,11 +58,11 @@
     ''' <param name="UseRegex">Utilizar Regex na Pesquisa</param>
     Public Shared Function CountStr(ByVal Text As String, ByVal Find As String, Optional ByVal Compare As StringComparison = StringComparison.CurrentCultureIgnoreCase, Optional ByVal UseRegex As Boolean = False) As Integer
 
-        ' Both strings are lowered for the two ignore-case modes, so the ordinal Contains below
+        ' Both strings are lowered for the ignore-case modes, so the ordinal Contains below
         ' agrees with them. Other modes are searched as given.
         Select Case Compare
 
-            Case StringComparison.CurrentCultureIgnoreCase, StringComparison.OrdinalIgnoreCase
+            Case StringComparison.CurrentCultureIgnoreCase, StringComparison.OrdinalIgnoreCase, StringComparison.InvariantCultureIgnoreCase
 
                 Text = Text.ToLower
                 Find = Find.ToLower
@@ -73,7 +73,7 @@
 
             If UseRegex Then
 
-                Return System.Text.RegularExpressions.Regex.Matches(Text, Find).Count - 1
+                Return System.Text.RegularExpressions.Regex.Matches(Text, Find).Count
 
             Else
 
@@ -148,12 +148,12 @@
 
                 Case Else
 
-                    ' The result counts breaks plus wraps. With MaxColumns 3, "abcdefg" wraps once
-                    ' at "d", giving 1.
+                    ' The result counts breaks plus wraps. With MaxColumns 3, "abcdefg" wraps at
+                    ' "d" and at "g", giving 2.
                     If ColCount = MaxColumns Then
 
                         lCount += 1
-                        ColCount = 0
+                        ColCount = 1
 
                     Else
 
@@ -397,7 +397,7 @@
 
         Dim AberturaParenteses As Integer = 0
 
-        Dim lista As System.Text.RegularExpressions.MatchCollection = System.Text.RegularExpressions.Regex.Matches(Texto, "[" & CaracterAbre & CaracterFecha & "]")
+        Dim lista As System.Text.RegularExpressions.MatchCollection = System.Text.RegularExpressions.Regex.Matches(Texto, System.Text.RegularExpressions.Regex.Escape(CaracterAbre.ToString) & "|" & System.Text.RegularExpressions.Regex.Escape(CaracterFecha.ToString))
 
         For Each match As System.Text.RegularExpressions.Match In lista
 
@@ -693,9 +693,9 @@
 
         If WholeWord Then
 
-            ' Find goes into the regex unescaped. The "\b" borders only apply next to letters,
-            ' digits or underscore.
-            Dim Localizador As New System.Text.RegularExpressions.Regex("\b" & Find & "\b", If(CaseSensitive, System.Text.RegularExpressions.RegexOptions.None, System.Text.RegularExpressions.RegexOptions.IgnoreCase))
+            ' Find is escaped, so it is matched literally. The "\b" borders only apply next to
+            ' letters, digits or underscore.
+            Dim Localizador As New System.Text.RegularExpressions.Regex("\b" & System.Text.RegularExpressions.Regex.Escape(Find) & "\b", If(CaseSensitive, System.Text.RegularExpressions.RegexOptions.None, System.Text.RegularExpressions.RegexOptions.IgnoreCase))
             For Each Line As String In Text
 
                 If Line IsNot Nothing AndAlso Line.Length > 0 AndAlso Localizador.IsMatch(Line) Then
