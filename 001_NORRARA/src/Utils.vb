@@ -123,8 +123,8 @@ Public NotInheritable Class Validacoes
                             iP = 9
                             iD = 1
                         Else
-                            iP = 9
-                            iD = 1
+                            iP = 0
+                            iD = 0
                         End If
                         dIteracao = 0
                         For i = 0 To (Inscricao.Length - 1)
@@ -165,7 +165,7 @@ Public NotInheritable Class Validacoes
                                 iPeso = iPeso + 1
                             Next
                             iSoma = 11 - (iSoma Mod 11)
-                            If (iSoma = 10 AndAlso iPeso = 1) Then iSoma = 0
+                            If (iSoma = 10 OrElse iSoma = 11) Then iSoma = 0
 
                             x = x & iSoma.ToString
                         Loop While (x.Length <> 8)
@@ -185,7 +185,7 @@ Public NotInheritable Class Validacoes
                                 iPeso = iPeso + 1
                             Next
                             iSoma = 10 - (iSoma Mod 10)
-                            If (iSoma = 10 AndAlso iPeso = 1) Then iSoma = 0
+                            If (iSoma = 10) Then iSoma = 0
                             x = x & iSoma.ToString
                         Loop While (x.Length <> 8)
                         x = x.Substring(0, 6) & x.Substring(7, 1) & x.Substring(6, 1)
@@ -256,6 +256,7 @@ Public NotInheritable Class Validacoes
                     ' The first check digit is the distance from the sum up to the next
                     ' multiple of ten, e.g. a sum of 23 gives 30 − 23 = 7.
                     iSoma = Convert.ToInt32(Math.Floor(Convert.ToDouble(iSoma / 10) + 1) * 10) - iSoma
+                    If (iSoma = 10) Then iSoma = 0
                     sDigitos = sDigitos & iSoma.ToString
                     ' The second digit is weighted over all twelve digits, including the first
                     ' check digit just appended.
@@ -356,9 +357,9 @@ Public NotInheritable Class Validacoes
                         sDigitos = sDigitos & iSoma.ToString
                         iPesoAtu = {3, 2, 10, 9, 8, 7, 6, 5, 4, 3, 2}
                         iSoma = 0
-                        ' The second check digit is weighted over the first eleven digits of
-                        ' the input.
-                        sDigitos = Inscricao.Substring(0, 11)
+                        ' The second check digit is weighted over the first eight digits, the
+                        ' computed first check digit and the tenth and eleventh digits of the input.
+                        sDigitos = sDigitos & Inscricao.Substring(9, 2)
                         For i = 0 To (sDigitos.Length - 1)
                             iSoma = iSoma + (Convert.ToInt32(sDigitos.Substring(i, 1)) * iPesoAtu(i))
                         Next

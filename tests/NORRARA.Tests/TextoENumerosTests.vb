@@ -16,4 +16,13 @@ Public Class TextoENumerosTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub Validacoes_InscricaoEstadualPeloDigito()
+        ' MG: the first check digit of a sum that is a multiple of ten is 0.
+        Assert.True(Validacoes.Verifica_InscEst("0623079000306", "MG"))
+        ' SP: 110042490114 is valid; a wrong ninth digit is refused even with a last digit that fits it.
+        Assert.True(Validacoes.Verifica_InscEst("110042490114", "SP"))
+        Assert.False(Validacoes.Verifica_InscEst("110042495112", "SP"))
+    End Sub
+
 End Class
