@@ -5,7 +5,7 @@ Partial Public NotInheritable Class ButtonAnterior
 
     ''' <summary>
     ''' This raises Click through OnClick directly, skipping the checks in Button.PerformClick. The
-    ''' F6 key therefore fires it even when the button cannot be selected.
+    ''' F6 key handler therefore checks that the button can be selected before calling it.
     ''' </summary>
     Public Shadows Sub PerformClick()
         Me.OnClick(New System.EventArgs)
@@ -21,13 +21,29 @@ Partial Public NotInheritable Class ButtonAnterior
         MyBase.Size = New System.Drawing.Size(24, 24)
         MyBase.UseVisualStyleBackColor = True
     End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.components IsNot Nothing Then
+                Me.components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
     ''' <summary>
     ''' This listens to KeyDown on the owning form. The form only receives keys while a child
     ''' control has focus if its KeyPreview is True.
     ''' </summary>
     Sub KeyHandler(ByVal sender As Object, ByVal e As KeyEventArgs)
 
-        If e.KeyCode = Keys.F6 Then
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, Form).KeyDown, AddressOf Me.KeyHandler
+            KeyRoleado = False
+            Exit Sub
+        End If
+        If e.KeyCode = Keys.F6 AndAlso Me.CanSelect Then
             ' Setting Handled keeps F6 from being processed further once it has been used as the
             ' click.
             e.Handled = True
@@ -37,8 +53,8 @@ Partial Public NotInheritable Class ButtonAnterior
     End Sub
 
     ''' <summary>
-    ''' This flag makes the form subscription happen once. If the button later moves to another
-    ''' form, only the first form stays subscribed.
+    ''' This flag makes the form subscription happen once. If the button later leaves that form,
+    ''' KeyHandler drops the subscription and clears the flag.
     ''' </summary>
     Dim KeyRoleado As Boolean
     ''' <summary>
