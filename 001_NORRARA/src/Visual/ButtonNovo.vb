@@ -37,11 +37,27 @@ Public NotInheritable Class ButtonNovo : Inherits Button
     End Sub
     Private components As System.ComponentModel.IContainer
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.components IsNot Nothing Then
+                Me.components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' The form raises KeyDown for keys pressed in its child controls only when its KeyPreview is
     ''' True. Otherwise this runs only while the form itself has focus.
     ''' </summary>
     Private Sub Form_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, Form).KeyDown, AddressOf Me.Form_KeyDown
+            Me.keyHandlerAttached = False
+            Exit Sub
+        End If
         If e.KeyCode = Keys.N And e.Control Then
             ' Ctrl+N is consumed even while the button is disabled or hidden, so the focused
             ' control never sees it.
