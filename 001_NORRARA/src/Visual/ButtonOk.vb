@@ -37,6 +37,16 @@ Public Class ButtonOk : Inherits Button
     End Sub
     Private components As System.ComponentModel.IContainer
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.components IsNot Nothing Then
+                Me.components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' The setter also picks the tooltip, so the tooltip must exist before this is set.
     ''' InitializeComponent creates it first and then sets False.
@@ -57,6 +67,12 @@ Public Class ButtonOk : Inherits Button
     ''' set, so Enter still goes on to the focused control.
     ''' </summary>
     Private Sub Form_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, Form).KeyDown, AddressOf Me.Form_KeyDown
+            Me.keyHandlerAttached = False
+            Exit Sub
+        End If
         ' With UsarCtrlEnter True, a plain Enter is ignored. With it False, both Enter and
         ' Ctrl+Enter click.
         If Not e.Control AndAlso Me.ctrlEnterOnly Then Exit Sub
@@ -75,11 +91,11 @@ Public Class ButtonOk : Inherits Button
         End If
     End Sub
     ''' <summary>
-    ''' Raises Click directly with no Enabled or Visible check. Base Button.OnClick copies
+    ''' Raises Click directly only while the button is enabled. Base Button.OnClick copies
     ''' DialogResult to the form, which closes it when it is shown modally.
     ''' </summary>
     Public Overloads Sub PerformClick()
-        Me.OnClick(New System.EventArgs)
+        If Me.Enabled Then Me.OnClick(New System.EventArgs)
     End Sub
 
     ''' <summary>

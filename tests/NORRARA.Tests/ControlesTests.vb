@@ -1,0 +1,45 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' Controles WinForms do 001 como as telas de 004 e 006 os usam.
+''' </summary>
+Public Class ControlesTests
+
+    ''' <summary>Tela que entrega uma tecla ao seu KeyDown, como o Windows faz com KeyPreview.</summary>
+    Private Class TelaComTecla
+        Inherits Form
+        Public Sub Tecla(k As Keys)
+            Me.OnKeyDown(New KeyEventArgs(k))
+        End Sub
+    End Class
+
+    ' Enter numa tela cujo botão OK está desabilitado (entrada inválida) não confirma a tela.
+    <Fact>
+    Public Sub ButtonOk_Desabilitado_EnterNaoConfirma()
+        Using f As New TelaComTecla()
+            Dim caixa As New System.Windows.Forms.TextBox()
+            Dim ok As New NORRARA.Visual.ButtonOk()
+            f.Controls.Add(caixa)
+            f.Controls.Add(ok)
+            f.KeyPreview = True
+            Dim cliques As Integer = 0
+            AddHandler ok.Click, Sub() cliques += 1
+            f.Show()
+            ' O botão liga o Enter da tela na primeira pintura.
+            For i As Integer = 1 To 20
+                Application.DoEvents()
+            Next
+            Assert.Equal(DialogResult.OK, ok.DialogResult)
+            f.ActiveControl = caixa
+
+            ok.Enabled = False
+            f.Tecla(Keys.Enter)
+            Assert.Equal(0, cliques)
+
+            ok.Enabled = True
+            f.Tecla(Keys.Enter)
+            Assert.Equal(1, cliques)
+        End Using
+    End Sub
+
+End Class
