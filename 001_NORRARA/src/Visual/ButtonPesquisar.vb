@@ -37,10 +37,26 @@ Public NotInheritable Class ButtonPesquisar : Inherits Button
     End Sub
     Private components As System.ComponentModel.IContainer
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.components IsNot Nothing Then
+                Me.components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Reaches keys pressed in child controls only when the form's KeyPreview is True.
     ''' </summary>
     Private Sub Form_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, Form).KeyDown, AddressOf Me.Form_KeyDown
+            Me.keyHandlerAttached = False
+            Exit Sub
+        End If
         If e.KeyCode = Keys.P And e.Control Then
             ' Ctrl+P is consumed here so the focused control does not also act on it.
             e.Handled = True
@@ -48,10 +64,12 @@ Public NotInheritable Class ButtonPesquisar : Inherits Button
         End If
     End Sub
     ''' <summary>
-    ''' Raises Click directly with no Enabled or Visible check of its own.
+    ''' Raises Click directly, only while the button is enabled and visible.
     ''' </summary>
     Public Overloads Sub PerformClick()
-        Me.OnClick(New System.EventArgs)
+        If Me.CanSelect Then
+            Me.OnClick(New System.EventArgs)
+        End If
     End Sub
 
     ''' <summary>
