@@ -22,7 +22,23 @@ Public NotInheritable Class ButtonPrimeiro
         MyBase.UseVisualStyleBackColor = True
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.components IsNot Nothing Then
+                Me.components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Private Sub PressPrimeiro(sender As Object, e As KeyEventArgs)
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, Form).KeyDown, AddressOf PressPrimeiro
+            HandlerMontado = False
+            Exit Sub
+        End If
         If e.KeyCode = Keys.F5 Then
             e.Handled = True
             Me.PerformClick()
@@ -31,10 +47,12 @@ Public NotInheritable Class ButtonPrimeiro
 
     ''' <summary>
     ''' Raises Click directly and skips the base PerformClick check that the button can be selected,
-    ''' so F5 clicks it even when it is disabled.
+    ''' but F5 does not click it while it is disabled.
     ''' </summary>
     Public Shadows Sub PerformClick()
-        MyBase.OnClick(New EventArgs)
+        If Me.Enabled Then
+            MyBase.OnClick(New EventArgs)
+        End If
     End Sub
 
     ' Tem que usar o propio controle para registrar a tecla 
