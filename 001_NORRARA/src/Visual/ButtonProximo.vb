@@ -24,8 +24,24 @@ Public NotInheritable Class ButtonProximo
         MyBase.UseVisualStyleBackColor = True
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.components IsNot Nothing Then
+                Me.components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Private Sub PressProximo(sender As Object, e As KeyEventArgs)
-        If e.KeyCode = Keys.F7 Then
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, Form).KeyDown, AddressOf PressProximo
+            HandlerMontado = False
+            Exit Sub
+        End If
+        If e.KeyCode = Keys.F7 AndAlso Me.Enabled AndAlso Me.Visible Then
             e.Handled = True
             Me.PerformClick()
         End If
@@ -33,7 +49,7 @@ Public NotInheritable Class ButtonProximo
 
     ''' <summary>
     ''' Raises Click directly and skips the base PerformClick check that the button can be selected,
-    ''' so F7 clicks it even when it is disabled.
+    ''' so a caller can click it even when it is disabled.
     ''' </summary>
     Public Shadows Sub PerformClick()
         MyBase.OnClick(New EventArgs)
