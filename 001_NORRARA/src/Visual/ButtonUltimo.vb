@@ -22,9 +22,25 @@ Public NotInheritable Class ButtonUltimo
         MyBase.UseVisualStyleBackColor = True
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.components IsNot Nothing Then
+                Me.components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
 
     Private Sub PressUltimo(sender As Object, e As KeyEventArgs)
-        If e.KeyCode = Keys.F8 Then
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, Form).KeyDown, AddressOf PressUltimo
+            HandlerMontado = False
+            Exit Sub
+        End If
+        If e.KeyCode = Keys.F8 AndAlso Me.Enabled AndAlso Me.Visible Then
             e.Handled = True
             Me.PerformClick()
         End If
@@ -32,7 +48,7 @@ Public NotInheritable Class ButtonUltimo
 
     ''' <summary>
     ''' Raises Click directly and skips the base PerformClick check that the button can be selected,
-    ''' so F8 clicks it even when it is disabled.
+    ''' so a caller can click it even when it is disabled; F8 clicks it only when enabled and visible.
     ''' </summary>
     Public Shadows Sub PerformClick()
         MyBase.OnClick(New EventArgs)
