@@ -11,6 +11,7 @@ Namespace Visual
 Public NotInheritable Class ButtonVisualizar
 
     Private HandlerMontado As Boolean
+    Private FormMontado As Form
 
     Public Sub New()
         MyBase.New()
@@ -28,22 +29,44 @@ Public NotInheritable Class ButtonVisualizar
         MyBase.UseVisualStyleBackColor = True
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.components IsNot Nothing Then
+                Me.components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Private Sub PressImp(sender As Object, e As KeyEventArgs)
         ' KeyCode carries no modifiers and only Control is tested, so Ctrl+Shift+W also clicks.
-        ' e.Handled is not checked, so a ButtonVisImpressao on the same form, also bound to
-        ' Ctrl+W, does not stop this one.
-        If e.KeyCode = Keys.W And e.Control = True Then
+        ' A key already handled, for example by a ButtonVisImpressao on the same form, also bound
+        ' to Ctrl+W, is left alone.
+        If Me.FindForm IsNot sender Then
+            HandlerRemove(Me, EventArgs.Empty)
+            Return
+        End If
+        If Not e.Handled AndAlso e.KeyCode = Keys.W And e.Control = True Then
             e.Handled = True
             Me.PerformClick()
         End If
     End Sub
 
     ''' <summary>
-    ''' Raises Click directly and skips the base check that the button can be selected, so Ctrl+W
-    ''' clicks it even when it is disabled or hidden.
+    ''' Raises Click through the base method, which checks that the button can be selected, so
+    ''' Ctrl+W does nothing while it is disabled or hidden.
     ''' </summary>
     Public Shadows Sub PerformClick()
-        MyBase.OnClick(New EventArgs)
+        MyBase.PerformClick()
+    End Sub
+
+    Private Sub HandlerRemove(sender As Object, e As EventArgs) Handles Me.Disposed, Me.ParentChanged
+        If FormMontado Is Nothing = False Then
+            RemoveHandler FormMontado.KeyDown, AddressOf PressImp
+            FormMontado = Nothing
+        End If
+        HandlerMontado = False
     End Sub
 
     ' Tem que usar o propio controle para registrar a tecla 
@@ -56,6 +79,7 @@ Public NotInheritable Class ButtonVisualizar
             fm = Me.FindForm
             If fm Is Nothing = False Then
                 AddHandler fm.KeyDown, AddressOf PressImp
+                FormMontado = fm
                 HandlerMontado = True
             End If
         End If
