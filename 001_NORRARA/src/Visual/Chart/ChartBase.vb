@@ -309,7 +309,9 @@ Public MustInherit Class ChartBase
     ''' waiting for an invalidate.
     ''' </summary>
     Public Sub DoPaint()
-        OnPaint(New PaintEventArgs(CreateGraphics(), ClientRectangle))
+        Using g As Graphics = CreateGraphics()
+            OnPaint(New PaintEventArgs(g, ClientRectangle))
+        End Using
     End Sub
 
 #End Region
@@ -451,29 +453,37 @@ Public MustInherit Class ChartBase
                         ' branches use it.
                         myGraphicsPath.Reset()
                         myGraphicsPath.AddEllipse(locR)
+                        If Not myPathGradient Is Nothing Then myPathGradient.Dispose()
                         myPathGradient = New Drawing2D.PathGradientBrush(myGraphicsPath)
                         myPathGradient.CenterColor = Color.FromKnownColor(Series(r).SerieColor)
                         myPathGradient.SurroundColors = auxColorbkg
                         g.FillEllipse(myPathGradient, locR)
                     Else
-                        g.FillEllipse(New SolidBrush(Color.FromKnownColor(Series(r).SerieColor)), locR)
+                        Using sb As New SolidBrush(Color.FromKnownColor(Series(r).SerieColor))
+                            g.FillEllipse(sb, locR)
+                        End Using
                     End If
                 Else
                     If vDrawInGradientMode Then
                         auxColorbkg(0) = Color.Transparent
                         myGraphicsPath.Reset()
                         myGraphicsPath.AddRectangle(locR)
+                        If Not myPathGradient Is Nothing Then myPathGradient.Dispose()
                         myPathGradient = New Drawing2D.PathGradientBrush(myGraphicsPath)
                         myPathGradient.CenterColor = Color.FromKnownColor(Series(r).SerieColor)
                         myPathGradient.SurroundColors = auxColorbkg
                         g.FillRectangle(myPathGradient, locR)
                     Else
-                        g.FillRectangle(New SolidBrush(Color.FromKnownColor(Series(r).SerieColor)), locR)
+                        Using sb As New SolidBrush(Color.FromKnownColor(Series(r).SerieColor))
+                            g.FillRectangle(sb, locR)
+                        End Using
                     End If
                 End If
 
                 If vDrawLegendTextColorPoints Then
-                    g.DrawString(vSeries(r).SerieCaption, myFont, New SolidBrush(Color.FromKnownColor(vSeries(r).SerieColor)), New Rectangle(tamBar + 1, maxAbsF, rx, textHeight))
+                    Using sb As New SolidBrush(Color.FromKnownColor(vSeries(r).SerieColor))
+                        g.DrawString(vSeries(r).SerieCaption, myFont, sb, New Rectangle(tamBar + 1, maxAbsF, rx, textHeight))
+                    End Using
                 Else
                     g.DrawString(vSeries(r).SerieCaption, myFont, Brushes.Black, New Rectangle(tamBar + 1, maxAbsF, rx, textHeight))
                 End If
@@ -795,6 +805,8 @@ Public MustInherit Class ChartBase
 
         RaiseEvent DrawChart(Grafico, rc, 1)
 
+        Grafico.Dispose()
+
         Return auxBmp
 
     End Function
@@ -865,7 +877,9 @@ Public MustInherit Class ChartBase
                 ' The clipboard is cleared first so that no older content in other formats stays
                 ' beside the chart image.
                 Clipboard.Clear()
-                Clipboard.SetImage(GetImage)
+                Using img As Bitmap = GetImage()
+                    Clipboard.SetImage(img)
+                End Using
 
             Case -3 'Copiar dados
 
@@ -903,16 +917,29 @@ Public MustInherit Class ChartBase
                     Select Case Arquivos.RetornaExtensaoArquivo(arquivoSave, String.Empty).Trim.ToLower
 
                         Case "bmp"
-                            Imagens.GravarImagem(arquivoSave, GetImage, ImageFormat.Bmp, True, String.Empty)
+                            Using img As Bitmap = GetImage()
+                                Imagens.GravarImagem(arquivoSave, img, ImageFormat.Bmp, True, String.Empty)
+                            End Using
 
                         Case "emf"
-                            Imagens.GravarImagem(arquivoSave, GetImage, ImageFormat.Wmf, True, String.Empty)
+                            Using img As Bitmap = GetImage()
+                                Imagens.GravarImagem(arquivoSave, img, ImageFormat.Wmf, True, String.Empty)
+                            End Using
 
                         Case "wmf"
-                            Imagens.GravarImagem(arquivoSave, GetImage, ImageFormat.Png, True, String.Empty)
+                            Using img As Bitmap = GetImage()
+                                Imagens.GravarImagem(arquivoSave, img, ImageFormat.Png, True, String.Empty)
+                            End Using
 
                         Case "gif"
-                            Imagens.GravarImagem(arquivoSave, GetImage, ImageFormat.Gif, True, String.Empty)
+                            Using img As Bitmap = GetImage()
+                                Imagens.GravarImagem(arquivoSave, img, ImageFormat.Gif, True, String.Empty)
+                            End Using
+
+                        Case "png"
+                            Using img As Bitmap = GetImage()
+                                Imagens.GravarImagem(arquivoSave, img, ImageFormat.Png, True, String.Empty)
+                            End Using
 
                         ' The csv and txt branches export the same table and differ only in the
                         ' separator passed.
@@ -923,7 +950,9 @@ Public MustInherit Class ChartBase
                             Arquivos.GravarArquivoTexto(arquivoSave, GetDataTable(EncodedStrings.nw(-1217741187)), False, True, Nothing, String.Empty)
 
                         Case Else
-                            Imagens.GravarImagem(arquivoSave, GetImage, ImageFormat.Jpeg, True, String.Empty)
+                            Using img As Bitmap = GetImage()
+                                Imagens.GravarImagem(arquivoSave, img, ImageFormat.Jpeg, True, String.Empty)
+                            End Using
 
                     End Select
 
@@ -957,6 +986,7 @@ Public MustInherit Class ChartBase
         Dim countY As Int32
         Dim TextData As String = String.Empty
         Dim TextCaption As String = String.Empty
+        Dim addedCaptions As New System.Collections.Generic.HashSet(Of String)(StringComparer.CurrentCultureIgnoreCase)
 
         ' The header begins with the title, underlined by as many "=" as it has characters, e.g. a
         ' 6-character title gets "======".
@@ -967,8 +997,8 @@ Public MustInherit Class ChartBase
             For countX = 0 To Series(countY).Count - 1
 
                 'Adiciona o caption se não existe
-                If InStr(TextCaption, Series(countY)(countX).Caption, CompareMethod.Text) = 0 Then
-                    TextCaption &= IIf(countX > 0, Separator, String.Empty) & Series(countY)(countX).Caption
+                If addedCaptions.Add(Series(countY)(countX).Caption) Then
+                    TextCaption &= IIf(addedCaptions.Count > 1, Separator, String.Empty) & Series(countY)(countX).Caption
                 End If
 
                 ' Each series becomes one line, with the separator only between values and never
