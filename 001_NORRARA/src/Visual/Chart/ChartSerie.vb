@@ -331,7 +331,7 @@ Public NotInheritable Class ChartSeries
     ''' <summary>
     ''' With bAllSeries True, every series is recoloured in list order from the table. With False,
     ''' only series still Black are recoloured, skipping colours any series already uses. Colours
-    ''' just assigned count as used, so no two are alike.
+    ''' just assigned count as used, so no two are alike until the table runs out.
     ''' </summary>
     Public Sub SetSeriesColorAuto(Optional bAllSeries As Boolean = True)
         Dim ArrayNewColors() As System.Drawing.Color = {Color.Blue, Color.Red, Color.Green, Color.Magenta, Color.Brown, Color.OrangeRed, Color.NavajoWhite, Color.Aqua, Color.Beige, Color.Azure, Color.Aquamarine, Color.YellowGreen, Color.Turquoise, Color.LightBlue, Color.Khaki, Color.LightSalmon, Color.Cyan, Color.DarkBlue, Color.Olive, Color.SeaGreen, Color.Orange, Color.Yellow}
@@ -340,10 +340,10 @@ Public NotInheritable Class ChartSeries
         X = 0
         For Ciclo As Integer = 0 To Me.xChartSeries.Count - 1
             If (Me.xChartSeries(Ciclo).SerieColor = KnownColor.Black Or bAllSeries) Then
-                While (ArrayNewColors(X) = Color.White Or ArrayNewColors(X) = Color.Black Or ArrayNewColors(X) = Color.Transparent Or (IsExistsColor(ArrayNewColors(X).ToKnownColor()) And bAllSeries = False))
+                While (X < ArrayNewColors.Length AndAlso (ArrayNewColors(X) = Color.White Or ArrayNewColors(X) = Color.Black Or ArrayNewColors(X) = Color.Transparent Or (IsExistsColor(ArrayNewColors(X).ToKnownColor()) And bAllSeries = False)))
                     X += 1
                 End While
-                Me.xChartSeries(Ciclo).SerieColor = ArrayNewColors(X).ToKnownColor()
+                Me.xChartSeries(Ciclo).SerieColor = ArrayNewColors(X Mod ArrayNewColors.Length).ToKnownColor()
                 ' The table position only moves for series that take a colour. Series left alone
                 ' use up no entry.
                 X += 1
@@ -402,16 +402,16 @@ Public NotInheritable Class ChartSeries
                 ValorRow = False
                 For Ciclo3 = 0 To (ValuesDistincts.Count - 1)
                     If Me.xDrawAbsNegativeNumbers Then
-                        If (Math.Abs(ValuesDistincts(Ciclo3)) = Math.Abs(Me.xChartSeries(Ciclo1).ItemPoint(Ciclo2).PercentStart())) Then ValorRow = True
+                        If (Math.Abs(ValuesDistincts(Ciclo3)) = Math.Round(CDbl(Math.Abs(Me.xChartSeries(Ciclo1).ItemPoint(Ciclo2).PercentStart())), 2)) Then ValorRow = True
                     Else
-                        If (ValuesDistincts(Ciclo3) = Me.xChartSeries(Ciclo1).ItemPoint(Ciclo2).PercentStart()) Then ValorRow = True
-                    End If
-                    If Me.xChartSeries(Ciclo1).ItemPoint(Ciclo2).PercentStart() = 0 Then
-                        Val_0_Ok = True
-                    ElseIf Me.xChartSeries(Ciclo1).ItemPoint(Ciclo2).PercentStart() = 100 Then
-                        Val_100_Ok = True
+                        If (ValuesDistincts(Ciclo3) = Math.Round(CDbl(Me.xChartSeries(Ciclo1).ItemPoint(Ciclo2).PercentStart()), 2)) Then ValorRow = True
                     End If
                 Next
+                If Me.xChartSeries(Ciclo1).ItemPoint(Ciclo2).PercentStart() = 0 Then
+                    Val_0_Ok = True
+                ElseIf Me.xChartSeries(Ciclo1).ItemPoint(Ciclo2).PercentStart() = 100 Then
+                    Val_100_Ok = True
+                End If
                 If (Not ValorRow) Then
                     If Me.xDrawAbsNegativeNumbers Then
                         ValuesDistincts.Add(Math.Round(CDbl(Math.Abs(Me.xChartSeries(Ciclo1).ItemPoint(Ciclo2).PercentStart())), 2))
@@ -447,10 +447,10 @@ Public NotInheritable Class ChartSeries
                     Else
                         If (ValuesDistincts(Ciclo3) = Me.xChartSeries(Ciclo1).ItemPoint(Ciclo2).Value) Then ValorRow = True
                     End If
-                    If Me.xChartSeries(Ciclo1).ItemPoint(Ciclo2).Value = 0 Then
-                        Val_0_Ok = True
-                    End If
                 Next
+                If Me.xChartSeries(Ciclo1).ItemPoint(Ciclo2).Value = 0 Then
+                    Val_0_Ok = True
+                End If
                 If (Not ValorRow) Then
                     If Me.xDrawAbsNegativeNumbers Then
                         ValuesDistincts.Add(Math.Abs(CDbl(Me.xChartSeries(Ciclo1).ItemPoint(Ciclo2).Value)))
