@@ -51,10 +51,14 @@ Public Class ComboBox
 
                 ' The text starts 3 pixels after the image slot and is centred vertically by font
                 ' height within ItemHeight.
-                ev.Graphics.DrawString(line.Text, ev.Font, New SolidBrush(ev.ForeColor), New RectangleF(ev.Bounds.X + imageY + 3, ev.Bounds.Y + ((Me.ItemHeight - ev.Font.Height) / 2), DropDownWidth - imageY - 3, Me.ItemHeight))
+                Using textBrush As New SolidBrush(ev.ForeColor)
+                    ev.Graphics.DrawString(line.Text, ev.Font, textBrush, New RectangleF(ev.Bounds.X + imageY + 3, ev.Bounds.Y + ((Me.ItemHeight - ev.Font.Height) / 2), DropDownWidth - imageY - 3, Me.ItemHeight))
+                End Using
             Else
                 Dim ItemText As Object = Me.Items(ev.Index)
-                ev.Graphics.DrawString(ItemText.ToString(), ev.Font, New SolidBrush(ev.ForeColor), New RectangleF(ev.Bounds.X + imageY + 3, ev.Bounds.Y + ((Me.ItemHeight - ev.Font.Height) / 2), DropDownWidth - imageY - 3, Me.ItemHeight))
+                Using textBrush As New SolidBrush(ev.ForeColor)
+                    ev.Graphics.DrawString(ItemText.ToString(), ev.Font, textBrush, New RectangleF(ev.Bounds.X + imageY + 3, ev.Bounds.Y + ((Me.ItemHeight - ev.Font.Height) / 2), DropDownWidth - imageY - 3, Me.ItemHeight))
+                End Using
             End If
         End If
 
