@@ -42,4 +42,15 @@ Public Class ControlesTests
         End Using
     End Sub
 
+    ' No seletor de mês e ano, o mês escolhido fica (o dia vai para 1).
+    <Fact>
+    Public Sub DatePicker_MesEAno_GuardaOMesEscolhido()
+        Using p As New NORRARA.Visual.DatePicker()
+            p.Format = DateTimePickerFormat.Custom
+            p.CustomFormat = "MM,yyyy"
+            p.Value = New Date(2024, 3, 15)
+            Assert.Equal(New Date(2024, 3, 1), p.Value)
+        End Using
+    End Sub
+
 End Class

@@ -26,7 +26,7 @@ Public NotInheritable Class DatePicker
         Select Case Validacoes.NaoNulo(picker.CustomFormat, String.Empty, False).ToUpper
             Case "MM,YYYY"
                 With picker.Value
-                    Dim Primeiro As Date = New Date(.Year, 1, 1)
+                    Dim Primeiro As Date = New Date(.Year, .Month, 1)
                     ' Assigning Value raises ValueChanged again; this check ends that second pass
                     ' once the date is already snapped.
                     If picker.Value = Primeiro Then Exit Select
