@@ -151,6 +151,7 @@ Public NotInheritable Class PopUpMenu
         While _IsShowingMenu
             Forms.DoEvents()
         End While
+        _cm.Dispose()
 
         ' The key comes back as it was added (as WinForms.PopUpMenu gives it): 002 and 004 compare
         ' it with the key they added, 004 and 006 also lower-case it themselves. An item added
