@@ -28,6 +28,7 @@ Public Class PopUpProgress
     Private Sub HideProgress()
         If Progress Is Nothing Then Exit Sub
         Progress.Hide()
+        Progress.Dispose()
         ' Dropping the reference makes the next Show or Show2 create a fresh WaitForm.
         Progress = Nothing
     End Sub
