@@ -352,6 +352,7 @@ Inherits UserControl
     Private Sub UserControl_Load(ByVal e As Object, ByVal a As System.EventArgs) Handles MyBase.Load
         ' Kept for the control's lifetime for the font measuring in compact view, and disposed in
         ' UserControl_Disposed.
+        If Me.cGraphics IsNot Nothing Then Me.cGraphics.Dispose()
         Me.cGraphics = Me.CreateGraphics
         Me.Visible = True
         ''\\ Definir Formato inicial com atributos baixos
@@ -487,10 +488,14 @@ Inherits UserControl
                 Dim vTamanhos() As Single = {8, 9, 10, 11, 12, 14, 16, 18, 20, 22, 24, 26, 28, 36, 48, 72}
                 Dim iUltimoItem As Integer = UBound(vTamanhos)
                 Dim cFontToResize As New Font(Me.Font, Me.Font.Style)
-                cFontToResize = New Font(cFontToResize.FontFamily, vTamanhos(iUltimoItem))
+                Dim cFontAnterior As Font = cFontToResize
+                cFontToResize = New Font(cFontAnterior.FontFamily, vTamanhos(iUltimoItem))
+                cFontAnterior.Dispose()
                 Do Until Me.cGraphics.MeasureString("X", cFontToResize).Width <= iWidth AndAlso cFontToResize.Height <= iHeight
                     iUltimoItem -= 1
-                    cFontToResize = New Font(cFontToResize.FontFamily, vTamanhos(iUltimoItem))
+                    cFontAnterior = cFontToResize
+                    cFontToResize = New Font(cFontAnterior.FontFamily, vTamanhos(iUltimoItem))
+                    cFontAnterior.Dispose()
                     If iUltimoItem <= 0 Then Exit Do
                 Loop
                 Me.Font = New Font(cFontToResize, cFontToResize.Style)
@@ -603,7 +608,7 @@ Inherits UserControl
                 Me.lblCaption.Text = StrConv(Me.vCalendarDate.Day.ToString, vbProperCase)
             Else
                 If InStr(1, Me.sDateFormat, "ddd") <> 0 Then
-                    Me.lblCaption.Text = Replace(Me.sDateFormat, "ddd", String.Empty)
+                    Me.lblCaption.Text = Trim(Format(Me.vCalendarDate, Replace(Me.sDateFormat, "ddd", String.Empty)))
                 Else
                     ' ProperCase capitalises each word of the formatted date, such as day and
                     ' month names.
@@ -628,8 +633,9 @@ Inherits UserControl
                         Me.lblCaption.BackColor = Imagens.ColorFromHTML(Cores.aCal.BackDay_Weekday)
                 End Select
             End If
-            ' Compares the date part only, against the local clock.
-            If Me.vCalendarDate.Date = Now.Date Then
+            ' Compares the date part only, against the local clock. The reduced view keeps the bold
+            ' that marks a day with entries.
+            If Me.vCalendarDate.Date = Now.Date OrElse (Me.vViewMode = enCalendarView.CalView_Reduced AndAlso Me.lvCalendar.Items.Count > 0) Then
                 Me.lblCaption.Font = New Font(Me.lblCaption.Font, FontStyle.Bold)
             Else
                 Me.lblCaption.Font = New Font(Me.lblCaption.Font, FontStyle.Regular)
@@ -854,7 +860,7 @@ Inherits UserControl
         vContextMenuStrip.Hide()
         If Index = -99 Then
             If Me.lvCalendar.SelectedItems.Count > 0 Then RaiseEvent MenuEventClick(Me.lvCalendar.SelectedItems(0).Text, Me.lvCalendar.SelectedItems(0).SubItems(1).Text, Me.lvCalendar.SelectedItems(0).SubItems(2).Text, Me.lvCalendar.SelectedItems(0).Tag)
-        ElseIf Index > 0 Then
+        ElseIf Index >= 0 AndAlso e.ClickedItem.Name <> String.Empty Then
             RaiseEvent MenuEventClick(Me.lvCalendar.Items(Index).Text, Me.lvCalendar.Items(Index).SubItems(1).Text, Me.lvCalendar.Items(Index).SubItems(2).Text, Me.lvCalendar.Items(Index).Tag)
         ElseIf Index = -4 Then
             '' Mudar ZOOM no Calendario
@@ -943,9 +949,9 @@ Inherits UserControl
                 Next
             End If
         End If
-        ' In normal view the menu needs the new or delete option to be allowed; zoom alone is not
-        ' enough. Compact and reduced views still show it, since the list is hidden there.
-        If Not bCompactView And Not bAllowDeleteMenu And Not bAllowNewMenu Then Exit Function
+        ' In normal view the menu needs the new, delete or zoom option to be allowed. Compact and
+        ' reduced views still show it, since the list is hidden there.
+        If Not bCompactView And Not bAllowDeleteMenu And Not bAllowNewMenu And Not bAllowZoom Then Exit Function
         '' Definode Retorno como Verdadeiro para Permitir Mostrar o Menu
         bAddItensNoContextMenu = True
 
@@ -1046,9 +1052,13 @@ Inherits UserControl
                 e.Graphics.Clear(vBorderColor)
                 ' Width and height minus 1 keep the right and bottom edges of the rectangle inside
                 ' the client area.
-                e.Graphics.DrawRectangle(New Pen(vBorderColor), Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+                Using vPen As New Pen(vBorderColor)
+                    e.Graphics.DrawRectangle(vPen, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+                End Using
             Else
-                e.Graphics.DrawRectangle(New Pen(vBorderColor), Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+                Using vPen As New Pen(vBorderColor)
+                    e.Graphics.DrawRectangle(vPen, Me.ClientRectangle.Left, Me.ClientRectangle.Top, Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
+                End Using
             End If
         End If
     End Sub
@@ -1070,7 +1080,7 @@ Inherits UserControl
 #End Region
 
     Private Sub lblCaption_DoubleClick(sender As Object, e As EventArgs) Handles lblCaption.DoubleClick
-        Me.Zoom = Not bZoom
+        If Me.bAllowZoom Then Me.Zoom = Not bZoom
     End Sub
 
     Private Sub lblCaption_DragDrop(sender As Object, e As DragEventArgs) Handles lblCaption.DragDrop
