@@ -179,9 +179,9 @@ Public NotInheritable Class SoftCalendarView
         Dim ldaynumber As Integer
         Dim dDateOfMonth As DateTime
         Dim dNewDate As DateTime
-        ' The text is built day first as 01/month/year and parsed with the current culture's date
+        ' The date is built from the month and year fields, independent of the culture's date
         ' settings.
-        dDateOfMonth = CDate("01/" & nMonth & "/" & nYear)
+        dDateOfMonth = New DateTime(nYear, nMonth, 1)
         ldaynumber = DataHora.RetornaUltimoDiaMes(dDateOfMonth, dNewDate)
         Return ldaynumber
     End Function
@@ -215,17 +215,17 @@ Public NotInheritable Class SoftCalendarView
             ' Writes one empty cell for each weekday before day 1. If day 1 falls on weekday 4,
             ' there are 3 blank cells.
             For ii As Integer = CType(CDays.Item(1), SoftCalendarDay).CalendarWeekDay - 1 To 1 Step -1
-                aRet &= "<td bgcolor=""" & If((ii = 0 Or ii = 6), "#C0C0C0", "#D3D3D3") & """>&nbsp;</td>"
+                aRet &= "<td bgcolor=""" & If((ii = 1 Or ii = 7), "#C0C0C0", "#D3D3D3") & """>&nbsp;</td>"
             Next
             For i As Integer = 1 To CDays.Count
                 ' A row is opened at weekday 1 and closed at weekday 7.
-                If CType(CDays.Item(i), SoftCalendarDay).CalendarWeekDay = 1 Then aRet &= "<tr>"
+                If CType(CDays.Item(i), SoftCalendarDay).CalendarWeekDay = 1 AndAlso i > 1 Then aRet &= "<tr>"
                 ' Only the column matching the day's weekday writes a cell, so each day yields
                 ' exactly one cell.
                 For ii As Integer = 1 To 7
                     With CType(CDays.Item(i), SoftCalendarDay)
                         If .CalendarWeekDay = ii Then
-                            aRet &= "<td bgcolor=""" & If((ii = 0 Or ii = 6), "#C0C0C0", "#D3D3D3") & """>"
+                            aRet &= "<td bgcolor=""" & If((ii = 1 Or ii = 7), "#C0C0C0", "#D3D3D3") & """>"
                             aRet &= .HTML(vViewMode, False) & "</td>"
                         End If
                     End With
@@ -235,7 +235,7 @@ Public NotInheritable Class SoftCalendarView
             'addObs?
             If Trim(ObservationBox.Text) <> String.Empty Then
                 aRet &= "<tr>"
-                aRet &= "<td valign=""top"" align=""center"" colspan = ""7""" & ">" & Imagens.ColorToHTML(TitleLabel.BackColor) & ">" & ObservationBox.Text & "</td>"
+                aRet &= "<td valign=""top"" align=""center"" colspan = ""7"" bgcolor=""" & Imagens.ColorToHTML(TitleLabel.BackColor) & """>" & ObservationBox.Text & "</td>"
                 aRet &= "</tr>"
             End If
             ' Closes a row left open when the month does not end on weekday 7.
@@ -318,7 +318,7 @@ Public NotInheritable Class SoftCalendarView
             Dim dDateOfMonth As DateTime
             Dim dNewDate As DateTime
             If Not bInitialize Then
-                dDateOfMonth = CDate("01/" & nMonth & "/" & nYear)
+                dDateOfMonth = New DateTime(nYear, nMonth, 1)
                 daysmonth = DataHora.RetornaUltimoDiaMes(dDateOfMonth, dNewDate)
             End If
             For i = CDays.Count To daysmonth + 1 Step -1
@@ -333,6 +333,7 @@ Public NotInheritable Class SoftCalendarView
                 RemoveHandler aTmp.MenuEventClick, AddressOf MenuEventClickHandler
                 RemoveHandler aTmp.ChangedZoom, AddressOf ChangedZoomHandler
                 Me.Controls.Remove(CType(CDays.Item(i), Control))
+                aTmp.Dispose()
                 CDays.Remove(i)
             Next
             If Not bInitialize Then
@@ -371,7 +372,7 @@ Public NotInheritable Class SoftCalendarView
         Else : Exit Sub
         End If
         i = 1 : nWeekOfMonth = 0
-        newDate = CDate("01/" & nMonth & "/" & nYear)
+        newDate = New DateTime(nYear, nMonth, 1)
         ' With Sunday as the first day, the week-of-year number changes on each Sunday. That
         ' change is what starts a new row.
         weeknumber = DatePart(DateInterval.WeekOfYear, newDate, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
