@@ -145,9 +145,9 @@ Public NotInheritable Class frmSelecionar
         Dim vNumeroCols As Integer = Me.GridSelecao.Cols
         Dim Loop1 As Integer = vNumeroCols
 
-        ' The bounds are inclusive, so Colunas + 1 columns are added. With 3 existing columns and
-        ' Colunas = 2, columns 3, 4 and 5 are created.
-        For Loop1 = vNumeroCols To (vNumeroCols + Colunas)
+        ' Exactly Colunas columns are added. With 3 existing columns and
+        ' Colunas = 2, columns 3 and 4 are created.
+        For Loop1 = vNumeroCols To (vNumeroCols + Colunas - 1)
             Me.GridSelecao.AddColText(String.Empty, TiposDados.Texto, 0, True, String.Empty, 2, True, KnownColor.Transparent, KnownColor.Transparent, True, DataGridViewContentAlignment.NotSet)
         Next
 
