@@ -272,7 +272,7 @@ Namespace Visual.WebForms
                     Page.Controls.Add(lt)
                 End If
             Else
-                If (ModificarHtmlDireto) Then
+                If (ModificarHtmlDireto AndAlso ((Not Page.Header.HasControls()) OrElse (Page.Header.Controls.Count = 1 AndAlso TypeOf Page.Header.Controls(0) Is LiteralControl))) Then
                     ' Any occurrence of the name anywhere in the header text, ignoring case,
                     ' counts as already present.
                     If InStr(1, Page.Header.InnerHtml, NomeBlocoCSS, CompareMethod.Text) <= 0 Then
@@ -394,8 +394,8 @@ Namespace Visual.WebForms
                     End If
                 Next
 
-                ' When no route matches, the result falls back to Request.RawUrl.
-                Return PaginaRequest.RawUrl
+                ' When no route matches, the result falls back to Request.RawUrl without its query string.
+                Return PaginaRequest.RawUrl.Split("?"c)(0)
             ElseIf (ComDominio) Then
                 Return PaginaRequest.Url.Scheme & Uri.SchemeDelimiter & PaginaRequest.Url.Authority & PaginaRequest.Url.LocalPath
             Else
