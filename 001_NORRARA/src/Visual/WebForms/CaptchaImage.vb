@@ -33,7 +33,7 @@ Namespace Visual.WebForms
 
             ' Reduz o tamanho da fonte até que o texto caiba na largura da imagem
             Dim fontSize As Single = rect.Height + 1
-            Dim fonte As Font
+            Dim fonte As Font = Nothing
 
             Dim tamanho As SizeF
             Do
@@ -41,6 +41,7 @@ Namespace Visual.WebForms
                 ' only the width is checked. If no positive size fits, the Font constructor throws
                 ' once the size reaches 0.
                 fontSize = fontSize - 1
+                If fonte IsNot Nothing Then fonte.Dispose()
                 fonte = New Font(FamiliaFonte, fontSize, FontStyle.Bold, GraphicsUnit.Pixel)
                 tamanho = grafico.MeasureString(text, fonte)
             Loop While (tamanho.Width > rect.Width)
@@ -77,6 +78,7 @@ Namespace Visual.WebForms
             path.Warp(v, rect, matriz, Drawing2D.WarpMode.Perspective, 0F)
 
             ' Desenha o texto com um pincel hachurado.
+            pincel.Dispose()
             pincel = New Drawing2D.HatchBrush(Drawing2D.HatchStyle.LargeConfetti, Color.LightGray, Color.DarkGray)
 
             grafico.FillPath(pincel, path)
