@@ -722,9 +722,19 @@ Namespace Visual.WebForms
     ''' <param name="Row">índice da linha</param>
     ''' <remarks></remarks>
     Public Sub RemoveRow(ByVal Row As Integer)
-        ' Later rows keep the IDs and position tags they were built with for the rest of this
-        ' request. The rebuild in FlexTableLoad renumbers them on the next postback.
+        ' Later rows get their IDs renumbered at once, so they match the rebuild in FlexTableLoad
+        ' on the next postback.
         Me.Rows.RemoveAt(Row)
+        For I = Row To Me.Rows.Count - 1
+            Me.Rows(I).ID = Me.GetCtrlUniqueID(I, -1, "line")
+            For C = 0 To Me.Rows(I).Cells.Count - 1
+                Me.Rows(I).Cells(C).ID = Me.GetCtrlUniqueID(I, C, "cell")
+                For Each Ctrl As Control In Me.Rows(I).Cells(C).Controls
+                    Dim Partes$() = Strings.Split(Ctrl.ID, "|")
+                    If Partes.Length >= 3 Then Ctrl.ID = Me.GetCtrlUniqueID(I, C, Partes(Partes.Length - 3))
+                Next
+            Next
+        Next
     End Sub
 
     ''' <summary>
