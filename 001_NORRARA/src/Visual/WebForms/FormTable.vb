@@ -210,7 +210,7 @@ Namespace Visual.WebForms
                 Dim ctl As Control = Rows(i).Cells(1).Controls(0)
                 ' Controls without a member by that name read as False, and a set on them is
                 ' ignored.
-                If IsNothing(ctl.GetType.GetMethod(PropertyAutoPostBack)) Then
+                If IsNothing(ctl.GetType.GetProperty(PropertyAutoPostBack)) Then
                     Return False
                 Else
                     Return CBool(CallByName(ctl, PropertyAutoPostBack, CallType.Get))
@@ -219,7 +219,7 @@ Namespace Visual.WebForms
             Set(value As Boolean)
                 Dim i As Integer = Me(Name)
                 Dim ctl As Control = Rows(i).Cells(1).Controls(0)
-                If Not IsNothing(ctl.GetType.GetMethod(PropertyAutoPostBack)) Then
+                If Not IsNothing(ctl.GetType.GetProperty(PropertyAutoPostBack)) Then
                     CallByName(ctl, PropertyAutoPostBack, CallType.Set, value)
                 End If
             End Set
@@ -317,12 +317,12 @@ Namespace Visual.WebForms
                             CType(Rows(i).Cells(1).Controls(0), Button).Text = value
                         Case FormTableFieldStyle.FTFStyleCheckBoxList
                             ' Val reads only the leading digit of each part, so "1_A" checks its
-                            ' item. The value must have at least as many parts as the list has
-                            ' items, matched by position.
+                            ' item. Parts are matched to items by position; items without a
+                            ' matching part are unchecked.
                             Dim str1 As String() = Split(value, ChrW(855))
                             Dim cmd As CheckBoxList = Rows(i).Cells(1).Controls(0)
                             For m = 0 To cmd.Items.Count - 1
-                                cmd.Items(m).Selected = If(Val(str1(m)) = 0, False, True)
+                                cmd.Items(m).Selected = If(m >= str1.Length OrElse Val(str1(m)) = 0, False, True)
                             Next
                             cmd = Nothing
                         Case FormTableFieldStyle.FTFStyleDropDown
@@ -617,7 +617,7 @@ Namespace Visual.WebForms
 
         Private Sub BuildEditImage(ByRef cl As TableCell, idx As Integer)
             Dim img As New System.Web.UI.WebControls.HyperLink
-            img.ImageUrl = Trim(_Fields(idx).Value)
+            img.ImageUrl = _PastaImagensUrl + Trim(_Fields(idx).Value)
             img.NavigateUrl = _PastaImagensUrl + Trim(_Fields(idx).Value)
             img.Target = "_blank"
             img.ToolTip = Replace(Trim(_Fields(idx).Value), "\", "/")
@@ -1289,7 +1289,7 @@ Namespace Visual.WebForms
         End Structure
 
         ''' <summary>
-        ''' Copies each editor's current value into the field's Value before saving, so on the next
+        ''' Copies each editor's current value (except passwords) into the field's Value before saving, so on the next
         ''' request the rebuilt editors start from what was last shown. Without this, a postback
         ''' would rebuild them with the original defaults.
         ''' </summary>
@@ -1300,7 +1300,14 @@ Namespace Visual.WebForms
                     ' FormTableFieldModel is a structure, so the list indexer returns a copy. The
                     ' copy must be edited and written back, or the change is lost.
                     Dim item As FormTableFieldModel = _Fields(i)
-                    item.Value = Me.FieldValue(_Fields(i).Name)
+                    If item.Style = FormTableFieldStyle.FTFStyleTextBoxPassword Then
+                        item.Value = String.Empty
+                    Else
+                        item.Value = Me.FieldValue(_Fields(i).Name)
+                        If item.Style = FormTableFieldStyle.FTFStyleImage AndAlso _PastaImagensUrl <> String.Empty AndAlso Not IsNothing(item.Value) AndAlso item.Value.StartsWith(_PastaImagensUrl, StringComparison.Ordinal) Then
+                            item.Value = item.Value.Substring(_PastaImagensUrl.Length)
+                        End If
+                    End If
                     _Fields(i) = item
                 Next
                 cache.Fields = _Fields
