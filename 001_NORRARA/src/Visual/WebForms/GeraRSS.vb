@@ -88,10 +88,10 @@ Namespace Visual.WebForms
                 ' separators still reads as a URL.
                 oItem.URLLinkPermanente = Replace(sURL, "\", "/")
                 oItem.DescricaoResumida = sResumo
-                ' IsDate parses with the current culture. A recognised date is rewritten as
-                ' "yyyy-MM-dd HH:mm"; any other text is stored exactly as given.
+                ' IsDate parses with the current culture. A recognised date is rewritten in the
+                ' RFC 822 form (UTC, "R" pattern); any other text is stored exactly as given.
                 If IsDate(sDataPub) Then
-                    sDataPub = CDate(sDataPub).ToString("yyyy-MM-dd HH:mm")
+                    sDataPub = CDate(sDataPub).ToUniversalTime().ToString("R")
                 End If
                 oItem.DataPublicacao = sDataPub
                 oItem.Tags = sTags
@@ -217,7 +217,7 @@ Namespace Visual.WebForms
                 xRss.WriteElementString("generator", Me.Generator)
                 xRss.WriteElementString("language", "pt-br")
                 ' Stamped with the server's current local time each time the feed is generated.
-                xRss.WriteElementString("dc:rate", Now.ToString("yyyy-MM-dd HH:mm"))
+                xRss.WriteElementString("dc:date", Now.ToString("yyyy-MM-dd HH:mm"))
                 xRss.WriteElementString("dc:language", "pt-br")
 
                 xRss.WriteElementString("sy:updatePeriod", "hourly")    ' permite definir com "monthly", "hourly", "daily", "weekly" ou "yearly" - cuidado ao escolher, o leitor RSS irá fazer requisições neste período configurado
@@ -250,7 +250,7 @@ Namespace Visual.WebForms
                     ' Trim turns Nothing into "", so a missing comments feed and a blank one both
                     ' omit the element.
                     If Trim(XItem.FeedRssComentarios) <> String.Empty Then
-                        xRss.WriteElementString("Comments", XItem.FeedRssComentarios)
+                        xRss.WriteElementString("comments", XItem.FeedRssComentarios)
                     End If
 
                     xRss.WriteEndElement() ' / item
