@@ -186,7 +186,7 @@ Namespace Visual.WebForms
                 Dim xSiteMap As XmlTextWriter
                 ' The writer opens the target file directly instead of building the document in
                 ' memory.
-                xSiteMap = New XmlTextWriter(sPastaRaizAplicacao & "/sitemap.xml", System.Text.Encoding.GetEncoding("ISO-8859-1"))
+                xSiteMap = New XmlTextWriter(sPastaRaizAplicacao & "/sitemap.xml", New System.Text.UTF8Encoding(False))
                 xSiteMap.Formatting = Formatting.Indented
                 xSiteMap.Namespaces = True
 
@@ -207,9 +207,9 @@ Namespace Visual.WebForms
                         xSiteMap.WriteElementString("loc", Me.mListaArq(I).URLArquivo)
 
                         Dim sArqGravacao As String = Me.mListaArq(I).ArquivoLocal
-                        ' lastmod is the file's last write time in UTC, in the same "yyyy-MM-dd
-                        ' HH:mm" format as the feed.
-                        Dim sDataGravacao As String = System.IO.File.GetLastWriteTimeUtc(sArqGravacao).ToString("yyyy-MM-dd HH:mm")
+                        Dim sCaminhoArquivo As String = sPastaRaizAplicacao & sArqGravacao
+                        ' lastmod is the file's last write time in UTC, in W3C datetime format.
+                        Dim sDataGravacao As String = System.IO.File.GetLastWriteTimeUtc(sCaminhoArquivo).ToString("yyyy-MM-dd'T'HH:mm'Z'", System.Globalization.CultureInfo.InvariantCulture)
                         xSiteMap.WriteElementString("lastmod", sDataGravacao)
                         ' últimas alterações
                         Dim sPriority As String = "weekly"
@@ -237,7 +237,7 @@ Namespace Visual.WebForms
                         Dim sCfq As String = "1"            ' 1 a 0
                         ' Files directly in the application root get priority 1, and every other
                         ' file gets 0.8. The test is an exact string comparison.
-                        Dim sPastaArquivo As String = Arquivos.RetornaNomePasta(sArqGravacao, True)
+                        Dim sPastaArquivo As String = Arquivos.RetornaNomePasta(sCaminhoArquivo, True)
                         If sPastaArquivo = NORRARA.Visual.WebForms.ServidorWeb.PastaLocal(False) Then
                             ' é da raíz da aplicação, valor 100% no item
                             sCfq = "1"
