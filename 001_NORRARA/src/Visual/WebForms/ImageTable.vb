@@ -135,9 +135,9 @@ Namespace Visual.WebForms
                         FileName = LCase(Microsoft.VisualBasic.Trim(Arquivos.RetornaNomePasta(ArrayOfFiles(i).FullName, True)))
                         'pastas estavam aparecendo duplicadas
                         If filesFolder.Contains(FileName) = False Then
-                            ' Companion ".cfg" files are listed too when all files are shown. They
-                            ' never make a folder appear on their own.
-                            If LCase(Microsoft.VisualBasic.Trim(ArrayOfFiles(i).Extension)) <> ".cfg" Then
+                            ' Companion ".cfg" and ".txt" files are listed too when all files are
+                            ' shown. They never make a folder appear on their own.
+                            If LCase(Microsoft.VisualBasic.Trim(ArrayOfFiles(i).Extension)) <> ".cfg" AndAlso LCase(Microsoft.VisualBasic.Trim(ArrayOfFiles(i).Extension)) <> ".txt" Then
                                 filesFolder.Add(FileName)
                             End If
 
@@ -190,7 +190,7 @@ Namespace Visual.WebForms
                         newRow = True
                         col = 0
                         For i As Integer = 0 To Microsoft.VisualBasic.UBound(ArrayOfFiles) Step 1
-                            If Microsoft.VisualBasic.Trim(LCase(ArrayOfFiles(i).Extension)) <> ".cfg" Then
+                            If Microsoft.VisualBasic.Trim(LCase(ArrayOfFiles(i).Extension)) <> ".cfg" AndAlso Microsoft.VisualBasic.Trim(LCase(ArrayOfFiles(i).Extension)) <> ".txt" Then
                                 If Microsoft.VisualBasic.Trim(LCase(Arquivos.RetornaNomePasta(ArrayOfFiles(i).FullName, True))) = LCase(Microsoft.VisualBasic.Trim(filesFolder(iii))) Then
                                     FileName = ArrayOfFiles(i).FullName
                                     If Arquivos.ArquivoExiste(FileName + ".txt", False) Then
@@ -201,7 +201,7 @@ Namespace Visual.WebForms
 
                                     If ImagemPesquisada = String.Empty Then
                                         incluiNaListagem = True
-                                    ElseIf InStr(FileName, ImagemPesquisada, CompareMethod.Text) > 0 Then
+                                    ElseIf FoiPesquisada(FileName) Then
                                         incluiNaListagem = True
                                     Else
                                         incluiNaListagem = False
