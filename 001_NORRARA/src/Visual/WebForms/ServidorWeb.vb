@@ -130,8 +130,10 @@ Namespace Visual.WebForms
                 .Write(Mensagem)
                 .End()
             End With
+        Catch ex As System.Threading.ThreadAbortException
+            Throw
         Catch
-            ' Any failure surfaces as a plain Exception whose text is the message. The original
+            ' Any other failure surfaces as a plain Exception whose text is the message. The original
             ' exception is not kept.
             Throw New Exception(Mensagem)
         End Try
@@ -176,7 +178,7 @@ Namespace Visual.WebForms
         ' key means a page shows only the first alert registered.
         Pagina.ClientScript.RegisterStartupScript(GetType(String), "MENSAGEM",
                                                   "<script language='javascript'>alert('" _
-                                                  & Replace(Mensagem, "'", "\'") & "');</script>", True)
+                                                  & Replace(Mensagem, "'", "\'") & "');</script>", False)
     End Sub
 
     Public Shared Sub RegistraArquivoDinamicoParaDownload(ByVal NomeArquivo As String, ByVal Conteudo As String,
@@ -187,9 +189,9 @@ Namespace Visual.WebForms
     Public Shared Sub RegistraArquivoDinamicoParaDownload(ByVal NomeArquivo As String, ByVal Conteudo As Byte(),
                                                           Optional ByVal Encoding As String = "utf-8")
         Current.Response.AddHeader("content-disposition", "attachment;filename=" + NomeArquivo)
-        Dim sTipoMime As String = "application/octetstream"
+        Dim sTipoMime As String = "application/octet-stream"
         ' The extension is trimmed and lowercased before matching. Unknown extensions fall back to
-        ' application/octetstream.
+        ' application/octet-stream.
         Select Case LCase(Trim(Arquivos.RetornaExtensaoArquivo(NomeArquivo, String.Empty)))
             Case ".asf"
                 sTipoMime = "video/x-ms-asf"
@@ -239,7 +241,7 @@ Namespace Visual.WebForms
             Case ".txt"
                 sTipoMime = "text/plain"
             Case Else
-                sTipoMime = "application/octetstream"
+                sTipoMime = "application/octet-stream"
         End Select
         Current.Response.ContentType = sTipoMime
         ' The encoding name must be one Encoding.GetEncoding accepts, or this call throws.
