@@ -139,7 +139,7 @@ Public NotInheritable Class TabelaCatalogo
       ' Image and link are hidden when the URL is empty or only spaces.
       imgImagem.Visible = Trim(ImagemURL) <> String.Empty
       LinkImagem.Visible = Trim(ImagemURL) <> String.Empty
-      If ImagemURL <> String.Empty Then
+      If Trim(ImagemURL) <> String.Empty Then
         ' The file is opened only to read its pixel width. The URL must map to a file through
         ' MapPath, and a missing or unreadable file lands in the Catch. A 400 px photo is shown at
         ' 130 px wide, while a 100 px one keeps its own size.
@@ -285,7 +285,7 @@ Public NotInheritable Class TabelaCatalogo
           .VAlign = "middle"
           .Align = "center"
           .InnerText = "Codigo"
-          .Style("CLASS") = "Texto"
+          .Attributes("class") = "Texto"
           .Style("border-right") = "solid 1px #99B"
           LinhaRig.Cells.Add(easProduto)
         End With
@@ -298,7 +298,7 @@ Public NotInheritable Class TabelaCatalogo
           .VAlign = "middle"
           .Align = "center"
           .InnerText = "Ref./SKU"
-          .Style("CLASS") = "Texto"
+          .Attributes("class") = "Texto"
           .Style("border-right") = "solid 1px #99B"
           LinhaRig.Cells.Add(easReferencia)
         End With
@@ -311,7 +311,7 @@ Public NotInheritable Class TabelaCatalogo
           .VAlign = "middle"
           .Align = "center"
           .InnerText = "Complemento"
-          .Style("CLASS") = "Texto"
+          .Attributes("class") = "Texto"
           .Style("border-right") = "solid 1px #99B"
           LinhaRig.Cells.Add(easComplemento)
         End With
@@ -324,7 +324,7 @@ Public NotInheritable Class TabelaCatalogo
           .VAlign = "middle"
           .Align = "center"
           .InnerText = "Unid."
-          .Style("CLASS") = "Texto"
+          .Attributes("class") = "Texto"
           LinhaRig.Cells.Add(easUnidade)
         End With
       End Using
