@@ -18,6 +18,16 @@ Partial Public NotInheritable Class ButtonVisualizar
 
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.iContainer1 IsNot Nothing Then
+                Me.iContainer1.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Public Overrides Property Text() As String
         Get
             Return MyBase.Text
@@ -29,9 +39,13 @@ Partial Public NotInheritable Class ButtonVisualizar
     End Property
 
     Private Sub TrataEventoKeyDownAlt_W(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        ' Ctrl+W clicks even when the button is disabled or hidden, because no Enabled or Visible
-        ' check is made here.
-        If e.KeyCode = Keys.W And e.Control Then
+        ' Ctrl+W clicks only while the button is enabled and visible and no other handler took it.
+        ' A button no longer on this form drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveTeclas(Me, EventArgs.Empty)
+            Exit Sub
+        End If
+        If Not e.Handled AndAlso Me.Enabled AndAlso Me.Visible AndAlso e.KeyCode = Keys.W AndAlso e.Control Then
             e.Handled = True
             PerformClick()
         End If
@@ -47,6 +61,7 @@ Partial Public NotInheritable Class ButtonVisualizar
 
 #Region "Eventos"
     Private _Instalado As Boolean
+    Private _FormInstalado As System.Windows.Forms.Form
     ''' <summary>
     ''' Waits for a paint so FindForm can return the form. The flag prevents a second subscription.
     ''' </summary>
@@ -55,9 +70,22 @@ Partial Public NotInheritable Class ButtonVisualizar
             Dim frm As System.Windows.Forms.Form = Me.FindForm
             If frm IsNot Nothing Then
                 AddHandler frm.KeyDown, AddressOf TrataEventoKeyDownAlt_W
+                _FormInstalado = frm
                 _Instalado = True
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Drops the form's handler when the button is disposed or moved; the next paint hooks the new
+    ''' form.
+    ''' </summary>
+    Private Sub RemoveTeclas(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Disposed, MyBase.ParentChanged
+        If _FormInstalado IsNot Nothing Then
+            RemoveHandler _FormInstalado.KeyDown, AddressOf TrataEventoKeyDownAlt_W
+            _FormInstalado = Nothing
+        End If
+        _Instalado = False
     End Sub
 #End Region
 
