@@ -53,4 +53,22 @@ Public Class ControlesTests
         End Using
     End Sub
 
+    ' Cabeçalho dos dados do gráfico (copiar/salvar dados): cada legenda uma vez, separadas, mesmo
+    ' quando uma está dentro do título ou é a primeira nova de outra série.
+    <Fact>
+    Public Sub Grafico_DadosEmTexto_CabecalhoComTodasAsLegendas()
+        Using g As New NORRARA.Visual.WinForms.Chart.Chart()
+            g.Series.ChartTitle = "Vendas de Março"
+            g.Series.Add("S0", "2024", String.Empty, System.Drawing.KnownColor.Blue,
+                         New List(Of NORRARA.Visual.Chart.ChartPoint) From {
+                             New NORRARA.Visual.Chart.ChartPoint() With {.Caption = "Fev", .Value = 1},
+                             New NORRARA.Visual.Chart.ChartPoint() With {.Caption = "Março", .Value = 2}})
+            g.Series.Add("S1", "2025", String.Empty, System.Drawing.KnownColor.Red,
+                         New List(Of NORRARA.Visual.Chart.ChartPoint) From {
+                             New NORRARA.Visual.Chart.ChartPoint() With {.Caption = "Abr", .Value = 3}})
+            Dim linhas() As String = g.GetDataTable(vbTab).Split({vbCrLf, vbLf}, StringSplitOptions.None)
+            Assert.Equal("Fev" & vbTab & "Março" & vbTab & "Abr", linhas(2))
+        End Using
+    End Sub
+
 End Class

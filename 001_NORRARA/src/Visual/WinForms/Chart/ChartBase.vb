@@ -300,7 +300,9 @@ Namespace Visual.WinForms.Chart
         Public Sub DoPaint()
             ' Paints at once through OnPaint, which raises Paint and runs BaseChart_Paint.
             ' Property setters therefore show their change before returning.
-            Me.OnPaint(New System.Windows.Forms.PaintEventArgs(Me.CreateGraphics, Me.ClientRectangle))
+            Using gTela As System.Drawing.Graphics = Me.CreateGraphics
+                Me.OnPaint(New System.Windows.Forms.PaintEventArgs(gTela, Me.ClientRectangle))
+            End Using
         End Sub
 
         Overloads Private Sub DoDrawChart(ByRef gGraph As System.Drawing.Graphics, ClientRect As System.Drawing.Rectangle, Impressao As Boolean)
@@ -409,6 +411,7 @@ Namespace Visual.WinForms.Chart
                             GradCorCenter(0) = System.Drawing.Color.Transparent
                             pathMostruario.Reset()
                             pathMostruario.AddEllipse(rcMostruario)
+                            If Not pathGradientMostruario Is Nothing Then pathGradientMostruario.Dispose()
                             pathGradientMostruario = New System.Drawing.Drawing2D.PathGradientBrush(pathMostruario)
                             pathGradientMostruario.CenterColor = System.Drawing.Color.FromKnownColor(Me.Series.Item(total).SerieColor)
                             ' A single surround colour applies to every point of the path. The
@@ -417,24 +420,31 @@ Namespace Visual.WinForms.Chart
                             pathGradientMostruario.SurroundColors = GradCorCenter
                             gGraph.FillEllipse(pathGradientMostruario, rcMostruario)
                         Else
-                            gGraph.FillEllipse(New System.Drawing.SolidBrush(System.Drawing.Color.FromKnownColor(Me.Series.Item(total).SerieColor)), rcMostruario)
+                            Using brMostruario As New System.Drawing.SolidBrush(System.Drawing.Color.FromKnownColor(Me.Series.Item(total).SerieColor))
+                                gGraph.FillEllipse(brMostruario, rcMostruario)
+                            End Using
                         End If
                     Else
                         If Me.m_DrawInGradientMode Then
                             GradCorCenter(0) = System.Drawing.Color.Transparent
                             pathMostruario.Reset()
                             pathMostruario.AddRectangle(rcMostruario)
+                            If Not pathGradientMostruario Is Nothing Then pathGradientMostruario.Dispose()
                             pathGradientMostruario = New System.Drawing.Drawing2D.PathGradientBrush(pathMostruario)
                             pathGradientMostruario.CenterColor = System.Drawing.Color.FromKnownColor(Me.Series.Item(total).SerieColor)
                             pathGradientMostruario.SurroundColors = GradCorCenter
                             gGraph.FillRectangle(pathGradientMostruario, rcMostruario)
                         Else
-                            gGraph.FillRectangle(New System.Drawing.SolidBrush(System.Drawing.Color.FromKnownColor(Me.Series.Item(total).SerieColor)), rcMostruario)
+                            Using brMostruario As New System.Drawing.SolidBrush(System.Drawing.Color.FromKnownColor(Me.Series.Item(total).SerieColor))
+                                gGraph.FillRectangle(brMostruario, rcMostruario)
+                            End Using
                         End If
                     End If
                     If Me.m_DrawLegendTextColorPoints Then
-                        gGraph.DrawString(Me.Series.Item(total).SerieCaption, _
-                                         fDrawText, New System.Drawing.SolidBrush(System.Drawing.Color.FromKnownColor(Me.Series.Item(total).SerieColor)), CType(New System.Drawing.Rectangle(lPosLinhaAltura + 1, lCaminhaAltura, lLarguraText, lObs), RectangleF))
+                        Using brTexto As New System.Drawing.SolidBrush(System.Drawing.Color.FromKnownColor(Me.Series.Item(total).SerieColor))
+                            gGraph.DrawString(Me.Series.Item(total).SerieCaption, _
+                                             fDrawText, brTexto, CType(New System.Drawing.Rectangle(lPosLinhaAltura + 1, lCaminhaAltura, lLarguraText, lObs), RectangleF))
+                        End Using
                     Else
                         gGraph.DrawString(Me.Series.Item(total).SerieCaption, _
                                          fDrawText, System.Drawing.Brushes.Black, CType(New System.Drawing.Rectangle(lPosLinhaAltura + 1, lCaminhaAltura, lLarguraText, lObs), RectangleF))
@@ -744,6 +754,7 @@ Namespace Visual.WinForms.Chart
             ' being moved.
             DoDrawChart(gGraphTela, MyBase.ClientRectangle, True)
             RaiseEvent DrawChart(gGraphTela, Me.m_Rectangle, 1)
+            gGraphTela.Dispose()
             Return iImagem
         End Function
 
@@ -794,7 +805,9 @@ Namespace Visual.WinForms.Chart
                 DrawAlternateBackColor = Not (Me.m_DrawAlternateBackColor)
             ElseIf lItemIndice = -2 Then
                 Clipboard.Clear()
-                Clipboard.SetImage(Me.GetImage)
+                Using bmpCopia As Bitmap = Me.GetImage
+                    Clipboard.SetImage(bmpCopia)
+                End Using
             ElseIf lItemIndice = -3 Then
                 Dim sTexto As String = Me.GetDataTable("" & vbTab)
                 Geral.CopiaTextoClipboard(sTexto, "")
@@ -821,19 +834,31 @@ Namespace Visual.WinForms.Chart
                     ' separators and lst with none.
                     Select Case Arquivos.RetornaExtensaoArquivo(strArquivoSalvar, "").Trim.ToLower
                         Case "bmp"
-                            Imagens.GravarImagem(strArquivoSalvar, Me.GetImage, ImageFormat.Bmp, True, "")
+                            Using bmpSalvar As Bitmap = Me.GetImage
+                                Imagens.GravarImagem(strArquivoSalvar, bmpSalvar, ImageFormat.Bmp, True, "")
+                            End Using
                         Case "wmf"
-                            Imagens.GravarImagem(strArquivoSalvar, Me.GetImage, ImageFormat.Wmf, True, "")
+                            Using bmpSalvar As Bitmap = Me.GetImage
+                                Imagens.GravarImagem(strArquivoSalvar, bmpSalvar, ImageFormat.Wmf, True, "")
+                            End Using
                         Case "png"
-                            Imagens.GravarImagem(strArquivoSalvar, Me.GetImage, ImageFormat.Png, True, "")
+                            Using bmpSalvar As Bitmap = Me.GetImage
+                                Imagens.GravarImagem(strArquivoSalvar, bmpSalvar, ImageFormat.Png, True, "")
+                            End Using
                         Case "gif"
-                            Imagens.GravarImagem(strArquivoSalvar, Me.GetImage, ImageFormat.Gif, True, "")
+                            Using bmpSalvar As Bitmap = Me.GetImage
+                                Imagens.GravarImagem(strArquivoSalvar, bmpSalvar, ImageFormat.Gif, True, "")
+                            End Using
                         Case "csv"
+                            Arquivos.GravarArquivoTexto(strArquivoSalvar, Me.GetDataTable("" & vbTab), False, True, Nothing, "")
+                        Case "txt"
                             Arquivos.GravarArquivoTexto(strArquivoSalvar, Me.GetDataTable("" & vbTab), False, True, Nothing, "")
                         Case "lst"
                             Arquivos.GravarArquivoTexto(strArquivoSalvar, Me.GetDataTable(""), False, True, Nothing, "")
                         Case Else
-                            Imagens.GravarImagem(strArquivoSalvar, Me.GetImage, ImageFormat.Jpeg, True, "")
+                            Using bmpSalvar As Bitmap = Me.GetImage
+                                Imagens.GravarImagem(strArquivoSalvar, bmpSalvar, ImageFormat.Jpeg, True, "")
+                            End Using
                     End Select
 
                 End If
@@ -859,6 +884,7 @@ Namespace Visual.WinForms.Chart
             Dim total1 As Integer
             Dim total As Integer
             Dim Text As String
+            Dim CaptionsTitulo As New System.Collections.Generic.HashSet(Of String)(StringComparer.CurrentCultureIgnoreCase)
 
             ' The title is underlined with a dash for each of its characters. The header line then
             ' collects point captions, and each series becomes one data line.
@@ -866,13 +892,13 @@ Namespace Visual.WinForms.Chart
 
             For total1 = 0 To Series.Count - 1
                 For total = 0 To Series.Item(total1).Count - 1
-                    ' A caption is added only if it does not already appear anywhere in the header
-                    ' text, compared case-insensitively. Captions repeated across series are
+                    ' A caption is added only if no earlier caption equals it, compared
+                    ' case-insensitively. Captions repeated across series are
                     ' listed once.
-                    If InStr(TextTitulos, Series.Item(total1).Item(total).Caption, vbTextCompare) = 0 Then
+                    If CaptionsTitulo.Add(Series.Item(total1).Item(total).Caption) Then
                         ' The separator goes before every value except the first of a series, so a
                         ' series with values 1 and 2 gives "1", tab, "2".
-                        TextTitulos = TextTitulos & If(total <= 0, String.Empty, Separator) & Series.Item(total1).Item(total).Caption
+                        TextTitulos = TextTitulos & If(CaptionsTitulo.Count <= 1, String.Empty, Separator) & Series.Item(total1).Item(total).Caption
                     End If
                     If Formated Then
                         TextCelulas = TextCelulas & If(total <= 0, String.Empty, Separator) & Formatacao.Formata_Numeros(Series.Item(total1).Item(total).Value.ToString, 2, False, "")
