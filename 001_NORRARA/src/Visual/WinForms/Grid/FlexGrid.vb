@@ -323,10 +323,18 @@ Namespace Visual.WinForms.Grid
         Public Sub AddColumnImage(ByVal HeaderText As String, Optional ByVal Stretch As Boolean = False, Optional ByVal ColumnNameKey As String = "", Optional ByVal ColumnBackColor As KnownColor = KnownColor.Transparent, Optional ByVal ColumnForeColor As KnownColor = KnownColor.Transparent, Optional ByVal ColumnVisible As Boolean = True, Optional ByVal ColumnAlign As DataGridViewContentAlignment = DataGridViewContentAlignment.MiddleCenter)
 
             Dim Column As New DataGridViewImageColumn
+            Column.Name = ColumnNameKey
             Column.HeaderText = HeaderText
+            Column.Visible = ColumnVisible
 
             Column.HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
-            Column.CellTemplate.Style.Alignment = DataGridViewContentAlignment.MiddleCenter
+            Column.CellTemplate.Style.Alignment = ColumnAlign
+            If ColumnBackColor <> KnownColor.Transparent Then
+                Column.DefaultCellStyle.BackColor = Color.FromKnownColor(ColumnBackColor)
+            End If
+            If ColumnForeColor <> KnownColor.Transparent Then
+                Column.DefaultCellStyle.ForeColor = Color.FromKnownColor(ColumnForeColor)
+            End If
 
             Column.CellTemplate.Style.Padding = New Padding(0)
             Column.DefaultCellStyle.Padding = New Padding(0)
@@ -1412,7 +1420,7 @@ Namespace Visual.WinForms.Grid
                 Case FlexGridLinkConstantes.vCopyCols
                     CopyClipboard(False)
                 Case FlexGridLinkConstantes.vCopySel
-                    CopyClipboard(True)
+                    CopyClipboard(False)
                 Case FlexGridLinkConstantes.vCopyTudo
                     CopyClipboard(True)
                 Case FlexGridLinkConstantes.vExportCSV
@@ -1821,11 +1829,12 @@ Namespace Visual.WinForms.Grid
                 Return _AutoRedraw
             End Get
             Set(ByVal Value As Boolean)
+                Dim bWasRedraw As Boolean = _AutoRedraw
                 _AutoRedraw = Value
                 If Value Then
                     Me.ResumeLayout(False)
                     Me.PerformLayout()
-                Else
+                ElseIf bWasRedraw Then
                     Me.SuspendLayout()
                 End If
             End Set
@@ -2082,6 +2091,7 @@ Namespace Visual.WinForms.Grid
             ' the uncommitted new row. The same row object is reinserted, which keeps its values,
             ' styles and tag.
             Dim myRow As DataGridViewRow = CurrentRow
+            If myRow Is Nothing Then Exit Sub
             Dim r As Integer = myRow.Index
             If r < RowsCount - 1 Then
                 Me.Rows.RemoveAt(r)
@@ -2093,6 +2103,7 @@ Namespace Visual.WinForms.Grid
 
         Public Sub MoveRow_Up()
             Dim myRow As DataGridViewRow = CurrentRow
+            If myRow Is Nothing OrElse myRow.IsNewRow Then Exit Sub
             Dim r As Integer = myRow.Index
             ' The first row stays where it is.
             If r >= 1 Then
@@ -2269,7 +2280,7 @@ Namespace Visual.WinForms.Grid
             Dim sbCabecalho As New StringBuilder
 
             If Not IgnoreProgressBar Then
-                RaiseEvent ProcessStarting(RowsCount - 1)
+                RaiseEvent ProcessStarting(RowsCount)
             End If
 
             If IncludeColHeader Then
