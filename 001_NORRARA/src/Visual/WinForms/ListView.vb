@@ -22,7 +22,11 @@ Namespace Visual.WinForms
                 Return SelectedItems.Item(0).Index
             End Get
             Set(ByVal value As Integer)
-                Items.Item(value).Selected = True
+                If value = -1 Then
+                    SelectedItems.Clear()
+                Else
+                    Items.Item(value).Selected = True
+                End If
             End Set
         End Property
 
