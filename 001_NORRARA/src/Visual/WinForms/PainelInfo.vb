@@ -53,11 +53,11 @@ Namespace Visual.WinForms
         Private Sub PainelInfo_Resize(sender As System.Object, e As System.EventArgs) Handles Me.Resize
             Dim LabMaxWidth As Integer
             ' Caps the title's width so AutoSize wraps its text instead of widening past the
-            ' panel. E.g. a width of 170 less margins and padding of 3 on each side gives 152.
-            ' Height 0 leaves the height unlimited.
-            LabMaxWidth = Me.Size.Width - Me.Margin.Left - Me.Margin.Right _
+            ' panel. E.g. a panel client width of 164 less padding and margins of 3 on each side
+            ' gives 152. Height 0 leaves the height unlimited.
+            LabMaxWidth = PanelInfo.ClientSize.Width _
                 - LabelTitulo.Margin.Left - LabelTitulo.Margin.Right _
-                - Me.Padding.Left - Me.Padding.Right
+                - PanelInfo.Padding.Left - PanelInfo.Padding.Right
             If LabMaxWidth < 0 Then
                 LabMaxWidth = 0
             End If
