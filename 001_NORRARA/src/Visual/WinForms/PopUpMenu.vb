@@ -129,6 +129,7 @@ Public NotInheritable Class PopUpMenu
         Do While bMenuExibido
             Base.DoEvents()
         Loop
+        iContextMenu.Dispose()
 
         Return sKeyMenuChecked
     End Function
