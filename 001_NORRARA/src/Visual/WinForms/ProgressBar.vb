@@ -100,10 +100,18 @@ Public NotInheritable Class ProgressBar : Inherits Control
             Dim filledRect As New Rectangle(1, 1, posx, my - 1)
             Dim newRect As New Rectangle(0, 0, mx, my)
 
-            If clear Then g.Clear(BackColor)
+            Try
+                If clear Then g.Clear(BackColor)
 
-            g.FillRectangle(New SolidBrush(ForeColor), filledRect)
-            g.DrawRectangle(New Pen(SystemColors.WindowFrame), newRect)
+                Using fillBrush As New SolidBrush(ForeColor)
+                    g.FillRectangle(fillBrush, filledRect)
+                End Using
+                Using framePen As New Pen(SystemColors.WindowFrame)
+                    g.DrawRectangle(framePen, newRect)
+                End Using
+            Finally
+                If e Is Nothing Then g.Dispose()
+            End Try
         Catch e1 As Exception
         End Try
     End Sub
