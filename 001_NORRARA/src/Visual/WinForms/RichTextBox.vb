@@ -41,6 +41,7 @@ Public Class RichTextBox
         Me.DelayedTextChangedTimer.Interval = 100
         Me.DelayedTextChangedTimer.Enabled = False
         Me.rtbText.AllowDrop = False
+        AddHandler Me.Disposed, Sub(sender As Object, e As EventArgs) Me.DelayedTextChangedTimer.Dispose()
     End Sub
 
 #Region "Declaração das Variáveis de Controle"
@@ -127,7 +128,8 @@ Public Class RichTextBox
         ' Each user change raises TextChanged at once and arms the timer for the delayed event.
         If Me.Handle = False And Me.LockEventsUpdates = False Then
             RaiseEvent TextChanged(sender, e)
-            Me.DelayedTextChangedTimer.Enabled = True
+            Me.DelayedTextChangedTimer.Stop()
+            Me.DelayedTextChangedTimer.Start()
         End If
     End Sub
 #End Region
