@@ -483,6 +483,7 @@ Namespace Visual.WinForms
     Private Sub Calendar_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         'Gerando uma nova janela grafica
+        If vGFX IsNot Nothing Then vGFX.Dispose()
         vGFX = Me.CreateGraphics
         Me.Visible = True
 
@@ -632,7 +633,9 @@ Namespace Visual.WinForms
                 Dim iPadraoCompacto As Integer = UBound(vVetFontSize)
                 Dim Fnt As New Font(Me.Font, Me.Font.Style)
                 Dim iLinhas As Integer = lsEventos.Items.Count
-                Fnt = New Font(Fnt.FontFamily, vVetFontSize(iPadraoCompacto))
+                Dim vFntAnterior As Font = Fnt
+                Fnt = New Font(vFntAnterior.FontFamily, vVetFontSize(iPadraoCompacto))
+                vFntAnterior.Dispose()
                 ' This tries sizes from 72 pt downward until the sample text fits the width and
                 ' the font height fits the height. It stops at index 0 (8 pt) even if that still
                 ' does not fit. For example, a 40-pixel-wide client area allows 37 pixels of
@@ -640,7 +643,9 @@ Namespace Visual.WinForms
                 Do While (vGFX.MeasureString(aw.ld(538217844), Fnt).Width > vClientWidth) OrElse (Fnt.Height > vClientHeight)
                     iPadraoCompacto = iPadraoCompacto - 1
                     iLinhas = lsEventos.Items.Count
-                    Fnt = New Font(Fnt.FontFamily, vVetFontSize(iPadraoCompacto))
+                    vFntAnterior = Fnt
+                    Fnt = New Font(vFntAnterior.FontFamily, vVetFontSize(iPadraoCompacto))
+                    vFntAnterior.Dispose()
                     If iPadraoCompacto <= 0 Then
                         Exit Do
                     End If
@@ -843,7 +848,7 @@ Namespace Visual.WinForms
         'Testando se é data do sitema
         'Assim destacar mais informações
 
-        If vDateDay.Date = Now.Date Then
+        If vDateDay.Date = Now.Date OrElse (vMyCalendarView = enCalendarView.CalView_Reduced AndAlso lsEventos.Items.Count > 0) Then
             ' The new style replaces the old one, so this also clears the strikeout set while
             ' disabled.
             lbTopico.Font = New Font(lbTopico.Font, FontStyle.Bold)
@@ -994,7 +999,7 @@ Namespace Visual.WinForms
                 RaiseEvent MenuEventClick(lsEventos.SelectedItems(0).Text, lsEventos.SelectedItems(0).SubItems.Item(1).Text, lsEventos.SelectedItems(0).SubItems.Item(2).Text, lsEventos.SelectedItems(0).Tag)
             End If
 
-        ElseIf iTestIndex > 0 Then
+        ElseIf iTestIndex >= 0 AndAlso e.ClickedItem.Name <> String.Empty Then
             RaiseEvent MenuEventClick(lsEventos.Items.Item(iTestIndex).Text, lsEventos.Items.Item(iTestIndex).SubItems.Item(1).Text, lsEventos.Items.Item(iTestIndex).SubItems.Item(2).Text, lsEventos.Items.Item(iTestIndex).Tag)
 
         ElseIf iTestIndex = -4 Then
@@ -1053,7 +1058,7 @@ Namespace Visual.WinForms
         End If
 
         ' This disabled header shows the date and is never dispatched by ItemClicked.
-        Append_Menu(-1, Formatacao.TextoCaixaAlta(Format(vDateDay, "DD/MM/yyyy")), False)
+        Append_Menu(-1, Formatacao.TextoCaixaAlta(Format(vDateDay, "dd/MM/yyyy")), False)
 
         If bCompacto Then
             If Trim(txtObs.Text) <> String.Empty Then
@@ -1106,7 +1111,7 @@ Namespace Visual.WinForms
         End If
 
         ' Any of these flags makes the menu show, even if only the date header was added.
-        If bCompacto Or bAllowDelete Or bAllowNew Then
+        If bCompacto Or bAllowDelete Or bAllowNew Or bAllowZoom Then
             'Testando se o menu exibe todos os seus registro nesse momento
             bExists = True
         End If
@@ -1215,9 +1220,13 @@ Namespace Visual.WinForms
             If bBigBorder Then
                 'Quadro totalmente preenchido, sem mostrar a moldura normal utilizada nas janelas do windows
                 e.Graphics.Clear(vBorderColor)
-                e.Graphics.DrawRectangle(New Pen(vBorderColor), Me.ClientRectangle.Left, Me.ClientRectangle.Top, (Me.ClientRectangle.Width - 1), (Me.ClientRectangle.Height - 1))
+                Using vPen As New Pen(vBorderColor)
+                    e.Graphics.DrawRectangle(vPen, Me.ClientRectangle.Left, Me.ClientRectangle.Top, (Me.ClientRectangle.Width - 1), (Me.ClientRectangle.Height - 1))
+                End Using
             Else
-                e.Graphics.DrawRectangle(New Pen(vBorderColor), Me.ClientRectangle.Left, Me.ClientRectangle.Top, (Me.ClientRectangle.Width - 1), (Me.ClientRectangle.Height - 1))
+                Using vPen As New Pen(vBorderColor)
+                    e.Graphics.DrawRectangle(vPen, Me.ClientRectangle.Left, Me.ClientRectangle.Top, (Me.ClientRectangle.Width - 1), (Me.ClientRectangle.Height - 1))
+                End Using
             End If
         End If
     End Sub
@@ -1249,11 +1258,10 @@ Namespace Visual.WinForms
     End Sub
 
     ''' <summary>
-    ''' This toggles zoom whether or not AllowZoom is set, because AllowZoom only governs the menu
-    ''' entry.
+    ''' This toggles zoom only while AllowZoom is set.
     ''' </summary>
     Private Sub lbTopico_DoubleClick(sender As Object, e As EventArgs) Handles lbTopico.DoubleClick
-        Me.Zoom = Not Me.bZoom
+        If bAllowZoom Then Me.Zoom = Not Me.bZoom
     End Sub
 #End Region
 
