@@ -222,7 +222,7 @@ Public NotInheritable Class SoftCalendarView
 
     Public Function LastDay() As Integer
         ' This is the number of days in the current iMonth and iYear.
-        Return DataHora.RetornaUltimoDiaMes(CDate("01/" & iMonth & "/" & iYear), Date.MinValue)
+        Return DataHora.RetornaUltimoDiaMes(New Date(iYear, iMonth, 1), Date.MinValue)
     End Function
 
     ''' <summary>
@@ -273,8 +273,8 @@ Public NotInheritable Class SoftCalendarView
             sTable = sTable & "<font face=""Tahoma"" size=1>" & Me.Label1.Text & "</font></div></td>"
 
             'Adicionando titulos
-            For i = CType(vDaysInfo(1), SoftCalendarDay).CalendarWeekDay - 1 To 1 Step -1
-                sTable = sTable & "<td style='background-color:#D9E5FF' width=""100""><div align=""center""><font face=""Tahoma"" size=1><b>" & If((i = 0) Or (i = 6), WeekdayName(i + 1), WeekdayName(i)) & "</b></font></div></td>"
+            For i = 1 To 7
+                sTable = sTable & "<td style='background-color:#D9E5FF' width=""100""><div align=""center""><font face=""Tahoma"" size=1><b>" & WeekdayName(i) & "</b></font></div></td>"
             Next
 
             'Fechando linha de cabeçalho
@@ -406,7 +406,7 @@ Public NotInheritable Class SoftCalendarView
 
             If Not bForce Then
                 'Obtendo ultimo dia
-                nUltimoDia = DataHora.RetornaUltimoDiaMes(CDate("01/" & iMonth & "/" & iYear), Date.MinValue)
+                nUltimoDia = DataHora.RetornaUltimoDiaMes(New Date(iYear, iMonth, 1), Date.MinValue)
             End If
 
             Dim nTotal As Integer = vDaysInfo.Count
@@ -428,6 +428,7 @@ Public NotInheritable Class SoftCalendarView
 
                 'Removendo controle picture
                 Controls.Remove(vDaysInfo(i))
+                vDay.Dispose()
 
                 'Removendo da coleção
                 vDaysInfo.Remove(i)
@@ -477,10 +478,8 @@ Public NotInheritable Class SoftCalendarView
             'Criando caixas vazios
             iDay = 1
             iMaxRows = 0
-            ' CDate reads this text with the current culture, so the "day/month/year" order is
-            ' expected to give the 1st of iMonth in iYear. LastDay and ClearDays build the same
-            ' string and rely on the same order.
-            dtShow = CDate("01/" & iMonth & "/" & iYear)
+            ' The 1st of iMonth in iYear, built from the numbers and not from culture-dependent text.
+            dtShow = New Date(iYear, iMonth, 1)
             ' iMaxRows counts week-number changes inside the month, so the grid has iMaxRows + 1
             ' rows. A month spread over 5 weeks gives iMaxRows = 4.
             iDaysInWeeks = DatePart(DateInterval.WeekOfYear, dtShow)
