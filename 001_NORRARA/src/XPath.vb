@@ -19,9 +19,9 @@ Imports System.IO
             Catch ex As Exception
 
             End Try
-            XmlReaderSetting.Schemas.Add(nomeSchema, XsdFile)
+            XmlReaderSetting.Schemas.Add(Nothing, XsdFile)
             XmlReaderSetting.ValidationType = ValidationType.Schema
-            Dim vXmlReader As XmlReader = XmlReader.Create(XmlFile, XmlReaderSetting)
+            Using vXmlReader As XmlReader = XmlReader.Create(XmlFile, XmlReaderSetting)
             Dim vXmlDocument As New XmlDocument()
             ' With no handler on the settings, schema errors throw here and reach the catch.
             vXmlDocument.Load(vXmlReader)
@@ -29,6 +29,7 @@ Imports System.IO
             ' Errors in this pass go to an empty handler and never change the result.
             vXmlDocument.Validate(eventHandler)
             Return True
+            End Using
         Catch ex As Exception
             ErrorMessage = ex.Message
             Return False
