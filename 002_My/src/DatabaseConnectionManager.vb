@@ -33,7 +33,7 @@ Public NotInheritable Class DatabaseConnectionManager
     Public Function ValidateConnection(ByVal info As NORRARA.Dados.InfoDB, ByRef backupFile As String, ByVal option1 As Boolean, ByRef errorMessage As String, ByRef output As String, ByVal option2 As Boolean) As Boolean
         Dim command As String, toolPath As String
         Dim sqlServer As NORRARA.Dados.BaseSqlServer, recordset As NORRARA.Dados.Recordset
-        Dim scriptFile As String, isRecentVersion As Boolean
+        Dim scriptFile As String = Nothing, isRecentVersion As Boolean
         Try
             If String.IsNullOrWhiteSpace(backupFile) Then backupFile = String.Format(StringTable.je(926519220), info.BaseDados, Date.Now)
             If backupFile.Contains(StringTable.je(926522986)) Then backupFile = backupFile.Replace("'", "_")
@@ -80,6 +80,13 @@ Public NotInheritable Class DatabaseConnectionManager
             Return success
         Catch ex As Exception
             errorMessage = ex.Message : Return False
+        Finally
+            If Not String.IsNullOrEmpty(scriptFile) Then
+                Try
+                    IO.File.Delete(scriptFile)
+                Catch
+                End Try
+            End If
         End Try
     End Function
 End Class
