@@ -51,6 +51,8 @@ Public NotInheritable Class DatabaseSync
         BdDestino = Empresa.GetSecondaryDbInfo().AbrirConexao(720, Erro0, Empresa.IsEnabledSecondary(), True)
         If (BdDestino Is Nothing) Then
             Logger.LogError(CabLog & StringTable.GetText(926515379) & Erro0, LogSinc, String.Empty)
+            BdOrigem.DBFechar()
+            BdOrigem = Nothing
             Empresa = Nothing
             Return False
         End If
