@@ -146,7 +146,7 @@ Partial Public NotInheritable Class ProfileForm
     End Function
 
     Private Sub AddMenuButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddMenuButton.Click
-        If Me.DestinationTree.Nodes.Count > Byte.MaxValue Then
+        If Me.DestinationTree.Nodes.Item("app").Nodes.Count > Byte.MaxValue Then
             NORRARA.Geral.ExibeErros(NORRARA_lang.nf_Salva_Erro_QtdDestinos & Byte.MaxValue & NORRARA_lang.nf_Salva_Erro_QtdDestinos_p2)
         Else
             Dim menu As New NORRARA.Visual.PopUpMenu
@@ -221,7 +221,7 @@ Partial Public NotInheritable Class ProfileForm
         ' Adicionando itens na arvore
         Me.DestinationTree.Nodes.Find("app", True)(0).Nodes.Add(String.Empty, pNameBD, "Pasta", "Pasta").Tag = pNameBD
         Me.DestinationTree.Nodes(0).Expand()
-        Me.DestinationTree.SelectedNode = Me.DestinationTree.Nodes(Me.DestinationTree.Nodes.Count - 1)
+        Me.DestinationTree.SelectedNode = Me.DestinationTree.Nodes.Item("app").LastNode
     End Sub
 
     Private Sub AddFolder()
@@ -243,7 +243,7 @@ Partial Public NotInheritable Class ProfileForm
         ' Adicionando itens na arvore
         Me.DestinationTree.Nodes.Find("app", True)(0).Nodes.Add(String.Empty, pasta, "folder", "folder").Tag = pasta
         Me.DestinationTree.Nodes(0).Expand()
-        Me.DestinationTree.SelectedNode = Me.DestinationTree.Nodes(Me.DestinationTree.Nodes.Count - 1)
+        Me.DestinationTree.SelectedNode = Me.DestinationTree.Nodes.Item("app").LastNode
     End Sub
 
     Private Sub EditConnection(ByVal alterar As Boolean)
