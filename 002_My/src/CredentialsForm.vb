@@ -117,8 +117,12 @@ Public NotInheritable Class CredentialsForm
         End If
 
         Dim oCol As New SettingsRepository(SyncEntry.ActiveDatabase)
-        oCol.SaveOption(New OptionalValue With {.Enabled = Me.CheckBox1.Checked,
-                                                .Value = Me.Cx_Text.Text.Trim()})
+        Dim sErro As String = String.Empty
+        If Not oCol.SaveOption(New OptionalValue With {.Enabled = Me.CheckBox1.Checked,
+                                                .Value = Me.Cx_Text.Text.Trim()}, sErro) Then
+            NORRARA.Geral.ExibeErros(sErro)
+            Exit Sub
+        End If
         Me.DialogResult = DialogResult.OK
         Me.Close()
     End Sub

@@ -50,7 +50,7 @@ Public NotInheritable Class SettingsRepository
         Return New SmtpSettings With {.IsEnabled = cfg.IsValid, .Access = acesso, .Host = strHost}
     End Function
 
-    Public Sub SaveMailConfig(mail As SmtpSettings)
+    Public Function SaveMailConfig(mail As SmtpSettings, ByRef strErro As String) As Boolean
         ' The host tag is appended after the access XML and later read back from the same
         ' decrypted text. mail.Host must not be Nothing, since Trim is called on it.
         Dim strDados As String = mail.Access.ToXml() & XHtml.GravarTagXml(StringTable.je(926522012), mail.Host.Trim(), False)
@@ -63,9 +63,8 @@ Public NotInheritable Class SettingsRepository
         cfg.IsValid = mail.IsEnabled
         cfg.Note = strDados
         strNada = String.Empty
-        Dim strCampo As String = String.Empty
-        SaveSetting(cfg, strNada, strCampo)
-    End Sub
+        Return SaveSetting(cfg, strNada, strErro)
+    End Function
 
     Public Function LoadOption() As OptionalValue
         Dim strNada As String = String.Empty
@@ -83,7 +82,7 @@ Public NotInheritable Class SettingsRepository
         Return opt
     End Function
 
-    Public Sub SaveOption(opt As OptionalValue)
+    Public Function SaveOption(opt As OptionalValue, ByRef strErro As String) As Boolean
         Dim crypt As New NORRARA.Seguranca.CriptoWeb
         crypt.SetPassword(StringTable.je(926522089), True)
         Dim strDados As String = opt.ToXml()
@@ -96,9 +95,8 @@ Public NotInheritable Class SettingsRepository
         cfg.IsValid = opt.Enabled
         cfg.Note = strCifrado
         strNada = String.Empty
-        Dim strCampo As String = String.Empty
-        SaveSetting(cfg, strNada, strCampo)
-    End Sub
+        Return SaveSetting(cfg, strNada, strErro)
+    End Function
 
     ''' <summary>
     ''' Grava uma configuração no banco de dados

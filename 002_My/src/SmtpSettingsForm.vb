@@ -109,7 +109,11 @@ Partial Public NotInheritable Class SmtpSettingsForm
         dadosSMTPAlerta = New AcessoSMTP With {.Servidor = txtServidorEMail.Text, .Porta = Numeros.ValInt(cbbPortaSMTP.Text), .Email = txtEMail.Text, .LoginSMTP = txtLoginSMTP.Text, .Senha = txtSenhaEMail.Text, .UsarSSL = If(cbbUsarCriptografia.Text.ToLower = "ssl", Microsoft.VisualBasic.TriState.True, If(cbbUsarCriptografia.Text.ToLower = "tls", Microsoft.VisualBasic.TriState.False, TriState.UseDefault)), .GerarMessageId = chkGerarMessageId.Checked}
         ' Only the copy-to address is trimmed before saving. The other fields are stored exactly
         ' as typed.
-        frmAuxConfig.SaveMailConfig(New SmtpSettings With {.IsEnabled = chkAutenticar.Checked, .Access = dadosSMTPAlerta, .Host = Trim(txtCopyTo.Text)})
+        Dim sErro As String = String.Empty
+        If Not frmAuxConfig.SaveMailConfig(New SmtpSettings With {.IsEnabled = chkAutenticar.Checked, .Access = dadosSMTPAlerta, .Host = Trim(txtCopyTo.Text)}, sErro) Then
+            Geral.ExibeErros(sErro)
+            Exit Sub
+        End If
 
         Me.DialogResult = DialogResult.OK
         Me.Close()

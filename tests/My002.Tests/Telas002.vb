@@ -46,8 +46,9 @@ Public Class Telas002
     End Sub
 
     ' 7. Editar a configuração de e-mail (SmtpSettingsForm, como o menu a abre): sem servidor é
-    '    recusado com a mensagem; preenchido, a tela fecha com OK. A gravação vai à base de
-    '    configurações com SQL de textos ocultos e não fica: relida, a configuração vem vazia.
+    '    recusado com a mensagem; preenchido, a gravação vai à base de configurações com SQL de
+    '    textos ocultos e falha: a tela mostra o erro e fica aberta (antes: fechava com OK como se
+    '    tivesse gravado). Relida, a configuração vem vazia.
     <Fact>
     Public Sub ConfiguracaoEmail_Editar()
         SyncEntry.ActiveDatabase = BaseSqLiteNova(PastaTemp())
@@ -69,9 +70,11 @@ Public Class Telas002
             f.txtSenhaEMail.Text = "segredo"
             f.txtCopyTo.Text = "copia@teste.com"
             vistas = Caixas(Sub() f.btnOK.PerformClick())
-            Assert.Empty(vistas)
-            Assert.Equal(Windows.Forms.DialogResult.OK, f.DialogResult)
-            Assert.True(f.IsDisposed)
+            Assert.Single(vistas)
+            Assert.Contains("#926522151", vistas(0))
+            Assert.Equal(Windows.Forms.DialogResult.None, f.DialogResult)
+            Assert.False(f.IsDisposed)
+            f.Dispose()
 
             Dim g As New SmtpSettingsForm
             g.Initialize(True)
