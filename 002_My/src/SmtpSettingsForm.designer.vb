@@ -341,7 +341,7 @@ Partial Class SmtpSettingsForm
         Me.Label7.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.Label7.Size = New System.Drawing.Size(412, 78)
         Me.Label7.TabIndex = 0
-        Me.Label7.Text = resources.GetString("chkAutenticar.Text")
+        Me.Label7.Text = resources.GetString("Label7.Text")
         '
         'GroupBox2
         '
