@@ -130,15 +130,14 @@ Partial Public NotInheritable Class SmtpSettingsForm
             ' Both lists are rebuilt before the saved values are applied, so the index lookups
             ' below search the fresh items.
             Me.cbbPortaSMTP.Items.Clear()
-            Me.cbbPortaSMTP.Items.Add("SMTP personalizado")
-            Me.cbbPortaSMTP.Items.Add("Google GMail (Seu E-Mail)")
-            Me.cbbPortaSMTP.Items.Add("Microsoft Outlook.com (Seu E-Mail)")
-            Me.cbbPortaSMTP.Items.Add("Yahoo Mail (Seu E-Mail)")
+            Me.cbbPortaSMTP.Items.Add("25")
+            Me.cbbPortaSMTP.Items.Add("465")
+            Me.cbbPortaSMTP.Items.Add("587")
             Me.cbbPortaSMTP.SelectedIndex = 0
             Me.cbbUsarCriptografia.Items.Clear()
-            Me.cbbUsarCriptografia.Items.Add("SMTP personalizado")
-            Me.cbbUsarCriptografia.Items.Add("Google GMail (Seu E-Mail)")
-            Me.cbbUsarCriptografia.Items.Add("Yahoo Mail (Seu E-Mail)")
+            Me.cbbUsarCriptografia.Items.Add("Padrão")
+            Me.cbbUsarCriptografia.Items.Add("SSL")
+            Me.cbbUsarCriptografia.Items.Add("TLS")
             Me.cbbUsarCriptografia.SelectedIndex = 0
 
             Dim cAuxConfig As New SettingsRepository(SyncEntry.ActiveDatabase)
