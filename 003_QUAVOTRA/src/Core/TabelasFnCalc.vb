@@ -24,7 +24,7 @@ Namespace Core
         Public Overloads Shared Sub InformaVersaoTabela(ByRef vBaseDados As NORRARA.Dados.BaseDados)
             ' If no DSGERAL row has CODIGO=17, this UPDATE changes nothing and does not create the
             ' row.
-            vBaseDados.TBExecutaSql(String.Concat("UPDATE DSGERAL SET VERSAO = ", VersaoCoreTabelas.ToString(), " WHERE CODIGO=17"))
+            vBaseDados.TBExecutaSql(String.Concat("UPDATE DSGERAL SET NUMERODSGERAL = '", VersaoCoreTabelas.ToString(), "' WHERE CODIGO=17"))
         End Sub
 
         ''' <summary>
