@@ -367,13 +367,15 @@ Namespace Core
             ' becomes O''Neil.
             Dim IdProjetoSql As String = Replace(IdProjeto, "'", "''")
 
+            ErrosRetorno = String.Empty
+            Dim ErroConsulta As String = String.Empty
             For Each TabelaG As String In QUAVOTRA.Core.TabelasHomunk.TodasTabelasConteudo()
-                ' Reset for each table, so a failure on one table does not carry over. After the
-                ' loop only the last query's error remains.
-                ErrosRetorno = String.Empty
+                ' Reset for each table, so a failure on one table does not carry over. Each
+                ' query's error is appended to ErrosRetorno.
+                ErroConsulta = String.Empty
                 ' A table that fails or returns no rows adds nothing. Both cases give the same
                 ' hash as an empty table.
-                If (ConexaoCache.TBExecutaSql(ab.ob(1125895718) & TabelaG & ab.ob(1125895745) & IdProjetoSql & ab.ob(1125895802), vR, False, ErrosRetorno) > 0) Then
+                If (ConexaoCache.TBExecutaSql(ab.ob(1125895718) & TabelaG & ab.ob(1125895745) & IdProjetoSql & ab.ob(1125895802), vR, False, ErroConsulta) > 0) Then
                     While Not (vR.EOF)
                         ' Each row becomes three values joined by a separator, one row per line.
                         ' Row order comes from the query, so it affects the hash.
@@ -381,20 +383,26 @@ Namespace Core
                         vR.MoveNext()
                     End While
                 End If
+                If (Not String.IsNullOrEmpty(ErroConsulta)) Then
+                    ErrosRetorno &= ErroConsulta & Environment.NewLine
+                End If
                 ' Cleared so the next table never reads the previous recordset.
                 vR = Nothing
             Next
 
-            ' Cleared again, so on return ErrosRetorno reflects only this final query and not the
-            ' table loop.
-            ErrosRetorno = String.Empty
+            ' Cleared again; any error of this final query is appended to ErrosRetorno after the
+            ' table loop's errors.
+            ErroConsulta = String.Empty
             ' One more query after the table loop. Its rows are appended last, in the same
             ' three-value line format.
-            If (ConexaoCache.TBExecutaSql(ab.ob(1125895862) & IdProjetoSql & ab.ob(1125895802), vR, False, ErrosRetorno) > 0) Then
+            If (ConexaoCache.TBExecutaSql(ab.ob(1125895862) & IdProjetoSql & ab.ob(1125895802), vR, False, ErroConsulta) > 0) Then
                 While Not (vR.EOF)
                     vHash.AppendLine(vR.ValueStr(ab.ob(1125895778)) & ab.ob(1125895785) & vR.ValueStr(ab.ob(1125895825)) & ab.ob(1125895785) & vR.ValueStr(ab.ob(1125895811)))
                     vR.MoveNext()
                 End While
+            End If
+            If (Not String.IsNullOrEmpty(ErroConsulta)) Then
+                ErrosRetorno &= ErroConsulta & Environment.NewLine
             End If
             vR = Nothing
 
