@@ -51,7 +51,7 @@ Partial Public NotInheritable Class TabelasQuadatro
 
       tabela = New NORRARA.Dados.ITabelas.InfoTabela()
       With tabela
-        .Nome = "idnbc_contato"
+        .Nome = "Orc_Contatos"
         .Descricao = "Contatos de Orçamento"
         .Campos = NORRARA.Dados.ITabelas.InfoTabela.CamposPorArray(New String() {"idncc_int_rec", _
           "idnorc_cabec", _
@@ -149,7 +149,6 @@ Partial Public NotInheritable Class TabelasQuadatro
         .Sql = "Select " +
     "cabec.idncc_int_rec, " +
     "exped.idnorc_diagramas, " +
-    "orcitem.idnorc_item, " +
     "orcamento.idnpedtv_orcamento, " +
     "orcamento.idnpedtv_equipes, " +
     "equipes.dtbc_peds_equipes, " +
@@ -179,10 +178,9 @@ Partial Public NotInheritable Class TabelasQuadatro
 "From [orc_item_diagramas] orcamento " +
 "Left Join [orc_cabec] cabec On orcamento.idncc_int_rec = cabec.idncc_int_rec " +
 "Left Join [orc_diagramas] exped On orcamento.idnorc_diagramas = exped.idnorc_diagramas " +
-"Left Join [orc_item_pedtv] peditem On peditem.matx_preco_unit = orcamento.matx_preco_unit " +
+"Left Join [orc_item_pedtv] peditem On peditem.idnorc_item = orcamento.idnorc_item " +
 "Left Join [pedtv_pedido] pedido On pedido.idnpedtv_pedido = peditem.idnpedtv_pedido " +
 "Left Join [bc_pessoa] pessoa On pessoa.idnbc_pessoa = exped.idnbc_pessoa " +
-"Left Join [general] general On orcamento.matx_preco_unit = general.matx_general " +
 "Left Join [pedtv_prod_serv_pc] servicos On servicos.idnpedtv_prod_sv_pc = peditem.idnpedtv_prod_sv_pc " +
 "Left Join [pedtv_escalas] escala On orcamento.idnpedtv_escalas = escala.idnpedtv_escalas " +
 "Left Join [pedtv_grupos] grupos On orcamento.idnpedtv_grupos = grupos.idnpedtv_grupos " +
