@@ -53,7 +53,7 @@ Partial Public NotInheritable Class TabelasQuadatro
            C.NOrigem + ", " + C.NDescricao + ") " & _
            "VALUES(" & CStr(12) & _
                   ", " & OrigemCaixaTotal & ", " & OrigemDependenteOuManual & ", " + DescreveOrigemFluxoCaixa(TabelasQuadatro.OrigensFluxoCaixa.CaixaFolhaPgto) + ", " + _
-                  CData.N + If(bCarLike, "Folha de pagamento ", "Folha de pagamento R") + CData.NF + ", " + If(bCarLike, CData.N + "Folha de pagamento " + CData.NF, String.Empty)
+                  CData.N + If(bCarLike, "Folha de pagamento ", "Folha de pagamento R") + CData.NF + If(bCarLike, ", " + CData.N + "Folha de pagamento " + CData.NF, String.Empty) + ")"
         End If
 
         ' Issued receipts use code 4. Codes are fixed values, and the entries are not written in
@@ -102,7 +102,7 @@ Partial Public NotInheritable Class TabelasQuadatro
             sCOperacao = sCOperacao + "INSERT INTO " + C.TOperacao + " (" + C.NCod + ", " + C.NTipo + ", " +
            C.NOrigem + ", " + C.NDescricao + ") " & _
            "VALUES(" & CStr(11) & ", " & OrigemCaixaTotal & ", " & OrigemDependenteOuManual & ", " & _
-           DescreveOrigemFluxoCaixa(TabelasQuadatro.OrigensFluxoCaixa.CaixaComandas) + ")"
+           DescreveOrigemFluxoCaixa(TabelasQuadatro.OrigensFluxoCaixa.CaixaComandas) & ", " & sOrigemTitular & ")"
         End If
 
         '' Projeção de contratos
