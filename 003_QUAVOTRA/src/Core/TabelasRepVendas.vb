@@ -591,7 +591,7 @@ Public NotInheritable Class TabelasRepVendas
             Return String.IsNullOrWhiteSpace(ErrosRetorno)
 
         Else
-            If String.IsNullOrWhiteSpace(ErrosRetorno) Then Return False Else Return True
+            If String.IsNullOrWhiteSpace(ErrosRetorno) Then Return True Else Return False
         End If
 
     End Function
