@@ -95,7 +95,7 @@ Partial Public NotInheritable Class Enderecos
     End Function
 
     Public Shared Function RetornaBandeiraPais(ByVal SiglaCodigoPais As String, Optional ByVal Https As Boolean = False) As String
-        Return "https://" & If(Https, "ssl", String.Empty) & ".files.example/Bandeiras/" & SiglaCodigoPais & ".png?dl=1"
+        Return "https://" & If(Https, "ssl.", String.Empty) & "files.example/Bandeiras/" & SiglaCodigoPais & ".png?dl=1"
     End Function
 
     Public Shared Function LimpaEndereco() As DadosEndereco
@@ -215,7 +215,7 @@ Partial Public NotInheritable Class Enderecos
 
         Saida = String.Empty
         Saida &= If(Fone1 Is Nothing OrElse Fone1.Trim = String.Empty, String.Empty, "Fone 1: " & Fone1)
-        Saida &= If(Fone2 Is Nothing OrElse Fone2.Trim = String.Empty, String.Empty, If(Fone1 Is Nothing OrElse Fone1.Trim = String.Empty, String.Empty, " - ") & " E-mail: " & Fone2)
+        Saida &= If(Fone2 Is Nothing OrElse Fone2.Trim = String.Empty, String.Empty, If(Fone1 Is Nothing OrElse Fone1.Trim = String.Empty, String.Empty, " - ") & "Fone 2: " & Fone2)
         Linha2 &= Saida
 
         If Linha2.Trim.Length > 0 Then
@@ -274,7 +274,7 @@ Partial Public NotInheritable Class Enderecos
     End Function
 
     Public Shared Function BuscarEnderecosPorRuaWeb(ByRef Endereco() As DadosEndereco, ByVal Rua As String, ByVal Cidade As String, ByVal UF As String, Optional ByRef ErrosRetorno As String = "") As Boolean
-        Dim XML As String = NORRARA.Rede.HttpTCP.DownloadString("http://www.buscacep.correios.com.br/servicos/dnec/consultaLogradouroAction.do?Logradouro=" & Rua & "&Localidade=" & Cidade & "&TipodeLogradouro=&UF=" & UF, ErrosRetorno, 120000, False, String.Empty, Nothing)
+        Dim XML As String = NORRARA.Rede.HttpTCP.DownloadString("http://www.buscacep.correios.com.br/servicos/dnec/consultaLogradouroAction.do?Logradouro=" & Uri.EscapeDataString(If(Rua, String.Empty)) & "&Localidade=" & Uri.EscapeDataString(If(Cidade, String.Empty)) & "&TipodeLogradouro=&UF=" & Uri.EscapeDataString(If(UF, String.Empty)), ErrosRetorno, 120000, False, String.Empty, Nothing)
 
         XML = NORRARA.XHtml.LerTag("tabelaenderecos", XML, True, String.Empty, False)
 
@@ -326,7 +326,7 @@ Partial Public NotInheritable Class Enderecos
         UF = If(UF Is Nothing, String.Empty, UF.Trim.ToLower)
         ' Empty input returns 0 without a request. UF and city are sent lowercased.
         If Cidade = String.Empty OrElse UF = String.Empty Then Return 0
-        Dim XML As String = NORRARA.Rede.HttpTCP.DownloadString("http://m.correios.com.br/movel/buscaLocalidadeFim.do?mobileBuscaLocalidadeUFFim=" & UF & "&mobileBuscaLocalidadeLocalidadeFim=" & Cidade, ErrosRetorno, 120000, False, String.Empty, Nothing)
+        Dim XML As String = NORRARA.Rede.HttpTCP.DownloadString("http://m.correios.com.br/movel/buscaLocalidadeFim.do?mobileBuscaLocalidadeUFFim=" & Uri.EscapeDataString(UF) & "&mobileBuscaLocalidadeLocalidadeFim=" & Uri.EscapeDataString(Cidade), ErrosRetorno, 120000, False, String.Empty, Nothing)
 
         '<input name="codCidade" type="hidden" value="3104">
         XML = NORRARA.XHtml.LerTag("input name=""codCidade"" type=""hidden"" value=""", XML, True, String.Empty, False)
