@@ -345,7 +345,7 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
-         Global.System.Configuration.DefaultSettingValueAttribute("https://nfe.sefaz.am.gov.br/services2/services/RecepcaoEvento4"),
+         Global.System.Configuration.DefaultSettingValueAttribute("https://homnfe.sefaz.am.gov.br/services2/services/RecepcaoEvento4"),
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl)>
         Public ReadOnly Property QUAVOTRA_ws_nfw_am_hom_RecepcaoEvento_RecepcaoEvento4() As String
             Get
