@@ -367,7 +367,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE
                             " e está " &
                             If(SituacaoNFe = Util.EstruturaNFe.NFeSituacaoNF.NFeSituacaoAutorizada, "AUTORIZADA",
                                 If(SituacaoNFe = Util.EstruturaNFe.NFeSituacaoNF.NFeSituacaoDenegada, "DENEGADA",
-                                    If(SituacaoNFe = Util.EstruturaNFe.NFeSituacaoNF.NFeSituacaoCancelada, "CANCELADA", "CANCELADA"))) & " e o protocolo de autorização é " & ProtocoloAutorizacaoNFe & vbCrLf &
+                                    If(SituacaoNFe = Util.EstruturaNFe.NFeSituacaoNF.NFeSituacaoCancelada, "CANCELADA", "COM SITUAÇÃO NÃO IDENTIFICADA (" & SituacaoNFe.ToString() & ")"))) & " e o protocolo de autorização é " & ProtocoloAutorizacaoNFe & vbCrLf &
                             If(SituacaoNFe = Util.EstruturaNFe.NFeSituacaoNF.NFeSituacaoCancelada, " 	Protocolo do cancelamento: " & ProtocoloCancelamentoNFe & vbCrLf, String.Empty) &
                             If(ContingenciaSVCAN, vbCrLf & vbCrLf & "OBS: Enviada em contingência via SVC-AN!", If(ContingenciaSVCRS, vbCrLf & vbCrLf & "OBS: Enviada em contingência via SVC-RS!", String.Empty))
                     Else
