@@ -111,6 +111,44 @@ Public Class NFeTestes
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The signers' default tags sign the note's infNFe (NFeUtil.AssinarXml and AssinaturaDigital.NFeAssinarXml), and
+    ''' signing an NFC-e again, whose infNFeSupl stands between infNFe and the signature, keeps one signature.
+    ''' </summary>
+    <Fact>
+    Public Sub Assinatura_PadroesAssinamANotaEUmaSegundaVezNaoDuplica()
+        Dim oCertificado As X509Certificate2 = CertificadoTeste.InstalarComChave("Emitente Assinatura " & Guid.NewGuid().ToString("N"))
+        Dim sArquivo As String = Path.Combine(Path.GetTempPath(), "nfe_padroes_" & Guid.NewGuid().ToString("N") & ".xml")
+        Try
+            Dim sSujeito As String = oCertificado.Subject, sErros As String = String.Empty
+            File.WriteAllText(sArquivo, XmlNFeSemProtocolo(ChaveTeste()))
+            Assert.True(New NFeUtil(EmitenteCNPJ, "", "", "", 4, 2).AssinarXml(sArquivo, , sSujeito, sErros), sErros)
+            Assert.Equal(1, Assinaturas(sArquivo, oCertificado))
+
+            File.WriteAllText(sArquivo, XmlNFeSemProtocolo(ChaveTeste()).Replace("</infNFe>", "</infNFe><infNFeSupl><qrCode>http://nfce.exemplo/qrcode?p=1</qrCode><urlChave>http://nfce.exemplo/consulta</urlChave></infNFeSupl>"))
+            Assert.True(New AssinaturaDigital().NFeAssinarXml(sArquivo, , sSujeito, sErros), sErros)
+            Assert.True(New AssinaturaDigital().NFeAssinarXml(sArquivo, , sSujeito, sErros), sErros)
+            Assert.Equal(1, Assinaturas(sArquivo, oCertificado))
+        Finally
+            File.Delete(sArquivo)
+            CertificadoTeste.Remover(oCertificado)
+        End Try
+    End Sub
+
+    ''' <summary>Signatures in the file; the first one verifies with the certificate and references the infNFe.</summary>
+    Private Shared Function Assinaturas(ByVal sArquivo As String, ByVal oCertificado As X509Certificate2) As Integer
+        Dim oDoc As New XmlDocument() With {.PreserveWhitespace = False}
+        oDoc.Load(sArquivo)
+        Dim oAssinaturas As XmlNodeList = oDoc.GetElementsByTagName("Signature", SignedXml.XmlDsigNamespaceUrl)
+        If oAssinaturas.Count > 0 Then
+            Dim oConferir As New SignedXml(oDoc)
+            oConferir.LoadXml(CType(oAssinaturas(0), XmlElement))
+            Assert.True(oConferir.CheckSignature(oCertificado, True))
+            Assert.Equal("#NFe" & ChaveTeste(), oConferir.SignedInfo.References.Cast(Of Reference)().First().Uri)
+        End If
+        Return oAssinaturas.Count
+    End Function
+
     ''' <summary>The DANFE loads the note through CarregaXmlNFe and stops where the load stops (hidden item tag names).</summary>
     <Fact>
     Public Sub Danfe_ParaNaCargaDaNota()

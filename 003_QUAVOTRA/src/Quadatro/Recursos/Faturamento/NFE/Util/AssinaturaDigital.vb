@@ -33,6 +33,15 @@ Public NotInheritable Class AssinaturaDigital
         Me.sVXMLStringAssinado = sXml
     End Sub
 
+    Private Shared Function bPossuiAssinaturaSeguinte(ByVal oNo As XmlNode) As Boolean
+        Dim oIrmao As XmlNode = oNo.NextSibling
+        While oIrmao IsNot Nothing
+            If oIrmao.Name.Equals("Signature") Then Return True
+            oIrmao = oIrmao.NextSibling
+        End While
+        Return False
+    End Function
+
     ''' <summary>
     ''' Assina digitalmente um arquivo XML com Certificado Digital A1.
     ''' </summary>
@@ -86,7 +95,7 @@ Public NotInheritable Class AssinaturaDigital
                     ' element. Otherwise it signs every child with that name.
                     If bInfTag OrElse oFilho.Name.Equals(sTagAtributoId) Then
                         'Verifica se a tag está assinada
-                        If oFilho.NextSibling Is Nothing OrElse Not oFilho.NextSibling.Name.Equals("Signature") Then
+                        If Not bPossuiAssinaturaSeguinte(oFilho) Then
                             oXMLReference = New Reference()
                             oXMLReference.Uri = String.Empty
 
@@ -134,8 +143,8 @@ Public NotInheritable Class AssinaturaDigital
 
                             Dim xmlDigitalSignature As XmlElement = x_SignedXml.GetXml()
                             ' The signature is appended as the last child of the parent element.
-                            ' When the signed child was the last child, the signature becomes its
-                            ' next sibling, which is what the check above looks for.
+                            ' The signature then follows the signed child among its siblings,
+                            ' which is what the check above looks for.
                             oNode.AppendChild(oXML.ImportNode(xmlDigitalSignature, True))
 
                             If bInfTag = True Then
@@ -160,9 +169,9 @@ Public NotInheritable Class AssinaturaDigital
                 sArqSaida = sArqXMLAssinar
             End If
 
-            Dim str As StreamWriter = File.CreateText(sArqSaida)
-            str.Write(sXMLAssinado)
-            str.Close()
+            Using str As StreamWriter = File.CreateText(sArqSaida)
+                str.Write(sXMLAssinado)
+            End Using
         Catch ex As System.Security.Cryptography.CryptographicException
             Throw ex
         Finally
@@ -198,7 +207,7 @@ Public NotInheritable Class AssinaturaDigital
     ''' <returns>Boolean assinalando se o arquivo foi assinado com sucesso</returns>
     Public Function NFeAssinarXml(ByVal sArquivoXmlAssinar As String, Optional ByVal sArquivoXmlAssinado As String = "", _
                                   Optional ByRef sIDSubjectCertificado As String = "", Optional ByRef sErrosRetorno As String = "", _
-                                  Optional ByVal sTagAssinar As String = "infNFe", Optional ByVal sTagAtributoId As String = "infNFe", _
+                                  Optional ByVal sTagAssinar As String = "NFe", Optional ByVal sTagAtributoId As String = "infNFe", _
                                   Optional ByVal sRetornaDataValidadeCertificado As String = "") As Boolean
 
         Try
