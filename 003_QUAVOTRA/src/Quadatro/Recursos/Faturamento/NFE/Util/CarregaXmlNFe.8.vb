@@ -152,10 +152,10 @@ Partial Public NotInheritable Class CarregaXmlNFe
         Sections = New String() {lfen, ltfp, lfni}
         NotaFiscal.ListaProdutos = Me.pf(Sections, NotaFiscal.TotalProdutos)
         If NotaFiscal.Cabecalho.CFOP = String.Empty Then
-            If NotaFiscal.Emitente.Endereco.PaisBACEN <> NotaFiscal.Emitente.Endereco.PaisBACEN OrElse UCase(Trim(NotaFiscal.Emitente.Endereco.UF)) = "EX" Then
+            If NotaFiscal.Emitente.Endereco.PaisBACEN <> NotaFiscal.Terceiro.Endereco.PaisBACEN OrElse UCase(Trim(NotaFiscal.Emitente.Endereco.UF)) = "EX" Then
                 NotaFiscal.Cabecalho.CFOP = "7.949"
-            ElseIf NotaFiscal.Emitente.Endereco.UF <> NotaFiscal.Emitente.Endereco.UF Then
-                NotaFiscal.Cabecalho.CFOP = "5.949"
+            ElseIf NotaFiscal.Emitente.Endereco.UF <> NotaFiscal.Terceiro.Endereco.UF Then
+                NotaFiscal.Cabecalho.CFOP = "6.949"
             Else
                 NotaFiscal.Cabecalho.CFOP = "5.949"
             End If
