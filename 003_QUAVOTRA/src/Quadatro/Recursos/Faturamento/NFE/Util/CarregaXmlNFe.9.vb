@@ -53,6 +53,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                 ' The node name is trimmed and lowercased, so "Produto" and "PRODUTO" also count.
                 If LCase(Trim(node.Name)) = nomeNodeProduto Then
                     Dim nodeProduto As XmlNode = RetornaNodeXML(node, "prod", String.Empty, False, False)
+                    If nodeProduto Is Nothing Then Continue For
                     If Not nodeProduto Is Nothing Then
                         ' The array grows by one element per item, keeping earlier items.
                         ReDim Preserve produtos(contador)
