@@ -166,7 +166,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
                                     RetCancel = True
                                     ' A reason already taken from an event is kept, not replaced.
                                     If (MotivoCancel <> String.Empty) Then Exit For
-                                    CodStatus = RetornaNodeXML(CodStatus, "xMotivo")
+                                    CodStatus = RetornaNodeXML(inFC, "xMotivo")
                                     If (CodStatus Is Nothing) Then Exit For
                                     MotivoCancel = Trim(CodStatus.InnerText)
                                     Exit For
