@@ -82,6 +82,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             Dim x509Store As X509Store = New X509Store("MY", Security.Cryptography.X509Certificates.StoreLocation.CurrentUser)
             ' OpenExistingOnly: the store is opened, never created.
             x509Store.Open(OpenFlags.OpenExistingOnly)
+            Try
             'obtem coleção de certificados
             Dim cert As X509Certificate2Collection = x509Store.Certificates
             'localiza por validade
@@ -107,6 +108,9 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             pCertificado = collectionCert(0)
             DefineCertificado(pCertificado)
             Return True
+            Finally
+                x509Store.Close()
+            End Try
         End Function
 
         Public Sub ExibirCertSel()
@@ -129,6 +133,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
 
             Dim ostore As X509Store = New X509Store("MY", Security.Cryptography.X509Certificates.StoreLocation.CurrentUser)
             ostore.Open(OpenFlags.OpenExistingOnly)
+            Try
             Dim theCert As X509Certificate2Collection = ostore.Certificates.Find(X509FindType.FindBySubjectDistinguishedName, stCertificado, False)
 
             If theCert.Count = 0 Then
@@ -140,6 +145,9 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             DefineValidadeInicial(pCert.NotBefore)
             DefineValidadeFinal(pCert.NotAfter)
             DefineLocalizouCertificado(True)
+            Finally
+                ostore.Close()
+            End Try
         End Sub
         ''' <summary>
         ''' Returns the chosen certificate with its expiry date as text in sDataValidade, or Nothing
