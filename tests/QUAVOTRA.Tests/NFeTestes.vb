@@ -47,6 +47,12 @@ Public Class NFeTestes
         Assert.Equal(1234, oChaves.ExtrairNumeroDaChaveNFe(sChave))
     End Sub
 
+    <Fact>
+    Public Sub ChaveNFSe_SerieLidaDaChave()
+        Dim sChave As String = New ChavesNFe().GeraChaveNFSe("RS", New Date(2024, 5, 10), EmitenteCNPJ, "98", "123", 102, EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoNormal)
+        Assert.Equal("123", New NFeUtil(EmitenteCNPJ, "", "", "", 4, 2).ExtrairSerieDaChaveNFe(sChave))
+    End Sub
+
     ''' <summary>
     ''' The emitter is read; the item reader (CarregaXmlNFe.LerProdutosNF) takes its tag names from hidden strings
     ''' (Ctextoc), finds no item, and the load stops there.

@@ -89,7 +89,7 @@ Public NotInheritable Class ChavesNFe
     End Function
     Public Function ExtrairSerieDaChaveNFSe(ByVal ChaveNFe As String) As String
         If ChaveNFe Is Nothing OrElse ChaveNFe.Trim.Length = 0 Then Return String.Empty
-        ExtrairSerieDaChaveNFSe = UCase(Trim(Mid(ChaveNFe.Trim, 18, 3)))
+        ExtrairSerieDaChaveNFSe = UCase(Trim(Mid(ChaveNFe.Trim, 19, 3)))
         If IsNumeric(ExtrairSerieDaChaveNFSe) Then ExtrairSerieDaChaveNFSe = CStr(Val(ExtrairSerieDaChaveNFSe))
     End Function
     Public Function ExtrairUFDaChaveNFSe(ByVal ChaveNFe As String) As String
