@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class SettingsForm
     End Sub
 #Region "Pastas"
     Private Sub AddButton_Click(ByVal a As Object, ByVal b As EventArgs) Handles AddButton.Click
-        If ProfileTree.Nodes.Count > 255 Then
+        If ProfileTree.Nodes("Origens").Nodes.Count > 255 Then
             ExibeErros("Não pode introduzir mais o que " & CByte(255) & " pontos de backup")
             Exit Sub
         End If
@@ -79,7 +79,7 @@ Partial Friend NotInheritable Class SettingsForm
             Dim ppNo As TreeNode = ProfileTree.Nodes.Find("Origens", True)(0).Nodes.Add(String.Empty, CaminhoPasta, "FolderOpen.png", "FolderOpen.png")
             ppNo.Tag = CaminhoPasta
             ProfileTree.Nodes(0).Expand()
-            ProfileTree.SelectedNode = ProfileTree.Nodes(ProfileTree.Nodes.Count - 1)
+            ProfileTree.SelectedNode = ppNo
         Else
             MsgBox("Não existe", MsgBoxStyle.Exclamation)
         End If
@@ -98,7 +98,7 @@ Partial Friend NotInheritable Class SettingsForm
             Dim ppNo As TreeNode = ProfileTree.Nodes.Find("Origens", True)(0).Nodes.Add(String.Empty, pasta, "Base_Icon.ico", "Base_Icon.ico")
             ppNo.Tag = pasta
             ProfileTree.Nodes(0).Expand()
-            ProfileTree.SelectedNode = ProfileTree.Nodes(ProfileTree.Nodes.Count - 1)
+            ProfileTree.SelectedNode = ppNo
         Else
             MsgBox("Não existe", MsgBoxStyle.Exclamation)
         End If
