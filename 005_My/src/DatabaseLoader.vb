@@ -49,13 +49,14 @@ Public NotInheritable Class DatabaseLoader
                                           ByRef ErroAlto As String,
                                           ByVal OcultarJanela As Boolean) As Boolean
 
+        Dim ArquivoSql As String = Nothing
         Try
 
             If (String.IsNullOrWhiteSpace(Script)) Then Script = String.Format(StringResolver.Lookup(1702742417), IBD.BaseDados, DateTime.Now)
 
             If Script.Contains(StringResolver.Lookup(1702741359)) Then Script = Script.Replace("'"c, "_"c)
 
-            Dim ArquivoSql As String = NORRARA.Arquivos.RetornaNovoArquivoTemp(StringResolver.Lookup(1702742455), StringResolver.Lookup(1702742461), False, String.Empty)
+            ArquivoSql = NORRARA.Arquivos.RetornaNovoArquivoTemp(StringResolver.Lookup(1702742455), StringResolver.Lookup(1702742461), False, String.Empty)
 
             If Not NORRARA.Arquivos.GravarArquivoTexto(ArquivoSql, StringResolver.Lookup(1702742486) & IBD.BaseDados & StringResolver.Lookup(1702742511) & Script & StringResolver.Lookup(1702741367), False, False, Nothing, ErroBaixo) Then Return False
 
@@ -123,6 +124,8 @@ Public NotInheritable Class DatabaseLoader
             ErroBaixo = ex.Message
 
             Return False
+        Finally
+            If Not String.IsNullOrEmpty(ArquivoSql) Then NORRARA.Arquivos.ApagarArquivo(ArquivoSql, False, False, String.Empty)
         End Try
     End Function
 
