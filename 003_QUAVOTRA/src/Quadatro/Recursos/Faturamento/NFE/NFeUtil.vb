@@ -472,7 +472,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE
         ''' The defaults sign the infNFe element, referenced by its own Id. Other document types
         ''' must pass their own tag names.
         ''' </summary>
-        Public Function AssinarXml(ByVal ArquivoXmlAssinar As String, Optional ByVal ArquivoXmlAssinado As String = "", Optional ByRef IDSubjectCertificado As String = "", Optional ByRef ErrosRetorno As String = "", Optional ByVal TagAssinar As String = "infNFe", Optional ByVal TagAtributoId As String = "infNFe") As Boolean
+        Public Function AssinarXml(ByVal ArquivoXmlAssinar As String, Optional ByVal ArquivoXmlAssinado As String = "", Optional ByRef IDSubjectCertificado As String = "", Optional ByRef ErrosRetorno As String = "", Optional ByVal TagAssinar As String = "NFe", Optional ByVal TagAtributoId As String = "infNFe") As Boolean
             Try
                 Dim assinatura As New NFE.Util.AssinaturaDigital
                 AssinarXml = assinatura.NFeAssinarXml(ArquivoXmlAssinar, ArquivoXmlAssinado, IDSubjectCertificado, ErrosRetorno, TagAssinar, TagAtributoId, String.Empty)
