@@ -368,7 +368,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://nfce.sefaz.am.gov.br/nfce-services/services/RecepcaoEvento4")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://homnfce.sefaz.am.gov.br/nfce-services/services/RecepcaoEvento4")>  _
         Public ReadOnly Property Quadatro_ws_nfce_am_hom_RecepcaoEvento_RecepcaoEvento4() As String
             Get
                 Return CType(Me(StringResources.Lookup(1276816236)),String)
