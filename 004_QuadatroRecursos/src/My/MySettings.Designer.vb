@@ -460,7 +460,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://nfe.sefaz.am.gov.br/services2/services/RecepcaoEvento")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://homnfe.sefaz.am.gov.br/services2/services/RecepcaoEvento")>  _
         Public ReadOnly Property Quadatro_ws_nfe_am_hom_RecepcaoEvento_RecepcaoEvento() As String
             Get
                 Return CType(Me("Quadatro_ws_nfe_am_hom_RecepcaoEvento_RecepcaoEvento"),String)
