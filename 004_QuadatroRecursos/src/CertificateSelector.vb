@@ -99,6 +99,7 @@ Public NotInheritable Class CertificateSelector
         Dim store As New X509Store(StringResources.GetCachedString(1276971505), StoreLocation.CurrentUser)
 
         store.Open(OpenFlags.OpenExistingOnly)
+        Try
 
         Dim certificates As X509Certificate2Collection = store.Certificates
 
@@ -135,6 +136,9 @@ Public NotInheritable Class CertificateSelector
         Me.SetCertificate(cert)
 
         Return True
+        Finally
+            store.Close()
+        End Try
 
     End Function
 
@@ -161,6 +165,7 @@ Public NotInheritable Class CertificateSelector
         Dim store As New X509Store(StringResources.GetCachedString(1276971505), StoreLocation.CurrentUser)
 
         store.Open(OpenFlags.OpenExistingOnly)
+        Try
 
         ' Searches by subject again, so with several certificates sharing a subject the dates come
         ' from the first store match, not necessarily from cert.
@@ -184,6 +189,9 @@ Public NotInheritable Class CertificateSelector
         Me.SetValidTo(foundCertificate.NotAfter)
 
         Me.SetIsSelected(True)
+        Finally
+            store.Close()
+        End Try
 
     End Sub
 
