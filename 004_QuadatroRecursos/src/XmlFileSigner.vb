@@ -44,6 +44,14 @@ Public NotInheritable Class XmlFileSigner
 #End Region
 
 #Region "METODOS PRIVADOS"
+    Private Shared Function HasSignatureAfter(ByVal no As XmlNode) As Boolean
+        Dim irmao As XmlNode = no.NextSibling
+        While irmao IsNot Nothing
+            If irmao.Name.Equals(StringResources.Lookup(1276400763)) Then Return True
+            irmao = irmao.NextSibling
+        End While
+        Return False
+    End Function
 #End Region
 
     ''' <summary>
@@ -88,8 +96,8 @@ Public NotInheritable Class XmlFileSigner
                 Dim noFilho As XmlNode
                 For Each noFilho In noPai.ChildNodes
                     If assinarTodos OrElse noFilho.Name.Equals(tagFilha) Then
-                        ' A child whose next sibling has the looked-up name is skipped.
-                        If noFilho.NextSibling Is Nothing OrElse Not noFilho.NextSibling.Name.Equals(StringResources.Lookup(1276400763)) Then
+                        ' A child followed by a sibling with the looked-up name is skipped.
+                        If Not HasSignatureAfter(noFilho) Then
 
                             Dim referencia As New Reference
                             ' An empty Uri makes the reference cover the whole document. The first
@@ -146,9 +154,9 @@ Public NotInheritable Class XmlFileSigner
             Dim documentoSaida As XmlDocument = New XmlDocument()
             documentoSaida.PreserveWhitespace = False
             Dim conteudoXML As String = documentoXML.OuterXml
-            Dim escritor As System.IO.StreamWriter = File.CreateText(arquivoDestino)
-            escritor.Write(conteudoXML)
-            escritor.Close()
+            Using escritor As System.IO.StreamWriter = File.CreateText(arquivoDestino)
+                escritor.Write(conteudoXML)
+            End Using
         Catch ex As CryptographicException
             Throw ex
         Finally
