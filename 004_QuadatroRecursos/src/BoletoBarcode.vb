@@ -311,8 +311,8 @@ Public NotInheritable Class BoletoBarcode
 
         If codigoDeBarras Is Nothing OrElse codigoDeBarras.Trim.Length = 0 Then Return String.Empty
 
-        ' Reads characters 18-20. A numeric value loses its leading zeros.
-        Dim lexDRF As String = UCase(Trim$(Mid$(codigoDeBarras.Trim, 18, 3)))
+        ' Reads characters 19-21. A numeric value loses its leading zeros.
+        Dim lexDRF As String = UCase(Trim$(Mid$(codigoDeBarras.Trim, 19, 3)))
 
         If IsNumeric(lexDRF) Then
             lexDRF = CStr(Val(lexDRF))
