@@ -214,7 +214,7 @@ Partial Public NotInheritable Class InvoiceXmlReader
                                 If (statusMessage <> String.Empty) Then
                                     Exit For
                                 End If
-                                statusNode = NfceUtilities.SelectDescendantNode(statusNode, StringResources.GetCachedString(1276390617), String.Empty, False, False)
+                                statusNode = NfceUtilities.SelectDescendantNode(protocolNode, StringResources.GetCachedString(1276390617), String.Empty, False, False)
                                 If (statusNode Is Nothing) Then
                                     Exit For
                                 End If
