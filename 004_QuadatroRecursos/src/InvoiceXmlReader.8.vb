@@ -151,9 +151,9 @@ Partial Public NotInheritable Class InvoiceXmlReader
         ' A default code is chosen only when Header.CFOP is still empty at this point, after the
         ' items are read.
         If p_Nota.Header.CFOP = String.Empty Then
-            If p_Nota.Sender.Address.CountryCode <> p_Nota.Sender.Address.CountryCode OrElse UCase(Trim(p_Nota.Sender.Address.Uf)) = StringResources.GetCachedString(1277113877) Then
+            If p_Nota.Sender.Address.CountryCode <> p_Nota.Receiver.Address.CountryCode OrElse UCase(Trim(p_Nota.Sender.Address.Uf)) = StringResources.GetCachedString(1277113877) Then
                 p_Nota.Header.CFOP = StringResources.GetCachedString(1277121631)
-            ElseIf p_Nota.Sender.Address.Uf <> p_Nota.Sender.Address.Uf Then
+            ElseIf p_Nota.Sender.Address.Uf <> p_Nota.Receiver.Address.Uf Then
                 p_Nota.Header.CFOP = StringResources.GetCachedString(1277119030)
             Else
                 p_Nota.Header.CFOP = StringResources.GetCachedString(1277119019)
