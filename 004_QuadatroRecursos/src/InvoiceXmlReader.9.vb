@@ -53,6 +53,7 @@ Partial Public NotInheritable Class InvoiceXmlReader
 			' matches only if it is stored in lowercase.
 			If LCase(Trim(childNode.Name)) = itemTag Then
 				sectionNode = NfceUtilities.SelectDescendantNode(childNode, StringResources.GetCachedString(1276404295), String.Empty, False, False)
+				If sectionNode Is Nothing Then Continue For
 				If sectionNode IsNot Nothing Then
 					' The array grows by one element per matched item. It stays Nothing when no
 					' child matches.
