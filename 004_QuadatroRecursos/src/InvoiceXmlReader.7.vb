@@ -94,14 +94,15 @@ Partial Public NotInheritable Class InvoiceXmlReader
                     ' With no inner tax node, Values keep their defaults and the item is still
                     ' returned.
                     If ipiNode Is Nothing Then Exit For
-                    ' Each block below follows one pattern. Fields are read from the alternate tag
-                    ' name only when the first name is absent. If the first name is present, the
-                    ' block reads nothing. The blocks run in sequence, so when several alternates
-                    ' exist, later ones overwrite CstOrigin and Code set by earlier ones.
+                    ' Each block below follows one pattern. Fields are read from the node found under
+                    ' the first tag name or, when it is absent, under the alternate one. The blocks run
+                    ' in sequence, so when several groups exist, later ones overwrite CstOrigin and
+                    ' Code set by earlier ones.
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276403016))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276405612))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             ' CShort throws when the parsed number falls outside -32768 to 32767,
                             ' and nothing in this method catches it. CShort also rounds halves to
                             ' even, so 2.5 becomes 2.
@@ -111,14 +112,14 @@ Partial Public NotInheritable Class InvoiceXmlReader
                             .IcmsBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399832), Nothing))
                             .IcmsAmount = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399654), Nothing))
                             .IpiRate = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402336), Nothing))
-                        End If
                     End If
                     ' This variant reads more fields than the previous one. Bases, rates and
                     ' amounts it does not read keep whatever an earlier block set.
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402363))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276405624))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             .CstOrigin = CShort(Numeros.Val(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276403029), Nothing)))
                             .Code = Formatacao.So_Numeros(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1277130739), Nothing), False)
                             .IcmsBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399832), Nothing))
@@ -128,23 +129,23 @@ Partial Public NotInheritable Class InvoiceXmlReader
                             .PisBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399666), Nothing))
                             .CofinsRate = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402321), Nothing))
                             .PisAmount = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402403), Nothing))
-                        End If
                     End If
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402213))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276405572))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             .CstOrigin = CShort(Numeros.Val(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276403029), Nothing)))
                             .Code = Formatacao.So_Numeros(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1277130739), Nothing), False)
                             .IcmsBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399832), Nothing))
                             .IcmsAmount = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399654), Nothing))
                             .IpiRate = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402336), Nothing))
-                        End If
                     End If
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402179))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276405584))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             .CstOrigin = CShort(Numeros.Val(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276403029), Nothing)))
                             .Code = Formatacao.So_Numeros(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1277130739), Nothing), False)
                             .IcmsBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399832), Nothing))
@@ -154,43 +155,43 @@ Partial Public NotInheritable Class InvoiceXmlReader
                             .PisBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399666), Nothing))
                             .CofinsRate = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402321), Nothing))
                             .PisAmount = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402403), Nothing))
-                        End If
                     End If
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402188))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276405596))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             .CstOrigin = CShort(Numeros.Val(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276403029), Nothing)))
                             .Code = Formatacao.So_Numeros(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1277130739), Nothing), False)
-                        End If
                     End If
                     ' If the alternates here and above are both present, whichever block runs
                     ' later decides CstOrigin, Code and the shared ICMS fields.
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402201))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276404904))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             .CstOrigin = CShort(Numeros.Val(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276403029), Nothing)))
                             .Code = Formatacao.So_Numeros(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1277130739), Nothing), False)
                             .IcmsBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399832), Nothing))
                             .IcmsAmount = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399654), Nothing))
                             .IpiRate = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402336), Nothing))
-                        End If
                     End If
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402282))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276404916))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             .CstOrigin = CShort(Numeros.Val(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276403029), Nothing)))
                             .Code = Formatacao.So_Numeros(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1277130739), Nothing), False)
                             .PisBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399666), Nothing))
                             .PisAmount = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402403), Nothing))
-                        End If
                     End If
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402580))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276404864))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             .CstOrigin = CShort(Numeros.Val(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276403029), Nothing)))
                             .Code = Formatacao.So_Numeros(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1277130739), Nothing), False)
                             .IcmsBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399832), Nothing))
@@ -200,12 +201,12 @@ Partial Public NotInheritable Class InvoiceXmlReader
                             .PisBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399666), Nothing))
                             .CofinsRate = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402321), Nothing))
                             .PisAmount = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402403), Nothing))
-                        End If
                     End If
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402657))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276404876))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             .CstOrigin = CShort(Numeros.Val(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276403029), Nothing)))
                             .Code = Formatacao.So_Numeros(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1277130739), Nothing), False)
                             .IcmsBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399832), Nothing))
@@ -215,19 +216,19 @@ Partial Public NotInheritable Class InvoiceXmlReader
                             .PisBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399666), Nothing))
                             .CofinsRate = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402321), Nothing))
                             .PisAmount = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402403), Nothing))
-                        End If
                     End If
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402001))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276404888))
-                        ' This variant sets a fixed CstOrigin of 102 and reads no fields from the
-                        ' node. It also leaves Code as an earlier block set it.
-                        If Not taxNode Is Nothing Then .CstOrigin = 102
                     End If
+                    ' This variant sets a fixed CstOrigin of 102 and reads no fields from the
+                    ' node. It also leaves Code as an earlier block set it.
+                    If Not taxNode Is Nothing Then .CstOrigin = 102
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402674))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276404964))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             .CstOrigin = CShort(Numeros.Val(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276403029), Nothing)))
                             ' From this block on, Code is read from a different child tag than in
                             ' the blocks above.
@@ -236,20 +237,20 @@ Partial Public NotInheritable Class InvoiceXmlReader
                             ' the ones below.
                             .ConvertedQuantity = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402638), Nothing))
                             .ConvertedAmount = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402648), Nothing))
-                        End If
                     End If
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402478))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276404983))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             .CstOrigin = CShort(Numeros.Val(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276403029), Nothing)))
                             .Code = Formatacao.So_Numeros(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402626), Nothing), False)
-                        End If
                     End If
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402494))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276404934))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             .CstOrigin = CShort(Numeros.Val(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276403029), Nothing)))
                             .Code = Formatacao.So_Numeros(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402626), Nothing), False)
                             .IpiBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402308), Nothing))
@@ -258,24 +259,24 @@ Partial Public NotInheritable Class InvoiceXmlReader
                             .PisAmount = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402403), Nothing))
                             .ConvertedQuantity = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402638), Nothing))
                             .ConvertedAmount = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402648), Nothing))
-                        End If
                     End If
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402446))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276404945))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             .CstOrigin = CShort(Numeros.Val(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276403029), Nothing)))
                             .Code = Formatacao.So_Numeros(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402626), Nothing), False)
                             .IpiBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402308), Nothing))
                             .PisBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276399666), Nothing))
                             .CofinsRate = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402321), Nothing))
                             .PisAmount = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402403), Nothing))
-                        End If
                     End If
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402462))
                     If taxNode Is Nothing Then
                         taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276404768))
-                        If Not taxNode Is Nothing Then
+                    End If
+                    If Not taxNode Is Nothing Then
                             .CstOrigin = CShort(Numeros.Val(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276403029), Nothing)))
                             .Code = Formatacao.So_Numeros(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402626), Nothing), False)
                             ' Pis values from an earlier block are cleared here, so they do not
@@ -284,14 +285,13 @@ Partial Public NotInheritable Class InvoiceXmlReader
                             .PisAmount = 0
                             .CofinsBase = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402542), Nothing))
                             .CofinsAmount = Numeros.ValEx(NfceUtilities.GetNodeTextByPath(taxNode, StringResources.GetCachedString(1276402553), Nothing))
-                        End If
                     End If
-                    ' The last variant ends the search in every case. If the first name is
-                    ' present, the search stops without reading anything. If both names are
-                    ' absent, it stops with the values gathered so far.
+                    ' The last variant ends the search in every case. If both names are absent, it
+                    ' stops with the values gathered so far.
                     taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276402510))
-                    If Not taxNode Is Nothing Then Exit For
-                    taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276404787))
+                    If taxNode Is Nothing Then
+                        taxNode = NfceUtilities.FindChildByName(ipiNode, StringResources.GetCachedString(1276404787))
+                    End If
                     If taxNode Is Nothing Then Exit For
                     ' This final read overwrites every field it names, including those filled by
                     ' earlier blocks.
