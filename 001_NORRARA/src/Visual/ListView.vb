@@ -96,7 +96,7 @@ Namespace Visual
 
 		''' <summary>
 		''' Returns -1 only for an empty list. With items but no selection it reports 0. The setter
-		''' index must be within Items.
+		''' index must be within Items, or -1 to clear the selection.
 		''' </summary>
 		<DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)>
 		Public Property SelectedIndex As Integer
@@ -113,7 +113,11 @@ Namespace Visual
 				Return 0
 			End Get
 			Set(value As Integer)
-                InnerListView.Items(value).Selected = True
+                If value = -1 Then
+                    InnerListView.SelectedItems.Clear()
+                Else
+                    InnerListView.Items(value).Selected = True
+                End If
 			End Set
 		End Property
 
