@@ -106,6 +106,16 @@ Partial Public NotInheritable Class Anexos
 
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.components IsNot Nothing Then
+                Me.components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Event ExibirAnexo()
     Event RemoverAnexo()
     Event SelecionarAnexo()
