@@ -12,6 +12,16 @@ Namespace Visual
 
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.components IsNot Nothing Then
+                Me.components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Public ReadOnly Property Ballon As ToolTip
         Get
             Return ToolTip1
