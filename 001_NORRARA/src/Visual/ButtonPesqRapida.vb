@@ -36,6 +36,16 @@ Public NotInheritable Class ButtonPesqRapida : Inherits Button
     End Sub
     Private components As System.ComponentModel.IContainer
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.components IsNot Nothing Then
+                Me.components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     <Browsable(False)>
     <EditorBrowsable(EditorBrowsableState.Never)>
     <Editable(False)>
