@@ -26,11 +26,27 @@ Public NotInheritable Class ButtonVisImpressao
         MyBase.UseVisualStyleBackColor = True
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.components IsNot Nothing Then
+                Me.components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Public Sub PermiteImprimir(Permite As Boolean)
         Me.Enabled = Permite
     End Sub
 
     Private Sub PressImp(sender As Object, e As KeyEventArgs)
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, Form).KeyDown, AddressOf PressImp
+            HandlerMontado = False
+            Exit Sub
+        End If
         If e.KeyCode = Keys.W And e.Control = True Then
             e.Handled = True
             ' The key is marked handled even when nothing happens. Visible is False also when a
