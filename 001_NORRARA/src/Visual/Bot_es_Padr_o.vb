@@ -31,7 +31,23 @@ Namespace Visual
 
         End Sub
 
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            Try
+                If disposing AndAlso Me.components IsNot Nothing Then
+                    Me.components.Dispose()
+                End If
+            Finally
+                MyBase.Dispose(disposing)
+            End Try
+        End Sub
+
         Private Sub nBtnExcluir_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+            ' A button no longer on this form, for example disposed, drops its handler instead.
+            If Me.FindForm IsNot sender Then
+                RemoveHandler DirectCast(sender, Form).KeyDown, AddressOf nBtnExcluir_KeyDown
+                KeyDown_Primeiro = False
+                Exit Sub
+            End If
             If e.KeyCode = Keys.E And e.Control Then
                 ' Handled is set before the Enabled and Visible test. Ctrl+E is therefore consumed
                 ' even while the button is disabled or hidden.
@@ -55,7 +71,7 @@ Namespace Visual
 
         ''' <summary>
         ''' Set once the form's KeyDown handler is attached, so repeated Paint events add only one
-        ''' subscription. It is never cleared, so the handler stays on the first form found.
+        ''' subscription. The KeyDown handler clears it once the button leaves that form.
         ''' </summary>
         Dim KeyDown_Primeiro As Boolean
 
@@ -267,7 +283,23 @@ Namespace Visual
 
         End Sub
 
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            Try
+                If disposing AndAlso Me.components IsNot Nothing Then
+                    Me.components.Dispose()
+                End If
+            Finally
+                MyBase.Dispose(disposing)
+            End Try
+        End Sub
+
         Private Sub nBtnFechar_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+            ' A button no longer on this form, for example disposed, drops its handler instead.
+            If Me.FindForm IsNot sender Then
+                RemoveHandler DirectCast(sender, Form).KeyDown, AddressOf nBtnFechar_KeyDown
+                KeyDown_Primeiro = False
+                Exit Sub
+            End If
             If e.KeyCode = Keys.Escape Then
                 Dim z As Form = Me.FindForm
                 ' Escape closes the form only when some control has focus and that control is none
@@ -302,7 +334,7 @@ Namespace Visual
         End Sub
 
         ''' <summary>
-        ''' Guards the one-time hook; never cleared.
+        ''' Guards the one-time hook; cleared when the button leaves that form.
         ''' </summary>
         Dim KeyDown_Primeiro As Boolean
 
@@ -510,7 +542,23 @@ Namespace Visual
 
         End Sub
 
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            Try
+                If disposing AndAlso Me.components IsNot Nothing Then
+                    Me.components.Dispose()
+                End If
+            Finally
+                MyBase.Dispose(disposing)
+            End Try
+        End Sub
+
         Private Sub nBtnGravar_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+            ' A button no longer on this form, for example disposed, drops its handler instead.
+            If Me.FindForm IsNot sender Then
+                RemoveHandler DirectCast(sender, Form).KeyDown, AddressOf nBtnGravar_KeyDown
+                KeyDown_Primeiro = False
+                Exit Sub
+            End If
             If e.KeyCode = Keys.G And e.Control Then
                 ' Ctrl+G is consumed even while the button is disabled or hidden.
                 e.Handled = True
@@ -530,7 +578,7 @@ Namespace Visual
         End Sub
 
         ''' <summary>
-        ''' Guards the one-time hook; never cleared.
+        ''' Guards the one-time hook; cleared when the button leaves that form.
         ''' </summary>
         Dim KeyDown_Primeiro As Boolean
 
@@ -731,7 +779,23 @@ Namespace Visual
             MyBase.UseVisualStyleBackColor = True
         End Sub
 
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            Try
+                If disposing AndAlso Me.components IsNot Nothing Then
+                    Me.components.Dispose()
+                End If
+            Finally
+                MyBase.Dispose(disposing)
+            End Try
+        End Sub
+
         Private Sub nBtnImprimir_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+            ' A button no longer on this form, for example disposed, drops its handler instead.
+            If Me.FindForm IsNot sender Then
+                RemoveHandler DirectCast(sender, Form).KeyDown, AddressOf nBtnImprimir_KeyDown
+                KeyDown_Primeiro = False
+                Exit Sub
+            End If
             If e.KeyCode = Keys.I And e.Control Then
                 e.Handled = True
                 If Me.Enabled And Me.Visible Then
@@ -752,7 +816,7 @@ Namespace Visual
         End Sub
 
         ''' <summary>
-        ''' Guards the one-time hook; never cleared.
+        ''' Guards the one-time hook; cleared when the button leaves that form.
         ''' </summary>
         Dim KeyDown_Primeiro As Boolean
 
