@@ -18,6 +18,16 @@ Partial Public NotInheritable Class ButtonMoveAnterior
 
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.iContainer1 IsNot Nothing Then
+                Me.iContainer1.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Public Overrides Property Text() As String
         Get
             Return MyBase.Text
@@ -29,8 +39,14 @@ Partial Public NotInheritable Class ButtonMoveAnterior
     End Property
 
     Private Sub TrataEventoKeyDownAlt_P(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        ' Plain F6 with no modifier. It clicks even when the button is disabled or hidden.
-        If e.KeyCode = Keys.F6 Then
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, System.Windows.Forms.Form).KeyDown, AddressOf TrataEventoKeyDownAlt_P
+            _Instalado = False
+            Exit Sub
+        End If
+        ' Plain F6 with no modifier. It clicks only when the button is enabled and visible.
+        If e.KeyCode = Keys.F6 AndAlso Me.Enabled AndAlso Me.Visible Then
             e.Handled = True
             PerformClick()
         End If
