@@ -9,6 +9,16 @@ Namespace Visual.WinForms
             InitializeComponent()
         End Sub
 
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            Try
+                If disposing AndAlso Me.components IsNot Nothing Then
+                    Me.components.Dispose()
+                End If
+            Finally
+                MyBase.Dispose(disposing)
+            End Try
+        End Sub
+
         Public Overrides Property Text() As String
             Get
                 Return MyBase.Text
@@ -22,7 +32,13 @@ Namespace Visual.WinForms
 
         Private Sub ButtonCancelar_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 
-            If e.KeyCode = Keys.Escape Then PerformClick()
+            ' A button no longer on this form, for example disposed, drops its handler instead.
+            If Me.FindForm IsNot sender Then
+                RemoveHandler DirectCast(sender, Windows.Forms.Form).KeyDown, AddressOf ButtonCancelar_KeyDown
+                mblnIsHandled = False
+                Exit Sub
+            End If
+            If e.KeyCode = Keys.Escape AndAlso Me.Enabled AndAlso Me.Visible Then PerformClick()
 
         End Sub
 
