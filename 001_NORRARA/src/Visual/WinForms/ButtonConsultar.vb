@@ -7,6 +7,16 @@ Namespace Visual.WinForms
             InitializeComponent()
         End Sub
 
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            Try
+                If disposing AndAlso Me.components IsNot Nothing Then
+                    Me.components.Dispose()
+                End If
+            Finally
+                MyBase.Dispose(disposing)
+            End Try
+        End Sub
+
         Public Overrides Property Text() As String
             Get
                 Return MyBase.Text
@@ -19,9 +29,15 @@ Namespace Visual.WinForms
 
         Private Sub ButtonConsultar_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 
-            ' e.Control is also true when Shift is held, so Ctrl+Shift+P matches too. The key is
-            ' marked handled before the click is raised.
-            If e.KeyCode = Keys.P And e.Control Then e.Handled = True : PerformClick()
+            ' A button no longer on this form, for example disposed, drops its handler instead.
+            If Me.FindForm IsNot sender Then
+                RemoveHandler DirectCast(sender, Windows.Forms.Form).KeyDown, AddressOf ButtonConsultar_KeyDown
+                mblnIsHandled = False
+                Exit Sub
+            End If
+            ' e.Control is also true when Shift is held, so Ctrl+Shift+P matches too. Only while the
+            ' button is enabled and visible is the key marked handled and the click raised.
+            If e.KeyCode = Keys.P And e.Control And Me.Enabled And Me.Visible Then e.Handled = True : PerformClick()
 
         End Sub
 
