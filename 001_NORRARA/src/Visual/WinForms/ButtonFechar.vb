@@ -18,6 +18,16 @@ Partial Public NotInheritable Class ButtonFechar
 
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.iContainer1 IsNot Nothing Then
+                Me.iContainer1.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Public Overrides Property Text() As String
         Get
             Return MyBase.Text
@@ -29,6 +39,12 @@ Partial Public NotInheritable Class ButtonFechar
     End Property
 
     Private Sub TrataEventoKeyDownEsc(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, System.Windows.Forms.Form).KeyDown, AddressOf TrataEventoKeyDownEsc
+            _Instalado = False
+            Exit Sub
+        End If
         If e.KeyCode = Keys.Escape Then
             Dim frm As System.Windows.Forms.Form = Me.FindForm
 
