@@ -17,6 +17,16 @@ Partial Public NotInheritable Class ButtonGravar
 
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.iContainer1 IsNot Nothing Then
+                Me.iContainer1.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Public Overrides Property Text() As String
         Get
             Return MyBase.Text
@@ -28,6 +38,12 @@ Partial Public NotInheritable Class ButtonGravar
     End Property
 #End Region
     Private Sub TrataEventoKeyDownAlt_G(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, System.Windows.Forms.Form).KeyDown, AddressOf TrataEventoKeyDownAlt_G
+            _Instalado = False
+            Exit Sub
+        End If
         ' Ctrl+G. The key is marked handled even when the button is disabled or hidden.
         If e.KeyCode = Keys.G And e.Control Then
             e.Handled = True
