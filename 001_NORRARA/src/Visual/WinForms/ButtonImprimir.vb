@@ -18,6 +18,16 @@ Partial Public NotInheritable Class ButtonImprimir
         PermiteImprimir(False)
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.iContainer1 IsNot Nothing Then
+                Me.iContainer1.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Public Overrides Property Text() As String
         Get
             Return MyBase.Text
@@ -37,6 +47,12 @@ Partial Public NotInheritable Class ButtonImprimir
 #Region "Eventos"
 
     Private Sub TrataEventoKeyDownAlt_I(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, System.Windows.Forms.Form).KeyDown, AddressOf TrataEventoKeyDownAlt_I
+            _Instalado = False
+            Exit Sub
+        End If
         ' Ctrl+I. The key is marked handled even while printing is not permitted.
         If e.KeyCode = Keys.I And e.Control Then
             e.Handled = True
