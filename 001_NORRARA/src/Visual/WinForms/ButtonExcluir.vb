@@ -18,6 +18,16 @@ Partial Public NotInheritable Class ButtonExcluir
 
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.iContainer1 IsNot Nothing Then
+                Me.iContainer1.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Public Overrides Property Text() As String
         Get
             Return MyBase.Text
@@ -30,6 +40,12 @@ Partial Public NotInheritable Class ButtonExcluir
 #End Region
 
     Private Sub TrataEventoKeyDownAlt_E(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, System.Windows.Forms.Form).KeyDown, AddressOf TrataEventoKeyDownAlt_E
+            _Instalado = False
+            Exit Sub
+        End If
         ' Ctrl+E. The key is marked handled even when the button is disabled or hidden.
         If e.KeyCode = Keys.E And e.Control Then
             e.Handled = True
@@ -52,8 +68,8 @@ Partial Public NotInheritable Class ButtonExcluir
 
     Private _Instalado As Boolean
     ''' <summary>
-    ''' Waits for a paint so FindForm can return the form. The flag prevents a second subscription,
-    ''' and the handler is never removed from that form.
+    ''' Waits for a paint so FindForm can return the form. The flag prevents a second subscription;
+    ''' the handler drops itself once the button leaves that form.
     ''' </summary>
     Private Sub InstallKeyPreview(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         If Not _Instalado Then
