@@ -7,6 +7,16 @@ Namespace Visual.WinForms
             InitializeComponent()
         End Sub
 
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            Try
+                If disposing AndAlso Me.components IsNot Nothing Then
+                    Me.components.Dispose()
+                End If
+            Finally
+                MyBase.Dispose(disposing)
+            End Try
+        End Sub
+
         Public Overrides Property Text() As String
             Get
                 Return MyBase.Text
@@ -19,6 +29,12 @@ Namespace Visual.WinForms
 
         Private Sub ButtonAjuda_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
 
+            ' A button no longer on this form, for example disposed, drops its handler instead.
+            If Me.FindForm IsNot sender Then
+                RemoveHandler DirectCast(sender, Windows.Forms.Form).KeyDown, AddressOf ButtonAjuda_KeyDown
+                mblnIsHandled = False
+                Exit Sub
+            End If
             ' Only KeyCode is tested, so Shift+F1 also matches. The key is consumed even when the
             ' button is disabled or hidden, but it clicks only when the button is Enabled and
             ' Visible.
