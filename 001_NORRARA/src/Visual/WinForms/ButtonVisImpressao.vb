@@ -21,6 +21,16 @@ Partial Public NotInheritable Class ButtonVisImpressao
         PermiteImprimir(False)
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.iContainer1 IsNot Nothing Then
+                Me.iContainer1.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Public Overrides Property Text() As String
         Get
             Return MyBase.Text
@@ -40,15 +50,17 @@ Partial Public NotInheritable Class ButtonVisImpressao
 #Region "Eventos"
 
     Private Sub TrataEventoKeyDownAlt_W(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        ' Ctrl+W. Setting Handled does not stop other KeyDown subscribers on the form, such as
-        ' ButtonVisualizar, which also listens for Ctrl+W.
-        If e.KeyCode = Keys.W And e.Control Then
+        ' A button no longer on this form, for example disposed, drops its handler instead.
+        If Me.FindForm IsNot sender Then
+            RemoveHandler DirectCast(sender, System.Windows.Forms.Form).KeyDown, AddressOf TrataEventoKeyDownAlt_W
+            _Instalado = False
+            Exit Sub
+        End If
+        ' Ctrl+W clicks only while the button is enabled and visible and no other handler took it,
+        ' such as ButtonVisualizar, which also listens for Ctrl+W.
+        If Not e.Handled AndAlso Me.Enabled AndAlso Me.Visible AndAlso e.KeyCode = Keys.W AndAlso e.Control Then
             e.Handled = True
-
-            If Me.Enabled And Me.Visible Then
-                PerformClick()
-            End If
-
+            PerformClick()
         End If
     End Sub
 
