@@ -18,6 +18,16 @@ Partial Public NotInheritable Class ButtonGravarFechar
 
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.iContainer1 IsNot Nothing Then
+                Me.iContainer1.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Public Overrides Property Text() As String
         Get
             Return MyBase.Text
