@@ -10,6 +10,16 @@ Namespace Visual.WinForms
             InitializeComponent()
         End Sub
 
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            Try
+                If disposing AndAlso Me.components IsNot Nothing Then
+                    Me.components.Dispose()
+                End If
+            Finally
+                MyBase.Dispose(disposing)
+            End Try
+        End Sub
+
         '
         ' Summary:
         '     Propriedade que controla se o Form deve ser destacado de forma diferenciada
