@@ -16,6 +16,16 @@ Public NotInheritable Class Anexos
         Me.TemAnexo = False
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me.components IsNot Nothing Then
+                Me.components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
 #Region "Propriedades do controle"
     Private Property Texto() As String
         Get
