@@ -32,6 +32,16 @@ Namespace Visual.WinForms
             Me.SizeMode = Windows.Forms.PictureBoxSizeMode.CenterImage
         End Sub
 
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            Try
+                If disposing AndAlso Me.Components IsNot Nothing Then
+                    Me.Components.Dispose()
+                End If
+            Finally
+                MyBase.Dispose(disposing)
+            End Try
+        End Sub
+
         Public Shadows Property Novo As Boolean = False
 
         ''' <summary>
