@@ -13,6 +13,16 @@ Public NotInheritable Class AlertButton
         Call InitializeComponent()
     End Sub
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso Me._Components IsNot Nothing Then
+                Me._Components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
     Public ReadOnly Property Ballon() As ToolTip
         Get
             Return _Toltip
