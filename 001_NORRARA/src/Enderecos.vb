@@ -272,7 +272,7 @@
     Public Shared Function BuscarEnderecosPorRuaWeb(ByRef Endereco As Enderecos.DadosEndereco(), ByVal Rua As String, ByVal Cidade As String, ByVal UF As String, Optional ByRef ErrosRetorno As String = "") As Boolean
         Dim iRetHTML, iPedacinhoHTML, iNome As String
 
-        iRetHTML = Rede.HttpTCP.DownloadString("https://viacep.com.br/ws/" & Rua & "/" & Cidade & "/" & UF, ErrosRetorno, 120000, False, String.Empty, Nothing)
+        iRetHTML = Rede.HttpTCP.DownloadString("https://viacep.com.br/ws/" & Uri.EscapeDataString(If(Rua, String.Empty)) & "/" & Uri.EscapeDataString(If(Cidade, String.Empty)) & "/" & Uri.EscapeDataString(If(UF, String.Empty)), ErrosRetorno, 120000, False, String.Empty, Nothing)
         iRetHTML = XHtml.LerTag("xmlcep", iRetHTML, True, String.Empty, False)
 
         ReDim Endereco(100)
@@ -313,7 +313,7 @@
         UF = If(UF Is Nothing, String.Empty, UF.Trim.ToLower)
         If Cidade = String.Empty OrElse UF = String.Empty Then Return 0
 
-        Dim iRetHTML As String = Rede.HttpTCP.DownloadString("http://viacep.com.br/ws/" & UF & "/" & Cidade, ErrosRetorno, 120000, False, String.Empty, Nothing)
+        Dim iRetHTML As String = Rede.HttpTCP.DownloadString("http://viacep.com.br/ws/" & Uri.EscapeDataString(UF) & "/" & Uri.EscapeDataString(Cidade), ErrosRetorno, 120000, False, String.Empty, Nothing)
         iRetHTML = XHtml.LerTag("ibge", iRetHTML, True, String.Empty, False)
 
         Return Numeros.ValInt(iRetHTML)
