@@ -109,7 +109,11 @@ Partial Public NotInheritable Class SmtpSettingsForm
         dadosSMTPAlerta = New AcessoSMTP With {.Servidor = txtServidorEMail.Text, .Porta = Numeros.ValInt(cbbPortaSMTP.Text), .Email = txtEMail.Text, .LoginSMTP = txtLoginSMTP.Text, .Senha = txtSenhaEMail.Text, .UsarSSL = If(cbbUsarCriptografia.Text.ToLower = "ssl", Microsoft.VisualBasic.TriState.True, If(cbbUsarCriptografia.Text.ToLower = "tls", Microsoft.VisualBasic.TriState.False, TriState.UseDefault)), .GerarMessageId = chkGerarMessageId.Checked}
         ' Only the copy-to address is trimmed before saving. The other fields are stored exactly
         ' as typed.
-        frmAuxConfig.SaveMailConfig(New SmtpSettings With {.IsEnabled = chkAutenticar.Checked, .Access = dadosSMTPAlerta, .Host = Trim(txtCopyTo.Text)})
+        Dim sErro As String = String.Empty
+        If Not frmAuxConfig.SaveMailConfig(New SmtpSettings With {.IsEnabled = chkAutenticar.Checked, .Access = dadosSMTPAlerta, .Host = Trim(txtCopyTo.Text)}, sErro) Then
+            Geral.ExibeErros(sErro)
+            Exit Sub
+        End If
 
         Me.DialogResult = DialogResult.OK
         Me.Close()
@@ -126,15 +130,14 @@ Partial Public NotInheritable Class SmtpSettingsForm
             ' Both lists are rebuilt before the saved values are applied, so the index lookups
             ' below search the fresh items.
             Me.cbbPortaSMTP.Items.Clear()
-            Me.cbbPortaSMTP.Items.Add("SMTP personalizado")
-            Me.cbbPortaSMTP.Items.Add("Google GMail (Seu E-Mail)")
-            Me.cbbPortaSMTP.Items.Add("Microsoft Outlook.com (Seu E-Mail)")
-            Me.cbbPortaSMTP.Items.Add("Yahoo Mail (Seu E-Mail)")
+            Me.cbbPortaSMTP.Items.Add("25")
+            Me.cbbPortaSMTP.Items.Add("465")
+            Me.cbbPortaSMTP.Items.Add("587")
             Me.cbbPortaSMTP.SelectedIndex = 0
             Me.cbbUsarCriptografia.Items.Clear()
-            Me.cbbUsarCriptografia.Items.Add("SMTP personalizado")
-            Me.cbbUsarCriptografia.Items.Add("Google GMail (Seu E-Mail)")
-            Me.cbbUsarCriptografia.Items.Add("Yahoo Mail (Seu E-Mail)")
+            Me.cbbUsarCriptografia.Items.Add("Padrão")
+            Me.cbbUsarCriptografia.Items.Add("SSL")
+            Me.cbbUsarCriptografia.Items.Add("TLS")
             Me.cbbUsarCriptografia.SelectedIndex = 0
 
             Dim cAuxConfig As New SettingsRepository(SyncEntry.ActiveDatabase)
