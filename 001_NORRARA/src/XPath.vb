@@ -13,22 +13,16 @@ Imports System.IO
     Public Function Validate(ByVal XmlFile As String, ByVal XsdFile As String, Optional ByRef ErrorMessage As String = "") As Boolean
         Try
             Dim XmlReaderSetting As New XmlReaderSettings
-            Dim nomeSchema As String = String.Empty
-            Try
-                nomeSchema = Replace(Split(Split(System.IO.File.ReadAllText(XsdFile), "<xs:element name=""", -1, CompareMethod.Text)(1), """")(1), """", String.Empty)
-            Catch ex As Exception
-
-            End Try
             XmlReaderSetting.Schemas.Add(Nothing, XsdFile)
             XmlReaderSetting.ValidationType = ValidationType.Schema
             Using vXmlReader As XmlReader = XmlReader.Create(XmlFile, XmlReaderSetting)
-            Dim vXmlDocument As New XmlDocument()
-            ' With no handler on the settings, schema errors throw here and reach the catch.
-            vXmlDocument.Load(vXmlReader)
-            Dim eventHandler As New ValidationEventHandler(AddressOf ValidationEventHandler)
-            ' Errors in this pass go to an empty handler and never change the result.
-            vXmlDocument.Validate(eventHandler)
-            Return True
+                Dim vXmlDocument As New XmlDocument()
+                ' With no handler on the settings, schema errors throw here and reach the catch.
+                vXmlDocument.Load(vXmlReader)
+                Dim eventHandler As New ValidationEventHandler(AddressOf ValidationEventHandler)
+                ' Errors in this pass go to an empty handler and never change the result.
+                vXmlDocument.Validate(eventHandler)
+                Return True
             End Using
         Catch ex As Exception
             ErrorMessage = ex.Message
