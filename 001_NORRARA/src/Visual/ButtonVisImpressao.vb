@@ -47,13 +47,11 @@ Public NotInheritable Class ButtonVisImpressao
             HandlerMontado = False
             Exit Sub
         End If
-        If e.KeyCode = Keys.W And e.Control = True Then
+        ' Ctrl+W clicks only while the button is enabled and visible and no other handler took it,
+        ' such as ButtonVisualizar, which also listens for Ctrl+W.
+        If Not e.Handled AndAlso Me.Enabled AndAlso Me.Visible AndAlso e.KeyCode = Keys.W AndAlso e.Control Then
             e.Handled = True
-            ' The key is marked handled even when nothing happens. Visible is False also when a
-            ' parent container is hidden.
-            If Me.Enabled = True And Me.Visible = True Then
-                Me.PerformClick()
-            End If
+            Me.PerformClick()
         End If
 
     End Sub

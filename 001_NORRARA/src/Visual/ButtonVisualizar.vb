@@ -42,12 +42,12 @@ Public NotInheritable Class ButtonVisualizar
     Private Sub PressImp(sender As Object, e As KeyEventArgs)
         ' KeyCode carries no modifiers and only Control is tested, so Ctrl+Shift+W also clicks.
         ' A key already handled, for example by a ButtonVisImpressao on the same form, also bound
-        ' to Ctrl+W, is left alone.
+        ' to Ctrl+W, is left alone, and a disabled or hidden button leaves the key to it.
         If Me.FindForm IsNot sender Then
             HandlerRemove(Me, EventArgs.Empty)
             Return
         End If
-        If Not e.Handled AndAlso e.KeyCode = Keys.W And e.Control = True Then
+        If Not e.Handled AndAlso Me.CanSelect AndAlso e.KeyCode = Keys.W And e.Control = True Then
             e.Handled = True
             Me.PerformClick()
         End If
