@@ -266,7 +266,7 @@ Public NotInheritable Class DataHora
 
                 nMinutos = Numeros.ParteInteira(vHora)
 
-                vHora = Numeros.ValEx("0." & Numeros.ParteDecimal(vHora), Numeros.TiposNumerosValEx.ValExNumero)
+                vHora = Numeros.ParteDecimalNumero(vHora)
 
                 vHora *= 60
 

@@ -81,11 +81,12 @@ Public Class AlteracaoEDatasTests
         End Try
     End Sub
 
-    ' 5400 segundos são 01:30 e 3660 são 01:01 (antes: os minutos saíam da parte decimal de horas * 60).
+    ' 5400 segundos são 01:30, 3660 são 01:01 e 3665 são 01:01:05 (antes: os minutos saíam da parte decimal de horas * 60).
     <Fact>
     Public Sub ConvSegundosHora_ContaOsMinutos()
         Assert.Equal("01:30", DataHora.ConvSegundosHora(5400))
         Assert.Equal("01:01", DataHora.ConvSegundosHora(3660))
+        Assert.Equal("01:01:05", DataHora.ConvSegundosHora(3665, True))
     End Sub
 
 End Class
