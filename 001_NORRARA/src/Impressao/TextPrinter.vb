@@ -24,12 +24,7 @@ Namespace Impressao
         ''' ***********************************
         <DllImport("winspool.Drv", EntryPoint:="OpenPrinterW", CharSet:=CharSet.Unicode, _
            SetLastError:=True, ExactSpelling:=True, CallingConvention:=CallingConvention.StdCall)> _
-        Public Shared Function OpenPrinter(ByVal src As String, ByRef hPrinter As IntPtr, ByVal pd As Long) As Boolean
-        End Function
-
-        <DllImport("winspool.Drv", EntryPoint:="OpenPrinterW", CharSet:=CharSet.Unicode, _
-           SetLastError:=True, ExactSpelling:=True, CallingConvention:=CallingConvention.StdCall)> _
-        Private Shared Function OpenPrinterPtr(ByVal src As String, ByRef hPrinter As IntPtr, ByVal pd As IntPtr) As Boolean
+        Public Shared Function OpenPrinter(ByVal src As String, ByRef hPrinter As IntPtr, ByVal pd As IntPtr) As Boolean
         End Function
 
         ''' ***********************************
@@ -247,7 +242,7 @@ Namespace Impressao
 
             ' Assume abertura de falha.
             ' OpenPrinter associados uma lidar com uma impressora.
-            If OpenPrinterPtr(szPrinterName, hPrinter, IntPtr.Zero) Then
+            If OpenPrinter(szPrinterName, hPrinter, IntPtr.Zero) Then
 
                 ' StartDocPrinter iniciar o processo de impressão.
                 If StartDocPrinter(hPrinter, 1, di) Then
