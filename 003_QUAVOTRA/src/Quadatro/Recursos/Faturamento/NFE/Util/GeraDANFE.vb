@@ -67,7 +67,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             End Get
             Set(ByVal value As Boolean)
                 If oPDF Is Nothing Then
-                    bAbrirPDFViewer = False
+                    bAbrirPDFViewer = value
                 Else
                     oPDF.PDFView = value
                 End If
@@ -141,6 +141,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             Dim oCarrega As New CarregaXmlNFe(oEmissor.EmitenteDoc1)
 
             'Informações gerais do PDF gerado
+            If oPDF Is Nothing Then InicializaPDF(TiposNFe.Outros)
             oPDF.PDFView = bVisualizarPDF
 
             'Arquivo aonde será gerado o PDF
@@ -162,6 +163,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
 
             'Cria / Recria array de xmls de Nota Fiscal
             lstNotas = New List(Of NotaDANFE)
+            lstArquivosPdf.Clear()
 
             'XMLs de Eventos
             Dim sXmlCancelamento, sXmlDPEC As String
@@ -274,7 +276,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             Dim sConteudoXml As String
 
             sConteudoXml = NORRARA.Arquivos.LerArquivoTexto(sArquivoXML_NFe, True, Nothing, String.Empty, False)
-            NORRARA.Arquivos.LerArquivoTexto(XmlCancelamento, True, Nothing, String.Empty, False)
+            XmlCancelamento = NORRARA.Arquivos.LerArquivoTexto(XmlCancelamento, True, Nothing, String.Empty, False)
 
             ' An empty or unreadable file returns False without an error message.
             If Trim(sConteudoXml) <> String.Empty Then
@@ -376,7 +378,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                         Return False
                     End If
                 End If
-                If bVisualizar Then
+                If bVisualizar AndAlso bTemArquivos Then
                     NORRARA.Geral.ExecutarCMD(sArquivoPDF)
                 End If
             End If
@@ -437,11 +439,11 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                     If Trim(NotaAtual().ListaProdutos(iProduto).Produto.Complemento) <> String.Empty AndAlso Left(NotaAtual().ListaProdutos(iProduto).Produto.Complemento, 2) <> vbCrLf Then
                         NotaAtual().ListaProdutos(iProduto).Produto.Complemento = vbCrLf & NotaAtual().ListaProdutos(iProduto).Produto.Complemento
                     End If
-                    If Trim(NotaAtual().ListaProdutos(iProduto).Produto.NumeroFCI) <> String.Empty Then
-                        NotaAtual().ListaProdutos(iProduto).Produto.Complemento = If(Right(NotaAtual().ListaProdutos(iProduto).Produto.Complemento, 2) <> vbCrLf, vbCrLf, String.Empty) & "FCI: " & NotaAtual().ListaProdutos(iProduto).Produto.NumeroFCI
+                    If Trim(NotaAtual().ListaProdutos(iProduto).Produto.NumeroFCI) <> String.Empty AndAlso InStr(NotaAtual().ListaProdutos(iProduto).Produto.Complemento, "FCI: " & NotaAtual().ListaProdutos(iProduto).Produto.NumeroFCI) = 0 Then
+                        NotaAtual().ListaProdutos(iProduto).Produto.Complemento = NotaAtual().ListaProdutos(iProduto).Produto.Complemento & If(Right(NotaAtual().ListaProdutos(iProduto).Produto.Complemento, 2) <> vbCrLf, vbCrLf, String.Empty) & "FCI: " & NotaAtual().ListaProdutos(iProduto).Produto.NumeroFCI
                     End If
-                    If Trim(NotaAtual().ListaProdutos(iProduto).Produto.CodigoANP) <> String.Empty Then
-                        NotaAtual().ListaProdutos(iProduto).Produto.Complemento = If(Right(NotaAtual().ListaProdutos(iProduto).Produto.Complemento, 2) <> vbCrLf, vbCrLf, String.Empty) & "ANP: " & NotaAtual().ListaProdutos(iProduto).Produto.CodigoANP
+                    If Trim(NotaAtual().ListaProdutos(iProduto).Produto.CodigoANP) <> String.Empty AndAlso InStr(NotaAtual().ListaProdutos(iProduto).Produto.Complemento, "ANP: " & NotaAtual().ListaProdutos(iProduto).Produto.CodigoANP) = 0 Then
+                        NotaAtual().ListaProdutos(iProduto).Produto.Complemento = NotaAtual().ListaProdutos(iProduto).Produto.Complemento & If(Right(NotaAtual().ListaProdutos(iProduto).Produto.Complemento, 2) <> vbCrLf, vbCrLf, String.Empty) & "ANP: " & NotaAtual().ListaProdutos(iProduto).Produto.CodigoANP
                     End If
                     ' Base row height is the text height minus 4 mm. A description that wraps
                     ' moves the next row down by its measured height instead.
@@ -866,6 +868,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                 If oImagem IsNot Nothing Then
                     sArquivoBarras = NORRARA.Arquivos.RetornaPastaTemp() & NORRARA.Arquivos.RetornaNomeArquivo(oPDF.FileName) & "_Barcode.img"
                     oImagem.Save(sArquivoBarras, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    oImagem.Dispose()
                     'Imprime código de barras
                     If NORRARA.Arquivos.ArquivoExiste(sArquivoBarras, False) Then
                         oPDF.PDFImage(sArquivoBarras, dX + 3.5, dY + 1 + 1, 68, 9)
@@ -954,6 +957,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                 'Forma Path para gravar Arquivo
                 sArquivoChave = NORRARA.Arquivos.RetornaPastaTemp() & NORRARA.Arquivos.RetornaNomeArquivo(oPDF.FileName) & "_BarcodeChave.img"
                 oImagem.Save(sArquivoChave, System.Drawing.Imaging.ImageFormat.Jpeg)
+                oImagem.Dispose()
                 'Imprime chave de acesso
                 If NORRARA.Arquivos.ArquivoExiste(sArquivoChave, False) Then
                     oPDF.PDFImage(sArquivoChave, dX + 127, dYBase + 3 + 1, 74, 10)
@@ -1150,7 +1154,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                         Else
                             sDuplicata = NotaAtual().Cobranca.Duplicatas(iDuplicata).Duplicata
                         End If
-                        oPDF.PDFTextOut(Replace(Replace(sDuplicata, "/-", "-"), "0-", "-") & " - " & sTexto & " - " & NORRARA.Formatacao.Formata_Numeros(NotaAtual().Cobranca.Duplicatas(iDuplicata).Valor, 2), dLargura + 3, dY)
+                        oPDF.PDFTextOut(Replace(sDuplicata, "/-", "-") & " - " & sTexto & " - " & NORRARA.Formatacao.Formata_Numeros(NotaAtual().Cobranca.Duplicatas(iDuplicata).Valor, 2), dLargura + 3, dY)
                     Next
                 End If
 
@@ -1712,7 +1716,7 @@ eMensagens:
                 oPDF.SetTextColor(&HB0B0B0)
 
                 oPDF.SetRotation(90)
-                oPDF.PDFTextOut("CANCELADA", oPDF.PDFGetPageWidth_OnScale - 70, oPDF.PDFGetPageHeight_OnScale - 70)
+                oPDF.PDFTextOut("DENEGADA", oPDF.PDFGetPageWidth_OnScale - 70, oPDF.PDFGetPageHeight_OnScale - 70)
 
                 oPDF.SetRotation(90)
                 'Nota Denegada
@@ -1831,7 +1835,7 @@ eMensagens:
                 sTexto = sTipoDocumento & " CANCELADO"
                 oEditor.DrawString(sTexto, (oEditor.PageSize.Width - oEditor.MeasureString(sTexto).Width) / 2, sPosY + oEditor.FontHeight() + 3)
             ElseIf NotaAtual().Cabecalho.Info.SituacaoNF = NFeSituacaoNF.NFeSituacaoDenegada Then
-                sTexto = "CANCELADA"
+                sTexto = "DENEGADA"
                 oEditor.DrawString(sTexto, (oEditor.PageSize.Width - oEditor.MeasureString(sTexto).Width) / 2, sPosY)
                 'Nota Denegada
                 sTexto = sTipoDocumento & " DENEGADO"
@@ -1967,6 +1971,7 @@ eMensagens:
 
             'Loop de Notas Validas
             For i = 0 To lstNotas.Count - 1
+                iNotaAtual = i
                 ' A normal emission prints one copy (iVia 0). Any other emission type prints two:
                 ' the consumer copy, then the establishment copy.
                 For iVia = 0 To CShort(If(NotaAtual().Cabecalho.TipoEmissao = NFeTiposEmissao.NFeTipoEmissaoNormal, 0, 1))
