@@ -150,10 +150,10 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                 Dim vXMLRet As String = sConteudoXML
 
                 sErros = String.Empty
-                ' Well-formedness is checked first with display forced off. A malformed document
-                ' returns False here with ErrosRetorno left as the caller passed it, because the
-                ' message goes into the local sErros.
-                If Not ValidarXML_Generico(vXMLRet, sErros, False) Then
+                ' Well-formedness is checked first. A malformed document
+                ' returns False here with the parse message copied into ErrosRetorno.
+                If Not ValidarXML_Generico(vXMLRet, sErros, bErrosRetorno) Then
+                    ErrosRetorno = sErros
                     Return (False)
                 End If
 
@@ -186,27 +186,27 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                         ResLib.AppResLib.RecArquivo(vXSD_consReciNFe, arquivoSchema)
                     End If
 
-                    ResLib.AppResLib.RecArquivo(vXSD_consSitNFe, String.Concat(sTempPath, vXSD_consSitNFe))
-                    ResLib.AppResLib.RecArquivo(vXSD_consStatServ, String.Concat(sTempPath, vXSD_consStatServ))
-                    ResLib.AppResLib.RecArquivo(vXSD_enviNFe, String.Concat(sTempPath, vXSD_enviNFe))
-                    ResLib.AppResLib.RecArquivo(vXSD_nfe, String.Concat(sTempPath, vXSD_nfe))
-                    ResLib.AppResLib.RecArquivo(vXSD_inutNFe, String.Concat(sTempPath, vXSD_inutNFe))
+                    ResLib.AppResLib.RecArquivo(vXSD_consSitNFe, String.Concat(arquivoSchema, vXSD_consSitNFe))
+                    ResLib.AppResLib.RecArquivo(vXSD_consStatServ, String.Concat(arquivoSchema, vXSD_consStatServ))
+                    ResLib.AppResLib.RecArquivo(vXSD_enviNFe, String.Concat(arquivoSchema, vXSD_enviNFe))
+                    ResLib.AppResLib.RecArquivo(vXSD_nfe, String.Concat(arquivoSchema, vXSD_nfe))
+                    ResLib.AppResLib.RecArquivo(vXSD_inutNFe, String.Concat(arquivoSchema, vXSD_inutNFe))
 
-                    ResLib.AppResLib.RecArquivo(vXSD_leiauteConsSitNFe, String.Concat(sTempPath, vXSD_leiauteConsSitNFe))
-                    ResLib.AppResLib.RecArquivo(vXSD_leiauteConsStatServ, String.Concat(sTempPath, vXSD_leiauteConsStatServ))
-                    ResLib.AppResLib.RecArquivo(vXSD_leiauteInutNFe, String.Concat(sTempPath, vXSD_leiauteInutNFe))
-                    ResLib.AppResLib.RecArquivo(vXSD_leiauteNFe, String.Concat(sTempPath, vXSD_leiauteNFe))
-                    ResLib.AppResLib.RecArquivo(vXSD_procInutNFe, String.Concat(sTempPath, vXSD_procInutNFe))
-                    ResLib.AppResLib.RecArquivo(vXSD_procNFe, String.Concat(sTempPath, vXSD_procNFe))
+                    ResLib.AppResLib.RecArquivo(vXSD_leiauteConsSitNFe, String.Concat(arquivoSchema, vXSD_leiauteConsSitNFe))
+                    ResLib.AppResLib.RecArquivo(vXSD_leiauteConsStatServ, String.Concat(arquivoSchema, vXSD_leiauteConsStatServ))
+                    ResLib.AppResLib.RecArquivo(vXSD_leiauteInutNFe, String.Concat(arquivoSchema, vXSD_leiauteInutNFe))
+                    ResLib.AppResLib.RecArquivo(vXSD_leiauteNFe, String.Concat(arquivoSchema, vXSD_leiauteNFe))
+                    ResLib.AppResLib.RecArquivo(vXSD_procInutNFe, String.Concat(arquivoSchema, vXSD_procInutNFe))
+                    ResLib.AppResLib.RecArquivo(vXSD_procNFe, String.Concat(arquivoSchema, vXSD_procNFe))
 
-                    ResLib.AppResLib.RecArquivo(vXSD_retConsReciNFe, String.Concat(sTempPath, vXSD_retConsReciNFe))
-                    ResLib.AppResLib.RecArquivo(vXSD_retConsSitNFe, String.Concat(sTempPath, vXSD_retConsSitNFe))
-                    ResLib.AppResLib.RecArquivo(vXSD_retConsStatServ, String.Concat(sTempPath, vXSD_retConsStatServ))
-                    ResLib.AppResLib.RecArquivo(vXSD_retEnviNFe, String.Concat(sTempPath, vXSD_retEnviNFe))
-                    ResLib.AppResLib.RecArquivo(vXSD_retInutNFe, String.Concat(sTempPath, vXSD_retInutNFe))
+                    ResLib.AppResLib.RecArquivo(vXSD_retConsReciNFe, String.Concat(arquivoSchema, vXSD_retConsReciNFe))
+                    ResLib.AppResLib.RecArquivo(vXSD_retConsSitNFe, String.Concat(arquivoSchema, vXSD_retConsSitNFe))
+                    ResLib.AppResLib.RecArquivo(vXSD_retConsStatServ, String.Concat(arquivoSchema, vXSD_retConsStatServ))
+                    ResLib.AppResLib.RecArquivo(vXSD_retEnviNFe, String.Concat(arquivoSchema, vXSD_retEnviNFe))
+                    ResLib.AppResLib.RecArquivo(vXSD_retInutNFe, String.Concat(arquivoSchema, vXSD_retInutNFe))
 
-                    ResLib.AppResLib.RecArquivo(vXSD_tiposBasico, String.Concat(sTempPath, vXSD_tiposBasico))
-                    ResLib.AppResLib.RecArquivo(vXSD_xmldsig_core_schema, String.Concat(sTempPath, vXSD_xmldsig_core_schema))
+                    ResLib.AppResLib.RecArquivo(vXSD_tiposBasico, String.Concat(arquivoSchema, vXSD_tiposBasico))
+                    ResLib.AppResLib.RecArquivo(vXSD_xmldsig_core_schema, String.Concat(arquivoSchema, vXSD_xmldsig_core_schema))
                 End If
 
                 Dim bResult As Boolean = True
@@ -238,6 +238,8 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                         ' even when bErrosRetorno is True.
                         bResult = False
                     End If
+
+                    System.IO.File.Delete(validFilePath)
                 Else
                     If NORRARA.Arquivos.ArquivoExiste(arquivoSchema, False) Then
                         objXmlSchema.SourceUri = arquivoSchema
