@@ -114,6 +114,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
         Private Function MontaParametroConsultaLotes(ByVal cUF As String, ByVal sCidade As String, ByVal sCNPJEmitente As String, ByVal bTipoPF As Boolean, _
                             ByVal sChaveNota As String, ByVal bAmbienteHomologacao As Boolean, ByRef oCertificado As Util.CertificadoDigital, ByRef sErrosRetorno As String, _
                             ByRef sXMLPedidoLote As String) As Boolean
+            Dim arquivo As String = String.Empty
             Try
                 Dim xmlDoc As New Xml.XmlDocument
                 Dim sXMLPedidoDownload As String = String.Empty
@@ -121,7 +122,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 sXMLPedidoDownload = "<consulta_nota_detalhe_pdf xmlns=""https://www.caxias.rs.gov.br/ws/ServicosNotaFiscalEletronica_xsd.xsd""><NotaFiscal>" & sCNPJEmitente & "</NotaFiscal><ChaveAcesso>" & sChaveNota & "</ChaveAcesso></consulta_nota_detalhe_pdf>"
                 ' NFeAssinarXml signs a file by path, so the request is round-tripped through a
                 ' temporary file.
-                Dim arquivo As String = NORRARA.Arquivos.RetornaNovoArquivoTemp("RS_PEDIDO_LOTE", ".xml", False, String.Empty)
+                arquivo = NORRARA.Arquivos.RetornaNovoArquivoTemp("RS_PEDIDO_LOTE", ".xml", False, String.Empty)
                 Dim oAssDig As New Util.AssinaturaDigital
                 'se o arquivo já existir deletar antes de gerar o novo.
                 If NORRARA.Arquivos.ArquivoExiste(arquivo, False) = True Then NORRARA.Arquivos.ApagarArquivo(arquivo, False, False, String.Empty)
@@ -209,6 +210,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 ' Exceptions from writing, signing, loading or the web service call all end here
                 ' and become a message, never an exception to the caller.
                 sErrosRetorno = NFE.Util.FuncoesNFe.TraduzErrosRetornoWebServices(ex)
+                If arquivo <> String.Empty AndAlso NORRARA.Arquivos.ArquivoExiste(arquivo, False) = True Then NORRARA.Arquivos.ApagarArquivo(arquivo, False, False, String.Empty)
                 Return False
             End Try
             Return False
