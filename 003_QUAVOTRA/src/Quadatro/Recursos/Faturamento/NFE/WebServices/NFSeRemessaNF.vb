@@ -169,13 +169,14 @@ Public NotInheritable Class NFSeRemessaNF
             ' **********************************
             Dim sIDRemessa As String
             ' The number only changes once a second, so two sends in the same second get the same
-            ' batch number.
-            sIDRemessa = NORRARA.Formatacao.ImpZeros(Now.Year, 4) & "-" & _
-                         NORRARA.Formatacao.ImpZeros(Now.Month, 2) & "-" & _
-                         NORRARA.Formatacao.ImpZeros(Now.DayOfYear, 2) & "." & _
-                         NORRARA.Formatacao.ImpZeros(Now.Hour, 2) & ":" & _
-                         NORRARA.Formatacao.ImpZeros(Now.Minute, 2) & ":" & _
-                         NORRARA.Formatacao.ImpZeros(Now.Second, 2)
+            ' batch number. The clock is read once, so all parts are of the same moment.
+            Dim dAgora As Date = Now
+            sIDRemessa = NORRARA.Formatacao.ImpZeros(dAgora.Year, 4) & "-" & _
+                         NORRARA.Formatacao.ImpZeros(dAgora.Month, 2) & "-" & _
+                         NORRARA.Formatacao.ImpZeros(dAgora.Day, 2) & "." & _
+                         NORRARA.Formatacao.ImpZeros(dAgora.Hour, 2) & ":" & _
+                         NORRARA.Formatacao.ImpZeros(dAgora.Minute, 2) & ":" & _
+                         NORRARA.Formatacao.ImpZeros(dAgora.Second, 2)
 
             ' QuantidadeRps is fixed at 1 and must match the single RPS put into ListaRps. The
             ' CNPJ is inserted as text without XML escaping.
