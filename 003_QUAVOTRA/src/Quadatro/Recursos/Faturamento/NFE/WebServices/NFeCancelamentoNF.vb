@@ -155,8 +155,9 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
                     ' Lot id is 4 digits of year, 3 of day of year, then hour, minute and second
                     ' at 2 digits each, for 13 digits in total.
-                    sIDRecepcao = ImpZeros(Now.Year, 4) & ImpZeros(Now.DayOfYear, 3) & _
-                                  ImpZeros(Now.Hour, 2) & ImpZeros(Now.Minute, 2) & ImpZeros(Now.Second, 2)
+                    Dim dAgora As Date = Now
+                    sIDRecepcao = ImpZeros(dAgora.Year, 4) & ImpZeros(dAgora.DayOfYear, 3) & _
+                                  ImpZeros(dAgora.Hour, 2) & ImpZeros(dAgora.Minute, 2) & ImpZeros(dAgora.Second, 2)
 
                     sTipoEvento = ""
                     ' Sent five minutes behind the local clock, with no time-zone offset.
@@ -176,7 +177,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                                     "<CNPJ>" & sCNPJEmitente & "</CNPJ>" & _
                                     "<chNFe>" & sChaveNFe & "</chNFe>" & _
                                     "<dhRecbto>" & sDHEvento & "</dhRecbto>" & _
-                                    sTipoEvento & iSeqEvento & _
+                                    sTipoEvento & "<nSeqEvento>" & iSeqEvento & "</nSeqEvento>" & _
                                     "<nProt>" & sProtocolo & "</nProt>" & _
                                     "<xJust>" & Left(sMotivo, 255) & "</xJust>" & _
                                 "</infCanc>" & _
@@ -246,7 +247,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
                         Case 128 'Lote de Evento Processado
 
-                            sXml = RetornaNodeXML(oNode, "retEvento",, False, False).InnerXml
+                            sXml = RetornaNodeXML(oNode, "retEvento",, False, False).OuterXml
 
                             iStatus = CInt(Val(LerTag("cStat", sXml)))
                             sMotivoRet = LerTag("xMotivo", sXml)
@@ -301,10 +302,13 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                             Return False
 
                         ' This falls through to Exit Do, so the function ends with the Boolean
-                        ' default, False. Any other lot status does the same and keeps
-                        ' sErrosRetorno as the call left it.
+                        ' default, False. Any other lot status does the same with the status and
+                        ' reason in sErrosRetorno.
                         Case 215 'Problemas
                             sErrosRetorno = sMotivoRet
+
+                        Case Else
+                            sErrosRetorno = "Erro: " & CStr(iStatus) & " - " & sMotivoRet
 
                     End Select
 
