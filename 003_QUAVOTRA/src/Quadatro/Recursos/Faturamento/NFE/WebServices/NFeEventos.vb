@@ -66,9 +66,10 @@ Retry:
 
 				' The lot id is the year (4 digits), day of year (3), hour, minute and second (2
 				' each), for 13 digits. Two sends within the same second get the same lot id.
-				Dim sIdLote$ = Formatacao.ImpZeros(Now.Year, 4, False, True, False) & Formatacao.ImpZeros(Now.DayOfYear, 3, False, True, False) & Formatacao.ImpZeros(Now.Hour, 2, False, True, False) & Formatacao.ImpZeros(Now.Minute, 2, False, True, False) & Formatacao.ImpZeros(Now.Second, 2, False, True, False)
+				Dim dAgora As Date = Now
+				Dim sIdLote$ = Formatacao.ImpZeros(dAgora.Year, 4, False, True, False) & Formatacao.ImpZeros(dAgora.DayOfYear, 3, False, True, False) & Formatacao.ImpZeros(dAgora.Hour, 2, False, True, False) & Formatacao.ImpZeros(dAgora.Minute, 2, False, True, False) & Formatacao.ImpZeros(dAgora.Second, 2, False, True, False)
 				Const p_versao$ = "1.00"
-				Dim sDetalheEvento$ = String.Empty
+				Dim sDetalheEvento$ = "<xCondUso>A Carta de Correcao e disciplinada pelo paragrafo 1o-A do art. 7o do Convenio S/N, de 15 de dezembro de 1970 e pode ser utilizada para regularizacao de erro ocorrido na emissao de documento fiscal, desde que o erro nao esteja relacionado com: I - as variaveis que determinam o valor do imposto tais como: base de calculo, aliquota, diferenca de preco, quantidade, valor da operacao ou da prestacao; II - a correcao de dados cadastrais que implique mudanca do remetente ou do destinatario; III - a data de emissao ou de saida.</xCondUso>"
 				Const sTPEVENTOCCE$ = "110110"
 				' The event time defaults to five minutes before the local clock. On the retry it
 				' is replaced by the dhRecbto text from the authority's reply.
@@ -78,10 +79,10 @@ Retry:
 				' digits. For example, sequence 3 ends in "03".
 				Dim sIdEvento$ = "ID" & sTPEVENTOCCE & sChaveNFe & Formatacao.ImpZeros(iSequencialEvento, 2, False, True, False)
 
-				sArquivoXML = "<evento xmlns=""http://www.w3.org/2000/09/xmldsig#"" versao=""" & p_versao & """><infEvento Id=""" & sIdEvento & """>" &
-								"<cOrgao>" & cUF & "</cOrgao><tpAmb>" & If(bAmbienteHomologacao, 2, 1) & "</tpAmb>	<CNPJ>" & sCNPJEmitente & "</CNPJ><chNFe>" & sChaveNFe & "</chNFe>" &
+				sArquivoXML = "<evento xmlns=""http://www.portalfiscal.inf.br/nfe"" versao=""" & p_versao & """><infEvento Id=""" & sIdEvento & """>" &
+								"<cOrgao>" & cUF & "</cOrgao><tpAmb>" & If(bAmbienteHomologacao, 2, 1) & "</tpAmb>" & If(bTipoPF, "<CPF>" & sCNPJEmitente & "</CPF>", "<CNPJ>" & sCNPJEmitente & "</CNPJ>") & "<chNFe>" & sChaveNFe & "</chNFe>" &
 								"<dhEvento>" & dTempoAtual & "</dhEvento><tpEvento>" & sTPEVENTOCCE & "</tpEvento><nSeqEvento>" & iSequencialEvento & "</nSeqEvento><verEvento>" & p_versao & "</verEvento>" &
-								"<detEvento versao=""" & p_versao & """><descEvento>" & sCorrecao & "</descEvento>" & sDetalheEvento & "</detEvento></infEvento></evento>"
+								"<detEvento versao=""" & p_versao & """><descEvento>Carta de Correcao</descEvento><xCorrecao>" & sCorrecao & "</xCorrecao>" & sDetalheEvento & "</detEvento></infEvento></evento>"
 
 				' Signing works on a file. The temp file is deleted before writing and again after
 				' the signed text is read back.
@@ -146,7 +147,7 @@ Retry:
 						sErrosReturn = XHtml.LerTag("xMotivo", sRetorno, True, String.Empty, False)
 
 						If iStatusOp = 135 Then
-							sXMLDistribuicaoOk = "<retEvento versao=""1.00"">" & oNodeRetorno.OuterXml
+							sXMLDistribuicaoOk = "<procEventoNFe xmlns=""http://www.portalfiscal.inf.br/nfe"" versao=""1.00"">" & oXML.SelectSingleNode("//*[local-name()='evento']").OuterXml & oNodeRetorno.SelectSingleNode("//*[local-name()='retEvento']").OuterXml & "</procEventoNFe>"
 							sErrosRetorno = String.Empty
 							Return True
 						Else
@@ -182,8 +183,9 @@ Stop_:
 					End If
 				End If
 
-				' This is reached only when the outer status is not 128. The function then ends
-				' with the Boolean default of False.
+				' This is reached only when the outer status is not 128. The status and reason go
+				' to sErrosRetorno and the function ends with False.
+				sErrosRetorno = "[" & iStatusOp & "] " & sErrosReturn
 				oNodeRetorno = Nothing
 
 			Catch oErro As Exception
