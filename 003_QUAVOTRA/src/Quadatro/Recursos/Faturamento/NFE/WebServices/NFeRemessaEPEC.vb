@@ -82,12 +82,13 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 ' The lot ID is year(4) + day of year(3) + hour + minute + second, 13 digits. For
                 ' example, day 45 at 09:05:07 gives YYYY0450905 07 without the space. Two sends in
                 ' the same second get the same lot ID.
+                Dim dAgora As Date = Now
                 Dim sIDLote As String() = {
-                            NORRARA.Formatacao.ImpZeros(Now.Year, 4, False, True, False),
-                            NORRARA.Formatacao.ImpZeros(Now.DayOfYear, 3, False, True, False),
-                            NORRARA.Formatacao.ImpZeros(Now.Hour, 2, False, True, False),
-                            NORRARA.Formatacao.ImpZeros(Now.Minute, 2, False, True, False),
-                            NORRARA.Formatacao.ImpZeros(Now.Second, 2, False, True, False)
+                            NORRARA.Formatacao.ImpZeros(dAgora.Year, 4, False, True, False),
+                            NORRARA.Formatacao.ImpZeros(dAgora.DayOfYear, 3, False, True, False),
+                            NORRARA.Formatacao.ImpZeros(dAgora.Hour, 2, False, True, False),
+                            NORRARA.Formatacao.ImpZeros(dAgora.Minute, 2, False, True, False),
+                            NORRARA.Formatacao.ImpZeros(dAgora.Second, 2, False, True, False)
                 }
                 Dim sIDLoteCanc As String = String.Join(String.Empty, sIDLote)
 
@@ -96,7 +97,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 Dim sVerAplic As String = "64"
                 Dim sOrgao As String = "32"
                 Dim sTipoEvento As String = "610"
-                Dim sDescricaoEvento As String = "Evento Carta de Correção"
+                Dim sDescricaoEvento As String = "EPEC"
                 Dim sIndCarta As String = "1"
                 ' The Id is "ID" + event type + access key + sequence padded to two digits, for
                 ' example "ID610" & key & "01". The signer locates infEvento through this
@@ -145,6 +146,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
                 'Gravar o XML "Temp" de Envio
                 If ArquivoExiste(sArquivoTempAssinar, False) Then ApagarArquivo(sArquivoTempAssinar)
+                Try
                 GravarArquivoTexto(sArquivoTempAssinar, sDadosAssinar)
 
                 'Assinar o Envio
@@ -166,6 +168,9 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                         Return False
                     End If
                 End If
+                Finally
+                    If ArquivoExiste(sArquivoTempAssinar, False) Then ApagarArquivo(sArquivoTempAssinar)
+                End Try
 
                 'Acertar o XML de envio (com nodo de cabecalho)
                 sDadosAssinar = "<envEvento versao=" & sQt & sVersaoWebserviceNFe & sQt & "><idLote>" & sIDLoteCanc & "</idLote>" & "<evento versao=" & sQt & sVersaoWebserviceNFe & sQt & ">" & sDadosAssinar & "</evento></envEvento>"
@@ -185,14 +190,14 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 Else
                     Dim NovaChave As String = oRetEnvXML.OuterXml
 
-                    Dim CStatus As Integer = Val(NORRARA.XHtml.LerTag("retEvento|infEvento|cStat", NovaChave, True))
-                    Dim XMotivo As String = NORRARA.XHtml.LerTag("retEvento|infEvento|xMotivo", NovaChave, True)
+                    Dim CStatus As Integer = Val(NORRARA.XHtml.LerTag("retEnvEvento|cStat", NovaChave, True))
+                    Dim XMotivo As String = NORRARA.XHtml.LerTag("retEnvEvento|xMotivo", NovaChave, True)
 
                     ' Only lot status 128 leads on to the per-event status. Any other lot status
                     ' ends in the Else below.
                     If CStatus = 128 Then
 
-                        NovaChave = FuncoesNFe.RetornaNodeXML(oRetEnvXML, "	evento", String.Empty, False, False).InnerXml
+                        NovaChave = FuncoesNFe.RetornaNodeXML(oRetEnvXML, "retEvento", String.Empty, False, False).OuterXml
 
                         'Validar Valor do Evento
                         CStatus = Val(NORRARA.XHtml.LerTag("retEvento|infEvento|cStat", NovaChave, True))
@@ -202,7 +207,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                         ' a rejection message.
                         If CStatus = 136 Then 'Retorno com Estrutura Certa e Evento Autorizado
 
-                            sXMLDistribuicaoOk = "<EPEC v=" & sQt & "2.01" & sQt & ">" & oRetEnvXML.OuterXml
+                            sXMLDistribuicaoOk = "<EPEC v=" & sQt & "2.01" & sQt & ">" & oRetEnvXML.OuterXml & "</EPEC>"
                             sNumeroDPEC = Trim(NORRARA.XHtml.LerTag("retEvento|infEvento|nProt", NovaChave, True))
                             Try
                                 Dim vData As Date = #1/1/1753#
@@ -230,9 +235,10 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                         End If
 
                     Else
-                        ' Falls through to End Function, so the call returns False (the Boolean
-                        ' default). sErrosRetorno is left as it was.
+                        ' Any other lot status returns False with the status and reason.
+                        sErrosRetorno = "RECUSADO (" & CStatus & ") [" & XMotivo & "]"
                         oRetEnvXML = Nothing
+                        Return False
                     End If
                 End If
 
