@@ -98,10 +98,11 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                                     ' found, the XML is returned unchanged and no error is set.
                                     If cAux >= 0 Then cStringXMLNFe = cStringXMLNFe.Insert(cAux, canUO.canUO.can(2883) & cUrlQrCode & canUO.canUO.can(8220) & cNodeQrCode & canUO.canUO.can(4128))
                                 Else
-                                    ' A QR code failure is only reported in sErrosRetorno. The
-                                    ' signed XML without the QR node is still returned below, and
-                                    ' EnviarNF goes on to send it.
+                                    ' A QR code failure is reported in sErrosRetorno and the
+                                    ' method returns an empty string, so nothing is sent.
                                     sErrosRetorno = cMsgErroQrCode
+                                    PreparaXMLAssinadoNFe = vbNullString
+                                    Exit Function
                                 End If
                             End If
                             ' On success this is the signed XML, with the QR node for NFC-e when
@@ -156,13 +157,12 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                         ' Batch id is the four-digit year, the three-digit day of year, then hour,
                         ' minute and second with two digits each: 13 digits in all. Example: day
                         ' 33 at 09:05:07 gives the year followed by 033090507.
-                        Dim nIdDataHora As String = NORRARA.Formatacao.ImpZeros(DateAndTime.Now.Year, 4, False, True, False) & NORRARA.Formatacao.ImpZeros(DateAndTime.Now.DayOfYear, 3, False, True, False) & _
-                                       NORRARA.Formatacao.ImpZeros(DateAndTime.Now.Hour, 2, False, True, False) & NORRARA.Formatacao.ImpZeros(DateAndTime.Now.Minute, 2, False, True, False) & NORRARA.Formatacao.ImpZeros(DateAndTime.Now.Second, 2, False, True, False)
+                        Dim dAgora As Date = Now
+                        Dim nIdDataHora As String = NORRARA.Formatacao.ImpZeros(dAgora.Year, 4, False, True, False) & NORRARA.Formatacao.ImpZeros(dAgora.DayOfYear, 3, False, True, False) & _
+                                       NORRARA.Formatacao.ImpZeros(dAgora.Hour, 2, False, True, False) & NORRARA.Formatacao.ImpZeros(dAgora.Minute, 2, False, True, False) & NORRARA.Formatacao.ImpZeros(dAgora.Second, 2, False, True, False)
                         cXMLEnvioNFE = canUO.canUO.can(4024) & nIdDataHora & canUO.canUO.can(4046) & cStringXML & canUO.canUO.can(3468)
 
-                        ' Clearing here drops any message left by PreparaXMLAssinadoNFe. That
-                        ' includes a QR code failure, since that method still returns the XML in
-                        ' that case.
+                        ' Clearing here drops any message left by PreparaXMLAssinadoNFe.
                         sErrosRetorno = vbNullString
                         ' A failed schema check only shows a message box, and only when there is a
                         ' message. The batch is still loaded and sent, and the service reply
@@ -770,7 +770,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                         nodeTemp = ws_nfe_svcan_Homolog_RetAuto_NFe.nfeRetAutorizacaoLote(nodeNFE)
                     Else
                         ' Servicos: Retorno Autorizacao NFe - Producao - SVC-AN
-                        Dim ws_nfe_svcan_Producao_RetAuto_NFe As New ws_nfe.svcan.hom.NFeRetAutorizacao.NFeRetAutorizacao4
+                        Dim ws_nfe_svcan_Producao_RetAuto_NFe As New ws_nfe.svcan.NFeRetAutorizacao.NFeRetAutorizacao4
                         Util.FuncoesNFe.InicializarWebServiceNFe(ws_nfe_svcan_Producao_RetAuto_NFe, vCertificado)
                         nodeTemp = ws_nfe_svcan_Producao_RetAuto_NFe.nfeRetAutorizacaoLote(nodeNFE)
                     End If
