@@ -45,7 +45,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 Dim vDoc As New XmlDocument, vNodeRetorno As XmlNode = Nothing
                 ' tpAmb is 2 for the test environment and 1 for production. It must agree with
                 ' bAmbienteHomologacao, which picks the endpoint below.
-                vDoc.LoadXml("<consStatServ versao=""3.10"" xmlns=""http://www.portalfiscal.inf.br/nfe""><tpAmb>" & If(bAmbienteHomologacao, 2, 1) & "</tpAmb><cUF>" & cUF & "</cUF><xServ>STATUS</xServ></consStatServ>")
+                vDoc.LoadXml("<consStatServ versao=""4.00"" xmlns=""http://www.portalfiscal.inf.br/nfe""><tpAmb>" & If(bAmbienteHomologacao, 2, 1) & "</tpAmb><cUF>" & cUF & "</cUF><xServ>STATUS</xServ></consStatServ>")
                 ' Val turns the code into a number that is passed as a Byte to select the state's
                 ' service.
                 vNodeRetorno = NFeAutorizacao(vCertificadoDigital, vDoc.DocumentElement, Val(cUF), bAmbienteHomologacao, bNFCe, sErrosRetorno)
