@@ -64,10 +64,10 @@ Namespace Quadatro.Recursos.Geral
                 Case TiposProdutos.Imobilizado : Return "Imobilizado"
                 Case TiposProdutos.Material : Return "Material"
                 Case TiposProdutos.Sucata : Return "Sucata/Mercadoria"
+                Case TiposProdutos.Produto : Return "Produto"
                 Case TiposProdutos.Servico : Return "Serviço Para a Cliente"
                 Case TiposProdutos.ServicoTerceiros : Return "Serviço de Terceiros para a Empresa Exemplo"
-                ' Reached by Produto (1), which has no Case above, so its entry reads "1 = *Não
-                ' informado*". Also reached by any Short outside the enum.
+                ' Reached by any Short outside the enum.
                 Case Else : Return "*Não informado*"
             End Select
         End Function
