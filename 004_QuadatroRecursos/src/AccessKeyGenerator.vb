@@ -83,7 +83,9 @@ Public NotInheritable Class AccessKeyGenerator
         documentNumber = Val(NORRARA.Formatacao.So_Numeros(Trim(Mid(line, 38, 13)), False))
         ' Val has already dropped leading zeros, so the cut removes the last two digits of the
         ' numeric value.
-        documentNumber = Left(documentNumber, (Len(documentNumber) - 2))
+        If Len(documentNumber) >= 2 Then
+            documentNumber = Left(documentNumber, (Len(documentNumber) - 2))
+        End If
         ' The reference keeps 20 raw columns, including the two digits removed above.
         reference = Trim(Mid(line, 38, 20))
 
@@ -476,7 +478,7 @@ Public NotInheritable Class AccessKeyGenerator
 
             '=== CD - CONTA    (P/ RETORNO / CONCILIACAO BANCARIA)
             STR_CONTA = ResolveContext().GetDocumentNumber()
-            If STR_CONTA <> String.Empty Then
+            If Len(STR_CONTA) >= 2 Then
                 ' Drops the last two characters of the document number. An empty value stays
                 ' empty.
                 STR_CONTA = Left(STR_CONTA, (Len(STR_CONTA) - 2))
