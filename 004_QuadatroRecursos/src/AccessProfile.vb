@@ -247,7 +247,7 @@ Partial Public NotInheritable Class AccessProfile
     End Sub
 
     Public Sub RemoveEntry(ByVal key As String)
-        If Me._database.TBApagaRegistro(StringResources.GetCachedString(1276650271), StringResources.GetCachedString(1276650384) & Me._moduleName & StringResources.GetCachedString(1276650464) & key & StringResources.GetCachedString(1276645316), False, False, False, StringResources.GetCachedString(1276647978)) Then
+        If Me._database.TBApagaRegistro(StringResources.GetCachedString(1276650271), StringResources.GetCachedString(1276650384) & Me._moduleName & StringResources.GetCachedString(1276650464) & Replace(key, StringResources.GetCachedString(1276649633), String.Empty) & StringResources.GetCachedString(1276645316), False, False, False, StringResources.GetCachedString(1276647978)) Then
             Dim index As Integer = Me.FindEntry(String.Empty, key)
             If index >= 0 Then
                 Dim items As List(Of EntryRecord) = Me._entries.ToList
