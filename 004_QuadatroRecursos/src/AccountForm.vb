@@ -75,7 +75,7 @@ Partial Public NotInheritable Class AccountForm
 
         Dim aceito As Boolean
 
-        If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276653497), StringResources.GetCachedString(1277029466) & Me.tbClientesEnderecosDoc.Text & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+        If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276653497), StringResources.GetCachedString(1277029466) & Replace(Me.tbClientesEnderecosDoc.Text, "'", "''") & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
             NORRARA.Geral.MsgBox(StringResources.GetCachedString(1277029799), MsgBoxStyle.Exclamation, String.Empty)
             Exit Sub
         End If
@@ -83,9 +83,9 @@ Partial Public NotInheritable Class AccountForm
         If AccessControl.CheckAccess(StringResources.GetCachedString(1276646888), StringResources.GetCachedString(1276644140), DialogMode.Delete, True, String.Empty, False) Then
             Me.Enabled() = False
 
-            aceito = AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276765666), StringResources.GetCachedString(1276648071) & Me.tbClientesEnderecosDoc.Text & StringResources.GetCachedString(1276645316), True, True, False, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
+            aceito = AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276765666), StringResources.GetCachedString(1276648071) & Replace(Me.tbClientesEnderecosDoc.Text, "'", "''") & StringResources.GetCachedString(1276645316), True, True, False, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
             If aceito Then
-                AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276765058), StringResources.GetCachedString(1277029466) & Me.tbClientesEnderecosDoc.Text & StringResources.GetCachedString(1276645316), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
+                AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276765058), StringResources.GetCachedString(1277029466) & Replace(Me.tbClientesEnderecosDoc.Text, "'", "''") & StringResources.GetCachedString(1276645316), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
             End If
 
             Me.Enabled() = True
@@ -141,7 +141,7 @@ Partial Public NotInheritable Class AccountForm
         For Conta = 0 To FlexGrid1.Rows - 1
             diz = True
             rst = Nothing
-            If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1277028968) & FlexGrid1.TextMatrix(Conta, 0) & StringResources.GetCachedString(1276645316), rst, String.Empty, True, String.Empty, False) > 0 Then
+            If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1277028968) & Replace(FlexGrid1.TextMatrix(Conta, 0), "'", "''") & StringResources.GetCachedString(1276645316), rst, String.Empty, True, String.Empty, False) > 0 Then
                 If rst.ValueInteger(StringResources.GetCachedString(1277022822)) <> 0 AndAlso InstallmentData.GetPaymentMode() = InstallmentData.PaymentMode.Installments Then
                     NORRARA.Geral.MsgBox(StringResources.GetCachedString(1277029180) & Conta & StringResources.GetCachedString(1277029150), MsgBoxStyle.Exclamation, String.Empty)
                     diz = False
@@ -174,17 +174,17 @@ Partial Public NotInheritable Class AccountForm
         Next
 
         Me.Enabled() = False
-        If Me.Flag.IsGray And AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276765666), StringResources.GetCachedString(1276648071) & Me.tbClientesEnderecosDoc.Text & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+        If Me.Flag.IsGray And AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276765666), StringResources.GetCachedString(1276648071) & Replace(Me.tbClientesEnderecosDoc.Text, "'", "''") & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
             Me.btBloquear.Checked = True
             Call BtNovo_Click(btNovo, New System.EventArgs())
             Me.btBloquear.Checked = False
         End If
 
-        aceito = AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276765666), New String() {StringResources.GetCachedString(1277030388), StringResources.GetCachedString(1277028405), StringResources.GetCachedString(1277028361), StringResources.GetCachedString(1277011024), StringResources.GetCachedString(1276644844), StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276644303), StringResources.GetCachedString(1276911482), StringResources.GetCachedString(1277028377), StringResources.GetCachedString(1276684478), StringResources.GetCachedString(1276644508), StringResources.GetCachedString(1277003910), StringResources.GetCachedString(1276950367)}, New Object() {UCase(Trim(GetSearchTypeCombo.Text)), cbClientesEnderecosTipo.Text, Val(cbClientesEnderecosFoneDDD.Text), If(Val(cbClientesEnderecosFoneDDD.Text) = 1, 1, 0), tbClientesEnderecosDoc.Text, tbClientesEnderecosBairro.Text, tbClientesEnderecosComplemento.Text, NORRARA.Numeros.ValEx(tbClientesEnderecosFone.Text, CType(0, NORRARA.Numeros.TiposNumerosValEx)), tbClientesEnderecosNumero.Text, tbClientesEnderecosLocal.Text, tbClientesEnderecosUF.Text, Val(cbClientesEnderecosTipoPessoaFisicaJuridica.Text), ckClientesEnderecosInativo.Checked}, StringResources.GetCachedString(1276648071) & Me.tbClientesEnderecosDoc.Text & StringResources.GetCachedString(1276645316), True, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False, String.Empty, String.Empty)
+        aceito = AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276765666), New String() {StringResources.GetCachedString(1277030388), StringResources.GetCachedString(1277028405), StringResources.GetCachedString(1277028361), StringResources.GetCachedString(1277011024), StringResources.GetCachedString(1276644844), StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276644303), StringResources.GetCachedString(1276911482), StringResources.GetCachedString(1277028377), StringResources.GetCachedString(1276684478), StringResources.GetCachedString(1276644508), StringResources.GetCachedString(1277003910), StringResources.GetCachedString(1276950367)}, New Object() {UCase(Trim(GetSearchTypeCombo.Text)), cbClientesEnderecosTipo.Text, Val(cbClientesEnderecosFoneDDD.Text), If(Val(cbClientesEnderecosFoneDDD.Text) = 1, 1, 0), tbClientesEnderecosDoc.Text, tbClientesEnderecosBairro.Text, tbClientesEnderecosComplemento.Text, NORRARA.Numeros.ValEx(tbClientesEnderecosFone.Text, CType(0, NORRARA.Numeros.TiposNumerosValEx)), tbClientesEnderecosNumero.Text, tbClientesEnderecosLocal.Text, tbClientesEnderecosUF.Text, Val(cbClientesEnderecosTipoPessoaFisicaJuridica.Text), ckClientesEnderecosInativo.Checked}, StringResources.GetCachedString(1276648071) & Replace(Me.tbClientesEnderecosDoc.Text, "'", "''") & StringResources.GetCachedString(1276645316), True, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False, String.Empty, String.Empty)
         If aceito Then
-            AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276765058), StringResources.GetCachedString(1277029466) & Me.tbClientesEnderecosDoc.Text & StringResources.GetCachedString(1276645316), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
+            AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276765058), StringResources.GetCachedString(1277029466) & Replace(Me.tbClientesEnderecosDoc.Text, "'", "''") & StringResources.GetCachedString(1276645316), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
             For Conta = 0 To FlexGrid1.Rows - 1
-                AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276765058), New String() {StringResources.GetCachedString(1276644508), StringResources.GetCachedString(1277028458), StringResources.GetCachedString(1277028468), StringResources.GetCachedString(1277028422)}, New Object() {Me.tbClientesEnderecosDoc.Text, FlexGrid1.TextMatrix(Conta, 0), FlexGrid1.CellChecked(Conta, 3), FlexGrid1.CellChecked(Conta, 4)}, StringResources.GetCachedString(1277029466) & Me.tbClientesEnderecosDoc.Text & StringResources.GetCachedString(1277028432) & FlexGrid1.TextMatrix(Conta, 0) & StringResources.GetCachedString(1276645316), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False, String.Empty, String.Empty)
+                AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276765058), New String() {StringResources.GetCachedString(1276644508), StringResources.GetCachedString(1277028458), StringResources.GetCachedString(1277028468), StringResources.GetCachedString(1277028422)}, New Object() {Me.tbClientesEnderecosDoc.Text, FlexGrid1.TextMatrix(Conta, 0), FlexGrid1.CellChecked(Conta, 3), FlexGrid1.CellChecked(Conta, 4)}, StringResources.GetCachedString(1277029466) & Replace(Me.tbClientesEnderecosDoc.Text, "'", "''") & StringResources.GetCachedString(1277028432) & Replace(FlexGrid1.TextMatrix(Conta, 0), "'", "''") & StringResources.GetCachedString(1276645316), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False, String.Empty, String.Empty)
             Next
         End If
 
@@ -213,7 +213,7 @@ Partial Public NotInheritable Class AccountForm
     End Sub
 
     Private Sub BtEnderecoClickANPUF(ByVal movimento As NORRARA.Dados.TiposMov)
-        AppSession.GetDatabase().TBMovimenta(StringResources.GetCachedString(1276765666), StringResources.GetCachedString(1276648071) & tbClientesEnderecosDoc.Text & StringResources.GetCachedString(1276645316), StringResources.GetCachedString(1276644844), tbClientesEnderecosDoc, movimento, String.Empty, False, String.Empty)
+        AppSession.GetDatabase().TBMovimenta(StringResources.GetCachedString(1276765666), StringResources.GetCachedString(1276648071) & Replace(tbClientesEnderecosDoc.Text, "'", "''") & StringResources.GetCachedString(1276645316), StringResources.GetCachedString(1276644844), tbClientesEnderecosDoc, movimento, String.Empty, False, String.Empty)
     End Sub
 
 #End Region
@@ -330,7 +330,7 @@ Partial Public NotInheritable Class AccountForm
 
         If Not btBloquear.Checked Then
             Flag.Disabled = True
-            If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1277032088) & tbClientesEnderecosDoc.Text & StringResources.GetCachedString(1276645316), rst, String.Empty, True, String.Empty, False) > 0 Then
+            If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1277032088) & Replace(tbClientesEnderecosDoc.Text, "'", "''") & StringResources.GetCachedString(1276645316), rst, String.Empty, True, String.Empty, False) > 0 Then
 
                 cbClientesEnderecosTipoPessoaFisicaJuridica.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(cbClientesEnderecosTipoPessoaFisicaJuridica, CStr(Val(rst.Value(StringResources.GetCachedString(1277003910)))), True, True, -1)
                 CbPessoaFisicaJuridica_SelectedIndexChanged(cbClientesEnderecosTipoPessoaFisicaJuridica, New System.EventArgs())
@@ -368,7 +368,7 @@ Partial Public NotInheritable Class AccountForm
             End If
 
             Dim db As NORRARA.Dados.BaseDadosX = AppSession.GetDatabase()
-            Call FlexGrid1.AddSql(db, StringResources.GetCachedString(1277032143) & Me.tbClientesEnderecosDoc.Text & StringResources.GetCachedString(1276645316), False, True, False)
+            Call FlexGrid1.AddSql(db, StringResources.GetCachedString(1277032143) & Replace(Me.tbClientesEnderecosDoc.Text, "'", "''") & StringResources.GetCachedString(1276645316), False, True, False)
             AppSession.SetDatabase(db)
 
             rst = Nothing
