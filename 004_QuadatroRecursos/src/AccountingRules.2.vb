@@ -330,13 +330,13 @@ Partial Public NotInheritable Class AccountingRules
 
         strFilter = String.Empty
         If Not String.IsNullOrWhiteSpace(strGroup) Then
-            strFilter = AppSession.GetDatabase().TBLerCampoTabela(StringResources.Lookup(1277014561), StringResources.Lookup(1276646325), StringResources.Lookup(1276688218) & strGroup & StringResources.Lookup(1276645316), False)
+            strFilter = AppSession.GetDatabase().TBLerCampoTabela(StringResources.Lookup(1277014561), StringResources.Lookup(1276646325), StringResources.Lookup(1276688218) & strGroup.Replace("'", "''") & StringResources.Lookup(1276645316), False)
             If strFilter.Length > 0 Then
                 strFilter = StringResources.Lookup(1276354135) & strFilter & StringResources.Lookup(1276354475) & strFilter & StringResources.Lookup(1276354493)
             End If
         End If
 
-        If AppSession.GetDatabase().TBExecutaSql(StringResources.Lookup(1276354448) & strCode & StringResources.Lookup(1276354475) & strCode & StringResources.Lookup(1276354348) & strFilter & StringResources.Lookup(1276354304), objRs, String.Empty, True, String.Empty, False) > 0 Then
+        If AppSession.GetDatabase().TBExecutaSql(StringResources.Lookup(1276354448) & strCode.Replace("'", "''") & StringResources.Lookup(1276354475) & strCode.Replace("'", "''") & StringResources.Lookup(1276354348) & strFilter & StringResources.Lookup(1276354304), objRs, String.Empty, True, String.Empty, False) > 0 Then
             Do While Not objRs.EOF
                 strRelated = String.Empty
                 If UCase(objRs.ValueStr(StringResources.Lookup(1276354368))) = strCode Then
