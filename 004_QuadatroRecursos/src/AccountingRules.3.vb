@@ -243,9 +243,8 @@ Partial Public NotInheritable Class AccountingRules
         Dim description As String = String.Empty
         If typeId > 0 Then
             ' A positive typeId takes precedence over typeCode. The looked-up field passes through
-            ' NORRARA.Numeros.Val, so the description is its numeric form as text.
-            description = CStr(NORRARA.Numeros.Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276684334), StringResources.GetCachedString(1276823411) & CStr(typeId), False)))
-            Return description
+            ' NORRARA.Numeros.Val, and the resulting code is mapped through the cases below.
+            typeCode = CInt(NORRARA.Numeros.Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276684334), StringResources.GetCachedString(1276823411) & CStr(typeId), False)))
         End If
         ' Any typeCode outside 0 to 8 returns an empty string.
         Select Case typeCode
