@@ -80,7 +80,7 @@ Partial Public NotInheritable Class AccountingRules
                                 ' attempted. The loop still walks to the end, and allDeleted stays
                                 ' False.
                                 If allDeleted Then
-                                    allDeleted = AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276354655), StringResources.GetCachedString(1277011569) & NORRARA.Numeros.ValExStr(rs.ValueDouble(StringResources.GetCachedString(1276650624), 9), True) & StringResources.GetCachedString(1277079172) & rs.ValueStr(StringResources.GetCachedString(1276981206)) & StringResources.GetCachedString(1276645316), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
+                                    allDeleted = AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276354655), StringResources.GetCachedString(1277011569) & NORRARA.Numeros.ValExStr(rs.ValueDouble(StringResources.GetCachedString(1276650624), 9), True) & StringResources.GetCachedString(1277079172) & Replace(rs.ValueStr(StringResources.GetCachedString(1276981206)), "'", "''") & StringResources.GetCachedString(1276645316), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
                                 Else
                                     allDeleted = False
                                 End If
