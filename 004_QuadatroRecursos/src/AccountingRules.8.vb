@@ -171,7 +171,7 @@ Partial Public NotInheritable Class AccountingRules
         Dim ids As List(Of Integer)
         Dim totals As New Hashtable
         ids = New List(Of Integer)
-        AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276370215) & If(recordId <= 0, String.Empty, StringResources.GetCachedString(1276369570) & recordId), True, 0, False, String.Empty, String.Empty)
+        AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276370215) & If(recordId = -1, String.Empty, StringResources.GetCachedString(1276369570) & recordId), True, 0, False, String.Empty, String.Empty)
         Dim currentId, firstId, secondId, thirdId As Integer
         rs = Nothing
         If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276369590) & If(recordId = -1, String.Empty, StringResources.GetCachedString(1276369613) & recordId & StringResources.GetCachedString(1276898440)) & StringResources.GetCachedString(1276369442), rs, String.Empty, True, String.Empty, False) > 0 Then
