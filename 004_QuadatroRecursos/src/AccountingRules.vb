@@ -80,7 +80,7 @@ Partial Public NotInheritable Class AccountingRules
         GetTotalAmount = CDbl(ReportHelper.FormatTwoDecimals(CStr(total), String.Empty))
     End Function
 
-    Public Shared Function GetRecordValue(ByVal code As String, ByVal showMessage As Boolean, Optional ByVal valueDate As Date = #1/1/1753#) As Double
+    Public Shared Function GetRecordValue(ByVal code As String, ByVal showMessage As Boolean, Optional ByRef valueDate As Date = #1/1/1753#) As Double
         On Error GoTo pros_erro
         Dim records As NORRARA.Dados.Recordset = Nothing
         If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & code & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) = False Then
