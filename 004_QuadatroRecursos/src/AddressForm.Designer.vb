@@ -236,7 +236,7 @@ Partial Class AddressForm
         Me.txtEan13.CaracterEspecialPermitir = String.Empty
         Me.txtEan13.Location = New System.Drawing.Point(303, 98)
         Me.txtEan13.Margin = New System.Windows.Forms.Padding(1)
-        Me.txtEan13.MaxLength = 10
+        Me.txtEan13.MaxLength = 13
         Me.txtEan13.Name = "txtEan13"
         Me.txtEan13.Size = New System.Drawing.Size(82, 20)
         Me.txtEan13.TabIndex = 14
