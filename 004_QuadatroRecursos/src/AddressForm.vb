@@ -26,7 +26,7 @@ Public NotInheritable Class AddressForm
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
 
-        If AccessControl.CheckAccess("0|Pesquisa Guiada Localiza Traduções de Endereços", "Exclui_Aqui", DialogMode.Save, True, String.Empty, False) Then
+        If AccessControl.CheckAccess("0|Pesquisa Guiada Localiza Traduções de Endereços", "Grava_Aqui", DialogMode.Save, True, String.Empty, False) Then
             ''Verifica Campos Obrigatórios:
             If FormStateHelpers.ValidateRequiredFields(New String() {"Sigla", "Tradução", "País"}, New System.Windows.Forms.TextBox() {txtCode, txtTranslation, txtCountry}, True) Then
                 ' The form is disabled until the save returns, then re-enabled on both outcomes.
