@@ -75,6 +75,9 @@
         Me.companyRecord = Nothing
         Me.address = Nothing
         Me.picturePath = String.Empty
+        If Me.picture IsNot Nothing Then
+            Me.picture.Dispose()
+        End If
         Me.picture = Nothing
         Me.serials = Nothing
     End Sub
@@ -126,7 +129,7 @@
             ' returns the existing file path without writing anything.
             If Me.picturePath.Length > 0 Then
                 If targetPath.Length > 0 Then
-                    Dim lImagem As Drawing.Image = Drawing.Image.FromFile(Me.picturePath)
+                    Using lImagem As Drawing.Image = Drawing.Image.FromFile(Me.picturePath)
                     Select Case NORRARA.Arquivos.RetornaExtensaoArquivo(targetPath)
                         ' Only the PNG extension is written as PNG. Any other extension is written
                         ' as JPEG at quality 100.
@@ -135,6 +138,7 @@
                         Case Else
                             NORRARA.Imagens.GravarImagemJpeg(targetPath, lImagem, 100, optimize, errorMessage)
                     End Select
+                    End Using
                     Return targetPath
                 Else
                     Return Me.picturePath
