@@ -115,6 +115,9 @@ Partial Public NotInheritable Class AddressSearchForm
                 GetResultGrid().TextMatrix(i, 4) = ee(lx).CEP
             Next
             Call GetResultGrid().AutoResize(False, True)
+        ElseIf Me.Visible Then
+            Call NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
+            Call NORRARA.Geral.MsgBox(ErrMsg, MsgBoxStyle.Exclamation, String.Empty)
         End If
         ' The wait cursor is restored whether the lookup returned True or False.
         Call NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
