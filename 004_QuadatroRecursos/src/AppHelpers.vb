@@ -86,15 +86,15 @@ Public NotInheritable Class AppHelpers
         Semana = DataLoc.DayOfWeek
         Continua = True
 
-        SemanaLoc = Numeros.ValExStr(DataHora.ConvHoraDecimal(HoraInicial, ConsiderarHoraDecimal, True, String.Empty), True)
+        SemanaLoc = Numeros.ValExStr(DataHora.ConvHoraDecimal(If(DataLoc = DataInicial, HoraInicial, StringResources.GetCachedString(1276400229)), ConsiderarHoraDecimal, True, String.Empty), True)
         If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1275777239) & SemanaLoc & StringResources.GetCachedString(1275777082) & SemanaLoc &
                         StringResources.GetCachedString(1275777129) & Semana & StringResources.GetCachedString(1275777091), SqlAux, String.Empty, True, String.Empty, False) > 0 Then
 
           DiaLoc = CInt(Numeros.Val(SqlAux.Value(StringResources.GetCachedString(1276989914))))
           Sequencia = CInt(Numeros.Val(SqlAux.Value(StringResources.GetCachedString(1276989734))))
 
-          If Numeros.ValEx(SqlAux.Value(StringResources.GetCachedString(1276989752))) > Numeros.ValEx(DataHora.ConvHoraDecimal(HoraFinal, ConsiderarHoraDecimal, True, String.Empty)) Then
-            TotalHoraDecimal += (Numeros.ValEx(DataHora.ConvHoraDecimal(HoraFinal, ConsiderarHoraDecimal, True, String.Empty)) - Numeros.ValEx(DataHora.ConvHoraDecimal(HoraInicial, ConsiderarHoraDecimal, True, String.Empty)))
+          If DataLoc = DataFinal AndAlso Numeros.ValEx(SqlAux.Value(StringResources.GetCachedString(1276989752))) > Numeros.ValEx(DataHora.ConvHoraDecimal(HoraFinal, ConsiderarHoraDecimal, True, String.Empty)) Then
+            TotalHoraDecimal += (Numeros.ValEx(DataHora.ConvHoraDecimal(HoraFinal, ConsiderarHoraDecimal, True, String.Empty)) - Numeros.ValEx(DataHora.ConvHoraDecimal(If(DataLoc = DataInicial, HoraInicial, StringResources.GetCachedString(1276400229)), ConsiderarHoraDecimal, True, String.Empty)))
             Continua = False
           Else
             TotalHoraDecimal += Numeros.ValEx(SqlAux.Value(StringResources.GetCachedString(1276900229)))
