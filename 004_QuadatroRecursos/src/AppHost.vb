@@ -265,7 +265,7 @@ Partial Public Class MainForm
     Private Sub AddAlertItem(ByVal firstText As String, ByVal secondText As String, ByVal count As Integer, ByVal imageKey As String, ByVal itemColor As Color)
         ' Color is a structure, so a Nothing argument arrives here as Color.Empty rather than as a
         ' null reference.
-        If IsNothing(itemColor) Then
+        If itemColor.IsEmpty Then
             itemColor = Color.Black
         End If
         If String.IsNullOrWhiteSpace(imageKey) Then
