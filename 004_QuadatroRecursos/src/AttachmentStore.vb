@@ -396,10 +396,10 @@ Partial Public NotInheritable Class AttachmentStore
 	End Function
 	Public Function EncodeImageBase64(code As String, sequence As Integer, wrap As Boolean, size As Integer) As String
 		Dim result As String = String.Empty
-		sequence = sequence - sequence
+		sequence = sequence - 1
 		If sequence < 0 Then sequence = 0
 		If RecordExists(AttachmentCategory.ImagensProdutos,
-		code, sequence - 1) Then
+		code, sequence) Then
 			Dim filePath As String =
 				Trim(ExtractImageToFile(AttachmentCategory.ImagensProdutos, code, sequence,
 						 Nothing, True, False,
