@@ -354,7 +354,7 @@ Public NotInheritable Class BalanceAdjustmentForm
                 ' DefaultButton2 makes the second button the default, so pressing Enter does not
                 ' confirm the deletion.
                 If NORRARA.Geral.MsgBox_Pergunta(StringResources.GetCachedString(1275678664) & If(codigoDias > 0, StringResources.GetCachedString(1275678563) & CStr(codigoDias), String.Empty) & StringResources.GetCachedString(1275678579) & NORRARA.Formatacao.CDataBrasil(dataRef, False, StringResources.GetCachedString(1276649005)) & StringResources.GetCachedString(1275678534) & NORRARA.Formatacao.CDataBrasil(dataRef, False, StringResources.GetCachedString(1276649005)) & StringResources.GetCachedString(1276641373), MsgBoxStyle.DefaultButton2, String.Empty) Then
-                    If AccountingRules.DeleteRecordByKey(StringResources.GetCachedString(1275677915) & AppSession.GetDatabase().CDataDB(CStr(dataRef), True) & StringResources.GetCachedString(1275677741) & CStr(0), False) Then
+                    If AccountingRules.DeleteRecordByKey(StringResources.GetCachedString(1275677915) & AppSession.GetDatabase().CDataDB(CStr(dataRef), True) & StringResources.GetCachedString(1275677741) & CStr(codigoDias), False) Then
                         ' Success shows its message and leaves; the error list is shown only when
                         ' the delete returns False.
                         NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275677724), MsgBoxStyle.Information, String.Empty)
