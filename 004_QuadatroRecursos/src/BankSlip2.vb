@@ -210,9 +210,8 @@ Public NotInheritable Class BankSlip2
             Case 2
                 Return True
             Case Else
-                ' This compares the whole wallet text, case-sensitively. FormatNossoNumero instead
-                ' uses the upper-cased first two characters.
-                Return wallet = StringResources.GetCachedString(1276837128)
+                ' This compares the upper-cased first two characters, as FormatNossoNumero does.
+                Return UCase(Left(wallet, 2)) = StringResources.GetCachedString(1276837128)
         End Select
     End Function
 
