@@ -473,7 +473,7 @@ Public NotInheritable Class BankSlipLayout
 
         strCampoLivre = Left(NORRARA.Formatacao.So_Numeros(ResolveContext().GetFullName(), False), 3) & _
                         NORRARA.Formatacao.ImpZeros(Left(strNumeroDocumento, 8), 8, False, True, False) & _
-                        NORRARA.Formatacao.ImpZeros(NORRARA.Formatacao.So_Numeros(NORRARA.Numeros.ValEx(ResolveContext().GetReference(), NORRARA.Numeros.TiposNumerosValEx.Padrao), False), 7, False, True, False) & _
+                        NORRARA.Formatacao.ImpZeros(NORRARA.Formatacao.So_Numeros(NORRARA.Formatacao.Formata_Numeros(NORRARA.Numeros.ValEx(ResolveContext().GetReference(), NORRARA.Numeros.TiposNumerosValEx.Padrao), 2, False, String.Empty), False), 7, False, True, False) & _
                         NORRARA.Formatacao.ImpZeros(Left(NORRARA.Formatacao.So_Numeros(strConta, False), 5), 5, False, True, False)
         ' Free field: wallet (up to 3), number (8), amount (7) and account (5), then a modulo 10
         ' digit over those digits and a fixed suffix. The number's own check digit is not included
@@ -494,13 +494,13 @@ Public NotInheritable Class BankSlipLayout
 
             datapid = Left(Right(NORRARA.Formatacao.ImpZeros(Left(strNumeroDocumento, 8), 8, False, True, False), 6), 5) & StringResources.GetCachedString(1276641373) & _
                       Right(Right(NORRARA.Formatacao.ImpZeros(Left(strNumeroDocumento, 8), 8, False, True, False), 6), 1) & _
-                      Left(NORRARA.Formatacao.ImpZeros(NORRARA.Formatacao.So_Numeros(NORRARA.Numeros.ValEx(ResolveContext().GetReference(), NORRARA.Numeros.TiposNumerosValEx.Padrao), False), 7, False, True, False), 4)
+                      Left(NORRARA.Formatacao.ImpZeros(NORRARA.Formatacao.So_Numeros(NORRARA.Formatacao.Formata_Numeros(NORRARA.Numeros.ValEx(ResolveContext().GetReference(), NORRARA.Numeros.TiposNumerosValEx.Padrao), 2, False, String.Empty), False), 7, False, True, False), 4)
             strLinhaDigitavel = strLinhaDigitavel & datapid & CalculaDVBanco(NORRARA.Formatacao.So_Numeros(datapid, False)) & StringResources.GetCachedString(1276679867)
 
-            datapid = Right(NORRARA.Formatacao.ImpZeros(NORRARA.Formatacao.So_Numeros(NORRARA.Numeros.ValEx(ResolveContext().GetReference(), NORRARA.Numeros.TiposNumerosValEx.Padrao), False), 7, False, True, False), 3) & _
+            datapid = Right(NORRARA.Formatacao.ImpZeros(NORRARA.Formatacao.So_Numeros(NORRARA.Formatacao.Formata_Numeros(NORRARA.Numeros.ValEx(ResolveContext().GetReference(), NORRARA.Numeros.TiposNumerosValEx.Padrao), 2, False, String.Empty), False), 7, False, True, False), 3) & _
                       Left(NORRARA.Formatacao.ImpZeros(Left(NORRARA.Formatacao.So_Numeros(strConta, False), 5), 5, False, True, False), 2) & _
                       StringResources.GetCachedString(1276641373) & Right(NORRARA.Formatacao.ImpZeros(Left(NORRARA.Formatacao.So_Numeros(strConta, False), 5), 5, False, True, False), 3) & _
-                      Dvnn & StringResources.GetCachedString(1276648305)
+                      Mid(strCampoLivre, Len(strCampoLivre) - Len(StringResources.GetCachedString(1276648305)), 1) & StringResources.GetCachedString(1276648305)
             strLinhaDigitavel = strLinhaDigitavel & datapid & CalculaDVBanco(NORRARA.Formatacao.So_Numeros(datapid, False)) & StringResources.GetCachedString(1276679867)
 
             strLinhaDigitavel = strLinhaDigitavel & Dvcb & StringResources.GetCachedString(1276644595)
