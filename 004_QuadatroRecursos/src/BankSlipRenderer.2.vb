@@ -322,9 +322,9 @@ Partial Public NotInheritable Class BankSlipRenderer
 
             y1 = h1 + 8 : UsoDO = RecordSource.gfr(False)
             While (1)
-                ' Payer lines are cut to 111 wide because the right part of the row, at x1+101,
+                ' Payer lines are cut to 101 wide because the right part of the row, at x1+101,
                 ' holds another field.
-                If PdfCreator.PDFGetStringWidthMM(UsoDO, PDFCreatorFonts.PDFFontTypeName.Helvetica, PDFCreatorFonts.PDFFontesArquivos.Padrao, 9) <= 107 + 4 Then
+                If PdfCreator.PDFGetStringWidthMM(UsoDO, PDFCreatorFonts.PDFFontTypeName.Helvetica, PDFCreatorFonts.PDFFontesArquivos.Padrao, 9) <= 101 Then
                     Exit While
                 End If
                 UsoDO = Microsoft.VisualBasic.Left(UsoDO, Len(UsoDO) - 1)
@@ -336,7 +336,7 @@ Partial Public NotInheritable Class BankSlipRenderer
 
             y1 = h1 + 8 + 4 : UsoDO = RecordSource.gfs(False)
             While (1)
-                If PdfCreator.PDFGetStringWidthMM(UsoDO, PDFCreatorFonts.PDFFontTypeName.Helvetica, PDFCreatorFonts.PDFFontesArquivos.Padrao, 9) <= 107 + 4 Then
+                If PdfCreator.PDFGetStringWidthMM(UsoDO, PDFCreatorFonts.PDFFontTypeName.Helvetica, PDFCreatorFonts.PDFFontesArquivos.Padrao, 9) <= 101 Then
                     Exit While
                 End If
                 UsoDO = Microsoft.VisualBasic.Left(UsoDO, Len(UsoDO) - 1)
