@@ -975,6 +975,7 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         y = sectionTop + 10.0 + 2.0 + 2.0
         text = StringResources.GetCachedString(1275686882)
+        PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_LEFT)
         x = 3.0 + pageWidth - PdfCreator().PDFGetStringWidthMM(text, PDFFontTypeName.PDF_FONT_HELVETICA, PDFFontesArquivos.PDF_FONT_NOT_SUBSET, 5)
         PdfCreator().PDFCell(text _
                             , x, y, w, h, , 5.0)
