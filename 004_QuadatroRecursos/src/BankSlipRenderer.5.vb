@@ -176,10 +176,11 @@ Partial Public NotInheritable Class BankSlipRenderer
         Dim Imagem As String
         Imagem = NORRARA.Arquivos.RetornaNovoArquivoTemp(StringResources.GetCachedString(1276648220), StringResources.GetCachedString(1276651383), False, "")
         ' The text was already cut to fit the cell, so characters dropped by the width loop are
-        ' missing from the bars too. CInt rounds fractions and throws OverflowException above
-        ' 2,147,483,647. The result is padded by ImpZeros to the 12 data digits EAN-13 takes; the
-        ' thirteenth is the check digit.
-        tBarCode.EAN13(NORRARA.Formatacao.ImpZeros(CStr(CInt(NORRARA.Numeros.Val(df))), 12, False, True, False), 300, 150, False, "", "").Save(Imagem, System.Drawing.Imaging.ImageFormat.Jpeg)
+        ' missing from the bars too. CLng rounds fractions. The result is padded by ImpZeros to
+        ' the 12 data digits EAN-13 takes; the thirteenth is the check digit.
+        Using bcImg As System.Drawing.Image = tBarCode.EAN13(NORRARA.Formatacao.ImpZeros(CStr(CLng(NORRARA.Numeros.Val(df))), 12, False, True, False), 300, 150, False, "", "")
+            bcImg.Save(Imagem, System.Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
 
         PdfCreator().PDFImage(Imagem, ce, by + 5 + 2, ba, 5, "")
 
@@ -455,7 +456,9 @@ Partial Public NotInheritable Class BankSlipRenderer
         ImagemRecibo = NORRARA.Arquivos.RetornaNovoArquivoTemp(StringResources.GetCachedString(1276648220), StringResources.GetCachedString(1276651383), False, "")
         ' Only the first 12 characters of am are encoded. The same padded string is printed above
         ' the bars, so the digits shown match the bars.
-        tBarCodeRecibo.EAN13(NORRARA.Formatacao.ImpZeros(Left(am, 12), 12, False, True, False), 300, 150, False, "", "").Save(ImagemRecibo, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Using bcImgRecibo As System.Drawing.Image = tBarCodeRecibo.EAN13(NORRARA.Formatacao.ImpZeros(Left(am, 12), 12, False, True, False), 300, 150, False, "", "")
+            bcImgRecibo.Save(ImagemRecibo, System.Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
         PdfCreator().PDFImage(ImagemRecibo, ce, by + 5 + 1, ba, 4, "")
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 4, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
         PdfCreator().PDFCell(NORRARA.Formatacao.ImpZeros(Left(am, 12), 12, False, True, False), ce + 13, by - 2, ba, cf, "", 5)
