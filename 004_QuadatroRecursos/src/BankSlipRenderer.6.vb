@@ -96,7 +96,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         text = RecordSource().GetPayerName()
         ' Removes one character at a time until the name fits, leaving 3.6 free at the right of
         ' the cell. An empty name never enters the loop, because its width is zero.
-        Do While PdfCreator().PDFGetStringWidthMM(text, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.Regular, 5) > cellWidth - 0.6 - 3
+        Do While PdfCreator().PDFGetStringWidthMM(text, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.Regular, 6) > cellWidth - 0.6 - 3
             text = Left(text, Len(text) - 1)
         Loop
         PdfCreator().PDFCell(text, x, y + 0.6, cellWidth, cellHeight, "", fieldHeight)
@@ -279,9 +279,9 @@ Partial Public NotInheritable Class BankSlipRenderer
         Loop
         PdfCreator().PDFCell(text, x, y + 0.6, cellWidth, cellHeight, "", fieldHeight)
         cellWidth = documentWidth
-        ' Right-aligns the document cell with the column. For a 210-wide page it starts at 63 +
-        ' 130 - 26 = 167.
-        x = leftWidth + rightWidth - cellWidth
+        ' Right-aligns the document cell with the column. For a 210-wide page it starts at 12 +
+        ' 63 + 130 - 26 = 179.
+        x = leftWidth + 12 + rightWidth - cellWidth
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.Left)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.Regular, "")
         ' Counts only the digits of the payer document. 11 or fewer digits pick the first label
@@ -356,10 +356,11 @@ Partial Public NotInheritable Class BankSlipRenderer
         ' The barcode is written to a temporary JPEG because PDFImage takes a file path. Save must
         ' finish before the image is placed.
         barcodeFile = NORRARA.Arquivos.RetornaNovoArquivoTemp(StringResources.GetCachedString(1276648220), StringResources.GetCachedString(1276651383), False, "")
-        ' CInt throws OverflowException when the number is above 2,147,483,647, so a longer
-        ' numeric value here fails the whole slip. The 12-character value matches the 12 data
-        ' digits of EAN-13, whose thirteenth digit is the check digit.
-        numberBarcode.EAN13(NORRARA.Formatacao.ImpZeros(CStr(CInt(NORRARA.Numeros.Val(RecordSource().GetOurNumber()))), 12, False, True, False), 300, 150, False, "", "").Save(barcodeFile, System.Drawing.Imaging.ImageFormat.Jpeg)
+        ' CLng holds every numeric value of up to 12 digits. The 12-character value matches the
+        ' 12 data digits of EAN-13, whose thirteenth digit is the check digit.
+        Using numberImage As System.Drawing.Image = numberBarcode.EAN13(NORRARA.Formatacao.ImpZeros(CStr(CLng(NORRARA.Numeros.Val(RecordSource().GetOurNumber()))), 12, False, True, False), 300, 150, False, "", "")
+            numberImage.Save(barcodeFile, System.Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
         ' gap / 2 is a Double division, so the image is 1 tall and as wide as the field above it.
         PdfCreator().PDFImage(barcodeFile, x + 0.5, y + fieldHeight * 2, cellWidth, gap / 2, "")
         offset += cellWidth + 1.2
@@ -416,7 +417,9 @@ Partial Public NotInheritable Class BankSlipRenderer
         ' Left returns the whole string when slipCode has fewer than 12 characters, and "" when it
         ' is Nothing. The same 12-character value is printed under the bars further down, so the
         ' text and the barcode must be built identically.
-        codeBarcode.EAN13(NORRARA.Formatacao.ImpZeros(Left(slipCode, 12), 12, False, True, False), 300, 150, False, "", "").Save(codeBarcodeFile, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Using codeImage As System.Drawing.Image = codeBarcode.EAN13(NORRARA.Formatacao.ImpZeros(Left(slipCode, 12), 12, False, True, False), 300, 150, False, "", "")
+            codeImage.Save(codeBarcodeFile, System.Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
         PdfCreator().PDFImage(codeBarcodeFile, x, y + fieldHeight + 1, cellWidth, fieldHeight - 1, "")
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.Helvetica, 4, NORRARA.PDF.PDFCreator.PDFFontStl.Regular, "")
         PdfCreator().PDFCell(StringResources.GetCachedString(1275685489) & NORRARA.Formatacao.ImpZeros(Left(slipCode, 12), 12, False, True, False), x, y - gap, cellWidth, cellHeight, "", fieldHeight)
