@@ -202,7 +202,9 @@ Partial Public NotInheritable Class BankSlipRenderer
         result = RenderReceipt(firstText, secondText, thirdText)
       End If
 
-      PdfDocument.PDFEndPage()
+      If Not _isGroupByMode OrElse finishDocument OrElse _pageCount = GetRowsPerPage() Then
+        PdfDocument.PDFEndPage()
+      End If
 
       ' PDFView must be set before PDFEndDoc for the open-after-finish choice to take effect.
       If finishDocument Then
