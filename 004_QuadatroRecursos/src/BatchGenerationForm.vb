@@ -387,12 +387,12 @@ TrataErro:
     ''' the next search.
     ''' </summary>
     Private Sub TxtCodigo2_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtCodigo2.TextChanged
-        TxtDescricaoCodigo2.Text = AppSession.GetDatabase().TBLerCampoTabela("ddiemp", "emp_razsocemp", StringResources.GetCachedString(1276644309) & Val(TxtCodigo2.Text), False)
+        TxtDescricaoCodigo2.Text = AppSession.GetDatabase().TBLerCampoTabela("ddires_Usu", "res_resnome", StringResources.GetCachedString(1276644309) & Val(TxtCodigo2.Text), False)
         ShowGridMessage(True)
     End Sub
 
     Private Sub TxtCodigo1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtCodigo1.TextChanged
-        TxtDescricaoCodigo1.Text = AppSession.GetDatabase().TBLerCampoTabela("ddires_Usu", "res_resnome", StringResources.GetCachedString(1276644309) & Val(TxtCodigo1.Text), False)
+        TxtDescricaoCodigo1.Text = AppSession.GetDatabase().TBLerCampoTabela("ddiemp", "emp_razsocemp", StringResources.GetCachedString(1276644309) & Val(TxtCodigo1.Text), False)
         ShowGridMessage(True)
     End Sub
 
