@@ -165,7 +165,7 @@ Partial Public NotInheritable Class BatchProcessForm
 
         ' Busca os pendentes
         db = AppSession.GetDatabase()
-        sql = "select idPessoa, idRegrasAcessoPront, func ,idhistorico from ViewHISTADMMATsEmendaClim where " &
+        sql = "select idPessoa, nomePessoa, idRegrasAcessoPront, func ,idhistorico from ViewHISTADMMATsEmendaClim where " &
               AppSession.GetDatabase().MontaCriteriosSql(criteria & " and (controle=" & 1 & ") and (enf=" & 2 & ") ", True) &
               "  order by horaInicio"
 
