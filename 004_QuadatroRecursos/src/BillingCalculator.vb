@@ -254,8 +254,8 @@ ErrorHandler:
                     StringResources.GetCachedString(1276644309) & budgetId, True, StringResources.GetCachedString(1276682617)) = False Then
                 If showMessages = True Then
                     NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276602879), MsgBoxStyle.Information, String.Empty)
-                    Return False
                 End If
+                Return False
             End If
         End If
         If personId <> 0 Then
@@ -263,8 +263,8 @@ ErrorHandler:
                     StringResources.GetCachedString(1276644309) & personId, True, StringResources.GetCachedString(1276682617)) = False Then
                 If showMessages = True Then
                     NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276602642), MsgBoxStyle.Information, String.Empty)
-                    Return False
                 End If
+                Return False
             End If
         End If
         If movementId = -1 Then
@@ -515,6 +515,7 @@ ErrorHandler:
                                 frm.Saved = False
                                 frm.SaveClick(Nothing, Nothing)
                                 If frm.Saved = True Then
+                                    result = True
                                     NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276605132), MsgBoxStyle.Information, String.Empty)
                                 Else
                                     NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276604945), MsgBoxStyle.Information, String.Empty)
