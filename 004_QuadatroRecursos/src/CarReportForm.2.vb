@@ -118,7 +118,7 @@ Partial Public NotInheritable Class CarReportForm
             ReportsListView.Items.Add(StringResources.GetCachedString(1276185338), StringResources.GetCachedString(1276185288), String.Empty)
             ReportsListView.Items.Add(StringResources.GetCachedString(1277100940), StringResources.GetCachedString(1276185311), String.Empty)
             ReportsListView.Items.Add(StringResources.GetCachedString(1276185147), StringResources.GetCachedString(1276185093), String.Empty)
-        ElseIf reportType = 13 OrElse reportType = 14 Then
+        ElseIf reportType = 13 OrElse reportType = 14 OrElse reportType = 15 Then
             ReportsListView.Items.Add(StringResources.GetCachedString(1276185116), StringResources.GetCachedString(1276685264), String.Empty)
             ReportsListView.Items.Add(StringResources.GetCachedString(1276185212), StringResources.GetCachedString(1276172389), String.Empty)
             ReportsListView.Items.Add(StringResources.GetCachedString(1276934414), StringResources.GetCachedString(1276185317), String.Empty)
