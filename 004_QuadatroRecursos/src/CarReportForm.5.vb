@@ -89,8 +89,8 @@ Partial Public NotInheritable Class CarReportForm
         ' the base for its month percentages instead of querying them again.
         For meses = 0 To v_qtde_meses
 
-            ' Months are counted forward from the EndDatePicker value, not from the start date.
-            v_data = DateAdd(DateInterval.Month, meses, data_base1)
+            ' Months are counted forward from the earlier of the two picker values.
+            v_data = DateAdd(DateInterval.Month, meses, If(data_inicio < data_base1, data_inicio, data_base1))
 
             sql = StringResources.GetCachedString(1276247318) & AppSession.GetDatabase().MontaCriteriosSql(wnm & StringResources.GetCachedString(1276247900) & cst & StringResources.GetCachedString(1277043279) & Year(v_data) & StringResources.GetCachedString(1276247178) & cst & StringResources.GetCachedString(1277043279) & Month(v_data), True)
             If AppSession.GetDatabase().TBExecutaSql(sql, dsMae, String.Empty, True, String.Empty, False) > 0 Then
