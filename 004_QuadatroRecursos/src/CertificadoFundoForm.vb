@@ -227,7 +227,7 @@ Partial Public NotInheritable Class CertificadoFundoForm
 
     Private Sub SelectAttachment() Handles AttachmentPanel.SelecionarAnexo
         ' A blank result means nothing was imported, so the panel is refreshed only on success.
-        If Trim(AppSession.Session.FieldValues.GetAttachmentStore().ImportImage(CStr(Val(Me.RecordCodeBox.Text)), AttachmentStore.AttachmentCategory.FundosCertificados, 0, StringResources.GetCachedString(1276822618))) <> String.Empty Then
+        If AccessControl.CheckAccess(StringResources.GetCachedString(1276645762), StringResources.GetCachedString(1276644140), DialogMode.Edit, True, String.Empty, False) AndAlso Trim(AppSession.Session.FieldValues.GetAttachmentStore().ImportImage(CStr(Val(Me.RecordCodeBox.Text)), AttachmentStore.AttachmentCategory.FundosCertificados, 0, StringResources.GetCachedString(1276822618))) <> String.Empty Then
             DesabilitaAnexo()
         End If
     End Sub
