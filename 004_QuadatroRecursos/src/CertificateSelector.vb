@@ -237,10 +237,10 @@ Public NotInheritable Class CertificateSelector
 
                     If prefix = StringResources.GetCachedString(1276403800) Then
 
-                        ' Cuts the first four characters of the untrimmed part, e.g. a
-                        ' 10-character part keeps its last 6. A matching part of exactly three
-                        ' characters makes Right fail.
-                        result += Trim(Right(parts(i), Len(parts(i)) - 4))
+                        ' Keeps what follows the three-character prefix of the trimmed part,
+                        ' e.g. a trimmed part of 10 characters keeps its last 7. A part of only
+                        ' the prefix adds nothing.
+                        result += Trim(Mid(Trim(parts(i)), 4))
 
                     End If
 
