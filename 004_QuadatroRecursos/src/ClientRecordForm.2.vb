@@ -112,12 +112,12 @@ Partial Public NotInheritable Class ClientRecordForm
                     ' Trim stops the save, and the parent is then refused when its flag is 1.
                     parentCode = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1275728325), StringResources.GetCachedString(1276758107), StringResources.GetCachedString(1276648071) & Replace(SearchFilterBox.Text, "'", "''") & StringResources.GetCachedString(1276645316), False))
                     If parentCode = String.Empty Then
-                        NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275728347) & Val(SearchFilterBox.Text) & StringResources.GetCachedString(1275728183), MsgBoxStyle.Exclamation, String.Empty)
+                        NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275728347) & SearchFilterBox.Text & StringResources.GetCachedString(1275728183), MsgBoxStyle.Exclamation, String.Empty)
                         NORRARA.Visual.Forms.Foco(SearchFilterBox, True, True)
                         Exit Sub
                     End If
                     If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276950367), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & Replace(parentCode, "'", "''") & StringResources.GetCachedString(1276645316), False)) = 1 Then
-                        NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275728860) & parentCode & StringResources.GetCachedString(1275728246) & Val(SearchFilterBox.Text) & StringResources.GetCachedString(1275728641), MsgBoxStyle.Exclamation, String.Empty)
+                        NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275728860) & parentCode & StringResources.GetCachedString(1275728246) & SearchFilterBox.Text & StringResources.GetCachedString(1275728641), MsgBoxStyle.Exclamation, String.Empty)
                         NORRARA.Visual.Forms.Foco(SearchFilterBox, True, True)
                         Exit Sub
                     End If
