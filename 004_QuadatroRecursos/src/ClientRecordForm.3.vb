@@ -217,10 +217,10 @@ Partial Public NotInheritable Class ClientRecordForm
                     ' and 3. With no match, both columns are cleared so values from an earlier
                     ' description do not remain.
                     If bd.TBExecutaSql(StringResources.GetCachedString(1275733828) & Replace(strDesc, "'", "''") & StringResources.GetCachedString(1276645316), rs, String.Empty, True, String.Empty, False) > 0 Then
-                        ItemsGrid.TextMatrix(row, 2) = CStr(rs.Value(StringResources.GetCachedString(1276650351)))
+                        ItemsGrid.TextMatrix(row, 3) = CStr(rs.Value(StringResources.GetCachedString(1276650351)))
                         ' The same resource string names this grid column in Initialize, so the
                         ' database field and the column share one name.
-                        ItemsGrid.TextMatrix(row, 3) = CStr(rs.Value(StringResources.GetCachedString(1276843879)))
+                        ItemsGrid.TextMatrix(row, 2) = CStr(rs.Value(StringResources.GetCachedString(1276843879)))
                     Else
                         ItemsGrid.TextMatrix(row, 2) = String.Empty
                         ItemsGrid.TextMatrix(row, 3) = String.Empty
