@@ -223,6 +223,7 @@ Partial Public NotInheritable Class ClientRecordForm
             ' current items stay.
             If encontrou = False Then
                 If Not semDialogo Then Geral.MsgBox(StringResources.GetCachedString(1275735837), MsgBoxStyle.Exclamation, String.Empty)
+                frm.Dispose()
                 frm = Nothing
                 Exit Sub
             End If
@@ -243,7 +244,7 @@ Partial Public NotInheritable Class ClientRecordForm
             If semDialogo = False Then
                 .ShowDialog()
                 ' Cancelling the dialog also leaves ItemsGrid unchanged.
-                If Not .Ok Then frm = Nothing : Exit Sub
+                If Not .Ok Then frm.Dispose() : frm = Nothing : Exit Sub
             End If
         End With
         Me.Enabled = False
@@ -263,6 +264,7 @@ Partial Public NotInheritable Class ClientRecordForm
                 End If
             Next i
         End With
+        frm.Dispose()
         frm = Nothing
         ItemsGrid.AutoRedraw = True
         Me.Enabled = True
