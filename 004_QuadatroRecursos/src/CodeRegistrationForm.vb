@@ -281,9 +281,14 @@ Public NotInheritable Class CodeRegistrationForm
             TmpCadastro.OnSaveClick(Nothing, Nothing)
 
             If TmpCadastro.IsBusy = False Then
-                ' First save failed: only the source value is restored, because nothing has been
-                ' saved yet for the target record.
+                ' First save failed: the source value is restored, and the target value too when
+                ' a separate target record was changed above.
                 AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1277080717) & Empresa_TmpCodigoVelho & StringResources.GetCachedString(1277018682) & tmpCodigoEmpresa, True, 0, False, String.Empty, String.Empty)
+                If tmpCodigoNovaEmpresa > 0 AndAlso tmpCodigoNovaEmpresa <> tmpCodigoEmpresa Then
+                    AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1277080717) & Empresa_TmpCodigoBase & StringResources.GetCachedString(1277018682) & tmpCodigoNovaEmpresa, True, 0, False, String.Empty, String.Empty)
+                End If
+                TmpCadastro.IsDirty = False
+                TmpCadastro.Close()
 
                 Forms.Cursor(Nothing)
                 Me.Enabled = True
@@ -324,6 +329,8 @@ Public NotInheritable Class CodeRegistrationForm
                     AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276653497), StringResources.GetCachedString(1276823411) & Empresa_cliente_TmpCodigo, False, True, False, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
                     AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1277080717) & Empresa_TmpCodigoVelho & StringResources.GetCachedString(1277018682) & tmpCodigoEmpresa, True, 0, False, String.Empty, String.Empty)
                     AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1277080717) & Empresa_TmpCodigoBase & StringResources.GetCachedString(1277018682) & tmpCodigoNovaEmpresa, True, 0, False, String.Empty, String.Empty)
+                    TmpCadastro.IsDirty = False
+                    TmpCadastro.Close()
                     Forms.Cursor(Nothing)
                     Me.Enabled = True
                     Me.GetSaveButton.Enabled = True
