@@ -99,7 +99,7 @@ Partial Public Class ConfigForm
                     'valida a lista dos items 
                     For iLinha = 0 To Me.ItemsGrid.Rows - 1
                         'verifica se o item lançadono grid é item no banco de dados
-                        If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) + Me.ItemsGrid.TextMatrix(iLinha, 0) + StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) = False Then
+                        If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) + Replace(Me.ItemsGrid.TextMatrix(iLinha, 0), "'", "''") + StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) = False Then
                             Geral.MsgBox(StringResources.GetCachedString(1277117290) + CStr(iLinha + 1) + StringResources.GetCachedString(1276641359) + Me.ItemsGrid.TextMatrix(iLinha, 0) + StringResources.GetCachedString(1276873227), MsgBoxStyle.Exclamation, String.Empty)
                             Me.SourceComboBox.SelectedIndex = 0
                             Me.ItemsGrid.Row = iLinha
@@ -108,7 +108,7 @@ Partial Public Class ConfigForm
                             Exit Sub
                         End If
                         'verifica se ele é um titulo
-                        If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276950367), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) + Me.ItemsGrid.TextMatrix(iLinha, 0) + StringResources.GetCachedString(1276645316), False)) = 1 Then
+                        If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276950367), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) + Replace(Me.ItemsGrid.TextMatrix(iLinha, 0), "'", "''") + StringResources.GetCachedString(1276645316), False)) = 1 Then
                             Geral.MsgBox(StringResources.GetCachedString(1277116578) + CStr(iLinha + 1) + StringResources.GetCachedString(1276133027) + Me.ItemsGrid.TextMatrix(iLinha, 0) + StringResources.GetCachedString(1276873227), MsgBoxStyle.Exclamation, String.Empty)
                             Me.SourceComboBox.SelectedIndex = 0
                             Me.ItemsGrid.Row = iLinha
@@ -117,7 +117,7 @@ Partial Public Class ConfigForm
                             Exit Sub
                         End If
                         'verifica se o item é configurado pela proçoes
-                        If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276950367), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1277005198) + CStr(Val(Me.NotesTimedTextBox.Text)) + StringResources.GetCachedString(1276857679) + Me.ItemsGrid.TextMatrix(iLinha, 0) + StringResources.GetCachedString(1276645316), False)) = 1 Then
+                        If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276950367), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1277005198) + CStr(Val(Me.NotesTimedTextBox.Text)) + StringResources.GetCachedString(1276857679) + Replace(Me.ItemsGrid.TextMatrix(iLinha, 0), "'", "''") + StringResources.GetCachedString(1276645316), False)) = 1 Then
                             Geral.MsgBox(StringResources.GetCachedString(1277116578) + CStr(iLinha + 1) + StringResources.GetCachedString(1275739583) + CStr(Val(Me.NotesTimedTextBox.Text)) + StringResources.GetCachedString(1275739586) + Me.ItemsGrid.TextMatrix(iLinha, 0) + StringResources.GetCachedString(1276873227), MsgBoxStyle.Exclamation, String.Empty)
                             Me.SourceComboBox.SelectedIndex = 0
                             Me.ItemsGrid.Row = iLinha
@@ -205,11 +205,11 @@ Partial Public Class ConfigForm
                         AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1275728013), New String() {StringResources.GetCachedString(1276648922), StringResources.GetCachedString(1276644303), StringResources.GetCachedString(1276684478),
                          StringResources.GetCachedString(1276647699), StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276843879), StringResources.GetCachedString(1276847112)}, New Object() {Me.ItemsGrid.TextMatrix(iLinha, 7), Me.ItemsGrid.TextMatrix(iLinha, 8),
                          codigoItem, Val(Me.NotesTimedTextBox.Text), Me.ItemsGrid.TextMatrix(iLinha, 2), Me.ItemsGrid.TextMatrix(iLinha, 3),
-                         ReportHelper.FormatUnitCell(Me.ItemsGrid.TextMatrix(iLinha, 4), String.Empty, True)}, StringResources.GetCachedString(1276823411) + CStr(Val(Me.NotesTimedTextBox.Text)) + StringResources.GetCachedString(1276857679) + codigoItem + StringResources.GetCachedString(1276645316), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False)
+                         ReportHelper.FormatUnitCell(Me.ItemsGrid.TextMatrix(iLinha, 4), String.Empty, True)}, StringResources.GetCachedString(1276823411) + CStr(Val(Me.NotesTimedTextBox.Text)) + StringResources.GetCachedString(1276857679) + Replace(codigoItem, "'", "''") + StringResources.GetCachedString(1276645316), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False)
                         If (poucosRegistros Or aux) Then
                             sqlInsumos = StringResources.GetCachedString(1275738121)
                         Else
-                            sqlInsumos = StringResources.GetCachedString(1275738433) + codigoItem + StringResources.GetCachedString(1275741780)
+                            sqlInsumos = StringResources.GetCachedString(1275738433) + Replace(codigoItem, "'", "''") + StringResources.GetCachedString(1275741780)
                         End If
                         'carrega os incumos
                         If AppSession.GetDatabase().TBExecutaSql(sqlInsumos, rsOrcamentoItem) > 0 Then
@@ -219,7 +219,7 @@ Partial Public Class ConfigForm
                             'Lista os insumos
                             While rsOrcamentoItem.EOF = False
                                 'lista os itens que foram desmembrados
-                                listaInsumos = StringResources.GetCachedString(1275605983) & rsOrcamentoItem.Value(StringResources.GetCachedString(1276857092)) & StringResources.GetCachedString(1276645316)
+                                listaInsumos = listaInsumos & StringResources.GetCachedString(1275605983) & rsOrcamentoItem.Value(StringResources.GetCachedString(1276857092)) & StringResources.GetCachedString(1276645316)
 
                                 s = s + 1
                                 'grava o registro na tabela de obra
@@ -227,13 +227,13 @@ Partial Public Class ConfigForm
                                  StringResources.GetCachedString(1275742103), StringResources.GetCachedString(1275742180), StringResources.GetCachedString(1275728544), StringResources.GetCachedString(1275730023), StringResources.GetCachedString(1275728325)}, New Object() {codigoItem, rsOrcamentoItem.Value(StringResources.GetCachedString(1276857092)),
                                  If(Val(rsOrcamentoItem.Value(StringResources.GetCachedString(1276989734))) < 0, s, 0), Val(Me.NotesTimedTextBox.Text), rsOrcamentoItem.Value(StringResources.GetCachedString(1276650351)),
                                  Numeros.ValEx(rsOrcamentoItem.Value(StringResources.GetCachedString(1275742103))), Numeros.ValEx(rsOrcamentoItem.Value(StringResources.GetCachedString(1275742103))) * Numeros.ValEx(Me.ItemsGrid.TextMatrix(iLinha, 4)), 0, Val(rsOrcamentoItem.Value(StringResources.GetCachedString(1275730023))), Trim(CStr(rsOrcamentoItem.Value(StringResources.GetCachedString(1275728325))))
-                                }, StringResources.GetCachedString(1276645115) + codigoItem + StringResources.GetCachedString(1275742201) & rsOrcamentoItem.Value(StringResources.GetCachedString(1276857092)) & StringResources.GetCachedString(1276885380) & StringResources.GetCachedString(1276824829) & Val(Me.NotesTimedTextBox.Text), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False)
+                                }, StringResources.GetCachedString(1276645115) + Replace(codigoItem, "'", "''") + StringResources.GetCachedString(1275742201) & rsOrcamentoItem.Value(StringResources.GetCachedString(1276857092)) & StringResources.GetCachedString(1276885380) & StringResources.GetCachedString(1276824829) & Val(Me.NotesTimedTextBox.Text), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False)
                                 rsOrcamentoItem.MoveNext()
                             End While
                             If Trim(listaInsumos) <> String.Empty Then
                                 If aux = False Then
                                     'Lista os itens que forma desagregado
-                                    AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276760150), New String() {StringResources.GetCachedString(1275728544)}, New Integer() {1}, StringResources.GetCachedString(1276823411) + CStr(Val(Me.NotesTimedTextBox.Text)) + StringResources.GetCachedString(1276857679) + codigoItem + StringResources.GetCachedString(1275742161) + listaInsumos, False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False)
+                                    AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276760150), New String() {StringResources.GetCachedString(1275728544)}, New Integer() {1}, StringResources.GetCachedString(1276823411) + CStr(Val(Me.NotesTimedTextBox.Text)) + StringResources.GetCachedString(1276857679) + Replace(codigoItem, "'", "''") + StringResources.GetCachedString(1275742161) + listaInsumos, False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False)
                                 End If
                             End If
                         End If
