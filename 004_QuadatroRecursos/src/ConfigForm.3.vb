@@ -343,6 +343,7 @@ Partial Public NotInheritable Class ConfigForm
 			' They are re-enabled only at the end of this block.
 			Me.Enabled = False
 			StatusFlag.Disabled = True
+			Try
 
 			Dim ErroMsg As String = String.Empty
 
@@ -402,9 +403,11 @@ Partial Public NotInheritable Class ConfigForm
 			' The row is set only when the grid has rows, so an empty result is left alone.
 			If ItemsGrid.Rows > 0 Then ItemsGrid.Row = 0
 
+			Finally
 			Me.Enabled = True
 			NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
 			StatusFlag.Disabled = False
+			End Try
 		End If
 
 	End Sub
