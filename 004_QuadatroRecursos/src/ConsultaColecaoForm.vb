@@ -7,7 +7,7 @@ Partial Public NotInheritable Class ConsultaColecaoForm
         ' is reset to initial, marking earlier results as out of date.
         LstResultados.Items.Clear()
         FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.scInicial)
-        Select Case Val(CmbTipo.Text)
+        Select Case CmbTipo.SelectedIndex
             Case 0 ' Padrão
                 LstResultados.Items.Add(StringResources.GetCachedString(1276544380), StringResources.GetCachedString(1276544341), String.Empty)
                 LstResultados.Items.Add(StringResources.GetCachedString(1276543669), StringResources.GetCachedString(1276543633), String.Empty)
@@ -43,7 +43,7 @@ Partial Public NotInheritable Class ConsultaColecaoForm
         ' The form is disabled while the query runs, to block a second click; every exit path
         ' below must enable it again.
         Me.Enabled = False
-        Select Case Val(CmbTipo.Text)
+        Select Case CmbTipo.SelectedIndex
             Case 0
                 If ModoVisualizacao Then
                     ' Emite a pergunta da forma de ordenação
@@ -204,7 +204,7 @@ L0:
         If pnLin < 0 Then
             FormStateHelpers.ShowOrActivateForm(CategoryLookupForm, False, False, True, True, StringResources.GetCachedString(1276643678), DialogMode.Normal, System.Windows.Forms.DialogResult.None)
         Else
-            Select Case Val(CmbTipo.Text)
+            Select Case CmbTipo.SelectedIndex
                 Case 1
                     If FormStateHelpers.ShowOrActivateForm(CategoryLookupForm, False, False, True, True, StringResources.GetCachedString(1276643678), DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
                         ' In this query the code is read from column 2; in the other query it is
