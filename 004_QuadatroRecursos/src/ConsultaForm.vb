@@ -3,6 +3,7 @@ Public NotInheritable Class ConsultaForm
     Private binder As GridBinder
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
     Private isInitialized As Boolean
+    Private queryFailed As Boolean
     Private Sub BranchComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles BranchComboBox.SelectedIndexChanged
         CheckList.Items.Clear()
         FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.NaoEfetuada)
@@ -25,6 +26,7 @@ Public NotInheritable Class ConsultaForm
         isPrinting = preview
         ' Every exit below re-enables the form, including a cancelled print selection.
         Me.Enabled = False
+        queryFailed = False
         'Se vai imprimir, a barra de progreso será exibida antes de efetuar a consulta
         If Val(BranchComboBox.Text) = 0 Then
             If preview Then
@@ -40,7 +42,7 @@ Public NotInheritable Class ConsultaForm
         End If
         Me.Enabled = True
         ' Only a grid query marks the status as done. Printing leaves it unchanged.
-        If Not preview And vConsultaOk = NORRARA.Visual.SituacaoConsultas.NaoEfetuada Then
+        If Not preview And Not queryFailed And vConsultaOk = NORRARA.Visual.SituacaoConsultas.NaoEfetuada Then
             FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Efetuada)
         End If
         'Se estava imprimindo, será fechada a mensagem da barra de progresso
@@ -92,7 +94,7 @@ Public NotInheritable Class ConsultaForm
         'Montagem da consulta SQL baseada nde todas as informações anteriores
         Dim checkedValues As String
         checkedValues = FormStateHelpers.JoinCheckedItemNames(CheckList, True, String.Empty)
-        Dim sql As String = "General..PRODUTO" & criteria & " AND grid IN (" & checkedValues
+        Dim sql As String = "General..PRODUTO" & criteria & " AND grid IN (" & checkedValues & ")"
         If isPrinting Then
             ' This column list matches the one in binder.Fill. Change both together so the
             ' printout and the grid show the same columns.
@@ -106,6 +108,7 @@ Public NotInheritable Class ConsultaForm
         ' Leaving here keeps the success path out of the error handler.
         Exit Sub
 TratarErro:
+        queryFailed = True
         Call NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
     Private Sub DetailGrid_DblClick(ByVal row As Integer, ByVal col As Integer) Handles DetailGrid.DblClick
