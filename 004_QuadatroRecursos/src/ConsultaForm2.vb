@@ -608,6 +608,7 @@ ErrorHandler:
             ' If the selector cannot load its list, a message is shown and no report is built.
             If Not sqlLoaded Then
                 NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275649165), MsgBoxStyle.Exclamation, String.Empty)
+                selector.Dispose()
                 selector = Nothing
                 selected = Nothing
                 columnTotals = Nothing
@@ -622,6 +623,7 @@ ErrorHandler:
             selector.ShowDialog()
 
             If Not selector.Ok Then
+                selector.Dispose()
                 selector = Nothing
                 selected = Nothing
                 columnTotals = Nothing
@@ -636,6 +638,7 @@ ErrorHandler:
                 End If
             Next
 
+            selector.Dispose()
             selector = Nothing
 
         End If
@@ -821,6 +824,7 @@ ErrorHandler:
         Exit Sub
 
 ErrorHandler:
+        AppSession.ProgressPopup.Hide(True)
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
 
         selected = Nothing
