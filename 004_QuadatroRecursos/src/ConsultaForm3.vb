@@ -92,7 +92,7 @@ Public NotInheritable Class ConsultaForm3
     sql = "SELECT * FROM TB_SAC" & vbNewLine & _
           "WHERE (1=1)" & vbNewLine & _
           " " & ins & vbNewLine & _
-          "AND (NUMERO_GERAL IN(" & tot
+          "AND (NUMERO_GERAL IN(" & tot & "))"
     ' Print requests only set up the preview source and leave the grid unchanged.
     If printRequested Then
       Call AppHost.AppSession.PrintPreview.ConfigureSource("", sql, New String() {"", New String("@"c, 40) & ""}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
