@@ -42,10 +42,8 @@ Partial Public NotInheritable Class ConsultaForm7
     ''' </summary>
     Public Sub Initialize(Optional ByVal force As Boolean = False)
         If force OrElse Not bInitialized Then
-            ' CDate reads this string with the current culture. The result is the first of the
-            ' month only where the day comes first. In March it builds "01/3/" followed by the
-            ' year.
-            StartDatePicker.Value = CDate("01/" & Month(Today) & "/" & Year(Today))
+            ' DateSerial builds the first of the current month whatever the current culture.
+            StartDatePicker.Value = DateSerial(Year(Today), Month(Today), 1)
             EndDatePicker.Value = Today
 
             StatusCombo.Items.Clear()
@@ -89,7 +87,7 @@ Partial Public NotInheritable Class ConsultaForm7
         FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.NaoSolicitada)
         ' The three Case values must match the ones in pvVisualizarRelatorio and
         ' ResultGrid_DblClick. Any other value leaves ResultList empty.
-        Select Case Val(ReportTypeCombo.Text)
+        Select Case ReportTypeCombo.SelectedIndex
             Case 0
                 ResultList.Items.Add(StringResources.GetCachedString(1276931915), StringResources.GetCachedString(1275761452), String.Empty)
                 ResultList.Items.Add(StringResources.GetCachedString(1276931179), StringResources.GetCachedString(1276823479), String.Empty)
@@ -122,7 +120,7 @@ Partial Public NotInheritable Class ConsultaForm7
         VisualizarTela = AtualizaDados
         Me.Enabled = False
         ' Atualiza as grades
-        Select Case Val(ReportTypeCombo.Text)
+        Select Case ReportTypeCombo.SelectedIndex
             Case 0
                 If AtualizaDados Then
                     rsVisulizouReport = ReportHelper.SelectPrintMode(True, True, Nothing, String.Empty, False, False)
@@ -176,7 +174,7 @@ Partial Public NotInheritable Class ConsultaForm7
         Dim sWHERE As String = If(Val(SupplierCodeBox.Text) <> 0, StringResources.GetCachedString(1275761107) & Val(SupplierCodeBox.Text), String.Empty) & _
             If(Val(ClientCodeBox.Text) <> 0, StringResources.GetCachedString(1275760939) & Val(ClientCodeBox.Text) & StringResources.GetCachedString(1276644587), String.Empty) & _
             If(Val(ItemCodeBox.Text) <> 0, StringResources.GetCachedString(1275764373) & Val(ItemCodeBox.Text), String.Empty) & _
-            If(StatusCombo.Text = "Não incluir data na seleção", String.Empty, StringResources.GetCachedString(1275764418) & Val(StatusCombo.Text)) & _
+            If(StatusCombo.Text = "Não incluir data na seleção", String.Empty, StringResources.GetCachedString(1275764418) & StatusCombo.SelectedIndex) & _
             StringResources.GetCachedString(1275764264) & AppSession.GetDatabase().CDataDB(CStr(StartDatePicker.Value), True) & _
             StringResources.GetCachedString(1275764247) & AppSession.GetDatabase().CDataDB(CStr(EndDatePicker.Value), True)
         sWHERE = AppSession.GetDatabase().MontaCriteriosSql(sWHERE, True)
@@ -214,7 +212,7 @@ L0:
         Dim sWHERE As String = If(Val(SupplierCodeBox.Text) <> 0, StringResources.GetCachedString(1275761107) & Val(SupplierCodeBox.Text), String.Empty) & _
             If(Val(ClientCodeBox.Text) <> 0, StringResources.GetCachedString(1275760939) & Val(ClientCodeBox.Text) & StringResources.GetCachedString(1276644587), String.Empty) & _
             If(Val(ItemCodeBox.Text) <> 0, StringResources.GetCachedString(1275764373) & Val(ItemCodeBox.Text), String.Empty) & _
-            If(StatusCombo.Text = "Não incluir data na seleção", String.Empty, StringResources.GetCachedString(1275764418) & Val(StatusCombo.Text)) & _
+            If(StatusCombo.Text = "Não incluir data na seleção", String.Empty, StringResources.GetCachedString(1275764418) & StatusCombo.SelectedIndex) & _
             StringResources.GetCachedString(1275764264) & AppSession.GetDatabase().CDataDB(CStr(StartDatePicker.Value), True) & _
             StringResources.GetCachedString(1275764247) & AppSession.GetDatabase().CDataDB(CStr(EndDatePicker.Value), True)
         sWHERE = AppSession.GetDatabase().MontaCriteriosSql(sWHERE, True)
@@ -263,7 +261,7 @@ L0:
         Dim sWHERE As String = If(Val(SupplierCodeBox.Text) <> 0, StringResources.GetCachedString(1275761107) & Val(SupplierCodeBox.Text), String.Empty) & _
             If(Val(ClientCodeBox.Text) <> 0, StringResources.GetCachedString(1275763039) & Val(ClientCodeBox.Text) & StringResources.GetCachedString(1275766449) & Val(ClientCodeBox.Text) & StringResources.GetCachedString(1276647832), String.Empty) & _
             If(Val(ItemCodeBox.Text) <> 0, StringResources.GetCachedString(1275764373) & Val(ItemCodeBox.Text), String.Empty) & _
-            If(StatusCombo.Text = "Não incluir data na seleção", String.Empty, StringResources.GetCachedString(1275764418) & Val(StatusCombo.Text)) & _
+            If(StatusCombo.Text = "Não incluir data na seleção", String.Empty, StringResources.GetCachedString(1275764418) & StatusCombo.SelectedIndex) & _
             StringResources.GetCachedString(1275764264) & AppSession.GetDatabase().CDataDB(CStr(StartDatePicker.Value), True) & _
             StringResources.GetCachedString(1275764247) & AppSession.GetDatabase().CDataDB(CStr(EndDatePicker.Value), True)
         sWHERE = AppSession.GetDatabase().MontaCriteriosSql(sWHERE, True)
@@ -366,7 +364,7 @@ L0:
             FormStateHelpers.ShowOrActivateForm(frmTela, False, False, True, True, "Rua", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
             oHost.klo(CType(frmTela, EntryEditForm))
         Else
-            Select Case Val(ReportTypeCombo.Text)
+            Select Case ReportTypeCombo.SelectedIndex
                 Case 0, 1
                     oHost = AppHost.AppSession
                     frmTela = oHost.vlq()
