@@ -112,8 +112,7 @@ Public NotInheritable Class ConsultaForm9
 		If txtArqXLS.Text <> String.Empty Then
 			' Single quotes are doubled so a name containing an apostrophe stays inside the SQL
 			' literal.
-			stWhere = "Nome_Area_Juridica Like " & AppSession.GetDatabase().CarLike & txtArqXLS.Text.Replace("'", "''") & AppSession.GetDatabase().CarLike & _
-			   " AND ()"
+			stWhere = "Nome_Area_Juridica Like '" & AppSession.GetDatabase().CarLike & txtArqXLS.Text.Replace("'", "''") & AppSession.GetDatabase().CarLike & "'"
 		Else
 			stWhere = String.Empty
 		End If
