@@ -39,7 +39,7 @@ Partial Public NotInheritable Class ConsultationForm
     Private Sub bRodaPesquisa(ByVal boImprimir As Boolean)
         pblnConsultaBasica = boImprimir
         Me.Enabled = False
-        Select Case Val(Me.cboSituacao.Text)
+        Select Case Me.cboSituacao.SelectedIndex
             Case 0
                 If boImprimir Then
                     ilxEstado = ReportHelper.SelectPrintMode(True, True, Nothing, "", False, False)
