@@ -193,7 +193,7 @@ Partial Class ContractForm2
       record.Date = Today
       record.Extension = NORRARA.Arquivos.RetornaExtensaoArquivo(fileName, String.Empty)
       record.FileName = NORRARA.Arquivos.RetornaNomeArquivo(fileName, False)
-      record.Category = AttachmentStore.AttachmentCategory.Contratos
+      record.Category = AttachmentStore.AttachmentCategory.ModelosContratos
       record.Sequencial = 0
       Call AppSession.Session.FieldValues.GetAttachmentStore().SaveRecord(AttachmentStore.AttachmentCategory.ModelosContratos, CStr(Val(Me.CodeTextBox.Text)), 0, record, String.Empty)
       Call Me.UpdateAttachmentState()
