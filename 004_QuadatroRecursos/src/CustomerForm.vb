@@ -230,7 +230,7 @@ Public NotInheritable Class CustomerForm
 				AddressText.Text = Enderecos.MontaEnderecoTelas(mEnd, String.Empty, String.Empty, False)
 				Observations.Text = oReG.Value(StringResources.GetCachedString(1276644303))
 				ReferenceText.Text = oReG.Value(StringResources.GetCachedString(1276684804))
-				Website.Text = oReG.Value(StringResources.GetCachedString(1276680702))
+				Website.Text = oReG.Value(StringResources.GetCachedString(1276681437))
 				IdNumberText.Text = oReG.Value(StringResources.GetCachedString(1277136081))
 				StateText.Text = oReG.Value(StringResources.GetCachedString(1277136093))
 				InactiveCheck.Checked = Val(oReG.Value(StringResources.GetCachedString(1276950367))) <> 0
