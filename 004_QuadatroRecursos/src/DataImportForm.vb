@@ -79,7 +79,7 @@ Public NotInheritable Class DataImportForm
                 dataFinalPadrao = CStr(DataHora.RetornaUltimoDiaMes(3, Now.Date.Year, Date.MinValue)) & StringResources.GetCachedString(1275724813) & Now.Date.Year
             Case 4, 5, 6
                 periodoPadrao = StringResources.GetCachedString(1275724824) & Now.Date.Year
-                dataFinalPadrao = CStr(DataHora.RetornaUltimoDiaMes(7, Now.Date.Year, Date.MinValue)) & StringResources.GetCachedString(1275724901) & Now.Date.Year
+                dataFinalPadrao = CStr(DataHora.RetornaUltimoDiaMes(6, Now.Date.Year, Date.MinValue)) & StringResources.GetCachedString(1275724901) & Now.Date.Year
             Case 7, 8, 9
                 periodoPadrao = StringResources.GetCachedString(1275724912) & Now.Date.Year
                 dataFinalPadrao = CStr(DataHora.RetornaUltimoDiaMes(9, Now.Date.Year, Date.MinValue)) & StringResources.GetCachedString(1275724925) & Now.Date.Year
@@ -432,6 +432,7 @@ Public NotInheritable Class DataImportForm
                         AppSession.GetDatabase().GravarLogEventos = True
 
                     Catch ex As System.Exception
+                        AppSession.GetDatabase().GravarLogEventos = True
                         Geral.ExibeErros(ex, String.Empty)
                     End Try
 
