@@ -13,8 +13,8 @@ Public NotInheritable Class DatabaseLoginForm
 
     Private Sub ConnectionComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ConnectionComboBox.SelectedIndexChanged
 
+        Dim BaseDadosX As NORRARA.Dados.BaseDadosX = Nothing
         Try
-            Dim BaseDadosX As NORRARA.Dados.BaseDadosX = Nothing
             ' Picking the search item (tag "last") asks for a term and moves the selection to the
             ' first matching connection instead of loading terminals for it.
             If (Me.ConnectionComboBox.Items.Count > 0) AndAlso (Me.ConnectionComboBox.SelectedItem IsNot Nothing) AndAlso (LCase(Trim(Me.ConnectionComboBox.SelectedItem.Tag)) = "last") Then
@@ -83,6 +83,7 @@ Public NotInheritable Class DatabaseLoginForm
                         Me.DatabaseListView.Items.Add("(Não Registrado)", "(Não Registrado)").Tag = "(Não Registrado)"
                     End If
                     Tabela = Nothing
+                    BaseDadosX.DBFechar()
                 End If
             End If
             ' Selecting an item raises ItemSelectionChanged, which copies its alias into
@@ -102,6 +103,7 @@ Public NotInheritable Class DatabaseLoginForm
             BaseDadosX = Nothing
             Me.Enabled = True
         Catch
+            If (BaseDadosX IsNot Nothing) AndAlso BaseDadosX.DBConectado Then BaseDadosX.DBFechar()
             Me.Enabled = True
         End Try
     End Sub
