@@ -88,10 +88,10 @@ Partial Public NotInheritable Class DatabaseManager
     End Function
     Public Function AreDatabasesReady() As Boolean
         For Each l As NORRARA.Dados.BaseDadosX In basesDados
-            If basesDados Is Nothing Then Return False
+            If l Is Nothing Then Return False
         Next
 
-        Return True
+        Return (basesDados.Count > 0)
     End Function
     ''' <summary>
     ''' Nothing and DBNull become an empty string. Single quotes are doubled so the value can sit
