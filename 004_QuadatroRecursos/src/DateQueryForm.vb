@@ -66,13 +66,15 @@ Partial Public NotInheritable Class DateQueryForm
                     Formchild.LoadRecord()
                     Formchild.SaveItem(DatePicker.Value, True, False, "Atualizando a tabela de produtos!", 0, ValEx(CountBox.Text))
                     Formchild.Close()
+                    Formchild.Dispose()
                     Foco(ValueBox, True, True)
                     ' Rerun the lookup so the messages show the saved state.
                     Evento_AlteraTextoExternoCodigoProduto()
+                    GoTo SAIDA
                 End If
             End If
             SearchButton.Enabled = True
-' Jumping here skips the re-enable above, so every early exit must re-enable SearchButton itself
+' Jumping here skips the re-enable above, so every early exit must set SearchButton itself
 ' before its GoTo.
 SAIDA:
             objRst = Nothing
