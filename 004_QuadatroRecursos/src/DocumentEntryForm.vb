@@ -135,13 +135,13 @@ Partial Public NotInheritable Class DocumentEntryForm
                 If FormStateHelpers.ValidateRequiredFields(campos, New NORRARA.Visual.TextBox() {SerieBox, NumeroBox, CodigoAlvoBox, PedidoBox}, True) Then
                     ' The document number is checked only when it is not blank.
                     If Trim(CpfCnpjBox.Text) <> String.Empty Then
-                        If PessoaJuridicaRadio.Checked Then
+                        If PessoaFisicaRadio.Checked Then
                             If Not NORRARA.Validacoes.Verifica_CPF(CpfCnpjBox.Text) Then
                                 NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276504100), MsgBoxStyle.Exclamation, String.Empty)
                                 NORRARA.Visual.Forms.Foco(CpfCnpjBox, True, True)
                                 Exit Sub
                             End If
-                        ElseIf PessoaFisicaRadio.Checked AndAlso Not NORRARA.Validacoes.Verifica_CNPJ(CpfCnpjBox.Text) Then
+                        ElseIf PessoaJuridicaRadio.Checked AndAlso Not NORRARA.Validacoes.Verifica_CNPJ(CpfCnpjBox.Text) Then
                             NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276504072), MsgBoxStyle.Exclamation, String.Empty)
                             NORRARA.Visual.Forms.Foco(CpfCnpjBox, True, True)
                             Exit Sub
@@ -260,16 +260,16 @@ Partial Public NotInheritable Class DocumentEntryForm
                         If lancamentoOk AndAlso Val(SituacaoCombo.Text) <> 2 Then
                             For i = 0 To ItensGrid.Rows - 1
                                 ' A failed entry is reported and the loop goes on. The row number
-                                ' in these messages is i itself, while the validation messages
-                                ' above show i + 1.
+                                ' in these messages is i + 1, as in the validation messages
+                                ' above.
                                 If Not BillingCalculator.RegisterScoreEvent(StringResources.GetCachedString(1276507920), 0, String.Empty, True, EntryKind.Item, UCase(Trim(ItensGrid.TextMatrix(i, 0))), NORRARA.Numeros.ValExStr(ItensGrid.TextMatrix(i, 2), True), CInt(Val(ContaBox.Text)), 0, CInt(Val(QuantidadeBox.Text)), DataEmissaoPicker.Value, True, 0, 0, CInt(Val(CodigoAlvoBox.Text)), UCase(Trim(NumeroBox.Text)), CInt(Val(CodigoDocBox.Text)), UCase(Trim(SerieBox.Text)), CInt(Val(CodigoItemBox.Text)), False, codigoVinculo, CodigoAlvoBox.Text, ChoiceMode.None) Then
-                                    NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276508018) & CStr(i) & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
+                                    NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276508018) & CStr(i + 1) & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
                                 End If
                                 ' The amount is rounded to two decimals by formatting it and then
                                 ' parsing it back. The item link row below stores the same rounded
                                 ' value.
                                 If Val(SituacaoCombo.Text) = 1 AndAlso Not BillingCalculator.RegisterScoreEvent(StringResources.GetCachedString(1276507370), NORRARA.Numeros.ValEx(ReportHelper.FormatTwoDecimals(CStr(NORRARA.Numeros.ValEx(ItensGrid.TextMatrix(i, 4), NORRARA.Numeros.TiposNumerosValEx.Padrao)), String.Empty), NORRARA.Numeros.TiposNumerosValEx.Padrao), String.Empty, True, EntryKind.Item, UCase(Trim(ItensGrid.TextMatrix(i, 0))), NORRARA.Numeros.ValExStr(ItensGrid.TextMatrix(i, 2), True), CInt(Val(ContaBox.Text)), 0, CInt(Val(QuantidadeBox.Text)), DataEmissaoPicker.Value, True, 0, 0, CInt(Val(CodigoAlvoBox.Text)), UCase(Trim(NumeroBox.Text)), CInt(Val(CodigoDocBox.Text)), UCase(Trim(SerieBox.Text)), CInt(Val(CodigoItemBox.Text)), False, codigoVinculo, CodigoAlvoBox.Text, ChoiceMode.None) Then
-                                    NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276507348) & CStr(i) & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
+                                    NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276507348) & CStr(i + 1) & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
                                 End If
                                 Dim camposItem() As String = {StringResources.GetCachedString(1276870051), StringResources.GetCachedString(1276868315), StringResources.GetCachedString(1276647699), StringResources.GetCachedString(1276870083), StringResources.GetCachedString(1276867844), StringResources.GetCachedString(1276846295), StringResources.GetCachedString(1276685264), StringResources.GetCachedString(1276867912)}
                                 Dim valoresItem() As Object = {Val(CodigoDocBox.Text), UCase(Trim(SerieBox.Text)), Val(CodigoAlvoBox.Text), UCase(Trim(NumeroBox.Text)), NORRARA.Numeros.ValExStr(ItensGrid.TextMatrix(i, 2), True), UCase(Trim(ItensGrid.TextMatrix(i, 0))), Val(ContaBox.Text), NORRARA.Numeros.ValEx(ReportHelper.FormatTwoDecimals(CStr(NORRARA.Numeros.ValEx(ItensGrid.TextMatrix(i, 4), NORRARA.Numeros.TiposNumerosValEx.Padrao)), String.Empty), NORRARA.Numeros.TiposNumerosValEx.Padrao)}
@@ -459,6 +459,7 @@ Partial Public NotInheritable Class DocumentEntryForm
             DescricaoBox.ReadOnly = False
             GenerateNewCode(False)
         End If
+        DescricaoBox.ReadOnly = False
     End Sub
 
     ''' <summary>
