@@ -151,6 +151,7 @@ Public NotInheritable Class DocumentMailForm
                                 & "			where TCMD_Cliente.Cliente_Data_vencimento = " _
                                 & "					" _
                                 & AppSession.GetDatabase().MontaCriteriosSql(Filtro & "CMD_Servico_Cod = " & CStr(Val(Me.clb_Destinatario.Items(i))) & Me.ProcessCode, True) _
+                                & "		)" _
                                 & " order by Cliente_Sigla"
                 End If
                 Recset = Nothing
@@ -165,7 +166,7 @@ Public NotInheritable Class DocumentMailForm
                                 'procura por algum email composto apenas por espacos vazios, nao incluiu esse email na lista
                                 If Not Trim(emails(n)) = String.Empty Then
                                     'evita que o mesmo email seja incluido mais de uma vez
-                                    If Not Anexos.ToString().ToLower().Contains(Chr(34) & LCase(Trim(emails(n))) & Chr(34)) Then
+                                    If Not (Anexos.ToString().ToLower() & ";").Contains(Chr(34) & LCase(Trim(emails(n))) & ";") Then
                                         Anexos.Append(If(nAnexos <= 0, String.Empty, ";") & Chr(34) & emails(n))
                                         'Próximo
                                         nAnexos = nAnexos + 1
