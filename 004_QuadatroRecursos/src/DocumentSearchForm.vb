@@ -476,6 +476,7 @@ Partial Public NotInheritable Class DocumentSearchForm
         Catch ex As Exception
             ' Re-enable the form and the cursor so an error does not leave the screen locked.
             ExibeErros(ex, String.Empty)
+            ShowTela(True)
             Me.Enabled = True
             NORRARA.Visual.Forms.Cursor(Nothing)
             GetResultGrid.AutoRedraw = True
@@ -881,8 +882,8 @@ closetudo:
         Dim dSaldo As Double
         Dim mostraAberto As Boolean
 
-        ' Rows includes subtotal rows, so one data row plus its total still counts as two.
-        If GetResultGrid.Rows <= 1 Then
+        ' Rows includes subtotal rows, which exist only beside data rows, so an empty list has none.
+        If GetResultGrid.Rows <= 0 Then
             MsgBox(StringResources.GetCachedString(1276452031), MsgBoxStyle.Information, String.Empty)
             Exit Sub
         End If
