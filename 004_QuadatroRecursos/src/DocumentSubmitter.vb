@@ -140,7 +140,7 @@ Public NotInheritable Class DocumentSubmitter
 
                 ret2 = Nothing
 
-                ret = Nothing
+                If possuiCodigoIdentificador = True Then ret = Nothing
 
                 ' erros has already been filled by the service call.
                 If xmlLeote Is Nothing Then
@@ -330,7 +330,7 @@ Public NotInheritable Class DocumentSubmitter
 
                 ret2 = Nothing
 
-                ret = Nothing
+                If possuiCodigoIdentificador = True Then ret = Nothing
 
                 If xmlLeote Is Nothing Then
                     Return False
