@@ -214,7 +214,7 @@ Public NotInheritable Class EanLabelForm
         If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276952987) & AppSession.GetDatabase().MontaCriteriosSql( _
                 If(Val(Me.ItemCodeTextBox.Text) = 0, String.Empty, StringResources.GetCachedString(1276953278) & CStr(Val(Me.ItemCodeTextBox.Text))) _
                 & If(Trim(Me.ProductCodeTextBox.Text) = vbNullString, String.Empty, StringResources.GetCachedString(1276872175) & SqlText(Trim(Me.ProductCodeTextBox.Text)) & StringResources.GetCachedString(1276645316)) _
-                & If(Me.StatusComboBox.Text = "SEM FILTRO", String.Empty, StringResources.GetCachedString(1276953228) & CStr(Val(Me.StatusComboBox.Text))) _
+                & If(Me.StatusComboBox.Text = "SEM FILTRO", String.Empty, StringResources.GetCachedString(1276953228) & "'" & Strings.Left(Me.StatusComboBox.Text, 1) & "'") _
                 & StringResources.GetCachedString(1276953034), True) & StringResources.GetCachedString(1276953310), dtr, String.Empty, False, String.Empty, False) <= 0 Then
             Geral.MsgBox(StringResources.GetCachedString(1276952865), MsgBoxStyle.Exclamation, String.Empty)
             dtr = Nothing
@@ -279,7 +279,7 @@ Public NotInheritable Class EanLabelForm
             ' previous number, so the prefix is removed from the data digits and 1 subtracted. The
             ' run then stops and the remaining records get no code.
             If Len(strLinha) > 13 Then
-                strUltimoCodigo = CStr(Val(Replace(Strings.Left(strLinha, Len(strLinha) - 1), strPrefixoSequencial, String.Empty, 1, -1, CompareMethod.Binary)) - 1)
+                strUltimoCodigo = CStr(Val(Replace(Strings.Left(strLinha, Len(strLinha) - 1), strPrefixoSequencial, String.Empty, 1, 1, CompareMethod.Binary)) - 1)
                 Geral.MsgBox(StringResources.GetCachedString(1276956571) & strUltimoCodigo & StringResources.GetCachedString(1276956628), MsgBoxStyle.Exclamation, String.Empty)
                 PrintLine(intFila, "EF-COM-EAN13")
                 PrintLine(intFila, StringResources.GetCachedString(1276956571) & strUltimoCodigo & StringResources.GetCachedString(1276956628))
@@ -363,7 +363,7 @@ Public NotInheritable Class EanLabelForm
         If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276953922) & AppSession.GetDatabase().MontaCriteriosSql( _
                 If(Val(Me.ItemCodeTextBox.Text) = 0, String.Empty, StringResources.GetCachedString(1276953278) & CStr(Val(Me.ItemCodeTextBox.Text))) _
                 & If(Trim(Me.ProductCodeTextBox.Text) = vbNullString, String.Empty, StringResources.GetCachedString(1276872175) & SqlText(Trim(Me.ProductCodeTextBox.Text)) & StringResources.GetCachedString(1276645316)) _
-                & If(Me.StatusComboBox.Text = "SEM FILTRO", String.Empty, StringResources.GetCachedString(1276953228) & CStr(Val(Me.StatusComboBox.Text))) _
+                & If(Me.StatusComboBox.Text = "SEM FILTRO", String.Empty, StringResources.GetCachedString(1276953228) & "'" & Strings.Left(Me.StatusComboBox.Text, 1) & "'") _
                 & StringResources.GetCachedString(1276953317), True) & StringResources.GetCachedString(1276953310), dtr, String.Empty, False, String.Empty, False) <= 0 Then
             Geral.MsgBox(StringResources.GetCachedString(1276953137), MsgBoxStyle.Exclamation, String.Empty)
             dtr = Nothing
