@@ -353,7 +353,7 @@ Partial Public NotInheritable Class EnderecoService
 			Return 0
 		Else
 			If (BuscarNaInternet = True) Then
-				Return NORRARA.Enderecos.BuscarCodigoIBGEWeb(Cidade, UF, Mensar)
+				Return NORRARA.Enderecos.BuscarCodigoIBGEWeb(UF, Cidade, Mensar)
 			Else
 				Dim Dados As NORRARA.Dados.Recordset = Nothing
 				Dim Cod As Integer = 0
@@ -395,7 +395,7 @@ Partial Public NotInheritable Class EnderecoService
 				Dim ICidade As String = NEndereco.Cidade
 				Dim IBuscarnaIN As Boolean = IBuscarNaInternet
 				Msg = String.Empty
-				Return Me.GetCodigoIbgeByCidadeUf(IUF, ICidade, IBuscarnaIN, Msg)
+				Return Me.GetCodigoIbgeByCidadeUf(ICidade, IUF, IBuscarnaIN, Msg)
 			Else
 				NORRARA.Visual.Forms.DoEvents()
 				Return 0
@@ -445,7 +445,7 @@ Partial Public NotInheritable Class EnderecoService
 					Dim vBuscaWeb As Boolean = True
 					Dim vMsg As String = String.Empty
 
-					CodAutoCAD = Me.GetCodigoIbgeByCidadeUf(vUF, vCidade, vBuscaWeb, vMsg)
+					CodAutoCAD = Me.GetCodigoIbgeByCidadeUf(vCidade, vUF, vBuscaWeb, vMsg)
 				End If
 				Dados = Nothing
 
