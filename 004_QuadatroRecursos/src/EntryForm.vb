@@ -282,13 +282,13 @@ Partial Public NotInheritable Class EntryForm
                                 ' Failed postings only show a message. The loop continues, and the
                                 ' header is already saved.
                                 If Not BillingCalculator.RegisterScoreEvent(StringResources.GetCachedString(1276507920), 0, String.Empty, False, EntryKind.Item, UCase(Trim(itemsGrid.TextMatrix(Q, 0))), Trim(itemsGrid.TextMatrix(Q, 1)), CInt(Val(customerCodeBox.Text)), 0, CInt(Val(seriesBox.Text)), issueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
-                                    NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276533226) & Q & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
+                                    NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276533226) & (Q + 1) & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
                                 End If
 
                                 ' Type 1 also posts each row's amount, rounded to two decimals, on
                                 ' the due date.
                                 If Val(typeCombo.Text) = 1 AndAlso Not BillingCalculator.RegisterScoreEvent(StringResources.GetCachedString(1276527927), NORRARA.Numeros.ValEx(ReportHelper.FormatTwoDecimals(CStr(NORRARA.Numeros.ValEx(itemsGrid.TextMatrix(Q, 3))), String.Empty)), String.Empty, False, EntryKind.Item, UCase(Trim(itemsGrid.TextMatrix(Q, 0))), Trim(itemsGrid.TextMatrix(Q, 1)), CInt(Val(customerCodeBox.Text)), 0, CInt(Val(seriesBox.Text)), dueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
-                                    NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276533043) & Q & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
+                                    NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276533043) & (Q + 1) & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
                                 End If
 
                                 AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276702937),
