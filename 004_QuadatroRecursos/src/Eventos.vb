@@ -25,10 +25,11 @@ Friend NotInheritable Class Triple(Of T0, T1, T2)
     ''' keys.
     ''' </summary>
     Public Overrides Function GetHashCode() As Integer
-        Dim hashCode As Integer = -1888808308
-        hashCode = (hashCode + If(CFOP Is Nothing, 0, CFOP.GetHashCode())) * -1521134295
-        hashCode = (hashCode + If(Cst Is Nothing, 0, Cst.GetHashCode())) * -1521134295
-        Return hashCode + If(PERC Is Nothing, 0, PERC.GetHashCode())
+        Dim hashCode As Long = -1888808308
+        hashCode = (((hashCode + If(CFOP Is Nothing, 0, CFOP.GetHashCode())) And &HFFFFFFFFL) * -1521134295) And &HFFFFFFFFL
+        hashCode = (((hashCode + If(Cst Is Nothing, 0, Cst.GetHashCode())) And &HFFFFFFFFL) * -1521134295) And &HFFFFFFFFL
+        hashCode = (hashCode + If(PERC Is Nothing, 0, PERC.GetHashCode())) And &HFFFFFFFFL
+        Return CInt(If(hashCode > Integer.MaxValue, hashCode - &H100000000L, hashCode))
     End Function
     Public Overloads Function Equals(ByVal obj As Triple(Of T0, T1, T2)) As Boolean Implements IEquatable(Of Triple(Of T0, T1, T2)).Equals
         ' Object.Equals compares members so that two Nothing values count as equal.
@@ -159,7 +160,7 @@ Public NotInheritable Class NfeEventSubmitter
                     ' failure, so errors here are swallowed.
                     Try
                         dhRegEvento = #1/1/1753#
-                        Date.TryParse(Trim(LerTag(StringResources.GetCachedString(1276400431), strImp, True, String.Empty, False)), dhRegEvento)
+                        If Not Date.TryParse(Trim(LerTag(StringResources.GetCachedString(1276400431), strImp, True, String.Empty, False)), dhRegEvento) Then dhRegEvento = #1/1/1753#
                         [if] = dhRegEvento.Date
                         [in] = Formata_Hora(dhRegEvento, True)
                     Catch
