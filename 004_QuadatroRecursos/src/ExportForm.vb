@@ -93,7 +93,7 @@ Public NotInheritable Class ExportForm
 
             NORRARA.Visual.Forms.Cursor(Cursors.WaitCursor)
 
-            If Val(OptionCombo.Text) = 1 Then
+            If OptionCombo.SelectedIndex = 0 Then
 
                 ' Leaving through Saida skips the log entry but still re-enables the form and
                 ' restores the cursor.
@@ -103,7 +103,7 @@ Public NotInheritable Class ExportForm
 
             End If
 
-            ' Exportar returns -1 when no title matches, and qtd stays 0 when the option is not 1.
+            ' Exportar returns -1 when no title matches, and qtd stays 0 when no option is selected.
             ' Only a positive count is logged.
             If qtd > 0 Then
 
@@ -114,7 +114,7 @@ Public NotInheritable Class ExportForm
 
             End If
 
-            NORRARA.Geral.ExecutarCMD(arquivoSaida)
+            If qtd > 0 Then NORRARA.Geral.ExecutarCMD(arquivoSaida)
 
 Saida:
             Me.Enabled = True
