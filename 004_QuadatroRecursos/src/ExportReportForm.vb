@@ -707,6 +707,7 @@ Public NotInheritable Class ExportReportForm
             FileClose(mIntArquivoLog)
         End If
 
+        frmX.Dispose()
         frmX = Nothing
 
         AppSession.ProgressOverlay.Hide(True)
