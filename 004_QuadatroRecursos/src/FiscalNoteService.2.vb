@@ -41,7 +41,7 @@ Partial Public NotInheritable Class FiscalNoteService
     isBlocked = AccessChecker.IsBlocked(supplierCode)
     LoadEntryDocument = False
     With AppSession.GetDatabase()
-      If .TBExecutaSql("SELECT * FROM NotaFiscalEntrada WITH(NOLOCK) WHERE CODIGOFornecedor = " & supplierCode & " AND NUMERO = " & number, invoice) <= 0 Then
+      If .TBExecutaSql("SELECT * FROM NotaFiscalEntrada WITH(NOLOCK) WHERE CODIGOFornecedor = " & NORRARA.Numeros.Val(supplierCode) & " AND NUMERO = " & number, invoice) <= 0 Then
         invoice = Nothing
         If showMessages Then
           NORRARA.Geral.MsgBox("Nota Fiscal # " & supplierCode & "/" & number & " não encontrada no banco de dados!",
@@ -69,7 +69,7 @@ Partial Public NotInheritable Class FiscalNoteService
       End If
     End If
     extraInvoice = Nothing
-    AppSession.GetDatabase().TBExecutaSql("SELECT * FROM NotaFiscalEntrada TNF WITH(NOLOCK) WHERE TNF.CODIGOFornecedor = " & supplierCode & " AND NUMERO = " & number, extraInvoice)
+    AppSession.GetDatabase().TBExecutaSql("SELECT * FROM NotaFiscalEntrada TNF WITH(NOLOCK) WHERE TNF.CODIGOFornecedor = " & NORRARA.Numeros.Val(supplierCode) & " AND NUMERO = " & number, extraInvoice)
     usesPayableScheme = NORRARA.Numeros.Val(invoice.Value("UsaContasaPagaresemEsquema")) = 1
     featureEnabled = FiscalItemRules.IsFeatureEnabled()
     subModeEnabled = FiscalItemRules.IsSubModeEnabled()
@@ -152,7 +152,7 @@ Partial Public NotInheritable Class FiscalNoteService
       End If
       If invoice.ValueStr("CODIGOEspeciedeTransporte") <> String.Empty AndAlso
          invoice.ValueStr("CODIGOEspeciedeTransporte") <> "0" Then
-        If .Header.VehiclePlate = .Sender.TaxId Then
+        If Trim(invoice.ValueStr("CPFPlacadoAutomovel")) = String.Empty Then
           .Header.VehicleState = Microsoft.VisualBasic.TriState.False
           .Header.VehiclePlate = String.Empty
           .Header.VehicleUf = String.Empty
@@ -339,7 +339,7 @@ Partial Public NotInheritable Class FiscalNoteService
           If emailText.StartsWith(";") Then emailText = Right(emailText, emailText.Length - 1)
           If emailText.EndsWith(";") Then emailText = Left(emailText, emailText.Length - 1)
           Try
-            emailText = Trim(emailText.Split(","c)(0))
+            emailText = Trim(emailText.Split(";"c)(0))
           Catch
             emailText = String.Empty
           End Try
@@ -737,7 +737,8 @@ Partial Public NotInheritable Class FiscalNoteService
                                        taxNote)
         End If
         If invoice.ValueDouble("ValorSeguroFrete", 9) > 0 Then
-          retainedNote = String.Concat(StringResources.GetCachedString(1276383132),
+          retainedNote = String.Concat(retainedNote,
+                                       StringResources.GetCachedString(1276383132),
                                        NORRARA.Formatacao.Formata_Numeros(invoice.ValueDouble("ValorDesconto", 9), 2),
                                        StringResources.GetCachedString(1276383123),
                                        NORRARA.Formatacao.Formata_Numeros(invoice.ValueDouble("ValorSeguroFrete", 9), 2),
