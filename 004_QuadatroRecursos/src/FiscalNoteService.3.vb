@@ -663,7 +663,7 @@ Partial Public NotInheritable Class FiscalNoteService
                 End If
                 If NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1277123324))) > 0 Then
                     document.Entries(index).Tax.FederalTaxValue = ReportHelper.FormatTwoDecimals(NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1277123324))), String.Empty)
-                    document.Entries(index).Tax.FederalTaxBase = NORRARA.Numeros.Val(source.Value(StringResources.GetCachedString(1277123110)))
+                    document.Entries(index).Tax.FederalTaxBase = NORRARA.Numeros.Val(items.Value(StringResources.GetCachedString(1276893796)))
                     federalRate = document.Entries(index).Tax.FederalTaxValue * 100 / document.Entries(index).Tax.FederalTaxBase
                     document.Entries(index).Tax.FederalTaxRate = ReportHelper.FormatTwoDecimals(federalRate, String.Empty)
                 End If
