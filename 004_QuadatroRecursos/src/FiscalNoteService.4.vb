@@ -141,9 +141,9 @@ Partial Public NotInheritable Class FiscalNoteService
             Nota.Header.IssueDate = Registro.ValueDate(StringResources.GetCachedString(1276822729))
             Nota.Header.AccessKey = String.Empty
             Nota.Header.IsFinalConsumer = Numeros.Val(CStr(Registro.Value(StringResources.GetCachedString(1276966801)))) = 1
-            ' The header city code comes from the client address keyed by Ficha. Unlike the two
+            ' The header city code comes from the client address keyed by the entry's client code. Unlike the two
             ' address codes below, it is not checked for a value of zero or less.
-            CodigoMunicipio = AppSession.Session.FieldValues.GetAddressService().ResolveCodigoIbgeById(EnderecoService.GetCodigoNumerico(Ficha, EnderecoService.TipoEntidade.Cliente, EnderecoService.TipoRegistro.Principal))
+            CodigoMunicipio = AppSession.Session.FieldValues.GetAddressService().ResolveCodigoIbgeById(EnderecoService.GetCodigoNumerico(CInt(Numeros.Val(CStr(Registro.Value(StringResources.GetCachedString(1276685264))))), EnderecoService.TipoEntidade.Cliente, EnderecoService.TipoRegistro.Principal))
             Nota.Header.CityCode = CodigoMunicipio
             Nota.Header.Items = New FiscalTextWriter.Product() {}
 
@@ -234,7 +234,7 @@ Partial Public NotInheritable Class FiscalNoteService
                 Else
                     Texto = Formatacao.So_Numeros(Trim(CStr(Registro.Value(StringResources.GetCachedString(1276679450)))), False)
                 End If
-                Nota.Sender.RegistrationIndicator = CInt(Nota.Sender.StateRegistration = Texto)
+                Nota.Sender.StateRegistration = Texto
                 Nota.Sender.ExtraRegistration = String.Empty
                 Texto = Formatacao.So_Numeros(CStr(Registro.Value(StringResources.GetCachedString(1276379329))), False)
                 If PessoaFisica Then
