@@ -429,7 +429,7 @@ Partial Public NotInheritable Class FiscalNoteService
 							' When the node is missing, reading InnerText on Nothing throws. The
 							' catch turns that into an empty access key instead of aborting the
 							' item.
-							accessKey = NfceUtilities.SelectDescendantNode(contentNode, StringResources.GetCachedString(1276386754), String.Empty, True, False).InnerText
+							accessKey = NfceUtilities.SelectDescendantNode(itemNode, StringResources.GetCachedString(1276386754), String.Empty, True, False).InnerText
 						Catch
 							accessKey = String.Empty
 						End Try
@@ -589,7 +589,10 @@ Partial Public NotInheritable Class FiscalNoteService
 										' On the update path the XML goes to Email and Serial is
 										' left untouched.
 										updateRecord.Email = document.OuterXml
-										updateChecker.SaveRecord(storeCode, updateRecord, message)
+										If updateChecker.SaveRecord(storeCode, updateRecord, message) Then
+											deleteFile = True
+											result = True
+										End If
 									Else
 										' A first import fills Serial, Document and Phone, in the
 										' same way as the var branch.
