@@ -2,7 +2,7 @@ Partial Public NotInheritable Class FiscalNoteService
 
     Public Shared Function ConcatMatchingValues(tableName As String, firstCode As Integer, secondCode As Integer, initialText As String) As String
 
-        ConcatMatchingValues = Trim(initialText) & If(Trim(initialText) = String.Empty, String.Empty, StringResources.GetCachedString(1277152209))
+        ConcatMatchingValues = Trim(initialText)
         Dim records As NORRARA.Dados.Recordset = Nothing
 
         Dim database = AppSession.GetDatabase()
