@@ -327,11 +327,12 @@ Public NotInheritable Class FiscalReportExporter
             Next
 
             ' The export-CFOP rejection runs only after every detail line has been written. The TT
-            ' record and CloseFile are reached only in the Else branch, so a rejected file has no
+            ' record is reached only in the Else branch, so a rejected file has no
             ' TT line.
             Dim oCfops() As InvoiceBuilder.CfopEntry = oS.GetCfopEntries(True)
             ' A CFOP is rejected when its first digit evaluates to 7.
             If oCfops.Where(Function(oCfop) NORRARA.Numeros.Val(Left(oCfop.CFOP, 1)) = 7).ToList().Count > 0 Then
+                oSintegra.CloseFile()
                 cResultado = StringResources.GetCachedString(1275720449)
                 WriteFiscalReport = False
             Else
