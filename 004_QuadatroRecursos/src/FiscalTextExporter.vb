@@ -952,7 +952,7 @@ Public NotInheritable Class FiscalTextExporter
         row.AddField(LogFileWriter.FormatNumber(line.Record.Totals.PaidTotal - line.Record.Totals.Summary.IcmsBase, 15, 2, True))
 
         ' A missing entry (-1) becomes 0 so the field always holds a number.
-        index = LogFileWriter.FindIndex(line.Record.Header.Protocol.Complement, observations)
+        index = LogFileWriter.FindIndex(line.Record.Header.Protocol.Complement, complements)
         If index = -1 Then
             index = 0
         End If
