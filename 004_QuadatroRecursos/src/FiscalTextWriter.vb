@@ -31,13 +31,13 @@ Partial Public NotInheritable Class FiscalTextWriter
             sb.Append(StringResources.GetCachedString(1276407705) & NORRARA.Formatacao.Formata_DataHoraUTC(doc.Header.CancelDate, doc.Header.CancelTime) & StringResources.GetCachedString(1276407790))
         End If
         sb.Append(StringResources.GetCachedString(1276407804) & CStr(If(doc.Header.IsOnline, 0, 1)) & StringResources.GetCachedString(1276407753))
-        ' Country is checked before city, so a receiver in another country gets 3 even when the
-        ' city names match. Same country with a different city gives 2, and same country and city
-        ' gives 1.
+        ' Country is checked before state, so a receiver in another country gets 3 even when the
+        ' state names match. Same country with a different state gives 2, and same country and
+        ' state gives 1.
         Dim destinationKind As Integer = 1
         If doc.Sender.Address.CountryCode <> doc.Receiver.Address.CountryCode Then
             destinationKind = 3
-        ElseIf doc.Sender.Address.City <> doc.Receiver.Address.City Then
+        ElseIf doc.Sender.Address.State <> doc.Receiver.Address.State Then
             destinationKind = 2
         End If
         sb.Append(StringResources.GetCachedString(1276407771) & CStr(destinationKind) & StringResources.GetCachedString(1276407594))
@@ -490,7 +490,7 @@ Partial Public NotInheritable Class FiscalTextWriter
                     Dim combinedBase As Double = doc.Entries(i).Values.PisBase + doc.Entries(i).Values.CofinsBase
                     Dim combinedAmount As Double = doc.Entries(i).Values.PisAmount + doc.Entries(i).Values.CofinsAmount
                     sb.Append(StringResources.GetCachedString(1276411811) & NfceUtilities.FormatDecimalString(combinedBase, 2, False) & StringResources.GetCachedString(1276411824))
-                    sb.Append(StringResources.GetCachedString(1276411782) & NfceUtilities.FormatDecimalString(doc.Entries(i).Values.FcpBase + doc.Entries(i).Values.CofinsRate, 2, False) & StringResources.GetCachedString(1276411794))
+                    sb.Append(StringResources.GetCachedString(1276411782) & NfceUtilities.FormatDecimalString(If(combinedAmount > 0 AndAlso combinedBase > 0, combinedAmount * 100 / combinedBase, 0), 4, False) & StringResources.GetCachedString(1276411794))
                     sb.Append(StringResources.GetCachedString(1276411807) & NfceUtilities.FormatDecimalString(0, 2, False) & StringResources.GetCachedString(1276411895))
                     sb.Append(StringResources.GetCachedString(1276411852) & NfceUtilities.FormatDecimalString(combinedAmount, 2, False) & StringResources.GetCachedString(1276411683))
                     If doc.Entries(i).Values.InssRate > 0 Then
