@@ -92,7 +92,9 @@ Module FormStateHelpers
                 ElseIf TypeOf ctl Is NumericUpDown Then
                     With CType(ctl, NumericUpDown)
                         If .Enabled AndAlso Not .ReadOnly Then
-                            .Value = AppSession.Session.Logger.ghc(sSecao, .Name, False)
+                            Dim sNum As String
+                            sNum = AppSession.Session.Logger.ghc(sSecao, .Name, False)
+                            If IsNumeric(sNum) Then .Value = CDec(sNum)
                         End If
                     End With
                 ElseIf TypeOf ctl Is NORRARA.Visual.CampoVariavel Then
