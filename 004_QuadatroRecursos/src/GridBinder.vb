@@ -50,6 +50,7 @@ Public NotInheritable Class GridBinder
     ''' changed in place by the collapse step below, because arrays are passed by reference.
     ''' </summary>
     Public Sub Fill(ByVal title As String, ByVal sqlText As String, ByVal formats As String(), ByVal reserved As Boolean, ByVal longFormat As Boolean, ByVal loadedCallback As EventHandler(Of EventArgs))
+        Dim querying As Boolean = False
         Try
             Dim cellText As String
             Dim records As NORRARA.Dados.Recordset
@@ -108,6 +109,7 @@ Public NotInheritable Class GridBinder
             If isSilent = False Then
                 ownerForm = grid.FindForm
                 Call FormStateHelpers.ApplyQueryStatusStyle(ownerForm, NORRARA.Visual.SituacaoConsultas.Consultando)
+                querying = True
             End If
             'Suspende o redesenho
             grid.AutoRedraw = False
@@ -158,7 +160,7 @@ Public NotInheritable Class GridBinder
             recordCount = records.RecordCount
             colIndex = 0
             'Adiciona o número correspondente de colunas
-            For colAddIndex = 0 To lastField - 1
+            For colAddIndex = firstCol To lastField - 1
                 'Vai fazendo contagem corrente para não dar erro quando tiver registro retornando
                 If formats(colAddIndex) <> StringResources.GetCachedString(1276644140) Then
                     'Redefine dimensão das colunas
@@ -208,7 +210,8 @@ Public NotInheritable Class GridBinder
                             If UCase(formats(valueIndex)) = StringResources.GetCachedString(1276679695) Then
                                 ' This format skips the general formatter and converts the value
                                 ' straight from decimal to hour text.
-                                cellText = NORRARA.DataHora.ConvDecimalHora(CDbl(NORRARA.Validacoes.NaoNulo(records.Value(valueIndex), String.Empty, False)), False, String.Empty, False)
+                                cellText = NORRARA.Validacoes.NaoNulo(records.Value(valueIndex), String.Empty, False)
+                                If cellText <> String.Empty Then cellText = NORRARA.DataHora.ConvDecimalHora(CDbl(cellText), False, String.Empty, False)
                             Else
                                 cellText = NORRARA.Validacoes.NaoNulo(records.Value(valueIndex), String.Empty, False)
                             End If
@@ -273,6 +276,16 @@ Public NotInheritable Class GridBinder
             ' Pairs with SuspendLayout at the start, and runs for both empty and filled results.
             grid.ResumeLayout()
         Catch ex As Exception
+            If isSilent = False Then
+                Call AppSession.ProgressPopup.Hide(True)
+            End If
+            If querying Then
+                Call FormStateHelpers.ApplyQueryStatusStyle(grid.FindForm, NORRARA.Visual.SituacaoConsultas.Consultada)
+            End If
+            Call NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
+            grid.Visible = True
+            grid.AutoRedraw = True
+            grid.ResumeLayout()
             ' Errors are not rethrown, so the caller cannot tell that Fill failed.
             Call NORRARA.Geral.ExibeErros(ex, String.Empty)
             Exit Sub
