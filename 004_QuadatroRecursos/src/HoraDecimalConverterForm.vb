@@ -49,8 +49,8 @@ Partial Public NotInheritable Class HoraDecimalConverterForm
                     ' No factor stored for origin to target, so the reverse pair is read and
                     ' inverted: a stored 4 gives 0.25.
                     If ResultBox.Text = String.Empty Then
-                        ResultBox.Text = AppSession.GetDatabase().TBLerCampoTabela("tbval=05", "tbval=06", "tbval2 = " & vis_Codigo & "' and tbval4 = '" &
-                                                                                   Replace(Trim(Mid(OriginList.Text, 1, 3)), "'", "''") & " and tbval3 = '" & Replace(Trim(Mid(TargetList.Text, 1, 3)), "'", "''") & "'", False)
+                        ResultBox.Text = AppSession.GetDatabase().TBLerCampoTabela("tbval=05", "tbval=06", "tbval2 = " & vis_Codigo & " and tbval4 = '" &
+                                                                                   Replace(Trim(Mid(OriginList.Text, 1, 3)), "'", "''") & "' and tbval3 = '" & Replace(Trim(Mid(TargetList.Text, 1, 3)), "'", "''") & "'", False)
                         If ResultBox.Text <> String.Empty Then
                             ResultBox.Text = 1 / NORRARA.Numeros.ValEx(ResultBox.Text)
                         End If
