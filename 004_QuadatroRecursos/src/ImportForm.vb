@@ -51,6 +51,7 @@ Partial Public NotInheritable Class ImportForm
                 ' The form has not been disabled yet, so returning here needs no re-enable.
                 If Not loaded Then
                     MsgBox(GetCachedString(1276120336), MsgBoxStyle.Exclamation, String.Empty)
+                    selector.Dispose()
                     selector = Nothing
                     Exit Sub
                 End If
@@ -100,8 +101,11 @@ Partial Public NotInheritable Class ImportForm
 
                     Me.Enabled = True
                 Else
+                    selector.Dispose()
                     selector = Nothing
                 End If
+
+                If selector IsNot Nothing Then selector.Dispose()
             End If
         End If
 
@@ -109,6 +113,8 @@ Partial Public NotInheritable Class ImportForm
         Exit Sub
 
 Erros:
+        _blockInsert = False
+        NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
         ExibeErros(Err.GetException, String.Empty)
         Me.Enabled = True
     End Sub
