@@ -136,7 +136,12 @@ Partial Public NotInheritable Class InquiryForm
                     Exit Sub
                 End If
             End If
-            pPreencherGrid()
+            Try
+                pPreencherGrid()
+            Catch
+                Me.Enabled = True
+                Throw
+            End Try
         End If
 
         Me.Enabled = True
