@@ -104,7 +104,7 @@ Partial Public NotInheritable Class InstallmentData
 
     Public Shared Function ValidateRecordName(parentId As Integer, isGroup As Boolean, recordName As String, referenceDate As Date, showMessages As Boolean, ByRef errorMessage As String) As Boolean
         Dim falhao As Boolean = False
-        recordName = UCase(Trim(recordName))
+        recordName = UCase(Trim(recordName)).Replace("'", "''")
         If recordName = String.Empty Then
             If showMessages = True Then
                 NORRARA.Geral.MsgBox(StringResources.GetCachedString(1277072882), MsgBoxStyle.Information)
@@ -141,7 +141,12 @@ Partial Public NotInheritable Class InstallmentData
             End If
         End If
         If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276770959), StringResources.GetCachedString(1277026663) & recordName & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) = True Then
-            NORRARA.Geral.MsgBox(StringResources.GetCachedString(1277071939), MsgBoxStyle.Information)
+            If showMessages = True Then
+                NORRARA.Geral.MsgBox(StringResources.GetCachedString(1277071939), MsgBoxStyle.Information)
+            Else
+                errorMessage = StringResources.GetCachedString(1277071939)
+                falhao = True
+            End If
             Return falhao
         End If
         Dim contdata_controle As String = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277026346), StringResources.GetCachedString(1276771895), StringResources.GetCachedString(1277072311) & recordName & StringResources.GetCachedString(1277072266) & recordName & StringResources.GetCachedString(1276645316), False)
@@ -221,9 +226,9 @@ Partial Public NotInheritable Class InstallmentData
             If NORRARA.Visual.Forms.EscolherItem(StringResources.GetCachedString(1277071579), StringResources.GetCachedString(1277075129), contlista.ToArray, contlinhaescolhida) Then
                 If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1277071680) & tableName & StringResources.GetCachedString(1276645316) & contsqlcond & If(Trim(filterValue) = String.Empty, String.Empty, StringResources.GetCachedString(1277071723) & filterValue & StringResources.GetCachedString(1276645316)) & StringResources.GetCachedString(1277071588) & CStr(Val(contlinhaescolhida)) & StringResources.GetCachedString(1277071615), contadicionar) > 0 Then
                     SelectRecordId = CInt(Val(contadicionar.Value(StringResources.GetCachedString(1276647699))))
-                Else
-                    SelectRecordId = -1
                 End If
+            Else
+                SelectRecordId = -1
             End If
         End If
         contadicionar_em_manutencao = Nothing
