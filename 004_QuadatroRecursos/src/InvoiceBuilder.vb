@@ -162,7 +162,7 @@ Public NotInheritable Class InvoiceBuilder
                         difference = line.Record.Entries.Select(Function(item) item.Values.Amount).Sum()
                     End If
                     difference = Math.Round(line.Record.Totals.Reform.Amount - difference, 2)
-                    If difference > 0 Then
+                    If difference > 0 AndAlso line.Record.Entries IsNot Nothing Then
                         For entryIndex As Integer = 0 To line.Record.Entries.Count() - 1
                             With line.Record.Entries(entryIndex)
                                 If .Values.Amount > 0 Then
@@ -225,7 +225,9 @@ Public NotInheritable Class InvoiceBuilder
                                     installment.CfopCode = If(Trim(CStr(installmentRs.Value(StringResources.GetCachedString(1277111829)))) <> String.Empty, StringResources.GetCachedString(1276393592), StringResources.GetCachedString(1277098514))
                                     installment.Amount = Math.Round(installmentRs.ValueDouble(StringResources.GetCachedString(1276847112), 9), 3)
                                     installment.Rate = Math.Round(installmentRs.ValueDouble(StringResources.GetCachedString(1277118839), 9), 3)
-                                    installment.Ratio = Math.Round(installmentRs.ValueDouble(StringResources.GetCachedString(1275710059), 9) / installment.Amount, 3)
+                                    If installment.Amount <> 0 Then
+                                        installment.Ratio = Math.Round(installmentRs.ValueDouble(StringResources.GetCachedString(1275710059), 9) / installment.Amount, 3)
+                                    End If
                                 End If
                                 installmentRs = Nothing
                             End If
@@ -256,7 +258,7 @@ Public NotInheritable Class InvoiceBuilder
                             difference = inboundLine.Record.Entries.Select(Function(item) item.Values.Amount).Sum()
                         End If
                         difference = Math.Round(inboundLine.Record.Totals.Reform.Amount - difference, 2)
-                        If difference > 0 Then
+                        If difference > 0 AndAlso inboundLine.Record.Entries IsNot Nothing Then
                             For entryIndex As Integer = 0 To inboundLine.Record.Entries.Count() - 1
                                 With inboundLine.Record.Entries(entryIndex)
                                     If .Values.Amount > 0 Then
@@ -267,22 +269,24 @@ Public NotInheritable Class InvoiceBuilder
                             Next
                         End If
 
-                        For itemIndex As Integer = 0 To inboundLine.Record.Entries.Count() - 1
-                            With inboundLine.Record.Entries(itemIndex)
-                                Dim cfop As String = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276747440), StringResources.GetCachedString(1276870961) & rs.Value(StringResources.GetCachedString(1276846295)) & StringResources.GetCachedString(1276870915) & Val(rs.Value(StringResources.GetCachedString(1276647699))) & StringResources.GetCachedString(1277052218) & Val(rs.Value(StringResources.GetCachedString(1276685264))) & StringResources.GetCachedString(1276989803) & (itemIndex + 1), False)
-                                If Trim(cfop) <> String.Empty Then
-                                    .Product.CFOP = cfop
-                                End If
-                            End With
-                        Next
+                        If inboundLine.Record.Entries IsNot Nothing Then
+                            For itemIndex As Integer = 0 To inboundLine.Record.Entries.Count() - 1
+                                With inboundLine.Record.Entries(itemIndex)
+                                    Dim cfop As String = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276747440), StringResources.GetCachedString(1276870961) & rs.Value(StringResources.GetCachedString(1276846295)) & StringResources.GetCachedString(1276870915) & Val(rs.Value(StringResources.GetCachedString(1276647699))) & StringResources.GetCachedString(1277052218) & Val(rs.Value(StringResources.GetCachedString(1276685264))) & StringResources.GetCachedString(1276989803) & (itemIndex + 1), False)
+                                    If Trim(cfop) <> String.Empty Then
+                                        .Product.CFOP = cfop
+                                    End If
+                                End With
+                            Next
 
-                        For descriptionIndex As Integer = 0 To inboundLine.Record.Entries.Count() - 1
-                            Dim current As FiscalTextWriter.ItemEntry = inboundLine.Record.Entries(descriptionIndex)
-                            Dim description As String = ResolveItemDescription(inboundLine.Record, descriptionIndex)
-                            If description <> current.Product.Number Then
-                                inboundLine.Record.Entries(descriptionIndex).Product.Number = description
-                            End If
-                        Next
+                            For descriptionIndex As Integer = 0 To inboundLine.Record.Entries.Count() - 1
+                                Dim current As FiscalTextWriter.ItemEntry = inboundLine.Record.Entries(descriptionIndex)
+                                Dim description As String = ResolveItemDescription(inboundLine.Record, descriptionIndex)
+                                If description <> current.Product.Number Then
+                                    inboundLine.Record.Entries(descriptionIndex).Product.Number = description
+                                End If
+                            Next
+                        End If
 
                         If inboundLine.Record.Header.References IsNot Nothing Then
                             For Each reference As FiscalTextWriter.Product In inboundLine.Record.Header.References
