@@ -554,8 +554,8 @@ Partial Public NotInheritable Class InvoiceXmlReader
 
                 End If
                 localnode = Nothing
+                indice += 1
             End If
-            indice += 1
         Next
         ' The count is the final index, one step past the last slot that was filled.
         itemCount = indice
