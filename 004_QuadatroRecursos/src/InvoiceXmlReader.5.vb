@@ -156,7 +156,7 @@ Partial Public NotInheritable Class InvoiceXmlReader
             _messageReceived?.Invoke(.Name, .AddressNumber)
 
             .Email = Trim(FindNode(StringResources.GetCachedString(1276395926), LS, String.Empty, False, False))
-            .Complement = NORRARA.Formatacao.So_Numeros(FindNode(StringResources.GetCachedString(1276969030), LS, String.Empty, False, False), False)
+            .Complement = Trim(FindNode(StringResources.GetCachedString(1276969030), LS, String.Empty, False, False))
             .Document = String.Empty
             .Phone = String.Empty
             .Cnae = String.Empty
