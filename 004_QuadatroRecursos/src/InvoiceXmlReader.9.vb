@@ -40,6 +40,7 @@ Partial Public NotInheritable Class InvoiceXmlReader
 		For index = 0 To lastIndex
 			' A segment equal to this marker is not searched for. It only decides, through
 			' startsAtRoot, where the search begins.
+			If path(index) Is Nothing Then Return Nothing
 			If Not path(index).Equals(StringResources.GetCachedString(1276682617)) Then
 				currentNode = NfceUtilities.SelectDescendantNode(currentNode, path(index), String.Empty, startsAtRoot, False)
 				If currentNode Is Nothing Then Return Nothing
