@@ -470,7 +470,7 @@ Public NotInheritable Class ItemEntryForm
 
             tRS = Nothing
 
-            StatusFlag.Visible = False
+            StatusFlag.Disabled = False
         End If
 
     End Sub
