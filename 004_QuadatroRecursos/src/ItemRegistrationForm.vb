@@ -546,8 +546,8 @@ Public NotInheritable Class ItemRegistrationForm
         ' Column 3 is lowercased before the lookup, so the two listed texts must be lowercase to
         ' ever match. The back colour is only written when it differs, which avoids needless cell
         ' repaints.
-        If (New String() {StringResources.GetCachedString(1276634487), StringResources.GetCachedString(1277153271)}).Contains(ItemsGridControl.TextMatrix(Row, 3).ToLower()) AndAlso Not ItemsGridControl.CellReadOnly(Row, Col) Then
-            ItemsGridControl.CellReadOnly(Row, Col) = True
+        If (New String() {StringResources.GetCachedString(1276634487), StringResources.GetCachedString(1277153271)}).Contains(ItemsGridControl.TextMatrix(Row, 3).ToLower()) Then
+            If Not ItemsGridControl.CellReadOnly(Row, Col) Then ItemsGridControl.CellReadOnly(Row, Col) = True
             If Not ItemsGridControl.CellBackColor(Row, Col).Equals(SystemColors.Control) Then ItemsGridControl.CellBackColor(Row, Col) = SystemColors.Control
         ElseIf ItemsGridControl.CellReadOnly(Row, Col) Then
             ItemsGridControl.CellReadOnly(Row, Col) = False
