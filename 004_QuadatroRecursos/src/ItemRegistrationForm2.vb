@@ -415,6 +415,7 @@ Partial Public NotInheritable Class ItemRegistrationForm2
 
                 End If
 
+                loSelecionar.Dispose()
                 loSelecionar = Nothing
 
             Case Else
