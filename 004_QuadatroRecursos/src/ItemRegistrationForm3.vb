@@ -51,7 +51,7 @@ Partial Public Class ItemRegistrationForm3
     Private Sub Itens_MenuClick(ByVal Linha As Integer, ByVal Coluna As Integer, ByVal Menu As String) Handles ItemsGrid.MenuClick
         Select Case LCase(Trim(Menu))
             Case "excluir todos"
-                Me.ItemsGrid.Sort(3, True)
+                Me.ItemsGrid.ClearRows()
             Case "consultar"
                 ' The code of the clicked row is copied only when both the row and the column are
                 ' valid.
@@ -98,7 +98,7 @@ Partial Public Class ItemRegistrationForm3
                 Dim RS As NORRARA.Dados.Recordset = Nothing
                 ' Val reads only the leading number of the cell: "12abc" gives 12 and a blank cell
                 ' gives 0.
-                If AppSession.GetDatabase().TBExecutaSql("select Outros.Unid, Outros.Descricao, Uni.Descricao AS UnidDescr from Outros Left Join Uni On Uni.Unid = Outros.Unid WHERE Outros.Cod = " & Val(Me.ItemsGrid.TextMatrix(Linha, 0)), RS, String.Empty, True, String.Empty, False) > 0 Then
+                If AppSession.GetDatabase().TBExecutaSql("select Outros.Item, Outros.Unid, Outros.Descricao, Uni.Descricao AS UnidDescr from Outros Left Join Uni On Uni.Unid = Outros.Unid WHERE Outros.Cod = " & Val(Me.ItemsGrid.TextMatrix(Linha, 0)), RS, String.Empty, True, String.Empty, False) > 0 Then
                     ' The text is built as "Serviço" or "Material", then " de " & UnidDescr, ": "
                     ' & Descricao and ", " & Unid, each part only when it is not empty. UnidDescr
                     ' "Metro", Descricao "Tubo" and Unid "m" give "Material de Metro: Tubo, m".
@@ -131,7 +131,7 @@ Partial Public Class ItemRegistrationForm3
             Case 4
                 ' Single quotes are doubled to keep the reference inside the SQL literal: AB'1
                 ' becomes AB''1.
-                Me.ItemsGrid.SetValue(Linha, 6, AppSession.GetDatabase().TBLerCampoTabela("Referencia", "Ref", "ItemCod = '" & Replace(Me.ItemsGrid.TextMatrix(Linha, 4), "'", "''") & "'", False))
+                Me.ItemsGrid.SetValue(Linha, 1, AppSession.GetDatabase().TBLerCampoTabela("Referencia", "Ref", "ItemCod = '" & Replace(Me.ItemsGrid.TextMatrix(Linha, 4), "'", "''") & "'", False))
         End Select
 
     End Sub
