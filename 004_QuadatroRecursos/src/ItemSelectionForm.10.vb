@@ -10,6 +10,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         ' method writes cells and text.
         If IsDirty = False AndAlso _isCalculating = False Then
             _isCalculating = True
+            Try
             RecordData.Value02 = ValEx(AppSession.Session.FieldValues.GetValue(StringResources.GetCachedString(1276990798), StringResources.GetCachedString(1276990091)))
             RecordData.Value07 = ValEx(AppSession.Session.FieldValues.GetValue(StringResources.GetCachedString(1276990798), StringResources.GetCachedString(1276990108)))
 
@@ -347,7 +348,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                             ' This is the row's share, in percent, of the country-tax product base
                             ' summed in the first pass. For example, 250 in column 9 against a
                             ' total of 1000 gives 25.
-                            nPercRateio = 100 * ValEx(GetGrid01().TextMatrix(i, 9)) / iTotalImpostoGera
+                            nPercRateio = If(iTotalImpostoGera <> 0, 100 * ValEx(GetGrid01().TextMatrix(i, 9)) / iTotalImpostoGera, 0)
                             nPercComisGrupo = NORRARA.Numeros.CalculaPercentual(iPremio, nPercRateio, False, False)
                             iTaxaBRB = ValEx(NORRARA.Formatacao.Formata_Numeros(nPercComisGrupo, 2, False, ""))
                             iTotalMoeda = ConvertValue(GetGrid01().TextMatrix(i, 2), iPercComissao)
@@ -424,6 +425,9 @@ Partial Public NotInheritable Class ItemSelectionForm
 
             Call DistributeAmounts(-1)
             _isCalculating = False
+            Finally
+                _isCalculating = False
+            End Try
 
         End If
     End Sub
