@@ -21,7 +21,7 @@ Partial Public NotInheritable Class ItemSelectionForm
 
             Case 1, 2, 3
                 With AppSession.GetDatabase()
-                    If .TBExecutaSql(StringResources.GetCachedString(1277091938) & VisualTextBox03.Text & StringResources.GetCachedString(1277086302) & Val(VisualTextBox02.Text), rs, "", True, "", False) > 0 Then
+                    If .TBExecutaSql(StringResources.GetCachedString(1277091938) & EscapeSqlText(VisualTextBox03.Text) & StringResources.GetCachedString(1277086302) & Val(VisualTextBox02.Text), rs, "", True, "", False) > 0 Then
                         bLiberado = (Val(rs.Value(StringResources.GetCachedString(1277086658))) = 4) And (Val(rs.Value(StringResources.GetCachedString(1277086669))) <> 1)
                     End If
                     rs = Nothing
@@ -74,7 +74,7 @@ Partial Public NotInheritable Class ItemSelectionForm
             Exit Sub
         End If
 
-        If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276743249), StringResources.GetCachedString(1277162658) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & VisualTextBox04.Text & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), True, StringResources.GetCachedString(1276682617)) Then
+        If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276743249), StringResources.GetCachedString(1277162658) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), True, StringResources.GetCachedString(1276682617)) Then
             Geral.MsgBox(StringResources.GetCachedString(1277108472), MsgBoxStyle.Exclamation, "")
             Forms.Foco(VisualTextBox05, True, True)
             Exit Sub
@@ -100,7 +100,7 @@ Partial Public NotInheritable Class ItemSelectionForm
 
             sNumParc = Trim(NameInput.Text) & StringResources.GetCachedString(1276644857) & Formatacao.ImpZeros(iFor + 1, 2, False, True, False)
             bIncluiItem = True
-            If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276710652), StringResources.GetCachedString(1277026663) & sNumParc & StringResources.GetCachedString(1277094009) & VisualTextBox04.Text & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), True, StringResources.GetCachedString(1276682617)) Then
+            If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276710652), StringResources.GetCachedString(1277026663) & EscapeSqlText(sNumParc) & StringResources.GetCachedString(1277094009) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), True, StringResources.GetCachedString(1276682617)) Then
                 If Not Geral.MsgBox_Pergunta(StringResources.GetCachedString(1277162808) & sNumParc & StringResources.GetCachedString(1277162860) & VisualTextBox04.Text & StringResources.GetCachedString(1277162877) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277162838), MsgBoxStyle.OkOnly, "") Then
                     bIncluiItem = False
                     If Not Geral.MsgBox_Pergunta(StringResources.GetCachedString(1277162207), MsgBoxStyle.OkOnly, "") Then
@@ -114,12 +114,12 @@ Partial Public NotInheritable Class ItemSelectionForm
                 If AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276710652), {StringResources.GetCachedString(1276868179), StringResources.GetCachedString(1276647699), StringResources.GetCachedString(1276846295), StringResources.GetCachedString(1276822729), StringResources.GetCachedString(1276867942), StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276644303), StringResources.GetCachedString(1276870051), StringResources.GetCachedString(1276685264), StringResources.GetCachedString(1276651479), StringResources.GetCachedString(1276682506), StringResources.GetCachedString(1276878762), StringResources.GetCachedString(1277162003), StringResources.GetCachedString(1277162090)},
                                       New String() {iLibLib, sNumParc, VisualTextBox04.Text, DatePicker01.Value, ResultGrid.TextMatrix(iFor, 0), If(bLiberado, StringResources.GetCachedString(1277162109), StringResources.GetCachedString(1277127710)),
                                       CodeInput.Text, iDiaDia, Val(VisualTextBox01.Text), Numeros.ValEx(ReportHelper.FormatTwoDecimals(ResultGrid.TextMatrix(iFor, 3), ""), CType(0, Numeros.TiposNumerosValEx)),
-                                      mg_Libera, ax_VlrLib, 0, New Date(1753, 1, 1)}, StringResources.GetCachedString(1277026663) & sNumParc & StringResources.GetCachedString(1277094009) & VisualTextBox04.Text & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), False, False, False, "", "") Then
+                                      mg_Libera, ax_VlrLib, 0, New Date(1753, 1, 1)}, StringResources.GetCachedString(1277026663) & EscapeSqlText(sNumParc) & StringResources.GetCachedString(1277094009) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), False, False, False, "", "") Then
 
                     With AppSession.GetDatabase()
                         If Not .TBGravaRegistro(StringResources.GetCachedString(1276710138), {StringResources.GetCachedString(1276685264), StringResources.GetCachedString(1276846295), StringResources.GetCachedString(1276647699), StringResources.GetCachedString(1277128186), StringResources.GetCachedString(1277128133), StringResources.GetCachedString(1277128149), StringResources.GetCachedString(1277127972)},
                                       New String() {Val(VisualTextBox01.Text), VisualTextBox04.Text, sNumParc, VisualTextBox04.Text, Val(VisualTextBox05.Text), Numeros.ValEx(ReportHelper.FormatTwoDecimals(ExtraInputSix.Text, ""), CType(0, Numeros.TiposNumerosValEx)),
-                                       DatePicker01.Value}, StringResources.GetCachedString(1277005198) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277162079) & sNumParc & StringResources.GetCachedString(1277094009) & VisualTextBox04.Text & StringResources.GetCachedString(1277127990) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277127945) & VisualTextBox04.Text & StringResources.GetCachedString(1276645316), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False, "", "") Then
+                                       DatePicker01.Value}, StringResources.GetCachedString(1277005198) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277162079) & EscapeSqlText(sNumParc) & StringResources.GetCachedString(1277094009) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1277127990) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277127945) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1276645316), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False, "", "") Then
                             Geral.MsgBox(StringResources.GetCachedString(1277128035) & sNumParc & StringResources.GetCachedString(1277162419), MsgBoxStyle.Exclamation, "")
                         End If
                     End With
