@@ -48,7 +48,7 @@ Partial Public NotInheritable Class ItemSelectionForm
             ' value, so reloading the same order does not repeat it.
             If Trim$(objRS.Value(StringResources.GetCachedString(1277084953))) <> String.Empty Then
                 If Trim$(GetNotesTextBox().Text) = String.Empty Then
-                    GetNotesTextBox().Text = Trim$(objRS.Value(StringResources.GetCachedString(1276979151)))
+                    GetNotesTextBox().Text = Trim$(objRS.Value(StringResources.GetCachedString(1277084953)))
                 ElseIf InStr(1, GetNotesTextBox().Text, objRS.Value(StringResources.GetCachedString(1277084953)), CompareMethod.Text) = 0 Then
                     GetNotesTextBox().Text = Trim$(GetNotesTextBox().Text) & StringResources.GetCachedString(1276641789) & Trim$(objRS.Value(StringResources.GetCachedString(1277084953)))
                 End If
