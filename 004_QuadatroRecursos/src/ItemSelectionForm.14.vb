@@ -141,11 +141,11 @@ Partial Public NotInheritable Class ItemSelectionForm
 
                     For I = 0 To objNota.ItemCount - 1
 
-                        sCodigo = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276684478), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1276826823) & objNota.Entries(I).Info.Number & StringResources.GetCachedString(1276645067) & Val(objNota.Sender.Code), False))
+                        sCodigo = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276684478), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1276826823) & Replace(objNota.Entries(I).Info.Number, "'", "''") & StringResources.GetCachedString(1276645067) & Val(objNota.Sender.Code), False))
                         If sCodigo = String.Empty Then
-                            If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276826823) & objNota.Entries(I).Info.Number & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
-                                sCodigo = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276644844), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276826823) & objNota.Entries(I).Info.Number & StringResources.GetCachedString(1276645316), False)
-                            ElseIf AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & objNota.Entries(I).Info.Number & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+                            If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276826823) & Replace(objNota.Entries(I).Info.Number, "'", "''") & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+                                sCodigo = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276644844), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276826823) & Replace(objNota.Entries(I).Info.Number, "'", "''") & StringResources.GetCachedString(1276645316), False)
+                            ElseIf AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & Replace(objNota.Entries(I).Info.Number, "'", "''") & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
                                 sCodigo = objNota.Entries(I).Info.Number
                             End If
                         End If
@@ -247,12 +247,12 @@ Partial Public NotInheritable Class ItemSelectionForm
                             GetGrid01().SetValue(linha, 1, CShort(0))
                             ProcessRowChange(linha, 1, False)
 
-                            sCodigo = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276684478), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1276826823) & objNota.Entries(I).Info.Number & StringResources.GetCachedString(1276645067) & Val(objNota.Sender.Code), False)
+                            sCodigo = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276684478), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1276826823) & Replace(objNota.Entries(I).Info.Number, "'", "''") & StringResources.GetCachedString(1276645067) & Val(objNota.Sender.Code), False)
                             If Trim(sCodigo) <> String.Empty Then
                                 GetGrid01().SetValue(linha, 2, sCodigo)
-                            ElseIf AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276826823) & objNota.Entries(I).Info.Number & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
-                                GetGrid01().SetValue(linha, 2, AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276644844), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276826823) & objNota.Entries(I).Info.Number & StringResources.GetCachedString(1276645316), False))
-                            ElseIf AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & objNota.Entries(I).Info.Number & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+                            ElseIf AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276826823) & Replace(objNota.Entries(I).Info.Number, "'", "''") & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+                                GetGrid01().SetValue(linha, 2, AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276644844), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276826823) & Replace(objNota.Entries(I).Info.Number, "'", "''") & StringResources.GetCachedString(1276645316), False))
+                            ElseIf AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & Replace(objNota.Entries(I).Info.Number, "'", "''") & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
                                 GetGrid01().SetValue(linha, 2, objNota.Entries(I).Info.Number)
                             ElseIf objNota.Entries(I).Taxes.TotalTax > 0.01 Then
                                 GetGrid01().SetValue(linha, 2, StringResources.GetCachedString(1277117206))
