@@ -335,6 +335,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         End If
         '
         'Finaliza Documento
+        selector.Dispose()
         selector = Nothing
         '
     End Sub
