@@ -223,6 +223,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         AppSession.SetDatabase(database)
         If Not sqlLoaded Then
             Geral.MsgBox(StringResources.GetCachedString(1277106637), vbExclamation, "")
+            selectionForm.Dispose()
             selectionForm = Nothing
             Exit Sub
         Else
@@ -234,6 +235,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         End If
 
         If Not selectionForm.Ok Then
+            selectionForm.Dispose()
             selectionForm = Nothing
             Exit Sub
         Else
@@ -284,6 +286,7 @@ Partial Public NotInheritable Class ItemSelectionForm
             IsDirty = False
             RecalculateTotals()
             GetGrid01.AutoRedraw = True
+            selectionForm.Dispose()
             selectionForm = Nothing
             AppSession.ProgressPopup.Hide(True)
             cursorForm = Nothing
