@@ -290,7 +290,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                         codes = Nothing
                     End If
                     suppliers = Nothing
-                    AccountingRules.DeleteRecordByKey(StringResources.GetCachedString(1277015593) & CStr(4) & StringResources.GetCachedString(1277015612) & CStr(Val(GetVisualTextBox05().Text)) & StringResources.GetCachedString(1277127831) & GetVisualTextBox04().Text & StringResources.GetCachedString(1276645067) & CStr(Val(GetVisualTextBox01().Text)), False)
+                    AccountingRules.DeleteRecordByKey(StringResources.GetCachedString(1277015593) & CStr(4) & StringResources.GetCachedString(1277015612) & CStr(Val(GetVisualTextBox05().Text)) & StringResources.GetCachedString(1277127831) & EscapeSqlText(GetVisualTextBox04().Text) & StringResources.GetCachedString(1276645067) & CStr(Val(GetVisualTextBox01().Text)), False)
                     AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276754625), StringResources.GetCachedString(1277155493) & CStr(Val(GetVisualTextBox05().Text)) & StringResources.GetCachedString(1277052218) & CStr(Val(GetVisualTextBox01().Text)) & StringResources.GetCachedString(1277125495) & EscapeSqlText(GetVisualTextBox04().Text) & StringResources.GetCachedString(1276645316), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
                     ' These two calls take the trimmed, upper-cased text of the key box instead of
                     ' the raw text.
