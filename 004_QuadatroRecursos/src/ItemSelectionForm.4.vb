@@ -567,7 +567,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                         End If
                     End If
                     If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276743249), StringResources.GetCachedString(1276870961) & VisualTextBox04.Text & StringResources.GetCachedString(1277097338) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277052218) & Val(VisualTextBox01.Text), True, StringResources.GetCachedString(1276682617)) Then
-                        AccountingRules.ProcessLevelEntries(Trim(VisualTextBox04.Text), CInt(Val(VisualTextBox05.Text)), CInt(Val(VisualTextBox05.Text)), True)
+                        AccountingRules.ProcessLevelEntries(Trim(VisualTextBox04.Text), CInt(Val(VisualTextBox05.Text)), CInt(Val(VisualTextBox01.Text)), True)
                     End If
                     AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276747440), StringResources.GetCachedString(1276823411) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & VisualTextBox04.Text & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
                     AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276754625), StringResources.GetCachedString(1277155493) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277052218) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277125495) & VisualTextBox04.Text & StringResources.GetCachedString(1276645316), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
