@@ -74,6 +74,11 @@ Partial Public NotInheritable Class ItemSelectionForm
             SetCategoryCombo(cmbf)
             cmb.SelectedIndex = i
         Else
+            GetInputTextBox11().Text = String.Empty
+            GetInputTextBox10().Text = String.Empty
+            GetInputTextBox9().Text = String.Empty
+            GetVisualTextBox08().Text = String.Empty
+            GetCategoryCombo().SelectedIndex = -1
             GetTextBox02().Text = String.Empty
             GetActiveCheckBox2().Checked = False
             GetInputTextBox3().Text = String.Empty
