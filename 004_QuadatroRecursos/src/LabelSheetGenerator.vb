@@ -148,10 +148,12 @@ Partial Public NotInheritable Class LabelSheetGenerator
         For Each item As LabelItem In items
             Dim copies As Integer = 1
             If mode = LabelMode.PerPackage Then
-                ' Copies is the ceiling of quantity over pack size, with both floored at 1. For
+                ' Copies is the ceiling of quantity over pack size, at least 1; a pack size of 0 or
+                ' less counts as 1. For
                 ' example, 25 / 10 = 2.5 becomes 3 labels. CInt rounds to nearest (2.5 gives 2),
                 ' so the check below adds the missing one.
-                Dim packs As Double = Math.Max(item.Quantity, 1) / Math.Max(item.PackSize, 1)
+                Dim packSize As Double = If(item.PackSize <= 0, 1, item.PackSize)
+                Dim packs As Double = Math.Max(item.Quantity, packSize) / packSize
                 copies = CInt(packs)
                 If copies < packs Then
                     copies += 1
@@ -280,13 +282,14 @@ Partial Public NotInheritable Class LabelSheetGenerator
             Next
         Next
         Dim errorMessage As String = String.Empty
-        ' A failed save only shows the error. The PDF is still closed, and the result depends on
-        ' whether the file exists, not on Save's result.
-        If Not pdf.Save(fileName, errorMessage) Then
+        ' A failed save shows the error. The PDF is still closed, and the result requires both a
+        ' successful save and an existing file.
+        Dim saved As Boolean = pdf.Save(fileName, errorMessage)
+        If Not saved Then
             Geral.ExibeErros(errorMessage)
         End If
         pdf.Close()
         pdf = Nothing
-        Return Arquivos.ArquivoExiste(fileName, False)
+        Return saved AndAlso Arquivos.ArquivoExiste(fileName, False)
     End Function
 End Class
