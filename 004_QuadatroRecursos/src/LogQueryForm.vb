@@ -22,7 +22,7 @@ Public NotInheritable Class LogQueryForm
 			Dim bd As BaseDadosX = AppSession.GetDatabase()
 			Dim strBD As String
 			strBD = StringResources.GetCachedString(1276957307) & AppSession.GetDatabase().MontaCriteriosSql(
-				If(condLOG = String.Empty, String.Empty, StringResources.GetCachedString(1276650384) & SqlText(condLOG) & StringResources.GetCachedString(1276645316)) &
+				If(condLOG = String.Empty Or condLOG = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1276650384) & SqlText(condLOG) & StringResources.GetCachedString(1276645316)) &
 				If(NameTextBox.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276957269) & AppSession.GetDatabase().CarLike & SqlText(NameTextBox.Text) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316)) &
 				If(DescriptionTextBox.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276957619) & AppSession.GetDatabase().CarLike & SqlText(DescriptionTextBox.Text) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316)) &
 				If(UserComboBox.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276957573) & AppSession.GetDatabase().CarLike & SqlText(UserComboBox.Text) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316)) &
@@ -36,6 +36,10 @@ Public NotInheritable Class LogQueryForm
 			Dim RErro As String = String.Empty
 			Dim RMenssagem As String = String.Empty
 			bd.TBExecutaSql(strBD, bExcluir, RComando, RLinhas, RErro, RMenssagem)
+			If RMenssagem <> String.Empty Then
+				Geral.MsgBox(RMenssagem, MsgBoxStyle.Exclamation, String.Empty)
+				Exit Sub
+			End If
 
 			' The deletion is logged after it runs and before the grid refreshes.
 			AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276957660), String.Empty, CType(1, TiposLog), String.Empty)
