@@ -48,7 +48,7 @@ Partial Public NotInheritable Class LookupForm
 
     Private Sub comCarteira_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles comCarteira.SelectedIndexChanged
         Me.lisCarteira.Items.Clear()
-        FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.Consultado)
+        FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.ReConsultar)
         ' Val reads only a leading number, so text with no leading digits gives 0. Only then does
         ' the list get its two entries; any other selection leaves it empty.
         If Val(Me.comCarteira.Text) = 0 Then
@@ -114,9 +114,9 @@ Partial Public NotInheritable Class LookupForm
         End If
         Me.Enabled = True
 
-        ' After a grid query that finds the status Consultado, it is set to ReConsultar.
-        If pbMostrarDados = False And Me.vConsultaOk = SituacaoConsultas.Consultado Then
-            FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.ReConsultar)
+        ' After a grid query that finds the status ReConsultar, it is set to Consultado.
+        If pbMostrarDados = False And Me.vConsultaOk = SituacaoConsultas.ReConsultar Then
+            FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.Consultado)
         End If
 
         ' Impressão
