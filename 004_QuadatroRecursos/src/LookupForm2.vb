@@ -156,7 +156,7 @@ Partial Public NotInheritable Class LookupForm2
 
         Dim sSQL As String = "SELECT CAST(SEQENT as CHAR) as Cód, " & _
                 "DESCLI as Estab, " & _
-                "CNPJB2 as CNPJB2, " & txtCriterios & StringResources.GetCachedString(1276644595) & txtCampos
+                "CNPJB2 as CNPJB2, " & StringResources.GetCachedString(1276644595) & txtCampos & txtCriterios
 
         ' Both branches take the same column layout array. Change the two arrays together or
         ' preview and grid will differ.
