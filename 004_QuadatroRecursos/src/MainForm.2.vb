@@ -207,7 +207,7 @@ Partial Public NotInheritable Class MainForm
 
   Public Sub ConnectAndLaunch(byVersion As Boolean, forceUpdate As Boolean)
 
-    If Not AppSession.GetDatabase().DBConectado Then
+    If (AppSession.GetDatabase() Is Nothing) OrElse (Not AppSession.GetDatabase().DBConectado) Then
 
       NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275820825), MsgBoxStyle.Exclamation, String.Empty)
       Exit Sub
