@@ -591,12 +591,13 @@ Partial Public NotInheritable Class MainForm
         If intAbertos <= 0 Then Exit Sub
 
         Dim intAlt As Integer
-        ' Width is the screen width divided by the number of windows, not by the column count.
-        Dim intWid As Integer = CInt(NORRARA.Visual.Screen.Width / intAbertos)
+        ' Width is the screen width divided by the column count, or by the number of windows when
+        ' there are fewer windows than columns.
+        Dim intWid As Integer = CInt(NORRARA.Visual.Screen.Width / Math.Min(intAbertos, intColunas))
         Dim intLin As Integer
 
         ' Rows = windows \ 2, rounded up, minimum 1. E.g. 3 windows: 3\2 = 1, remainder 1, so 2
-        ' rows, each half the screen high, and each window a third of the screen wide.
+        ' rows, each half the screen high, and each window half the screen wide.
         intLin = If(intAbertos <= intColunas, 1, intAbertos \ intColunas)
         If intAbertos > intColunas AndAlso (intAbertos Mod intColunas) <> 0 Then intLin += 1
 
