@@ -194,8 +194,11 @@ Partial Public Class MainForm
             End If
         End If
         If AppSession.GetDatabase() Is Nothing OrElse Not AppSession.GetDatabase().DBConectado() Then
-            Me.GetNavigationTree().SelectedNode = Me.GetNavigationTree().Nodes.Find(StringResources.GetCachedString(1276948628) & 18, True)(0)
-            Me.LoadListItems()
+            Dim defaultNodes As TreeNode() = Me.GetNavigationTree().Nodes.Find(StringResources.GetCachedString(1276948628) & 18, True)
+            If defaultNodes.Length > 0 Then
+                Me.GetNavigationTree().SelectedNode = defaultNodes(0)
+                Me.LoadListItems()
+            End If
         End If
 
         Me.GetNavigationTree().ExpandAll()
