@@ -173,7 +173,11 @@ Partial Public NotInheritable Class MainForm
                 ' Tag holds this marker only while the distance is being assigned and is emptied
                 ' right after.
                 Me.rightSplitter.Tag = StringResources.GetCachedString(1276651315)
-                Me.rightSplitter.SplitterDistance = vTamanho
+                Try
+                    Me.rightSplitter.SplitterDistance = vTamanho
+                Catch ex As ArgumentOutOfRangeException
+                    ' A stored distance that does not fit the current size leaves the current distance.
+                End Try
                 Me.rightSplitter.Tag = String.Empty
             End If
         End If
@@ -183,7 +187,11 @@ Partial Public NotInheritable Class MainForm
         If vTamanho > 0 Then
             If vTamanho <> Me.leftSplitter.SplitterDistance Then
                 Me.leftSplitter.Tag = StringResources.GetCachedString(1276651315)
-                Me.leftSplitter.SplitterDistance = vTamanho
+                Try
+                    Me.leftSplitter.SplitterDistance = vTamanho
+                Catch ex As ArgumentOutOfRangeException
+                    ' A stored distance that does not fit the current size leaves the current distance.
+                End Try
                 Me.leftSplitter.Tag = String.Empty
             End If
         End If
