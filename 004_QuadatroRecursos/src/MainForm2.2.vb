@@ -43,6 +43,8 @@ Partial Public NotInheritable Class MainForm2
         ' work blocks the message loop.
         Application.DoEvents()
 
+        Try
+
 
         ' The default record is written only when the existence check fails, so running this
         ' action again does not add a second copy.
@@ -383,6 +385,7 @@ Partial Public NotInheritable Class MainForm2
         ' city-code fill are done.
         ApplyDatabaseUpdate()
 
+        Finally
         ' These steps undo the disabling at the start: the form is re-enabled, the cursor is reset
         ' and the controls are enabled again.
         Me.Enabled = True
@@ -392,6 +395,7 @@ Partial Public NotInheritable Class MainForm2
 
         controlsEnabled = True
         SetControlsEnabled(controlsEnabled)
+        End Try
 
         ' DoEvents lets the re-enabled form repaint before a modal message box can appear.
         Application.DoEvents()
