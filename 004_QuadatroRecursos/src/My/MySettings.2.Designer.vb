@@ -206,7 +206,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://nfe.sefaz.ce.gov.br/nfe2/services/NfeRetAutorizacao")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://nfeh.sefaz.ce.gov.br/nfe2/services/NfeRetAutorizacao")>  _
         Public ReadOnly Property Quadatro_ws_nfe_ce_hom_NFeRetAutorizacao_NfeRetAutorizacao() As String
             Get
                 Return CType(Me(StringResources.Lookup(1276796814)),String)
