@@ -411,6 +411,10 @@ Public NotInheritable Class NfceUtilities
             If NORRARA.Barcode.GerarQrCode(mConteudo, mArquivo, String.Empty) Then
                 Dim mErroConversao As Exception = Nothing
                 pImagemBase64 = NORRARA.Conversoes.ConverteParaBase64(NORRARA.Arquivos.LerArquivoBinario(mArquivo, True, String.Empty, False), mErroConversao)
+                If mErroConversao IsNot Nothing Then
+                    pErro = mErroConversao.Message
+                    Return False
+                End If
             End If
 
             Return True
