@@ -119,9 +119,10 @@ Public NotInheritable Class NfeAuthorizationClient
                         xmlText = xmlText.Insert(position, StringResources.GetCachedString(1276437973) & qrCode & StringResources.GetCachedString(1276437817) & lookupUrl & StringResources.GetCachedString(1276437786))
                     End If
                 Else
-                    ' A QR failure only sets errorMessage. The signed XML is still returned, and
-                    ' SendAuthorizationRequest goes on to send it.
+                    ' A QR failure sets errorMessage and returns an empty string, so
+                    ' SendAuthorizationRequest does not send the XML.
                     errorMessage = qrError
+                    Return String.Empty
                 End If
             End If
             result = xmlText
@@ -644,10 +645,8 @@ Public NotInheritable Class NfeAuthorizationClient
                             client = New QUAVOTRA.ws_nfe.sp.NFeAutorizacao.NFeAutorizacao4 : NfceUtilities.ConfigureSoapClient(client, selector)
                             response = CType(client, QUAVOTRA.ws_nfe.sp.NFeAutorizacao.NFeAutorizacao4).nfeAutorizacaoLote(request)
                         End If
-                    ' These state lists are not the same as the ones in QueryBatchResult. Three
-                    ' codes routed to the SVRS services here (1276970516, 1276417081 and
-                    ' 1276417030) are routed to SVAN there. An edit to one list has to be checked
-                    ' against the other.
+                    ' These state lists match the ones in QueryBatchResult. An edit to one list
+                    ' has to be checked against the other.
                     Case StringResources.GetCachedString(1276417228), StringResources.GetCachedString(1276964984),
                          StringResources.GetCachedString(1277028822), StringResources.GetCachedString(1276417058),
                          StringResources.GetCachedString(1276970516), StringResources.GetCachedString(1276417072),
@@ -734,8 +733,8 @@ Public NotInheritable Class NfeAuthorizationClient
                     client = New QUAVOTRA.ws_nfe.svcan.hom.NFeRetAutorizacao.NFeRetAutorizacao4 : NfceUtilities.ConfigureSoapClient(client, selector)
                     response = CType(client, QUAVOTRA.ws_nfe.svcan.hom.NFeRetAutorizacao.NFeRetAutorizacao4).nfeRetAutorizacaoLote(request)
                 Else
-                    client = New QUAVOTRA.ws_nfe.svcan.hom.NFeRetAutorizacao.NFeRetAutorizacao4 : NfceUtilities.ConfigureSoapClient(client, selector)
-                    response = CType(client, QUAVOTRA.ws_nfe.svcan.hom.NFeRetAutorizacao.NFeRetAutorizacao4).nfeRetAutorizacaoLote(request)
+                    client = New QUAVOTRA.ws_nfe.svcan.NFeRetAutorizacao.NFeRetAutorizacao4 : NfceUtilities.ConfigureSoapClient(client, selector)
+                    response = CType(client, QUAVOTRA.ws_nfe.svcan.NFeRetAutorizacao.NFeRetAutorizacao4).nfeRetAutorizacaoLote(request)
                 End If
             Else
                 Dim uf As String = UCase(Trim(NfceUtilities.FormatUfSigla(ufCode)))
@@ -892,7 +891,8 @@ Public NotInheritable Class NfeAuthorizationClient
                          StringResources.GetCachedString(1276417072), StringResources.GetCachedString(1276375834),
                          StringResources.GetCachedString(1276973821), StringResources.GetCachedString(1276417039),
                          StringResources.GetCachedString(1276974050), StringResources.GetCachedString(1276973883),
-                         StringResources.GetCachedString(1276976973)
+                         StringResources.GetCachedString(1276976973), StringResources.GetCachedString(1276970516),
+                         StringResources.GetCachedString(1276417081), StringResources.GetCachedString(1276417030)
                         If isNfce Then 'SVRS
                             If isHomologation = True Then
                                 client = New QUAVOTRA.ws_nfce.svrs.hom.NFeRetAutorizacao.NFeRetAutorizacao4 : NfceUtilities.ConfigureSoapClient(client, selector)
@@ -910,9 +910,7 @@ Public NotInheritable Class NfeAuthorizationClient
                                 response = CType(client, QUAVOTRA.ws_nfe.svrs.NFeRetAutorizacao.NFeRetAutorizacao4).nfeRetAutorizacaoLote(request)
                             End If
                         End If
-                    Case StringResources.GetCachedString(1276970516), StringResources.GetCachedString(1276971719),
-                         StringResources.GetCachedString(1276974928), StringResources.GetCachedString(1276417081),
-                         StringResources.GetCachedString(1276417030)
+                    Case StringResources.GetCachedString(1276971719), StringResources.GetCachedString(1276974928)
                         If isHomologation = True Then
                             client = New QUAVOTRA.ws_nfe.svan.hom.NFeRetAutorizacao.NFeRetAutorizacao4 : NfceUtilities.ConfigureSoapClient(client, selector)
                             response = CType(client, QUAVOTRA.ws_nfe.svan.hom.NFeRetAutorizacao.NFeRetAutorizacao4).nfeRetAutorizacaoLote(request)
