@@ -54,11 +54,12 @@ Public NotInheritable Class NfeEventClient
             Dim requestXml As String = String.Empty
 
             'Identificador do lote, baseado na data e hora do sistema:
-            Dim batchId As String = NORRARA.Formatacao.ImpZeros(CStr(Now.Year), 4, False, True, False) &
-                NORRARA.Formatacao.ImpZeros(CStr(Now.DayOfYear), 3, False, True, False) &
-                NORRARA.Formatacao.ImpZeros(CStr(Now.Hour), 2, False, True, False) &
-                NORRARA.Formatacao.ImpZeros(CStr(Now.Minute), 2, False, True, False) &
-                NORRARA.Formatacao.ImpZeros(CStr(Now.Second), 2, False, True, False)
+            Dim batchNow As Date = Now
+            Dim batchId As String = NORRARA.Formatacao.ImpZeros(CStr(batchNow.Year), 4, False, True, False) &
+                NORRARA.Formatacao.ImpZeros(CStr(batchNow.DayOfYear), 3, False, True, False) &
+                NORRARA.Formatacao.ImpZeros(CStr(batchNow.Hour), 2, False, True, False) &
+                NORRARA.Formatacao.ImpZeros(CStr(batchNow.Minute), 2, False, True, False) &
+                NORRARA.Formatacao.ImpZeros(CStr(batchNow.Second), 2, False, True, False)
 
             Dim eventMarker As String = StringResources.GetCachedString(1276426870)
             Dim eventDateTime As String = NORRARA.Formatacao.Formata_DataHoraUTC(Now)
@@ -181,9 +182,11 @@ Public NotInheritable Class NfeEventClient
                 errorMessage = StringResources.GetCachedString(1276427390) & CStr(statusCode) & StringResources.GetCachedString(1276645201) & statusReason & StringResources.GetCachedString(1276641373) & If(detail = String.Empty, String.Empty, StringResources.GetCachedString(1276644990)) & detail
                 Return False
             End If
-            ' Any batch status other than 128 leaves the Try and returns the Boolean default,
-            ' False.
+            ' Any batch status other than 128 sets errorMessage with the status and reason and
+            ' returns False.
             responseNode = Nothing
+            errorMessage = StringResources.GetCachedString(1276427390) & CStr(statusCode) & StringResources.GetCachedString(1276645201) & statusReason & StringResources.GetCachedString(1276641373)
+            Return False
         Catch ex As Exception
             errorMessage = NfceUtilities.GetErrorMessage(ex)
             Return False
