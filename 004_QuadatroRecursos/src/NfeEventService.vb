@@ -89,11 +89,12 @@ Public NotInheritable Class NfeEventService
 
                 ' The batch Id is year(4) + day of year(3) + hour(2) + minute(2) + second(2), 13
                 ' digits. Day 45 at 09:05:07 gives the year followed by "045090507".
-                Dim Id_Lote As String = NORRARA.Formatacao.ImpZeros(CStr(Now.Year), 4, False, True, False) &
-                    NORRARA.Formatacao.ImpZeros(CStr(Now.DayOfYear), 3, False, True, False) &
-                    NORRARA.Formatacao.ImpZeros(CStr(Now.Hour), 2, False, True, False) &
-                    NORRARA.Formatacao.ImpZeros(CStr(Now.Minute), 2, False, True, False) &
-                    NORRARA.Formatacao.ImpZeros(CStr(Now.Second), 2, False, True, False)
+                Dim Agora As Date = Now
+                Dim Id_Lote As String = NORRARA.Formatacao.ImpZeros(CStr(Agora.Year), 4, False, True, False) &
+                    NORRARA.Formatacao.ImpZeros(CStr(Agora.DayOfYear), 3, False, True, False) &
+                    NORRARA.Formatacao.ImpZeros(CStr(Agora.Hour), 2, False, True, False) &
+                    NORRARA.Formatacao.ImpZeros(CStr(Agora.Minute), 2, False, True, False) &
+                    NORRARA.Formatacao.ImpZeros(CStr(Agora.Second), 2, False, True, False)
                 Dim Condicao_Uso As String = StringResources.GetCachedString(1276432410)
                 Tipo_Evento = StringResources.GetCachedString(1276383692)
                 ' The event time is the local clock minus five minutes. A local clock up to five
@@ -171,7 +172,7 @@ Public NotInheritable Class NfeEventService
                 ' False from here.
                 Resposta = InvokeEventService(Selecionador, Documento.DocumentElement, CByte(Val(cUF)), Homologacao, Leitor_Chave.IsPaymentSlip(Chave_Acesso), False, Contingencia_SVCAN, Forcar_SVRS, MsgErroExcecao)
                 Leitor_Chave = Nothing
-                Selecionador = Nothing
+                If Reenvio Then Selecionador = Nothing
                 ' InvokeEventService fills MsgErroExcecao on its error paths before returning
                 ' Nothing.
                 If Resposta Is Nothing Then
