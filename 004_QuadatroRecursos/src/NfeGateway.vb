@@ -376,7 +376,7 @@ Partial Public NotInheritable Class NfeGateway
                 Return False
             End If
 
-            ' This is the default service label used in the messages below; NFS-e overrides it.
+            ' This is the default service label used in the messages below; NFS-e and CT-e override it.
             Dim servico As String = StringResources.GetCachedString(1277135306)
 
             If Tipo = OutputKind.Nfse Then
@@ -385,7 +385,7 @@ Partial Public NotInheritable Class NfeGateway
                     Return False
                 End If
                 servico = StringResources.GetCachedString(1277135313)
-            ElseIf Tipo = OutputKind.Nfse Then
+            ElseIf Tipo = OutputKind.Cte Then
                 servico = StringResources.GetCachedString(1276985379)
             End If
 
