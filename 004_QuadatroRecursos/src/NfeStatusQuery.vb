@@ -99,8 +99,8 @@ Public NotInheritable Class NfeStatusQuery
                                     ByRef Status As String, ByRef XmlReposta As FiscalTextWriter.ProtocolFlag, ByVal EhEventoCancelamento As Boolean, ByVal EhEventoNormal As Boolean) As Boolean
 
         ' Cross-checks the key against the package when one is given, picks the certificate,
-        ' builds the request and interprets the returned status code. Only 100, 101, 110, 301 and
-        ' 302 return True; any other code returns False with the code and reason in Erro. Parse
+        ' builds the request and interprets the returned status code. Only 100, 101, 110, 150, 151,
+        ' 301 and 302 return True; any other code returns False with the code and reason in Erro. Parse
         ' errors, missing nodes and a CByte overflow on the UF code all end in the outer Catch.
         Dim strXmlConsulta As String
         Dim XMLConsulta As XmlDocument
@@ -211,12 +211,12 @@ Public NotInheritable Class NfeStatusQuery
 
             'Aqui tratamos o retorno em si
             Select Case objCode
-                Case 100
+                Case 100, 150
                     ' protocolo is the first match of the tag anywhere in the reply; Status keeps
                     ' the value the caller passed.
                     protocolo = Trim(XHtml.LerTag(StringResources.GetCachedString(1276400595), strXmlConsulta, True, String.Empty, False))
                     XmlReposta = FiscalTextWriter.ProtocolFlag.Autorizada
-                Case 101
+                Case 101, 151
                     ' protocolo comes from the protocol node only. If that node is missing,
                     ' OuterXml throws and the Catch turns it into Erro.
                     strXmlProtocolo = NfceUtilities.SelectDescendantNode(ConsultaXML, StringResources.GetCachedString(1276403618), String.Empty, False, False).OuterXml
