@@ -146,7 +146,7 @@ Public NotInheritable Class NfseBatchSubmitter
             nomeCidade = UCase(Trim(NfceUtilities.FormatUfSigla(codigoCidade)))
             If nomeCidade = "CAXIAS DO SUL" Then
                 Select Case versao
-                    Case "Versao 1.0.0"
+                    Case "VERSAO 1.0.0"
                         If (homologacao) Then
                             Return New QUAVOTRA.ws_nfse.rs.caxias.nfsehomol.ServicosService()
                         End If
