@@ -120,7 +120,8 @@ Public NotInheritable Class NfseRemoteClient
             Dim lote As String = String.Empty
             ' Each part is zero-padded, e.g. month 3 becomes 03 and hour 9 becomes 09; the
             ' separators come from resources.
-            Dim DataHora As String = NORRARA.Formatacao.ImpZeros(Now.Year, 4) & StringResources.GetCachedString(1276641573) & NORRARA.Formatacao.ImpZeros(Now.Month, 2) & StringResources.GetCachedString(1276641573) & NORRARA.Formatacao.ImpZeros(Now.Day, 2) & StringResources.GetCachedString(1276644595) & NORRARA.Formatacao.ImpZeros(Now.Hour, 2) & StringResources.GetCachedString(1276841046) & NORRARA.Formatacao.ImpZeros(Now.Minute, 2) & StringResources.GetCachedString(1276841046) & NORRARA.Formatacao.ImpZeros(Now.Second, 2)
+            Dim Agora As Date = Now
+            Dim DataHora As String = NORRARA.Formatacao.ImpZeros(Agora.Year, 4) & StringResources.GetCachedString(1276641573) & NORRARA.Formatacao.ImpZeros(Agora.Month, 2) & StringResources.GetCachedString(1276641573) & NORRARA.Formatacao.ImpZeros(Agora.Day, 2) & StringResources.GetCachedString(1276644595) & NORRARA.Formatacao.ImpZeros(Agora.Hour, 2) & StringResources.GetCachedString(1276841046) & NORRARA.Formatacao.ImpZeros(Agora.Minute, 2) & StringResources.GetCachedString(1276841046) & NORRARA.Formatacao.ImpZeros(Agora.Second, 2)
             lote = StringResources.GetCachedString(1276430849) & Nota.Sender.TaxId & StringResources.GetCachedString(1276430930) & DataHora & StringResources.GetCachedString(1276431269) & Protocolo & StringResources.GetCachedString(1276431290)
 
             lote = Trim$(ExchangeViaTempFile(StringResources.GetCachedString(1276431241), StringResources.GetCachedString(1277135313), lote, Senha, Erro))
