@@ -50,7 +50,7 @@ Public NotInheritable Class NfseSubmitter
             Return False
 
         ' accessKey is ByRef, so the caller gets back the key taken from the document.
-        If accessKey = String.Empty Then _
+        If Trim(accessKey) = String.Empty Then _
             accessKey = Trim(NORRARA.Validacoes.NaoNulo(document.Header.Identification.AccessKey, String.Empty, False))
 
         If documentXml = String.Empty Then Return False
