@@ -37,8 +37,8 @@ Public NotInheritable Class PageQueryForm
 
         Dim _where As String
         Dim txOrg As String
-        _where = If(Val(PageNumberBox.Text) > 0, " and bisappresponto" & Val(PageNumberBox.Text), String.Empty) & _
-                   If(MonthCombo.Text <> "Todos", " and nnummes" & Val(MonthCombo.Text), String.Empty)
+        _where = If(Val(PageNumberBox.Text) > 0, " and bisappresponto = " & Val(PageNumberBox.Text), String.Empty) & _
+                   If(MonthCombo.Text <> "Todos", " and nnummes = " & Val(MonthCombo.Text), String.Empty)
 
         _where = AppSession.GetDatabase().MontaCriteriosSql(_where, True)
 
