@@ -54,8 +54,8 @@ Public NotInheritable Class PaymentReportWriter
     Private mCNABTipoCampo As FieldKind
     Private mCNABDataVcto As Date
     ''' <summary>
-    ''' Sum of every detail value written by this instance. OpenFile and WriteHeader leave it
-    ''' untouched, so it spans every file written by the same instance.
+    ''' Sum of every detail value written since the last WriteHeader, which resets it, so it
+    ''' covers only the current file.
     ''' </summary>
     Private mCNABValorTotal As Double
     Private mCNABNumSeq As Integer
@@ -219,6 +219,7 @@ Erro:
 
         Val(AppSession.Session.FieldValues.GetValue(StringResources.GetCachedString(1276682126)))
         mCNABNumSeq = 1
+        mCNABValorTotal = 0
 
         Dim strTipo As String = StringResources.GetCachedString(1277098514) & ImpEsp(StringResources.GetCachedString(1275691571), 15, IEsp.left, 2)
         ' ITA with this agreement value gets a different service type. SAN replaces the type in
@@ -1128,7 +1129,7 @@ Erro:
                     ' amount. For example, with 100.00 paid, 5.00 Score, 2.00 Discount, 1.00 Tax
                     ' and no Limit, 102.00 is credited and Commission becomes 102.00.
                     If Math.Round(objRet.Commission, 2) = Math.Round(objRet.Deposit, 2) And
-                       Math.Round(objRet.Credit, 2) > Math.Round(objRet.Commission) And
+                       Math.Round(objRet.Credit, 2) > Math.Round(objRet.Commission, 2) And
                        Math.Round(objRet.Credit, 2) = Math.Round(objRet.Commission + objRet.Score - objRet.Discount - objRet.Tax + objRet.Limit, 2) Then
                         objRet.Commission = objRet.Credit
                     End If
