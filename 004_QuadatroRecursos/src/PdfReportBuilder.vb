@@ -76,6 +76,7 @@ Public NotInheritable Class PdfReportBuilder
                 ' started.
                 If Not selector.Ok Then
                     RenderRecordsetToPdf = False
+                    selector.Dispose()
                     selector = Nothing
                     Exit Function
                 End If
@@ -89,6 +90,7 @@ Public NotInheritable Class PdfReportBuilder
                     End If
                 Next
             End If
+            selector.Dispose()
             selector = Nothing
         End If
 
@@ -218,7 +220,9 @@ Public NotInheritable Class PdfReportBuilder
                                         If Trim(text) <> String.Empty Then
                                             Dim barcodeFile As String = NORRARA.Arquivos.RetornaNovoArquivoTemp("cod_barras", ".pdf", False, String.Empty)
                                             Application.DoEvents()
-                                            NORRARA.Barcode.EAN13(Left(text, 12), 0, 0, False, String.Empty, String.Empty).Save(barcodeFile, System.Drawing.Imaging.ImageFormat.Jpeg)
+                                            Using barcodeBitmap As Image = NORRARA.Barcode.EAN13(Left(text, 12), 0, 0, False, String.Empty, String.Empty)
+                                                barcodeBitmap.Save(barcodeFile, System.Drawing.Imaging.ImageFormat.Jpeg)
+                                            End Using
                                             Application.DoEvents()
                                             If NORRARA.Arquivos.ArquivoExiste(barcodeFile, False) Then
                                                 Dim barcodeImage As Image = Image.FromFile(barcodeFile)
@@ -230,6 +234,7 @@ Public NotInheritable Class PdfReportBuilder
                                                 Dim maxSize As Integer = CInt(record.Left - offsetX)
                                                 If imageWidth > maxSize Then imageWidth = maxSize
                                                 Dim imageHeight As Double = barcodeImage.Height
+                                                barcodeImage.Dispose()
                                                 maxSize = CInt(record.Top - offsetY)
                                                 If imageHeight > maxSize Then imageHeight = maxSize
                                                 pdf.PDFImage(barcodeFile, drawX, drawY, imageWidth, imageHeight, String.Empty)
@@ -265,6 +270,7 @@ Public NotInheritable Class PdfReportBuilder
                                             Dim maxSize As Integer = CInt(record.Left - offsetX)
                                             If imageWidth > maxSize Then imageWidth = maxSize
                                             Dim imageHeight As Double = photo.Height
+                                            photo.Dispose()
                                             maxSize = CInt(record.Top - offsetY)
                                             If imageHeight > maxSize Then imageHeight = maxSize
                                             pdf.PDFImage(imageFile, drawX, drawY, imageWidth, imageHeight, String.Empty)
@@ -335,6 +341,7 @@ Public NotInheritable Class PdfReportBuilder
             If Not source.EOF Then
                 pdf.PDFEndPage()
                 pdf.PDFNewPage()
+                AddPageBookmark()
                 posX = record.Height
                 posY = record.Width
             End If
