@@ -254,7 +254,7 @@ Public NotInheritable Class Person
                                         StringResources.GetCachedString(1276644587) & _
                                         If(Me.GetTotal() <= 0, StringResources.GetCachedString(1276138157) & NORRARA.Numeros.ValExStr(CStr(Me.Credit), True), String.Empty) & _
                                         If(Me.Code <= 0, String.Empty, StringResources.GetCachedString(1276824829) & NORRARA.Numeros.ValExStr(CStr(Me.Code), True)) & _
-                                        If(Me.GetTotal() <= 0, String.Empty, StringResources.GetCachedString(1275700921) & Me.GetTotal()), rs, String.Empty, True, String.Empty, False) > 0 Then
+                                        If(Me.GetTotal() <= 0, String.Empty, StringResources.GetCachedString(1275700921) & NORRARA.Numeros.ValExStr(CStr(Me.GetTotal()), True)), rs, String.Empty, True, String.Empty, False) > 0 Then
 
             Me.Name = CStr(rs.Value(StringResources.GetCachedString(1276846295)))
             Me.Code = NORRARA.Numeros.Val(rs.Value(StringResources.GetCachedString(1276647699)))
@@ -309,7 +309,7 @@ Public NotInheritable Class Person
                                         StringResources.GetCachedString(1276644587) & _
                                         If(Me.GetTotal() <= 0, StringResources.GetCachedString(1276138157) & NORRARA.Numeros.ValExStr(CStr(Me.Credit), True), String.Empty) & _
                                         StringResources.GetCachedString(1276824829) & NORRARA.Numeros.ValExStr(CStr(Me.Code), True) & _
-                                        If(Me.GetTotal() <= 0, String.Empty, StringResources.GetCachedString(1275700765) & Me.GetTotal() & StringResources.GetCachedString(1275700800) & Me.GetTotal() & StringResources.GetCachedString(1275700818)), rs, String.Empty, True, String.Empty, False) > 0 Then
+                                        If(Me.GetTotal() <= 0, String.Empty, StringResources.GetCachedString(1275700765) & NORRARA.Numeros.ValExStr(CStr(Me.GetTotal()), True) & StringResources.GetCachedString(1275700800) & NORRARA.Numeros.ValExStr(CStr(Me.GetTotal()), True) & StringResources.GetCachedString(1275700818)), rs, String.Empty, True, String.Empty, False) > 0 Then
 
             Me.Name = CStr(rs.Value(StringResources.GetCachedString(1276846295)))
             Me.Code = NORRARA.Numeros.Val(rs.Value(StringResources.GetCachedString(1276647699)))
