@@ -103,16 +103,16 @@ Public Class PesquisaForm
 
         ' Single quotes are doubled so the typed text stays inside the SQL string literal.
         If Not CampoPesquisa.Text = String.Empty Then
-            sqlWhereAgenda = sqlWhereAgenda & "and Agenda.InformeAgenda like '%" & AppSession.GetDatabase().CarLike & Replace(CampoPesquisa.Text, "'", "''") & AppSession.GetDatabase().CarLike & "') "
+            sqlWhereAgenda = sqlWhereAgenda & " and Agenda.InformeAgenda like '%" & AppSession.GetDatabase().CarLike & Replace(CampoPesquisa.Text, "'", "''") & AppSession.GetDatabase().CarLike & "' "
         End If
 
         ' An empty or zero code means there is no code filter, because Val("") is 0.
         If Not Val(CampoCodigo.Text) = 0 Then
-            sqlWhereAgenda = sqlWhereAgenda & "and Agenda.BancoDadosTV= " & Val(CampoCodigo.Text)
+            sqlWhereAgenda = sqlWhereAgenda & " and Agenda.BancoDadosTV= " & Val(CampoCodigo.Text)
         End If
 
-        sqlWhere = sqlWhereAgenda & "((Agenda.DataAlteracao " & AppSession.GetDatabase().CDataDB(CStr(DataInicial.Value), True) _
-                       & " And Agenda.DataAlteracao <= " & AppSession.GetDatabase().CDataDB(CStr(DataFinal.Value), True)
+        sqlWhere = "((Agenda.DataAlteracao >= " & AppSession.GetDatabase().CDataDB(CStr(DataInicial.Value), True) _
+                       & " And Agenda.DataAlteracao <= " & AppSession.GetDatabase().CDataDB(CStr(DataFinal.Value), True) & "))" & sqlWhereAgenda
         sqlWhere = AppSession.GetDatabase().MontaCriteriosSql(sqlWhere, True)
 
         Dim sqlOrderBy As String = FormStateHelpers.JoinCheckedItemNames(ListaConsultas, True, String.Empty)
