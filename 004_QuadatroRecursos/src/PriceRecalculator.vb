@@ -808,7 +808,10 @@ Partial Public NotInheritable Class PriceRecalculator
                                                  StringResources.GetCachedString(1276348038),
                                                  Rst1, "", True, "", False) > 0 Then
             Do Until Rst1.EOF
-                Dim Unidade1 As String = Rst1.ValueStr(StringResources.GetCachedString(1277014561))
+                Dim Unidade1 As String = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276843879),
+                                                                                   StringResources.GetCachedString(1276685106),
+                                                                                   StringResources.GetCachedString(1276648071) & SqlText(CodReduzProd) & StringResources.GetCachedString(1276645316),
+                                                                                   False)
                 Dim Unidade2 As String = Rst1.ValueStr(StringResources.GetCachedString(1277014561))
                 Valor += Rst1.ValueDouble(StringResources.GetCachedString(1276348114), 9)
                 Dim Qtd As Double = Rst1.ValueDouble(StringResources.GetCachedString(1276347939), 9)
@@ -1018,7 +1021,7 @@ Partial Public NotInheritable Class PriceRecalculator
             Dim ValorNo As Double = 0
             Dim ErroNo As String = ""
             If SaveCalculatedValue(CodigoNo, ErroNo, ValorNo) Then
-                Relatorio.AppendLine(CodigoNo & StringResources.GetCachedString(1276685624) & ValorNo)
+                Relatorio.AppendLine(CodigoNo & StringResources.GetCachedString(1276347688) & ValorNo)
                 Quantidade += 1
             Else
                 Relatorio.AppendLine(CodigoNo & StringResources.GetCachedString(1276685624) & ErroNo)
