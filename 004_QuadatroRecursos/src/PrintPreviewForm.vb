@@ -215,7 +215,7 @@ Partial Public NotInheritable Class PrintPreviewForm : Inherits Form
 			If pblnAnexo Then
 				' The attachment copy always uses the .txt name, whatever the combo shows.
 				sArquivo = NORRARA.Arquivos.RetornaPastaTemp("Relatorios") & "Relatorio.txt"
-			ElseIf Val(ViewModeComboBox.Text) = 1 Then
+			ElseIf ViewModeComboBox.SelectedIndex = 1 Then
 				sArquivo = NORRARA.Arquivos.RetornaPastaTemp("Relatorios") & "Relatorio.doc"
 			Else
 				sArquivo = NORRARA.Arquivos.RetornaPastaTemp("Relatorios") & "Relatorio.txt"
@@ -836,7 +836,7 @@ Partial Public NotInheritable Class PrintPreviewForm : Inherits Form
 				sArquivo = NORRARA.Arquivos.RetornaPastaTemp("Relatorios") & "Relatorio.htm"
 			Else
 				' 3 gives a .doc name, 1 gives .xls, and any other value gives .htm.
-				Select Case Val(Me.ViewModeComboBox.Text)
+				Select Case Me.ViewModeComboBox.SelectedIndex
 					Case 3
 						sArquivo = NORRARA.Arquivos.RetornaPastaTemp("Relatorios") & "Relatorio.doc"
 					Case 1
@@ -854,9 +854,10 @@ Partial Public NotInheritable Class PrintPreviewForm : Inherits Form
 				NORRARA.Geral.MsgBox("Não foi possível gravar o arquivo HTML.", MsgBoxStyle.Exclamation, String.Empty)
 				sArquivo = String.Empty
 			ElseIf Not pblnAnexo Then
-				' With 2, the file is passed as an argument to the Internet Explorer path found at
-				' startup. Otherwise it opens with the program associated with its extension.
-				If Val(Me.ViewModeComboBox.Text) = 2 Then
+				' With 2, while Internet Explorer is found (2 is then its option), the file is passed
+				' as an argument to its path. Otherwise it opens with the program associated with its
+				' extension.
+				If Me.ViewModeComboBox.SelectedIndex = 2 AndAlso EncontrarPastaArquivosProgramas() <> String.Empty Then
 					NORRARA.Geral.ExecutarCMD(EncontrarPastaArquivosProgramas(), sArquivo, False, True)
 				Else
 					NORRARA.Geral.ExecutarCMD(sArquivo, String.Empty, False, True)
@@ -939,8 +940,11 @@ Partial Public NotInheritable Class PrintPreviewForm : Inherits Form
 		' DocumentCompleted of this load and not of an earlier one.
 		_navigationCompleted = False
 
-		' A new temporary file is created on every call. _tempFileName keeps only the latest one,
-		' and that is the file deleted in FormClosed.
+		' A new temporary file is created on every call, and the previous one is deleted first.
+		' _tempFileName keeps only the latest one, and that is the file deleted in FormClosed.
+		If Trim(_tempFileName) <> String.Empty AndAlso NORRARA.Arquivos.ArquivoExiste(_tempFileName, False) Then
+			NORRARA.Arquivos.ApagarArquivo(_tempFileName, False, False, String.Empty)
+		End If
 		_tempFileName = NORRARA.Arquivos.RetornaNovoArquivoTemp("Visualizacao", "htm", False, String.Empty)
 		NORRARA.Arquivos.GravarArquivoTexto(_tempFileName, _htmlText, False, True, Nothing, String.Empty)
 
