@@ -5,6 +5,7 @@ Partial Public NotInheritable Class PrintQueryForm
     Private oRelatorioAnalitico As GridBinder
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
     Private vFormIni As Boolean
+    Private vErroConsulta As Boolean
 
 #Region "Declarações de Eventos da Classe"
 
@@ -53,6 +54,7 @@ Partial Public NotInheritable Class PrintQueryForm
     ''' </summary>
     Private Sub Consultar(ByVal pRelAnalitico As Boolean)
         vIsConsultaTelaSistema = pRelAnalitico
+        vErroConsulta = False
 
         ' Disabling the form blocks a second query while this one runs. Every early Exit Sub must
         ' re-enable the form first, or it stays locked.
@@ -89,17 +91,18 @@ Partial Public NotInheritable Class PrintQueryForm
                 ConsultarEnderecamento()
         End Select
         ' The Consultar* methods catch and show their own errors and then return normally. Because
-        ' of that, this line and the steps below also run after a failed query.
+        ' of that, this line also runs after a failed query; the status and output steps below
+        ' are skipped when a query has flagged an error.
         Me.Enabled = True
 
         ' Only a grid query whose status is still SemConsulta switches the style to ConsultaOk.
         ' Report runs leave the style alone.
-        If Not pRelAnalitico And vConsultaOk = NORRARA.Visual.SituacaoConsultas.SemConsulta Then
+        If Not pRelAnalitico And Not vErroConsulta And vConsultaOk = NORRARA.Visual.SituacaoConsultas.SemConsulta Then
             FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.ConsultaOk)
         End If
 
         ' Report output is finished only for the report path, using the mode picked above.
-        If pRelAnalitico Then ReportHelper.FinishPrintOutput(vTipoImpressao, True, False, False, String.Empty, False)
+        If pRelAnalitico And Not vErroConsulta Then ReportHelper.FinishPrintOutput(vTipoImpressao, True, False, False, String.Empty, False)
         Me.BringToFront()
         NORRARA.Visual.Forms.Foco(Me, True, True)
 
@@ -189,6 +192,7 @@ Partial Public NotInheritable Class PrintQueryForm
         Exit Sub
 
 TrataErro:
+        vErroConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
 
     End Sub
@@ -222,6 +226,7 @@ TrataErro:
         Exit Sub
 
 TrataErro:
+        vErroConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
 
     End Sub
@@ -255,6 +260,7 @@ TrataErro:
         Exit Sub
 
 TrataErro:
+        vErroConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
 
     End Sub
