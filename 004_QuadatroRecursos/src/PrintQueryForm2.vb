@@ -8,6 +8,7 @@ Public NotInheritable Class PrintQueryForm2
    Private vModoImpressao As ModosImpressao
    Private vPrimeiroAcesso As Boolean
    Private aITSS As GridBinder
+   Private vErroConsulta As Boolean
    Public vConsultaOk As SituacaoConsultas
 
    Private Sub CategoryCombo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CategoryCombo.SelectedIndexChanged
@@ -42,6 +43,7 @@ Public NotInheritable Class PrintQueryForm2
       ' EmitirResultadoLista reads this flag: True sends the query to the print preview, False
       ' fills the grid.
       vPrimeiroAcesso = bVer
+      vErroConsulta = False
 
       ' The form stays disabled while the query runs, so every exit path below must re-enable it.
       Me.Enabled = False
@@ -62,9 +64,9 @@ Public NotInheritable Class PrintQueryForm2
 
       Me.Enabled = True
 
-      ' Only a grid query marks the status as successful, and only while vConsultaOk is still
-      ' NaoExecutada.
-      If Not bVer And vConsultaOk = SituacaoConsultas.NaoExecutada Then FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.ExecutadaComSucesso)
+      ' Only a grid query that raised no error marks the status as successful, and only while
+      ' vConsultaOk is still NaoExecutada.
+      If Not bVer And Not vErroConsulta And vConsultaOk = SituacaoConsultas.NaoExecutada Then FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.ExecutadaComSucesso)
       If bVer Then ReportHelper.FinishPrintOutput(vModoImpressao, True, False, False, "", False)
 
       BringToFront()
@@ -152,6 +154,7 @@ Public NotInheritable Class PrintQueryForm2
 
 DisplayError:
       Dim ex As Exception = Err.GetException()
+      vErroConsulta = True
       ExibeErros(ex, "")
    End Sub
 
