@@ -24,7 +24,7 @@ Public NotInheritable Class PrintSelectionForm
             ' Items are added in the order the sort options are listed: name, then moment, then
             ' quote value.
             ResultsList.Items.Add("Momento", "DT", String.Empty)
-            ResultsList.Items.Add("Valor Orçamento", "VR_ORCAMENTO", String.Empty)
+            ResultsList.Items.Add("Valor Orçamento", "VL_ORCAMENTO", String.Empty)
         End If
         'FIM
         '--------------------------------------------------------------------
@@ -126,7 +126,7 @@ Public NotInheritable Class PrintSelectionForm
         '
         Dim myOrdem, mySQL As String
         'Gera a string que esta relacionado ao nome
-        Dim myFiltro As String = If(SearchBox.Text <> String.Empty, "WHERE (EPe.NOME LIKE " & AppSession.GetDatabase().CarLike & SearchBox.Text.Replace("'", "''") & AppSession.GetDatabase().CarLike & ")", String.Empty)
+        Dim myFiltro As String = If(SearchBox.Text <> String.Empty, "WHERE (EPf.NOME LIKE " & AppSession.GetDatabase().CarLike & SearchBox.Text.Replace("'", "''") & AppSession.GetDatabase().CarLike & ")", String.Empty)
         '----------------------------------
         'Gera a string de ordenação a partir dos itens marcados
         myOrdem = FormStateHelpers.JoinCheckedItemNames(ResultsList, True, String.Empty)
