@@ -92,12 +92,13 @@ Public NotInheritable Class NFePedidoProrrogacao
 
                 ' This is 14 digits: 4 for the year, 3 for the day of the year, then hour, minute
                 ' and second. Day 33 of the year, for example, becomes 033.
+                Dim dAgora As Date = Now
                 Dim sDataHoraEvento As String = _
-                    ImpZeros(Now.Year, 4) & _
-                    ImpZeros(Now.DayOfYear, 3) & _
-                    ImpZeros(Now.Hour, 2) & _
-                    ImpZeros(Now.Minute, 2) & _
-                    ImpZeros(Now.Second, 2)
+                    ImpZeros(dAgora.Year, 4) & _
+                    ImpZeros(dAgora.DayOfYear, 3) & _
+                    ImpZeros(dAgora.Hour, 2) & _
+                    ImpZeros(dAgora.Minute, 2) & _
+                    ImpZeros(dAgora.Second, 2)
 
                 Dim sIDEvento As String = _
                     If(bSegundaProrrogacao, "910003", "910001")
@@ -335,12 +336,13 @@ roda:
                 oRetornoEnvio = New XmlDocument
                 sArquivoXML = String.Empty
 
+                Dim dAgora As Date = Now
                 Dim sDataHoraEvento As String = _
-                    ImpZeros(Now.Year, 4) & _
-                    ImpZeros(Now.DayOfYear, 3) & _
-                    ImpZeros(Now.Hour, 2) & _
-                    ImpZeros(Now.Minute, 2) & _
-                    ImpZeros(Now.Second, 2)
+                    ImpZeros(dAgora.Year, 4) & _
+                    ImpZeros(dAgora.DayOfYear, 3) & _
+                    ImpZeros(dAgora.Hour, 2) & _
+                    ImpZeros(dAgora.Minute, 2) & _
+                    ImpZeros(dAgora.Second, 2)
 
                 Dim bSegundaProrrogacao As Boolean = False
                 ' The cancellation type depends on the prefix of the ID being cancelled, and the
