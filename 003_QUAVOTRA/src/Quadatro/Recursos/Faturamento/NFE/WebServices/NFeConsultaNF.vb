@@ -244,12 +244,12 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
             sMotivoRetorno = LerTag("//xMotivo", sXMLRetorno, True)
 
             Select Case sProtocoloRetorno
-                Case 100
-                    ' 100 - NotaFiscal Autorizada
+                Case 100, 150
+                    ' 100 - NotaFiscal Autorizada (150 - fora de prazo)
                     sProtocoloAutorizacaoNFe = Trim(LerTag("//nProt", sXMLRetorno, True))
                     vSituacaoNFe = NFeSituacaoNF.NFeSituacaoAutorizada
-                Case 101
-                    '101 - Nota Cancelada
+                Case 101, 151
+                    '101 - Nota Cancelada (151 - fora de prazo)
                     sExtensaoRetorno = RetornaNodeXML(xmlNo, "retCancNFe").OuterXml
                     sProtocoloAutorizacaoNFe = Trim(LerTag("//nProt", sExtensaoRetorno, True))
                     ' For a cancelled invoice the cancellation protocol comes from protNFe when
