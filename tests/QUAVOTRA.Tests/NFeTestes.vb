@@ -168,4 +168,12 @@ Public Class NFeTestes
         Assert.False(File.Exists(sPdf))
     End Sub
 
+    ''' <summary>A malformed XML given for validation fails with the reader's message in ErrosRetorno.</summary>
+    <Fact>
+    Public Sub ValidarXml_XmlMalFormadoFalhaComAMensagemDoLeitor()
+        Dim sErros As String = String.Empty
+        Assert.False(ValidaNFe.ValidarXML_NFe("<nfeProc><NFe>", sErros, False))
+        Assert.False(String.IsNullOrEmpty(sErros))
+    End Sub
+
 End Class
