@@ -53,6 +53,16 @@ Public Class EventosNFeUtilTests
                           End Sub)
     End Sub
 
+    ''' <summary>An individual issuer (11-digit CPF) sends the correction letter with its number in the CPF tag.</summary>
+    <Fact>
+    Public Sub EnviarCCe_EmitentePessoaFisicaVaiNaTagCPF()
+        ComNotaAutorizada(Sub(oNFe, sChave, sProtocolo, oCertificado)
+                              Dim sSujeito As String = oCertificado.Subject, sErros As String = String.Empty, sDistribuicao As String = String.Empty
+                              Assert.True(New NFeUtil("12345678909", "", "", "", 4, 2).NFeEnviarCCe("35", sChave, "Correcao do endereco de entrega", 1, True, sSujeito, sErros, sDistribuicao), sErros)
+                              Assert.Equal("12345678909", NORRARA.XHtml.LerTag("CPF", NORRARA.XHtml.LerTag("evento", sDistribuicao)))
+                          End Sub)
+    End Sub
+
     <Fact>
     Public Sub CancelarNF_UmaVezSoEAConsultaDaCanceladaTrazOProtocoloDoCancelamento()
         ComNotaAutorizada(Sub(oNFe, sChave, sProtocolo, oCertificado)
