@@ -89,6 +89,22 @@ Public Class Group3Tests
     End Sub
 
     ''' <summary>
+    ''' Read a return-file line of the bank AccessKeyGenerator serves whose document-number columns
+    ''' (38 to 50) hold a one-digit value: the line is read, the number keeps its one digit.
+    ''' </summary>
+    <Fact>
+    Public Sub AccessKeyGenerator_LeLinhaDeRetornoComNumeroDeUmDigito()
+        Dim gerador As New AccessKeyGenerator()
+        Dim linha As String = New String(" "c, 37) & "0000000000007" & "1234567" & New String(" "c, 20)
+        Dim argumentos As Object() = {linha, "", "", ""}
+        GetType(AccessKeyGenerator).GetMethod("RunQuery", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(gerador, argumentos)
+        saida.WriteLine("number '" & CStr(argumentos(2)) & "', reference '" & CStr(argumentos(3)) & "'")
+
+        Assert.Equal("7", CStr(argumentos(2)))
+        Assert.Equal("00000000000071234567", CStr(argumentos(3)))
+    End Sub
+
+    ''' <summary>
     ''' Render a slip to a file (BankSlipRenderer). The public way, ExportPdf, loads the record
     ''' first and stops there: CustomerRecord.LoadRecord's SQL is a hidden string. With the record
     ''' filled as the load would fill it, the renderer's own drawing writes the file (whose PDF
