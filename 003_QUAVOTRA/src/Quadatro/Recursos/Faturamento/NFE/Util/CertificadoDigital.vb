@@ -167,7 +167,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
         End Function
         ''' <summary>
         ''' Splits the subject at "emailAddress" and joins the pieces that start with "cn=" in any
-        ''' case, each without its first four characters. Any error yields an empty string.
+        ''' case, each trimmed and without that prefix. Any error yields an empty string.
         ''' </summary>
         Public Shared Function RetornaNomeAmigavelCertificado(ByVal sIDSubjectCertificado As String) As String
             Try
@@ -182,7 +182,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                         Dim sOU As String = Left(sInfoTmp, 3)
                         Select Case sOU
                             Case "cn="
-                                sInfo = sInfo & Trim(Right(aRet(i), Len(aRet(i)) - 4))
+                                sInfo = sInfo & Trim(Mid(Trim(aRet(i)), 4))
                         End Select
                     End If
                 Next
