@@ -72,10 +72,10 @@ Public NotInheritable Class BoletoBarcode
         Dim b_Retorno As Boolean
 
         Select Case strTam
-            ' 38- and 39-character codes, the lengths BuildPaymentLine produces, are accepted with
-            ' no check-digit test.
-            Case 38, 39 ' converter código para 43 dígitos
-                b_Retorno = True
+            ' 39-character codes, the length BuildPaymentLine produces, are checked against the
+            ' digit computed over their first 38 characters.
+            Case 39 ' converter código para 43 dígitos
+                b_Retorno = CInt(Val(Right(codigoDeBarras, 1))) = ComputeCheckDigit(Left(codigoDeBarras, 38))
 
             Case 44 ' validar 44 dígitos incluindo o verificador
                 ' Val of a non-digit last character gives 0, so such a code matches only when the
@@ -158,8 +158,8 @@ Public NotInheritable Class BoletoBarcode
 
         codigoDeBarras = codigoDeBarras.Trim
 
-        ' Characters 21-22, the bank field of the BuildBarcode layout, carry the type. Only 55, 57
-        ' and 65 are recognised here, while ParseSlip also accepts 58 and 59.
+        ' Characters 21-22, the bank field of the BuildBarcode layout, carry the type. 55, 57, 58,
+        ' 59 and 65 are recognised here, as in ParseSlip.
         If codigoDeBarras.Length = 44 Then
             valor = CInt(Val(Mid$(codigoDeBarras.Trim, 21, 2)))
 
@@ -168,6 +168,10 @@ Public NotInheritable Class BoletoBarcode
                     Return CInt(57)
                 Case 55
                     Return CInt(55)
+                Case 58
+                    Return CInt(58)
+                Case 59
+                    Return CInt(59)
                 Case 65
                     Return CInt(65)
             End Select
