@@ -25,10 +25,10 @@ Public NotInheritable Class ChavesNFe
         Return sChaveSefaz & CStr(CalculaDigitoVerificador(sChaveSefaz))
     End Function
     Public Function VerificaChaveNFe(ByVal ChaveNFe As String) As Boolean
-        ' Keys of 38 or 39 characters are accepted without any check digit test. Only 44-character
-        ' keys have their last digit checked against the first 43.
-        If Len(ChaveNFe) = 38 Or Len(ChaveNFe) = 39 Then
-            VerificaChaveNFe = True
+        ' 39-character keys (GeraChaveNFSe) have their last digit checked against the first 38,
+        ' 44-character keys against the first 43.
+        If Len(ChaveNFe) = 39 Then
+            VerificaChaveNFe = (CInt(Val(Right(ChaveNFe, 1))) = CalculaDigitoVerificador(Left(ChaveNFe, 38)))
         Else
             If Len(ChaveNFe) = 44 Then
                 VerificaChaveNFe = (CInt(Val(Right(ChaveNFe, 1))) = CalculaDigitoVerificador(Left(ChaveNFe, 43)))
@@ -50,6 +50,8 @@ Public NotInheritable Class ChavesNFe
             Select Case CInt(Val(Mid(ChaveNFe.Trim, 21, 2)))
                 Case 57 : Return TiposDFe.modCTe
                 Case 55 : Return TiposDFe.modNFe
+                Case 58 : Return TiposDFe.modMDFe
+                Case 59 : Return TiposDFe.modCFe
                 Case 65 : Return TiposDFe.modNFCe
             End Select
         ElseIf ChaveNFe.Length = 39 Then
