@@ -46,6 +46,20 @@ Public Class Group3Tests
         Assert.False(boleto.IsValidLine(trocado))
     End Sub
 
+    ''' <summary>A 39-character payment line (BuildPaymentLine) passes IsValidLine; with its last digit changed it does not.</summary>
+    <Fact>
+    Public Sub BoletoBarcode_LinhaDe39ComDigitoErradoNaoValida()
+        Dim boleto As New BoletoBarcode()
+        Dim chave As Integer
+        Dim linha As String = boleto.BuildPaymentLine("1", New Date(2026, 12, 20), "12345678901234", "98", "001", 15000, CType(1, FiscalTextWriter.Situation), chave)
+        saida.WriteLine("line " & linha)
+
+        Assert.Equal(39, linha.Length)
+        Assert.True(boleto.IsValidLine(linha))
+        Dim trocado As String = linha.Substring(0, 38) & CStr((CInt(Val(linha.Substring(38))) + 1) Mod 10)
+        Assert.False(boleto.IsValidLine(trocado))
+    End Sub
+
     ''' <summary>
     ''' Generate a bank slip (BankSlipGenerator) through the slip's own events: the renderer's
     ''' record asks the bank's class for our number, typed line and barcode. Our number and its
