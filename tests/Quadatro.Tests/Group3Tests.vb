@@ -60,6 +60,19 @@ Public Class Group3Tests
         Assert.False(boleto.IsValidLine(trocado))
     End Sub
 
+    ''' <summary>A 44-character barcode whose type field (21-22) reads 58 is read back as type 58, as ParseSlip reads it.</summary>
+    <Fact>
+    Public Sub BoletoBarcode_Tipo58Identificado()
+        Dim boleto As New BoletoBarcode()
+        Dim chave As Integer
+        Dim codigo As String = boleto.BuildBarcode("1", New Date(2026, 12, 20), "12345678901234", "58", "001", 15000, CType(1, FiscalTextWriter.Situation), chave)
+        saida.WriteLine("barcode " & codigo)
+
+        Assert.Equal(44, codigo.Length)
+        Assert.Equal(58, CInt(boleto.GetBarcodeType(codigo)))
+        Assert.Equal(CInt(boleto.ParseSlip(codigo, "", 0)), CInt(boleto.GetBarcodeType(codigo)))
+    End Sub
+
     ''' <summary>
     ''' Generate a bank slip (BankSlipGenerator) through the slip's own events: the renderer's
     ''' record asks the bank's class for our number, typed line and barcode. Our number and its
