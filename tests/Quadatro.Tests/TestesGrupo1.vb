@@ -116,4 +116,18 @@ Public Class TestesGrupo1
         End Using
     End Sub
 
+    ''' <summary>ConfigForm's record load on a new database: a step of the load fails (here the items grid's refresh);
+    ''' the screen, disabled while it loads, is usable again afterwards.</summary>
+    <Fact>
+    Public Sub ConfigForm_CargaQueFalha_TelaVoltaAFicarUsavel()
+        Using fecha As New FechaMensagens
+            AbrirSessao(UserRole.Mestre)
+            Using tela As New ConfigForm
+                Try : tela.Show() : Catch : End Try
+                Try : tela.LoadRecord() : Catch : End Try
+                Assert.True(tela.Enabled)
+            End Using
+        End Using
+    End Sub
+
 End Class
