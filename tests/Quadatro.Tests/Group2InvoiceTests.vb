@@ -209,4 +209,14 @@ Public Class Group2InvoiceTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' InvoiceBuilder.BuildCfopTotals takes the distinct CFOP/CST/rate triples with Distinct(), which
+    ''' hashes each Triple: equal triples fold into one and the hash does not overflow.
+    ''' </summary>
+    <Fact>
+    Public Sub Triple_Distinct_JuntaTriplosIguais()
+        Dim valores = {New Triple(Of String, String, Double)("5102", "00", 18.0), New Triple(Of String, String, Double)("5102", "00", 18.0), New Triple(Of String, String, Double)("6102", "10", 12.0)}
+        Assert.Equal(2, valores.Distinct().Count())
+    End Sub
+
 End Class
