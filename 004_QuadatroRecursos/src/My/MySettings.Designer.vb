@@ -420,7 +420,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://nfe.sefaz.am.gov.br/services2/services/NfeConsulta2")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://homnfe.sefaz.am.gov.br/services2/services/NfeConsulta2")>  _
         Public ReadOnly Property Quadatro_ws_nfe_am_hom_NfeConsulta2_NfeConsulta2() As String
             Get
                 Return CType(Me("Quadatro_ws_nfe_am_hom_NfeConsulta2_NfeConsulta2"),String)
@@ -430,7 +430,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://nfe.sefaz.am.gov.br/services2/services/NfeInutilizacao2")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://homnfe.sefaz.am.gov.br/services2/services/NfeInutilizacao2")>  _
         Public ReadOnly Property Quadatro_ws_nfe_am_hom_NfeInutilizacao2_NfeInutilizacao2() As String
             Get
                 Return CType(Me("Quadatro_ws_nfe_am_hom_NfeInutilizacao2_NfeInutilizacao2"),String)
@@ -450,7 +450,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://nfe.sefaz.am.gov.br/services2/services/NFeStatusServico2")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://homnfe.sefaz.am.gov.br/services2/services/NFeStatusServico2")>  _
         Public ReadOnly Property Quadatro_ws_nfe_am_hom_NfeStatusServico2_NfeStatusServico2() As String
             Get
                 Return CType(Me("Quadatro_ws_nfe_am_hom_NfeStatusServico2_NfeStatusServico2"),String)
