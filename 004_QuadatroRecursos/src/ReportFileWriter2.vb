@@ -1331,10 +1331,9 @@ TrataErro:
                             End If
 
                             ' Runs after the adjustment above, so it sees the Commission already
-                            ' changed there. Note that Credit is compared with Commission rounded
-                            ' to whole units, not to cents.
+                            ' changed there.
                             If Math.Round(RegDetalhe.Commission, 2) = Math.Round(RegDetalhe.Deposit, 2) _
-                               And Math.Round(RegDetalhe.Credit, 2) > Math.Round(RegDetalhe.Commission) _
+                               And Math.Round(RegDetalhe.Credit, 2) > Math.Round(RegDetalhe.Commission, 2) _
                                And Math.Round(RegDetalhe.Credit, 2) = Math.Round(RegDetalhe.Commission + RegDetalhe.Score - RegDetalhe.Discount - RegDetalhe.Tax + RegDetalhe.Limit, 2) Then
                                 RegDetalhe.Commission = RegDetalhe.Credit
                             End If
