@@ -230,4 +230,43 @@ Public Class Group3Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Write two remittance (CNAB) files with one PaymentReportWriter: the second file's trailer
+    ''' carries the total of its own slip only, not the first file's too.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentReportWriter_SegundoArquivoTotalizaSoOsSeusTitulos()
+        Dim arquivo As String = AbrirBancoDaSessao("g3")
+        Dim remessas As String() = {IO.Path.GetTempFileName(), IO.Path.GetTempFileName()}
+        Try
+            Dim escritor As New PaymentReportWriter()
+            ' The bank's class answers the check digits and the formatted slip number (DataAccessBase).
+            AddHandler escritor.CodeLookup, Sub(valor As String, modulo As Boolean, ByRef digito As String) digito = "0"
+            AddHandler escritor.FormatRequest, Sub(cedente As String, nosso As String, registra As Boolean, tipo As Short, ByRef resultado As String, carteira As String, agencia As String, conta As String, docto As Double) resultado = nosso
+            Dim valores As Double() = {100, 25.5}
+            Dim vistas As List(Of String) = Caixas(
+                Sub()
+                    For i As Integer = 0 To 1
+                        Assert.True(escritor.OpenFile(DocumentKind.SAN, "SANTANDER", remessas(i), True, CType(0, InterestMode), CType(0, ColumnSpec), CType(0, DocumentCode), False, CType(0, BankInfo), CType(0, CalcKind), 0, 0, 0, 0, GroupCode.NoProtest, 0, CType(0, IndexSpec), 0, CType(0, CalcKind), 0, 0))
+                        escritor.WriteHeader("123", "4567", "1234", "56789", i + 1, False, False, 1, "", "", "")
+                        escritor.WriteDetail("101", 1, 1000 + i, New Date(2026, 12, 20), valores(i), New Date(2026, 12, 1), False, "12345678909", "CLIENTE", "RUA A", "CENTRO", "01001000", "SAO PAULO", "SP", False, "", "", 1, 1, CType(0, FieldKind), "", False, "", "")
+                        escritor.WriteFooter()
+                        escritor.CloseFile()
+                    Next
+                End Sub)
+            For Each v In vistas : saida.WriteLine("box: " & v) : Next
+            Dim trailer1 As String = IO.File.ReadAllLines(remessas(0)).Last()
+            Dim trailer2 As String = IO.File.ReadAllLines(remessas(1)).Last()
+            saida.WriteLine(trailer1)
+            saida.WriteLine(trailer2)
+            Dim total As Func(Of Double, String) = Function(v) FieldFormatter.FormatNumberField(v, 11, 2, True)
+            ' SAN trailer: its code, the sequence (6), then the total.
+            Assert.Equal(total(100), trailer1.Substring(17, total(100).Length))
+            Assert.Equal(total(25.5), trailer2.Substring(17, total(25.5).Length))
+        Finally
+            FecharBancoDaSessao(arquivo)
+            For Each r In remessas : Try : IO.File.Delete(r) : Catch : End Try : Next
+        End Try
+    End Sub
+
 End Class
