@@ -56,7 +56,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                     Exit Sub
                 End If
                 '. Cliente
-                If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276730715), StringResources.GetCachedString(1276648071) & VisualTextBox04.Text & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+                If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276730715), StringResources.GetCachedString(1276648071) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
                     Geral.MsgBox(StringResources.GetCachedString(1277113911), MsgBoxStyle.Exclamation, String.Empty)
                     Visual.Forms.Foco(VisualTextBox04, True, True)
                     Exit Sub
@@ -507,7 +507,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                     Me.Enabled = False
 
                     'Grava pedido de venda
-                    IsReadOnly = AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276743249), Campos, ValoresCampos, StringResources.GetCachedString(1276823411) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & VisualTextBox04.Text & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), Confirmar, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, Confirmar, String.Empty, String.Empty)
+                    IsReadOnly = AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276743249), Campos, ValoresCampos, StringResources.GetCachedString(1276823411) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), Confirmar, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, Confirmar, String.Empty, String.Empty)
                     If Not IsReadOnly Then
                         Me.Enabled = True
                         Exit Sub
@@ -558,7 +558,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                                                   ValoresParcelas(35), Vencimentos(35),
                                                   If(RecordData.FirstRate > 0, RecordData.FirstAmount, 0),
                                                   If(RecordData.SecondRate > 0, RecordData.SecondAmount, 0)}
-                    AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276743249), Campos, ValoresCampos, StringResources.GetCachedString(1276823411) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & VisualTextBox04.Text & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False, String.Empty, String.Empty)
+                    AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276743249), Campos, ValoresCampos, StringResources.GetCachedString(1276823411) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False, String.Empty, String.Empty)
                     If CInt(Val(VisualTextBox05.Text)) = RecordService.OrderNumber AndAlso Trim(VisualTextBox04.Text).ToLower() = Trim(RecordService.CustomerName).ToLower() AndAlso Formatacao.So_Numeros(InputTextBox10.Text, False) = Formatacao.So_Numeros(RecordService.CustomerDocument, False) Then
                         Dim Verificador As New AccessChecker2()
                         MsgErroAcesso = String.Empty
@@ -566,11 +566,11 @@ Partial Public NotInheritable Class ItemSelectionForm
                             Geral.ExibeErros(MsgErroAcesso)
                         End If
                     End If
-                    If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276743249), StringResources.GetCachedString(1276870961) & VisualTextBox04.Text & StringResources.GetCachedString(1277097338) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277052218) & Val(VisualTextBox01.Text), True, StringResources.GetCachedString(1276682617)) Then
+                    If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276743249), StringResources.GetCachedString(1276870961) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1277097338) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277052218) & Val(VisualTextBox01.Text), True, StringResources.GetCachedString(1276682617)) Then
                         AccountingRules.ProcessLevelEntries(Trim(VisualTextBox04.Text), CInt(Val(VisualTextBox05.Text)), CInt(Val(VisualTextBox01.Text)), True)
                     End If
-                    AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276747440), StringResources.GetCachedString(1276823411) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & VisualTextBox04.Text & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
-                    AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276754625), StringResources.GetCachedString(1277155493) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277052218) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277125495) & VisualTextBox04.Text & StringResources.GetCachedString(1276645316), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
+                    AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276747440), StringResources.GetCachedString(1276823411) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
+                    AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276754625), StringResources.GetCachedString(1277155493) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277052218) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277125495) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1276645316), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
                     CodOperacao = VisualTextBox03.Text
                     SeqOperacao = CShort(Val(VisualTextBox02.Text))
                     Suspenso = False
@@ -637,16 +637,16 @@ Partial Public NotInheritable Class ItemSelectionForm
                                                       ReportHelper.FormatTwoDecimals(CStr(Numeros.ValEx(Grid01.TextMatrix(i, 26), Numeros.TiposNumerosValEx.Padrao)), String.Empty),
                                                       ReportHelper.FormatTwoDecimalsMasked(CStr(Numeros.ValEx(Grid01.CellTag(i, 23), Numeros.TiposNumerosValEx.Padrao)), String.Empty),
                                                       If(Grid01.CellChecked(i, 29), 1, 0)}
-                        AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276747440), Campos, ValoresCampos, StringResources.GetCachedString(1276823411) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & VisualTextBox04.Text & StringResources.GetCachedString(1277074578) & (i + 1) & StringResources.GetCachedString(1277052218) & Val(VisualTextBox01.Text), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), False, False, False, String.Empty, String.Empty)
+                        AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276747440), Campos, ValoresCampos, StringResources.GetCachedString(1276823411) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1277074578) & (i + 1) & StringResources.GetCachedString(1277052218) & Val(VisualTextBox01.Text), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), False, False, False, String.Empty, String.Empty)
                         SyncRecords(CInt(Val(VisualTextBox05.Text)), (VisualTextBox04.Text), CInt(Val(VisualTextBox01.Text)), CodItem, Grid01.TextMatrix(i, 14), DatePicker01.Value, False, i + 1)
                     Next
                     AccountingRules.ProcessLevelEntries(Trim(VisualTextBox04.Text), CInt(Val(VisualTextBox05.Text)), CInt(Val(VisualTextBox01.Text)), False)
-                    AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276746470), StringResources.GetCachedString(1276823411) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & VisualTextBox04.Text & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
+                    AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276746470), StringResources.GetCachedString(1276823411) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
                     For p = 0 To DetailGrid.Rows - 1
                         AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276746470),
                                                                  New String() {StringResources.GetCachedString(1276893498), StringResources.GetCachedString(1276981206), StringResources.GetCachedString(1276650624), StringResources.GetCachedString(1277156304), StringResources.GetCachedString(1277156317), StringResources.GetCachedString(1277156143), StringResources.GetCachedString(1277156158)},
                                                                  New Object() {Val(VisualTextBox01.Text), VisualTextBox04.Text, Val(VisualTextBox05.Text), DetailGrid.TextMatrix(p, 0), DetailGrid.TextMatrix(p, 1), Val(DetailGrid.TextMatrix(p, 2)), DetailGrid.TextMatrix(p, 3)},
-                                                                 StringResources.GetCachedString(1276823411) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & VisualTextBox04.Text & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277157559) & DetailGrid.TextMatrix(p, 0) & StringResources.GetCachedString(1277157515) & DetailGrid.TextMatrix(p, 1) & StringResources.GetCachedString(1277157533) & DetailGrid.TextMatrix(p, 3) & StringResources.GetCachedString(1277157620) & Val(DetailGrid.TextMatrix(p, 2)),
+                                                                 StringResources.GetCachedString(1276823411) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1276871736) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text) & StringResources.GetCachedString(1277157559) & DetailGrid.TextMatrix(p, 0) & StringResources.GetCachedString(1277157515) & DetailGrid.TextMatrix(p, 1) & StringResources.GetCachedString(1277157533) & DetailGrid.TextMatrix(p, 3) & StringResources.GetCachedString(1277157620) & Val(DetailGrid.TextMatrix(p, 2)),
                                                                  False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False, String.Empty, String.Empty)
                     Next
                     PriceRecalculator.ProcessGroup(CInt(Val(VisualTextBox01.Text)), VisualTextBox04.Text, CInt(Val(VisualTextBox05.Text)), False)
@@ -679,7 +679,7 @@ Partial Public NotInheritable Class ItemSelectionForm
                         End If
                     Next
                     PriceRecalculator.ProcessGroup(CInt(Val(VisualTextBox01.Text)), VisualTextBox04.Text, CInt(Val(VisualTextBox05.Text)), True)
-                    AccountingRules.DeleteRecordByKey(StringResources.GetCachedString(1277015593) & 4 & StringResources.GetCachedString(1277015612) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277127831) & VisualTextBox04.Text & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), True)
+                    AccountingRules.DeleteRecordByKey(StringResources.GetCachedString(1277015593) & 4 & StringResources.GetCachedString(1277015612) & Val(VisualTextBox05.Text) & StringResources.GetCachedString(1277127831) & EscapeSqlText(VisualTextBox04.Text) & StringResources.GetCachedString(1276645067) & Val(VisualTextBox01.Text), True)
                     If Not OrderFlagCheckBox.Checked Then
                         CodOperacao = VisualTextBox03.Text
                         SeqOperacao = CShort(Val(VisualTextBox02.Text))
