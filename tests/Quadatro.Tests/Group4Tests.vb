@@ -107,6 +107,26 @@ Public Class Group4Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Per-package labels with a pack size below 1: 2 units in packs of 0.5 need 4 labels, and
+    ''' 0.5 units in packs of 0.25 need 2 (rotated output: one label a page).
+    ''' </summary>
+    <Fact>
+    Public Sub LabelSheetGenerator_PacoteFracionadoContaTodasAsEtiquetas()
+        Dim paginas As New List(Of Integer)
+        For Each qtd As Double() In {New Double() {2, 0.5}, New Double() {0.5, 0.25}}
+            Dim itens As New List(Of LabelSheetGenerator.LabelItem) From {
+                New LabelSheetGenerator.LabelItem With {.Code = "P0001", .Description = "Arame", .Unit = "KG", .Quantity = qtd(0), .PackSize = qtd(1)}}
+            Dim pdf As String = Path.Combine(Path.GetTempPath(), "g4-pacotes-" & Guid.NewGuid().ToString("N") & ".pdf")
+            Dim feito As Boolean = False
+            Mostra(Caixas(Sub() feito = New LabelSheetGenerator("Empresa Teste").GenerateLabels(10, "Produto", 1, "REF", "CAT", "Marca", "Modelo", "Azul", "M", "", itens, pdf, LabelSheetGenerator.LabelMode.PerPackage, False, True)))
+            Assert.True(feito)
+            paginas.Add(System.Text.RegularExpressions.Regex.Matches(File.ReadAllText(pdf, System.Text.Encoding.GetEncoding(28591)), "/Type\s*/Page(?!s)").Count)
+            Try : File.Delete(pdf) : Catch : End Try
+        Next
+        Assert.Equal(New Integer() {4, 2}, paginas.ToArray())
+    End Sub
+
     ''' <summary>Open ProductForm and save a product.</summary>
     <Fact>
     Public Sub ProductForm_AbreEGravaUmProduto()
