@@ -46,6 +46,20 @@ Public Class TestesGrupo1
     End Sub
 
     <Fact>
+    Public Sub ArvoreDaJanelaPrincipal_SemBancoConectado_FicaVazia()
+        Using fecha As New FechaMensagens
+            AbrirSessao(UserRole.Mestre)
+            Using janela As New MainForm
+            janela.Show()
+            AppSession.GetDatabase().DBFechar()
+            ' Disconnected: the tree is rebuilt empty and there is no home node to select.
+            janela.RefreshTree(False)
+            Assert.Equal(0, janela.GetNavigationTree().Nodes.Count)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SemLicenca_EdicaoZero_ListasDeModulosVazias()
         Dim total As Integer = 0
         Using fecha As New FechaMensagens
