@@ -348,10 +348,8 @@ Partial Public NotInheritable Class MainForm2
                 If (Trim(CStr(records.Value(StringResources.GetCachedString(1276647684)))) = String.Empty Or LCase(Trim(CStr(records.Value(StringResources.GetCachedString(1276647684))))) = StringResources.GetCachedString(1276966162) Or LCase(Trim(CStr(records.Value(StringResources.GetCachedString(1276647684))))) = StringResources.GetCachedString(1276966171)) AndAlso AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276647789), StringResources.GetCachedString(1276966241) & Dados.SqlConverte.ProcessaApostrofe(Trim(CStr(records.Value(StringResources.GetCachedString(1276647716))))) & StringResources.GetCachedString(1276966215) & Formatacao.So_Numeros(CStr(records.Value(StringResources.GetCachedString(1276647729))), False) & StringResources.GetCachedString(1276966234) & Dados.SqlConverte.ProcessaApostrofe(Trim(CStr(records.Value(StringResources.GetCachedString(1276647743))))) & StringResources.GetCachedString(1276965544), True, StringResources.GetCachedString(1276682617)) Then
                     codigoIbge = 0
                     If Trim(CStr(records.Value(StringResources.GetCachedString(1276647716)))) <> String.Empty Then
-                        ' The city-and-UF lookup runs only when the city is not blank. The UF is
-                        ' passed upper-cased and the city lower-cased, matching the argument order
-                        ' of GetCodigoIbgeByCidadeUf.
-                        codigoIbge = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(UCase(Trim(CStr(records.Value(StringResources.GetCachedString(1276647743))))), LCase(Trim(CStr(records.Value(StringResources.GetCachedString(1276647716))))), True)
+                        ' The city-and-UF lookup runs only when the city is not blank.
+                        codigoIbge = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(LCase(Trim(CStr(records.Value(StringResources.GetCachedString(1276647716))))), UCase(Trim(CStr(records.Value(StringResources.GetCachedString(1276647743))))), True)
                     End If
                     ' The CEP lookup is a fallback, used only when the city lookup was skipped or
                     ' gave zero or less. So Formatacao.So_Numeros strips everything but digits
