@@ -91,6 +91,7 @@ Partial Public NotInheritable Class ImportForm
 
         If Not SqlOk Then
             Geral.MsgBox(StringResources.GetCachedString(1276122044) & TextoLabel & StringResources.GetCachedString(1276641638), MsgBoxStyle.Exclamation, String.Empty)
+            frm.Dispose()
             frm = Nothing
             Exit Sub
         End If
@@ -102,6 +103,7 @@ Partial Public NotInheritable Class ImportForm
         frm.ShowDialog()
 
         If Not frm.Ok Then
+            frm.Dispose()
             frm = Nothing
             Exit Sub
         End If
@@ -120,6 +122,7 @@ Partial Public NotInheritable Class ImportForm
         ' Status changes are applied once, after all marked lines are written.
         AccountingRules.ApplyItemStatusChanges(CInt(Val(FilterBox.Text)), 0)
 
+        frm.Dispose()
         frm = Nothing
 
         Enabled = True
@@ -138,6 +141,7 @@ Partial Public NotInheritable Class ImportForm
 Erro:
         ' The handler re-enables the form and resets the cursor, since the error may come while
         ' the form is disabled with the wait cursor.
+        Me._blockInsert = False
         frm = Nothing
         Enabled = True
         Forms.Cursor(Nothing, Nothing)
