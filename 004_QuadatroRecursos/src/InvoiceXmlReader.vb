@@ -352,9 +352,8 @@ Partial Public NotInheritable Class InvoiceXmlReader
                         Return result
                     End If
                 Else
-                    ' Shows a modal Windows Forms message box, so this path needs a thread that
-                    ' can show UI. errorMessage is left unchanged.
-                    NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276400269), MsgBoxStyle.Exclamation, String.Empty)
+                    ' The document is not recognised, so the message is returned in errorMessage.
+                    errorMessage = StringResources.GetCachedString(1276400269)
                     xmlDoc = Nothing
                     _rootNode = Nothing
                     result = False

@@ -54,17 +54,17 @@ Public Class Group2PdfTests
             ' InvoicePdfReport is built (its PDF creator with it), reads the note and, with no
             ' file asked for, names its output from two hidden strings (prefix and extension)
             ' and hands that name back. Then it gives the text to the NF-e reader (InvoiceXmlReader),
-            ' which looks for the NF-e root under hidden element names, finds none, shows its
-            ' warning box (Group2XmlReaderTests) and leaves the message empty: nothing is drawn and
+            ' which looks for the NF-e root under hidden element names, finds none and hands its
+            ' warning back in the message (Group2XmlReaderTests), with no box: nothing is drawn and
             ' no file is written.
             saida.WriteLine("pdf: " & pdf)
             saida.WriteLine("mensagem: " & mensagem)
-            Assert.Single(janelas)
+            Assert.Empty(janelas)
             Assert.False(ok)
             Assert.EndsWith("#1276651383", pdf)
             Assert.Contains("#1276871927", IO.Path.GetFileName(pdf))
             Assert.False(IO.File.Exists(pdf))
-            Assert.Equal(String.Empty, mensagem)
+            Assert.Equal("#1276400269", mensagem)
         Finally
             FecharBancoDaSessao(sessao)
             IO.File.Delete(nota)

@@ -64,7 +64,8 @@ Public Class Group2XmlReaderTests
     ''' The DANFE of an authorised NF-e: InvoicePdfReport hands the note to the reader, which loads it
     ''' and looks for the NF-e root (and then the CT-e, event and protocol roots) under hidden element
     ''' names (#1276383932, #1276989813 ...): no XML element can carry such a name, so the note is
-    ''' classed as unknown, the reader's warning box (#1276400269) opens and the PDF is not written.
+    ''' classed as unknown, the reader's warning (#1276400269) comes back in the message (no box) and
+    ''' the PDF is not written.
     ''' </summary>
     <Fact>
     Public Sub Danfe_LeitorCarregaANotaEParaNoNomeOcultoDaRaiz()
@@ -86,9 +87,8 @@ Public Class Group2XmlReaderTests
             saida.WriteLine("janelas: " & String.Join(" || ", vistas))
             saida.WriteLine("pdf: " & pdf & " / mensagem: " & mensagem)
             Assert.False(ok)
-            Assert.Single(vistas)
-            Assert.Contains("#1276400269", vistas(0))
-            Assert.Equal(String.Empty, mensagem)
+            Assert.Empty(vistas)
+            Assert.Equal("#1276400269", mensagem)
             Assert.False(IO.File.Exists(pdf))
         Finally
             FecharBancoDaSessao(sessao)
@@ -130,7 +130,7 @@ Public Class Group2XmlReaderTests
     ''' <summary>
     ''' Importing an NF-e file as ItemSelectionForm.14 does (NfeGateway.FetchResult with the two
     ''' callbacks): the reader stops at the hidden root name before the first party, so neither
-    ''' callback is called and no document comes back.
+    ''' callback is called, no document comes back and the reader's warning is in the message.
     ''' </summary>
     <Fact>
     Public Sub Importacao_FetchResultParaAntesDoPrimeiroParticipante()
@@ -146,8 +146,8 @@ Public Class Group2XmlReaderTests
 
             Dim vistas As List(Of String) = Janelas(Sub() doc = gw.FetchResult(xml, mensagem, False, aoReceber, aoAlterar))
 
-            Assert.Single(vistas)
-            Assert.Contains("#1276400269", vistas(0))
+            Assert.Empty(vistas)
+            Assert.Equal("#1276400269", mensagem)
             Assert.Empty(chamadas)
             ' The record comes back empty (FetchResult hands back the filled one only on success).
             Assert.Equal(0, CInt(doc.Header.Number))
