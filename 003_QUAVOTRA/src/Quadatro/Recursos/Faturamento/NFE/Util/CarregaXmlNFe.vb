@@ -266,10 +266,8 @@ Partial Public NotInheritable Class CarregaXmlNFe
                         DocXML = Nothing : NodeXML = Nothing
                         Return False
                     Else
-                        ' This case shows a message box instead of filling sErrosRetorno, so
-                        ' callers get False with the error text unchanged.
-                        NORRARA.Geral.MsgBox("Arquivo XML não é de uma NFe" & vbCrLf & _
-                                "Verifique o Arquivo", MsgBoxStyle.Exclamation, String.Empty)
+                        sErrosRetorno = "Arquivo XML não é de uma NFe" & vbCrLf & _
+                                "Verifique o Arquivo"
                         DocXML = Nothing : NodeXML = Nothing
                         Return False
                     End If
