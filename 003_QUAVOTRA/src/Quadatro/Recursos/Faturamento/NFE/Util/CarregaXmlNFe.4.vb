@@ -743,17 +743,14 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
 
                         End If
                         NodeAUX = Nothing
+                        Sequencial += 1
 
                     End If
-                    ' Advances for every child whose name matches, including one without the
-                    ' product node. The array index therefore stays equal to the item's position
-                    ' among the matched children.
-                    Sequencial += 1
                 End If
 
             Next
-            ' The count equals the number of matched children visited, which is the same as
-            ' Sequencial after the loop.
+            ' The count equals the number of items read, which is the same as Sequencial after the
+            ' loop.
             QTDItens = Sequencial
             LerProdutosNF = produtosNF
 
