@@ -168,9 +168,8 @@ Partial Public NotInheritable Class CarregaXmlNFe
             End If
             RaiseEvent ProcurarTerceiro(.DOC1, .Codigo)
             .Nome = Trim(LeCampoXML(EstruturaNFe.TAG_NFeCTe_Emitente_Nome, FullPath, String.Empty, False, False))
-            ' Unlike the other parties, the recipient's IE goes through So_Numeros rather than
-            ' Trim. IE_ST, IM, Suframa and CNAE are always blank for the recipient.
-            .IE = Formatacao.So_Numeros(LeCampoXML(EstruturaNFe.TAG_NFeCTe_Emitente_IE, FullPath, String.Empty, False, False), False)
+            ' IE_ST, IM, Suframa and CNAE are always blank for the recipient.
+            .IE = Trim(LeCampoXML(EstruturaNFe.TAG_NFeCTe_Emitente_IE, FullPath, String.Empty, False, False))
             .IE_ST = String.Empty
             .IM = String.Empty
             .Suframa = String.Empty
