@@ -37,6 +37,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
             End Try
             For i = 0 To UBound(caminhoNodes)
                 ' "NFe" entries are not descended into; the walk starts at pb itself.
+                If caminhoNodes(i) Is Nothing Then Return Nothing
                 If Not caminhoNodes(i).Equals("NFe") Then
                     noAtual = RetornaNodeXML(noAtual, caminhoNodes(i), String.Empty, isNFe, False)
                     If noAtual Is Nothing Then
