@@ -203,6 +203,39 @@ Public Class Group6Tests
     End Sub
 
     ''' <summary>
+    ''' GridBinder fills a query screen's grid from a query whose hour-format column (#1276679695)
+    ''' holds a NULL on one record: that cell stays blank and both records are loaded.
+    ''' </summary>
+    <Fact>
+    Public Sub GridBinder_CarregaRegistroComHoraNula()
+        Dim arquivo As String = AbrirSessao(
+            Sub(db)
+                db.TBExecutaSql("CREATE TABLE HORAS (H REAL, N TEXT)")
+                db.TBExecutaSql("INSERT INTO HORAS VALUES (NULL, 'A')")
+                db.TBExecutaSql("INSERT INTO HORAS VALUES (1.5, 'B')")
+            End Sub)
+        Try
+            Dim grade As New NORRARA.Visual.FlexGrid()
+            Dim erros As New List(Of Exception)
+            Dim vistas As List(Of String) = CaixasMenos(
+                Sub()
+                    Dim binder As New GridBinder()
+                    binder.Initialize(grade, True)
+                    binder.Fill("Horas", "SELECT H, N FROM HORAS ORDER BY N", New String() {StringResources.GetCachedString(1276679695), String.Empty}, True, True, Nothing)
+                End Sub, erros)
+            Mostrar(vistas, erros)
+            saida.WriteLine("grid rows: " & grade.Rows)
+
+            Assert.Empty(vistas)
+            Assert.Equal(2, grade.Rows)
+            Assert.Equal(String.Empty, grade.TextMatrix(0, 0))
+            Assert.Equal("B", grade.TextMatrix(1, 1))
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The print preview shows a result. A text report (CarReportForm, QueryForm23 ...) builds its
     ''' pages and hands each to PrintPreviewForm.AddPage; the preview shows the page in its text
     ''' viewer and counts it. A query handed to ConfigureSource goes through group 5's ReportHelper
