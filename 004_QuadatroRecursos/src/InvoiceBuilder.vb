@@ -458,9 +458,9 @@ Public NotInheritable Class InvoiceBuilder
             End If
             With entry.Party.Address
                 If .CityCode <= 0 Then
-                    .CityCode = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(.City, .ZipCode, False, String.Empty)
+                    .CityCode = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(.ZipCode, .City, False, String.Empty)
                     If .CityCode <= 0 And Trim(.ZipCode) <> String.Empty And Trim(.City) <> String.Empty Then
-                        .CityCode = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(.City, .ZipCode, True, String.Empty)
+                        .CityCode = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(.ZipCode, .City, True, String.Empty)
                     End If
                 End If
             End With
@@ -486,9 +486,9 @@ Public NotInheritable Class InvoiceBuilder
                 .Neighborhood = String.Empty
                 .ZipCode = If(carrier.Rntrc = String.Empty, AppSession.Session.FieldValues.GetValue(StringResources.GetCachedString(1276647716)), carrier.Rntrc)
                 .City = If(carrier.City = String.Empty, AppSession.Session.FieldValues.GetValue(StringResources.GetCachedString(1276647743)), carrier.City)
-                .CityCode = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(.City, .ZipCode, False, String.Empty)
+                .CityCode = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(.ZipCode, .City, False, String.Empty)
                 If .CityCode <= 0 And Trim(.ZipCode) <> String.Empty And Trim(.City) <> String.Empty Then
-                    .CityCode = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(.City, .ZipCode, True, String.Empty)
+                    .CityCode = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(.ZipCode, .City, True, String.Empty)
                 End If
                 .State = String.Empty
                 .Country = StringResources.GetCachedString(1276651145)
@@ -672,9 +672,9 @@ Public NotInheritable Class InvoiceBuilder
                                         partyRs = Nothing
                                         With newEntry.Party.Address
                                             If .CityCode <= 0 Then
-                                                .CityCode = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(.City, .ZipCode, False, String.Empty)
+                                                .CityCode = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(.ZipCode, .City, False, String.Empty)
                                                 If .CityCode <= 0 And Trim(.ZipCode) <> String.Empty And Trim(.City) <> String.Empty Then
-                                                    .CityCode = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(.City, .ZipCode, True, String.Empty)
+                                                    .CityCode = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(.ZipCode, .City, True, String.Empty)
                                                 End If
                                             End If
                                         End With
