@@ -128,7 +128,7 @@ Public NotInheritable Class GridLoader
 			'Adiciona a coluna para append nas sub linhas
 			intAppendChave = 0
 
-			For ii = 0 To (lenStr - 1)
+			For ii = j To (lenStr - 1)
 				' A code of "I" hides the field. intAppendChave counts only visible columns, so
 				' the grid index can trail the field index.
 				If Not pColByCol(ii) = "I" Then
@@ -166,7 +166,8 @@ Public NotInheritable Class GridLoader
 
 							If UCase(pColByCol(ncolunas)) = "DH" Then
 								'Se for data hora
-								strValor = NORRARA.DataHora.ConvDecimalHora(CDbl(NORRARA.Validacoes.NaoNulo(Recordset.Value(ncolunas), String.Empty, False)), False, String.Empty, False)
+								strValor = NORRARA.Validacoes.NaoNulo(Recordset.Value(ncolunas), String.Empty, False)
+								If strValor <> String.Empty Then strValor = NORRARA.DataHora.ConvDecimalHora(CDbl(strValor), False, String.Empty, False)
 							Else
 								strValor = NORRARA.Validacoes.NaoNulo(Recordset.Value(ncolunas), String.Empty, False)
 							End If
@@ -213,6 +214,10 @@ Public NotInheritable Class GridLoader
 			CType(Grade, System.Windows.Forms.Control).PerformLayout()
 
 		Catch ex As Exception
+			AppRuntime.ProgressScreen.BarraProgressoFinaliza(True)
+			NORRARA.Visual.WinForms.Base.AtualizaCursor(Nothing)
+			CType(Grade, System.Windows.Forms.Control).Visible = True
+			Grade.AutoRedraw = True
 			NORRARA.Geral.ExibeErros(ex, String.Empty)
 		End Try
 
