@@ -43,6 +43,8 @@ Partial Public NotInheritable Class MainForm2
         ' work blocks the message loop.
         Application.DoEvents()
 
+        Try
+
 
         ' The default record is written only when the existence check fails, so running this
         ' action again does not add a second copy.
@@ -346,10 +348,8 @@ Partial Public NotInheritable Class MainForm2
                 If (Trim(CStr(records.Value(StringResources.GetCachedString(1276647684)))) = String.Empty Or LCase(Trim(CStr(records.Value(StringResources.GetCachedString(1276647684))))) = StringResources.GetCachedString(1276966162) Or LCase(Trim(CStr(records.Value(StringResources.GetCachedString(1276647684))))) = StringResources.GetCachedString(1276966171)) AndAlso AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276647789), StringResources.GetCachedString(1276966241) & Dados.SqlConverte.ProcessaApostrofe(Trim(CStr(records.Value(StringResources.GetCachedString(1276647716))))) & StringResources.GetCachedString(1276966215) & Formatacao.So_Numeros(CStr(records.Value(StringResources.GetCachedString(1276647729))), False) & StringResources.GetCachedString(1276966234) & Dados.SqlConverte.ProcessaApostrofe(Trim(CStr(records.Value(StringResources.GetCachedString(1276647743))))) & StringResources.GetCachedString(1276965544), True, StringResources.GetCachedString(1276682617)) Then
                     codigoIbge = 0
                     If Trim(CStr(records.Value(StringResources.GetCachedString(1276647716)))) <> String.Empty Then
-                        ' The city-and-UF lookup runs only when the city is not blank. The UF is
-                        ' passed upper-cased and the city lower-cased, matching the argument order
-                        ' of GetCodigoIbgeByCidadeUf.
-                        codigoIbge = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(UCase(Trim(CStr(records.Value(StringResources.GetCachedString(1276647743))))), LCase(Trim(CStr(records.Value(StringResources.GetCachedString(1276647716))))), True)
+                        ' The city-and-UF lookup runs only when the city is not blank.
+                        codigoIbge = AppSession.Session.FieldValues.GetEnderecoService().GetCodigoIbgeByCidadeUf(LCase(Trim(CStr(records.Value(StringResources.GetCachedString(1276647716))))), UCase(Trim(CStr(records.Value(StringResources.GetCachedString(1276647743))))), True)
                     End If
                     ' The CEP lookup is a fallback, used only when the city lookup was skipped or
                     ' gave zero or less. So Formatacao.So_Numeros strips everything but digits
@@ -383,6 +383,7 @@ Partial Public NotInheritable Class MainForm2
         ' city-code fill are done.
         ApplyDatabaseUpdate()
 
+        Finally
         ' These steps undo the disabling at the start: the form is re-enabled, the cursor is reset
         ' and the controls are enabled again.
         Me.Enabled = True
@@ -392,6 +393,7 @@ Partial Public NotInheritable Class MainForm2
 
         controlsEnabled = True
         SetControlsEnabled(controlsEnabled)
+        End Try
 
         ' DoEvents lets the re-enabled form repaint before a modal message box can appear.
         Application.DoEvents()

@@ -46,6 +46,33 @@ Public Class Group3Tests
         Assert.False(boleto.IsValidLine(trocado))
     End Sub
 
+    ''' <summary>A 39-character payment line (BuildPaymentLine) passes IsValidLine; with its last digit changed it does not.</summary>
+    <Fact>
+    Public Sub BoletoBarcode_LinhaDe39ComDigitoErradoNaoValida()
+        Dim boleto As New BoletoBarcode()
+        Dim chave As Integer
+        Dim linha As String = boleto.BuildPaymentLine("1", New Date(2026, 12, 20), "12345678901234", "98", "001", 15000, CType(1, FiscalTextWriter.Situation), chave)
+        saida.WriteLine("line " & linha)
+
+        Assert.Equal(39, linha.Length)
+        Assert.True(boleto.IsValidLine(linha))
+        Dim trocado As String = linha.Substring(0, 38) & CStr((CInt(Val(linha.Substring(38))) + 1) Mod 10)
+        Assert.False(boleto.IsValidLine(trocado))
+    End Sub
+
+    ''' <summary>A 44-character barcode whose type field (21-22) reads 58 is read back as type 58, as ParseSlip reads it.</summary>
+    <Fact>
+    Public Sub BoletoBarcode_Tipo58Identificado()
+        Dim boleto As New BoletoBarcode()
+        Dim chave As Integer
+        Dim codigo As String = boleto.BuildBarcode("1", New Date(2026, 12, 20), "12345678901234", "58", "001", 15000, CType(1, FiscalTextWriter.Situation), chave)
+        saida.WriteLine("barcode " & codigo)
+
+        Assert.Equal(44, codigo.Length)
+        Assert.Equal(58, CInt(boleto.GetBarcodeType(codigo)))
+        Assert.Equal(CInt(boleto.ParseSlip(codigo, "", 0)), CInt(boleto.GetBarcodeType(codigo)))
+    End Sub
+
     ''' <summary>
     ''' Generate a bank slip (BankSlipGenerator) through the slip's own events: the renderer's
     ''' record asks the bank's class for our number, typed line and barcode. Our number and its
@@ -86,6 +113,22 @@ Public Class Group3Tests
         Assert.Equal(String.Empty, barras)
         Assert.Equal(String.Empty, linha)
         Assert.Contains(vistas, Function(v) v.StartsWith("Aten"))
+    End Sub
+
+    ''' <summary>
+    ''' Read a return-file line of the bank AccessKeyGenerator serves whose document-number columns
+    ''' (38 to 50) hold a one-digit value: the line is read, the number keeps its one digit.
+    ''' </summary>
+    <Fact>
+    Public Sub AccessKeyGenerator_LeLinhaDeRetornoComNumeroDeUmDigito()
+        Dim gerador As New AccessKeyGenerator()
+        Dim linha As String = New String(" "c, 37) & "0000000000007" & "1234567" & New String(" "c, 20)
+        Dim argumentos As Object() = {linha, "", "", ""}
+        GetType(AccessKeyGenerator).GetMethod("RunQuery", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(gerador, argumentos)
+        saida.WriteLine("number '" & CStr(argumentos(2)) & "', reference '" & CStr(argumentos(3)) & "'")
+
+        Assert.Equal("7", CStr(argumentos(2)))
+        Assert.Equal("00000000000071234567", CStr(argumentos(3)))
     End Sub
 
     ''' <summary>
@@ -184,6 +227,45 @@ Public Class Group3Tests
             Assert.Equal(0, codigo)
         Finally
             FecharBancoDaSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Write two remittance (CNAB) files with one PaymentReportWriter: the second file's trailer
+    ''' carries the total of its own slip only, not the first file's too.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentReportWriter_SegundoArquivoTotalizaSoOsSeusTitulos()
+        Dim arquivo As String = AbrirBancoDaSessao("g3")
+        Dim remessas As String() = {IO.Path.GetTempFileName(), IO.Path.GetTempFileName()}
+        Try
+            Dim escritor As New PaymentReportWriter()
+            ' The bank's class answers the check digits and the formatted slip number (DataAccessBase).
+            AddHandler escritor.CodeLookup, Sub(valor As String, modulo As Boolean, ByRef digito As String) digito = "0"
+            AddHandler escritor.FormatRequest, Sub(cedente As String, nosso As String, registra As Boolean, tipo As Short, ByRef resultado As String, carteira As String, agencia As String, conta As String, docto As Double) resultado = nosso
+            Dim valores As Double() = {100, 25.5}
+            Dim vistas As List(Of String) = Caixas(
+                Sub()
+                    For i As Integer = 0 To 1
+                        Assert.True(escritor.OpenFile(DocumentKind.SAN, "SANTANDER", remessas(i), True, CType(0, InterestMode), CType(0, ColumnSpec), CType(0, DocumentCode), False, CType(0, BankInfo), CType(0, CalcKind), 0, 0, 0, 0, GroupCode.NoProtest, 0, CType(0, IndexSpec), 0, CType(0, CalcKind), 0, 0))
+                        escritor.WriteHeader("123", "4567", "1234", "56789", i + 1, False, False, 1, "", "", "")
+                        escritor.WriteDetail("101", 1, 1000 + i, New Date(2026, 12, 20), valores(i), New Date(2026, 12, 1), False, "12345678909", "CLIENTE", "RUA A", "CENTRO", "01001000", "SAO PAULO", "SP", False, "", "", 1, 1, CType(0, FieldKind), "", False, "", "")
+                        escritor.WriteFooter()
+                        escritor.CloseFile()
+                    Next
+                End Sub)
+            For Each v In vistas : saida.WriteLine("box: " & v) : Next
+            Dim trailer1 As String = IO.File.ReadAllLines(remessas(0)).Last()
+            Dim trailer2 As String = IO.File.ReadAllLines(remessas(1)).Last()
+            saida.WriteLine(trailer1)
+            saida.WriteLine(trailer2)
+            Dim total As Func(Of Double, String) = Function(v) FieldFormatter.FormatNumberField(v, 11, 2, True)
+            ' SAN trailer: its code, the sequence (6), then the total.
+            Assert.Equal(total(100), trailer1.Substring(17, total(100).Length))
+            Assert.Equal(total(25.5), trailer2.Substring(17, total(25.5).Length))
+        Finally
+            FecharBancoDaSessao(arquivo)
+            For Each r In remessas : Try : IO.File.Delete(r) : Catch : End Try : Next
         End Try
     End Sub
 

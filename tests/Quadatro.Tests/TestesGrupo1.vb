@@ -46,6 +46,20 @@ Public Class TestesGrupo1
     End Sub
 
     <Fact>
+    Public Sub ArvoreDaJanelaPrincipal_SemBancoConectado_FicaVazia()
+        Using fecha As New FechaMensagens
+            AbrirSessao(UserRole.Mestre)
+            Using janela As New MainForm
+            janela.Show()
+            AppSession.GetDatabase().DBFechar()
+            ' Disconnected: the tree is rebuilt empty and there is no home node to select.
+            janela.RefreshTree(False)
+            Assert.Equal(0, janela.GetNavigationTree().Nodes.Count)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SemLicenca_EdicaoZero_ListasDeModulosVazias()
         Dim total As Integer = 0
         Using fecha As New FechaMensagens
@@ -113,6 +127,20 @@ Public Class TestesGrupo1
             Dim esquema As New DatabaseSchema(AppSession.Session.FeatureFlags.GetEdition(), db.Info.Tipo, db.CarLike, db.CarData)
             Assert.Equal(30, esquema.TotalTabelas)
             Assert.Equal(2, esquema.TotalViews)
+        End Using
+    End Sub
+
+    ''' <summary>ConfigForm's record load on a new database: a step of the load fails (here the items grid's refresh);
+    ''' the screen, disabled while it loads, is usable again afterwards.</summary>
+    <Fact>
+    Public Sub ConfigForm_CargaQueFalha_TelaVoltaAFicarUsavel()
+        Using fecha As New FechaMensagens
+            AbrirSessao(UserRole.Mestre)
+            Using tela As New ConfigForm
+                Try : tela.Show() : Catch : End Try
+                Try : tela.LoadRecord() : Catch : End Try
+                Assert.True(tela.Enabled)
+            End Using
         End Using
     End Sub
 
