@@ -14,16 +14,16 @@ Partial Public NotInheritable Class Printer2
  Private _Etq_Modelo As String
  Private _Auto_Feed As Boolean
  ''' <summary>
- ''' Most print methods set this to True, and nothing in this class sets it back to False. After any
- ''' of them runs, later labels from the same instance also use TrueType text and the tagged line
- ''' heights, including PrintHeaderLabel and PrintDetailedLabel.
+ ''' Most print methods set this to True. PrintHeaderLabel and PrintDetailedLabel set it back to
+ ''' False. After a tagged print, later labels from other methods on the same instance also use
+ ''' TrueType text and the tagged line heights.
  ''' </summary>
  Private _Is_Label_With_Tag As Boolean = False
  Private _Contador_Fonte As Int32
  ''' <summary>
- ''' This is read only through GetCopies, which turns zero or less into 1. PrintSimpleLabel and
- ''' PrintFormattedLabel assign it directly, and the value carries over to later labels from this
- ''' instance.
+ ''' This is read only through GetCopies, which turns zero or less into 1. PrintFormattedLabel
+ ''' assigns it directly, and the value carries over to later labels from this instance.
+ ''' PrintSimpleLabel assigns it only for its own label and then restores the earlier value.
  ''' </summary>
  Private _Copias As Int32
  Private _Label_Fonte_Small As Boolean = False
@@ -437,6 +437,8 @@ Partial Public NotInheritable Class Printer2
 
     Loop
 
+    _Font_Child.Dispose()
+
     If pFonte_Tamanho < 0 Then pFonte_Tamanho = 0
 
    End If
@@ -567,7 +569,9 @@ Partial Public NotInheritable Class Printer2
    Else
     ' The interface enum value is passed as the driver port number, and the temp path as its index
     ' string.
-    A_CreatePrn(_Interface, _Caminho_Temp)
+    If 0 < A_CreatePrn(_Interface, _Caminho_Temp) Then
+     Err.Raise(-999, "Init_Label", "A_CreatePrn, Retorno menor que valor esperado", Nothing, Nothing)
+    End If
    End If
 
    ' A configured value above zero goes straight to A_Set_Backfeed. Otherwise the default is 320
@@ -808,6 +812,10 @@ Partial Public NotInheritable Class Printer2
 
    PrintNumberedLabels = True
 
+  Else
+
+   A_ClosePrn()
+
   End If
 
  End Function
@@ -884,6 +892,10 @@ Partial Public NotInheritable Class Printer2
 
    PrintFullLabel = True
 
+  Else
+
+   A_ClosePrn()
+
   End If
 
  End Function
@@ -902,8 +914,8 @@ Partial Public NotInheritable Class Printer2
   Dim PosiY As Int32 = 10
   Dim PosiX As Int32 = 30
 
-  ' This method does not set the tag flag. The line height is 13 if an earlier call left the flag
-  ' True, and 15 otherwise.
+  ' This method clears the tag flag, so the line height is always the untagged 15.
+  _Is_Label_With_Tag = False
   _etiqueta_pontuacao_Fonte = FontSize.Normal
   Atualiza_Pontuacao()
 
@@ -929,6 +941,7 @@ Partial Public NotInheritable Class Printer2
 
  Public Function PrintSimpleLabel(pDescricao As String, Codigo As String, pNome As String, pCodigo_de_Barras As String, pCopias As Integer) As Boolean
 
+  Dim Copias_Anterior As Int32 = _Copias
   ' This bypasses SetCopies; GetCopies still treats zero or less as 1.
   _Copias = pCopias
 
@@ -939,7 +952,10 @@ Partial Public NotInheritable Class Printer2
 
   PrintSimpleLabel = False
 
-  If Not Conecta_Driver() Then Exit Function
+  If Not Conecta_Driver() Then
+   _Copias = Copias_Anterior
+   Exit Function
+  End If
 
   Dim PosiY As Int32 = 0
 
@@ -973,6 +989,7 @@ Partial Public NotInheritable Class Printer2
   Etq_bDescricao(pDescricao, PosiX, PosiY, 0, False, False)
 
   Finaliza_Impressao(True)
+  _Copias = Copias_Anterior
 
   PrintSimpleLabel = True
 
@@ -990,6 +1007,8 @@ Partial Public NotInheritable Class Printer2
   PrintDetailedLabel = False
 
   If Not Conecta_Driver() Then Exit Function
+
+  _Is_Label_With_Tag = False
 
   ' The code row is dropped when pCor matches one cached value, and always in summary mode.
   If Trim(pCor) = StringResources.GetCachedString(1277098514) OrElse pResumido Then
@@ -1234,7 +1253,7 @@ Partial Public NotInheritable Class Printer2
 
   Next
 
-  Finaliza_Impressao(True)
+  Finaliza_Impressao((pQuantidade + pPular + Total) Mod 3 <> 0)
 
   PrintTableRows = True
 
