@@ -123,7 +123,7 @@ Partial Public NotInheritable Class ProductForm
                 If Trim(GetStartBox.Text) <> String.Empty Then
                     If Len(GetStartBox.Text) <> 14 Then
                         mensagemErro = mensagemErro & StringResources.GetCachedString(1275608364)
-                    ElseIf NORRARA.Digitos.CalculaDigitoBarrasDun14(GetStartBox.Text) <> CDbl(Strings.Right(GetStartBox.Text, 1)) Then
+                    ElseIf NORRARA.Digitos.CalculaDigitoBarrasDun14(GetStartBox.Text) <> CInt(Val(Strings.Right(GetStartBox.Text, 1))) Then
                         mensagemErro = mensagemErro & StringResources.GetCachedString(1275608364)
                     ElseIf Trim(ContactPersonBox.Text) <> String.Empty AndAlso Len(ContactPersonBox.Text) = 13 Then
                         If Strings.Left(GetStartBox.Text, 12) <> Trim(Strings.Left(ContactPersonBox.Text, 12)) Then
