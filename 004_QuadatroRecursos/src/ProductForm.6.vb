@@ -381,6 +381,7 @@ Partial Public NotInheritable Class ProductForm
                 End If
 
                 oD.Close()
+                oD.Dispose()
                 oD = Nothing
 
             Case StringResources.GetCachedString(1275612328)
