@@ -91,7 +91,7 @@ Public NotInheritable Class QueryForm10
         ' trailing " and " is closed by the "1=1" added below, so an empty filter still gives a
         ' valid WHERE clause.
         Dim vWhereString As String = If(SearchText.Text <> String.Empty,
-                                        "SIGLA" & " " & AppSession.GetDatabase().CarLike & Replace(SearchText.Text, "'", "''") & AppSession.GetDatabase().CarLike & " and ",
+                                        "SIGLA" & " like '" & AppSession.GetDatabase().CarLike & Replace(SearchText.Text, "'", "''") & AppSession.GetDatabase().CarLike & "' and ",
                                         String.Empty)
         Dim vOrderBy As String = FormStateHelpers.JoinCheckedItemNames(ResultList, True, String.Empty)
         ' The three parts (field, filter, order) go on separate lines joined by vbCrLf, and Fill
