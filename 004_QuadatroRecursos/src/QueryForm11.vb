@@ -11,6 +11,9 @@ Public NotInheritable Class QueryForm11
 
     Private _gridBinder As GridBinder
 
+    'Indica que a última execução da consulta terminou em erro
+    Private _consultaFalhou As Boolean
+
     'Indica que a consulta não teve nenhuma alteração interna pós consulta
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
 
@@ -119,6 +122,7 @@ Public NotInheritable Class QueryForm11
     Private Sub lnkReduzTela_LinkClicked(ByVal ehGrande As Boolean)
         '1. DESABILITA TELA
         _currentSender = ehGrande
+        _consultaFalhou = False
         ' _currentSender must be set before ExecutaConsulta runs, since that method reads it to
         ' choose print preview over the grid. The form stays disabled while the query runs so
         ' repeated clicks cannot start a second one.
@@ -140,10 +144,10 @@ Public NotInheritable Class QueryForm11
         '3. ABILITA TELA
         Me.Enabled = True
         ' Only a grid query clears the out-of-date state, and only when it was set.
-        If Not ehGrande And Me.vConsultaOk = NORRARA.Visual.SituacaoConsultas.Desatualizada Then
+        If Not ehGrande And Not _consultaFalhou And Me.vConsultaOk = NORRARA.Visual.SituacaoConsultas.Desatualizada Then
             FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Atualizada)
         End If
-        If ehGrande Then
+        If ehGrande And Not _consultaFalhou Then
             ' Runs after ExecutaConsulta has configured PrintPreviewForm with the SQL.
             ReportHelper.FinishPrintOutput(_modoImpressao, True, False, False, String.Empty, False)
         End If
@@ -167,7 +171,7 @@ Public NotInheritable Class QueryForm11
         Dim strColunasConsulta As String
         Dim strSQL As String
 
-        If CategoryList.CheckedIndices.Count >= CategoryList.Items.Count Or CategoryList.CheckedIndices.Count <= 0 Then
+        If CategoryList.CheckedIndices.Count < CategoryList.Items.Count And CategoryList.CheckedIndices.Count > 0 Then
             For linha = 0 To CategoryList.Items.Count - 1
                 If CategoryList.GetItemChecked(linha) Then
                     strCriterios = strCriterios & StringResources.GetCachedString(1276943790) & Val(CategoryList.Items(linha))
@@ -238,6 +242,7 @@ Public NotInheritable Class QueryForm11
         End If
         Exit Sub
 Erro:
+        _consultaFalhou = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 #End Region
