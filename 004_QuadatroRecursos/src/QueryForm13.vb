@@ -4,6 +4,7 @@ Public NotInheritable Class QueryForm13
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
     Private mModoImpressao As NORRARA.Visual.ModosImpressao
     Private mFormInicializado As Boolean
+    Private mConsultaFalhou As Boolean
 
     Private Sub cboTipo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboTipo.SelectedIndexChanged
 
@@ -65,6 +66,11 @@ Public NotInheritable Class QueryForm13
             End If
 
             Call inicializar_tela()
+
+            If mConsultaFalhou Then
+                Enabled = True
+                Exit Sub
+            End If
 
         End If
 
@@ -143,6 +149,7 @@ Public NotInheritable Class QueryForm13
         ' Any failure while building or running the query is shown through ExibeErros. The Exit
         ' Sub before the handler keeps the success path out of it.
         On Error GoTo ErroSQL
+        mConsultaFalhou = False
 
         'Monta a SQL de pesquisa
         Dim Sql As String
@@ -182,6 +189,7 @@ Public NotInheritable Class QueryForm13
         Exit Sub
 
 ErroSQL:
+        mConsultaFalhou = True
         NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
 
     End Sub
