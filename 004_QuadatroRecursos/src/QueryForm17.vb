@@ -125,8 +125,8 @@ Partial Public NotInheritable Class QueryForm17
                     ' words give two conditions, so a row matching either word passes.
                     vSku &= _
                         If(vSku = "", "", " Or ") & _
-                        " [X].[Sku] " & AppSession.GetDatabase().CarLike & _
-                        Replace(CStr(vSkus(ix)), "'", "''") & AppSession.GetDatabase().CarLike & ")"
+                        " ([P].[Sku] like '" & AppSession.GetDatabase().CarLike & _
+                        Replace(CStr(vSkus(ix)), "'", "''") & AppSession.GetDatabase().CarLike & "')"
                 End If
             Next
         End If
@@ -137,9 +137,9 @@ Partial Public NotInheritable Class QueryForm17
         vSelectaOr = _
                     If(DescriptionBox.Text <> "", " And ([P].[CD_Cliente] " & AppSession.GetDatabase().CarLike & Replace(DescriptionBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & ")", "") & _
                     If(CodeFilterBox.Text <> "", " And ([P].[CD_Fornec] " & AppSession.GetDatabase().CarLike & Replace(CodeFilterBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & ")", "") & _
-                    If(Val(NumberToBox.Text) <> 0, " And ([P].[Num_Time]= " & Val(NumberToBox.Text), "") & _
-                    If(Val(NumberFromBox.Text) <> 0, " And ([P].[Num_Serie]= " & Val(NumberFromBox.Text), "") & _
-                    If(Val(CodeFromBox.Text) <> 0, " And ([M].[Sequencia]= " & Val(CodeFromBox.Text), "") & _
+                    If(Val(NumberToBox.Text) <> 0, " And ([P].[Num_Time]= " & Val(NumberToBox.Text) & ")", "") & _
+                    If(Val(NumberFromBox.Text) <> 0, " And ([P].[Num_Serie]= " & Val(NumberFromBox.Text) & ")", "") & _
+                    If(Val(CodeFromBox.Text) <> 0, " And ([P].[Sequencia]= " & Val(CodeFromBox.Text) & ")", "") & _
                     " and [P].[Data_Perda_Original] between " & AppSession.GetDatabase().CDataDB(StartDatePicker.Value, True) & " and " & _
                         AppSession.GetDatabase().CDataDB(EndDatePicker.Value, True) & _
                     If(vSku = "", "", " and (" & vSku & ")")
@@ -149,7 +149,7 @@ Partial Public NotInheritable Class QueryForm17
         ' The checked ResultList items supply the status list that follows "in".
         Dim vSelectComb = FormStateHelpers.JoinCheckedItemNames(ResultList, True, String.Empty), vSelect = _
         "Select [P].[CD_Posto] From [NAFFPerdasOrig] [P]" & vSelectaOr & _
-        " Where [P].[Cod_Perda]=146 and [P].[CD_Status] in" & vSelectComb
+        " and [P].[Cod_Perda]=146 and [P].[CD_Status] in" & vSelectComb
 
         ' The print path gives the same query to the report source and returns without touching
         ' the grid.
