@@ -7,6 +7,8 @@ Public NotInheritable Class QueryForm19
 
     Private vCarregaDados As Boolean
 
+    Private vErroConsulta As Boolean
+
     Private vAtalhoSql As GridBinder
 
     Private vIni As Boolean
@@ -61,6 +63,7 @@ Public NotInheritable Class QueryForm19
         ' This flag is read in CriaConsultaPadrao. True sends the SQL to print preview, False
         ' fills the grid.
         vCarregaDados = pImpressao
+        vErroConsulta = False
         ' The form is disabled while the query runs. Every path, including print-mode cancel,
         ' turns it back on, because CriaConsultaPadrao handles its own errors.
         Enabled = False
@@ -79,8 +82,8 @@ Public NotInheritable Class QueryForm19
         Enabled = True
         ' The run status is set only for grid queries and only while vConsultaOk still reads
         ' NaoProcessada.
-        If Not pImpressao And vConsultaOk = SituacaoConsultas.NaoProcessada Then FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.ExecutarPesquisa)
-        If pImpressao Then ReportHelper.FinishPrintOutput(vModoImpressao, True, False, False, String.Empty, False)
+        If Not vErroConsulta And Not pImpressao And vConsultaOk = SituacaoConsultas.NaoProcessada Then FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.ExecutarPesquisa)
+        If pImpressao And Not vErroConsulta Then ReportHelper.FinishPrintOutput(vModoImpressao, True, False, False, String.Empty, False)
         BringToFront()
         Foco(Me, True, True)
     End Sub
@@ -101,6 +104,7 @@ Public NotInheritable Class QueryForm19
         End If
         Exit Sub
 TrataErro:
+        vErroConsulta = True
         ExibeErros(Err.GetException, String.Empty)
     End Sub
 
