@@ -189,13 +189,13 @@ Partial Public Class QueryForm2
 
         Dim wCriterio As String =
             If(NameFilterInput.Text <> String.Empty,
-                StringResources.GetCachedString(1276944262) & AppSession.GetDatabase().CarLike & NameFilterInput.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
+                StringResources.GetCachedString(1276944262) & AppSession.GetDatabase().CarLike & Replace(NameFilterInput.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
                 String.Empty) &
             If(GetDescriptionInput.Text <> String.Empty,
-                StringResources.GetCachedString(1275774950) & AppSession.GetDatabase().CarLike & GetDescriptionInput.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
+                StringResources.GetCachedString(1275774950) & AppSession.GetDatabase().CarLike & Replace(GetDescriptionInput.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
                 String.Empty) &
             If(ExtraDescriptionInput.Text <> String.Empty,
-                StringResources.GetCachedString(1275774974) & AppSession.GetDatabase().CarLike & ExtraDescriptionInput.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
+                StringResources.GetCachedString(1275774974) & AppSession.GetDatabase().CarLike & Replace(ExtraDescriptionInput.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
                 String.Empty) &
             If(Val(GetYearInput.Text) <> 0, StringResources.GetCachedString(1276980584) & Val(GetYearInput.Text), String.Empty) &
             If(Val(GetCodeToInput.Text) <> 0, StringResources.GetCachedString(1275774935) & Val(GetCodeToInput.Text), String.Empty) &
@@ -290,13 +290,13 @@ L0:
         Dim wSql As String
         Dim wCriterio As String =
             If(NameFilterInput.Text <> String.Empty,
-                StringResources.GetCachedString(1275774036) & AppSession.GetDatabase().CarLike & NameFilterInput.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
+                StringResources.GetCachedString(1275774036) & AppSession.GetDatabase().CarLike & Replace(NameFilterInput.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
                 String.Empty) &
             If(GetDescriptionInput.Text <> String.Empty,
-                StringResources.GetCachedString(1275774393) & AppSession.GetDatabase().CarLike & GetDescriptionInput.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
+                StringResources.GetCachedString(1275774393) & AppSession.GetDatabase().CarLike & Replace(GetDescriptionInput.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
                 String.Empty) &
             If(ExtraDescriptionInput.Text <> String.Empty,
-                StringResources.GetCachedString(1275774366) & AppSession.GetDatabase().CarLike & ExtraDescriptionInput.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
+                StringResources.GetCachedString(1275774366) & AppSession.GetDatabase().CarLike & Replace(ExtraDescriptionInput.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
                 String.Empty) &
             If(Val(GetYearInput.Text) <> 0, StringResources.GetCachedString(1275774460) & Val(GetYearInput.Text), String.Empty) &
             If(Val(GetCodeToInput.Text) <> 0, StringResources.GetCachedString(1275774421) & Val(GetCodeToInput.Text), String.Empty) &
