@@ -300,9 +300,10 @@ Partial Public NotInheritable Class QueryForm20
         '----------------------------------------------------
         If Forcar OrElse Not _isBusy Then
             '--- Ordenações
+            GetSortCombo().Items.Clear()
             GetSortCombo().Items.Add(StringResources.GetCachedString(1275666744))
-            ' These two sort entries are added without clearing first, so each forced rerun
-            ' appends them again. The combos below are cleared before they are filled.
+            ' These two sort entries are added after clearing, so a forced rerun does not
+            ' append them again. The combos below are cleared before they are filled.
             GetSortCombo().Items.Add(StringResources.GetCachedString(1275666699))
 
             If Not AppSession.Session.FeatureFlags.IsAdvancedMode(False, False) Then
