@@ -286,7 +286,7 @@ labelErr:
                     , New String("@"c, 20) & StringResources.GetCachedString(1276641638) _
                     , StringResources.GetCachedString(1276680204) _
                     , StringResources.GetCachedString(1276829189) _
-                    , New String("@"c, 20) & StringResources.GetCachedString(1276641638)}, True, True, Nothing)
+                    , New String("@"c, 10) & StringResources.GetCachedString(1276641638)}, True, True, Nothing)
 
         End If
 
