@@ -207,7 +207,7 @@ Partial Public NotInheritable Class QueryForm21
 
         ''' executa consulta, gera grade a partir dos dados da consulta
         ' sql principal
-        vSql = "SELECT * FROM PRODUCTS F " & vFiltro & " ORDER BY " & vCamposGrade
+        vSql = "SELECT * FROM PRODUCTS F " & vFiltro & If(vCamposGrade <> String.Empty, " ORDER BY " & vCamposGrade, String.Empty)
 
         ' In preview mode the SQL only configures the report source, and FinishPrintOutput in the
         ' caller produces the output. _impressora must already be set before this overload runs.
