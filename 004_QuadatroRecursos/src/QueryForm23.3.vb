@@ -404,11 +404,11 @@ Partial Public NotInheritable Class QueryForm23
         criteria = If(Val(GetCustomerBox().Text) <> 0, StringResources.GetCachedString(1277052218) & CStr(Val(GetCustomerBox().Text)), "") &
             If(Val(GetDescriptionToBox().Text) <> 0, StringResources.GetCachedString(1276146076) & CStr(Val(GetDescriptionToBox().Text)), "") &
             If(Val(GetCompanyBox().Text) <> 0, StringResources.GetCachedString(1276273968) & CStr(Val(GetCompanyBox().Text)), "") &
-            If(Trim(GetSearchTextBox().Text) = "", "", StringResources.GetCachedString(1276273946) & GetSearchTextBox().Text & StringResources.GetCachedString(1276645316)) &
-            If(GetDocumentToBox().Text <> "", StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & GetDocumentToBox().Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), "") &
+            If(Trim(GetSearchTextBox().Text) = "", "", StringResources.GetCachedString(1276273946) & Replace(GetSearchTextBox().Text, "'", "''") & StringResources.GetCachedString(1276645316)) &
+            If(GetDocumentToBox().Text <> "", StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & Replace(GetDocumentToBox().Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), "") &
             BuildPeriodClause() &
             GetSituationFilter() &
-            If(GetTaxIdBox().Text = "", "", StringResources.GetCachedString(1276273321) & GetTaxIdBox().Text & StringResources.GetCachedString(1276189780))
+            If(GetTaxIdBox().Text = "", "", StringResources.GetCachedString(1276273321) & Replace(GetTaxIdBox().Text, "'", "''") & StringResources.GetCachedString(1276189780))
         criteria &= If(GetIncludeCanceledCheck().Checked = False, "", StringResources.GetCachedString(1276273210) & AppSession.GetDatabase().CDataDB(GetRegisterDatePicker().Value, True) & StringResources.GetCachedString(1276273640) & AppSession.GetDatabase().CDataDB(GetIssueStartPicker().Value, True) & StringResources.GetCachedString(1276273445))
         criteria &= GetCodeDescription()
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
