@@ -219,6 +219,8 @@ Partial Public NotInheritable Class QueryForm23
 
             ' Any exception is reported and the method returns False, the same result as an empty
             ' query.
+            AppSession.ProgressPopup.Hide(True)
+
             NORRARA.Geral.ExibeErros(ex, String.Empty)
 
             Return False
