@@ -10,10 +10,10 @@ Partial Public NotInheritable Class QueryForm23
       crit_cad = If(Val(GetCustomerBox().Text) <> 0, StringResources.GetCachedString(1277052218) & Val(GetCustomerBox().Text), String.Empty) & _
                  If(Val(GetDescriptionToBox().Text) <> 0, StringResources.GetCachedString(1276146076) & Val(GetDescriptionToBox().Text), String.Empty) & _
                  If(Val(GetSectorBox().Text) <> 0, StringResources.GetCachedString(1276273968) & Val(GetSectorBox().Text), String.Empty) & _
-                 If(Trim(GetSearchTextBox().Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & GetSearchTextBox().Text & StringResources.GetCachedString(1276645316)) & _
-                 If(GetDocumentToBox().Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & GetDocumentToBox().Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                 If(Trim(GetSearchTextBox().Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & Replace(GetSearchTextBox().Text, "'", "''") & StringResources.GetCachedString(1276645316)) & _
+                 If(GetDocumentToBox().Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & Replace(GetDocumentToBox().Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                  BuildPeriodClause() & GetSituationFilter() & _
-                 If(GetTaxIdBox().Text = String.Empty, String.Empty, StringResources.GetCachedString(1276273321) & GetTaxIdBox().Text & StringResources.GetCachedString(1276189780))
+                 If(GetTaxIdBox().Text = String.Empty, String.Empty, StringResources.GetCachedString(1276273321) & Replace(GetTaxIdBox().Text, "'", "''") & StringResources.GetCachedString(1276189780))
       crit_cad &= If(GetIncludeCanceledCheck().Checked, StringResources.GetCachedString(1276273210) & AppSession.GetDatabase().CDataDB(CStr(GetIssueEndPicker().Value), True) & _
                      StringResources.GetCachedString(1276273640) & AppSession.GetDatabase().CDataDB(CStr(GetIssueStartPicker().Value), True) & StringResources.GetCachedString(1276273445), String.Empty)
       crit_cad &= GetCodeDescription()
@@ -74,10 +74,10 @@ L0:
       nsql = If(Val(GetCustomerBox().Text) <> 0, StringResources.GetCachedString(1277052218) & Val(GetCustomerBox().Text), String.Empty) & _
              If(Val(GetDescriptionToBox().Text) <> 0, StringResources.GetCachedString(1276146076) & Val(GetDescriptionToBox().Text), String.Empty) & _
              If(Val(GetSectorBox().Text) <> 0, StringResources.GetCachedString(1276273968) & Val(GetSectorBox().Text), String.Empty) & _
-             If(Trim(GetSearchTextBox().Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & GetSearchTextBox().Text & StringResources.GetCachedString(1276645316)) & _
-             If(GetDocumentToBox().Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & GetDocumentToBox().Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+             If(Trim(GetSearchTextBox().Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & Replace(GetSearchTextBox().Text, "'", "''") & StringResources.GetCachedString(1276645316)) & _
+             If(GetDocumentToBox().Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & Replace(GetDocumentToBox().Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
              BuildPeriodClause() & GetSituationFilter() & _
-             If(GetTaxIdBox().Text = String.Empty, String.Empty, StringResources.GetCachedString(1276273321) & GetTaxIdBox().Text & StringResources.GetCachedString(1276189780))
+             If(GetTaxIdBox().Text = String.Empty, String.Empty, StringResources.GetCachedString(1276273321) & Replace(GetTaxIdBox().Text, "'", "''") & StringResources.GetCachedString(1276189780))
       nsql &= If(GetIncludeCanceledCheck().Checked, StringResources.GetCachedString(1276273210) & AppSession.GetDatabase().CDataDB(CStr(GetIssueEndPicker().Value), True) & _
                  StringResources.GetCachedString(1276273640) & AppSession.GetDatabase().CDataDB(CStr(GetIssueStartPicker().Value), True) & StringResources.GetCachedString(1276273445), String.Empty)
       nsql &= GetCodeDescription()
@@ -159,11 +159,11 @@ L0:
       crit_cad = If(Val(GetCustomerBox().Text) <> 0, StringResources.GetCachedString(1277052218) & Val(GetCustomerBox().Text), String.Empty) & _
                  If(Val(GetDescriptionToBox().Text) <> 0, StringResources.GetCachedString(1276146076) & Val(GetDescriptionToBox().Text), String.Empty) & _
                  If(Val(GetSectorBox().Text) <> 0, StringResources.GetCachedString(1276273968) & Val(GetSectorBox().Text), String.Empty) & _
-                 If(Trim(GetSearchTextBox().Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & GetSearchTextBox().Text & StringResources.GetCachedString(1276645316)) & _
+                 If(Trim(GetSearchTextBox().Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & Replace(GetSearchTextBox().Text, "'", "''") & StringResources.GetCachedString(1276645316)) & _
                  GetCodeDescription() & GetSituationDescription() & _
-                 If(GetDocumentToBox().Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & GetDocumentToBox().Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                 If(GetDocumentToBox().Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & Replace(GetDocumentToBox().Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                  BuildPeriodClause() & GetSituationFilter() & _
-                 If(GetTaxIdBox().Text = String.Empty, String.Empty, StringResources.GetCachedString(1276276438) & GetTaxIdBox().Text & StringResources.GetCachedString(1276885380))
+                 If(GetTaxIdBox().Text = String.Empty, String.Empty, StringResources.GetCachedString(1276276438) & Replace(GetTaxIdBox().Text, "'", "''") & StringResources.GetCachedString(1276885380))
       crit_cad &= If(GetIncludeCanceledCheck().Checked, StringResources.GetCachedString(1276289214) & AppSession.GetDatabase().CDataDB(CStr(GetIssueEndPicker().Value), True) & _
                      StringResources.GetCachedString(1276284565) & AppSession.GetDatabase().CDataDB(CStr(GetIssueStartPicker().Value), True) & StringResources.GetCachedString(1276284612), String.Empty)
 
@@ -252,11 +252,11 @@ L0:
       sql_cad = If(Val(GetCustomerBox().Text) <> 0, StringResources.GetCachedString(1277052218) & Val(GetCustomerBox().Text), String.Empty) & _
                 If(Val(GetDescriptionToBox().Text) <> 0, StringResources.GetCachedString(1276146076) & Val(GetDescriptionToBox().Text), String.Empty) & _
                 If(Val(GetSectorBox().Text) <> 0, StringResources.GetCachedString(1276273968) & Val(GetSectorBox().Text), String.Empty) & _
-                If(Trim(GetSearchTextBox().Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & GetSearchTextBox().Text & StringResources.GetCachedString(1276645316)) & _
+                If(Trim(GetSearchTextBox().Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & Replace(GetSearchTextBox().Text, "'", "''") & StringResources.GetCachedString(1276645316)) & _
                 GetCodeDescription() & GetSituationDescription() & _
-                If(GetDocumentToBox().Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & GetDocumentToBox().Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                If(GetDocumentToBox().Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & Replace(GetDocumentToBox().Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                 BuildPeriodClause() & GetSituationFilter() & _
-                If(GetTaxIdBox().Text = String.Empty, String.Empty, StringResources.GetCachedString(1276276438) & GetTaxIdBox().Text & StringResources.GetCachedString(1276885380))
+                If(GetTaxIdBox().Text = String.Empty, String.Empty, StringResources.GetCachedString(1276276438) & Replace(GetTaxIdBox().Text, "'", "''") & StringResources.GetCachedString(1276885380))
       sql_cad &= If(GetIncludeCanceledCheck().Checked, StringResources.GetCachedString(1276273210) & AppSession.GetDatabase().CDataDB(CStr(GetIssueEndPicker().Value), True) & _
                     StringResources.GetCachedString(1276273640) & AppSession.GetDatabase().CDataDB(CStr(GetIssueStartPicker().Value), True) & StringResources.GetCachedString(1276273445), String.Empty)
       sql_cad = sql_cad & StringResources.GetCachedString(1276644595) & GetCheckedItemsFilter()
