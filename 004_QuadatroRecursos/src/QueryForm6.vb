@@ -23,7 +23,7 @@ Public NotInheritable Class QueryForm6
         If Val(coStatus.Text) = 0 Then
 
             Me.ResultsList.Items.Add("Selecionados", "Selecionados", String.Empty)
-            Me.ResultsList.Items.Add("Cancelados", "Status Contrato:", String.Empty)
+            Me.ResultsList.Items.Add("Cancelados", "Cancelados", String.Empty)
             Me.ResultsList.Items.Add("Excluídos", "Excluídos", String.Empty)
 
         End If
@@ -140,7 +140,7 @@ Public NotInheritable Class QueryForm6
         vStatusSel = FormStateHelpers.JoinCheckedItemNames(Me.ResultsList, True, String.Empty)
 
         ' Consulta Sql para Flex Grid
-        Dim vSql As String = "EXEC DBO.stp_obtem_rpt_adeodon " & vCriterio & ", RTRIM('" & vStatusSel
+        Dim vSql As String = "EXEC DBO.stp_obtem_rpt_adeodon " & vCriterio & ", RTRIM('" & vStatusSel & "')"
 
         If Me.fConsultarManual Then
             Call AppHost.AppSession.vte.ConfigureSource("REL_ADESOES_ODONTO", vSql, New String() {"PESSOA|S|14|;CO_PROPOSTA|S|9|;TP_ADESAO|S|9|", New String("@"c, 40) & "|S|22|;TP_BENEFICIO|S|12|", "QTD|N|4|"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
