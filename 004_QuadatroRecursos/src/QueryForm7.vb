@@ -21,7 +21,7 @@ Partial Public NotInheritable Class QueryForm7
 		' Changing the mode discards the previous field choices and marks the query as changed.
 		FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.aSituacaoAlterada)
 
-		Select Case Val(Me.ModeCombo.Text)
+		Select Case Me.ModeCombo.SelectedIndex
 
 			Case 0
 				Me.ResultList.Items.Add("SIMULACAO.SIM_Numero", "Número", String.Empty)
@@ -29,7 +29,7 @@ Partial Public NotInheritable Class QueryForm7
 
 			Case 1
 				Me.ResultList.Items.Add("SIMULACAO.SIM_crc_Numero", "Número", String.Empty)
-				Me.ResultList.Items.Add("Cliente.CLI_Nome", "Vigência", String.Empty)
+				Me.ResultList.Items.Add("Cliente.CLI_Nome", "Nome", String.Empty)
 
 		End Select
 
@@ -61,7 +61,7 @@ Partial Public NotInheritable Class QueryForm7
 		' The form stays disabled while a query runs, so every early exit must re-enable it first.
 		Me.Enabled = False
 
-		Select Case Val(Me.ModeCombo.Text)
+		Select Case Me.ModeCombo.SelectedIndex
 
 			Case 0
 				If (preview) Then
@@ -288,7 +288,7 @@ ResposeMode:
 
 		Else
 
-			Select Case Val(Me.ModeCombo.Text)
+			Select Case Me.ModeCombo.SelectedIndex
 
 				Case 0
 
