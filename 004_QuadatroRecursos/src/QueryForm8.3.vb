@@ -57,6 +57,7 @@ Partial Public NotInheritable Class QueryForm8
         If selecionar.Ok AndAlso selecionar.GridSelecao.Row >= 0 Then
             GetNotesTextBox.Text = selecionar.DadosSelecao(selecionar.GridSelecao.Row, 0)
         End If
+        selecionar.Dispose()
         selecionar = Nothing
     End Sub
 
