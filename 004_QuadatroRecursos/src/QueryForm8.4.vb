@@ -280,7 +280,7 @@ Partial Public NotInheritable Class QueryForm8
    Private Function BuildAmountClause() As String
       ' Val reads only a period as decimal separator and stops at the first other character, so
       ' "1,5" gives 1. Zero, negative or non-numeric input drops the clause.
-      Return If(Val(GetNameTextBox2().Text) <= 0, String.Empty, StringResources.GetCachedString(1277036475) & Val(GetNameTextBox2().Text) & StringResources.GetCachedString(1276644587))
+      Return If(Val(GetNameTextBox2().Text) <= 0, String.Empty, StringResources.GetCachedString(1277036475) & Val(GetNameTextBox2().Text).ToString(System.Globalization.CultureInfo.InvariantCulture) & StringResources.GetCachedString(1276644587))
    End Function
 
    Private Sub RunQueryReport()
