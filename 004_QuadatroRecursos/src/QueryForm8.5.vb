@@ -8,10 +8,10 @@ Partial Public NotInheritable Class QueryForm8
         Dim endColumn As String
         ' Obtém os critérios de filtro
         Dim criteria As String = If(Val(EndCodeTextBox.Text) <> 0, StringResources.GetCachedString(1277034737) & Val(EndCodeTextBox.Text), String.Empty) & _
-              If(Trim(StartCodeTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034715) & StartCodeTextBox.Text & StringResources.GetCachedString(1276645316), String.Empty) & _
+              If(Trim(StartCodeTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034715) & EscapeSqlText(StartCodeTextBox.Text) & StringResources.GetCachedString(1276645316), String.Empty) & _
               If(Val(StateTextBox.Text) <> 0, StringResources.GetCachedString(1277035683) & Val(StateTextBox.Text), String.Empty) & _
-              If(Trim(NameTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034558) & AppSession.GetDatabase().CarLike & NameTextBox.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-              If(Trim(CityTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034601) & AppSession.GetDatabase().CarLike & CityTextBox.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+              If(Trim(NameTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034558) & AppSession.GetDatabase().CarLike & EscapeSqlText(NameTextBox.Text) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+              If(Trim(CityTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034601) & AppSession.GetDatabase().CarLike & EscapeSqlText(CityTextBox.Text) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
               If(ActiveOnlyCheck.Checked, String.Empty, StringResources.GetCachedString(1277035723)) & _
               StringResources.GetCachedString(1277034577) & BuildFilterText() & BuildAmountClause()
         Dim startColumn As String, periodColumns As String, orderColumn As String, paymentColumn As String
@@ -82,10 +82,10 @@ Partial Public NotInheritable Class QueryForm8
         Dim selectAll As Boolean = SelectAllCheckBox.Checked
         'Preparar a frase de critérios:
         criteria = If(Val(EndCodeTextBox.Text) <> 0, StringResources.GetCachedString(1277034737) & Val(EndCodeTextBox.Text), String.Empty) & _
-              If(Trim(StartCodeTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034715) & StartCodeTextBox.Text & StringResources.GetCachedString(1276645316), String.Empty) & _
+              If(Trim(StartCodeTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034715) & EscapeSqlText(StartCodeTextBox.Text) & StringResources.GetCachedString(1276645316), String.Empty) & _
               If(Val(StateTextBox.Text) <> 0, StringResources.GetCachedString(1277035683) & Val(StateTextBox.Text), String.Empty) & _
-              If(Trim(NameTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034558) & AppSession.GetDatabase().CarLike & NameTextBox.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-              If(Trim(CityTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034601) & AppSession.GetDatabase().CarLike & CityTextBox.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+              If(Trim(NameTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034558) & AppSession.GetDatabase().CarLike & EscapeSqlText(NameTextBox.Text) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+              If(Trim(CityTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034601) & AppSession.GetDatabase().CarLike & EscapeSqlText(CityTextBox.Text) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
               If(ActiveOnlyCheck.Checked, String.Empty, StringResources.GetCachedString(1277035723)) & _
               StringResources.GetCachedString(1277034577) & GetFilteredPeriodSummary(True, True, True, True, True, True, False, 3) & BuildAmountClause()
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
@@ -136,10 +136,10 @@ Partial Public NotInheritable Class QueryForm8
         Dim checkYear As Boolean = True
 
         criteria = If(Val(EndCodeTextBox.Text) <> 0, StringResources.GetCachedString(1277034737) & Val(EndCodeTextBox.Text), String.Empty) &
-            If(Trim(StartCodeTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034715) & StartCodeTextBox.Text & StringResources.GetCachedString(1276645316), String.Empty) &
+            If(Trim(StartCodeTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034715) & EscapeSqlText(StartCodeTextBox.Text) & StringResources.GetCachedString(1276645316), String.Empty) &
             If(Val(StateTextBox.Text) <> 0, StringResources.GetCachedString(1277035683) & Val(StateTextBox.Text), String.Empty) &
-            If(Trim(NameTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034558) & AppSession.GetDatabase().CarLike & NameTextBox.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) &
-            If(Trim(CityTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034601) & AppSession.GetDatabase().CarLike & CityTextBox.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) &
+            If(Trim(NameTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034558) & AppSession.GetDatabase().CarLike & EscapeSqlText(NameTextBox.Text) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) &
+            If(Trim(CityTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277034601) & AppSession.GetDatabase().CarLike & EscapeSqlText(CityTextBox.Text) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) &
             If(ActiveOnlyCheck.Checked, String.Empty, StringResources.GetCachedString(1277035723)) &
             StringResources.GetCachedString(1277034577) & GetFilteredPeriodSummary(True, True, True, False, True, False, False, 3) & BuildAmountClause()
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
