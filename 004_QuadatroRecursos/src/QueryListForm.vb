@@ -8,6 +8,7 @@ Public NotInheritable Class QueryListForm
     Private mvarOlvFormatado As GridBinder
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
     Private mvarBooInicializado As Boolean
+    Private mvarBooErroConsulta As Boolean
 
     Private Sub ModeCombo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ModeCombo.SelectedIndexChanged
 
@@ -47,6 +48,10 @@ Public NotInheritable Class QueryListForm
             End If
 
             Consultar()
+            If mvarBooErroConsulta Then
+                Me.Enabled = True
+                Exit Sub
+            End If
 
         End If
 
@@ -95,6 +100,7 @@ Public NotInheritable Class QueryListForm
     End Sub
     Private Sub Consultar()
         On Error GoTo trata_erro
+        mvarBooErroConsulta = False
         Dim vstrCriterio As String = ""
 
         ' Single quotes are doubled so the typed name cannot close the SQL literal, and it is
@@ -123,8 +129,9 @@ Public NotInheritable Class QueryListForm
                      True, True, Nothing)
 
         Exit Sub
-' Errors are shown here and swallowed, so Consulta still re-enables the form.
+' Errors are shown here and flagged, so Consulta re-enables the form and stops.
 trata_erro:
+        mvarBooErroConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException, "")
 
     End Sub
