@@ -89,11 +89,11 @@ Public NotInheritable Class QueryListForm2
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
         Dim fields As String = FormStateHelpers.JoinCheckedItemNames(ResultList, True, String.Empty)
-        Dim sql As String = "SELECT " & criteria & vbCrLf & _
+        Dim sql As String = "SELECT " & fields & vbCrLf & _
                         " FROM [QUADATRO].[dbo].[Documentos] [TabelaOS]" & vbCrLf & _
                         "LEFT JOIN [QUADATRO].[dbo].[SolicitacoesCompra] " & vbCrLf & _
                         "	ON [TabelaOS].RID = [QUADATRO].[dbo].[SolicitacoesCompra].[Num_Doc]" & vbCrLf & vbCrLf & _
-                        fields
+                        criteria
 
         If previewMode Then
             AppHost.AppSession.vte().ConfigureSource(Superior.Desktop.Constantes.Tabela_Ordens_Servico, sql, New String() {Superior.Constantes.Numero_Documento, New String("@"c, 40) + Superior.Constantes.Cliente}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
