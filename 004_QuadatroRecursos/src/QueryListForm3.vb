@@ -33,7 +33,7 @@ Partial Public Class QueryListForm3
     Private Sub RunReport(ByVal print As Boolean)
         isPrint = print
         Me.Enabled = False
-        Select Case CDbl(Val(ReportTypeCombo.Text))
+        Select Case ReportTypeCombo.SelectedIndex
             Case 0
                 If print Then
                     printMode = ReportHelper.SelectPrintMode(True, True, Nothing, String.Empty, False, False)
