@@ -24,7 +24,7 @@ Partial Public NotInheritable Class QueryPreviewForm
         Call FormStateHelpers.ApplyQueryStatusStyle(Me, Visual.SituacaoConsultas.NaoRealizada)
         SearchLabel.Text = "Documento:"
 
-        Dim vSelectedIndex As Double = Val(ModeSelector.Text)
+        Dim vSelectedIndex As Double = ModeSelector.SelectedIndex
         If vSelectedIndex = 0 Then
             ReportList.Items.Add("Todos", "Todos os vínculos localizados", String.Empty)
             ReportList.Items.Add("Exatamente", "Documento:", String.Empty)
@@ -55,7 +55,7 @@ Partial Public NotInheritable Class QueryPreviewForm
         ' or the window is left unusable.
         Me.Enabled = False
 
-        Dim vSelectedIndex As Double = Val(ModeSelector.Text)
+        Dim vSelectedIndex As Double = ModeSelector.SelectedIndex
         If vSelectedIndex = 0 Then
             If (vImprimir = True) Then
                 ' The print mode is asked for before querying, so choosing Cancelar skips the
@@ -181,7 +181,7 @@ Erro: : Call Geral.ExibeErros(Err.GetException, String.Empty)
         If vLinhaRow < 0 Then
             Call FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditForm17, False, False, True, True, "Para exibir o documento destacado é necessário pesquisar e clicar sobre uma das colunas", DialogMode.Normal, DialogResult.None)
         Else    ' { Ao efetuar um clique em uma área do FlexGrid para esse Documento }
-            Select Case Val(ModeSelector.Text)
+            Select Case ModeSelector.SelectedIndex
                 Case Is = 0
                     If FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditForm17, False, False, True, True, "Para exibir o documento destacado é necessário pesquisar e clicar sobre uma das colunas", DialogMode.Normal, DialogResult.None) Then
                         ' Column 0 holds Codigo. It is copied only when the record form was shown
