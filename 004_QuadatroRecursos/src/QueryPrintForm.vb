@@ -164,14 +164,14 @@ Partial Public NotInheritable Class QueryPrintForm
         Dim mvarSQLarranje As String = _
      "Select My.Codigo as CodigoPedido," & _
      "DataEmissao = Min(My.DataEmissao)" & _
-     1 & _
+     "," & _
      "Max(Pac.Nome) as Nome," & _
      "Codigo = Max(ref.codigo)," & _
      "Descricao = Max(ref.Descricao)," & _
      "Responsavel = ISNULL(Max(pf.Nome), MAx(pfx.Nome)), " & _
      "Exames = Convert(varchar(max), ''), " & _
      "ConvenioDOR = ConPac.Nome" & _
-     2 & _
+     " " & _
      "From  Med00 My (Nolock) " & _
      "Left Join Atd00 At (Nolock) On (At.Codigo = My.CodigoAtendimento) " & _
      "Join CadPac Pac (Nolock) On (Pac.Codigo = At.CodigoCliente) " & _
