@@ -395,10 +395,10 @@ Partial Public NotInheritable Class RateCalculatorForm
                         ' An unknown code clears its cost. "frete" and "seguro" are pseudo-items
                         ' that get a fixed label and the UN unit.
                         ItemGrid.SetValue(Row, 6, String.Empty)
-                        If vID = "frete" Then
+                        If LCase(Trim(vID)) = "frete" Then
                             ItemGrid.SetValue(Row, 3, "Frete")
                             ItemGrid.SetValue(Row, 4, "UN")
-                        ElseIf vID = "seguro" Then
+                        ElseIf LCase(Trim(vID)) = "seguro" Then
                             ItemGrid.SetValue(Row, 3, "Seguro")
                             ItemGrid.SetValue(Row, 4, "UN")
                         Else
