@@ -167,9 +167,9 @@ Public NotInheritable Class ReceiptGenerator
                 End If
 
                 Dim NotificacaoMSG As String = String.Empty
-                ' Only a non-blank code containing a comma gets an image tag. Anything else is
+                ' Only a non-blank code containing a dot gets an image tag. Anything else is
                 ' replaced by an "unavailable" text in the same place.
-                If Not String.IsNullOrWhiteSpace(OperacaoBD.GetRegistrationCode()) AndAlso OperacaoBD.GetRegistrationCode().Contains(",") = True Then
+                If Not String.IsNullOrWhiteSpace(OperacaoBD.GetRegistrationCode()) AndAlso OperacaoBD.GetRegistrationCode().Contains(".") = True Then
 
                     NotificacaoMSG = "<img alt="""" src=[Variavel_Imagem_Link] style=""[Controle_MenorQue_800_W][Controle_MenorQue_600_W][Controle_MenorQue_600_W] max-height:600px;max-width:100%;width:auto;height:auto;"">"
 
