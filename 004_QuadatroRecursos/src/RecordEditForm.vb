@@ -84,7 +84,7 @@ Partial Public NotInheritable Class RecordEditForm
                 End If
                 If Trim(Me.categoryCodeTextBox.Text) <> "" Then
                     If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276730715),
-                                    StringResources.GetCachedString(1276648071) & Trim(Me.categoryCodeTextBox.Text) & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+                                    StringResources.GetCachedString(1276648071) & Replace(Trim(Me.categoryCodeTextBox.Text), "'", "''") & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
                         NORRARA.Geral.MsgBox(StringResources.GetCachedString(1277113911), MsgBoxStyle.Exclamation, String.Empty)
                         NORRARA.Visual.Forms.Foco(Me.categoryCodeTextBox, True, True)
                         Exit Sub
@@ -410,7 +410,7 @@ Partial Public NotInheritable Class RecordEditForm
                 Me.itemsGrid.SetValue(lu_int_TamanhoMenor, 6, NORRARA.Numeros.ValEx(Me.itemsGrid.TextMatrix(lu_int_TamanhoMenor, 6), CType(0, NORRARA.Numeros.TiposNumerosValEx)))
             Next lu_int_TamanhoMenor
             If Me.itemsGrid.Rows > 0 Then
-                Me.itemsGrid.Row = 1
+                Me.itemsGrid.Row = 0
             End If
             Me.Enabled = True
         End If
@@ -453,7 +453,7 @@ Partial Public NotInheritable Class RecordEditForm
             codigo = Me.itemsGrid.TextMatrix(ao_int_Linha, 0)
             Select Case ao_int_Coluna
                 Case 0
-                    If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276171485) & codigo & StringResources.GetCachedString(1276645316), lu_obj_ConsultaConta, String.Empty, True, String.Empty, False) > 0 Then
+                    If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276171485) & Replace(codigo, "'", "''") & StringResources.GetCachedString(1276645316), lu_obj_ConsultaConta, String.Empty, True, String.Empty, False) > 0 Then
                         Me.itemsGrid.SetValue(ao_int_Linha, 2, lu_obj_ConsultaConta.Value(StringResources.GetCachedString(1276650351)))
                         Me.itemsGrid.SetValue(ao_int_Linha, 3, String.Empty)
                         Me.itemsGrid.SetValue(ao_int_Linha, 4, lu_obj_ConsultaConta.Value(StringResources.GetCachedString(1276843879)))
