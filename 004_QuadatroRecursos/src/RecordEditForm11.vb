@@ -175,11 +175,13 @@ Public NotInheritable Class RecordEditForm11
 		AppSession.SetDatabase(Banco)
 		' If there are no rows the dialog is never shown, and only a message appears.
 		If Tela.GridSelecao.Rows <= 0 Then
+			Tela.Dispose()
 			Tela = Nothing
 			NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275592839), Microsoft.VisualBasic.MsgBoxStyle.Exclamation, String.Empty)
 			Exit Sub
 		End If
 		Tela.ShowDialog()
+		Tela.Dispose()
 		Tela = Nothing
 	End Sub
 
