@@ -848,10 +848,9 @@ Public NotInheritable Class RecordEditForm13
 
             End If
 
-            ' Needs at least three entries after the split. A header and one row with no trailing
-            ' line separator give UBound 1 and are refused; with the trailing separator, UBound is
-            ' 2.
-            If UBound(Lines) <= 1 Then
+            ' Needs at least two entries after the split. A header and one row with no trailing
+            ' line separator give UBound 1; with the trailing separator, UBound is 2.
+            If UBound(Lines) < 1 Then
 
                 MsgBox(StringResources.GetCachedString(1276165535), MsgBoxStyle.Exclamation, String.Empty)
                 Exit Sub
@@ -859,7 +858,7 @@ Public NotInheritable Class RecordEditForm13
             End If
 
             ' Only the first data line is checked for six fields, indices 0 to 5. Every later line
-            ' is indexed up to 5 as well, so each must have six fields.
+            ' is indexed up to 5 as well, so a later line with fewer fields is skipped.
             Fields = Split(CStr(Lines(1)), StringResources.GetCachedString(1276165629))
 
             If UBound(Fields) <> 5 Then
@@ -883,6 +882,8 @@ Public NotInheritable Class RecordEditForm13
                 If Trim(CStr(Lines(Line))) <> "" Then
 
                     Fields = Split(CStr(Lines(Line)), StringResources.GetCachedString(1276165629))
+
+                    If UBound(Fields) < 5 Then Continue For
 
                     ' Defaults are reset on every line. Only the amount, names, group, document
                     ' and name vary between records.
