@@ -370,6 +370,7 @@ Public NotInheritable Class RecordEditForm17
     ''' </summary>
     Public Sub Initialize(Optional ByVal reload As Boolean = False)
         Static initialized As Boolean
+        Static detailsShrunk As Boolean
         If Not reload AndAlso initialized Then
             Return
         End If
@@ -420,7 +421,10 @@ Public NotInheritable Class RecordEditForm17
         ' toolbar, which is docked to the bottom.
         If Not AppSession.Session.FeatureFlags.myd(True, False) Then
             DetailsGroup.Visible = False
-            Height -= DetailsGroup.Height
+            If Not detailsShrunk Then
+                Height -= DetailsGroup.Height
+                detailsShrunk = True
+            End If
         End If
         ' Every initialization ends on a fresh new code, with the form signalled as New.
         NewButton_Click(Nothing, Nothing)
