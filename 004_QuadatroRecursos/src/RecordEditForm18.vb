@@ -117,9 +117,9 @@ Partial Public NotInheritable Class RecordEditForm18
             Dim recordId As Integer
             ' Both keys are needed for the approval lookup. If either is empty, found stays False,
             ' so the details show the not-found text and the picture is hidden.
-            If QuantityBox.Text <> String.Empty AndAlso CodeBox.Text <> String.Empty Then
-                ' CInt throws OverflowException when the code is above 2147483647, which a
-                ' 10-digit CodeBox can hold.
+            If QuantityBox.Text <> String.Empty AndAlso CodeBox.Text <> String.Empty AndAlso Val(CodeBox.Text) <= Integer.MaxValue AndAlso Val(CodeBox.Text) >= Integer.MinValue Then
+                ' A code above 2147483647, which a 10-digit CodeBox can hold, skips this lookup
+                ' because CInt cannot convert it.
                 recordId = InstallmentData.SelectRecordId(String.Empty, True, QuantityBox.Text, CInt(Val(CodeBox.Text)))
                 If AppSession.GetDatabase().TBExecutaSql(StringResources.Lookup(1277004629) & recordId, rs, String.Empty, True, String.Empty, False) > 0 Then
                     found = True
@@ -214,8 +214,8 @@ Partial Public NotInheritable Class RecordEditForm18
                     NORRARA.Visual.Forms.Foco(CodeBox, True, True)
                     Return
                 End If
-                ' Same CInt overflow as in LoadRecord for codes above 2147483647.
-                If InstallmentData.SelectRecordId(String.Empty, True, QuantityBox.Text, CInt(Val(CodeBox.Text))) <= 0 Then
+                ' As in LoadRecord, codes outside the Integer range cannot resolve to a record id.
+                If Val(CodeBox.Text) > Integer.MaxValue OrElse Val(CodeBox.Text) < Integer.MinValue OrElse InstallmentData.SelectRecordId(String.Empty, True, QuantityBox.Text, CInt(Val(CodeBox.Text))) <= 0 Then
                     NORRARA.Geral.MsgBox(StringResources.Lookup(1277005117), MsgBoxStyle.Exclamation, String.Empty)
                     NORRARA.Visual.Forms.Foco(QuantityBox, True, True)
                     Return
@@ -290,7 +290,7 @@ Partial Public NotInheritable Class RecordEditForm18
 
     Private Sub NewButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles NewButton.Click
         QuantityBox.Text = String.Empty
-        If QuantityBox.Text = String.Empty Then
+        If CodeBox.Text = String.Empty Then
             NORRARA.Visual.Forms.Foco(CodeBox, True, True)
         Else
             NORRARA.Visual.Forms.Foco(QuantityBox, True, True)
