@@ -123,6 +123,7 @@ Partial Public NotInheritable Class RecordEditForm2
                     hDados.Item(StringResources.GetCachedString(1277011557)) = i
                 End If
                 frmSelecionar.Close()
+                frmSelecionar.Dispose()
                 frmSelecionar = Nothing
 
                 ' i is still 0 if the dialog was cancelled or no row was checked, so nothing is
