@@ -366,7 +366,7 @@ Partial Public NotInheritable Class RecordEditForm2
                     Item2 = New Visual.ItemText(String.Empty, String.Empty, String.Empty)
                     ' The seven-slot array places Item2 at index 0 and Item at index 6. The filter
                     ' is built from the code in the row's column 0.
-                    If FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646400), New Visual.ItemText() {Item2, Nothing, Nothing, Nothing, Nothing, Nothing, Item}, StringResources.GetCachedString(1277022170) & Me.GetItemsGrid().TextMatrix(row, 0) & StringResources.GetCachedString(1276645316), String.Empty, AddressSearchForm.FieldSlot.None, String.Empty) Then
+                    If FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646400), New Visual.ItemText() {Item2, Nothing, Nothing, Nothing, Nothing, Nothing, Item}, StringResources.GetCachedString(1277022170) & Replace(Me.GetItemsGrid().TextMatrix(row, 0), "'", "''") & StringResources.GetCachedString(1276645316), String.Empty, AddressSearchForm.FieldSlot.None, String.Empty) Then
                         Me.GetItemsGrid().TextMatrix(row, 5) = Item.Text
                     Else
                         cancel = True
