@@ -97,7 +97,7 @@ Partial Public NotInheritable Class RecordEditForm3
 		Me.SetStatusGroupBox(New System.Windows.Forms.GroupBox)
 		Me.SetLockButton(New NORRARA.Visual.ButtonBloquear)
 		Me.SetPrintPreviewButton(New NORRARA.Visual.ButtonVisImpressao)
-		Me.SetPrintButton(New NORRARA.Visual.ButtonImprimir)
+		Me.SetPrintReportButton(New NORRARA.Visual.ButtonImprimir)
 		Me.SetLastButton(New NORRARA.Visual.ButtonUltimo)
 		Me.SetNextButton(New NORRARA.Visual.ButtonProximo)
 		Me.SetPreviousButton(New NORRARA.Visual.ButtonAnterior)

@@ -96,7 +96,7 @@ Partial Public NotInheritable Class RecordEditForm3
     Friend WithEvents PartialCheck As New NORRARA.Visual.CheckBox
     Friend WithEvents PlanCodeBox As New NORRARA.Visual.TextBox
     Friend WithEvents PrintPreviewButton As NORRARA.Visual.ButtonVisImpressao
-    Friend WithEvents PrintReportButton As New System.Windows.Forms.Button
+    Friend WithEvents PrintReportButton As System.Windows.Forms.Button
     Friend WithEvents QuickSearchButton As NORRARA.Visual.ButtonPesqRapida
     Friend WithEvents RangeLabel As System.Windows.Forms.Label
     Friend WithEvents RecordGrid As NORRARA.Visual.FlexGrid
@@ -368,7 +368,7 @@ Partial Public NotInheritable Class RecordEditForm3
         Return PrintPreviewButton
     End Function
     Friend Function GetPrintableGrid2() As NORRARA.Visual.ButtonImprimir
-        Return CType(_PrintButton, NORRARA.Visual.ButtonImprimir)
+        Return CType(PrintReportButton, NORRARA.Visual.ButtonImprimir)
     End Function
     Friend Function GetProductCodeBox() As NORRARA.Visual.TextBox
         Return _ProductCodeBox
@@ -696,6 +696,9 @@ Partial Public NotInheritable Class RecordEditForm3
     End Sub
     Friend Sub SetPrintPreviewButton(ByVal value As NORRARA.Visual.ButtonVisImpressao)
         PrintPreviewButton = value
+    End Sub
+    Friend Sub SetPrintReportButton(ByVal value As System.Windows.Forms.Button)
+        PrintReportButton = value
     End Sub
     Friend Sub SetPrintTotalsCheck(ByVal value As NORRARA.Visual.CheckBox)
         _PrintTotalsCheck = value
