@@ -41,7 +41,7 @@ Partial Public NotInheritable Class RecordEditForm3
                 AccessControl.ShowInfo(String.Empty)
                 Dim focusControl As Control = GetTotalTextBox()
                 frm.Foco(focusControl, True, True)
-                SetNameTextBox(CType(focusControl, NORRARA.Visual.TextBox))
+                SetTotalTextBox(CType(focusControl, NORRARA.Visual.TextBox))
                 Exit Sub
             End If
 
