@@ -37,11 +37,13 @@ Partial Public Class RecordEditForm3
                 If (Not LastAccessCheck.Checked) And InactiveCheck.Checked Then
                     Geral.MsgBox("Se cadastro inativo é necessário informar último acesso ao cadastro.", MsgBoxStyle.Exclamation, String.Empty)
                     Call Forms.Foco(LastAccessCheck, True, True)
+                    Exit Sub
                 End If
 
                 If (Not GetPrintDetailsCheck.Checked) And GetPrintTotalsCheck.Checked Then
                     Geral.MsgBox("Se boletos inativo é necessário informar última emissão de boleto.", MsgBoxStyle.Exclamation, String.Empty)
                     Call Forms.Foco(GetPrintDetailsCheck, True, True)
+                    Exit Sub
                 End If
 
                 ' The four date-order checks below run only while the record is not locked. Each
@@ -351,7 +353,7 @@ Partial Public Class RecordEditForm3
                 Next
 
                 Dim supplierFilter As String
-                supplierFilter = "O compromisso relativo ao fornecedor '" & EscapeSqlText(GetProductCodeBox.Text) & "'"
+                supplierFilter = "Fornecedor = '" & EscapeSqlText(GetProductCodeBox.Text) & "' AND CodigoFim = "
 
                 ' Saving continues while loading, when the agreement already exists, or when
                 ' CanAddQuantity allows a new one. Otherwise the method ends without a message.
@@ -423,7 +425,7 @@ Partial Public Class RecordEditForm3
                         Dim headerCode As Integer
                         headerCode = Val(AppSession.GetDatabase.TBLerCampoTabela("Codigo", "CtrlFin.dbo.AntecCliCab", "Status = " & 1 & " AND Cliente = '" & EscapeSqlText(GetProductCodeBox.Text) & "' AND CodigoFim = '" & Numeros.ValExStr(ReturnCodeTextBox.Text, True) & "'", False))
                         Call AppSession.GetDatabase.TBApagaRegistro("CtrlFin.dbo.AntecCliCab", "Status = " & 1 & " AND Cliente = '" & EscapeSqlText(GetProductCodeBox.Text) & "' AND CodigoFim = '" & Numeros.ValExStr(ReturnCodeTextBox.Text, True) & "'", False, True, True, "CtrlFin.dbo.OperadoresAlt", String.Empty, String.Empty)
-                        Call AppSession.GetDatabase.TBApagaRegistro("CtrlFin.dbo.AntecCliCab", "Codigo = " & 14 & " AND Cliente = '" & EscapeSqlText(GetProductCodeBox.Text) & "' AND CodigoFim = '" & Numeros.ValExStr(ReturnCodeTextBox.Text, True) & "'", False, True, True, "CtrlFin.dbo.OperadoresAlt", String.Empty, String.Empty)
+                        Call AppSession.GetDatabase.TBApagaRegistro("CtrlFin.dbo.AntecCliCab", "Status = " & 14 & " AND Cliente = '" & EscapeSqlText(GetProductCodeBox.Text) & "' AND CodigoFim = '" & Numeros.ValExStr(ReturnCodeTextBox.Text, True) & "'", False, True, True, "CtrlFin.dbo.OperadoresAlt", String.Empty, String.Empty)
 
                         For i = 0 To GetSearchResultsGrid.Rows - 1
                             ' The text comparison ignores case and matches substrings, so any
