@@ -241,7 +241,11 @@ Partial Public NotInheritable Class RecordEditForm3
             Me.GetSearchResultsGrid().SetCol(StringResources.GetCachedString(1276527172), StringResources.GetCachedString(1276833962), CType(4, TID), False, 0, False, Nothing, False)
             ' This column's width is the measured width of a sample text in the form's font; the
             ' other columns pass 0.
-            Me.GetSearchResultsGrid().SetCol(StringResources.GetCachedString(1276819533), New String("@"c, 40) & StringResources.GetCachedString(1276641638), CType(0, TID), False, CInt(Me.GetSearchResultsGrid().CreateGraphics().MeasureString(StringResources.GetCachedString(1276527188), Me.Font).Width), False, Nothing, False)
+            Dim measuredWidth As Integer
+            Using measureGraphics As System.Drawing.Graphics = Me.GetSearchResultsGrid().CreateGraphics()
+                measuredWidth = CInt(measureGraphics.MeasureString(StringResources.GetCachedString(1276527188), Me.Font).Width)
+            End Using
+            Me.GetSearchResultsGrid().SetCol(StringResources.GetCachedString(1276819533), New String("@"c, 40) & StringResources.GetCachedString(1276641638), CType(0, TID), False, measuredWidth, False, Nothing, False)
             Me.GetSearchResultsGrid().SetCol(StringResources.GetCachedString(1276507442), StringResources.GetCachedString(1277018343) & ReportHelper.BuildDelimiterText(True), CType(2, TID), False, 0, False, Nothing, False)
             Me.GetSearchResultsGrid().SetCol(StringResources.GetCachedString(1276870083), String.Empty, CType(1, TID), False, 0, True, Nothing, False)
             Me.GetSearchResultsGrid().SetCol(StringResources.GetCachedString(1276527536), String.Empty, CType(0, TID), True, 0, False, Nothing, False)
