@@ -45,7 +45,7 @@ Partial Public NotInheritable Class RecordEditForm3
             GetConfirmCheck.Checked = False
             GetExportCheck.Visible = False
             GetExportCheck.Checked = False
-            GetExportCheck.Visible = False
+            GetConfirmCheck.Visible = False
             StatusNoteLabel.Visible = False
             GetPrintHeaderCheck.Visible = False
             GetPrintHeaderCheck.Checked = False
