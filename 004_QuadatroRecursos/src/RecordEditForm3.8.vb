@@ -141,7 +141,7 @@ Partial Public NotInheritable Class RecordEditForm3
                     ' Initialize runs before any box is filled, so it cannot clear the values set
                     ' below.
                     AppHost.AppSession.DocumentEntryForm.Initialize(False)
-                    If GetSearchResultsGrid().Row >= 0 And GetSearchResultsGrid().Row < GetSearchResultsGrid().Rows Then
+                    If pLinha >= 0 And pLinha < GetSearchResultsGrid().Rows Then
                         Dim vScript As String
                         Dim vErro As String = ""
                         vScript = StringResources.GetCachedString(1276529884) & ValExStr(GetItemCodeBox().Text, True) & StringResources.GetCachedString(1276526288) & Replace(GetProductCodeBox().Text, "'", "''") & StringResources.GetCachedString(1276526127) & 1 & StringResources.GetCachedString(1276529681) & Val(GetSearchResultsGrid().TextMatrix(pLinha, 6))
@@ -151,7 +151,7 @@ Partial Public NotInheritable Class RecordEditForm3
                             AppHost.AppSession.DocumentEntryForm.CodigoDocBox.Text = Val(llrs.Value(StringResources.GetCachedString(1276514332)))
                             AppHost.AppSession.DocumentEntryForm.NumeroBox.Text = llrs.Value(StringResources.GetCachedString(1276514372))
                             AppHost.AppSession.DocumentEntryForm.BancoBox.Text = llrs.Value(StringResources.GetCachedString(1276514419))
-                            AppHost.AppSession.DocumentEntryForm.CodigoAlvoBox.Text = GetSearchResultsGrid().TextMatrix(GetSearchResultsGrid().Row, 6)
+                            AppHost.AppSession.DocumentEntryForm.CodigoAlvoBox.Text = GetSearchResultsGrid().TextMatrix(pLinha, 6)
                             ' The key boxes must be set before LoadRecord, which takes no
                             ' arguments.
                             AppHost.AppSession.DocumentEntryForm.LoadRecord()
@@ -272,8 +272,11 @@ Partial Public NotInheritable Class RecordEditForm3
         ' A negative result is stored as 0. When the base value is 0 or less, every adjustment is
         ' skipped and the column gets 0.
         GetSearchResultsGrid().TextMatrix(pLinha, 2) = CStr(If(vValor > 0, vValor, 0))
-        ' Discount text is appended only if the note doesn't already contain it, compared ignoring
-        ' case, so recalculating the same row doesn't repeat it.
+        ' Charge and discount text are each appended only if the note doesn't already contain it,
+        ' compared ignoring case, so recalculating the same row doesn't repeat it.
+        If Trim(vAcrescimos) <> "" AndAlso InStr(1, GetProductNoteText().Text, vAcrescimos, CompareMethod.Text) <= 0 Then
+            GetProductNoteText().Text = GetProductNoteText().Text & If(Trim(GetProductNoteText().Text) = "", "", StringResources.GetCachedString(1276644990)) & vAcrescimos
+        End If
         If Trim(vDescontos) <> "" AndAlso InStr(1, GetProductNoteText().Text, vDescontos, CompareMethod.Text) <= 0 Then
             GetProductNoteText().Text = GetProductNoteText().Text & If(Trim(GetProductNoteText().Text) = "", "", StringResources.GetCachedString(1276644990)) & vDescontos
         End If
