@@ -74,6 +74,7 @@ Partial Public NotInheritable Class RecordEditForm4
                     ' is disabled, so nothing needs restoring.
                     If Not loaded Then
                         MsgBox(StringResources.GetCachedString(1276124325), MsgBoxStyle.Exclamation, String.Empty)
+                        selector.Dispose()
                         selector = Nothing
                         Exit Sub
                     End If
@@ -83,6 +84,7 @@ Partial Public NotInheritable Class RecordEditForm4
                     selector.ShowDialog()
                     '
                     If Not selector.Ok Then
+                        selector.Dispose()
                         selector = Nothing
                         Exit Sub
                     End If
@@ -116,6 +118,7 @@ Partial Public NotInheritable Class RecordEditForm4
                                                 -1, False, True, String.Empty, String.Empty, 0, 0)
                             End If
                         Next
+                        selector.Dispose()
                         selector = Nothing
                         '
                         AppHost.AppSession.SelectionForm.RecalculateAllTotals()
@@ -131,7 +134,10 @@ Partial Public NotInheritable Class RecordEditForm4
         Exit Sub
 falha:
         ExibeErros(Err.GetException(), String.Empty)
+        If selector IsNot Nothing Then selector.Dispose()
         selector = Nothing
+        IsLoaded = False
+        NORRARA.Visual.Forms.Cursor(Nothing)
         Me.Enabled = True
     End Sub
     ''
@@ -160,18 +166,21 @@ falha:
                 NORRARA.Visual.Forms.Foco(NotesTextBox, True, True)
                 Exit Sub
             End If
-            ' There is no error handler in this method, so an exception here leaves the form
-            ' disabled.
+            ' An exception in the delete still reaches the caller, but the form is enabled
+            ' again first.
             Me.Enabled = False
-            If AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276124616), StringResources.GetCachedString(1276823411) & Val(RecordIdTextBox.Text), True, True, False, StringResources.GetCachedString(1276124451) & Val(RecordIdTextBox.Text) & StringResources.GetCachedString(1276120056), String.Empty, String.Empty) Then
-                ' Linked rows are deleted only after the main delete returns True. This call's
-                ' result does not affect deleted.
-                AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276124438), StringResources.GetCachedString(1276823411) & Val(RecordIdTextBox.Text), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
-                deleted = True
-            Else
-                deleted = False
-            End If
-            Me.Enabled = True
+            Try
+                If AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276124616), StringResources.GetCachedString(1276823411) & Val(RecordIdTextBox.Text), True, True, False, StringResources.GetCachedString(1276124451) & Val(RecordIdTextBox.Text) & StringResources.GetCachedString(1276120056), String.Empty, String.Empty) Then
+                    ' Linked rows are deleted only after the main delete returns True. This call's
+                    ' result does not affect deleted.
+                    AppSession.GetDatabase().TBApagaRegistro(StringResources.GetCachedString(1276124438), StringResources.GetCachedString(1276823411) & Val(RecordIdTextBox.Text), False, True, True, StringResources.GetCachedString(1276647978), String.Empty, String.Empty)
+                    deleted = True
+                Else
+                    deleted = False
+                End If
+            Finally
+                Me.Enabled = True
+            End Try
             ' The flag shows 1 when the delete succeeded. Otherwise it shows 2 if it was already
             ' gray, else 0.
             StatusFlag.Signal(If(deleted, CType(1, NORRARA.Visual.InfoFlag.Flags), If(StatusFlag.IsGray, CType(2, NORRARA.Visual.InfoFlag.Flags), CType(0, NORRARA.Visual.InfoFlag.Flags))))
