@@ -77,6 +77,7 @@ Partial Public NotInheritable Class RecordEditForm4
         selector.Hide()
         If selector.PassarSQL(AppSession.GetDatabase(), StringResources.GetCachedString(1276128928) & AppSession.GetDatabase().MontaCriteriosSql(fieldName & StringResources.GetCachedString(1276128883) & Val(IdTextBox.Text), True) & StringResources.GetCachedString(1276124954), False) = False Then
             Geral.MsgBox(StringResources.GetCachedString(1276122044) & title & StringResources.GetCachedString(1276641638), MsgBoxStyle.Exclamation, String.Empty)
+            selector.Dispose()
             selector = Nothing
             Exit Sub
         End If
@@ -85,6 +86,7 @@ Partial Public NotInheritable Class RecordEditForm4
         selector.cmdMarcarTodos_Click(Nothing, Nothing)
         selector.ShowDialog()
         If selector.Ok = False Then
+            selector.Dispose()
             selector = Nothing
             Exit Sub
         End If
@@ -108,6 +110,7 @@ Partial Public NotInheritable Class RecordEditForm4
         ' Unit status is applied, and the record reloaded, before the total is saved. The saved
         ' total is read from TotalValueTextBox after LoadRecord refreshes it.
         AccountingRules.ApplyUnitStatusChanges(CInt(Val(IdTextBox.Text)), 0)
+        selector.Dispose()
         selector = Nothing
         Me.Enabled = True
         NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
@@ -122,6 +125,7 @@ Partial Public NotInheritable Class RecordEditForm4
 
         Exit Sub
 ErrorHandler:
+        If selector IsNot Nothing Then selector.Dispose()
         selector = Nothing
         Me.Enabled = True
         NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
