@@ -273,6 +273,7 @@ Partial Public NotInheritable Class RecordEditForm4
             AppSession.SetDatabase(Banco)
             If Not SqlOk Then
                 NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276127466), MsgBoxStyle.Exclamation, String.Empty)
+                Selecao.Dispose()
                 Selecao = Nothing
                 Return
             End If
@@ -282,6 +283,7 @@ Partial Public NotInheritable Class RecordEditForm4
             Selecao.cmdMarcarTodos_Click(Nothing, Nothing)
             Selecao.ShowDialog()
             If Not Selecao.Ok Then
+                Selecao.Dispose()
                 Selecao = Nothing
                 Return
             End If
@@ -308,6 +310,7 @@ Partial Public NotInheritable Class RecordEditForm4
                 End If
             Next
 
+            Selecao.Dispose()
             Selecao = Nothing
             My.Forms.RecordForm8.RecalculateTotal()
             My.Forms.RecordForm8.MainTabs.SelectedIndex = 0
@@ -323,6 +326,7 @@ Partial Public NotInheritable Class RecordEditForm4
         Finally
             ' This also runs on the early returns, so the form is always re-enabled and the cursor
             ' reset.
+            If Selecao IsNot Nothing Then Selecao.Dispose()
             Selecao = Nothing
             NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
             Me.Enabled = True
