@@ -388,9 +388,9 @@ Public NotInheritable Class RecordEditForm5
     End Sub
 
     Private Sub BuscaNome()
-        ' CodeBox is cleared only when the selector's leading number is 0. For other options the
-        ' key typed by the user is kept.
-        If Val(OperationSelector.Text) = 0 Then
+        ' CodeBox is cleared only when the selector's leading number is 1, where it shows the
+        ' computed key. For other options the key typed by the user is kept.
+        If Val(OperationSelector.Text) = 1 Then
             CodeBox.Text = String.Empty
         End If
     End Sub
@@ -446,8 +446,9 @@ Public NotInheritable Class RecordEditForm5
             Exit Sub
         End If
 
-        If Val(NameBox.Text) <= 0 Then
-            ' The number must be positive; blank or zero text gives 0 from Val and is rejected.
+        If Val(NameBox.Text) <= 0 OrElse Val(NameBox.Text) > Integer.MaxValue Then
+            ' The number must be positive and at most 2147483647; blank or zero text gives 0 from Val
+            ' and is rejected.
             NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276441003), MsgBoxStyle.Exclamation, String.Empty)
             Me.Enabled = True
             NORRARA.Visual.Forms.Foco(NameBox, True, True)
@@ -476,7 +477,7 @@ Public NotInheritable Class RecordEditForm5
             Exit Sub
         End If
 
-        If Val(NameBox.Text) <= 0 Then
+        If Val(NameBox.Text) <= 0 OrElse Val(NameBox.Text) > Integer.MaxValue Then
             NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276440973), MsgBoxStyle.Exclamation, String.Empty)
             Me.Enabled = True
             NORRARA.Visual.Forms.Foco(NameBox, True, True)
@@ -493,8 +494,8 @@ Public NotInheritable Class RecordEditForm5
         End If
 
         Dim strMsg As String
-        ' Every check above has passed, so NameBox holds a positive number. CInt accepts at most
-        ' 2147483647, but the box allows ten digits.
+        ' Every check above has passed, so NameBox holds a positive number that CInt accepts
+        ' (at most 2147483647, although the box allows ten digits).
         Dim intInicial As Integer = CInt(Val(NameBox.Text))
         intFinal = 0
         Dim strTipo As String
