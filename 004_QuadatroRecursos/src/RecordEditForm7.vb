@@ -42,7 +42,7 @@ Public NotInheritable Class RecordEditForm7
                     LockButton.Checked = False
                 End If
                 ok = AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276694838), _
-                    New String() {StringResources.GetCachedString(1276644844), "Vra43C73", "hhmdg", StringResources.GetCachedString(1276627542), StringResources.GetCachedString(1276627876), "Ativo?"}, _
+                    New String() {StringResources.GetCachedString(1276644844), "Vra43C73", "hhmdg", StringResources.GetCachedString(1276627542), StringResources.GetCachedString(1276627876), "hhmee"}, _
                     New Object() {Val(CodeBox.Text), DescriptionBox.Text, NotesBox.Text, Val(CategoryCombo.Text), If(FlagCheck.Checked, 1, 0), If(ActiveCheck.Checked, 1, 0)}, _
                     StringResources.GetCachedString(1276644309) & Val(CodeBox.Text), True, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False, String.Empty, String.Empty)
                 ' This second update runs only after a successful save with the highlight flag
@@ -51,7 +51,8 @@ Public NotInheritable Class RecordEditForm7
                     NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276627840), MsgBoxStyle.Exclamation, String.Empty)
                 End If
                 Me.Enabled = True
-                ' On failure a new record stays marked new, and any other record is marked clear.
+                ' On failure a new record stays marked new, and any other record is marked changed and
+                ' not saved (Limpo is the red sign).
                 InfoFlag.Signal(If(ok, NORRARA.Visual.InfoFlag.Flags.Regular, If(InfoFlag.IsGray, NORRARA.Visual.InfoFlag.Flags.Novo, NORRARA.Visual.InfoFlag.Flags.Limpo)))
             End If
         End If
