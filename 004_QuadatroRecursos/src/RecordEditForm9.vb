@@ -81,12 +81,12 @@ Public NotInheritable Class RecordEditForm9
                     Forms.Foco(EndDatePicker, True, True)
                     Exit Sub
                 End If
-                If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276771895), "Codigo >= " & Numeros.ValLong(CodeBox.Text) & " AND Codigo <= " & Numeros.ValLong(CodeBox.Text) & ")", True, StringResources.GetCachedString(1276682617)) Then
+                If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276771895), "(Codigo > " & Numeros.ValLong(CodeBox.Text) & " AND Codigo <= " & Numeros.ValLong(ReferenceBox.Text) & ")", True, StringResources.GetCachedString(1276682617)) Then
                     Geral.MsgBox("Existe escalas registradas neste agrupamento." & vbNewLine & "Escolha outro código inicial.", MsgBoxStyle.Exclamation, String.Empty)
                     Forms.Foco(CodeBox, True, True)
                     Exit Sub
                 End If
-                If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276771895), "Codigo >= " & Numeros.ValLong(ReferenceBox.Text) & " AND Codigo <= " & Numeros.ValLong(ReferenceBox.Text) & ")", True, StringResources.GetCachedString(1276682617)) Then
+                If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276771895), "(Codigo >= " & Numeros.ValLong(ReferenceBox.Text) & " AND Codigo <= " & Numeros.ValLong(ReferenceBox.Text) & " AND Codigo <> " & Numeros.ValLong(CodeBox.Text) & ")", True, StringResources.GetCachedString(1276682617)) Then
                     Geral.MsgBox("Já existe um agrupamento com esta mesma data final." & vbNewLine & "Escolha outra data.", MsgBoxStyle.Exclamation, String.Empty)
                     Forms.Foco(CodeBox, True, True)
                     Exit Sub
@@ -202,7 +202,7 @@ Public NotInheritable Class RecordEditForm9
         If Not LockButton.Checked Then
             StatusFlag.Disabled = True
 
-            If AppSession.GetDatabase().TBExecutaSql("SELECT * FROM [Produtos] WHERE Codigo = " & Numeros.ValLong(CodeBox.Text) & ")", Rst, String.Empty, True, String.Empty, False) > 0 Then
+            If AppSession.GetDatabase().TBExecutaSql("SELECT * FROM " & StringResources.GetCachedString(1276771895) & " WHERE " & StringResources.GetCachedString(1277027010) & Numeros.ValLong(CodeBox.Text) & ")", Rst, String.Empty, True, String.Empty, False) > 0 Then
                 ReferenceBox.Text = CStr(Rst.Value(StringResources.GetCachedString(1277027058)))
                 StartDatePicker.Value = Rst.ValueDate(StringResources.GetCachedString(1277026517))
                 EndDatePicker.Value = Rst.ValueDate(StringResources.GetCachedString(1277026346))
