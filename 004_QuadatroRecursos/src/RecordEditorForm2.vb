@@ -65,12 +65,14 @@ Public NotInheritable Class RecordEditorForm2
         ' Each item starts with its index, so Val(StatusCombo.Text) saves 0, 1 or 2. The loader
         ' uses the stored value directly as SelectedIndex, so the item order must match the
         ' leading digit.
+        StatusCombo.Items.Clear()
         StatusCombo.Items.Add(0 & " cada 30 dias(cada mês)")
         StatusCombo.Items.Add(1 & " cada 360 dias(cada ano)")
         StatusCombo.Items.Add(2 & " última parcela")
         StatusCombo.SelectedIndex = 0
 
 #Region " PARCELAS "
+        ItemsGrid.ClearCols()
         ItemsGrid.SetCol("% Parcela", "Qtde. percentual das parcelas a serem geradas neste modelo.",
                          NORRARA.Visual.TiposDados.Numeros2Decimal,
                          False, 0, False, Nothing, False)
