@@ -207,8 +207,8 @@ Partial Public NotInheritable Class RecordEditorForm5
                 End If
                 If TaxIdBox.Text <> String.Empty Then
                     ' A value longer than 11 characters is checked as a CNPJ, otherwise as a CPF.
-                    ' The length is measured on the text as typed.
-                    If Len(TaxIdBox.Text) > 11 Then
+                    ' The length is measured on the digits only.
+                    If Len(Formatacao.So_Numeros(TaxIdBox.Text, False)) > 11 Then
                         If Not Validacoes.Verifica_CNPJ(Formatacao.So_Numeros(TaxIdBox.Text, False)) Then
                             Geral.MsgBox(StringResources.GetCachedString(1276958267), MsgBoxStyle.Exclamation, String.Empty)
                             Visual.Forms.Foco(TaxIdBox, True, True) : Exit Sub
