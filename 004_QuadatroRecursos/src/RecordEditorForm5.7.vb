@@ -477,7 +477,7 @@ Partial Public NotInheritable Class RecordEditorForm5
 
         RecordX = GetTextSearch
         FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646435), RecordX, String.Empty, String.Empty, 0, String.Empty)
-        ProjectClientBox = RecordX
+        GetTextSearch = RecordX
 
     End Sub
 
