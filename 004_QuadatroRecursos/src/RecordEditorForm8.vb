@@ -686,9 +686,9 @@ Partial Public NotInheritable Class RecordEditorForm8
         ElseIf situation = 8 Then
 
             primaryCode = CInt(Val(Me.GetPrimaryCodeTextBox.Text))
-            secondaryCode = CInt(Val(Me.GetCodeTextBox.Text))
+            secondaryCode = CInt(If(Math.Abs(Val(Me.GetCodeTextBox.Text)) > Integer.MaxValue, 0, Val(Me.GetCodeTextBox.Text)))
 
-            If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276703658), StringResources.GetCachedString(1276823411) & CStr(primaryCode) & StringResources.GetCachedString(1276533729) & CStr(secondaryCode), True, StringResources.GetCachedString(1276682617)) Then
+            If Math.Abs(Val(Me.GetCodeTextBox.Text)) > Integer.MaxValue OrElse Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276703658), StringResources.GetCachedString(1276823411) & CStr(primaryCode) & StringResources.GetCachedString(1276533729) & CStr(secondaryCode), True, StringResources.GetCachedString(1276682617)) Then
 
                 NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276624038), MsgBoxStyle.Exclamation, String.Empty)
 
@@ -868,7 +868,7 @@ Partial Public NotInheritable Class RecordEditorForm8
         Dim nodeTag As String
 
         nodeTag = NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1276682548), CStr(firstCode), False, String.Empty) & NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1276846205), CStr(secondCode), False, String.Empty) & NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1276943974), CStr(thirdCode), False, String.Empty)
-        Me.GetTreeView.Nodes.Find(parentKey, True)(0).Nodes.Add(StringResources.GetCachedString(1276623509) & CStr(firstCode) & StringResources.GetCachedString(1276623615) & CStr(secondCode) & StringResources.GetCachedString(1276685616) & CStr(thirdCode), StringResources.GetCachedString(1276645601), StringResources.GetCachedString(1276645601)).Tag = nodeTag
+        Me.GetTreeView.Nodes.Find(parentKey, True)(0).Nodes.Add(StringResources.GetCachedString(1276623509) & CStr(firstCode) & StringResources.GetCachedString(1276623615) & CStr(secondCode) & StringResources.GetCachedString(1276685616) & CStr(thirdCode), StringResources.GetCachedString(1276623509) & CStr(firstCode) & StringResources.GetCachedString(1276623615) & CStr(secondCode) & StringResources.GetCachedString(1276685616) & CStr(thirdCode), StringResources.GetCachedString(1276645601), StringResources.GetCachedString(1276645601)).Tag = nodeTag
 
     End Sub
 
@@ -1027,7 +1027,7 @@ Partial Public NotInheritable Class RecordEditorForm8
         Dim nodeTag As String = NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1276685264), CStr(positionNumber), False, String.Empty) & NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1276647699), codeText, False, String.Empty) & NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1276846295), suffix, False, String.Empty) & NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1277125424), CStr(9), False, String.Empty)
         Dim period As String
 
-        If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276622887) & CStr(Val(Me.GetFourthCodeTextBox.Text)) & StringResources.GetCachedString(1276623328) & SqlText(codeText) & StringResources.GetCachedString(1276623304) & SqlText(suffix) & StringResources.GetCachedString(1276645316), records, String.Empty, True, String.Empty, False) > 0 Then
+        If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276622887) & CStr(positionNumber) & StringResources.GetCachedString(1276623328) & SqlText(codeText) & StringResources.GetCachedString(1276623304) & SqlText(suffix) & StringResources.GetCachedString(1276645316), records, String.Empty, True, String.Empty, False) > 0 Then
 
             period = StringResources.GetCachedString(1276623894) &
                 Microsoft.VisualBasic.CompilerServices.NewLateBinding.LateGet(Nothing, GetType(NORRARA.Formatacao), StringResources.GetCachedString(1276830220), New Object() {records.Value(StringResources.GetCachedString(1276822729)), CType(3, NORRARA.Formatacao.FormatoDatas)}, Nothing, Nothing, Nothing) &
@@ -1230,7 +1230,7 @@ Partial Public NotInheritable Class RecordEditorForm8
 
         Dim records As NORRARA.Dados.Recordset = Nothing
         Dim nodeKey As String = parentKey & StringResources.GetCachedString(1276626366) & CStr(code) & StringResources.GetCachedString(1276685616) & suffix & StringResources.GetCachedString(1276685616) & CStr(positionNumber)
-        Dim nodeTag As String = NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1276647699), CStr(positionNumber), False, String.Empty) & NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1276647699), CStr(code), False, String.Empty) & NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1276846295), suffix, False, String.Empty) & NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1277125424), CStr(10), False, String.Empty)
+        Dim nodeTag As String = NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1276685264), CStr(positionNumber), False, String.Empty) & NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1276647699), CStr(code), False, String.Empty) & NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1276846295), suffix, False, String.Empty) & NORRARA.XHtml.GravarTag(StringResources.GetCachedString(1277125424), CStr(10), False, String.Empty)
         Dim period As String
 
         If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1277131196) & CStr(code) & StringResources.GetCachedString(1277131255) & SqlText(suffix) & StringResources.GetCachedString(1276645316), records, String.Empty, True, String.Empty, False) > 0 Then
