@@ -54,12 +54,14 @@ Public NotInheritable Class RecordEntryForm
 
          ' With no rows there is no other code to choose, so the dialog is never shown.
          If FormSelecao.GridSelecao.Rows <= 0 Then
+            FormSelecao.Dispose()
             FormSelecao = Nothing
             NORRARA.Geral.MsgBox("Não há outro código para selecionar.", MsgBoxStyle.Exclamation, String.Empty)
             Exit Sub
          End If
          FormSelecao.ShowDialog()
 
+         FormSelecao.Dispose()
          FormSelecao = Nothing
       End If
    End Sub
