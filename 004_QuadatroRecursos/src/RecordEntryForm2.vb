@@ -597,7 +597,7 @@ Partial Public NotInheritable Class RecordEntryForm2
 				If IsDate(rs.ValueDate(StringResources.GetCachedString(1275744039))) Then
 					DateFrom.Value = rs.ValueDate(StringResources.GetCachedString(1275744039))
 				End If
-				If IsDate(rs.ValueDate(StringResources.GetCachedString(1275744039))) Then
+				If IsDate(rs.ValueDate(StringResources.GetCachedString(1275744049))) Then
 					DateTo.Value = rs.ValueDate(StringResources.GetCachedString(1275744049))
 				End If
 				If IsDate(rs.ValueDate(StringResources.GetCachedString(1276921529))) Then
@@ -607,7 +607,6 @@ Partial Public NotInheritable Class RecordEntryForm2
 				ItemCode.Text = CStr(rs.Value(StringResources.GetCachedString(1276682548)))
 				TotalText.Text = ReportHelper.FormatTwoDecimals(CStr(Microsoft.VisualBasic.CompilerServices.NewLateBinding.LateGet(Nothing, GetType(NORRARA.Numeros), StringResources.GetCachedString(1276825081), New Object() {rs.Value(StringResources.GetCachedString(1276651479))}, Nothing, Nothing, Nothing)), "")
 				CustomerCode.Text = CStr(rs.Value(StringResources.GetCachedString(1276836372)))
-				CategoryCode.Text = CStr(rs.Value(StringResources.GetCachedString(1276870083)))
 				CodeExtra.Text = CStr(rs.Value(StringResources.GetCachedString(1276514395)))
 				SeqCode.Text = CStr(rs.Value(StringResources.GetCachedString(1276868179)))
 				NotesText.Text = CStr(rs.Value(StringResources.GetCachedString(1276644303)))
@@ -618,7 +617,8 @@ Partial Public NotInheritable Class RecordEntryForm2
 				CAD_ListaGuiasCAD_Click(StatusCombo, New System.EventArgs)
 
 				' These are set after the status refresh, which would otherwise replace them with
-				' the total and today's date.
+				' the total, the pending count and today's date.
+				CategoryCode.Text = CStr(rs.Value(StringResources.GetCachedString(1276870083)))
 				AmountText.Text = ReportHelper.FormatTwoDecimals(CStr(rs.Value(StringResources.GetCachedString(1276517478))), "")
 				HiddenDate.Value = rs.ValueDate(StringResources.GetCachedString(1276517399))
 
