@@ -30,8 +30,9 @@ Partial Public NotInheritable Class RecordForm13
                 While Not OPRec.EOF
                     Operacoes &= If(Operacoes.Length = 0, String.Empty, vbNewLine) & OPRec.ValueStr("ID_Operacao")
                     ' The cut-off here and the 5 subtracted below must change together, or the
-                    ' "..." count will not match the IDs listed.
-                    If OPRec.AbsolutePosition > 5 Then Exit While
+                    ' "..." count will not match the IDs listed. Positions start at 0, so 4 is the
+                    ' fifth ID.
+                    If OPRec.AbsolutePosition >= 4 Then Exit While
                     OPRec.MoveNext()
                 End While
                 ' Counts the IDs left out of the message. For example, 9 operations gives "... 4",
@@ -109,7 +110,7 @@ Partial Public NotInheritable Class RecordForm13
                                                     TX_Codigo.Text,
                                                     IU_Nome.Text,
                                                     IU_Obs.Text,
-                                                    Val(IU_Tipo.Text),
+                                                    IU_Tipo.SelectedIndex,
                                                     If(CH_Padrao.Checked, 1, 0)
                                                  },
                                     "Codigo = " & CodigoSql() & ";",
@@ -205,8 +206,8 @@ Partial Public NotInheritable Class RecordForm13
             Me.IF_Status.Start(New Control() {Me.TX_Codigo})
 
             Me.IU_Tipo.Items.Clear()
-            ' The item order must match the stored Tipo values shown on the right. The load looks
-            ' items up by that number.
+            ' The item order must match the stored Tipo values shown on the right. The save
+            ' stores the selected index, and the load selects the item at that index.
             Me.IU_Tipo.Items.Add("Fornecimento/Consumo")        '0
             Me.IU_Tipo.Items.Add("Fornecimento/Fornecimento")   '1
             Me.IU_Tipo.Items.Add("Fornecimento/Distribuição")   '2
@@ -241,7 +242,8 @@ Partial Public NotInheritable Class RecordForm13
             Dim IB_Err As Boolean = AppSession.GetDatabase().TBExecutaSql(SQL, rsDados, Msg_Err, True, String.Empty, False) > 0
 
             If IB_Err = True Then
-                IU_Tipo.SelectedIndex = Visual.Forms.LocalizaItemCombo(IU_Tipo, CStr(rsDados.ValueInteger("Tipo")), True, True, -1)
+                Dim Tipo As Integer = rsDados.ValueInteger("Tipo")
+                IU_Tipo.SelectedIndex = If(Tipo >= 0 AndAlso Tipo < IU_Tipo.Items.Count, Tipo, 0)
                 IU_Nome.Text = rsDados.ValueStr("Nome")
                 IU_Obs.Text = rsDados.ValueStr("Obs")
                 ' Any stored value other than 1 reads as unchecked.
@@ -319,7 +321,7 @@ Partial Public NotInheritable Class RecordForm13
                     ' Accepts at most 6 characters here, against 10 for the screen code.
                     If Visual.Forms.Digitar("Altera o Código do Item de Menu", "Informe o Código do Item" & " (" & TX_Codigo.Text & StringResources.GetCachedString(1276641789) & IU_Nome.Text & ") :", i, 6, Visual.TiposDados.Inteiro, False, String.Empty) = True Then
                         i = ReportHelper.FormatQuantityCell(CStr(Numeros.ValEx(i, NORRARA.Numeros.TiposNumerosValEx.sem_sinal)), String.Empty, True)
-                        If Geral.MsgBox_Pergunta("Confirma a alteração do Código do Menu" &
+                        If Numeros.ValEx(i, NORRARA.Numeros.TiposNumerosValEx.sem_sinal) <> 0 AndAlso Geral.MsgBox_Pergunta("Confirma a alteração do Código do Menu" &
                                                   vbNewLine & "do Item de Menu com o Código = " & TX_Codigo.Text &
                                                   vbNewLine & "para o novo Código do Menu = " & i & " ?", MsgBoxStyle.DefaultButton2, String.Empty) = True Then
                             If PriceRecalculator.SetMarkup(TX_Codigo.Text, Numeros.ValEx(i, NORRARA.Numeros.TiposNumerosValEx.sem_sinal)) = True Then
