@@ -315,7 +315,7 @@ Public NotInheritable Class RecordForm15
     End Sub
 
     Private Sub QuaternaryCodeBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles QuaternaryCodeBox.TextChanged
-        If Val(QuaternaryCodeBox.Text) = 0 Then
+        If Trim(QuaternaryCodeBox.Text) = String.Empty Then
             SecondaryNameBox.Text = StringResources.GetCachedString(1276644933)
         Else
             ' Single quotes are doubled so the text can sit inside a quoted SQL literal.
