@@ -27,8 +27,8 @@ Public NotInheritable Class RecordForm2
             End If
             Me.Enabled = True
             ' Red after a delete means the number no longer has a record. If the delete did not
-            ' happen, a gray flag stays gray and anything else shows green.
-            StatusFlag.Signal(If(deleted, NORRARA.Visual.InfoFlag.Flags.Red, If(StatusFlag.IsGray, NORRARA.Visual.InfoFlag.Flags.Gray, NORRARA.Visual.InfoFlag.Flags.Green)))
+            ' happen, the flag keeps its current colour.
+            If deleted Then StatusFlag.Signal(NORRARA.Visual.InfoFlag.Flags.Red)
         End If
     End Sub
 
