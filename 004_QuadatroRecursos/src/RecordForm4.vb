@@ -173,7 +173,7 @@ Public NotInheritable Class RecordForm4
                     If AppHelpers.TryResolveOwner(NumberTextBox.Text,
                                                   Trim(CostsGrid.TextMatrix(row, 0)),
                                                   message) Then
-                        NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276635423) & row & StringResources.GetCachedString(1276388065) & message,
+                        NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276635423) & (row + 1) & StringResources.GetCachedString(1276388065) & message,
                                           MsgBoxStyle.Exclamation, String.Empty)
                         CostsGrid.Row = row
                         CostsGrid.Col = 0
@@ -245,7 +245,7 @@ Public NotInheritable Class RecordForm4
                     If AppHelpers.TryResolveOwner(NumberTextBox.Text,
                                                   Trim(MaterialsGrid.TextMatrix(row, 1)),
                                                   message) Then
-                        NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276639210) & row & StringResources.GetCachedString(1276388065) & message,
+                        NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276639210) & (row + 1) & StringResources.GetCachedString(1276388065) & message,
                                           MsgBoxStyle.Exclamation, String.Empty)
                         MaterialsGrid.Row = row
                         MaterialsGrid.Col = 1
