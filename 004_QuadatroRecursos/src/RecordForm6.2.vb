@@ -21,7 +21,7 @@ Partial Public NotInheritable Class RecordForm6
         End If
     End Sub
 
-    Private Sub OnTypeChanged(ByVal am As Object, ByVal an As EventArgs) Handles Me.FormClosed
+    Private Sub OnTypeChanged(ByVal am As Object, ByVal an As EventArgs) Handles StatusComboBox.TextChanged
         If Val(TypeTextBox.Text) = 1 Then
             ExpiryDateLabel.Visible = True
             GetExpiryDatePicker.Visible = True
