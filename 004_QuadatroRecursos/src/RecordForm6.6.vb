@@ -17,7 +17,7 @@ Partial Public NotInheritable Class RecordForm6
         Dim CodLido, Escolha As String
 
         Dim Existe As Boolean
-        Existe = AppSession.GetDatabase().TBRegistroExiste(StringResources.Lookup(1276710652), StringResources.Lookup(1277026663) & Me.GetDescriptionTextBox().Text & StringResources.Lookup(1277094009) & Me.GetNotesTextBox().Text & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text), True, StringResources.Lookup(1276682617))
+        Existe = AppSession.GetDatabase().TBRegistroExiste(StringResources.Lookup(1276710652), StringResources.Lookup(1277026663) & SqlText(Me.GetDescriptionTextBox().Text) & StringResources.Lookup(1277094009) & SqlText(Me.GetNotesTextBox().Text) & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text), True, StringResources.Lookup(1276682617))
 
         If Val(Me.GetSearchTextBox().Text) > 0 Then
             If AccessControl.CheckAccess(StringResources.Lookup(1276643702), StringResources.Lookup(1276644140), DialogMode.Edit, False, String.Empty, False) Then
@@ -25,8 +25,8 @@ Partial Public NotInheritable Class RecordForm6
                     If Existe = True Then
                         CodLido = UCase(Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.Lookup(1276644844), StringResources.Lookup(1276730715), StringResources.Lookup(1276518666), False)))
                         If CodLido <> String.Empty And CodLido <> UCase(Trim(Me.GetNotesTextBox().Text)) Then
-                            If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.Lookup(1276682506), StringResources.Lookup(1276710652), StringResources.Lookup(1276870961) & Me.GetNotesTextBox().Text & StringResources.Lookup(1276881382) & Me.GetDescriptionTextBox().Text & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text), False)) <= 0 Then
-                                If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.Lookup(1276824784), StringResources.Lookup(1276709989), StringResources.Lookup(1276870961) & Me.GetNotesTextBox().Text & StringResources.Lookup(1276881382) & Me.GetDescriptionTextBox().Text & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text), False)) = 0 Then
+                            If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.Lookup(1276682506), StringResources.Lookup(1276710652), StringResources.Lookup(1276870961) & SqlText(Me.GetNotesTextBox().Text) & StringResources.Lookup(1276881382) & SqlText(Me.GetDescriptionTextBox().Text) & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text), False)) <= 0 Then
+                                If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.Lookup(1276824784), StringResources.Lookup(1276709989), StringResources.Lookup(1276870961) & SqlText(Me.GetNotesTextBox().Text) & StringResources.Lookup(1276881382) & SqlText(Me.GetDescriptionTextBox().Text) & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text), False)) = 0 Then
                                     Call PopMenu.AddMenu(StringResources.Lookup(1276531010), StringResources.Lookup(1276522135), False, False, True, True, Nothing)
                                     Call PopMenu.AddMenu(StringResources.Lookup(1276522224), StringResources.Lookup(1276521994), False, False, True, True, Nothing)
                                 End If
@@ -84,8 +84,8 @@ Partial Public NotInheritable Class RecordForm6
         frm = New frmSelecionar
         frm.Hide()
         Dim Db As BaseDadosX = AppSession.GetDatabase()
-        frm.PassarSQL(Db, StringResources.Lookup(1276534401) & Val(Me.GetSearchTextBox().Text) & StringResources.Lookup(1276534662) & Me.GetNotesTextBox().Text & StringResources.Lookup(1276534770) _
-                      & Me.GetDescriptionTextBox().Text & StringResources.Lookup(1276534747) & Val(Me.GetSearchTextBox().Text) & StringResources.Lookup(1276534529) _
+        frm.PassarSQL(Db, StringResources.Lookup(1276534401) & Val(Me.GetSearchTextBox().Text) & StringResources.Lookup(1276534662) & SqlText(Me.GetNotesTextBox().Text) & StringResources.Lookup(1276534770) _
+                      & SqlText(Me.GetDescriptionTextBox().Text) & StringResources.Lookup(1276534747) & Val(Me.GetSearchTextBox().Text) & StringResources.Lookup(1276534529) _
                       & UCase(Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.Lookup(1276644844), StringResources.Lookup(1276730715), StringResources.Lookup(1276518666), False))) & StringResources.Lookup(1276645316), False)
         AppSession.SetDatabase(Db)
 
@@ -137,6 +137,7 @@ Partial Public NotInheritable Class RecordForm6
                 If gf Is Nothing Then
                     Me.Enabled = True
                     Forms.Cursor(Nothing, Nothing)
+                    frm.Dispose()
                     frm = Nothing
                     Exit Sub
                 End If
@@ -164,9 +165,9 @@ Partial Public NotInheritable Class RecordForm6
                 End If
                 If LinhaNova Then
                     If iI = 0 Then
-                        Chave = StringResources.Lookup(1276870961) & Me.GetNotesTextBox().Text & StringResources.Lookup(1276534079) & Me.GetDescriptionTextBox().Text & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text)
+                        Chave = StringResources.Lookup(1276870961) & SqlText(Me.GetNotesTextBox().Text) & StringResources.Lookup(1276534079) & SqlText(Me.GetDescriptionTextBox().Text) & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text)
                     Else
-                        Chave = StringResources.Lookup(1276870961) & frm.DadosSelecao(iint, 1) & StringResources.Lookup(1276534079) & frm.DadosSelecao(iint, 2) & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text)
+                        Chave = StringResources.Lookup(1276870961) & SqlText(frm.DadosSelecao(iint, 1)) & StringResources.Lookup(1276534079) & SqlText(frm.DadosSelecao(iint, 2)) & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text)
                     End If
                     If AppSession.GetDatabase().TBExecutaSql(StringResources.Lookup(1276534038) & Chave, rsTit, String.Empty, True, String.Empty, False) > 0 Then
                         Do While rsTit.EOF = False
@@ -183,10 +184,10 @@ Partial Public NotInheritable Class RecordForm6
             Vt = 0
 
             ' Para as linhas selecionadas do frmSelecionar
-            DS = StringResources.Lookup(1276524010) & Me.GetNotesTextBox().Text & StringResources.Lookup(1276881382) & Me.GetDescriptionTextBox().Text & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text) & StringResources.Lookup(1276644587)
+            DS = StringResources.Lookup(1276524010) & SqlText(Me.GetNotesTextBox().Text) & StringResources.Lookup(1276881382) & SqlText(Me.GetDescriptionTextBox().Text) & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text) & StringResources.Lookup(1276644587)
             For iI = 0 To frm.TotalLinhas - 1
                 If frm.LinhaMarcada(iI) Then
-                    DS = DS & StringResources.Lookup(1276524021) & frm.DadosSelecao(iI, 1) & StringResources.Lookup(1276881382) & frm.DadosSelecao(iI, 2) & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text) & StringResources.Lookup(1276645201)
+                    DS = DS & StringResources.Lookup(1276524021) & SqlText(frm.DadosSelecao(iI, 1)) & StringResources.Lookup(1276881382) & SqlText(frm.DadosSelecao(iI, 2)) & StringResources.Lookup(1276645067) & Val(Me.GetSearchTextBox().Text) & StringResources.Lookup(1276645201)
                 End If
             Next
             DS = StringResources.Lookup(1276835723) & DS & StringResources.Lookup(1276645201)
@@ -342,6 +343,7 @@ Partial Public NotInheritable Class RecordForm6
             Call Me.ApplyCodeChange()
         End If
 
+        frm.Dispose()
         frm = Nothing
     End Sub
 
