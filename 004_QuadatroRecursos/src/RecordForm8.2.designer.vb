@@ -184,7 +184,7 @@ Partial Public NotInheritable Class RecordForm8
         Me.MainTabs.ItemSize = New System.Drawing.Size(42, 18)
         Me.MainTabs.Location = New System.Drawing.Point(6, 122)
         Me.MainTabs.Name = "TabControl1"
-        Me.MainTabs.SelectedIndex = 2
+        Me.MainTabs.SelectedIndex = 0
         Me.MainTabs.Size = New System.Drawing.Size(732, 356)
         Me.MainTabs.TabIndex = 24
         '
