@@ -493,7 +493,9 @@ Partial Public NotInheritable Class RecordForm8
 
                     If AppSession.Session.FeatureFlags.IsEnabled() Then
 
-                        nModo = InstallmentData.GetPaymentModeFor(oRSDados.ValueInteger(StringResources.GetCachedString(1276893498)))
+                        If oRSDados IsNot Nothing AndAlso Not oRSDados.EOF Then
+                            nModo = InstallmentData.GetPaymentModeFor(oRSDados.ValueInteger(StringResources.GetCachedString(1276893498)))
+                        End If
 
                         nLimite = InstallmentData.GetConfiguredLimit()
                         ' The cash mode selects the configured limit and the installments mode the
