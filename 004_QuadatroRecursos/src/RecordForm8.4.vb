@@ -118,6 +118,7 @@ Partial Public NotInheritable Class RecordForm8
         '
         Call Me.UpdateLineTotal(SelectedRowUp)
         _adding = False
+        Return SelectedRowUp
     End Function
 
 End Class
