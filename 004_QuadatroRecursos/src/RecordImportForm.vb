@@ -554,7 +554,7 @@ Public NotInheritable Class RecordImportForm
                         Formatacao.ImpEsp(CStr(rs.Value(StringResources.GetCachedString(1276535943)) & StringResources.GetCachedString(1276641573) & rs.Value(StringResources.GetCachedString(1275697263))), 20, CType(0, Formatacao.IEsp), 2) & StringResources.GetCachedString(1276679867) &
                         Formatacao.ImpEsp(CStr(rs.Value(StringResources.GetCachedString(1276872131))), 20, CType(0, Formatacao.IEsp), 2) & StringResources.GetCachedString(1276679867) &
                         Formatacao.ImpEsp(CStr(If(Val(rs.Value(StringResources.GetCachedString(1275706250))) = 0, "", CObj(Val(rs.Value(StringResources.GetCachedString(1275706250)))))), 20, CType(-1, Formatacao.IEsp), 2) & StringResources.GetCachedString(1276679867) &
-                        Formatacao.ImpEsp(CStr(rs.ValueDate(StringResources.GetCachedString(1275697568))), 10, CType(1, Formatacao.IEsp), 2) & StringResources.GetCachedString(1276679867) &
+                        Formatacao.ImpEsp(CStr(rs.ValueDouble(StringResources.GetCachedString(1275697568), 9)), 10, CType(1, Formatacao.IEsp), 2) & StringResources.GetCachedString(1276679867) &
                         Formatacao.ImpEsp(CStr(rs.ValueDouble(StringResources.GetCachedString(1276848453), 9)), 10, CType(1, Formatacao.IEsp), 2) & StringResources.GetCachedString(1276679867) &
                         Formatacao.ImpEsp(CStr(rs.ValueDouble(StringResources.GetCachedString(1275697585), 9)), 10, CType(1, Formatacao.IEsp), 2) & StringResources.GetCachedString(1276679867) &
                         Formatacao.ImpEsp(CStr(rs.ValueDouble(StringResources.GetCachedString(1275697542), 9)), 10, CType(1, Formatacao.IEsp), 2) & StringResources.GetCachedString(1276679867) &
@@ -920,7 +920,7 @@ Public NotInheritable Class RecordImportForm
         ' The saved bank number is matched against the combo items, and changing SelectedIndex
         ' runs the handler again.
         PeriodCombo.SelectedIndex = Forms.LocalizaItemCombo(PeriodCombo, CStr(Val(AppSession.Session.Logger.GetSetting(StringResources.GetCachedString(1275707673), "BaseAtual", False))), True, True, -1)
-        ArchiveCheck.Checked = Val(AppSession.Session.Logger.GetSetting(StringResources.GetCachedString(1275707673), "AcharContratos", False)) <> 0
+        ArchiveCheck.Checked = LCase(Trim(CStr(AppSession.Session.Logger.GetSetting(StringResources.GetCachedString(1275707673), "AcharContratos", False)))) = "true" OrElse Val(AppSession.Session.Logger.GetSetting(StringResources.GetCachedString(1275707673), "AcharContratos", False)) <> 0
 
         ShowGrid(False)
 
