@@ -64,9 +64,9 @@ Partial Public NotInheritable Class RecordMaintenanceForm2
                  True, False, False, _
                  String.Empty, errorMessage)
                 Enabled = True
-                ' A failed save restores the prior state. A code with no stored record (Gray) goes
-                ' back to LGray, and any other state goes to Gray.
-                StatusFlag.Signal(If(saved, InfoFlag.Flags.OK, If(StatusFlag.IsGray, InfoFlag.Flags.LGray, InfoFlag.Flags.Gray)))
+                ' A failed save keeps the prior state: a code with no stored record stays Gray, and
+                ' an existing record keeps its flag.
+                If saved Then StatusFlag.Signal(InfoFlag.Flags.OK)
             End If
         End If
     End Sub
