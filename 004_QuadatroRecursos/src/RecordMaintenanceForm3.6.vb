@@ -114,7 +114,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
 		Dim lastId As Integer = firstId
 		' A result of -1 means nothing is printed. The loops below cover firstId to lastId, so a
 		' lastId below firstId prints no pages.
-		printOption = ReportHelper.ShowPrintOptions(New String() {"comercializacao", "estoque"}, options, Me.Name, firstId, lastId, "Idpedidocompra= " & Val(ResponsibleBox.Text) & " and idempresa= " & Val(TotalBox.Text), False)
+		printOption = ReportHelper.ShowPrintOptions(New String() {"comercializacao", "estoque"}, options, Me.Name, firstId, lastId, "Idpedidocompra= " & Val(BranchBox.Text) & " and idempresa= " & Val(ResponsibleBox.Text), False)
 		If printOption <> -1 Then
 			If Not IsNothing(options) Then
 				onlySales = Val(NaoNulo(options(0))) = 1 'Exibir itens apenas com comercialização
@@ -208,10 +208,10 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
 		End If
 		' References are kept as a ";"-separated list. Wrapping both sides in ";" matches whole
 		' entries only, not parts of a longer reference.
-		If InStr(1, ";" & ResultGrid.TextMatrix(rowIndex, 18) & ";", ";" & firstReference & ";", CompareMethod.Text) <= 0 Then 'Evitar duplicidade
+		If InStr(1, ";" & ResultGrid.TextMatrix(rowIndex, 18) & ";", ";" & Trim(firstReference) & ";", CompareMethod.Text) <= 0 Then 'Evitar duplicidade
 			ResultGrid.SetValue(rowIndex, 18, ResultGrid.TextMatrix(rowIndex, 18) & ";" & Trim(firstReference))
 		End If
-		If InStr(1, ";" & ResultGrid.TextMatrix(rowIndex, 20) & ";", ";" & secondReference & ";", CompareMethod.Text) <= 0 Then 'Evitar duplicidade
+		If InStr(1, ";" & ResultGrid.TextMatrix(rowIndex, 20) & ";", ";" & Trim(secondReference) & ";", CompareMethod.Text) <= 0 Then 'Evitar duplicidade
 			ResultGrid.SetValue(rowIndex, 20, ResultGrid.TextMatrix(rowIndex, 20) & ";" & Trim(secondReference))
 		End If
 		_isDirty = False
