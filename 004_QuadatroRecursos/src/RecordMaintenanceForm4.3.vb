@@ -19,7 +19,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
             NORRARA.Visual.Forms.Cursor(Cursors.WaitCursor, Nothing)
             GetInfoFlag.Disabled = True
             Dim db As BaseDadosX = AppSession.GetDatabase()
-            Dim strSql As String = StringResources.GetCachedString(1277091938) + ComboBox4.Text + StringResources.GetCachedString(1277086302) + CStr(Val(ComboBox11.Text))
+            Dim strSql As String = StringResources.GetCachedString(1277091938) + Replace(ComboBox4.Text, "'", "''") + StringResources.GetCachedString(1277086302) + CStr(Val(ComboBox11.Text))
             Dim strMsg As String = String.Empty
             If db.TBExecutaSql(strSql, rs, strMsg, True, String.Empty, False) > 0 Then
 
