@@ -20,7 +20,7 @@ Public NotInheritable Class RecordMaintenanceForm5
         If AccessControl.CheckAccess("NExcluir, conta exclusão de operador", "NAExcluir", DialogMode.Gravar, True, String.Empty, False) Then
             Dim gravou As Boolean
             'Testa se Usuario digitou os campos minimamente obrigatórios
-            If FormStateHelpers.ValidateRequiredFields(New String() {"TX_DESCR_CFO", "TX_OBS_CFO"}, New System.Windows.Forms.TextBox() {CodeBox, DescriptionBox}, True) Then
+            If FormStateHelpers.ValidateRequiredFields(New String() {"COD_CFO", "TX_DESCR_CFO"}, New System.Windows.Forms.TextBox() {CodeBox, DescriptionBox}, True) Then
                 'se código digitado é 0 mostra alerta e coloca o foco no código digitado
                 If Val(CodeBox.Text) <= 0 Then
                     NORRARA.Geral.MsgBox("Código não pode ser '0'.", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, String.Empty)
@@ -31,7 +31,7 @@ Public NotInheritable Class RecordMaintenanceForm5
                 ' disabled.
                 Me.Enabled = False
                 'se flag tem status de novo registro, verifica se o código digitado já existe
-                If StatusFlag.IsGray And AppSession.GetDatabase.TBRegistroExiste("TV_CFO", "COD_CFO = " & Val(CodeBox.Text), True, StringResources.GetCachedString(1276682617)) Then
+                If StatusFlag.IsGray AndAlso AppSession.GetDatabase.TBRegistroExiste("TV_CFO", "COD_CFO = " & Val(CodeBox.Text), True, StringResources.GetCachedString(1276682617)) Then
                     'como o código digitado já existe, busca uma nova chave sem recarregar o registro
                     LockButton.Checked = True
                     ' The lock stops CodeBox_TextChanged from reloading the form, so the typed
