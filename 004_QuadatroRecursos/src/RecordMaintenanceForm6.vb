@@ -61,7 +61,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm6
         Valores(0) = CDbl(Val(CodeBox.Text))
         Valores(1) = DescriptionBox.Text
         Valores(2) = NotesBox.Text
-        Valores(3) = Val(TypeCombo.Text)
+        Valores(3) = TypeCombo.SelectedIndex
 
         Dim result As Boolean = AppSession.GetDatabase().TBGravaRegistro("RegistosCodigos", Campos, Valores, "CODCorrente = " & CDbl(Val(CodeBox.Text)), True, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False, String.Empty, String.Empty)
         If result AndAlso AppSession.ActiveHandle IsNot Nothing Then AppSession.ActiveHandle.amr(CInt(Val(CodeBox.Text)), False)
@@ -152,7 +152,8 @@ Partial Public NotInheritable Class RecordMaintenanceForm6
         If Rows > 0 Then
             DescriptionBox.Text = CStr(rs.Value("Nome"))
             NotesBox.Text = CStr(rs.Value("Obs"))
-            TypeCombo.SelectedIndex = LocalizaItemCombo(TypeCombo, CStr(Val(rs.Value("Tipo"))), True, True, -1)
+            Dim Tipo As Integer = CInt(Val(rs.Value("Tipo")))
+            TypeCombo.SelectedIndex = If(Tipo >= 0 AndAlso Tipo < TypeCombo.Items.Count, Tipo, -1)
             StatusFlag.Signal(InfoFlag.Flags.FlagOk)
         Else
             DescriptionBox.Text = String.Empty
