@@ -371,6 +371,7 @@ Public NotInheritable Class RecordMaintenanceForm8
                     If Numeros.ValEx(txtAmount.Text, Numeros.TiposNumerosValEx.Inteiro) < Numeros.ValEx(txtTransferAmount.Text, Numeros.TiposNumerosValEx.Inteiro) Then
                         Geral.MsgBox(StringResources.GetCachedString(1276517570), MsgBoxStyle.Exclamation, String.Empty)
                         Visual.Forms.Foco(txtTransferAmount, True, True)
+                        Exit Sub
                     End If
 
                     ' A new type-0 record must pass AccountingRules.CanAddQuantity for its branch.
@@ -388,11 +389,22 @@ Public NotInheritable Class RecordMaintenanceForm8
                             ' The lock makes txtCode_TextChanged skip its reload. Without it,
                             ' taking a new code would overwrite the entered description, amounts
                             ' and codes with that code's stored row or with defaults.
+                            Dim typeIndex As Integer = cboType.SelectedIndex
+                            Dim linkedCode As String = txtLinkedCode.Text
+                            Dim transferAmount As String = txtTransferAmount.Text
+                            Dim transferDate As Date = dtpTransferDate.Value
+                            Dim recordDate As Date = dtpDate.Value
                             btnLock.Checked = True
                             btnNew_Click(btnNew, New System.EventArgs())
                             ' Unlock again so that browsing and typing a code load records as
                             ' usual.
                             btnLock.Checked = False
+                            cboType.SelectedIndex = typeIndex
+                            cboType_SelectedIndexChanged(cboType, New System.EventArgs)
+                            txtLinkedCode.Text = linkedCode
+                            txtTransferAmount.Text = transferAmount
+                            dtpTransferDate.Value = transferDate
+                            dtpDate.Value = recordDate
                         End If
 
                         ' grava os dados do formulario
