@@ -22,7 +22,7 @@ Partial Public Class RecordPickerForm
         While Not Rst.EOF
           ' Each entry starts with the title, so Val on the selected text later keeps only its
           ' leading number.
-          Me.cmbCondicoes.Items.Add(Rst.Value("TITULO") & " | " & Rst.Value("DIAS"))
+          Me.cmbCondicoes.Items.Add(Rst.Value("TITULO"))
           Rst.MoveNext()
         End While
       End If
