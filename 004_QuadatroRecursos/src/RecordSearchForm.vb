@@ -167,7 +167,7 @@ Public NotInheritable Class RecordSearchForm
 
         strWhere &= If(StateCombo.Text = "Todos", _
                        String.Empty, _
-                       "infocont_ato.fk_email_deitado = " & Val(StateCombo.Text))
+                       "infocont_ato.fk_email_deitado = " & StateCombo.SelectedIndex)
 
         strWhere &= "infocont_ato.dh_inclusao_ato >= " & AppSession.GetDatabase().CDataDB(StartDatePicker.Value, True) & _
                     "infocont_ato.dh_inclusao_ato <= " & AppSession.GetDatabase().CDataDB(EndDatePicker.Value, True)
@@ -184,8 +184,6 @@ Public NotInheritable Class RecordSearchForm
 
         strSQL = "SELECT * FROM " & AppSession.GetDatabase().CDataDB() & _
                  "" & strWhere
-
-        strSQL = strSQL & "" & strWhere
 
         strSQL = strSQL & "" & strWhereTipos
 
