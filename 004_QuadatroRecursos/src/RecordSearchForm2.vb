@@ -908,6 +908,9 @@ Public NotInheritable Class RecordSearchForm2
                                               StringResources.GetCachedString(1275783613) & Val(recordForm.FilterTimerBox.Text) &
                                               StringResources.GetCachedString(1276641638), MsgBoxStyle.Exclamation, String.Empty)
                         End If
+
+                        recordForm.Close()
+                        recordForm = Nothing
                     End If
                 Next
 
