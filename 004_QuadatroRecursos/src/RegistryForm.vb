@@ -469,9 +469,10 @@ Partial Public NotInheritable Class RegistryForm
                 StatusFlag.Signal(InfoFlag.Flags.DadosEditados)
             End If
             Me.Enabled = True
-            StatusFlag.Disabled = False
 
         End If
+
+        StatusFlag.Disabled = False
 
     End Sub ' KeyBox_TextChanged
 
