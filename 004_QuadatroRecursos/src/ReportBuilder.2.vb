@@ -454,7 +454,7 @@ Partial Public NotInheritable Class ReportBuilder
                 html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276312455) & fields(StringResources.GetCachedString(1276912330)) & StringResources.GetCachedString(1276679197)
                 html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310610) & fields(StringResources.GetCachedString(1277019717)) & StringResources.GetCachedString(1276679197)
                 html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276312455) & fields(StringResources.GetCachedString(1277022266)) & StringResources.GetCachedString(1276679197)
-                html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310610) & fields(StringResources.GetCachedString(1277022236)) & StringResources.GetCachedString(1276679197)
+                html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276310610) & fields(StringResources.GetCachedString(1276312219)) & StringResources.GetCachedString(1276679197)
                 html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276312559)
                 html &= StringResources.GetCachedString(1276683852) & cellStyle & StringResources.GetCachedString(1276312537) & fields(StringResources.GetCachedString(1276311172)) & StringResources.GetCachedString(1276679197)
                 html &= StringResources.GetCachedString(1276680144)
