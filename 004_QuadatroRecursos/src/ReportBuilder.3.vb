@@ -440,7 +440,7 @@ Partial Public NotInheritable Class ReportBuilder
         s = s & StringResources.GetCachedString(1276683852) & ts_sub & StringResources.GetCachedString(1276310610) & rs_htm(StringResources.GetCachedString(1277019717)) & StringResources.GetCachedString(1276679197)
         s = s & StringResources.GetCachedString(1276683852) & ts_cct & StringResources.GetCachedString(1276312156) & rs_htm(StringResources.GetCachedString(1276911482)) & StringResources.GetCachedString(1276679197)
         s = s & StringResources.GetCachedString(1276683852) & ts_sub & StringResources.GetCachedString(1276312455) & rs_htm(StringResources.GetCachedString(1277022266)) & StringResources.GetCachedString(1276679197)
-        s = s & StringResources.GetCachedString(1276683852) & ts_sub & StringResources.GetCachedString(1276310610) & rs_htm(StringResources.GetCachedString(1277022236)) & StringResources.GetCachedString(1276679197)
+        s = s & StringResources.GetCachedString(1276683852) & ts_sub & StringResources.GetCachedString(1276310610) & rs_htm(StringResources.GetCachedString(1276312219)) & StringResources.GetCachedString(1276679197)
         s = s & StringResources.GetCachedString(1276683852) & ts_sub & StringResources.GetCachedString(1276312559)
         s = s & StringResources.GetCachedString(1276683852) & ts_sub & StringResources.GetCachedString(1276312537) & rs_htm(StringResources.GetCachedString(1276311172)) & StringResources.GetCachedString(1276679197)
         s = s & StringResources.GetCachedString(1276680144)
