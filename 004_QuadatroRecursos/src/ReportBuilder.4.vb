@@ -338,7 +338,7 @@ Partial Public NotInheritable Class ReportBuilder
 
         ' The component table appears only when components are requested and the query returned
         ' rows. Quantities go through Val before printing.
-        If showComponents AndAlso (components IsNot Nothing And components.RecordCount > 0) Then
+        If showComponents AndAlso (components IsNot Nothing AndAlso components.RecordCount > 0) Then
             columnTitles = {StringResources.GetCachedString(1276778758), StringResources.GetCachedString(1276819533), StringResources.GetCachedString(1276848519), StringResources.GetCachedString(1276847112)}
             columnFormats = {New String("@"c, 13) & StringResources.GetCachedString(1276641638), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276319640)}
             report &= Formatacao.CentralizaTexto(StringResources.GetCachedString(1276319724), 67) & StringResources.GetCachedString(1276644135)
