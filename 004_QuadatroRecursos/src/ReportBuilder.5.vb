@@ -500,7 +500,7 @@ Partial Public NotInheritable Class ReportBuilder
         End If
 
         ' This section is built only with SomenteComandaAbertas.
-        If SomenteComandaAbertas AndAlso (rsPDev IsNot Nothing And rsPDev.RecordCount > 0) Then
+        If SomenteComandaAbertas AndAlso (rsPDev IsNot Nothing AndAlso rsPDev.RecordCount > 0) Then
             vetTitulos = {
                 StringResources.GetCachedString(1276145889),
                 StringResources.GetCachedString(1276819533),
