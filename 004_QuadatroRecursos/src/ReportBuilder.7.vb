@@ -333,7 +333,7 @@ Partial Public NotInheritable Class ReportBuilder
 
         '----------------------------------------------------------------------------------
 
-        If mostrarLista3 AndAlso (Not rsLista3 Is Nothing And rsLista3.RecordCount > 0) Then
+        If mostrarLista3 AndAlso (Not rsLista3 Is Nothing AndAlso rsLista3.RecordCount > 0) Then
 
             nColunas = New String() {StringResources.GetCachedString(1276145889),
                                      StringResources.GetCachedString(1276819533),
