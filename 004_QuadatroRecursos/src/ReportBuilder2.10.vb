@@ -56,12 +56,12 @@ Partial Public NotInheritable Class ReportBuilder2
 
             End If
 
-            ' Being an aggregate with no GROUP BY, this returns one summary row, and the pending
-            ' section below loops over that row.
-            Call AppSession.GetDatabase().TBExecutaSql("select max(CodigoItem) as [Itens],Sum(VDI_Qtd) as [Qtd] from VendaDiretaItem Where CodigoVenda=" & codigoVenda & "", rst_item, String.Empty, True, String.Empty, False)
+            ' This returns one row per pending item, and the pending section below loops over
+            ' those rows.
+            Call AppSession.GetDatabase().TBExecutaSql("select *,CodigoItem as [Itens],VDI_Qtd as [Qtd.] from VendaDiretaItem Where CodigoVenda=" & codigoVenda & "", rst_item, String.Empty, True, String.Empty, False)
 
-            ' Same single summary row shape as the pending query, feeding the closed section.
-            Call AppSession.GetDatabase().TBExecutaSql("select Sum(VDI_Qtd) as [Qtd] from VendaDiretaItemFechado Where CodigoVenda=" & codigoVenda & "", rst_itemf, String.Empty, True, String.Empty, False)
+            ' Same one-row-per-item shape as the pending query, feeding the closed section.
+            Call AppSession.GetDatabase().TBExecutaSql("select *,VDI_Qtd as [Qtd.] from VendaDiretaItemFechado Where CodigoVenda=" & codigoVenda & "", rst_itemf, String.Empty, True, String.Empty, False)
 
 
             '**********************************
@@ -308,7 +308,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                             ' This means one extra table read per item whenever exibeCodAuxiliar
                             ' is set.
-                            col_nome_aux = Trim(AppSession.GetDatabase().TBLerCampoTabela("ChaveExterna", "AuxProduto", "Select * from AuxProduto  Where ClienInte=" & rst_item.Value("") & " and PRO_Codigo='" & Val(rst.Value("")), False))
+                            col_nome_aux = Trim(AppSession.GetDatabase().TBLerCampoTabela("ChaveExterna", "AuxProduto", "ClienInte=" & rst_item.Value("") & " and PRO_Codigo='" & Val(rst.Value("")) & "'", False))
 
                             If col_nome_aux <> String.Empty Then
 
@@ -443,7 +443,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                         If exibeCodAuxiliar Then
 
-                            col_nome_aux = Trim(AppSession.GetDatabase().TBLerCampoTabela("ChaveExterna", "AuxProduto", "Select * from AuxProduto  Where ClienInte=" & rst_itemf.Value("") & " and PRO_Codigo='" & Val(rst.Value("")), False))
+                            col_nome_aux = Trim(AppSession.GetDatabase().TBLerCampoTabela("ChaveExterna", "AuxProduto", "ClienInte=" & rst_itemf.Value("") & " and PRO_Codigo='" & Val(rst.Value("")) & "'", False))
 
                             If col_nome_aux <> String.Empty Then
 
