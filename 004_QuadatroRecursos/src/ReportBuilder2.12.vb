@@ -79,7 +79,7 @@ Partial Public NotInheritable Class ReportBuilder2
                 ' When both line sets are absent or empty, the report becomes a blank form. It
                 ' gets a header row plus 25 empty rows, the summary table is skipped, and the
                 ' notes become blank lines.
-                If (rsP Is Nothing Or rsP.RecordCount <= 0) And (rsA Is Nothing Or rsA.RecordCount <= 0) Then
+                If (rsP Is Nothing OrElse rsP.RecordCount <= 0) And (rsA Is Nothing OrElse rsA.RecordCount <= 0) Then
                     mausente = True
                     mCabec = {StringResources.GetCachedString(1276778758), StringResources.GetCachedString(1276819533), StringResources.GetCachedString(1276848519), StringResources.GetCachedString(1276847112), StringResources.GetCachedString(1276848524), StringResources.GetCachedString(1276848611), StringResources.GetCachedString(1276849884), StringResources.GetCachedString(1276848620), StringResources.GetCachedString(1276848577)}
                     mProp = {StringResources.GetCachedString(1276849789), StringResources.GetCachedString(1276853148), StringResources.GetCachedString(1276849780), StringResources.GetCachedString(1276849789), StringResources.GetCachedString(1276849789), StringResources.GetCachedString(1276849780), StringResources.GetCachedString(1276849789), StringResources.GetCachedString(1276849789), StringResources.GetCachedString(1276849789)}
@@ -187,7 +187,7 @@ Partial Public NotInheritable Class ReportBuilder2
                             mContato = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645010), StringResources.GetCachedString(1276645091), CStr(StringResources.GetCachedString(1276645115) & rsP.Value(StringResources.GetCachedString(1276684478)) & StringResources.GetCachedString(1276645067) & Val(rs.Value(StringResources.GetCachedString(1276685264)))), False))
 
                             If mContato <> String.Empty Then
-                                mHTML &= ReportHelper.BuildRowsText(mCabec, mTamCol, New String() {String.Empty, StringResources.GetCachedString(1276851847) & mContato, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
+                                mHTML &= ReportHelper.BuildRowsText(mCabec, mTamCol, New String() {String.Empty, StringResources.GetCachedString(1276851847) & mContato, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
                             End If
                         End If
 
@@ -243,7 +243,7 @@ Partial Public NotInheritable Class ReportBuilder2
                             mContato = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645010), StringResources.GetCachedString(1276645091), CStr(StringResources.GetCachedString(1276645115) & rsA.Value(StringResources.GetCachedString(1276684478)) & StringResources.GetCachedString(1276645067) & Val(rs.Value(StringResources.GetCachedString(1276685264)))), False))
 
                             If mContato <> String.Empty Then
-                                mHTML &= ReportHelper.BuildRowsText(mCabec, mTamCol, New String() {String.Empty, StringResources.GetCachedString(1276851847) & mContato, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
+                                mHTML &= ReportHelper.BuildRowsText(mCabec, mTamCol, New String() {String.Empty, StringResources.GetCachedString(1276851847) & mContato, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
                             End If
                         End If
 
