@@ -170,7 +170,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                         If Texto <> String.Empty Then
 
-                            Relatorio = Relatorio & ReportHelper.BuildRowsText(aDadosCabecalho, aDadosFixosFormato, New String() {String.Empty, StringResources.GetCachedString(1276851847) & Texto, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
+                            Relatorio = Relatorio & ReportHelper.BuildRowsText(aDadosCabecalho, aDadosFixosFormato, New String() {String.Empty, StringResources.GetCachedString(1276851847) & Texto, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
 
                         End If
 
@@ -237,7 +237,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                         If Texto <> String.Empty Then
 
-                            Relatorio = Relatorio & ReportHelper.BuildRowsText(aDadosCabecalho, aDadosFixosFormato, New String() {String.Empty, StringResources.GetCachedString(1276851847) & Texto, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
+                            Relatorio = Relatorio & ReportHelper.BuildRowsText(aDadosCabecalho, aDadosFixosFormato, New String() {String.Empty, StringResources.GetCachedString(1276851847) & Texto, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
 
                         End If
 
