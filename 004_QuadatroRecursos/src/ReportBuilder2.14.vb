@@ -250,7 +250,6 @@ Partial Public NotInheritable Class ReportBuilder2
                                                                           String.Empty,
                                                                           String.Empty,
                                                                           String.Empty,
-                                                                          String.Empty,
                                                                           String.Empty}, False, True, True, 8, Nothing, False, True)
                         End If
                     End If
@@ -355,7 +354,6 @@ Partial Public NotInheritable Class ReportBuilder2
                         If strcpf <> String.Empty Then
                             strhtml += ReportHelper.BuildRowsText(w, wa, {String.Empty,
                                                                           StringResources.GetCachedString(1276851847) & strcpf,
-                                                                          String.Empty,
                                                                           String.Empty,
                                                                           String.Empty,
                                                                           String.Empty,
