@@ -78,17 +78,17 @@ Partial Public NotInheritable Class ReportBuilder2
 				Do While Not rs.EOF
 
 					' Each footer row runs one extra TBLerCampoTabela lookup, keyed on the order
-					' and the row's NUM_ETAPA_PED. Its result is passed through ValEx before
-					' printing.
+					' and the row's NUM_ETAPA_PED. Its result is printed as text, without a
+					' numeric conversion.
 					report &= ReportHelper.BuildRowsText(headers, formats,
 					  New String() {CStr(rs.Value(StringResources.GetCachedString(1276684478))),
 						CStr(rs.Value(StringResources.GetCachedString(1276650351))),
 						CStr(rs.Value(StringResources.GetCachedString(1276843879))),
 						CStr(rs.Value(StringResources.GetCachedString(1276847112))),
-						CStr(BNUMEROS.ValEx(AppSession.GetDatabase().TBLerCampoTabela("PEDIDO_RODAPE",
-						 "OBS_INTERNA",
+						CStr(AppSession.GetDatabase().TBLerCampoTabela("OBS_INTERNA",
+						 "PEDIDO_RODAPE",
 						 CStr("ID_PEDIDO=" & orderId & " AND NUM_ETAPA_PED=" & rs.Value(StringResources.GetCachedString(1276684478)) & StringResources.GetCachedString(1276645316)),
-						 False)))},
+						 False))},
 						 False, True, False, 8, Nothing, False, True)
 
 					If includeExtraLines Then
