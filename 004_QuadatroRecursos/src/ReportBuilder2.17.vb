@@ -349,12 +349,12 @@ Partial Public NotInheritable Class ReportBuilder2
 
             Tran = Tran & (StringResources.GetCachedString(1276835880) & RsTemp.Value(StringResources.GetCachedString(1276644303)) & vbCrLf)
 
-            ' The escape codes go in front of everything, including the ComLinhas prefix. Because
-            ' of the ElseIf, the closing ComLinhas text is only appended when ComCodigosEsc is
-            ' False.
+            ' The escape codes go in front of everything, including the ComLinhas prefix. The
+            ' closing ComLinhas text is appended whenever ComLinhas is True.
             If ComCodigosEsc = True Then
                 Tran = _printer.LinhaNormal & _printer.Compactado & Tran
-            ElseIf ComLinhas = True Then
+            End If
+            If ComLinhas = True Then
                 Tran = Tran & StringResources.GetCachedString(1276835901)
             End If
 
