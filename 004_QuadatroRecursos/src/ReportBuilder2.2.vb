@@ -159,26 +159,26 @@ Partial Public NotInheritable Class ReportBuilder2
 
 
                 ' A note section is printed only when its field holds something other than
-                ' whitespace. Its content is appended exactly as stored.
+                ' whitespace. Its content is appended with markup characters encoded.
                 If Trim(CStr(rsRegistro(StringResources.GetCachedString(1276838766)))) <> "" Then
                     relatorio &= StringResources.GetCachedString(1276838722)
-                    relatorio &= rsRegistro(StringResources.GetCachedString(1276838766)) & StringResources.GetCachedString(1276679749)
+                    relatorio &= System.Net.WebUtility.HtmlEncode(CStr(rsRegistro(StringResources.GetCachedString(1276838766)))) & StringResources.GetCachedString(1276679749)
                 End If
 
                 If Trim(CStr(rsRegistro(StringResources.GetCachedString(1276838139)))) <> "" Then
                     relatorio &= StringResources.GetCachedString(1276838092)
-                    relatorio &= rsRegistro(StringResources.GetCachedString(1276838139)) & StringResources.GetCachedString(1276679749)
+                    relatorio &= System.Net.WebUtility.HtmlEncode(CStr(rsRegistro(StringResources.GetCachedString(1276838139)))) & StringResources.GetCachedString(1276679749)
                 End If
 
                 If Trim(CStr(rsRegistro(StringResources.GetCachedString(1276837943)))) <> "" Then
                     relatorio &= StringResources.GetCachedString(1276837898)
-                    relatorio &= rsRegistro(StringResources.GetCachedString(1276837943)) & StringResources.GetCachedString(1276679749)
+                    relatorio &= System.Net.WebUtility.HtmlEncode(CStr(rsRegistro(StringResources.GetCachedString(1276837943)))) & StringResources.GetCachedString(1276679749)
                 End If
 
                 ' Unlike the three optional note sections above, this one is always printed, with
                 ' its heading, even when the field is blank.
                 relatorio &= StringResources.GetCachedString(1276837999)
-                relatorio &= rsRegistro(StringResources.GetCachedString(1276644303)) & StringResources.GetCachedString(1276679749)
+                relatorio &= System.Net.WebUtility.HtmlEncode(rsRegistro(StringResources.GetCachedString(1276644303)) & "") & StringResources.GetCachedString(1276679749)
 
                 ' A final line end closes the markup sheet after the last section.
                 relatorio &= StringResources.GetCachedString(1276679749)
@@ -197,7 +197,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
 
                 relatorio &= prefixo & StringResources.GetCachedString(1276838358) & FormatEx(CStr(rsRegistro(StringResources.GetCachedString(1276645214))), New String("@"c, 80) & StringResources.GetCachedString(1276641638), False, True, False, False) & StringResources.GetCachedString(1276644135)
-                relatorio &= StringResources.GetCachedString(1276838191) & Formata_Data(rsRegistro(StringResources.GetCachedString(1276824611)), FormatoDatas.DDMMAAAA) & StringResources.GetCachedString(1276838157) & StringResources.GetCachedString(1276644135)
+                relatorio &= prefixo & StringResources.GetCachedString(1276838191) & Formata_Data(rsRegistro(StringResources.GetCachedString(1276824611)), FormatoDatas.DDMMAAAA) & StringResources.GetCachedString(1276838157) & StringResources.GetCachedString(1276644135)
                 relatorio &= prefixo & StringResources.GetCachedString(1276838175) & FormatEx(CStr(rsRegistro(StringResources.GetCachedString(1276684804))), New String("@"c, 40) & StringResources.GetCachedString(1276641638), False, True, False, False) & StringResources.GetCachedString(1276838260)
                 relatorio &= prefixo & StringResources.GetCachedString(1276839364) & FormatEx(CStr(rsRegistro(StringResources.GetCachedString(1276839389))), New String("@"c, 40) & StringResources.GetCachedString(1276641638), False, True, False, False) & StringResources.GetCachedString(1276838260)
 
