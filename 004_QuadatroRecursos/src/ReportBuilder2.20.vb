@@ -63,7 +63,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
             ' The return value is ignored here. If no procedure rows are found, procedures may
             ' stay Nothing, which the later Nothing checks allow for.
-            AppSession.GetDatabase().TBExecutaSql("SELECT c.cod_paciente,nums_seq,user_prof,dt_consulta,cod_especia,descricao,responsavel,sexo " & _
+            AppSession.GetDatabase().TBExecutaSql("SELECT c.cod_paciente,nums_seq,user_prof,dt_consulta,cod_especia,descricao,responsavel,sexo,desc_procedimento,qtd_realizada,data_a,molar " & _
                                 "FROM mkt_consult_rec r " & _
                                 "LEFT JOIN mkt_paci_depe d ON d.cod_dependente=r.cod_dependente " & _
                                 "INNER JOIN mkt_consult c  ON c.cod_paciente=r.cod_paciente " & _
@@ -74,7 +74,7 @@ Partial Public NotInheritable Class ReportBuilder2
             ' set before the queries.
             If printMode = ModosImpressao.Normal Then
 
-                text = "15" & Chr(18)
+                text = Chr(15) & Chr(18)
 
                 text += Chr(27) & "!" & Chr(65)
                 text += Chr(27) & "a" & Chr(2)
