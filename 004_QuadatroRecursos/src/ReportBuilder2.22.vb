@@ -226,7 +226,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                     impressora = Nothing
 
-                    If novo AndAlso Not manterDados Then dados = Nothing
+                    If pagina >= totalPaginas AndAlso Not manterDados Then dados = Nothing
 
                 ElseIf modo = 0 And tipoLayout = 0 Then
 
