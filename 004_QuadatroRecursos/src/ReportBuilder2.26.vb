@@ -267,7 +267,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                 ' Recursive calls always pass Expande as True, so every descendant of an expanded
                 ' branch is expanded too. The child receives Nivel already one level deeper.
-                If Expande OrElse Len(Nivel) <= 0 Then
+                If Expande OrElse Len(Nivel) <= Len(StringResources.GetCachedString(1276641373)) Then
                     Sb.Append(BuildBranchHtml(CStr(Rst.Value(StringResources.GetCachedString(1276843739))), Nivel, True, Filtro, MontaMapa, MontaSpace))
                 End If
 
@@ -281,7 +281,7 @@ Partial Public NotInheritable Class ReportBuilder2
                             Linha = StringResources.GetCachedString(1276885451) & RstItens.Value(StringResources.GetCachedString(1276885271)) & StringResources.GetCachedString(1276884544) & RstItens.Value(StringResources.GetCachedString(1276650351)) & StringResources.GetCachedString(1276679197)
                             Linha = Linha & StringResources.GetCachedString(1276885349) & ReportHelper.FormatUnitCell(CStr(RstItens.Value(StringResources.GetCachedString(1276847112))), String.Empty, False) & StringResources.GetCachedString(1276884544) & RstItens.Value(StringResources.GetCachedString(1276843879)) & StringResources.GetCachedString(1276679197) & If(MontaMapa, StringResources.GetCachedString(1276885372), String.Empty) & StringResources.GetCachedString(1276680144)
                             Sb.Append(Linha)
-                            If Expande Or Len(Nivel) <= 0 Then
+                            If Expande Or Len(Nivel) <= Len(StringResources.GetCachedString(1276641373)) Then
                                 Sb.Append(BuildBranchHtml(CStr(RstItens.Value(StringResources.GetCachedString(1276885271))), Nivel, True, Filtro, MontaMapa, MontaSpace))
                             End If
                             ' Without this advance the inner loop would never reach EOF.
