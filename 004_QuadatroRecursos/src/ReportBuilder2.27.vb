@@ -437,7 +437,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                         ' The x position centres each line using its measured width, so lines of
                         ' different lengths share one centre.
-                        .PDFTextOut(Linhas(i), (.PDFGetPageWidth_OnScale - .PDFGetStringWidthMM(Linhas(i), PDFCreatorFonts.PDFFontTypeName.Arial, CType(2, PDFCreatorFonts.PDFFontesArquivos), 14)) / 2, 0)
+                        .PDFTextOut(Linhas(i), (.PDFGetPageWidth_OnScale - .PDFGetStringWidthMM(Linhas(i), PDFCreatorFonts.PDFFontTypeName.Arial, CType(2, PDFCreatorFonts.PDFFontesArquivos), 18)) / 2, 0)
 
                         lngIndiceY += 10
 
