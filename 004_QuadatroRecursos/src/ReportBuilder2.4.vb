@@ -92,7 +92,7 @@ Partial Public NotInheritable Class ReportBuilder2
                 ' The parenthesized suffix appears only when this code field is non-zero. A blank
                 ' field counts as zero through Val.
                 texto &= StringResources.GetCachedString(1276844015) & rsDoc.Value(StringResources.GetCachedString(1276844030)) & If(Val(rsDoc.Value(StringResources.GetCachedString(1276685207))) = 0, String.Empty, StringResources.GetCachedString(1276641359) & rsDoc.Value(StringResources.GetCachedString(1276685207)) & StringResources.GetCachedString(1276644587)) & StringResources.GetCachedString(1276679749)
-                texto &= StringResources.GetCachedString(1276843982) & rsDoc.Value(StringResources.GetCachedString(1276843993)) & If(Val(rsDoc.Value(StringResources.GetCachedString(1276685207))) = 0, String.Empty, StringResources.GetCachedString(1276641359) & rsDoc.Value(StringResources.GetCachedString(1276843817)) & StringResources.GetCachedString(1276644587)) & StringResources.GetCachedString(1276679749)
+                texto &= StringResources.GetCachedString(1276843982) & rsDoc.Value(StringResources.GetCachedString(1276843993)) & If(Val(rsDoc.Value(StringResources.GetCachedString(1276843817))) = 0, String.Empty, StringResources.GetCachedString(1276641359) & rsDoc.Value(StringResources.GetCachedString(1276843817)) & StringResources.GetCachedString(1276644587)) & StringResources.GetCachedString(1276679749)
 
                 texto &= StringResources.GetCachedString(1276838951)
 
