@@ -526,12 +526,11 @@ Partial Public NotInheritable Class ReportBuilder2
                         StringResources.GetCachedString(1276851965) _
                         }, False, True, False, 8, Nothing, False, True)
 
-                ' The rule line here is counted by the FormatEveryNthMarker call after End If.
-                ' That call also runs on a blank form.
+                ' The rule line here is counted by the FormatEveryNthMarker call that follows it.
                 texto = texto & New String("="c, 134) & StringResources.GetCachedString(1276644135)
-            End If
 
-            FormatEveryNthMarker(texto, codigo, linha, linhasDisponiveis)
+                FormatEveryNthMarker(texto, codigo, linha, linhasDisponiveis)
+            End If
 
             texto = texto & NORRARA.Formatacao.CentralizaTexto(String.Empty, StringResources.GetCachedString(1276672639), 67) & StringResources.GetCachedString(1276644135)
 
@@ -545,6 +544,8 @@ Partial Public NotInheritable Class ReportBuilder2
                 ' On a blank form the notes area is seven full-width underline rows to write on.
                 For i = 1 To 7
                     texto = texto & New String("_"c, 134) & StringResources.GetCachedString(1276644135)
+
+                    FormatEveryNthMarker(texto, codigo, linha, linhasDisponiveis)
                 Next
             Else
                 nome = Trim(CStr(rs.Value(StringResources.GetCachedString(1276644303))))
