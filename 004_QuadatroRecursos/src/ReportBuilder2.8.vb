@@ -161,7 +161,7 @@ Partial Public NotInheritable Class ReportBuilder2
                         ' key combines the row's code with the header's customer code.
                         Auxiliar = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645010), StringResources.GetCachedString(1276645091), CStr(StringResources.GetCachedString(1276645115) & RsItens.Value(StringResources.GetCachedString(1276684478)) & StringResources.GetCachedString(1276645067) & Val(RsDav.Value(StringResources.GetCachedString(1276685264)))), False))
                         If Auxiliar <> String.Empty Then
-                            Texto &= ReportHelper.BuildRowsText(Campos, Mascaras, New String() {String.Empty, StringResources.GetCachedString(1276851847) & Auxiliar, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, False, 8, Nothing, False, True)
+                            Texto &= ReportHelper.BuildRowsText(Campos, Mascaras, New String() {String.Empty, StringResources.GetCachedString(1276851847) & Auxiliar, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, False, 8, Nothing, False, True)
 
                             InsertPageBreak(Texto, LinhasDisponiveis, Codigo, Pagina)
                         End If
@@ -222,7 +222,7 @@ Partial Public NotInheritable Class ReportBuilder2
                     If ExibirCodigoFornecedor = True Then
                         Auxiliar = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645010), StringResources.GetCachedString(1276645091), CStr(StringResources.GetCachedString(1276645115) & RsServicos.Value(StringResources.GetCachedString(1276684478)) & StringResources.GetCachedString(1276645067) & Val(RsDav.Value(StringResources.GetCachedString(1276685264)))), False))
                         If Auxiliar <> String.Empty Then
-                            Texto &= ReportHelper.BuildRowsText(Campos, Mascaras, New String() {String.Empty, StringResources.GetCachedString(1276851847) & Auxiliar, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, False, 8, Nothing, False, True)
+                            Texto &= ReportHelper.BuildRowsText(Campos, Mascaras, New String() {String.Empty, StringResources.GetCachedString(1276851847) & Auxiliar, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, False, 8, Nothing, False, True)
 
                             InsertPageBreak(Texto, LinhasDisponiveis, Codigo, Pagina)
                         End If
