@@ -204,7 +204,7 @@ Partial Public NotInheritable Class ReportBuilder2
                 StringResources.GetCachedString(1276836901)
             Imp = Imp & StringResources.GetCachedString(1276836099) &
                 Formatacao.FormatEx(Rst.Value(StringResources.GetCachedString(1276836121)), FormatoDatas.DataCompleta) & StringResources.GetCachedString(1276836967)
-            If Val(Rst.Value(StringResources.GetCachedString(1276836208))) = 1 Then
+            If Rst.ValueBoolean(StringResources.GetCachedString(1276905660)) Then
                 Imp = Imp & StringResources.GetCachedString(1276836166) &
                     Formatacao.FormatEx(Rst.Value(StringResources.GetCachedString(1276836208)), FormatoDatas.DataCompleta) & StringResources.GetCachedString(1276836967)
             End If
