@@ -51,9 +51,8 @@ Partial Public NotInheritable Class ReportBuilder3
         ' also counts as 0.
         html += StringResources.GetCachedString(1276325445) + If(Val(header.Value(StringResources.GetCachedString(1276966801))) = 0, StringResources.GetCachedString(1277092327), StringResources.GetCachedString(1276989742)) + StringResources.GetCachedString(1276679749)
         ' The mask is a prefix plus one "@" per character after the first, so an 8-character value
-        ' gets 7 "@" marks. The value must not be empty, because the repeat count would then be
-        ' -1.
-        formattedLine = NORRARA.Formatacao.ImpEsp(NORRARA.Formatacao.FormatEx(CStr(header.Value(StringResources.GetCachedString(1276712464))), StringResources.GetCachedString(1276325801) + New String("@"c, Len(header.Value(StringResources.GetCachedString(1276712464))) - 1), False, True, False, False), 5, 0, 2)
+        ' gets 7 "@" marks. An empty value gets no "@" marks.
+        formattedLine = NORRARA.Formatacao.ImpEsp(NORRARA.Formatacao.FormatEx(CStr(header.Value(StringResources.GetCachedString(1276712464))), StringResources.GetCachedString(1276325801) + New String("@"c, Math.Max(0, Len(header.Value(StringResources.GetCachedString(1276712464))) - 1)), False, True, False, False), 5, 0, 2)
         formattedLine = StringResources.GetCachedString(1276325814) & formattedLine & StringResources.GetCachedString(1276645201) & EncodeText(header.Value(StringResources.GetCachedString(1276325777)))
         html += formattedLine + StringResources.GetCachedString(1276679749)
         html += StringResources.GetCachedString(1276325856)
