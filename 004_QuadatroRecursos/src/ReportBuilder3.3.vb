@@ -31,7 +31,7 @@ Partial Public NotInheritable Class ReportBuilder3
         ' and sixth totals rows below, so the words and the grid must stay fed by the same
         ' columns. Val turns an empty or non-numeric flag into 0, which falls to the Else branch.
         If Val(rsMain.Value(StringResources.GetCachedString(1276978989))) = 1 Then
-            amountInWords = NORRARA.Numeros.Numero_Extenso(NORRARA.Formatacao.ImpEsp(NORRARA.Numeros.ParteInteira(rsMain.Value(StringResources.GetCachedString(1277124150))) + NORRARA.Numeros.ParteInteira(rsMain.Value(StringResources.GetCachedString(1277120734))), 10, NORRARA.Formatacao.IEsp.Centro, 2), 2, 80, True, String.Empty)
+            amountInWords = NORRARA.Numeros.Numero_Extenso(NORRARA.Formatacao.ImpEsp(NORRARA.Numeros.ParteInteira(rsMain.Value(StringResources.GetCachedString(1277124150))) + NORRARA.Numeros.ParteInteira(rsMain.Value(StringResources.GetCachedString(1277121286))), 10, NORRARA.Formatacao.IEsp.Centro, 2), 2, 80, True, String.Empty)
         Else
             amountInWords = NORRARA.Numeros.Numero_Extenso(NORRARA.Formatacao.ImpEsp(NORRARA.Numeros.ParteInteira(rsMain.Value(StringResources.GetCachedString(1277124178))), 10, NORRARA.Formatacao.IEsp.Centro, 2), 2, 80, True, String.Empty)
         End If
