@@ -6,7 +6,7 @@ Partial Public NotInheritable Class ReportBuilder3
         Dim rst As NORRARA.Dados.Recordset = Nothing
         Dim banco_dados As NORRARA.Dados.BaseDadosX = AppSession.GetDatabase()
 
-        Dim sql As String = StringResources.GetCachedString(1276330627) & numero & StringResources.GetCachedString(1276329645) & chave & StringResources.GetCachedString(1276645316)
+        Dim sql As String = StringResources.GetCachedString(1276330627) & numero & StringResources.GetCachedString(1276329645) & Replace(chave, "'", "''") & StringResources.GetCachedString(1276645316)
 
         Dim i As Integer
         Dim rstItens As NORRARA.Dados.Recordset
@@ -61,7 +61,7 @@ Partial Public NotInheritable Class ReportBuilder3
 
             rstItens = Nothing
             Dim banco_itens As NORRARA.Dados.BaseDadosX = AppSession.GetDatabase()
-            Dim sqlItens As String = StringResources.GetCachedString(1277134500) & chave & StringResources.GetCachedString(1277079195) & numero
+            Dim sqlItens As String = StringResources.GetCachedString(1277134500) & Replace(chave, "'", "''") & StringResources.GetCachedString(1277079195) & numero
             erro = String.Empty
             banco_itens.TBExecutaSql(sqlItens, rstItens, erro, True, String.Empty, False)
 
@@ -109,7 +109,7 @@ Partial Public NotInheritable Class ReportBuilder3
         Dim rst As NORRARA.Dados.Recordset = Nothing
         Dim banco_dados As NORRARA.Dados.BaseDadosX = AppSession.GetDatabase()
 
-        Dim sql As String = StringResources.GetCachedString(1276333467) & numero & StringResources.GetCachedString(1276329645) & chave & StringResources.GetCachedString(1276645316)
+        Dim sql As String = StringResources.GetCachedString(1276333467) & numero & StringResources.GetCachedString(1276329645) & Replace(chave, "'", "''") & StringResources.GetCachedString(1276645316)
 
         Dim html As String
 
