@@ -158,7 +158,7 @@ Partial Public NotInheritable Class ReportBuilder3
 		Dim CG As BaseDadosX
 		Dim TB As String
 		Dim resp As String
-		Dim i, c As Integer
+		Dim i As Integer
 		Dim U As String
 
 		CG = AppSession.GetDatabase()
@@ -217,9 +217,6 @@ Partial Public NotInheritable Class ReportBuilder3
 
 		BuildDetailedPage = BuildDetailedPage & StringResources.GetCachedString(1276679588)
 
-		' c is read once from the contract row and reused on every installment line.
-		c = Val(rs.Value("QtdeMeses"))
-
 		Dim mMaximo As Integer = 36
 		BuildDetailedPage = BuildDetailedPage & StringResources.GetCachedString(1276330347)
 		BuildDetailedPage = BuildDetailedPage & StringResources.GetCachedString(1276333818)
@@ -240,7 +237,7 @@ Partial Public NotInheritable Class ReportBuilder3
 			If i <= Val(rs.Value(StringResources.GetCachedString(1277124328))) Then
 				If i > 12 Then
 					BuildDetailedPage = BuildDetailedPage & StringResources.GetCachedString(1276337981) & _
-					Trim(NORRARA.Formatacao.ImpEsp(NORRARA.Formatacao.FormatEx(c, "999", False, True, False, False) & "º  MENSALIDADE " & _
+					Trim(NORRARA.Formatacao.ImpEsp(NORRARA.Formatacao.FormatEx(i, "999", False, True, False, False) & "º  MENSALIDADE " & _
 					NORRARA.Formatacao.FormatEx(If(Val(rsMens.Value("D" & i)) = 0, 0, i), "000", False, True, False, False), 10, 0, 2)) & _
 					StringResources.GetCachedString(1276337939) & NORRARA.Formatacao.ImpEsp(rsMens.Value("VRD" & i), 10, 3, 2) & _
 					StringResources.GetCachedString(1276338018) & _
@@ -248,7 +245,7 @@ Partial Public NotInheritable Class ReportBuilder3
 					StringResources.GetCachedString(1276679197)
 				Else
 					BuildDetailedPage = BuildDetailedPage & StringResources.GetCachedString(1276337981) & _
-					Trim(NORRARA.Formatacao.ImpEsp(NORRARA.Formatacao.FormatEx(c, "999", False, True, False, False) & "º  MENSALIDADE " & _
+					Trim(NORRARA.Formatacao.ImpEsp(NORRARA.Formatacao.FormatEx(i, "999", False, True, False, False) & "º  MENSALIDADE " & _
 					NORRARA.Formatacao.FormatEx(If(Val(rs.Value("D" & i)) = 0, 0, i), "000", False, True, False, False), 10, 0, 2)) & _
 					StringResources.GetCachedString(1276337939) & NORRARA.Formatacao.ImpEsp(rs.Value("VRD" & i), 10, 3, 2) & _
 					StringResources.GetCachedString(1276338018) & _
