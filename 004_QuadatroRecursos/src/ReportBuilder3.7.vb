@@ -159,7 +159,7 @@ Partial NotInheritable Class ReportBuilder3
 			output &= StringResources.GetCachedString(1276644990)
 			' The entry value appears only when above zero, suffixed with " Menos". Otherwise the
 			' 14-column field stays blank.
-			output &= Space(7) & ImpEsp(Formatacao.Format(AppSession.Session.FieldValues.adu("NU_VALOR_LIQUIDO"), StringResources.GetCachedString(1276339247), False), 14, IEsp.Texto, 2) & _
+			output &= Space(7) & ImpEsp(Formatacao.Format(orderData.Value("NU_VALOR_LIQUIDO"), StringResources.GetCachedString(1276339247), False), 14, IEsp.Texto, 2) & _
 			Space(17) & ImpEsp(If(Val(orderData.Value("CO_VALOR_ENTRADA_RA")) <= 0, String.Empty, CStr(Val(orderData.Value("CO_VALOR_ENTRADA_RA"))) & " Menos"), 14, IEsp.Texto, 2) & _
 			Space(19) & ImpEsp(CStr(orderData.Value("NU_VALOR_PAGAMENTO")), 14, IEsp.Numero, 2) & _
 			Space(16) & ImpEsp(CStr(orderData.Value("NU_VALOR_SALDO")), 14, IEsp.Numero, 2) & StringResources.GetCachedString(1276679682)
