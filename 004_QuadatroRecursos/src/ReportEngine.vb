@@ -197,7 +197,7 @@ Public Class ReportEngine
 
          If AppSession.Session.FieldValues.vcr().SaveRecord(AttachmentStore.AttachmentCategory.ModelosEtiquetas, Me.strNomeModeloEtiqueta, Me.shtNumeroRelatorio, mySegmento, String.Empty) Then
             Dim myBaseDados As NORRARA.Dados.BaseDadosX = AppSession.GetDatabase()
-            myBaseDados.TBGravaRegistro("EtiquetasModelos", New String() {"PadraoImpressora"}, New Double() {Val(Me.paperSizeCombo.Text)}, "Campo='" & Val(Me.strNomeModeloEtiqueta), False, True, "SqlScript", "DbType", True, False, False, String.Empty, String.Empty)
+            myBaseDados.TBGravaRegistro("EtiquetasModelos", New String() {"PadraoImpressora"}, New Double() {Val(Me.paperSizeCombo.Text)}, "Campo='" & Replace(Me.strNomeModeloEtiqueta, "'", "''") & "'", False, True, "SqlScript", "DbType", True, False, False, String.Empty, String.Empty)
             Forms.Cursor(Nothing, Nothing)
             Geral.MsgBox("Modelo de etiqueta '" & mySegmento.FileName & "' gravado com sucesso.", vbInformation, String.Empty)
          End If
@@ -230,6 +230,7 @@ Public Class ReportEngine
                 ' The list is rebuilt from the remaining labels, and the removed number becomes
                 ' free for NextLabelIndex.
                 Me.labelPanel.Controls.Remove(lblLabel)
+                lblLabel.Dispose()
                 lblLabel = Nothing
                 RefreshLabelList(String.Empty)
             Else
@@ -261,7 +262,7 @@ Public Class ReportEngine
          lblLabel = GetSelectedLabel()
          If lblLabel IsNot Nothing Then
 
-            lblLabel.Tag = XHtml.AlterarTag("Tabela", lblLabel.Tag, If(Me.tableFieldRadio.Checked, "Sim", "Nao"), False, String.Empty)
+            lblLabel.Tag = XHtml.AlterarTag("Tabela", lblLabel.Tag, If(Me.tableFieldRadio.Checked, "1", "0"), False, String.Empty)
             lblLabel = Nothing
 
             If Me.tableFieldRadio.Checked Then
@@ -312,9 +313,9 @@ Public Class ReportEngine
          lblLabel = GetSelectedLabel()
          If lblLabel IsNot Nothing Then
             Select Case LCase(Trim(Me.fontNameCombo.Text))
-               Case "Regular"
+               Case "regular"
                   lblLabel.Font = SystemFonts.GetFontByName(String.Empty)
-               Case "Italic"
+               Case "italic"
                   lblLabel.Font = SystemFonts.GetFontByName(String.Empty)
                Case Else
                   lblLabel.Font = SystemFonts.GetFontByName("Regular")
@@ -568,7 +569,7 @@ Public Class ReportEngine
         If Me.italicCheckBox.Enabled AndAlso Not Me.myModoEspecial Then
             lblLabel = GetSelectedLabel()
             If lblLabel IsNot Nothing Then
-                lblLabel.Font = New Font(lblLabel.Font, If(Me.italicCheckBox.Checked, FontStyle.Italic, FontStyle.Regular))
+                lblLabel.Font = New Font(lblLabel.Font, If(Me.italicCheckBox.Checked, lblLabel.Font.Style Or FontStyle.Italic, lblLabel.Font.Style And Not FontStyle.Italic))
                 lblLabel = Nothing
             End If
         End If
@@ -582,7 +583,7 @@ Public Class ReportEngine
         If Me.boldCheckBox.Enabled AndAlso Not Me.myModoEspecial Then
             lblLabel = GetSelectedLabel()
             If lblLabel IsNot Nothing Then
-                lblLabel.Font = New Font(lblLabel.Font, If(Me.boldCheckBox.Checked, FontStyle.Bold, FontStyle.Regular))
+                lblLabel.Font = New Font(lblLabel.Font, If(Me.boldCheckBox.Checked, lblLabel.Font.Style Or FontStyle.Bold, lblLabel.Font.Style And Not FontStyle.Bold))
                 lblLabel = Nothing
             End If
         End If
@@ -596,7 +597,7 @@ Public Class ReportEngine
         If Me.underlineCheckBox.Enabled AndAlso Not Me.myModoEspecial Then
             lblLabel = GetSelectedLabel()
             If lblLabel IsNot Nothing Then
-                lblLabel.Font = New Font(lblLabel.Font, If(Me.underlineCheckBox.Checked, FontStyle.Underline, FontStyle.Regular))
+                lblLabel.Font = New Font(lblLabel.Font, If(Me.underlineCheckBox.Checked, lblLabel.Font.Style Or FontStyle.Underline, lblLabel.Font.Style And Not FontStyle.Underline))
                 lblLabel = Nothing
             End If
         End If
@@ -709,7 +710,7 @@ Public Class ReportEngine
     Private Sub topTextBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles topTextBox.TextChanged
         If Not Me.myModoEspecial Then
             Me.myDocumento.Top = Val(Me.topTextBox.Text)
-            Me.labelPanel.Width = Conversoes.ConverteMMEmPixels(Me.myDocumento.Top)
+            Me.labelPanel.Height = Conversoes.ConverteMMEmPixels(Me.myDocumento.Top)
         End If
     End Sub
 
@@ -1024,7 +1025,7 @@ Public Class ReportEngine
                 strAvisos = strAvisos & "Área de impressão menor que comprimento " & "das" & " etiquetas " & vbCrLf
       End If
 
-      If Val(Me.heightTextBox.Text) + Val(Me.bottomTextBox.Text) + Val(Me.topTextBox.Text) * Val(Me.rowsTextBox.Text) > Val(Me.spacingTextBox.Text) And Val(Me.spacingTextBox.Text) > 0 Then
+      If Val(Me.heightTextBox.Text) + Val(Me.bottomTextBox.Text) + Val(Me.topTextBox.Text) * Val(Me.depthTextBox.Text) > Val(Me.spacingTextBox.Text) And Val(Me.spacingTextBox.Text) > 0 Then
                 strAvisos = strAvisos & "Quantidade de itens ultrapassam a área de impressão vertical" & vbCrLf
       End If
 
@@ -1154,7 +1155,12 @@ Public Class ReportEngine
       Me.myModoEspecial = True
       ' Without blnLimpaComboLabels, the list keeps the removed entries until the caller refreshes
       ' it.
+      Dim ctlRemovidos(Me.labelPanel.Controls.Count - 1) As Control
+      Me.labelPanel.Controls.CopyTo(ctlRemovidos, 0)
       Me.labelPanel.Controls.Clear()
+      For Each ctlRemovido As Control In ctlRemovidos
+         ctlRemovido.Dispose()
+      Next
       Me.myModoEspecial = False
 
       If blnLimpaComboLabels Then
@@ -1180,9 +1186,9 @@ Public Class ReportEngine
         ' below.
         For shtX = Me.horizontalRuler.ClientRectangle.X + Me.labelPanel.Left To Me.horizontalRuler.ClientRectangle.Width + Me.labelPanel.Left Step shtMm
             shtPx = 0
-            If shtX Mod 10 = 0 Then
+            If ((shtX - Me.horizontalRuler.ClientRectangle.X - Me.labelPanel.Left) \ shtMm) Mod 10 = 0 Then
                 shtPx = Me.horizontalRuler.ClientRectangle.Y
-            ElseIf shtX Mod 5 = 0 Then
+            ElseIf ((shtX - Me.horizontalRuler.ClientRectangle.X - Me.labelPanel.Left) \ shtMm) Mod 5 = 0 Then
                 ' "/" gives a Double that is rounded on assignment, e.g. a height of 18 gives 9
                 ' here and 6 below.
                 shtPx = Me.horizontalRuler.ClientRectangle.Height / 2
@@ -1193,6 +1199,7 @@ Public Class ReportEngine
             myPen = New Pen(Color.Silver)
             myPen.Width = 1
             e.Graphics.DrawLines(myPen, myPoints)
+            myPen.Dispose()
         Next shtX
 
     End Sub
@@ -1211,9 +1218,9 @@ Public Class ReportEngine
         Dim shtMm As Integer = Imagens.Converte_MM_Para_Pixels(1, e.Graphics.DpiY)
         For shtY = Me.verticalRuler.ClientRectangle.Y + Me.labelPanel.Top To Me.verticalRuler.ClientRectangle.Height + Me.labelPanel.Top Step shtMm
             shtPx = 0
-            If shtY Mod 10 = 0 Then
+            If ((shtY - Me.verticalRuler.ClientRectangle.Y - Me.labelPanel.Top) \ shtMm) Mod 10 = 0 Then
                 shtPx = Me.verticalRuler.ClientRectangle.X
-            ElseIf shtY Mod 5 = 0 Then
+            ElseIf ((shtY - Me.verticalRuler.ClientRectangle.Y - Me.labelPanel.Top) \ shtMm) Mod 5 = 0 Then
                 shtPx = Me.verticalRuler.ClientRectangle.Width / 2
             Else
                 shtPx = Me.verticalRuler.ClientRectangle.Width / 3
@@ -1222,6 +1229,7 @@ Public Class ReportEngine
             myPen = New Pen(Color.Silver)
             myPen.Width = 1
             e.Graphics.DrawLines(myPen, myPoints)
+            myPen.Dispose()
         Next shtY
 
     End Sub
