@@ -35,6 +35,7 @@ Public NotInheritable Class ReportFileWriter
 
 	Public Sub CloseFile()
 		FileClose(fileNumber)
+		fileNumber = 0
 	End Sub
 
 	Public Sub WriteLine(ByVal text As String)
