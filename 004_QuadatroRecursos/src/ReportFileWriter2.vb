@@ -811,7 +811,7 @@ TrataErro:
                                   ByVal sAvalistaNome As String)
 
         Dim bSemAvalista As Boolean = Trim(sAvalistaDocumento) = String.Empty And Trim(sAvalistaNome) = String.Empty
-        If Not bSemAvalista Then
+        If bSemAvalista Then
             sAvalistaDocumento = String.Empty
             sAvalistaNome = String.Empty
         End If
@@ -838,7 +838,7 @@ TrataErro:
                         NORRARA.Formatacao.ImpZeros(NORRARA.Formatacao.So_Numeros(NORRARA.Formatacao.Formata_CEP(sCep, False), False), 8, False, True, False) & _
                         NORRARA.Formatacao.ImpEsp(NomeTiraAcento(sCidade), 15) & _
                         UCase(NORRARA.Formatacao.ImpEsp(NomeTiraAcento(sUF), 2)) & _
-                        If(bSemAvalista, If(bAvalistaJuridica, StringResources.GetCachedString(1276651315), StringResources.GetCachedString(1276649934)), StringResources.GetCachedString(1276648305)) & _
+                        If(bSemAvalista, StringResources.GetCachedString(1276648305), If(bAvalistaJuridica, StringResources.GetCachedString(1276651315), StringResources.GetCachedString(1276649934))) & _
                         NORRARA.Formatacao.ImpZeros(NORRARA.Formatacao.So_Numeros(sAvalistaDocumento, False), 15, False, True, False) & _
                         NORRARA.Formatacao.ImpEsp(NomeTiraAcento(sAvalistaNome), 40) & _
                         sBancoCorrespondente & _
@@ -873,7 +873,7 @@ TrataErro:
 
             sMensagem1 = Trim(ArrayDados(0))
             sMensagem2 = Trim(ArrayDados(1))
-            sInformacao = String.Empty
+            sInformacao = If(sInformacao, String.Empty)
 
             ' With no fine, or for Itaú, the record is skipped when both message lines are blank.
             ' Other banks still write it when only a fine is set.
@@ -1649,7 +1649,7 @@ TrataErro:
 
             ' The file is accepted only when the 14 digits at columns 19–32 match the company tax
             ' number of the session and column 143 holds 2.
-            Return NORRARA.Formatacao.ImpZeros(NORRARA.Formatacao.So_Numeros(Mid(sHeader, 19, 14), False), 14, False, True, False) = NORRARA.Formatacao.ImpZeros(AppSession.Session.FieldValues.GetValue(StringResources.GetCachedString(1276679439)), 14, False, True, False) _
+            Return NORRARA.Formatacao.ImpZeros(NORRARA.Formatacao.So_Numeros(Mid(sHeader, 19, 14), False), 14, False, True, False) = NORRARA.Formatacao.ImpZeros(NORRARA.Formatacao.So_Numeros(AppSession.Session.FieldValues.GetValue(StringResources.GetCachedString(1276679439)), False), 14, False, True, False) _
                    And Val(Mid(sHeader, 143, 1)) = 2
 
         Catch ex As Exception
