@@ -603,8 +603,8 @@ L0:
     ''' When the group field's value differs from currentGroup, the text held in pendingText, built
     ''' for the group just finished, is written out and pendingText is rebuilt from the current
     ''' record. So each group's block lands after that group's rows, at the first record of the next
-    ''' group. On EOF nothing is written. The first call for a group, with pendingText still empty,
-    ''' writes nothing.
+    ''' group. On EOF the held block is written and pendingText is cleared. The first call for a
+    ''' group, with pendingText still empty, writes nothing.
     ''' </summary>
     Private Sub AppendGroupHeader(ByRef records As NORRARA.Dados.Recordset, ByRef currentGroup As System.Int32, ByRef pendingText As System.String, ByRef pageText As System.String, ByRef lineCount As System.Int32)
 
@@ -615,16 +615,16 @@ L0:
         Dim block As System.String = String.Empty
 
         'Monta os dados
-        If records.EOF Then Exit Sub
+        If records.EOF AndAlso pendingText = String.Empty Then Exit Sub
 
         'Verifica se é o cabeçalho ou a linha
-        If (currentGroup <> Val(records.Value(StringResources.GetCachedString(1276647699))) Or records.EOF) Then
+        If (records.EOF OrElse currentGroup <> Val(records.Value(StringResources.GetCachedString(1276647699)))) Then
 
             'Lista a descrição do grupo
             Dim header As System.String
 
             'Pega a quantidade de registros
-            Dim recordCount As Int32 = Val(records.Value(StringResources.GetCachedString(1276645757)))
+            Dim recordCount As Int32 = If(records.EOF, 0, Val(records.Value(StringResources.GetCachedString(1276645757))))
 
             'Contador de colunas
             Dim column As Int32 = 0
@@ -680,43 +680,47 @@ L0:
 
             End If
 
-            ' currentGroup starts at 0 in BuildSupplierReport, so if the first records have a
-            ' group value of 0 they match it and no block is built for them.
-            currentGroup = Val(records.Value(StringResources.GetCachedString(1276647699)))
-            If Trim(CStr(records.Value(StringResources.GetCachedString(1276824657)))) <> String.Empty Then
+            If records.EOF Then
+                pendingText = String.Empty
+            Else
+                ' currentGroup starts at 0 in BuildSupplierReport, so if the first records have a
+                ' group value of 0 they match it and no block is built for them.
+                currentGroup = Val(records.Value(StringResources.GetCachedString(1276647699)))
+                If Trim(CStr(records.Value(StringResources.GetCachedString(1276824657)))) <> String.Empty Then
+                    If Me.printMode = NORRARA.Visual.ModosImpressao.Text Then
+                        pendingText = Trim(CStr(records.Value(StringResources.GetCachedString(1276824641)))) & StringResources.GetCachedString(1276829833) & Trim(CStr(records.Value(StringResources.GetCachedString(1276824657))))
+                    Else
+                        pendingText = Trim(CStr(records.Value(StringResources.GetCachedString(1276824641)))) & StringResources.GetCachedString(1276829915) & Trim(CStr(records.Value(StringResources.GetCachedString(1276824657))))
+                    End If
+                Else
+                    pendingText = Trim(CStr(records.Value(StringResources.GetCachedString(1276824641))))
+                End If
+
+                header = String.Empty
                 If Me.printMode = NORRARA.Visual.ModosImpressao.Text Then
-                    pendingText = Trim(CStr(records.Value(StringResources.GetCachedString(1276824641)))) & StringResources.GetCachedString(1276829833) & Trim(CStr(records.Value(StringResources.GetCachedString(1276824657))))
+                    header = StringResources.GetCachedString(1276829753) & NORRARA.Formatacao.FormatEx(CStr(records.Value(StringResources.GetCachedString(1276824982))), StringResources.GetCachedString(1276827914), False, True, False, False) & StringResources.GetCachedString(1276830086) & NORRARA.Numeros.ValExStr(CStr(records.Value(StringResources.GetCachedString(1276824982))), True) & StringResources.GetCachedString(1276830155)
+                    If recordCount = 0 Then
+                        ' recordCount is read per group from a field of the record. A count of 0
+                        ' switches to the wording without a count.
+                        pendingText = StringResources.GetCachedString(1276829993) & (If(pendingText <> String.Empty, StringResources.GetCachedString(1276830058) & pendingText, StringResources.GetCachedString(1276829976)))
+                    Else
+                        pendingText = StringResources.GetCachedString(1276830021) & CStr(recordCount) & StringResources.GetCachedString(1276679749) & (If(pendingText <> String.Empty, StringResources.GetCachedString(1276830058) & pendingText, StringResources.GetCachedString(1276829976)))
+                    End If
                 Else
-                    pendingText = Trim(CStr(records.Value(StringResources.GetCachedString(1276824641)))) & StringResources.GetCachedString(1276829915) & Trim(CStr(records.Value(StringResources.GetCachedString(1276824657))))
+                    header = StringResources.GetCachedString(1276833451) & NORRARA.Formatacao.FormatEx(CStr(records.Value(StringResources.GetCachedString(1276824982))), StringResources.GetCachedString(1276827914), False, True, False, False)
+                    If recordCount = 0 Then
+                        header = header & StringResources.GetCachedString(1276644135)
+                        If pendingText <> String.Empty Then pendingText = StringResources.GetCachedString(1276833418) & pendingText
+                    Else
+                        header = header & StringResources.GetCachedString(1276681716)
+                        pendingText = StringResources.GetCachedString(1276833438) & CStr(recordCount) & StringResources.GetCachedString(1276644135) & (If(pendingText <> String.Empty, StringResources.GetCachedString(1276833418) & pendingText, String.Empty))
+                    End If
                 End If
-            Else
-                pendingText = Trim(CStr(records.Value(StringResources.GetCachedString(1276824641))))
-            End If
 
-            header = String.Empty
-            If Me.printMode = NORRARA.Visual.ModosImpressao.Text Then
-                header = StringResources.GetCachedString(1276829753) & NORRARA.Formatacao.FormatEx(CStr(records.Value(StringResources.GetCachedString(1276824982))), StringResources.GetCachedString(1276827914), False, True, False, False) & StringResources.GetCachedString(1276830086) & NORRARA.Numeros.ValExStr(CStr(records.Value(StringResources.GetCachedString(1276824982))), True) & StringResources.GetCachedString(1276830155)
-                If recordCount = 0 Then
-                    ' recordCount is read per group from a field of the record. A count of 0
-                    ' switches to the wording without a count.
-                    pendingText = StringResources.GetCachedString(1276829993) & (If(pendingText <> String.Empty, StringResources.GetCachedString(1276830058) & pendingText, StringResources.GetCachedString(1276829976)))
-                Else
-                    pendingText = StringResources.GetCachedString(1276830021) & CStr(recordCount) & StringResources.GetCachedString(1276679749) & (If(pendingText <> String.Empty, StringResources.GetCachedString(1276830058) & pendingText, StringResources.GetCachedString(1276829976)))
-                End If
-            Else
-                header = StringResources.GetCachedString(1276833451) & NORRARA.Formatacao.FormatEx(CStr(records.Value(StringResources.GetCachedString(1276824982))), StringResources.GetCachedString(1276827914), False, True, False, False)
-                If recordCount = 0 Then
-                    header = header & StringResources.GetCachedString(1276644135)
-                    If pendingText <> String.Empty Then pendingText = StringResources.GetCachedString(1276833418) & pendingText
-                Else
-                    header = header & StringResources.GetCachedString(1276681716)
-                    pendingText = StringResources.GetCachedString(1276833438) & CStr(recordCount) & StringResources.GetCachedString(1276644135) & (If(pendingText <> String.Empty, StringResources.GetCachedString(1276833418) & pendingText, String.Empty))
-                End If
+                ' The header goes in front, so the block written at the next group change starts with
+                ' it.
+                pendingText = header & pendingText
             End If
-
-            ' The header goes in front, so the block written at the next group change starts with
-            ' it.
-            pendingText = header & pendingText
 
         End If
 
