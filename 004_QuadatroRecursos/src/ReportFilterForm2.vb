@@ -96,7 +96,7 @@ Partial Public Class ReportFilterForm2
             If Not Val(MaxCodeBox.Text) = 0 Then
                 SCriterios = SCriterios & "CLNMULTA_DM" & CStr(Val(MaxCodeBox.Text))
             End If
-            If Val(TypeCombo.Text) = 1 Then
+            If TypeCombo.SelectedIndex = 0 Then
                 SCriterios = SCriterios & "CLNTIPOCALCULO_DM"
             End If
             RotinaBancaria_Verifica_DadosTela = SCriterios
@@ -164,7 +164,7 @@ Partial Public Class ReportFilterForm2
                         Application.DoEvents()
                     End While
                     ' Execution is skipped when no item passed the periodicity test.
-                    If Trim(SDMs) <> String.Empty AndAlso Val(TypeCombo.Text) = 1 Then
+                    If Trim(SDMs) <> String.Empty AndAlso TypeCombo.SelectedIndex = 0 Then
                         Call RotinaBancaria_Executar(SDMs, pBPeriodoSolriFen, pDtDataInicio, pDTDataFim, pCBRecriarLinhas)
                     End If
                     rdBusca_SolriFen = Nothing
@@ -330,14 +330,14 @@ L1:
                 Call PrintLine(AppSession.RetryCount, "CPROCESSADO_DM_HISTORICO")
                 Call PrintLine(AppSession.RetryCount, "PROCESSADO_DM_CABECALHO_01" & Now)
                 Call PrintLine(AppSession.RetryCount, "PROCESSADO_DM_CABECALHO_02" & TypeCombo.Text)
-                Call PrintLine(AppSession.RetryCount, "PROCESSADO_DM_CABECALHO_BANCO" & If(Val(LastCodeBox.Text) <= 0, "TXT_TODOS", LastCodeBox.Text))
+                Call PrintLine(AppSession.RetryCount, "PROCESSADO_DM_CABECALHO_BANCO" & If(Val(FirstCodeBox.Text) <= 0, "TXT_TODOS", FirstCodeBox.Text))
                 If Val(MinCodeBox.Text) > 0 Then
                     Call PrintLine(AppSession.RetryCount, "PROCESSADO_DM_CABECALHO_ESPECIE_01" & CStr(Val(MinCodeBox.Text)))
                 End If
                 If Val(MaxCodeBox.Text) > 0 Then
                     Call PrintLine(AppSession.RetryCount, "PROCESSADOV" & CStr(Val(MaxCodeBox.Text)))
                 End If
-                Call PrintLine(AppSession.RetryCount, "PROCESSADO_DM_CABECALHO_ESPECIE" & If(Val(FirstCodeBox.Text) <= 0, "TXT_TODOS", FirstCodeBox.Text))
+                Call PrintLine(AppSession.RetryCount, "PROCESSADO_DM_CABECALHO_ESPECIE" & If(Val(LastCodeBox.Text) <= 0, "TXT_TODOS", LastCodeBox.Text))
                 Call PrintLine(AppSession.RetryCount, "PROCESSADO_DM_CABECALHO_RECRIAR" & If(ByPeriodCheck.Checked, "TXT_PROCESSANDO_DM_RECRIAR_01", "TXT_PROCESSANDO_DM_RECRIAR_02"))
                 ' Dates are written only when the date range is both visible and checked.
                 If PeriodCheck.Checked And ByPeriodCheck.Checked Then
