@@ -12,8 +12,8 @@ Imports Microsoft.VisualBasic.CompilerServices
 Public NotInheritable Class ReportFilterForm4
 
     ''' <summary>
-    ''' Set only on a print request. PrintMonthlyConsumption and PrintMonthlyShare read it to choose
-    ''' text or graphic pages, and add no page for any other mode.
+    ''' Set on a print request, and to Nenhum for a screen run of report 3 or 4. PrintMonthlyConsumption
+    ''' and PrintMonthlyShare read it to choose text or graphic pages, and add no page for any other mode.
     ''' </summary>
     Private printMode As ModosImpressao
     ''' <summary>
@@ -245,6 +245,8 @@ Public NotInheritable Class ReportFilterForm4
                         Me.Enabled = True
                         Exit Sub
                     End If
+                Else
+                    printMode = ModosImpressao.Nenhum
                 End If
                 PrintMonthlyConsumption()
             Case 4
@@ -260,6 +262,8 @@ Public NotInheritable Class ReportFilterForm4
                         Me.Enabled = True
                         Exit Sub
                     End If
+                Else
+                    printMode = ModosImpressao.Nenhum
                 End If
                 PrintMonthlyShare()
             Case 5
@@ -471,8 +475,8 @@ ErrorHandler:
     End Function
 
     ''' <summary>
-    ''' Runs for case 3 from both the query and the preview button. It only queues preview pages and
-    ''' never fills the grid.
+    ''' Runs for case 3 from both the query and the preview button. It only queues preview pages, on a
+    ''' print request (a screen run sets printMode to Nenhum), and never fills the grid.
     ''' </summary>
     Private Sub PrintMonthlyConsumption()
         Dim lineCount As Integer
@@ -915,6 +919,7 @@ ErrorHandler:
             Return True
         Catch ex As Exception
             ExibeErros(ex, String.Empty)
+            AppSession.ProgressPopup.Hide(True)
             Return False
         End Try
     End Function
