@@ -39,8 +39,8 @@ Public NotInheritable Class ReportFilterForm6
 
         ItemCombo.Enabled = enableItem
         ' Each mode that disables ItemCombo resets it to its first entry, so a stale item choice
-        ' is never left behind a disabled box. This needs ItemCombo to hold at least one item.
-        If enableItem = False Then ItemCombo.SelectedIndex = 0
+        ' is never left behind a disabled box. An empty ItemCombo is left as it is.
+        If enableItem = False AndAlso ItemCombo.Items.Count > 0 Then ItemCombo.SelectedIndex = 0
 
         SubOptionLabel.Visible = showSubOption
         SubOptionCombo.Visible = showSubOption
