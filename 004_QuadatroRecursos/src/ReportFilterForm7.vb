@@ -779,6 +779,7 @@ trata_erro:
     End Sub
 
     Private Function ocx_MontarGrafico() As Boolean
+        On Error GoTo trata_erro
 
         Dim vdataAuxiliar As Date
         Dim VRsTitulosMes As Recordset = Nothing,
@@ -924,6 +925,10 @@ trata_erro:
         VRsTitulosMesBaixados = Nothing
 
         Return True
+
+trata_erro:
+        Geral.ExibeErros(Err.GetException, String.Empty)
+        Return False
     End Function
 
     Private Sub ocx_GastosPorSinopseClassificacao()
