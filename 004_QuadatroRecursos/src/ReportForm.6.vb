@@ -87,6 +87,7 @@ Partial Public NotInheritable Class ReportForm
         If Not parts Is Nothing Then
             For index = 0 To UBound(parts)
                 If Trim(parts(index)) <> String.Empty And Val(parts(index)) <> 0 Then
+                    parts(index) = CStr(Val(parts(index)))
                     If useField Then
                         If ExactMatchRadioButton.Checked Then
                             result = result & If(result = String.Empty, String.Empty, StringResources.GetCachedString(1276944465)) & StringResources.GetCachedString(1276644595) & fieldName & StringResources.GetCachedString(1276207081) & Trim(parts(index)) & StringResources.GetCachedString(1276645316)
