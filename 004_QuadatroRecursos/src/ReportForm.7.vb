@@ -72,7 +72,7 @@ Partial Public NotInheritable Class ReportForm
         ReDim Datas(TotalSimulados)
 
         For i = 0 To TotalSimulados
-            DataItem = DateAdd(DateInterval.Month, i, DataFim)
+            DataItem = DateAdd(DateInterval.Month, i, If(DataIni < DataFim, DataIni, DataFim))
             sql = StringResources.GetCachedString(1276208574) & AppSession.GetDatabase().MontaCriteriosSql(Considerar & StringResources.GetCachedString(1276207777) & CampoData & StringResources.GetCachedString(1277043279) & Year(DataItem) & StringResources.GetCachedString(1276207755) & CampoData & StringResources.GetCachedString(1277043279) & Month(DataItem), True)
             If AppSession.GetDatabase().TBExecutaSql(sql, rsBase, "", True, String.Empty, False) > 0 Then
                 Simulado = CDbl(ReportHelper.FormatUnitCell(CStr(NORRARA.Numeros.AjustaDecimais(rsBase.Value(StringResources.GetCachedString(1276900229)))), String.Empty, True))
