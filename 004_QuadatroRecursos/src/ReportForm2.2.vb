@@ -37,10 +37,10 @@ Partial Public NotInheritable Class ReportForm2
 
     'Retorna a condição de filtro do campo de texto.
     Private Function BuildTextFilter() As String
-        If InStr(1, Me.TypeCombo.Text, "é", CompareMethod.Text) > 0 Then
-            BuildTextFilter = StringResources.GetCachedString(1275653824)
-        ElseIf InStr(1, Me.TypeCombo.Text, "não é", CompareMethod.Text) > 0 Then
+        If InStr(1, Me.TypeCombo.Text, "não é", CompareMethod.Text) > 0 Then
             BuildTextFilter = StringResources.GetCachedString(1275653668)
+        ElseIf InStr(1, Me.TypeCombo.Text, "é", CompareMethod.Text) > 0 Then
+            BuildTextFilter = StringResources.GetCachedString(1275653824)
         Else
             If Me.DateFilterTextBox.Text <> String.Empty Then
                 ' Single quotes are doubled so the typed text cannot close the SQL literal.
@@ -83,25 +83,25 @@ Partial Public NotInheritable Class ReportForm2
         ' untrimmed. COLLATE Latin1_General_CI_AI makes the LIKE ignore case and accents.
         Select Case LCase(Trim(Me.JoinCombo.Text))
             Case "os inicie com"
-                BuildFilterClause = BuildFilterClause & If(Trim(Me.SecondValueTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI LIKE '" & AppSession.GetDatabase().CarLike & Replace(Me.SecondValueTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "'")
+                BuildFilterClause = BuildFilterClause & If(Trim(Me.SecondValueTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI LIKE '" & Replace(Me.SecondValueTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "')")
             Case "os contem"
-                BuildFilterClause = BuildFilterClause & If(Trim(Me.SecondValueTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI Like '" & AppSession.GetDatabase().CarLike & Replace(Me.SecondValueTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "'")
+                BuildFilterClause = BuildFilterClause & If(Trim(Me.SecondValueTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI Like '" & AppSession.GetDatabase().CarLike & Replace(Me.SecondValueTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "')")
         End Select
 
         Select Case LCase(Trim(Me.OperatorCombo.Text))
             Case "os inicie com"
-                BuildFilterClause = BuildFilterClause & If(Trim(Me.ValueTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI LIKE '" & AppSession.GetDatabase().CarLike & Replace(Me.ValueTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "'")
+                BuildFilterClause = BuildFilterClause & If(Trim(Me.ValueTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI LIKE '" & Replace(Me.ValueTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "')")
             Case "os contem"
-                BuildFilterClause = BuildFilterClause & If(Trim(Me.ValueTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI LIKE '" & AppSession.GetDatabase().CarLike & Replace(Me.ValueTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "'")
+                BuildFilterClause = BuildFilterClause & If(Trim(Me.ValueTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI LIKE '" & AppSession.GetDatabase().CarLike & Replace(Me.ValueTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "')")
         End Select
 
         Select Case LCase(Trim(Me.FieldCombo.Text))
             Case "terminando com"
-                BuildFilterClause = BuildFilterClause & If(Trim(Me.DocumentTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI LIKE '" & AppSession.GetDatabase().CarLike & Replace(Me.DocumentTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "'")
+                BuildFilterClause = BuildFilterClause & If(Trim(Me.DocumentTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI LIKE '" & AppSession.GetDatabase().CarLike & Replace(Me.DocumentTextBox.Text, "'", "''") & "')")
             Case "os iniciem com"
-                BuildFilterClause = BuildFilterClause & If(Trim(Me.DocumentTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI LIKE '" & AppSession.GetDatabase().CarLike & Replace(Me.DocumentTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "'")
+                BuildFilterClause = BuildFilterClause & If(Trim(Me.DocumentTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI LIKE '" & Replace(Me.DocumentTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "')")
             Case "os contenham"
-                BuildFilterClause = BuildFilterClause & If(Trim(Me.DocumentTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI LIKE '" & AppSession.GetDatabase().CarLike & Replace(Me.DocumentTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "'")
+                BuildFilterClause = BuildFilterClause & If(Trim(Me.DocumentTextBox.Text) = String.Empty, String.Empty, " AND (# COLLATE Latin1_General_CI_AI LIKE '" & AppSession.GetDatabase().CarLike & Replace(Me.DocumentTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "')")
         End Select
 
     End Function
