@@ -217,7 +217,7 @@ TratarErro:
 
         ' The date limit is appended before MontaCriteriosSql so that it becomes part of the
         ' processed criteria.
-        criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria & If(limitToDate, "and not Produto_PontoPedido > '" & dateText & "'", String.Empty), True)
+        criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria & If(limitToDate, "and not Produto_PontoPedido > " & AppSession.GetDatabase().CDataDB(ReferenceDatePicker.Value, True), String.Empty), True)
 
         Dim checkedNames As String
         Dim joinedNames As String = FormStateHelpers.JoinCheckedItemNames(ResultsList, True, String.Empty)
@@ -263,7 +263,7 @@ TratarErro:
 
         criteria &= If(DocumentCheckBox.Checked, StringResources.GetCachedString(1275658999) & dateText & StringResources.GetCachedString(1276644587), String.Empty)
 
-        criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria & If(limitToDate, "and not Produto_PontoPedido > '" & dateText & "'", String.Empty), True)
+        criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria & If(limitToDate, "and not Produto_PontoPedido > " & AppSession.GetDatabase().CDataDB(ReferenceDatePicker.Value, True), String.Empty), True)
 
         Dim checkedNames As String
         Dim joinedNames As String = FormStateHelpers.JoinCheckedItemNames(ResultsList, True, String.Empty)
