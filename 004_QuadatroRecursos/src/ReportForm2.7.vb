@@ -239,7 +239,7 @@ perr:
                     If(SortCombo.Text <> StringResources.GetCachedString(1276644933), StringResources.GetCachedString(1275654750) & Val(SortCombo.Text), String.Empty) &
                     If(Val(ReportCombo.Text) = 0 Or Val(ReportCombo.Text) = 3 Or Val(ReportCombo.Text) = 4, String.Empty, StringResources.GetCachedString(1275636877)) &
                     If(ExactMatchCheckBox.Checked, StringResources.GetCachedString(1275655097) & AppSession.GetDatabase().CDataDB(CStr(StartDatePicker.Value), True) & StringResources.GetCachedString(1275655060) & AppSession.GetDatabase().CDataDB(CStr(EndDatePicker.Value), True), String.Empty) &
-                    BuildNumericFilter() & GetCheckedItemsCriteria() & StringResources.GetCachedString(1275636877)
+                    BuildNumericFilter() & GetCheckedItemsCriteria()
     criteria &= If(DocumentCheckBox.Checked, StringResources.GetCachedString(1275655134), String.Empty)
     criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
     Dim sql, orderBy As String
@@ -334,7 +334,7 @@ perr:
     Dim totals As Dictionary(Of String, Double) = AccountingRules.LoadTotalsByDate(Now.Date)
     rs = CType(sender, Recordset)
     Dim lastIndex, firstIndex As Short
-    firstIndex = 0 : lastIndex = 0
+    firstIndex = 0 : lastIndex = -1
     For col = 0 To rs.FieldCount - 1
       ' Month columns are renamed to their bare month number. Later keys are built from that name,
       ' so this pass must come before the value loop.
