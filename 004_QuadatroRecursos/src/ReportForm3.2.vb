@@ -15,11 +15,11 @@ Partial Class ReportForm3
     End Sub
 
     ''' <summary>
-    ''' Runs when the form closes. Status value 1 is the only value that leaves activeCheckBox
+    ''' Runs when the status selection changes. Status value 1 is the only value that leaves activeCheckBox
     ''' usable. Any other value disables it and clears its check. Nothing happens while
     ''' statusComboBox is disabled.
     ''' </summary>
-    Private Sub UpdateQuickSearchState(sender As Object, e As EventArgs) Handles Me.FormClosed
+    Private Sub UpdateQuickSearchState(sender As Object, e As EventArgs) Handles statusComboBox.SelectedIndexChanged
         If statusComboBox.Enabled Then
             ' Val reads the leading number of the text: "1 - x" gives 1, while empty or
             ' non-numeric text gives 0 and takes the Else branch.
