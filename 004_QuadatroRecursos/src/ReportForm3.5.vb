@@ -104,7 +104,7 @@ Partial Public NotInheritable Class ReportForm3
                                   StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True)}, _
                     String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Else
-                _reportSender.Fill(StringResources.GetCachedString(1276568217), sSql2, _
+                _reportSender.Fill(StringResources.GetCachedString(1276568917), sSql2, _
                     New String() {StringResources.GetCachedString(1276644140), _
                                   StringResources.GetCachedString(1276844944), _
                                   StringResources.GetCachedString(1277038934), _
@@ -320,6 +320,8 @@ Partial Public NotInheritable Class ReportForm3
         '> Limpando controles de Pesquisa
         '
         DocumentTextBox.Text = String.Empty
+        MinValueTextBox.Text = String.Empty
+        ReferenceTextBox.Text = String.Empty
         SupplierTextBox.Text = String.Empty
         MaxValueTextBox.Text = String.Empty
         RemarksTextBox.Text = String.Empty
