@@ -71,6 +71,7 @@ Partial Public NotInheritable Class ReportForm3
 
                 ' Cancelling the selection dialog ends the whole print and no report is shown.
                 If selector.Ok = False Then
+                    selector.Dispose()
                     selector = Nothing
                     Exit Sub
                 End If
@@ -93,6 +94,7 @@ Partial Public NotInheritable Class ReportForm3
                     criteria &= selectedCodes
                 End If
 
+                selector.Dispose()
                 selector = Nothing
 
             End If
@@ -191,7 +193,7 @@ Partial Public NotInheritable Class ReportForm3
 
                                     ' A code reached through several matches or details is added
                                     ' only once.
-                                    If values.Contains(item) = False Then
+                                    If (values & StringResources.GetCachedString(1276644595)).Contains(item & StringResources.GetCachedString(1276644595)) = False Then
                                         values &= item
                                     End If
 
