@@ -67,7 +67,7 @@ Partial Public NotInheritable Class ReportForm3
 
             ' CDataDB() is called with no argument twice here, once on each side of the separator.
             sql = sql & StringResources.Lookup(1276568792) & AppSession.GetDatabase().CDataDB() & StringResources.Lookup(1276644857) & AppSession.GetDatabase().CDataDB() & StringResources.Lookup(1276583312) & _
-                    EnderecoService.BuildKeyString(StringResources.Lookup(1276565155), EnderecoService.TipoEntidade.Cliente, EnderecoService.TipoRegistro.Nome) & StringResources.Lookup(1276645201) & AppSession.GetDatabase().MontaCriteriosSql(crit, True)
+                    EnderecoService.BuildKeyString(StringResources.Lookup(1276565155), EnderecoService.TipoEntidade.Cliente, EnderecoService.TipoRegistro.Nome) & StringResources.Lookup(1276645201) & crit
 
             sql = sql & StringResources.Lookup(1276644595) & criterios
 
