@@ -63,6 +63,7 @@ Partial Public NotInheritable Class ReportForm3
                 ' A cancelled dialog leaves before anything is queried or shown. The overlay is
                 ' not up yet, so nothing needs hiding.
                 If Not sel.Ok Then
+                    sel.Dispose()
                     sel = Nothing
                     Exit Sub
                 End If
@@ -84,6 +85,7 @@ Partial Public NotInheritable Class ReportForm3
 
                 End If
 
+                sel.Dispose()
                 sel = Nothing
             End If
 
@@ -268,6 +270,7 @@ Partial Public NotInheritable Class ReportForm3
 
                 ' Cancelling leaves before any query runs.
                 If Not sel.Ok Then
+                    sel.Dispose()
                     sel = Nothing
                     Exit Sub
                 End If
@@ -288,6 +291,7 @@ Partial Public NotInheritable Class ReportForm3
 
                 End If
 
+                sel.Dispose()
                 sel = Nothing
             End If
 
