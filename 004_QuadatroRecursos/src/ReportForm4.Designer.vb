@@ -79,7 +79,7 @@ Partial Public NotInheritable Class ReportForm4
 		Me.DailyRadio.Size = New System.Drawing.Size(52, 17)
 		Me.DailyRadio.TabIndex = 12
 		Me.DailyRadio.TabStop = True
-		Me.DailyRadio.Text = "Ambas"
+		Me.DailyRadio.Text = "Diária"
 		Me.DailyRadio.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
 		Me.HelpTips.SetToolTip(Me.DailyRadio, "Permite a seleção de outro filtro.")
 		'
@@ -103,7 +103,7 @@ Partial Public NotInheritable Class ReportForm4
 		Me.WeeklyRadio.Size = New System.Drawing.Size(59, 17)
 		Me.WeeklyRadio.TabIndex = 11
 		Me.WeeklyRadio.TabStop = True
-		Me.WeeklyRadio.Text = "Diária"
+		Me.WeeklyRadio.Text = "Semanal"
 		Me.WeeklyRadio.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
 		Me.HelpTips.SetToolTip(Me.WeeklyRadio, "Permite a seleção de outro filtro.")
 		'

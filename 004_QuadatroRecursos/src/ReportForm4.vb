@@ -23,7 +23,7 @@ Partial Public NotInheritable Class ReportForm4
 
 		If rowIndex >= 0 Then
 			recordTag = ReportGrid.CellTag(rowIndex, 0)
-			Select Case Val(NORRARA.XHtml.LerTag("MODULO", recordTag, False, , False))
+			Select Case If(Trim(NORRARA.XHtml.LerTag("MODULO", recordTag, False, , False)) = String.Empty, -1.0, Val(NORRARA.XHtml.LerTag("MODULO", recordTag, False, , False)))
 				Case 0
 					If AccessControl.CheckAccess("Saída", "Consultar", DialogMode.Normal, True, String.Empty, False) Then
 						If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditForm10, False, False, True, True, String.Empty, DialogMode.Normal, DialogResult.None) Then
@@ -563,7 +563,7 @@ Partial Public NotInheritable Class ReportForm4
 						ReportGrid.AddRow()
 					Else
 						' Group 0 also collects groups with no parent.
-						sql = "SELECT Grupo, Descricao FROM FluxoCaixaGrupos WHERE GrupoPai=" & CStr(Val(mainRs.Value("Grupo"))) & " AND Tipo=" & CStr(groupKind) & " AND Ativo<>0" & If(Val(mainRs.Value("Grupo")) = 0, " OR GrupoPai IS NULL", String.Empty) & " GROUP BY Grupo, Descricao ORDER BY Grupo"
+						sql = "SELECT Grupo, Descricao FROM FluxoCaixaGrupos WHERE (GrupoPai=" & CStr(Val(mainRs.Value("Grupo"))) & If(Val(mainRs.Value("Grupo")) = 0, " OR GrupoPai IS NULL", String.Empty) & ") AND Tipo=" & CStr(groupKind) & " AND Ativo<>0 GROUP BY Grupo, Descricao ORDER BY Grupo"
 					End If
 
 					If AppSession.GetDatabase().TBExecutaSql(sql, groupRs, , False, String.Empty, False) > 0 Then
@@ -814,7 +814,7 @@ Partial Public NotInheritable Class ReportForm4
 			ReportGrid.ColMinWidth(col) = 65
 			ReportGrid.ColHeader(col) = "Total"
 			If showTransfers Then
-				ReportGrid.SetValue(1, col, If(part = 1, "Transferência", "Saldo"))
+				ReportGrid.SetValue(0, col, If(part = 1, "Transferência", "Saldo"))
 			End If
 			ReportGrid.ColAlign(col) = HorizontalAlignment.Right
 			ReportGrid.ColType(col) = NORRARA.Visual.TiposDados.tdPreFixacao
@@ -1001,7 +1001,7 @@ Partial Public NotInheritable Class ReportForm4
 					For col = (2 + groupKind) - 1 To ReportGrid.Cols - 3 Step 2
 						total += ParseAmount(ReportGrid.TextMatrix(row, col))
 					Next
-					ReportGrid.SetValue(row, ReportGrid.Cols - If(groupKind = 1, 1, 2) - 1, If(total <> 0, NORRARA.Formatacao.Formata_Numeros(total, 2, False), String.Empty))
+					ReportGrid.SetValue(row, ReportGrid.Cols - If(groupKind = 1, 2, 1), If(total <> 0, NORRARA.Formatacao.Formata_Numeros(total, 2, False), String.Empty))
 				Next
 			Next
 			' Only mode 1 keeps both columns of each pair. Mode 3 hides columns 2, 4, 6…, leaving
@@ -1091,9 +1091,9 @@ ErrorHandler:
 			Dim subtitle As String
 			Dim header As ReportHelper.ReportHeader = Nothing
 
-			title = "Fluxo de Caixa" & If(MonthlyRadio.Checked, " - Mensal", If(WeeklyRadio.Checked, " - Diária", " - Ambas"))
+			title = "Fluxo de Caixa" & If(MonthlyRadio.Checked, " - Mensal", If(WeeklyRadio.Checked, " - Semanal", " - Diária"))
 
-			subtitle = "Fluxo de Caixa" & If(MonthlyRadio.Checked, " - Mensal", If(WeeklyRadio.Checked, " - Diária", " - Ambas"))
+			subtitle = "Fluxo de Caixa" & If(MonthlyRadio.Checked, " - Mensal", If(WeeklyRadio.Checked, " - Semanal", " - Diária"))
 
 			html = ReportGrid.ExportHtml(title, String.Empty, False, True, False, ReportHelper.BuildReportHeader(subtitle, CStr("Função:<br>Fluxo de caixa<br>BR<br>Período:<br>" & If(MonthlyRadio.Checked, CObj(Val(YearCombo.Text)), StrConv(NORRARA.Formatacao.Format(CStr(CDate("01/" & CStr(Val(MonthCombo.Text)) & "/" & CStr(Val(YearCombo.Text)))), "mmmm/aaaa", False), VbStrConv.ProperCase)) & "<br>" & "Quadros:<br>" & StatusCombo.Text & "<br>" & "Empresa:<br>" & If(CompanyCombo.Text = "Todos", "Todas as empresas", CompanyCombo.Text) & "<br>"), True, -1, True, True, True, False, False, header), 8, String.Empty, String.Empty, String.Empty, False, False, String.Empty)
 
