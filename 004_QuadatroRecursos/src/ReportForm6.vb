@@ -133,8 +133,8 @@ Partial Public NotInheritable Class ReportForm6 : Inherits Form
         ' Single quotes are doubled to keep the text inside the SQL literal, e.g. O'Neil becomes
         ' O''Neil; CarLike wraps both ends.
         criterio = If(SearchBox.Text <> String.Empty, _
-                       "       (k_nom LIKE " & AppSession.GetDatabase().CarLike & SearchBox.Text.Replace("'", "''") & AppSession.GetDatabase().CarLike & ")" & vbCrLf, _
-                       String.Empty)
+                       "       (k_nom LIKE '" & AppSession.GetDatabase().CarLike & SearchBox.Text.Replace("'", "''") & AppSession.GetDatabase().CarLike & "')" & vbCrLf, _
+                       "       1 = 1" & vbCrLf)
 
         modulos = FormStateHelpers.JoinCheckedItemNames(ReportList, True, String.Empty)
         sql = "SELECT k_cod, k_nom, k_atu" & vbCrLf & "     FROM ctlb_menu" & vbCrLf & "    WHERE" & vbCrLf & criterio & _
