@@ -28,6 +28,7 @@ Public NotInheritable Class ReportForm7
 
         FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.NaoExecutado)
 
+        Me.DateRangeLabel.Text = StringResources.GetCachedString(1277057703)
         Me.DateRangeLabel.Visible = True
         Me.EndDatePicker.Visible = True
         Me.StartDatePicker.Visible = True
@@ -36,10 +37,9 @@ Public NotInheritable Class ReportForm7
         Me.FromCodeBox.Visible = True
         Me.ToCodeBox.Visible = False
 
-        ' The branches key on Val of the displayed text, not on SelectedIndex. Val returns 0 when
-        ' the text has no leading number. RunReport and the double-click handler use the same
+        ' The branches key on SelectedIndex. RunReport and the double-click handler use the same
         ' test, so all three must stay in step.
-        Select Case Val(Me.ReportTypeCombo.Text)
+        Select Case Me.ReportTypeCombo.SelectedIndex
             Case 0
                 Me.ItemsList.Items.Add("General.Sessao.IniciarSessao()", "Iniciar Uma Nova Sessão", String.Empty)
                 Me.ItemsList.Items.Add("General.Sessao.FinalizarSessao()", "Finalizar Uma Nova Sessão", String.Empty)
@@ -101,7 +101,7 @@ Public NotInheritable Class ReportForm7
         ' normally returns here.
         Me.Enabled = False
 
-        Select Case Val(Me.ReportTypeCombo.Text)
+        Select Case Me.ReportTypeCombo.SelectedIndex
             Case 0
                 If Imprimir Then
                     Me.printMode = ReportHelper.SelectPrintMode(True, True, Nothing, String.Empty, False, False)
@@ -166,7 +166,7 @@ Public NotInheritable Class ReportForm7
                     End If
                 End If
 
-                Me.QueryHistory(Val(Me.ReportTypeCombo.Text) = 4)
+                Me.QueryHistory(Me.ReportTypeCombo.SelectedIndex = 4)
 
             Case 5
                 If Imprimir Then
@@ -269,7 +269,7 @@ Public NotInheritable Class ReportForm7
                 FormStateHelpers.ShowOrActivateForm(.vnh, False, False, True, True, "blocoLancamento", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
             End With
         Else
-            Select Case Val(Me.ReportTypeCombo.Text)
+            Select Case Me.ReportTypeCombo.SelectedIndex
                 Case 0
                     With AppHost.AppSession
                         ' The code in column 0 is copied only when the form was shown or
@@ -560,6 +560,7 @@ Erro:
 Erro:
         Dim vErro As System.Exception = Err.GetException()
 
+        AppSession.ProgressPopup.Hide(True)
         Geral.ExibeErros(vErro, String.Empty)
 
         vTextoTot = Nothing
@@ -588,9 +589,8 @@ Erro:
             StringResources.GetCachedString(1277047955) & AppSession.GetDatabase().CDataDB(CStr(Me.EndDatePicker.Value), True) &
             StringResources.GetCachedString(1277060089)
 
-        ' These counters are Short. A running quantity or total above 32767 makes CShort throw,
-        ' and the run ends in the error handler with a partial report.
-        Dim vQtd1, vTotal, vQtd2 As Short
+        ' These counters are Integer, so running quantities and totals may exceed the Short range.
+        Dim vQtd1, vTotal, vQtd2 As Integer
         Dim vValor1, vValor2 As Double
         Dim vNum1, vNum2 As Integer
         Dim vTexto1, vTexto2 As String
@@ -664,11 +664,11 @@ Erro:
 
                     If AppSession.GetDatabase().TBExecutaSql(vSql, vItensRs, String.Empty, True, String.Empty, False) > 0 Then
                         Do Until vItensRs.EOF
-                            vQtd1 = CShort(vQtd1 + Val(vItensRs.Value(StringResources.GetCachedString(1277061302))))
-                            vQtd2 = CShort(vQtd2 + Val(vItensRs.Value(StringResources.GetCachedString(1277061259))))
+                            vQtd1 = CInt(vQtd1 + Val(vItensRs.Value(StringResources.GetCachedString(1277061302))))
+                            vQtd2 = CInt(vQtd2 + Val(vItensRs.Value(StringResources.GetCachedString(1277061259))))
                             vValor1 = CDbl(vValor1 + NewLateBinding.LateGet(Nothing, GetType(Numeros), StringResources.GetCachedString(1276825081), New Object() {vItensRs.Value(StringResources.GetCachedString(1277061276))}, Nothing, Nothing, Nothing))
                             vValor2 = CDbl(vValor2 + NewLateBinding.LateGet(Nothing, GetType(Numeros), StringResources.GetCachedString(1276825081), New Object() {vItensRs.Value(StringResources.GetCachedString(1277061361))}, Nothing, Nothing, Nothing))
-                            vTotal = CShort(vTotal + (Val(vItensRs.Value(StringResources.GetCachedString(1277061302))) + Val(vItensRs.Value(StringResources.GetCachedString(1277061259)))))
+                            vTotal = CInt(vTotal + (Val(vItensRs.Value(StringResources.GetCachedString(1277061302))) + Val(vItensRs.Value(StringResources.GetCachedString(1277061259)))))
 
                             If Val(vItensRs.Value(StringResources.GetCachedString(1277061302))) + Val(vItensRs.Value(StringResources.GetCachedString(1277061259))) > 0 Then
                                 vLinhas.Append(StringResources.GetCachedString(1276680178))
@@ -731,8 +731,8 @@ Erro:
                         vLinhas = New Text.StringBuilder
 
                         Do Until vItensRs.EOF
-                            vQtd1 = CShort(vQtd1 + Val(vItensRs.Value(StringResources.GetCachedString(1277064235))))
-                            vTotal = CShort(vTotal + Val(vItensRs.Value(StringResources.GetCachedString(1277064235))))
+                            vQtd1 = CInt(vQtd1 + Val(vItensRs.Value(StringResources.GetCachedString(1277064235))))
+                            vTotal = CInt(vTotal + Val(vItensRs.Value(StringResources.GetCachedString(1277064235))))
 
                             If Val(vItensRs.Value(StringResources.GetCachedString(1277064235))) > 0 Then
                                 vLinhas.Append(StringResources.GetCachedString(1276680178))
