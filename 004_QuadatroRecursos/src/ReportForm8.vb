@@ -1099,6 +1099,8 @@ Sair:
     End Function
 
     Private Sub ShowTotalsReport()
+        On Error GoTo Sair
+
         Dim criteria As String = If(Me.SearchText.Text <> String.Empty, StringResources.GetCachedString(1276545784) & AppSession.GetDatabase().CarLike & Me.SearchText.Text.Replace("'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                                  If(Val(Me.ThirdCode.Text) <> 0, StringResources.GetCachedString(1276545571) & Val(Me.ThirdCode.Text), String.Empty) & _
                                  If(Val(Me.FourthCode.Text) <> 0, StringResources.GetCachedString(1276545539) & Val(Me.FourthCode.Text), String.Empty) & _
@@ -1131,9 +1133,14 @@ Sair:
         Call Me.resultsBinder.Fill(StringResources.GetCachedString(1276553809), sql, _
             New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), New String("@"c, 20) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276547784)}, _
             True, True, Nothing)
+        Exit Sub
+Sair:
+        Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
     Private Sub ShowServiceReport()
+        On Error GoTo Sair
+
         Dim criteria As String = If(Me.SearchText.Text <> String.Empty, StringResources.GetCachedString(1276545784) & AppSession.GetDatabase().CarLike & Me.SearchText.Text.Replace("'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                                  If(Val(Me.ThirdCode.Text) <> 0, StringResources.GetCachedString(1276545571) & Val(Me.ThirdCode.Text), String.Empty) & _
                                  If(Val(Me.FourthCode.Text) <> 0, StringResources.GetCachedString(1276545539) & Val(Me.FourthCode.Text), String.Empty) & _
@@ -1163,5 +1170,8 @@ Sair:
         Call Me.resultsBinder.Fill(StringResources.GetCachedString(1276554043), sql, _
             New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), New String("@"c, 20) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276881001)}, _
             True, True, Nothing)
+        Exit Sub
+Sair:
+        Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 End Class
