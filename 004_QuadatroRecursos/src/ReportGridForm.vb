@@ -105,8 +105,6 @@ Partial Public NotInheritable Class ReportGridForm
             Exit Sub
         End If
 
-        Mostra_Msg(False)
-
         Me.Enabled = False
 
         NORRARA.Visual.Forms.Cursor(Cursors.WaitCursor, Nothing)
@@ -131,14 +129,13 @@ Partial Public NotInheritable Class ReportGridForm
                 flexClientes.CellBackColor(i, 2) = System.Drawing.Color.Yellow
             End If
 
-            ' CDate throws on an empty or non-date cell, which jumps to Trata_Erro and leaves the
-            ' remaining rows uncoloured. Due dates on or before today are red. Otherwise, up to 5
-            ' days ahead is yellow: with today the 10th, the 15th gives 5 (yellow) and the 16th
-            ' gives 6 (normal).
-            If CDate(flexClientes.TextMatrix(i, 3)) <= Today Then
+            ' An empty or non-date cell keeps the normal background. Due dates on or before today
+            ' are red. Otherwise, up to 5 days ahead is yellow: with today the 10th, the 15th
+            ' gives 5 (yellow) and the 16th gives 6 (normal).
+            If IsDate(flexClientes.TextMatrix(i, 3)) AndAlso CDate(flexClientes.TextMatrix(i, 3)) <= Today Then
                 flexClientes.CellBackColor(i, 3) = System.Drawing.Color.LightCoral
             Else
-                If DateDiff(DateInterval.Day, Today, CDate(flexClientes.TextMatrix(i, 3))) <= 5 Then
+                If IsDate(flexClientes.TextMatrix(i, 3)) AndAlso DateDiff(DateInterval.Day, Today, CDate(flexClientes.TextMatrix(i, 3))) <= 5 Then
                     flexClientes.CellBackColor(i, 3) = System.Drawing.Color.Yellow
                 Else
                     flexClientes.CellBackColor(i, 3) = System.Drawing.SystemColors.Window
@@ -153,6 +150,8 @@ Partial Public NotInheritable Class ReportGridForm
             flexClientes.Col = 0
         End If
 
+        Mostra_Msg(False)
+
         Me.Enabled = True
 
         NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
@@ -161,6 +160,8 @@ Partial Public NotInheritable Class ReportGridForm
 Trata_Erro:
 
         Call NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
+
+        Mostra_Msg(False)
 
         Me.Enabled = True
 
