@@ -494,7 +494,7 @@ Partial Public NotInheritable Class ReportGridForm2
 
     'Exibe mensagem de espera
     '--------------------------------------------------------------------
-    AppSession.ProgressPopup.Show(6, String.Empty, String.Empty, True, True)
+    AppSession.ProgressPopup.Show(7, String.Empty, String.Empty, True, True)
 
     LoadRecord()
     AppSession.ProgressPopup.Update(-1, String.Empty, False)
