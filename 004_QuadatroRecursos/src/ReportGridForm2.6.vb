@@ -74,6 +74,7 @@ Partial Public NotInheritable Class ReportGridForm2
         If database.TBExecutaSql(StringResources.GetCachedString(1276476987) + GetHistoryStartDate(True) + StringResources.GetCachedString(1277052218) + CStr(Val(GetTextBoxCode().Text)) + StringResources.GetCachedString(1276477017), recordset, String.Empty, True, String.Empty, False) > 0 AndAlso Not (recordset Is Nothing) Then
 
             Dim aDiaGrupo As Integer = 0
+            Dim gapMeasured As Boolean = False
             Dim quantityTotal As Integer = 0
             Dim previousDate As String = String.Empty
 
@@ -84,10 +85,12 @@ Partial Public NotInheritable Class ReportGridForm2
                 If previousDate = String.Empty Then
                     previousDate = Formatacao.Formata(recordset.Value(StringResources.GetCachedString(1276822729)))
                 ElseIf IsDate(previousDate) Then
-                    ' Each later date gap is averaged with the running value, not with all gaps
-                    ' equally. For gaps of 4 then 2 days: (0+4)/2 = 2, then (2+2)/2 = 2. CInt
-                    ' rounds halves to even, so 1.5 becomes 2 and 2.5 becomes 2.
-                    aDiaGrupo = CInt((aDiaGrupo + DateDiff(DateInterval.Day, CDate(previousDate), CDate(Formatacao.Formata(recordset.Value(StringResources.GetCachedString(1276822729)))), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)) / 2)
+                    ' The first gap is taken as is; each later gap is averaged with the running
+                    ' value, not with all gaps equally. For gaps of 4 then 2 days: 4, then
+                    ' (4+2)/2 = 3. CInt rounds halves to even, so 1.5 becomes 2 and 2.5 becomes 2.
+                    Dim dayGap As Long = DateDiff(DateInterval.Day, CDate(previousDate), CDate(Formatacao.Formata(recordset.Value(StringResources.GetCachedString(1276822729)))), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+                    aDiaGrupo = If(gapMeasured, CInt((aDiaGrupo + dayGap) / 2), CInt(dayGap))
+                    gapMeasured = True
                     previousDate = Formatacao.Formata(recordset.Value(StringResources.GetCachedString(1276822729)))
                 End If
                 ' Val reads leading digits only. A non-numeric value adds 0 to the total.
