@@ -87,11 +87,11 @@ Partial Public NotInheritable Class ReportGridForm2
     Private Sub EditGridCode(ByVal row As Integer, ByVal col As Integer)
         Dim code As Integer
 
-        ' The code comes from the last column; Val turns empty or non-numeric text into 0, which
-        ' opens nothing.
-        code = CType(Val(Me.MainGrid.TextMatrix(row, Me.MainGrid.Cols - 1)), Integer)
-
         If row >= 0 And col >= 0 Then
+
+            ' The code comes from the last column; Val turns empty or non-numeric text into 0, which
+            ' opens nothing.
+            code = CType(Val(Me.MainGrid.TextMatrix(row, Me.MainGrid.Cols - 1)), Integer)
 
             If code > 0 Then
 
