@@ -415,7 +415,7 @@ Friend Module ReportHelper
                 Next pintColuna
 
                 If pbolQuebrarLinhas Then
-                    pstrLinhas = pstrLinhas & NORRARA.Formatacao.QuebraTexto(Left(pstrTitValor, Len(pstrTitValor) - 2), 134, String.Empty) & StringResources.GetCachedString(1276644135)
+                    pstrLinhas = pstrLinhas & NORRARA.Formatacao.QuebraTexto(Left(pstrTitValor, Len(pstrTitValor)), 134, String.Empty) & StringResources.GetCachedString(1276644135)
                 Else
                     pstrLinhas = pstrLinhas & Left(pstrTitValor, Len(pstrTitValor)) & StringResources.GetCachedString(1276644135)
                 End If
@@ -699,6 +699,7 @@ Friend Module ReportHelper
 
         ' Builds a sheet from the query, saves it to a new temporary file and opens it. Nothing is
         ' returned to the caller.
+        Dim objMatriz As NORRARA.ArquivosXls = Nothing
         Try
             If pstrCriterios = String.Empty Then
                 pstrCriterios = Trim(AppSession.GetDatabase().DescreverCriterios(pstrSql, AppSession.DataTables))
@@ -784,7 +785,6 @@ Friend Module ReportHelper
             Dim pintColFim As Int32 = pprs.FieldCount
             Dim pintRecFim As Int32 = pprs.RecordCount
 
-            Dim objMatriz As NORRARA.ArquivosXls
 
             objMatriz = New NORRARA.ArquivosXls(String.Empty)
             objMatriz.SetDefaultFont(StringResources.GetCachedString(1276679619), 10)
@@ -992,6 +992,10 @@ Friend Module ReportHelper
             End If
         Catch ex As Exception
             AppSession.ProgressPopup.Hide()
+            If objMatriz IsNot Nothing Then
+                objMatriz.Dispose()
+                objMatriz = Nothing
+            End If
             If pbolMostrarErros Then
                 NORRARA.Geral.ExibeErros(ex)
             End If
@@ -1004,6 +1008,7 @@ Friend Module ReportHelper
                      HTML_Rodape As String)
 
         ' Same steps as the Excel export, but the sheet is saved and opened as PDF.
+        Dim objMatriz As NORRARA.ArquivosXls = Nothing
         Try
             If pstrCriterios = String.Empty Then
                 pstrCriterios = Trim(AppSession.GetDatabase().DescreverCriterios(pstrSql, AppSession.DataTables))
@@ -1093,7 +1098,6 @@ Friend Module ReportHelper
 
             Dim pintColFim As Int32 = pprs.FieldCount
 
-            Dim objMatriz As NORRARA.ArquivosXls
 
             objMatriz = New NORRARA.ArquivosXls(String.Empty)
             objMatriz.SetDefaultFont(StringResources.GetCachedString(1276679619), 10)
@@ -1286,6 +1290,10 @@ Friend Module ReportHelper
 
         Catch ex As Exception
             AppSession.ProgressPopup.Hide()
+            If objMatriz IsNot Nothing Then
+                objMatriz.Dispose()
+                objMatriz = Nothing
+            End If
             If pbolMostrarErros Then
                 NORRARA.Geral.ExibeErros(ex)
             End If
