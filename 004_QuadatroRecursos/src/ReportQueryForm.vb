@@ -75,7 +75,7 @@ Handles MyBase.Load
                 Me.ResultList.Items.Add("Código do Título", "Código do Título", String.Empty)
                 Me.ResultList.Items.Add("Valor Total", "Valor Total", String.Empty)
                 Me.ResultList.Items.Add("Associado", "AssociadoID", String.Empty)
-                If Val(Me.ModeCombo.Text) = 1 Then  'Pesquisa por fornecedores?
+                If Me.ModeCombo.SelectedIndex = 1 Then  'Pesquisa por fornecedores?
                     Me.ClearProductLink.Visible = True
                     Me.PhoneBox.Visible = True
                     Me.QuickSearchButton.Visible = True
@@ -113,7 +113,7 @@ Handles MyBase.Load
         'Desabilita o formulário, evitando que o usuário inicie novos processos de consulta
         Me.Enabled = False
 
-        Select Case Val(Me.ModeCombo.Text)
+        Select Case Me.ModeCombo.SelectedIndex
             Case 0 'Todos os títulos
                 If imprimir Then
                     Me.modoImpressao = ReportHelper.SelectPrintMode(False, True, Nothing, String.Empty, False, False)
@@ -305,12 +305,12 @@ Handles MyBase.Load
                 If(Trim(Me.CodeFromBox.Text) <> String.Empty, StringResources.GetCachedString(1276300127) & EscapaTextoSql(Me.CodeFromBox.Text) & StringResources.GetCachedString(1276885380) & filtroCodigo & StringResources.GetCachedString(1276297210), String.Empty) &
                 If(Trim(Me.CodeToBox.Text) <> String.Empty, StringResources.GetCachedString(1276299513) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276644595) & EscapaTextoSql(Me.CodeToBox.Text) & StringResources.GetCachedString(1276644595) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276299287), String.Empty) &
                 If(Trim(Me.CodeFromBox.Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276299293) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276299343) & EscapaTextoSql(Me.CodeFromBox.Text) & StringResources.GetCachedString(1276644595) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316)) &
-                If(Trim(Me.ReportOrderCombo.Text) <> "Todos", StringResources.GetCachedString(1276299348) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276644595) & Val(Me.ReportOrderCombo.Text) & StringResources.GetCachedString(1276644595) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276299287), String.Empty)
+                If(Trim(Me.ReportOrderCombo.Text) <> "Todos", StringResources.GetCachedString(1276299348) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276644595) & EscapaTextoSql(Trim(Me.ReportOrderCombo.Text)) & StringResources.GetCachedString(1276644595) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276299287), String.Empty)
         Else
             criterio = criterio &
                 If(Trim(Me.CodeFromBox.Text) <> String.Empty, StringResources.GetCachedString(1276299770) & AppSession.GetDatabase().CarLike & EscapaTextoSql(Me.CodeFromBox.Text) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) &
                 If(Trim(Me.CodeToBox.Text) <> String.Empty, StringResources.GetCachedString(1276299531) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276644595) & EscapaTextoSql(Me.CodeToBox.Text) & StringResources.GetCachedString(1276644595) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) &
-                If(Trim(Me.ReportOrderCombo.Text) <> "Todos", StringResources.GetCachedString(1276299348) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276644595) & Val(Me.ReportOrderCombo.Text) & StringResources.GetCachedString(1276644595) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276299287), String.Empty) &
+                If(Trim(Me.ReportOrderCombo.Text) <> "Todos", StringResources.GetCachedString(1276299348) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276644595) & EscapaTextoSql(Trim(Me.ReportOrderCombo.Text)) & StringResources.GetCachedString(1276644595) & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276299287), String.Empty) &
                 If(Me.PhoneBox.Text <> String.Empty, StringResources.GetCachedString(1276857679) & EscapaTextoSql(Me.PhoneBox.Text) & StringResources.GetCachedString(1276645316), String.Empty) &
                 complemento
         End If
