@@ -41,7 +41,7 @@ Partial Public NotInheritable Class ReportQueryForm2
             ' the index moves from -1. That handler fills and ticks the status list.
             PeriodComboBox.SelectedIndex = 0
 
-            PersonCodeTextBox.Configura(TiposDados.Data, PersonSearchButton, PersonLinkLabel, 0, False)
+            PersonCodeTextBox.Configura(TiposDados.Texto, PersonSearchButton, PersonLinkLabel, 0, False)
             CodeTextBox.Configura(TiposDados.Numerico, CodeSearchButton, CodeLinkLabel, 0, False)
             ItemCodeTextBox.Configura(TiposDados.Numerico, ItemSearchButton, ItemLinkLabel, 0, False)
 
