@@ -18,6 +18,10 @@ Partial Public NotInheritable Class ReportQueryForm4
     ''' set it before calling any of them.
     ''' </summary>
     Private vExportando As Boolean
+    ''' <summary>
+    ''' Set by a Consulta routine when its query could not be built or run.
+    ''' </summary>
+    Private vFalhaConsulta As Boolean
     Private vGridConfigurador As GridBinder
     ''' <summary>
     ''' Compared with status 1 after a listing to decide whether the status style moves to 2.
@@ -121,6 +125,7 @@ Partial Public NotInheritable Class ReportQueryForm4
     Private Sub MontaRelatorio(ByVal vExportaRelatorio As Boolean)
 
         vExportando = vExportaRelatorio
+        vFalhaConsulta = False
         ' The form stays disabled while the query or export runs. Every early exit below has to
         ' re-enable it, because the Me.Enabled = True further down would be skipped.
         Me.Enabled = False
@@ -197,7 +202,7 @@ Partial Public NotInheritable Class ReportQueryForm4
 
         ' Export output is finished only after the Consulta routine has configured the preview
         ' source.
-        If vExportaRelatorio Then
+        If vExportaRelatorio AndAlso Not vFalhaConsulta Then
             ReportHelper.FinishPrintOutput(vModoImpressao, True, False, False, String.Empty, False)
         End If
 
@@ -330,6 +335,7 @@ Partial Public NotInheritable Class ReportQueryForm4
         ' Keeps normal completion from falling into the error handler.
         Exit Sub
 L0:
+        vFalhaConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
 
     End Sub
@@ -383,6 +389,7 @@ L0:
 
         Exit Sub
 L0:
+        vFalhaConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
 
     End Sub
@@ -434,6 +441,7 @@ L0:
 
         Exit Sub
 L0:
+        vFalhaConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
 
     End Sub
@@ -528,6 +536,7 @@ L0:
 
         Exit Sub
 L0:
+        vFalhaConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
 
     End Sub
@@ -589,6 +598,7 @@ L0:
 
         Exit Sub
 L0:
+        vFalhaConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
 
     End Sub
@@ -649,6 +659,7 @@ L0:
 
         Exit Sub
 L0:
+        vFalhaConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
 
     End Sub
