@@ -407,7 +407,7 @@ Public NotInheritable Class ReportSearchForm
         Me.Enabled = True
         Visual.Forms.Cursor(Nothing, Nothing)
 
-        lwIdOrg = CInt(Val(lwRSL.Value(StringResources.GetCachedString(1276501950))))
+        If lbOK Then lwIdOrg = CInt(Val(lwRSL.Value(StringResources.GetCachedString(1276501950))))
         lwRSL = Nothing
 
         If lbOK Then
