@@ -8,12 +8,12 @@ Partial Public NotInheritable Class QueryForm23
         criteria = If(Val(CustomerBox.Text) <> 0, StringResources.GetCachedString(1277052218) & Val(CustomerBox.Text), String.Empty) & _
             If(Val(DescriptionToBox.Text) <> 0, StringResources.GetCachedString(1276146076) & Val(DescriptionToBox.Text), String.Empty) & _
             If(Val(CodeToBox.Text) <> 0, StringResources.GetCachedString(1276273968) & Val(CodeToBox.Text), String.Empty) & _
-            If(Trim(SearchTextBox.Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & SearchTextBox.Text & StringResources.GetCachedString(1276645316)) & _
+            If(Trim(SearchTextBox.Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & Replace(SearchTextBox.Text, "'", "''") & StringResources.GetCachedString(1276645316)) & _
             GetCodeDescription() & _
-            If(DocumentToBox.Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & DocumentToBox.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+            If(DocumentToBox.Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & Replace(DocumentToBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
             BuildPeriodClause() & _
             GetSituationFilter() & _
-            If(NotesToBox.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276273321) & NotesToBox.Text & StringResources.GetCachedString(1276189780))
+            If(NotesToBox.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276273321) & Replace(NotesToBox.Text, "'", "''") & StringResources.GetCachedString(1276189780))
 
         criteria = criteria & If(Not IncludeCanceledCheck.Checked, String.Empty, StringResources.GetCachedString(1276273210) & AppSession.GetDatabase().CDataDB(IssueStartPicker.Value, True) & StringResources.GetCachedString(1276273640) & AppSession.GetDatabase().CDataDB(IssueStartPicker.Value, True) & StringResources.GetCachedString(1276273445))
         criteria = criteria & StringResources.GetCachedString(1276644595) & GetCheckedItemsFilter()
@@ -92,12 +92,12 @@ trata_erro:
         criteria = If(Val(CustomerBox.Text) <> 0, StringResources.GetCachedString(1277052218) & Val(CustomerBox.Text), String.Empty) & _
             If(Val(DescriptionToBox.Text) <> 0, StringResources.GetCachedString(1276146076) & Val(DescriptionToBox.Text), String.Empty) & _
             If(Val(CodeToBox.Text) <> 0, StringResources.GetCachedString(1276273968) & Val(CodeToBox.Text), String.Empty) & _
-            If(Trim(SearchTextBox.Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & SearchTextBox.Text & StringResources.GetCachedString(1276645316)) & _
+            If(Trim(SearchTextBox.Text) = String.Empty, String.Empty, StringResources.GetCachedString(1276273946) & Replace(SearchTextBox.Text, "'", "''") & StringResources.GetCachedString(1276645316)) & _
             GetCodeDescription() & _
-            If(DocumentToBox.Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & DocumentToBox.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+            If(DocumentToBox.Text <> String.Empty, StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & Replace(DocumentToBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
             BuildPeriodClause() & _
             GetSituationFilter() & _
-            If(NotesToBox.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276276438) & NotesToBox.Text & StringResources.GetCachedString(1276885380))
+            If(NotesToBox.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276276438) & Replace(NotesToBox.Text, "'", "''") & StringResources.GetCachedString(1276885380))
         criteria = criteria & If(Not IncludeCanceledCheck.Checked, String.Empty, StringResources.GetCachedString(1276273210) & AppSession.GetDatabase().CDataDB(IssueStartPicker.Value, True) & StringResources.GetCachedString(1276273640) & AppSession.GetDatabase().CDataDB(IssueStartPicker.Value, True) & StringResources.GetCachedString(1276273445))
         criteria = criteria & StringResources.GetCachedString(1276644595) & GetCheckedItemsFilter()
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
