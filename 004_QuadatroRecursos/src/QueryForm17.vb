@@ -135,8 +135,8 @@ Partial Public NotInheritable Class QueryForm17
         ' or non-numeric text, adds no filter. Text filters double single quotes. The date range
         ' covers both picker values.
         vSelectaOr = _
-                    If(DescriptionBox.Text <> "", " And ([P].[CD_Cliente] " & AppSession.GetDatabase().CarLike & Replace(DescriptionBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & ")", "") & _
-                    If(CodeFilterBox.Text <> "", " And ([P].[CD_Fornec] " & AppSession.GetDatabase().CarLike & Replace(CodeFilterBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & ")", "") & _
+                    If(DescriptionBox.Text <> "", " And ([P].[CD_Cliente] like '" & AppSession.GetDatabase().CarLike & Replace(DescriptionBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "')", "") & _
+                    If(CodeFilterBox.Text <> "", " And ([P].[CD_Fornec] like '" & AppSession.GetDatabase().CarLike & Replace(CodeFilterBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "')", "") & _
                     If(Val(NumberToBox.Text) <> 0, " And ([P].[Num_Time]= " & Val(NumberToBox.Text) & ")", "") & _
                     If(Val(NumberFromBox.Text) <> 0, " And ([P].[Num_Serie]= " & Val(NumberFromBox.Text) & ")", "") & _
                     If(Val(CodeFromBox.Text) <> 0, " And ([P].[Sequencia]= " & Val(CodeFromBox.Text) & ")", "") & _
