@@ -105,7 +105,7 @@ Public NotInheritable Class SearchDialog
 		Dim filter As String
 		' Quotes are doubled so a name containing an apostrophe stays inside the SQL literal; with
 		' no text, filter stays Nothing and adds nothing.
-		If (Me.SearchTextBox.Text <> vbNullString) Then filter = "AND (" & "NomeCliente" & AppSession.GetDatabase().CarLike & Replace(Me.SearchTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & ")"
+		If (Me.SearchTextBox.Text <> vbNullString) Then filter = "AND (" & "NomeCliente" & " like '" & AppSession.GetDatabase().CarLike & Replace(Me.SearchTextBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "')"
 
 		checkedOperators = FormStateHelpers.JoinCheckedItemNames(Me.ResultsListView, True, String.Empty)
 
