@@ -203,6 +203,48 @@ Public Class Group6Tests
     End Sub
 
     ''' <summary>
+    ''' QueryForm21 with every column of its list unchecked: the query has no ORDER BY and fills the
+    ''' grid with the maker's two rows. The table has the two columns the screen formats; the binder
+    ''' is silent, as the status names it would set are hidden (see above).
+    ''' </summary>
+    <Fact>
+    Public Sub QueryForm21_SemColunasMarcadasPreencheAGrade()
+        Dim arquivo As String = AbrirSessao(
+            Sub(db)
+                db.TBExecutaSql("CREATE TABLE PRODUCTS (MAKER TEXT, SQL TEXT)")
+                db.TBExecutaSql("INSERT INTO PRODUCTS VALUES ('ACME', 'P1')")
+                db.TBExecutaSql("INSERT INTO PRODUCTS VALUES ('ACME', 'P2')")
+                db.TBExecutaSql("INSERT INTO PRODUCTS VALUES ('OUTRA', 'P3')")
+            End Sub)
+        Try
+            Dim tela As New QueryForm21()
+            Dim erros As New List(Of Exception)
+            Dim linhas As Integer = -1
+            Dim vistas As List(Of String) = CaixasMenos(
+                Sub()
+                    tela.Show()
+                    Dim binder As New GridBinder()
+                    binder.Initialize(Membro(Of NORRARA.Visual.FlexGrid)(tela, "DetailGrid"), True)
+                    DefinirMembro(tela, "clsFlex", binder)
+                    Dim lista As NORRARA.Visual.ListView = Membro(Of NORRARA.Visual.ListView)(tela, "ResultsList")
+                    lista.Items.Clear()
+                    lista.Items.Add("SQL", "Campo", String.Empty)
+                    lista.CheckAll(False)
+                    Membro(Of TextBox)(tela, "SearchBox").Text = "ACME"
+                    Membro(Of Button)(tela, "QueryButton").PerformClick()
+                    linhas = Membro(Of NORRARA.Visual.FlexGrid)(tela, "DetailGrid").Rows
+                End Sub, erros, GetType(QueryForm21))
+            Mostrar(vistas, erros)
+            saida.WriteLine("grid rows: " & linhas)
+
+            Assert.DoesNotContain(vistas, Function(v) v.StartsWith("Erro"))
+            Assert.Equal(2, linhas)
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' GridBinder fills a query screen's grid from a query whose hour-format column (#1276679695)
     ''' holds a NULL on one record: that cell stays blank and both records are loaded.
     ''' </summary>
