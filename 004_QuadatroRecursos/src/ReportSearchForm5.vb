@@ -207,12 +207,12 @@ Partial Public Class ReportSearchForm5
         Dim pColunas As String
         Dim pSQL As String
 
-        pFiltro = If(edDescricao.Text <> String.Empty, StringResources.GetCachedString(1275801728) & AppSession.GetDatabase().CarLike & edDescricao.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+        pFiltro = If(edDescricao.Text <> String.Empty, StringResources.GetCachedString(1275801728) & AppSession.GetDatabase().CarLike & Replace(edDescricao.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                   If(Val(edNumero.Text) <> 0, StringResources.GetCachedString(1275801828) & CStr(Val(edNumero.Text)), String.Empty) & _
-                  If(edPalavra1.Text <> String.Empty, StringResources.GetCachedString(1276305223) & AppSession.GetDatabase().CarLike & edPalavra1.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edTelefone.Text <> String.Empty, StringResources.GetCachedString(1276304551) & AppSession.GetDatabase().CarLike & edTelefone.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edContaRec.Text <> String.Empty, StringResources.GetCachedString(1276295686) & AppSession.GetDatabase().CarLike & edContaRec.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edPalavra2.Text <> String.Empty, StringResources.GetCachedString(1276304522) & AppSession.GetDatabase().CarLike & edPalavra2.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edPalavra1.Text <> String.Empty, StringResources.GetCachedString(1276305223) & AppSession.GetDatabase().CarLike & Replace(edPalavra1.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edTelefone.Text <> String.Empty, StringResources.GetCachedString(1276304551) & AppSession.GetDatabase().CarLike & Replace(edTelefone.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edContaRec.Text <> String.Empty, StringResources.GetCachedString(1276295686) & AppSession.GetDatabase().CarLike & Replace(edContaRec.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edPalavra2.Text <> String.Empty, StringResources.GetCachedString(1276304522) & AppSession.GetDatabase().CarLike & Replace(edPalavra2.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                   If(cbAgrupamento.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1275801799) & CStr(Val(cbAgrupamento.Text)))
         pFiltro = AppSession.GetDatabase().MontaCriteriosSql(pFiltro, True)
         pColunas = FormStateHelpers.JoinCheckedItemNames(lvClassificacao, True, String.Empty)
@@ -237,12 +237,12 @@ Trata_Erro:
         Dim pColunas As String
         Dim pSQL As String
 
-        pFiltro = If(edDescricao.Text <> String.Empty, StringResources.GetCachedString(1275801728) & AppSession.GetDatabase().CarLike & edDescricao.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+        pFiltro = If(edDescricao.Text <> String.Empty, StringResources.GetCachedString(1275801728) & AppSession.GetDatabase().CarLike & Replace(edDescricao.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                   If(Val(edNumero.Text) <> 0, StringResources.GetCachedString(1275801828) & CStr(Val(edNumero.Text)), String.Empty) & _
-                  If(edPalavra1.Text <> String.Empty, StringResources.GetCachedString(1276305223) & AppSession.GetDatabase().CarLike & edPalavra1.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edTelefone.Text <> String.Empty, StringResources.GetCachedString(1276304551) & AppSession.GetDatabase().CarLike & edTelefone.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edContaRec.Text <> String.Empty, StringResources.GetCachedString(1276295686) & AppSession.GetDatabase().CarLike & edContaRec.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edPalavra2.Text <> String.Empty, StringResources.GetCachedString(1276304522) & AppSession.GetDatabase().CarLike & edPalavra2.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edPalavra1.Text <> String.Empty, StringResources.GetCachedString(1276305223) & AppSession.GetDatabase().CarLike & Replace(edPalavra1.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edTelefone.Text <> String.Empty, StringResources.GetCachedString(1276304551) & AppSession.GetDatabase().CarLike & Replace(edTelefone.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edContaRec.Text <> String.Empty, StringResources.GetCachedString(1276295686) & AppSession.GetDatabase().CarLike & Replace(edContaRec.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edPalavra2.Text <> String.Empty, StringResources.GetCachedString(1276304522) & AppSession.GetDatabase().CarLike & Replace(edPalavra2.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                   If(cbAgrupamento.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1275801799) & CStr(Val(cbAgrupamento.Text)))
         pFiltro = AppSession.GetDatabase().MontaCriteriosSql(pFiltro, True)
         pColunas = FormStateHelpers.JoinCheckedItemNames(lvClassificacao, True, String.Empty)
@@ -267,12 +267,12 @@ Trata_Erro:
         Dim pColunas As String
         Dim pSQL As String
 
-        pFiltro = If(edDescricao.Text <> String.Empty, StringResources.GetCachedString(1275801728) & AppSession.GetDatabase().CarLike & edDescricao.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+        pFiltro = If(edDescricao.Text <> String.Empty, StringResources.GetCachedString(1275801728) & AppSession.GetDatabase().CarLike & Replace(edDescricao.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                   If(Val(edNumero.Text) <> 0, StringResources.GetCachedString(1275801828) & CStr(Val(edNumero.Text)), String.Empty) & _
-                  If(edPalavra1.Text <> String.Empty, StringResources.GetCachedString(1276305223) & AppSession.GetDatabase().CarLike & edPalavra1.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edTelefone.Text <> String.Empty, StringResources.GetCachedString(1276304551) & AppSession.GetDatabase().CarLike & edTelefone.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edContaRec.Text <> String.Empty, StringResources.GetCachedString(1276295686) & AppSession.GetDatabase().CarLike & edContaRec.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edPalavra2.Text <> String.Empty, StringResources.GetCachedString(1276304522) & AppSession.GetDatabase().CarLike & edPalavra2.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edPalavra1.Text <> String.Empty, StringResources.GetCachedString(1276305223) & AppSession.GetDatabase().CarLike & Replace(edPalavra1.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edTelefone.Text <> String.Empty, StringResources.GetCachedString(1276304551) & AppSession.GetDatabase().CarLike & Replace(edTelefone.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edContaRec.Text <> String.Empty, StringResources.GetCachedString(1276295686) & AppSession.GetDatabase().CarLike & Replace(edContaRec.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edPalavra2.Text <> String.Empty, StringResources.GetCachedString(1276304522) & AppSession.GetDatabase().CarLike & Replace(edPalavra2.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                   If(cbAgrupamento.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1275801799) & CStr(Val(cbAgrupamento.Text)))
         pFiltro = AppSession.GetDatabase().MontaCriteriosSql(pFiltro, True)
         pColunas = FormStateHelpers.JoinCheckedItemNames(lvClassificacao, True, String.Empty)
@@ -297,12 +297,12 @@ Trata_Erro:
         Dim pColunas As String
         Dim pSQL As String
 
-        pFiltro = If(edDescricao.Text <> String.Empty, StringResources.GetCachedString(1275801728) & AppSession.GetDatabase().CarLike & edDescricao.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+        pFiltro = If(edDescricao.Text <> String.Empty, StringResources.GetCachedString(1275801728) & AppSession.GetDatabase().CarLike & Replace(edDescricao.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                   If(Val(edNumero.Text) <> 0, StringResources.GetCachedString(1275801828) & CStr(Val(edNumero.Text)), String.Empty) & _
-                  If(edPalavra1.Text <> String.Empty, StringResources.GetCachedString(1276305223) & AppSession.GetDatabase().CarLike & edPalavra1.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edTelefone.Text <> String.Empty, StringResources.GetCachedString(1276304551) & AppSession.GetDatabase().CarLike & edTelefone.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edContaRec.Text <> String.Empty, StringResources.GetCachedString(1276295686) & AppSession.GetDatabase().CarLike & edContaRec.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edPalavra2.Text <> String.Empty, StringResources.GetCachedString(1276304522) & AppSession.GetDatabase().CarLike & edPalavra2.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edPalavra1.Text <> String.Empty, StringResources.GetCachedString(1276305223) & AppSession.GetDatabase().CarLike & Replace(edPalavra1.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edTelefone.Text <> String.Empty, StringResources.GetCachedString(1276304551) & AppSession.GetDatabase().CarLike & Replace(edTelefone.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edContaRec.Text <> String.Empty, StringResources.GetCachedString(1276295686) & AppSession.GetDatabase().CarLike & Replace(edContaRec.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edPalavra2.Text <> String.Empty, StringResources.GetCachedString(1276304522) & AppSession.GetDatabase().CarLike & Replace(edPalavra2.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                   If(cbSituacao.Text <> StringResources.GetCachedString(1276644933), StringResources.GetCachedString(1275804880) & CStr(Val(cbSituacao.Text)), String.Empty) & _
                   If(cbAgrupamento.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1275801799) & CStr(Val(cbAgrupamento.Text)))
         pFiltro = AppSession.GetDatabase().MontaCriteriosSql(pFiltro, True)
@@ -328,12 +328,12 @@ Trata_Erro:
         Dim pColunas As String
         Dim pFiltro As String
 
-        pFiltro = If(edDescricao.Text <> String.Empty, StringResources.GetCachedString(1275801728) & AppSession.GetDatabase().CarLike & edDescricao.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+        pFiltro = If(edDescricao.Text <> String.Empty, StringResources.GetCachedString(1275801728) & AppSession.GetDatabase().CarLike & Replace(edDescricao.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                   If(Val(edNumero.Text) <> 0, StringResources.GetCachedString(1275801828) & CStr(Val(edNumero.Text)), String.Empty) & _
-                  If(edPalavra1.Text <> String.Empty, StringResources.GetCachedString(1276305223) & AppSession.GetDatabase().CarLike & edPalavra1.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edTelefone.Text <> String.Empty, StringResources.GetCachedString(1276304551) & AppSession.GetDatabase().CarLike & edTelefone.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edContaRec.Text <> String.Empty, StringResources.GetCachedString(1276295686) & AppSession.GetDatabase().CarLike & edContaRec.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edPalavra2.Text <> String.Empty, StringResources.GetCachedString(1276304522) & AppSession.GetDatabase().CarLike & edPalavra2.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edPalavra1.Text <> String.Empty, StringResources.GetCachedString(1276305223) & AppSession.GetDatabase().CarLike & Replace(edPalavra1.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edTelefone.Text <> String.Empty, StringResources.GetCachedString(1276304551) & AppSession.GetDatabase().CarLike & Replace(edTelefone.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edContaRec.Text <> String.Empty, StringResources.GetCachedString(1276295686) & AppSession.GetDatabase().CarLike & Replace(edContaRec.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edPalavra2.Text <> String.Empty, StringResources.GetCachedString(1276304522) & AppSession.GetDatabase().CarLike & Replace(edPalavra2.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                   If(cbAgrupamento.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1275801799) & CStr(Val(cbAgrupamento.Text)))
         pFiltro = AppSession.GetDatabase().MontaCriteriosSql(pFiltro, True)
         pColunas = FormStateHelpers.JoinCheckedItemNames(lvClassificacao, False, String.Empty)
@@ -369,12 +369,12 @@ Trata_Erro:
         Dim pColunas As String
         Dim vMaxLinhas As Integer
 
-        pFiltro = If(edDescricao.Text <> String.Empty, StringResources.GetCachedString(1275801728) & AppSession.GetDatabase().CarLike & edDescricao.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+        pFiltro = If(edDescricao.Text <> String.Empty, StringResources.GetCachedString(1275801728) & AppSession.GetDatabase().CarLike & Replace(edDescricao.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                   If(Val(edNumero.Text) <> 0, StringResources.GetCachedString(1275801828) & CStr(Val(edNumero.Text)), String.Empty) & _
-                  If(edPalavra1.Text <> String.Empty, StringResources.GetCachedString(1276305223) & AppSession.GetDatabase().CarLike & edPalavra1.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edTelefone.Text <> String.Empty, StringResources.GetCachedString(1276304551) & AppSession.GetDatabase().CarLike & edTelefone.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edContaRec.Text <> String.Empty, StringResources.GetCachedString(1276295686) & AppSession.GetDatabase().CarLike & edContaRec.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
-                  If(edPalavra2.Text <> String.Empty, StringResources.GetCachedString(1276304522) & AppSession.GetDatabase().CarLike & edPalavra2.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edPalavra1.Text <> String.Empty, StringResources.GetCachedString(1276305223) & AppSession.GetDatabase().CarLike & Replace(edPalavra1.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edTelefone.Text <> String.Empty, StringResources.GetCachedString(1276304551) & AppSession.GetDatabase().CarLike & Replace(edTelefone.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edContaRec.Text <> String.Empty, StringResources.GetCachedString(1276295686) & AppSession.GetDatabase().CarLike & Replace(edContaRec.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
+                  If(edPalavra2.Text <> String.Empty, StringResources.GetCachedString(1276304522) & AppSession.GetDatabase().CarLike & Replace(edPalavra2.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), String.Empty) & _
                   If(cbAgrupamento.Text = StringResources.GetCachedString(1276644933), String.Empty, StringResources.GetCachedString(1275801799) & CStr(Val(cbAgrupamento.Text)))
         pFiltro = AppSession.GetDatabase().MontaCriteriosSql(pFiltro, True)
         pColunas = FormStateHelpers.JoinCheckedItemNames(lvClassificacao, True, String.Empty)
