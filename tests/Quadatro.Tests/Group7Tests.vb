@@ -218,6 +218,32 @@ Public Class Group7Tests
     End Sub
 
 
+    ''' <summary>
+    ''' RecordEditForm18 with a quantity and a code above the 32-bit maximum (the code box holds ten
+    ''' digits): LoadRecord does not stop on the code (CInt overflow) and ends with the form enabled.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordEditForm18_CodigoAcimaDoInteiro_CarregaSemTravar()
+        Using caixas As New FechaCaixas
+            Dim sessao As String = AbrirSessao()
+            Try
+                Dim tela As New RecordEditForm18()
+                Dim resultado As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
+                FormStateHelpers.ShowOrActivateForm(tela, False, False, False, False, String.Empty, DialogMode.None, resultado)
+                tela.LockButton.Checked = True
+                tela.QuantityBox.Text = "1"
+                tela.CodeBox.Text = "3000000000"
+                tela.LockButton.Checked = False
+                Dim falha As Exception = Record.Exception(Sub() tela.LoadRecord())
+                Anotar("ref18 ler: " & If(falha Is Nothing, "ok", falha.GetType().Name) & " / " & String.Join(" | ", caixas.Textos))
+                Assert.Null(falha)
+                Assert.True(tela.Enabled)
+            Finally
+                FecharSessao(sessao)
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub DialogoDeEndereco_CarregaEditaDevolve()
         Using caixas As New FechaCaixas
