@@ -127,6 +127,7 @@ Partial Public NotInheritable Class RecordEditForm4
 ErrorHandler:
         If selector IsNot Nothing Then selector.Dispose()
         selector = Nothing
+        IsLoaded = False
         Me.Enabled = True
         NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
         Geral.ExibeErros(Err.GetException(), String.Empty)
