@@ -328,6 +328,7 @@ Partial Public NotInheritable Class RecordEditForm4
             ' reset.
             If Selecao IsNot Nothing Then Selecao.Dispose()
             Selecao = Nothing
+            IsLoaded = False
             NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
             Me.Enabled = True
         End Try
