@@ -304,4 +304,34 @@ Public Class Group7Tests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' RecordEditForm5's legal-basis routine with a ten-digit start number (the box allows ten digits)
+    ''' above the Integer range: the number is refused with the start-number message and the form is
+    ''' enabled again, instead of an overflow that leaves it disabled.
+    ''' </summary>
+    <Fact>
+    Public Sub Editor5_NumeroInicialDeDezDigitos()
+        Using caixas As New FechaCaixas
+            Dim sessao As String = AbrirSessao()
+            Try
+                Dim tela As New RecordEditForm5()
+                Dim resultado As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
+                FormStateHelpers.ShowOrActivateForm(tela, False, False, False, False, String.Empty, DialogMode.None, resultado)
+                tela.DocumentBox.Text = "SP"
+                tela.NameBox.Text = "3000000000"
+                tela.Remarks.Text = "Guia emitida para o cliente"
+                caixas.Textos.Clear()
+                ' RunButton_Click disables the form and runs the routine.
+                tela.Enabled = False
+                Dim falha As Exception = Record.Exception(Sub() GetType(RecordEditForm5).GetMethod("GerenciaBaseLegalEXCO", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tela, Nothing))
+                Anotar("editor5 numero: " & If(falha Is Nothing, "ok", falha.GetBaseException().GetType().Name) & " / " & String.Join(" | ", caixas.Textos))
+                Assert.Null(falha)
+                Assert.True(tela.Enabled)
+                Assert.Contains(caixas.Textos, Function(x) x.Contains("#1276440973"))
+            Finally
+                FecharSessao(sessao)
+            End Try
+        End Using
+    End Sub
+
 End Class
