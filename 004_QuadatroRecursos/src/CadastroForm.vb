@@ -369,9 +369,9 @@ Public NotInheritable Class CadastroForm
             End If
 
             If CnpjBox.Text <> String.Empty Then
-                ' The same length rule picks the check here. Over 11 characters is tested as a
+                ' The length of the digits picks the check here. Over 11 digits is tested as a
                 ' company number, and anything shorter as a person's number.
-                If Len(CnpjBox.Text) > 11 Then
+                If Len(NORRARA.Formatacao.So_Numeros(CnpjBox.Text, False)) > 11 Then
                     If Not NORRARA.Validacoes.Verifica_CNPJ(NORRARA.Formatacao.So_Numeros(CnpjBox.Text, False)) Then
                         NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276958267), MsgBoxStyle.Exclamation, String.Empty)
                         NORRARA.Visual.Forms.Foco(CnpjBox, True, True)
