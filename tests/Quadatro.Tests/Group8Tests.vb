@@ -535,6 +535,32 @@ Public Class Group8Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' RecordForm13 (the route record, table Cadastro_Rota): a stored route of type 2 loads with the
+    ''' type combo on its third item, the index that the save stores.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordForm13_RotaGravada_CarregaOTipoGravado()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Try
+            For Each comando As String In {"CREATE TABLE Cadastro_Rota (Codigo INTEGER PRIMARY KEY, Nome VARCHAR(60), Obs VARCHAR(60), Tipo INTEGER, Padrao INTEGER)",
+                                           "INSERT INTO Cadastro_Rota VALUES (3, 'Rota Norte', '', 2, 0)"}
+                Dim rs As NORRARA.Dados.Recordset = Nothing
+                Dim erro As String = String.Empty
+                AppSession.GetDatabase().TBExecutaSql(comando, rs, erro, False)
+                Assert.True(erro = String.Empty, erro)
+            Next
+            Assert.Null(AbrirComoODespacho(Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm13))
+            Dim tela As RecordForm13 = Quadatro.Recursos.My.MyProject.Forms.RecordForm13
+            Mensagens(Sub() NaTela(Sub() tela.TX_Codigo.Text = "3"))
+            Assert.Equal("Rota Norte", tela.IU_Nome.Text)
+            Assert.Equal(2, tela.IU_Tipo.SelectedIndex)
+            NaTela(Sub() FecharTelas())
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
     ''' <summary>SearchResultsForm (brought in by g8b) opened as the dispatcher opens it.</summary>
     <Fact>
     Public Sub SearchResultsForm_AbreComoODespacho()
