@@ -312,7 +312,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                             If col_nome_aux <> String.Empty Then
 
-                                linhas += ReportHelper.BuildRowsText(col_campos, col_nome, {String.Empty, "" & col_nome_aux, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, False, 8, Nothing, False, True)
+                                linhas += ReportHelper.BuildRowsText(col_campos, col_nome, {String.Empty, "" & col_nome_aux, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, False, 8, Nothing, False, True)
                                 InsertNumberedBlock(linhas, pedido, cont, codigoVenda)
 
                             End If
@@ -447,7 +447,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
                             If col_nome_aux <> String.Empty Then
 
-                                linhas += ReportHelper.BuildRowsText(col_campos, col_nome, {String.Empty, "" & col_nome_aux, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, False, 8, Nothing, False, True)
+                                linhas += ReportHelper.BuildRowsText(col_campos, col_nome, {String.Empty, "" & col_nome_aux, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, False, 8, Nothing, False, True)
                                 InsertNumberedBlock(linhas, pedido, cont, codigoVenda)
 
                             End If
