@@ -631,4 +631,33 @@ Public Class Group8Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The staff-codes screen (RecordMaintenanceForm6, table RegistosCodigos) on records written in the
+    ''' test: typing a code shows the record's stored type as the chosen entry of the type list.
+    ''' </summary>
+    <Fact>
+    Public Sub Registro_CodigosDePessoal_MostraOTipoGravado()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Try
+            Dim db As NORRARA.Dados.BaseDadosX = AppSession.GetDatabase()
+            Dim erro As String = String.Empty
+            For Each comando As String In {"CREATE TABLE RegistosCodigos (CODCorrente INTEGER PRIMARY KEY, Nome VARCHAR(60), Obs VARCHAR(200), Tipo INTEGER)",
+                             "INSERT INTO RegistosCodigos VALUES (1, 'Ana', '', 2)"}
+                Dim rs As NORRARA.Dados.Recordset = Nothing
+                db.TBExecutaSql(comando, rs, erro, False)
+                Assert.True(erro = String.Empty, erro)
+            Next
+            Dim tela As RecordMaintenanceForm6 = Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm6
+            Dim caixas As New List(Of String)
+            Dim naUi As List(Of Exception) = NaTela(Sub() caixas.AddRange(Mensagens(Sub() FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None))))
+            Assert.Empty(naUi)
+
+            Mensagens(Sub() tela.CodeBox.Text = "1")
+            Assert.Equal("Ana", tela.DescriptionBox.Text)
+            Assert.Equal("Enfermeiro", tela.TypeCombo.Text)
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
 End Class
