@@ -660,4 +660,42 @@ Public Class Group8Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The billing-condition picker (RecordPickerForm) on conditions written in the test: LoadItems
+    ''' lists the titles of the conditions of the billing kind asked for.
+    ''' </summary>
+    <Fact>
+    Public Sub Escolha_CondicoesDeFaturamento_ListaOsTitulos()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Try
+            Dim db As NORRARA.Dados.BaseDadosX = AppSession.GetDatabase()
+            Dim erro As String = String.Empty
+            For Each comando As String In {"CREATE TABLE CONDICAO_FORMA (CDFP_TIPO INTEGER, CDFP_TITULO_PADRAO VARCHAR(60))",
+                             "INSERT INTO CONDICAO_FORMA VALUES (4, '30 dias')",
+                             "INSERT INTO CONDICAO_FORMA VALUES (4, '60 dias')",
+                             "INSERT INTO CONDICAO_FORMA VALUES (1, '10 dias')"}
+                Dim rs As NORRARA.Dados.Recordset = Nothing
+                db.TBExecutaSql(comando, rs, erro, False)
+                Assert.True(erro = String.Empty, erro)
+            Next
+            Dim tela As New RecordPickerForm()
+            Dim itens As Short
+            Dim falha As Exception = Nothing
+            Dim caixas As List(Of String) = Mensagens(Sub()
+                                                          Try
+                                                              itens = tela.LoadItems(ReportEngine.ReportKind.Faturamento_Total, "7", 3)
+                                                          Catch ex As Exception
+                                                              falha = ex
+                                                          End Try
+                                                      End Sub)
+            saida.WriteLine("itens: " & String.Join(" / ", tela.cmbCondicoes.Items.Cast(Of Object)()) & " | " & String.Join(" / ", caixas) & " | " & If(falha Is Nothing, "-", falha.ToString()))
+            Assert.Null(falha)
+            Assert.Equal(2, itens)
+            Assert.Equal({"30 dias", "60 dias"}, tela.cmbCondicoes.Items.Cast(Of Object)().Select(Function(i) CStr(i)).ToArray())
+            tela.Dispose()
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
 End Class
