@@ -272,6 +272,39 @@ Public Class Group5Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The styles of a label in the layout editor: a new label (the add button) is made italic and
+    ''' then bold with the style boxes; each box changes only its own style, so the label is both.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportEngine_NegritoMantemOItalicoDaEtiqueta()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim editor As ReportEngine = Nothing
+            Dim erro As Exception = Nothing
+            Dim vistas As List(Of String) = CaixasTudo(Sub()
+                                                           Try
+                                                               editor = New ReportEngine()
+                                                               editor.Initialize(True)
+                                                               GetType(ReportEngine).GetMethod("addLabelButton_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(editor, New Object() {editor.addLabelButton, EventArgs.Empty})
+                                                               editor.italicCheckBox.Checked = True
+                                                               editor.boldCheckBox.Checked = True
+                                                           Catch ex As Exception
+                                                               erro = ex
+                                                           End Try
+                                                       End Sub)
+            Mostra(vistas)
+            Assert.Null(erro)
+            Dim etiqueta As System.Windows.Forms.Label = editor.labelPanel.Controls.OfType(Of System.Windows.Forms.Label)().Single()
+            saida.WriteLine("font: " & etiqueta.Font.ToString())
+            Assert.True(etiqueta.Font.Italic)
+            Assert.True(etiqueta.Font.Bold)
+            editor.Dispose()
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
     ' ---- The report screens (ReportForm*, ReportGridForm2), opened as the program opens them.
 
     ''' <summary>
