@@ -305,6 +305,27 @@ Public Class Group5Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The report file of an export: ReportFileWriter opens the file, writes a line and closes it;
+    ''' after the close it no longer says that a file is open.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportFileWriter_FechadoNaoFicaAberto()
+        Dim caminho As String = Path.Combine(Path.GetTempPath(), "g5-" & Guid.NewGuid().ToString("N") & ".txt")
+        Try
+            Dim escritor As New ReportFileWriter()
+            Dim erro As String = ""
+            escritor.SetFilePath(caminho)
+            Assert.True(escritor.TryOpenFile(erro), erro)
+            escritor.WriteLine("Linha do arquivo")
+            escritor.CloseFile()
+            Assert.False(escritor.IsFileOpen())
+            Assert.Equal("Linha do arquivo", File.ReadAllText(caminho).TrimEnd())
+        Finally
+            Try : File.Delete(caminho) : Catch : End Try
+        End Try
+    End Sub
+
     ' ---- The report screens (ReportForm*, ReportGridForm2), opened as the program opens them.
 
     ''' <summary>
