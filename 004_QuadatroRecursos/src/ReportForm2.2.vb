@@ -15,7 +15,7 @@ Partial Public NotInheritable Class ReportForm2
     End Sub
 
     'Controle de habilitação do campo de filtro
-    Private Sub ToggleTextBoxLock(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FormClosed
+    Private Sub ToggleTextBoxLock(ByVal sender As Object, ByVal e As System.EventArgs) Handles TypeCombo.SelectedIndexChanged
         ' The placeholder "Vazio" fills the field while an empty-value option is chosen, and the
         ' field is locked so nothing can be typed over it.
         If InStr(1, Me.TypeCombo.Text, "é", CompareMethod.Text) > 0 Or InStr(1, Me.TypeCombo.Text, "não é", CompareMethod.Text) > 0 Then
