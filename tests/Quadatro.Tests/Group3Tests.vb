@@ -296,4 +296,30 @@ Public Class Group3Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' ReportFileWriter2 writes the remark record (segment R) of Banco do Brasil with the information
+    ''' text the caller gives, next to the message.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportFileWriter2_RegistroDeMensagemLevaAInformacao()
+        Dim arquivo As String = AbrirBancoDaSessao("g3")
+        Dim remessa As String = IO.Path.GetTempFileName()
+        Try
+            Dim escritor As New ReportFileWriter2()
+            Dim vistas As List(Of String) = Caixas(
+                Sub()
+                    Assert.True(escritor.OpenFile(DocumentKind.BancoDoBrasil, "BANCO DO BRASIL", remessa, True, CType(0, InterestMode), CType(0, ColumnSpec), CType(0, DocumentCode), False, CType(0, BankInfo), CType(0, CalcKind), 0, 0, 0, 0, GroupCode.NoProtest, 0, CType(0, IndexSpec), 0, CType(0, CalcKind), 0, 0))
+                    escritor.WriteRemark("PAGAVEL EM QUALQUER BANCO", "INFO123")
+                    escritor.CloseFile()
+                End Sub)
+            For Each v In vistas : saida.WriteLine("box: " & v) : Next
+            Dim linha As String = IO.File.ReadAllText(remessa)
+            saida.WriteLine(linha)
+            Assert.Contains("INFO123   PAGAVEL EM QUALQUER BANCO", linha)
+        Finally
+            FecharBancoDaSessao(arquivo)
+            Try : IO.File.Delete(remessa) : Catch : End Try
+        End Try
+    End Sub
+
 End Class
