@@ -444,6 +444,34 @@ Public Class Group5Tests
     End Sub
 
     ''' <summary>
+    ''' ReportForm7 with its second type ("Por Data Pre-definido") chosen and no line range typed:
+    ''' the search asks for the line range instead of running the first type's system-log query.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportForm7_SegundoTipoPedeALinha()
+        Dim arquivo As String = AbrirSessaoTelas(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Extintores)
+        Try
+            Dim tela As ReportForm7 = Nothing
+            Dim erros As New List(Of Exception)
+            CaixasMenos(Sub()
+                            FormStateHelpers.OpenScreenByCode(True, StringResources.GetCachedString(1276646485))
+                            tela = System.Windows.Forms.Application.OpenForms.OfType(Of ReportForm7)().First()
+                        End Sub, erros, GetType(ReportForm7))
+            ' The type's handler stops at the hidden control names (as in the test above); the
+            ' index is set by then.
+            CaixasMenos(Sub() tela.ReportTypeCombo.SelectedIndex = 1, erros, GetType(ReportForm7))
+            Dim vistas As List(Of String) = CaixasMenos(Sub() tela.RunReport(False), erros, GetType(ReportForm7))
+            MostraErros(vistas, erros)
+            Assert.Equal(1, tela.ReportTypeCombo.SelectedIndex)
+            ' The warning that the line range is missing (OK only), not the error box of a query.
+            Assert.DoesNotContain(vistas, Function(v) v.Contains("Erro"))
+            Assert.Contains(vistas, Function(v) v.StartsWith("MessageBoxForm") AndAlso v.EndsWith("| OK"))
+        Finally
+            FecharTelas(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' ReportForm8 (the payments/receipts reports and chart) opens from the dispatch: OpenScreenByCode
     ''' in query mode with its code (#1276643792).
     ''' </summary>
