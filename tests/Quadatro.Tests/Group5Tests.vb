@@ -90,6 +90,31 @@ Public Class Group5Tests
     End Sub
 
     ''' <summary>
+    ''' The text report with line wrapping on, the last column's values as wide as its format: each
+    ''' row keeps its whole last value.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportHelper_RelatorioEmTextoComQuebraMantemOFimDasLinhas()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim paginas() As String = Nothing
+            Dim impressao() As String = Nothing
+            Dim rs As NORRARA.Dados.Recordset = Nothing
+            AppSession.GetDatabase().TBExecutaSql("SELECT Descricao, Codigo FROM Produtos ORDER BY Codigo", rs, "", False, "", False)
+            Dim impressora As NORRARA.Impressao.TextPrinter = Nothing
+            Caixas(Sub() ReportHelper.PrintRecordsetAsText("Produtos", "SELECT Descricao, Codigo FROM Produtos ORDER BY Codigo", {New String("@"c, 20), "@@@@"}, paginas, impressao,
+                                                           "Todos os produtos", True, True, 60, impressora, Nothing, False, rs, False, String.Empty))
+            Dim texto As String = String.Join(vbLf, paginas)
+            saida.WriteLine(texto)
+            Assert.Contains("P001", texto)
+            Assert.Contains("P002", texto)
+            Assert.Contains("P003", texto)
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The same rows as HTML: ReportHelper.PrintRecordsetAsHtml runs the query and writes one paged
     ''' table.
     ''' </summary>
