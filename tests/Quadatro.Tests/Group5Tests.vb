@@ -497,6 +497,36 @@ Public Class Group5Tests
     End Sub
 
     ''' <summary>
+    ''' ReportGridForm (the assets list) opens and colours the due dates: a row with no due date
+    ''' shows no error and the list loads.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportGridForm_AtivoSemVencimento()
+        Dim arquivo As String = AbrirSessaoTelas()
+        Try
+            Dim rs As NORRARA.Dados.Recordset = Nothing
+            Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
+            AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
+            db.TBExecutaSql("CREATE TABLE Ativos (Codigo INTEGER, Descricao VARCHAR(40), Situacao VARCHAR(4), Vencimento VARCHAR(10), Local VARCHAR(20), Horas DOUBLE)", rs, "", False, "", False)
+            db.TBExecutaSql("INSERT INTO Ativos VALUES (1, 'Extintor da recepcao', 'pt', '', 'Recepcao', 1.5)", rs, "", False, "", False)
+            db.TBExecutaSql("INSERT INTO Ativos VALUES (2, 'Extintor da garagem', 'pt', '01/01/2020', 'Garagem', 2)", rs, "", False, "", False)
+            Dim tela As ReportGridForm = Nothing
+            Dim erros As New List(Of Exception)
+            Dim vistas As List(Of String) = CaixasMenos(
+                Sub()
+                    FormStateHelpers.ShowOrActivateForm(Quadatro.Recursos.My.MyProject.Forms.ReportGridForm, False, False, True, True, String.Empty, 0, System.Windows.Forms.DialogResult.None)
+                    tela = System.Windows.Forms.Application.OpenForms.OfType(Of ReportGridForm)().FirstOrDefault()
+                End Sub, erros, GetType(ReportGridForm))
+            MostraErros(vistas, erros)
+            Assert.NotNull(tela)
+            Assert.Equal(2, tela.flexClientes.Rows)
+            Assert.DoesNotContain(vistas, Function(v) v.Contains("Erro"))
+        Finally
+            FecharTelas(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' ReportForm8 (the payments/receipts reports and chart) opens from the dispatch: OpenScreenByCode
     ''' in query mode with its code (#1276643792).
     ''' </summary>
