@@ -14,6 +14,10 @@ Public NotInheritable Class ReportQueryForm
     ''' grid.
     ''' </summary>
     Private emitirRelatorio As Boolean
+    ''' <summary>
+    ''' Set by MontaConsulta when its query could not be built or run.
+    ''' </summary>
+    Private falhaConsulta As Boolean
     Private gradeConsulta As GridBinder
     Public vConsultaOk As SituacaoConsultas
     ''' <summary>
@@ -109,6 +113,7 @@ Handles MyBase.Load
     Private Sub ExecutaConsulta(ByVal imprimir As Boolean)
         'Armazena a informação
         emitirRelatorio = imprimir
+        falhaConsulta = False
 
         'Desabilita o formulário, evitando que o usuário inicie novos processos de consulta
         Me.Enabled = False
@@ -145,7 +150,7 @@ Handles MyBase.Load
             FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.Satisfatoria)
         End If
 
-        If imprimir Then
+        If imprimir AndAlso Not falhaConsulta Then
             ReportHelper.FinishPrintOutput(Me.modoImpressao, True, False, False, String.Empty, False)
         End If
 
@@ -373,9 +378,9 @@ Handles MyBase.Load
 
         'Trecho de proteção do bloco de código
 PROTECAO_Consultas:
-        ' After showing the error the Sub ends normally. The caller is not told of the failure, so
-        ' ExecutaConsulta still re-enables the form and, when printing, still calls
-        ' FinishPrintOutput.
+        ' After showing the error the Sub ends normally, so ExecutaConsulta still re-enables the
+        ' form; falhaConsulta keeps it from finishing a print output this run never configured.
+        falhaConsulta = True
         Dim vErro As Exception
         vErro = Err.GetException()
         NORRARA.Geral.ExibeErros(vErro, String.Empty)
