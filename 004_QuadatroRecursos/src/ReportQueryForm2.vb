@@ -5,6 +5,10 @@ Imports NORRARA.Visual
 Partial Public NotInheritable Class ReportQueryForm2
     Private printMode As ModosImpressao
     Private viewDirectly As Boolean
+    ''' <summary>
+    ''' Set by a Run method when its query could not be built or run.
+    ''' </summary>
+    Private queryFailed As Boolean
     Private queryGrid As GridBinder
 
     ''' <summary>
@@ -113,6 +117,7 @@ Partial Public NotInheritable Class ReportQueryForm2
         ' The Run methods read viewDirectly instead of taking a parameter, so it must be set
         ' before they run.
         viewDirectly = vVisualizaDireto
+        queryFailed = False
         ' Every exit after this line must set Enabled back to True. The three cancel branches and
         ' the lines after the Select do this.
         Me.Enabled = False
@@ -157,7 +162,7 @@ Partial Public NotInheritable Class ReportQueryForm2
         If Not vVisualizaDireto And Me.vConsultaOk = SituacaoConsultas.OK Then FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.Pronta)
         ' printMode was set earlier in this same call whenever vVisualizaDireto is True, so it
         ' matches the choice made for this run.
-        If vVisualizaDireto Then ReportHelper.FinishPrintOutput(printMode, True, False, False, String.Empty, False)
+        If vVisualizaDireto AndAlso Not queryFailed Then ReportHelper.FinishPrintOutput(printMode, True, False, False, String.Empty, False)
 
         Me.BringToFront()
         Forms.Foco(CType(Me, Control), True, True)
@@ -203,13 +208,14 @@ Partial Public NotInheritable Class ReportQueryForm2
 
         Exit Sub
 
-' Errors are shown and the method returns normally, so ExecuteQuery still re-enables the form and,
-' when printing, still calls FinishPrintOutput.
+' Errors are shown and the method returns normally, so ExecuteQuery still re-enables the form;
+' queryFailed keeps it from finishing a print output this run never configured.
 ErrorHandler:
         Dim Erro As Exception
         Dim ErroNumero As Integer
         ErroNumero = Err.Number
         Erro = Err.GetException
+        queryFailed = True
         Call Geral.ExibeErros(Erro, String.Empty)
     End Sub
 
@@ -237,6 +243,7 @@ ErrorHandler:
         Dim ErroNumero As Integer
         ErroNumero = Err.Number
         Erro = Err.GetException
+        queryFailed = True
         Call Geral.ExibeErros(Erro, String.Empty)
     End Sub
 
@@ -292,6 +299,7 @@ ErrorHandler:
         Dim ErroNumero As Integer
         ErroNumero = Err.Number
         Erro = Err.GetException
+        queryFailed = True
         Call Geral.ExibeErros(Erro, String.Empty)
     End Sub
 
