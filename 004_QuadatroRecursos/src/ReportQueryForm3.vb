@@ -8,6 +8,10 @@ Partial Public NotInheritable Class ReportQueryForm3
     ''' Set by fValida on each search; true routes the query to print preview instead of the grid.
     ''' </summary>
     Private lPrevSel As Boolean
+    ''' <summary>
+    ''' Set by fConsultCD or fConsultPC when its query could not be built or run.
+    ''' </summary>
+    Private lFalhaConsulta As Boolean
     Private objTela As GridBinder
 
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
@@ -130,6 +134,7 @@ Partial Public NotInheritable Class ReportQueryForm3
         ' Stored before the query runs because fConsultCD and fConsultPC read it to choose preview
         ' over grid.
         Me.lPrevSel = lImpr
+        Me.lFalhaConsulta = False
         ' The form stays disabled for the whole query, so every early exit below must re-enable
         ' it.
         Me.Enabled = False
@@ -177,7 +182,7 @@ Partial Public NotInheritable Class ReportQueryForm3
             FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.LiberadaI)
         End If
 
-        If lImpr Then
+        If lImpr AndAlso Not Me.lFalhaConsulta Then
             ' Uses the mode chosen above. The preview source was set by the query just run.
             ReportHelper.FinishPrintOutput(Me.vniImpr, True, False, False, String.Empty, False)
         End If
@@ -401,6 +406,7 @@ Partial Public NotInheritable Class ReportQueryForm3
         Exit Sub
 
 L0:
+        Me.lFalhaConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
 
     End Sub
@@ -479,6 +485,7 @@ L0:
         Exit Sub
 
 L0:
+        Me.lFalhaConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
 
     End Sub
