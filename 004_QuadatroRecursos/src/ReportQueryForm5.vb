@@ -4,6 +4,7 @@ Partial Public NotInheritable Class ReportQueryForm5
 
     Dim vBoGridOK As Boolean
     Dim vImpressao As ModosImpressao 'Destino impressão (preview, impressora, arquivo)
+    Dim vFalhaConsulta As Boolean 'A consulta falhou nesta execução
     Dim vFrConsultas As GridBinder
     Dim vInitialized As Boolean
 
@@ -36,6 +37,7 @@ Partial Public NotInheritable Class ReportQueryForm5
 
         'Tira readonly
         vBoGridOK = PararNoPerguntarImpressao
+        vFalhaConsulta = False
         ' The whole form stays disabled while the query runs, so every exit path below must set
         ' Enabled back to True, as the early exit does.
         Me.Enabled = False
@@ -65,7 +67,7 @@ Partial Public NotInheritable Class ReportQueryForm5
             FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.Nova)
         End If
 
-        If PararNoPerguntarImpressao Then
+        If PararNoPerguntarImpressao AndAlso Not vFalhaConsulta Then
             ReportHelper.FinishPrintOutput(vImpressao, True, False, False, String.Empty, False)
         End If
 
@@ -166,6 +168,7 @@ Partial Public NotInheritable Class ReportQueryForm5
 
 ' Errors are shown here and not rethrown, so the caller always goes on to re-enable the form.
 TrataErro:
+        vFalhaConsulta = True
         Dim norraraException As Exception = Err.GetException()
         NORRARA.Geral.ExibeErros(norraraException, String.Empty)
     End Sub
