@@ -301,7 +301,7 @@ Partial Public NotInheritable Class ReportBuilder2
                             If nome <> String.Empty Then
                                 texto = texto & ReportHelper.BuildRowsText(titulos, mascaras, New String() { _
                             String.Empty, StringResources.GetCachedString(1276851847) & nome, String.Empty, String.Empty, String.Empty, _
-                            String.Empty, String.Empty, String.Empty, String.Empty, String.Empty _
+                            String.Empty, String.Empty, String.Empty, String.Empty _
                                       }, False, True, False, 8, Nothing, False, True)
 
                                 FormatEveryNthMarker(texto, codigo, linha, linhasDisponiveis)
@@ -427,7 +427,7 @@ Partial Public NotInheritable Class ReportBuilder2
                             If nome <> String.Empty Then
                                 texto = texto & ReportHelper.BuildRowsText(titulos, mascaras, New String() { _
                             String.Empty, StringResources.GetCachedString(1276851847) & nome, String.Empty, String.Empty, String.Empty, _
-                            String.Empty, String.Empty, String.Empty _
+                            String.Empty, String.Empty _
                                       }, False, True, False, 8, Nothing, False, True)
 
                                 FormatEveryNthMarker(texto, codigo, linha, linhasDisponiveis)
