@@ -189,7 +189,7 @@ Partial Public NotInheritable Class ReportBuilder2
                         ' customer block.
                         Nome_Resp = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645010), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1276645115) & rsItens.Value(StringResources.GetCachedString(1276684478)) & StringResources.GetCachedString(1276645067) & Val(rsCabecalho.Value(StringResources.GetCachedString(1276685264))), False))
                         If Nome_Resp <> String.Empty Then
-                            FDP &= ReportHelper.BuildRowsText(Coluns, Grupos, {String.Empty, StringResources.GetCachedString(1276851847) & Nome_Resp, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
+                            FDP &= ReportHelper.BuildRowsText(Coluns, Grupos, {String.Empty, StringResources.GetCachedString(1276851847) & Nome_Resp, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
                         End If
 
                     End If
@@ -248,7 +248,7 @@ Partial Public NotInheritable Class ReportBuilder2
                     If detalhar_grupos Then
                         Nome_Resp = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645010), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1276645115) & rsItensExtra.Value(StringResources.GetCachedString(1276684478)) & StringResources.GetCachedString(1276645067) & Val(rsCabecalho.Value(StringResources.GetCachedString(1276685264))), False))
                         If Nome_Resp <> String.Empty Then
-                            FDP &= ReportHelper.BuildRowsText(Coluns, Grupos, {String.Empty, StringResources.GetCachedString(1276851847) & Nome_Resp, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
+                            FDP &= ReportHelper.BuildRowsText(Coluns, Grupos, {String.Empty, StringResources.GetCachedString(1276851847) & Nome_Resp, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
                         End If
                     End If
 
