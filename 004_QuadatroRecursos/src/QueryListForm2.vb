@@ -84,7 +84,7 @@ Public NotInheritable Class QueryListForm2
 
         ' An empty search box adds no criterion; single quotes are doubled so the text stays
         ' inside the SQL literal.
-        Dim criteria As String = If(SearchBox.Text = String.Empty, String.Empty, "[TabelaOS].[NumeroDocumento] LIKE " & AppSession.GetDatabase().CarLike & Replace(SearchBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & ")")
+        Dim criteria As String = If(SearchBox.Text = String.Empty, String.Empty, "[TabelaOS].[NumeroDocumento] LIKE '" & AppSession.GetDatabase().CarLike & Replace(SearchBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "'")
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
