@@ -126,7 +126,7 @@ Public NotInheritable Class PrintSelectionForm
         '
         Dim myOrdem, mySQL As String
         'Gera a string que esta relacionado ao nome
-        Dim myFiltro As String = If(SearchBox.Text <> String.Empty, "WHERE (EPf.NOME LIKE " & AppSession.GetDatabase().CarLike & SearchBox.Text.Replace("'", "''") & AppSession.GetDatabase().CarLike & ")", String.Empty)
+        Dim myFiltro As String = If(SearchBox.Text <> String.Empty, "WHERE (EPf.NOME LIKE '" & AppSession.GetDatabase().CarLike & SearchBox.Text.Replace("'", "''") & AppSession.GetDatabase().CarLike & "')", String.Empty)
         '----------------------------------
         'Gera a string de ordenação a partir dos itens marcados
         myOrdem = FormStateHelpers.JoinCheckedItemNames(ResultsList, True, String.Empty)
