@@ -5,6 +5,7 @@ Public NotInheritable Class QueryForm10
 
     Private vModoImpressao As ModosImpressao
     Private vVisualizar As Boolean
+    Private vErroConsulta As Boolean
     Private vEditor As GridBinder
     Public vConsultaOk As SituacaoConsultas
 
@@ -29,6 +30,7 @@ Public NotInheritable Class QueryForm10
 
     Private Sub Consultar(ByVal Visualizar As Boolean)
         vVisualizar = Visualizar
+        vErroConsulta = False
         ' The form stays disabled while the query runs, so every early exit has to re-enable it
         ' first.
         Enabled = False
@@ -47,11 +49,11 @@ Public NotInheritable Class QueryForm10
         End If
         Enabled = True
 
-        If Not Visualizar And vConsultaOk = SituacaoConsultas.elOK Then
+        If Not Visualizar And Not vErroConsulta And vConsultaOk = SituacaoConsultas.elOK Then
             FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.nenhum)
         End If
 
-        If Visualizar Then
+        If Visualizar And Not vErroConsulta Then
             ReportHelper.FinishPrintOutput(vModoImpressao, True, False, False, String.Empty, False)
         End If
 
@@ -106,6 +108,7 @@ Public NotInheritable Class QueryForm10
         vEditor.Fill("Grupo", rCampos, {"CODGRUPO", New String("@"c, 40) & StringResources.GetCachedString(1276641638)}, True, True, Nothing)
         Exit Sub
 TrataErro:
+        vErroConsulta = True
         Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
