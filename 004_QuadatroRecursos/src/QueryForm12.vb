@@ -6,6 +6,7 @@ Imports NORRARA
 Public NotInheritable Class QueryForm12
     Private modoImpressao As Visual.ModosImpressao
     Dim flImprimirRelatorio As Boolean
+    Dim flErroConsulta As Boolean
     Private gridResultados As GridBinder
     Public vConsultaOk As Visual.SituacaoConsultas
 
@@ -51,6 +52,7 @@ Public NotInheritable Class QueryForm12
     Private Sub ExecutarBusca(ByVal flImprimir As Boolean)
         ' MontaSelect reads this to decide between the preview and the grid.
         flImprimirRelatorio = flImprimir
+        flErroConsulta = False
 
         ' The form stays disabled while the query runs, so every early exit must re-enable it
         ' first.
@@ -68,8 +70,8 @@ Public NotInheritable Class QueryForm12
         End If
         Me.Enabled = True
 
-        If (Not flImprimir) And (vConsultaOk = Visual.SituacaoConsultas.Ok) Then Call FormStateHelpers.ApplyQueryStatusStyle(Me, Visual.SituacaoConsultas.Nova)
-        If flImprimir Then Call ReportHelper.FinishPrintOutput(modoImpressao, True, False, False, String.Empty, False)
+        If (Not flImprimir) And (Not flErroConsulta) And (vConsultaOk = Visual.SituacaoConsultas.Ok) Then Call FormStateHelpers.ApplyQueryStatusStyle(Me, Visual.SituacaoConsultas.Nova)
+        If flImprimir And Not flErroConsulta Then Call ReportHelper.FinishPrintOutput(modoImpressao, True, False, False, String.Empty, False)
         Me.BringToFront()
 
         Call Visual.Forms.Foco(Me, True, True)
@@ -95,7 +97,8 @@ Public NotInheritable Class QueryForm12
     End Sub
 
     Private Sub MontaSelect()
-        ' Errors are shown here and not rethrown, so ExecutarBusca still re-enables the form.
+        ' Errors are shown here and flagged, so ExecutarBusca re-enables the form but skips the
+        ' status style and the print output.
         On Error GoTo ErrorHandler
 
         Dim strCriterios As String
@@ -119,6 +122,7 @@ Public NotInheritable Class QueryForm12
 
         Exit Sub
 ErrorHandler:
+        flErroConsulta = True
         Call Geral.ExibeErros(Err.GetException, String.Empty)
     End Sub
 
