@@ -15,6 +15,7 @@ Public NotInheritable Class QueryForm14
     ''' choose between the preview source and the grid.
     ''' </summary>
     Private showPreview As Boolean
+    Private queryFailed As Boolean
     Private resultBinder As GridBinder
     ''' <summary>
     ''' Compared with status 1 after a grid run to decide whether status 2 is applied.
@@ -228,6 +229,7 @@ Public NotInheritable Class QueryForm14
         'Executa a consulta no Banco de Dados
         '---------------------------------------------------
         Me.showPreview = vaFormGrade
+        Me.queryFailed = False
         ' Blocks input while the query runs, because the report routines read the filter controls
         ' directly.
         Me.Enabled = False
@@ -308,12 +310,12 @@ Public NotInheritable Class QueryForm14
         Me.Enabled = True
 
         ' Only a grid run moves the status from 1 to 2; preview runs leave it as it was.
-        If Not vaFormGrade And Me.vConsultaOk = CType(1, NORRARA.Visual.SituacaoConsultas) Then
+        If Not vaFormGrade And Not Me.queryFailed And Me.vConsultaOk = CType(1, NORRARA.Visual.SituacaoConsultas) Then
             FormStateHelpers.ApplyQueryStatusStyle(Me, CType(2, NORRARA.Visual.SituacaoConsultas))
         End If
-        If vaFormGrade Then
-            ' Called for every preview run, including a mode 4 run that found no rows and added no
-            ' page.
+        If vaFormGrade And Not Me.queryFailed Then
+            ' Called for every preview run that did not fail, including a mode 4 run that found no
+            ' rows and added no page.
             ReportHelper.FinishPrintOutput(Me.printMode, True, False, False, String.Empty, False)
         End If
         Me.BringToFront()
@@ -583,8 +585,9 @@ Public NotInheritable Class QueryForm14
         ' Keeps the normal path out of the error handler below.
         Exit Sub
 L0:
-        ' The error is shown and the routine returns normally, so RunQuery carries on and
-        ' re-enables the form.
+        ' The error is shown and flagged, so RunQuery re-enables the form but skips the status
+        ' and the preview output.
+        Me.queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
@@ -641,6 +644,7 @@ L0:
         End If
         Exit Sub
 L0:
+        Me.queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
@@ -717,6 +721,7 @@ L0:
         End If
         Exit Sub
 L0:
+        Me.queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
         rec = Nothing
     End Sub
@@ -773,6 +778,7 @@ L0:
         End If
         Exit Sub
 L0:
+        Me.queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
@@ -860,6 +866,7 @@ L0:
         sbs = Nothing
         Exit Sub
 L0:
+        Me.queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
         sbs = Nothing
         rec = Nothing
@@ -916,6 +923,7 @@ L0:
         End If
         Exit Sub
 L0:
+        Me.queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
@@ -987,6 +995,7 @@ L0:
         End If
         Exit Sub
 L0:
+        Me.queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
