@@ -6,6 +6,7 @@ Partial Public NotInheritable Class QueryForm16
 #Region "Variáveis"
 
     Private vCarregouFiltro As Boolean
+    Private vErroConsulta As Boolean
     Private objTabExcel As GridBinder
     Private vTipoImpressao As ModosImpressao
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
@@ -69,6 +70,7 @@ Partial Public NotInheritable Class QueryForm16
         ' Livros and Indexadores read this flag to choose between the print preview and the grid,
         ' so it must be set before either runs.
         vCarregouFiltro = Visualizar
+        vErroConsulta = False
 
         ' Every exit path below turns the form back on; the query methods trap their own errors,
         ' so control always comes back here.
@@ -101,11 +103,11 @@ Partial Public NotInheritable Class QueryForm16
 
         ' Only a grid query moves the status from pending to queried; a preview leaves it
         ' unchanged.
-        If Not Visualizar And Me.vConsultaOk = SituacaoConsultas.Pendente Then
+        If Not Visualizar And Not vErroConsulta And Me.vConsultaOk = SituacaoConsultas.Pendente Then
             FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.Consultada)
         End If
 
-        If Visualizar Then
+        If Visualizar And Not vErroConsulta Then
             ReportHelper.FinishPrintOutput(vTipoImpressao, True, False, False, String.Empty, False)
         End If
 
@@ -264,8 +266,9 @@ Partial Public NotInheritable Class QueryForm16
             True, True, Nothing)
         Exit Sub
 
-' The error is shown and the sub returns normally, so Consultar still re-enables the form.
+' The error is shown and flagged, so Consultar re-enables the form but skips the status and output.
 TrataErro:
+        vErroConsulta = True
         Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
@@ -334,6 +337,7 @@ TrataErro:
         Exit Sub
 
 TrataErro:
+        vErroConsulta = True
         Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
