@@ -1,5 +1,6 @@
 Partial Public NotInheritable Class QueryForm17
     Private vbConsultada As Boolean
+    Private vbErroConsulta As Boolean
     Private vgFinForm_Sort As GridBinder
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
     Private vModosImpressao_Ordenadas As NORRARA.Visual.ModosImpressao
@@ -34,6 +35,7 @@ Partial Public NotInheritable Class QueryForm17
         ' Consultar() reads this flag to choose between the report source and the grid, so it must
         ' be set before that call.
         vbConsultada = Imprimir
+        vbErroConsulta = False
         ' Disabling blocks a second search while one runs. Every exit path must set Enabled back
         ' to True, as the cancel branch does.
         Me.Enabled = False
@@ -53,8 +55,8 @@ Partial Public NotInheritable Class QueryForm17
         Me.Enabled = True
         ' The status style changes only after a grid search, and only while vConsultaOk is still
         ' Normal.
-        If Not Imprimir And vConsultaOk = NORRARA.Visual.SituacaoConsultas.Normal Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Consultar)
-        If Imprimir Then Call ReportHelper.FinishPrintOutput(vModosImpressao_Ordenadas, True, False, False, String.Empty, False)
+        If Not Imprimir And Not vbErroConsulta And vConsultaOk = NORRARA.Visual.SituacaoConsultas.Normal Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Consultar)
+        If Imprimir And Not vbErroConsulta Then Call ReportHelper.FinishPrintOutput(vModosImpressao_Ordenadas, True, False, False, String.Empty, False)
         Me.BringToFront()
         NORRARA.Visual.Forms.Foco(Me, True, True)
     End Sub
@@ -167,8 +169,9 @@ Partial Public NotInheritable Class QueryForm17
             True, True, Nothing)
         Exit Sub
 
-' The error is shown and not rethrown, so the caller still re-enables the form.
+' The error is shown and flagged, so the caller re-enables the form but skips the status and output.
 Trata_Erro:
+        vbErroConsulta = True
         Call NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
