@@ -5,6 +5,7 @@ Partial Public NotInheritable Class QueryForm18
 
     Private FormaImpresso As ModosImpressao
     Private FEstaImpresso As Boolean
+    Private FErroConsulta As Boolean
     Private OClasseAcoes As GridBinder
     Public vConsultaOk As SituacaoConsultas
     Private ComponentesCarregados As Boolean
@@ -37,6 +38,7 @@ Partial Public NotInheritable Class QueryForm18
     Private Sub ConsultaGrid(ByVal Imprimir As Boolean)
 
         FEstaImpresso = Imprimir
+        FErroConsulta = False
 
         Enabled = False
         If Val(SearchCombo.Text) = 0 Then
@@ -51,9 +53,9 @@ Partial Public NotInheritable Class QueryForm18
         End If
 
         Enabled = True
-        If Not Imprimir And vConsultaOk = CType(1, SituacaoConsultas) Then FormStateHelpers.ApplyQueryStatusStyle(Me, CType(2, SituacaoConsultas))
+        If Not Imprimir And Not FErroConsulta And vConsultaOk = CType(1, SituacaoConsultas) Then FormStateHelpers.ApplyQueryStatusStyle(Me, CType(2, SituacaoConsultas))
 
-        If Imprimir Then ReportHelper.FinishPrintOutput(FormaImpresso, True, False, False, String.Empty, False)
+        If Imprimir And Not FErroConsulta Then ReportHelper.FinishPrintOutput(FormaImpresso, True, False, False, String.Empty, False)
 
         BringToFront()
         NORRARA.Visual.Forms.Foco(Me, True, True)
@@ -99,6 +101,7 @@ Partial Public NotInheritable Class QueryForm18
         Exit Sub
 Chave:
         Dim Excecao As Exception = Err.GetException()
+        FErroConsulta = True
         NORRARA.Geral.ExibeErros(Excecao, String.Empty)
     End Sub
 
