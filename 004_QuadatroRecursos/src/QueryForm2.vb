@@ -9,6 +9,7 @@ Partial Public Class QueryForm2
 
     Private bApresenta As NORRARA.Visual.ModosImpressao
     Private mbFlagGrupo As Boolean
+    Private mbErroConsulta As Boolean
     Private mclsSQLConsultaGrupo As GridBinder
 
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
@@ -70,6 +71,7 @@ Partial Public Class QueryForm2
     Private Sub BefConsulta(ByVal bpTBViewer As Boolean)
 
         mbFlagGrupo = bpTBViewer
+        mbErroConsulta = False
 
         Me.Enabled = False
 
@@ -112,13 +114,13 @@ Partial Public Class QueryForm2
 
         Me.Enabled = True
 
-        If Not bpTBViewer And vConsultaOk = SituacaoConsultas.NovaConsulta Then
+        If Not bpTBViewer And Not mbErroConsulta And vConsultaOk = SituacaoConsultas.NovaConsulta Then
 
             FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.ConsultaOk)
 
         End If
 
-        If bpTBViewer Then
+        If bpTBViewer And Not mbErroConsulta Then
             ReportHelper.FinishPrintOutput(bApresenta, True, False, False, String.Empty, False)
         End If
 
@@ -238,6 +240,7 @@ Partial Public Class QueryForm2
 
 L0:
         Dim ex As Exception = Err.GetException()
+        mbErroConsulta = True
         ExibeErros(ex, String.Empty)
 
     End Sub
@@ -358,6 +361,7 @@ L0:
 
 L0:
         Dim ex As Exception = Err.GetException()
+        mbErroConsulta = True
         ExibeErros(ex, String.Empty)
 
     End Sub
