@@ -182,6 +182,7 @@ Partial Public NotInheritable Class QueryForm20
         ' The mode is stored before the report routine runs, so the field matches the current run
         ' while that routine executes.
         _previewMode = preview
+        _queryFailed = False
         ' The form stays disabled while a report runs. Each early exit below has to re-enable it
         ' itself, because it skips the re-enable at the end.
         Me.Enabled = False
@@ -264,10 +265,10 @@ Partial Public NotInheritable Class QueryForm20
         If Not handled Then
             ' This runs only after a non-preview run. Any status other than Nenhuma already held
             ' in vConsultaOk is left as it is.
-            If Not preview And vConsultaOk = SituacaoConsultas.Nenhuma Then FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.ClienteExistente)
+            If Not preview And Not _queryFailed And vConsultaOk = SituacaoConsultas.Nenhuma Then FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.ClienteExistente)
             ' This finishes output with the mode picked at the start of this run. On non-preview
             ' runs _printMode is never read here.
-            If preview Then ReportHelper.FinishPrintOutput(_printMode, True, False, False, String.Empty, False)
+            If preview And Not _queryFailed Then ReportHelper.FinishPrintOutput(_printMode, True, False, False, String.Empty, False)
             Me.BringToFront()
             NORRARA.Visual.Forms.Foco(Me, True, True)
         End If

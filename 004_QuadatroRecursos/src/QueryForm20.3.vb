@@ -99,6 +99,7 @@ Partial Public NotInheritable Class QueryForm20
 
 Err_Renamed:
         Dim Ex As Exception = Err.GetException
+        _queryFailed = True
         NORRARA.Geral.ExibeErros(Ex, String.Empty)
 
     End Sub
@@ -177,6 +178,7 @@ Err_Renamed:
 
 Err_Renamed:
         Dim Ex As Exception = Err.GetException
+        _queryFailed = True
         NORRARA.Geral.ExibeErros(Ex, String.Empty)
 
     End Sub
@@ -238,6 +240,7 @@ Err_Renamed:
 
 Err_Renamed:
         Dim Ex As Exception = Err.GetException
+        _queryFailed = True
         NORRARA.Geral.ExibeErros(Ex, String.Empty)
 
     End Sub
@@ -350,6 +353,7 @@ Err_Renamed:
 
 Err_Renamed:
         Dim Ex As Exception = Err.GetException
+        _queryFailed = True
         NORRARA.Geral.ExibeErros(Ex, String.Empty)
         ' Also runs when the query or the title fails, so the recordset is released on the error
         ' path too.

@@ -109,6 +109,7 @@ Partial Public NotInheritable Class QueryForm20
 ' This is reached only through On Error. Normal completion leaves at Exit Sub, so the error
 ' display never runs after a successful report.
 labelErr:
+        _queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
         Rst = Nothing
     End Sub
@@ -194,6 +195,7 @@ labelErr:
 
         Exit Sub
 labelErr:
+        _queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
         Rst = Nothing
     End Sub
@@ -294,6 +296,7 @@ labelErr:
 
         Exit Sub
 labelErr:
+        _queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
         Rst = Nothing
     End Sub

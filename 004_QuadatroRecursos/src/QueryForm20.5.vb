@@ -210,6 +210,7 @@ Partial Public NotInheritable Class QueryForm20
 ' not completed.
 Erros:
         Dim pErr As Exception = Err.GetException()
+        _queryFailed = True
         ExibeErros(pErr, "")
         AppSession.ProgressPopup.Hide(True)
         records = Nothing

@@ -81,6 +81,7 @@ Partial Public NotInheritable Class QueryForm20
         Exit Sub
 
 ExibeErros:
+        _queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
         BancodeDados = Nothing
     End Sub
@@ -265,6 +266,7 @@ ExibeErros:
         End If
         Exit Sub
 ExibeErros:
+        _queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
     End Sub
 

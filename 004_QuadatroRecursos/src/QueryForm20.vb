@@ -16,6 +16,7 @@ Partial Public NotInheritable Class QueryForm20
     Friend WithEvents IncludeCancelledCheck As New NORRARA.Visual.CheckBox
     Private _printMode As NORRARA.Visual.ModosImpressao
     Private _previewMode As Boolean
+    Private _queryFailed As Boolean
     Private _reportViewer As GridBinder
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
 
