@@ -4,6 +4,7 @@ Partial Public NotInheritable Class QueryForm21
 
     Private _enabledVisualizar As ModosImpressao
     Private _impressora As Boolean
+    Private _erroConsulta As Boolean
     ''' <summary>
     ''' Classe que gerencia os datagrids (FlexGrid) da interface
     ''' </summary>
@@ -157,6 +158,7 @@ Partial Public NotInheritable Class QueryForm21
     Private Sub MontaGrade(ByVal vVisualizar As Boolean)
 
         _impressora = vVisualizar
+        _erroConsulta = False
         ' The form stays disabled while the query or report is built, so every exit path below
         ' must set Enabled back to True.
         Me.Enabled = False
@@ -176,11 +178,11 @@ Partial Public NotInheritable Class QueryForm21
         Me.Enabled = True
 
         ' Only a grid query marks the results as current; a preview leaves the status unchanged.
-        If Not vVisualizar And vConsultaOk = SituacaoConsultas.Desatualizada Then
+        If Not vVisualizar And Not _erroConsulta And vConsultaOk = SituacaoConsultas.Desatualizada Then
             FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.Atualizada)
         End If
 
-        If vVisualizar Then
+        If vVisualizar And Not _erroConsulta Then
             ReportHelper.FinishPrintOutput(_enabledVisualizar, True, False, False, String.Empty, False)
         End If
 
@@ -191,8 +193,8 @@ Partial Public NotInheritable Class QueryForm21
 
     Private Sub MontaGrade()
 
-        ' Errors are shown and swallowed here, so the calling overload still reaches the line that
-        ' re-enables the form.
+        ' Errors are shown and flagged here, so the calling overload re-enables the form but skips
+        ' the status style and the print output.
         On Error GoTo MontaGrade_Error
 
         Dim vFiltro As String
@@ -223,6 +225,7 @@ Partial Public NotInheritable Class QueryForm21
 
 MontaGrade_Error:
 
+        _erroConsulta = True
         Call NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
 
     End Sub
