@@ -3,6 +3,7 @@ Public NotInheritable Class QueryForm22
 #Region " Declarations "
 
     Private mConsultaPorSQLCmdExecutada As Boolean
+    Private mConsultaComErro As Boolean
     Private mCtRelatorios As GridBinder
 
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
@@ -34,6 +35,7 @@ Public NotInheritable Class QueryForm22
     Private Sub pesquisar(ByVal gravaLog As Boolean)
         ' ** Inicializar 
         mConsultaPorSQLCmdExecutada = gravaLog
+        mConsultaComErro = False
         ' The form stays disabled during the query, so every exit below must re-enable it,
         ' including the cancel path.
         Me.Enabled = False
@@ -58,11 +60,11 @@ Public NotInheritable Class QueryForm22
 
         Me.Enabled = True
         ' Only a grid query moves the status to Executada; the print path leaves it unchanged.
-        If Not gravaLog And Me.vConsultaOk = NORRARA.Visual.SituacaoConsultas.NaoExecutada Then
+        If Not gravaLog And Not mConsultaComErro And Me.vConsultaOk = NORRARA.Visual.SituacaoConsultas.NaoExecutada Then
             FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Executada)
         End If
 
-        If gravaLog Then
+        If gravaLog And Not mConsultaComErro Then
             ReportHelper.FinishPrintOutput(opcaoImpressao, True, False, False, String.Empty, False)
         End If
 
@@ -154,6 +156,7 @@ Public NotInheritable Class QueryForm22
 
 Trata_Erro:
 
+        mConsultaComErro = True
         Call NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
 
     End Sub
