@@ -7,6 +7,8 @@ Public NotInheritable Class QueryForm3
 
     Private vVisualizar As Boolean
 
+    Private vErroConsulta As Boolean
+
     Private vBinder As GridBinder
 
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
@@ -41,6 +43,7 @@ Public NotInheritable Class QueryForm3
 
     Private Sub RunQuery(ByVal visualizar As Boolean)
         vVisualizar = visualizar
+        vErroConsulta = False
         ' The form stays disabled while the query runs to block a second click. Every exit path
         ' must enable it again.
         Me.Enabled = False
@@ -59,10 +62,10 @@ Public NotInheritable Class QueryForm3
         Me.Enabled = True
         ' Only a grid run marks the results as current, because a preview does not refill the
         ' grid.
-        If Not visualizar And vConsultaOk = NORRARA.Visual.SituacaoConsultas.Desatualizada Then
+        If Not vErroConsulta And Not visualizar And vConsultaOk = NORRARA.Visual.SituacaoConsultas.Desatualizada Then
             FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Atualizada)
         End If
-        If visualizar Then
+        If visualizar And Not vErroConsulta Then
             ReportHelper.FinishPrintOutput(vModoImpressao, True, False, False, String.Empty, False)
         End If
         Me.BringToFront()
@@ -124,8 +127,9 @@ Public NotInheritable Class QueryForm3
         vBinder.Fill(StringResources.GetCachedString(1275630849), xSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276834912), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True)}, True, True, Nothing)
         Exit Sub
 ErrorHandler:
-        ' Errors are shown here and not rethrown, so RunQuery still enables the form and
-        ' continues.
+        ' Errors are shown here and flagged, so RunQuery enables the form but neither marks the
+        ' results as current nor finishes the print output.
+        vErroConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
