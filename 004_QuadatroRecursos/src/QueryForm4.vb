@@ -13,6 +13,7 @@ Public NotInheritable Class QueryForm4
 	Private mExibirGrid As Boolean
 	Private mGridBinder As GridBinder
 	Private mInicializado As Boolean
+	Private mConsultaFalhou As Boolean
 
 	Public vConsultaOk As Visual.SituacaoConsultas
 
@@ -44,6 +45,7 @@ Public NotInheritable Class QueryForm4
 
 	Private Sub RunQuery(ByVal pExibirGrid As Boolean)
 		mExibirGrid = pExibirGrid
+		mConsultaFalhou = False
 
 		' The form stays disabled while the query runs, so a second click cannot start another
 		' query.
@@ -67,11 +69,11 @@ Public NotInheritable Class QueryForm4
 
 		Me.Enabled = True
 
-		If Not pExibirGrid And Me.vConsultaOk = Visual.SituacaoConsultas.ÚltimaDescarreg Then
+		If Not mConsultaFalhou And Not pExibirGrid And Me.vConsultaOk = Visual.SituacaoConsultas.ÚltimaDescarreg Then
 			ApplyQueryStatusStyle(Me, Visual.SituacaoConsultas.AoSair)
 		End If
 
-		If pExibirGrid Then
+		If pExibirGrid And Not mConsultaFalhou Then
 			FinishPrintOutput(mModoImpressao, True, False, False, String.Empty, False)
 		End If
 
@@ -137,6 +139,7 @@ Public NotInheritable Class QueryForm4
 
 
 Erro:
+		mConsultaFalhou = True
 		Geral.ExibeErros(Err.GetException(), String.Empty)
 	End Sub
 
