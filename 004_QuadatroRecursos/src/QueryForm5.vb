@@ -4,6 +4,7 @@ Partial Public NotInheritable Class QueryForm5
     Dim dao As GridBinder
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
     Dim _inicializado As Boolean
+    Dim _erroConsulta As Boolean
 
 #Region "Controles de Formulário"
 
@@ -29,6 +30,7 @@ Partial Public NotInheritable Class QueryForm5
     Private Sub Consultar(ByVal _ret As Boolean)
         ' LoadListagem reads this flag to choose between the print preview and filling the grid.
         EvtConsultou = _ret
+        _erroConsulta = False
         Me.Enabled = False
         ' Val returns 0 for text that does not start with a number. Only then does the query run,
         ' so any other selection just re-enables the form.
@@ -47,8 +49,8 @@ Partial Public NotInheritable Class QueryForm5
         Me.Enabled = True
         ' The Concluiu status is set only for a grid search, and only if the status is still
         ' EventosIniciais.
-        If Not _ret And vConsultaOk = NORRARA.Visual.SituacaoConsultas.EventosIniciais Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Concluiu)
-        If _ret Then ReportHelper.FinishPrintOutput(tModosImpressao, True, False, False, String.Empty, False)
+        If Not _erroConsulta And Not _ret And vConsultaOk = NORRARA.Visual.SituacaoConsultas.EventosIniciais Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Concluiu)
+        If _ret And Not _erroConsulta Then ReportHelper.FinishPrintOutput(tModosImpressao, True, False, False, String.Empty, False)
         Me.BringToFront()
         NORRARA.Visual.Forms.Foco(Me, True, True)
     End Sub
@@ -97,6 +99,7 @@ Partial Public NotInheritable Class QueryForm5
         End If
         Exit Sub
 L0:
+        _erroConsulta = True
         NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
