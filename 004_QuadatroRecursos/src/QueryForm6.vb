@@ -6,6 +6,7 @@ Public NotInheritable Class QueryForm6
     Private vModoImpressao As NORRARA.Visual.ModosImpressao
 
     Private fConsultarManual As Boolean
+    Private fErroConsulta As Boolean
     Private tySql As GridBinder
 
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
@@ -48,6 +49,7 @@ Public NotInheritable Class QueryForm6
     Private Sub ConsultarDados(ByVal fMostraFiltros As Boolean)
 
         Me.fConsultarManual = fMostraFiltros
+        Me.fErroConsulta = False
         Me.Enabled = False
 
         ' Se Cliente Branco, Carrega Defaults
@@ -71,9 +73,9 @@ Public NotInheritable Class QueryForm6
 
         Me.Enabled = True
 
-        If (Not fMostraFiltros And Me.vConsultaOk = NORRARA.Visual.SituacaoConsultas.Limpar) Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Depois)
+        If (Not Me.fErroConsulta And Not fMostraFiltros And Me.vConsultaOk = NORRARA.Visual.SituacaoConsultas.Limpar) Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Depois)
 
-        If fMostraFiltros Then Call ReportHelper.FinishPrintOutput(Me.vModoImpressao, True, False, False, String.Empty, False)
+        If fMostraFiltros And Not Me.fErroConsulta Then Call ReportHelper.FinishPrintOutput(Me.vModoImpressao, True, False, False, String.Empty, False)
 
         Me.BringToFront()
         Call NORRARA.Visual.Forms.Foco(Me, True, True)
@@ -152,6 +154,7 @@ Public NotInheritable Class QueryForm6
 
 TrataErro:
 
+        Me.fErroConsulta = True
         Call NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
 
     End Sub
