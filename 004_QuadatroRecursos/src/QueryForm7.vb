@@ -7,6 +7,7 @@ Partial Public NotInheritable Class QueryForm7
 
 	Private printMode As ModosImpressao
 	Private printRequested As Boolean, gridBinder As GridBinder
+	Private queryFailed As Boolean
 	Public vConsultaOk As SituacaoConsultas
 
 #End Region
@@ -58,6 +59,7 @@ Partial Public NotInheritable Class QueryForm7
 
 		' Kept in a field because the query routines read it instead of taking a parameter.
 		printRequested = preview
+		queryFailed = False
 		' The form stays disabled while a query runs, so every early exit must re-enable it first.
 		Me.Enabled = False
 
@@ -89,9 +91,9 @@ Partial Public NotInheritable Class QueryForm7
 
 		Me.Enabled = True
 		' Only grid queries reset the status style, and only after the selection has changed.
-		If Not preview And vConsultaOk = SituacaoConsultas.aSituacaoAlterada Then FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.aPrimeiraConsulta)
+		If Not queryFailed And Not preview And vConsultaOk = SituacaoConsultas.aSituacaoAlterada Then FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.aPrimeiraConsulta)
 
-		If preview Then ReportHelper.FinishPrintOutput(printMode, True, False, False, String.Empty, False)
+		If preview And Not queryFailed Then ReportHelper.FinishPrintOutput(printMode, True, False, False, String.Empty, False)
 
 		BringToFront()
 		Forms.Foco(Me, True, True)
@@ -156,8 +158,8 @@ Partial Public NotInheritable Class QueryForm7
 
 	Private Sub RunSimulationQuery()
 
-		' Any error in building or running the query is shown here and the sub returns normally,
-		' so RunQuery still re-enables the form afterwards.
+		' Any error in building or running the query is shown here and flagged, so RunQuery
+		' re-enables the form but neither marks the query as run nor finishes the print output.
 		On Error GoTo ResposeMode
 
 		Dim crp As String
@@ -195,6 +197,7 @@ Partial Public NotInheritable Class QueryForm7
 
 ResposeMode:
 
+		queryFailed = True
 		Geral.ExibeErros(Err.GetException, String.Empty)
 
 	End Sub
@@ -265,6 +268,7 @@ ResposeMode:
 
 ResposeMode:
 
+		queryFailed = True
 		Geral.ExibeErros(Err.GetException, String.Empty)
 
 	End Sub
