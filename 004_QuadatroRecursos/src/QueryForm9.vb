@@ -168,6 +168,7 @@ Partial Public NotInheritable Class QueryForm9
         ' MontarPesquisa reads this field rather than a parameter, so it must be set before that
         ' call.
         mblnExecucaoPesquisaComVisualizacao = mblnExecucaoPesquisaComVisualizar
+        mblnErroPesquisa = False
         ' The form stays disabled until the search ends, so every early exit must enable it again
         ' first.
         Me.Enabled = False
@@ -189,11 +190,11 @@ Partial Public NotInheritable Class QueryForm9
         Me.Enabled = True
 
         ' Only a grid search marks the query as run, and only when it is still pending.
-        If Not mblnExecucaoPesquisaComVisualizar And vConsultaOk = SituacaoConsultas.Pendente Then
+        If Not mblnErroPesquisa And Not mblnExecucaoPesquisaComVisualizar And vConsultaOk = SituacaoConsultas.Pendente Then
             Call FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.Executada)
         End If
 
-        If mblnExecucaoPesquisaComVisualizar Then
+        If mblnExecucaoPesquisaComVisualizar And Not mblnErroPesquisa Then
             Call ReportHelper.FinishPrintOutput(mixModosImpressao, True, False, False, String.Empty, False)
         End If
 
@@ -226,6 +227,7 @@ Partial Public NotInheritable Class QueryForm9
         Exit Sub
 
 TrataErro:
+        mblnErroPesquisa = True
         Call ExibeErros(Err.GetException(), String.Empty)
 
     End Sub
@@ -235,6 +237,7 @@ TrataErro:
 #Region " Private Class Member Declarations "
 
     Private mblnExecucaoPesquisaComVisualizacao As Boolean
+    Private mblnErroPesquisa As Boolean
     Private mfrmListView As GridBinder
 
 #End Region
