@@ -1,6 +1,7 @@
 Public NotInheritable Class QueryListForm2
     Private printMode As NORRARA.Visual.ModosImpressao
     Private previewMode As Boolean
+    Private queryFailed As Boolean
     Private binder As GridBinder
 
 #Region "Eventos dos Controls"
@@ -30,6 +31,7 @@ Public NotInheritable Class QueryListForm2
     End Sub
     Private Sub RunQuery(ByVal preview As Boolean)
         previewMode = preview
+        queryFailed = False
         ' The form stays disabled while the query runs, so every exit path must enable it again.
         Me.Enabled = False
         If Val(ComboSelector.Text) = 0 Then
@@ -44,8 +46,8 @@ Public NotInheritable Class QueryListForm2
             ExecuteQuery()
         End If
         Me.Enabled = True
-        If Not preview And vConsultaOk = NORRARA.Visual.SituacaoConsultas.OK Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Executado)
-        If preview Then ReportHelper.FinishPrintOutput(printMode, True, False, False, String.Empty, False)
+        If Not queryFailed And Not preview And vConsultaOk = NORRARA.Visual.SituacaoConsultas.OK Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Executado)
+        If preview And Not queryFailed Then ReportHelper.FinishPrintOutput(printMode, True, False, False, String.Empty, False)
         Me.BringToFront()
         NORRARA.Visual.Forms.Foco(Me, True, True)
     End Sub
@@ -104,7 +106,8 @@ Public NotInheritable Class QueryListForm2
 
 ' Any error while building or running the query is shown, and the grid or preview is left as it
 ' was.
-L0:     NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
+L0:     queryFailed = True
+        NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
     Private Sub ResultGrid_DblClick(ByVal row As Integer, ByVal col As Integer) Handles ResultGrid.DblClick
         ' Errors while opening the record form or reading the cell are ignored.
