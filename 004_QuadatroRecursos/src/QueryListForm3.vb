@@ -7,6 +7,7 @@ Partial Public Class QueryListForm3
 
     Private printMode As ModosImpressao
     Private isPrint As Boolean
+    Private queryFailed As Boolean
     Private binder As GridBinder
     Public vConsultaOk As SituacaoConsultas 'Indica o status das consultas
 
@@ -32,6 +33,7 @@ Partial Public Class QueryListForm3
     End Sub
     Private Sub RunReport(ByVal print As Boolean)
         isPrint = print
+        queryFailed = False
         Me.Enabled = False
         Select Case ReportTypeCombo.SelectedIndex
             Case 0
@@ -54,10 +56,10 @@ Partial Public Class QueryListForm3
         Me.Enabled = True
         ' Marks the query as done only for an on-screen run, and only while the status is still
         ' Inicio. Changing the report type sets the status back to Inicio.
-        If print = False And vConsultaOk = SituacaoConsultas.Inicio Then
+        If print = False And Not queryFailed And vConsultaOk = SituacaoConsultas.Inicio Then
             FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.ConsultaOK)
         End If
-        If print Then
+        If print And Not queryFailed Then
             ' Runs only for printed output, with the mode chosen above; a cancelled choice has
             ' already left the method.
             ReportHelper.FinishPrintOutput(printMode, True, False, False, String.Empty, False)
@@ -158,8 +160,9 @@ Partial Public Class QueryListForm3
             binder.Fill(StringResources.GetCachedString(1276557110), aNumTrans, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276829225), New String("@"c, 35) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), New String("@"c, 23) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 20) & StringResources.GetCachedString(1276641638)}, True, True, Nothing)
         End If
         Exit Sub
-' Errors are shown and the method returns normally, so RunReport still enables the form again.
+' Errors are shown and flagged, so RunReport enables the form again but skips the status and output.
 Err_btnVisualizar_Click_Click:
+        queryFailed = True
         ExibeErros(Err.GetException(), String.Empty)
     End Sub
     Public Sub ProductLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ProductLink.LinkClicked
@@ -248,6 +251,7 @@ Err_btnVisualizar_Click_Click:
         End If
         Exit Sub
 Err_btnVisualizar_Click_Click:
+        queryFailed = True
         ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
