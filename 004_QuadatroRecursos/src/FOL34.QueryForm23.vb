@@ -43,6 +43,7 @@ Partial Public NotInheritable Class QueryForm23
         Return
 
 terro:
+        _queryFailed = True
         Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 
@@ -121,6 +122,7 @@ terro:
         Return
 
 terro:
+        _queryFailed = True
         Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 #End Region

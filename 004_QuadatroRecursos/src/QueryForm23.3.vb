@@ -7,8 +7,11 @@ Imports NORRARA.Visual
 Partial Public NotInheritable Class QueryForm23
     Inherits System.Windows.Forms.Form
 
+    Private _queryFailed As Boolean
+
     Public Sub RunSelectedReport(ByVal toPrinter As Boolean)
         IsLoaded = toPrinter
+        _queryFailed = False
         If InStr(1, GetPeriodCombo().Text, StringResources.GetCachedString(1276258614), CompareMethod.Text) <> 0 Then
             Dim showChart As Boolean
             My.Forms.ChartBuilder.Initialize(True)
@@ -259,8 +262,8 @@ Partial Public NotInheritable Class QueryForm23
                     ShowSimpleReport()
             End Select
             Enabled = True
-            If toPrinter = False And vConsultaOk = 1 Then FormStateHelpers.ApplyQueryStatusStyle(Me, CType(2, SituacaoConsultas))
-            If toPrinter = True Then ReportHelper.FinishPrintOutput(_printMode, True, False, False, "", False)
+            If toPrinter = False And _queryFailed = False And vConsultaOk = 1 Then FormStateHelpers.ApplyQueryStatusStyle(Me, CType(2, SituacaoConsultas))
+            If toPrinter = True And _queryFailed = False Then ReportHelper.FinishPrintOutput(_printMode, True, False, False, "", False)
             BringToFront()
             NORRARA.Visual.Forms.Foco(Me, True, True)
         End If
@@ -427,6 +430,7 @@ Partial Public NotInheritable Class QueryForm23
         End If
         Exit Sub
 errotrap:
+        _queryFailed = True
         ExibeErros(Err.GetException(), "")
     End Sub
 

@@ -176,6 +176,7 @@ Partial Public NotInheritable Class QueryForm23
 
 ' Err.GetException turns the On Error state into an exception so ExibeErros can display it.
 L0:
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
         NORRARA.Geral.ExibeErros(ex, String.Empty)
     End Sub
@@ -233,6 +234,7 @@ L0:
         Exit Sub
 
 L0:
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
         NORRARA.Geral.ExibeErros(ex, String.Empty)
     End Sub
@@ -289,6 +291,7 @@ L0:
         Exit Sub
 
 L0:
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
         NORRARA.Geral.ExibeErros(ex, String.Empty)
     End Sub
@@ -343,6 +346,7 @@ L0:
         Exit Sub
 
 L0:
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
         NORRARA.Geral.ExibeErros(ex, String.Empty)
     End Sub

@@ -51,6 +51,7 @@ Partial Public NotInheritable Class QueryForm23
         End If
         Exit Sub
 trata_erro:
+        Me._queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
     End Sub
     Private Function GetSituationFilter() As String
@@ -171,6 +172,7 @@ trata_erro:
         NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
         Exit Sub
 trata_erro:
+        Me._queryFailed = True
         NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
         AppSession.ProgressPopup.Hide(True) : Me.Enabled = True
         NORRARA.Visual.Forms.Cursor(Nothing, Nothing)

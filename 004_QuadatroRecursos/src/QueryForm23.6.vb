@@ -195,6 +195,7 @@ Partial Public NotInheritable Class QueryForm23
 tratar:
         ' Any error ends the report at that point and is shown to the user. Pages already added
         ' are not withdrawn here.
+        Me._queryFailed = True
         Dim er As Exception = Err.GetException()
         ExibeErros(er, String.Empty)
 
@@ -249,6 +250,7 @@ tratar:
         Exit Sub
 
 tratar:
+        Me._queryFailed = True
         Dim er As Exception = Err.GetException()
         ExibeErros(er, String.Empty)
 

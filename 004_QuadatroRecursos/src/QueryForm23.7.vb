@@ -303,6 +303,7 @@ Partial Public NotInheritable Class QueryForm23
 
 L0:
 
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
 
         NORRARA.Geral.ExibeErros(ex, String.Empty)
@@ -378,6 +379,7 @@ L0:
 
 L0:
 
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
 
         NORRARA.Geral.ExibeErros(ex, String.Empty)
@@ -448,6 +450,7 @@ L0:
 
 L0:
 
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
 
         NORRARA.Geral.ExibeErros(ex, String.Empty)

@@ -61,6 +61,7 @@ Partial Public NotInheritable Class QueryForm23
       End If
       Exit Sub
 L0:
+      _queryFailed = True
       Geral.ExibeErros(Err.GetException(), String.Empty)
    End Sub
 
@@ -136,6 +137,7 @@ L0:
       rels = Nothing
       Exit Sub
 L0:
+      _queryFailed = True
       Geral.ExibeErros(Err.GetException(), String.Empty)
       rels = Nothing
    End Sub
@@ -220,6 +222,7 @@ L0:
 
       Exit Sub
 L0:
+      _queryFailed = True
       Geral.ExibeErros(Err.GetException(), String.Empty)
    End Sub
 
@@ -299,6 +302,7 @@ L0:
 
       Exit Sub
 L0:
+      _queryFailed = True
       Geral.ExibeErros(Err.GetException(), String.Empty)
    End Sub
 
