@@ -1,5 +1,6 @@
 Partial Public NotInheritable Class QueryForm17
     Private vbConsultada As Boolean
+    Private vbErroConsulta As Boolean
     Private vgFinForm_Sort As GridBinder
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
     Private vModosImpressao_Ordenadas As NORRARA.Visual.ModosImpressao
@@ -34,6 +35,7 @@ Partial Public NotInheritable Class QueryForm17
         ' Consultar() reads this flag to choose between the report source and the grid, so it must
         ' be set before that call.
         vbConsultada = Imprimir
+        vbErroConsulta = False
         ' Disabling blocks a second search while one runs. Every exit path must set Enabled back
         ' to True, as the cancel branch does.
         Me.Enabled = False
@@ -53,8 +55,8 @@ Partial Public NotInheritable Class QueryForm17
         Me.Enabled = True
         ' The status style changes only after a grid search, and only while vConsultaOk is still
         ' Normal.
-        If Not Imprimir And vConsultaOk = NORRARA.Visual.SituacaoConsultas.Normal Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Consultar)
-        If Imprimir Then Call ReportHelper.FinishPrintOutput(vModosImpressao_Ordenadas, True, False, False, String.Empty, False)
+        If Not Imprimir And Not vbErroConsulta And vConsultaOk = NORRARA.Visual.SituacaoConsultas.Normal Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Consultar)
+        If Imprimir And Not vbErroConsulta Then Call ReportHelper.FinishPrintOutput(vModosImpressao_Ordenadas, True, False, False, String.Empty, False)
         Me.BringToFront()
         NORRARA.Visual.Forms.Foco(Me, True, True)
     End Sub
@@ -125,8 +127,8 @@ Partial Public NotInheritable Class QueryForm17
                     ' words give two conditions, so a row matching either word passes.
                     vSku &= _
                         If(vSku = "", "", " Or ") & _
-                        " [X].[Sku] " & AppSession.GetDatabase().CarLike & _
-                        Replace(CStr(vSkus(ix)), "'", "''") & AppSession.GetDatabase().CarLike & ")"
+                        " ([P].[Sku] like '" & AppSession.GetDatabase().CarLike & _
+                        Replace(CStr(vSkus(ix)), "'", "''") & AppSession.GetDatabase().CarLike & "')"
                 End If
             Next
         End If
@@ -135,11 +137,11 @@ Partial Public NotInheritable Class QueryForm17
         ' or non-numeric text, adds no filter. Text filters double single quotes. The date range
         ' covers both picker values.
         vSelectaOr = _
-                    If(DescriptionBox.Text <> "", " And ([P].[CD_Cliente] " & AppSession.GetDatabase().CarLike & Replace(DescriptionBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & ")", "") & _
-                    If(CodeFilterBox.Text <> "", " And ([P].[CD_Fornec] " & AppSession.GetDatabase().CarLike & Replace(CodeFilterBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & ")", "") & _
-                    If(Val(NumberToBox.Text) <> 0, " And ([P].[Num_Time]= " & Val(NumberToBox.Text), "") & _
-                    If(Val(NumberFromBox.Text) <> 0, " And ([P].[Num_Serie]= " & Val(NumberFromBox.Text), "") & _
-                    If(Val(CodeFromBox.Text) <> 0, " And ([M].[Sequencia]= " & Val(CodeFromBox.Text), "") & _
+                    If(DescriptionBox.Text <> "", " And ([P].[CD_Cliente] like '" & AppSession.GetDatabase().CarLike & Replace(DescriptionBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "')", "") & _
+                    If(CodeFilterBox.Text <> "", " And ([P].[CD_Fornec] like '" & AppSession.GetDatabase().CarLike & Replace(CodeFilterBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "')", "") & _
+                    If(Val(NumberToBox.Text) <> 0, " And ([P].[Num_Time]= " & Val(NumberToBox.Text) & ")", "") & _
+                    If(Val(NumberFromBox.Text) <> 0, " And ([P].[Num_Serie]= " & Val(NumberFromBox.Text) & ")", "") & _
+                    If(Val(CodeFromBox.Text) <> 0, " And ([P].[Sequencia]= " & Val(CodeFromBox.Text) & ")", "") & _
                     " and [P].[Data_Perda_Original] between " & AppSession.GetDatabase().CDataDB(StartDatePicker.Value, True) & " and " & _
                         AppSession.GetDatabase().CDataDB(EndDatePicker.Value, True) & _
                     If(vSku = "", "", " and (" & vSku & ")")
@@ -149,7 +151,7 @@ Partial Public NotInheritable Class QueryForm17
         ' The checked ResultList items supply the status list that follows "in".
         Dim vSelectComb = FormStateHelpers.JoinCheckedItemNames(ResultList, True, String.Empty), vSelect = _
         "Select [P].[CD_Posto] From [NAFFPerdasOrig] [P]" & vSelectaOr & _
-        " Where [P].[Cod_Perda]=146 and [P].[CD_Status] in" & vSelectComb
+        " and [P].[Cod_Perda]=146 and [P].[CD_Status] in" & vSelectComb
 
         ' The print path gives the same query to the report source and returns without touching
         ' the grid.
@@ -167,8 +169,9 @@ Partial Public NotInheritable Class QueryForm17
             True, True, Nothing)
         Exit Sub
 
-' The error is shown and not rethrown, so the caller still re-enables the form.
+' The error is shown and flagged, so the caller re-enables the form but skips the status and output.
 Trata_Erro:
+        vbErroConsulta = True
         Call NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 

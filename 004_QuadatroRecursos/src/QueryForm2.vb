@@ -9,6 +9,7 @@ Partial Public Class QueryForm2
 
     Private bApresenta As NORRARA.Visual.ModosImpressao
     Private mbFlagGrupo As Boolean
+    Private mbErroConsulta As Boolean
     Private mclsSQLConsultaGrupo As GridBinder
 
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
@@ -70,6 +71,7 @@ Partial Public Class QueryForm2
     Private Sub BefConsulta(ByVal bpTBViewer As Boolean)
 
         mbFlagGrupo = bpTBViewer
+        mbErroConsulta = False
 
         Me.Enabled = False
 
@@ -112,13 +114,13 @@ Partial Public Class QueryForm2
 
         Me.Enabled = True
 
-        If Not bpTBViewer And vConsultaOk = SituacaoConsultas.NovaConsulta Then
+        If Not bpTBViewer And Not mbErroConsulta And vConsultaOk = SituacaoConsultas.NovaConsulta Then
 
             FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.ConsultaOk)
 
         End If
 
-        If bpTBViewer Then
+        If bpTBViewer And Not mbErroConsulta Then
             ReportHelper.FinishPrintOutput(bApresenta, True, False, False, String.Empty, False)
         End If
 
@@ -189,13 +191,13 @@ Partial Public Class QueryForm2
 
         Dim wCriterio As String =
             If(NameFilterInput.Text <> String.Empty,
-                StringResources.GetCachedString(1276944262) & AppSession.GetDatabase().CarLike & NameFilterInput.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
+                StringResources.GetCachedString(1276944262) & AppSession.GetDatabase().CarLike & Replace(NameFilterInput.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
                 String.Empty) &
             If(GetDescriptionInput.Text <> String.Empty,
-                StringResources.GetCachedString(1275774950) & AppSession.GetDatabase().CarLike & GetDescriptionInput.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
+                StringResources.GetCachedString(1275774950) & AppSession.GetDatabase().CarLike & Replace(GetDescriptionInput.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
                 String.Empty) &
             If(ExtraDescriptionInput.Text <> String.Empty,
-                StringResources.GetCachedString(1275774974) & AppSession.GetDatabase().CarLike & ExtraDescriptionInput.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
+                StringResources.GetCachedString(1275774974) & AppSession.GetDatabase().CarLike & Replace(ExtraDescriptionInput.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
                 String.Empty) &
             If(Val(GetYearInput.Text) <> 0, StringResources.GetCachedString(1276980584) & Val(GetYearInput.Text), String.Empty) &
             If(Val(GetCodeToInput.Text) <> 0, StringResources.GetCachedString(1275774935) & Val(GetCodeToInput.Text), String.Empty) &
@@ -238,6 +240,7 @@ Partial Public Class QueryForm2
 
 L0:
         Dim ex As Exception = Err.GetException()
+        mbErroConsulta = True
         ExibeErros(ex, String.Empty)
 
     End Sub
@@ -290,13 +293,13 @@ L0:
         Dim wSql As String
         Dim wCriterio As String =
             If(NameFilterInput.Text <> String.Empty,
-                StringResources.GetCachedString(1275774036) & AppSession.GetDatabase().CarLike & NameFilterInput.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
+                StringResources.GetCachedString(1275774036) & AppSession.GetDatabase().CarLike & Replace(NameFilterInput.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
                 String.Empty) &
             If(GetDescriptionInput.Text <> String.Empty,
-                StringResources.GetCachedString(1275774393) & AppSession.GetDatabase().CarLike & GetDescriptionInput.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
+                StringResources.GetCachedString(1275774393) & AppSession.GetDatabase().CarLike & Replace(GetDescriptionInput.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
                 String.Empty) &
             If(ExtraDescriptionInput.Text <> String.Empty,
-                StringResources.GetCachedString(1275774366) & AppSession.GetDatabase().CarLike & ExtraDescriptionInput.Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
+                StringResources.GetCachedString(1275774366) & AppSession.GetDatabase().CarLike & Replace(ExtraDescriptionInput.Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316),
                 String.Empty) &
             If(Val(GetYearInput.Text) <> 0, StringResources.GetCachedString(1275774460) & Val(GetYearInput.Text), String.Empty) &
             If(Val(GetCodeToInput.Text) <> 0, StringResources.GetCachedString(1275774421) & Val(GetCodeToInput.Text), String.Empty) &
@@ -358,6 +361,7 @@ L0:
 
 L0:
         Dim ex As Exception = Err.GetException()
+        mbErroConsulta = True
         ExibeErros(ex, String.Empty)
 
     End Sub

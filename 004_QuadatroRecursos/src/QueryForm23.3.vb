@@ -7,8 +7,11 @@ Imports NORRARA.Visual
 Partial Public NotInheritable Class QueryForm23
     Inherits System.Windows.Forms.Form
 
+    Private _queryFailed As Boolean
+
     Public Sub RunSelectedReport(ByVal toPrinter As Boolean)
         IsLoaded = toPrinter
+        _queryFailed = False
         If InStr(1, GetPeriodCombo().Text, StringResources.GetCachedString(1276258614), CompareMethod.Text) <> 0 Then
             Dim showChart As Boolean
             My.Forms.ChartBuilder.Initialize(True)
@@ -259,8 +262,8 @@ Partial Public NotInheritable Class QueryForm23
                     ShowSimpleReport()
             End Select
             Enabled = True
-            If toPrinter = False And vConsultaOk = 1 Then FormStateHelpers.ApplyQueryStatusStyle(Me, CType(2, SituacaoConsultas))
-            If toPrinter = True Then ReportHelper.FinishPrintOutput(_printMode, True, False, False, "", False)
+            If toPrinter = False And _queryFailed = False And vConsultaOk = 1 Then FormStateHelpers.ApplyQueryStatusStyle(Me, CType(2, SituacaoConsultas))
+            If toPrinter = True And _queryFailed = False Then ReportHelper.FinishPrintOutput(_printMode, True, False, False, "", False)
             BringToFront()
             NORRARA.Visual.Forms.Foco(Me, True, True)
         End If
@@ -404,11 +407,11 @@ Partial Public NotInheritable Class QueryForm23
         criteria = If(Val(GetCustomerBox().Text) <> 0, StringResources.GetCachedString(1277052218) & CStr(Val(GetCustomerBox().Text)), "") &
             If(Val(GetDescriptionToBox().Text) <> 0, StringResources.GetCachedString(1276146076) & CStr(Val(GetDescriptionToBox().Text)), "") &
             If(Val(GetCompanyBox().Text) <> 0, StringResources.GetCachedString(1276273968) & CStr(Val(GetCompanyBox().Text)), "") &
-            If(Trim(GetSearchTextBox().Text) = "", "", StringResources.GetCachedString(1276273946) & GetSearchTextBox().Text & StringResources.GetCachedString(1276645316)) &
-            If(GetDocumentToBox().Text <> "", StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & GetDocumentToBox().Text & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), "") &
+            If(Trim(GetSearchTextBox().Text) = "", "", StringResources.GetCachedString(1276273946) & Replace(GetSearchTextBox().Text, "'", "''") & StringResources.GetCachedString(1276645316)) &
+            If(GetDocumentToBox().Text <> "", StringResources.GetCachedString(1276273985) & AppSession.GetDatabase().CarLike & Replace(GetDocumentToBox().Text, "'", "''") & AppSession.GetDatabase().CarLike & StringResources.GetCachedString(1276645316), "") &
             BuildPeriodClause() &
             GetSituationFilter() &
-            If(GetTaxIdBox().Text = "", "", StringResources.GetCachedString(1276273321) & GetTaxIdBox().Text & StringResources.GetCachedString(1276189780))
+            If(GetTaxIdBox().Text = "", "", StringResources.GetCachedString(1276273321) & Replace(GetTaxIdBox().Text, "'", "''") & StringResources.GetCachedString(1276189780))
         criteria &= If(GetIncludeCanceledCheck().Checked = False, "", StringResources.GetCachedString(1276273210) & AppSession.GetDatabase().CDataDB(GetRegisterDatePicker().Value, True) & StringResources.GetCachedString(1276273640) & AppSession.GetDatabase().CDataDB(GetIssueStartPicker().Value, True) & StringResources.GetCachedString(1276273445))
         criteria &= GetCodeDescription()
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
@@ -427,6 +430,7 @@ Partial Public NotInheritable Class QueryForm23
         End If
         Exit Sub
 errotrap:
+        _queryFailed = True
         ExibeErros(Err.GetException(), "")
     End Sub
 

@@ -176,6 +176,7 @@ Partial Public NotInheritable Class QueryForm23
 
 ' Err.GetException turns the On Error state into an exception so ExibeErros can display it.
 L0:
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
         NORRARA.Geral.ExibeErros(ex, String.Empty)
     End Sub
@@ -227,12 +228,13 @@ L0:
             AppHost.AppSession.PrintPreviewForm.ConfigureSource(StringResources.GetCachedString(1276277827), sqlRelatorio, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1277050649), StringResources.GetCachedString(1276834912), String.Concat(New String("@"c, 21), StringResources.GetCachedString(1276641638)), String.Concat(New String("@"c, 11), StringResources.GetCachedString(1276641638)), StringResources.GetCachedString(1276844944), String.Concat(StringResources.GetCachedString(1276843871), ReportHelper.BuildPaddedUnitText(True, True)), String.Concat(StringResources.GetCachedString(1276843871), ReportHelper.BuildPaddedQuantityText(True, True)), StringResources.GetCachedString(1276832721)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
 
         Else
-            _reportRenderer.Fill(StringResources.GetCachedString(1276277827), sqlRelatorio, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1277050649), StringResources.GetCachedString(1276834912), String.Concat(New String("@"c, 21), StringResources.GetCachedString(1276641638)), StringResources.GetCachedString(1276844944), String.Concat(New String("@"c, 11), StringResources.GetCachedString(1276641638)), String.Concat(StringResources.GetCachedString(1276843871), ReportHelper.BuildPaddedUnitText(True, True)), String.Concat(StringResources.GetCachedString(1276843871), ReportHelper.BuildPaddedQuantityText(True, True)), StringResources.GetCachedString(1276832721)}, True, True, Nothing)
+            _reportRenderer.Fill(StringResources.GetCachedString(1276277827), sqlRelatorio, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1277050649), StringResources.GetCachedString(1276834912), String.Concat(New String("@"c, 21), StringResources.GetCachedString(1276641638)), String.Concat(New String("@"c, 11), StringResources.GetCachedString(1276641638)), StringResources.GetCachedString(1276844944), String.Concat(StringResources.GetCachedString(1276843871), ReportHelper.BuildPaddedUnitText(True, True)), String.Concat(StringResources.GetCachedString(1276843871), ReportHelper.BuildPaddedQuantityText(True, True)), StringResources.GetCachedString(1276832721)}, True, True, Nothing)
 
         End If
         Exit Sub
 
 L0:
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
         NORRARA.Geral.ExibeErros(ex, String.Empty)
     End Sub
@@ -289,6 +291,7 @@ L0:
         Exit Sub
 
 L0:
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
         NORRARA.Geral.ExibeErros(ex, String.Empty)
     End Sub
@@ -343,6 +346,7 @@ L0:
         Exit Sub
 
 L0:
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
         NORRARA.Geral.ExibeErros(ex, String.Empty)
     End Sub

@@ -219,6 +219,8 @@ Partial Public NotInheritable Class QueryForm23
 
             ' Any exception is reported and the method returns False, the same result as an empty
             ' query.
+            AppSession.ProgressPopup.Hide(True)
+
             NORRARA.Geral.ExibeErros(ex, String.Empty)
 
             Return False
@@ -301,6 +303,7 @@ Partial Public NotInheritable Class QueryForm23
 
 L0:
 
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
 
         NORRARA.Geral.ExibeErros(ex, String.Empty)
@@ -376,6 +379,7 @@ L0:
 
 L0:
 
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
 
         NORRARA.Geral.ExibeErros(ex, String.Empty)
@@ -446,6 +450,7 @@ L0:
 
 L0:
 
+        _queryFailed = True
         Dim ex As Exception = Err.GetException()
 
         NORRARA.Geral.ExibeErros(ex, String.Empty)

@@ -6,6 +6,7 @@ Public NotInheritable Class QueryForm6
     Private vModoImpressao As NORRARA.Visual.ModosImpressao
 
     Private fConsultarManual As Boolean
+    Private fErroConsulta As Boolean
     Private tySql As GridBinder
 
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
@@ -23,7 +24,7 @@ Public NotInheritable Class QueryForm6
         If Val(coStatus.Text) = 0 Then
 
             Me.ResultsList.Items.Add("Selecionados", "Selecionados", String.Empty)
-            Me.ResultsList.Items.Add("Cancelados", "Status Contrato:", String.Empty)
+            Me.ResultsList.Items.Add("Cancelados", "Cancelados", String.Empty)
             Me.ResultsList.Items.Add("Excluídos", "Excluídos", String.Empty)
 
         End If
@@ -48,6 +49,7 @@ Public NotInheritable Class QueryForm6
     Private Sub ConsultarDados(ByVal fMostraFiltros As Boolean)
 
         Me.fConsultarManual = fMostraFiltros
+        Me.fErroConsulta = False
         Me.Enabled = False
 
         ' Se Cliente Branco, Carrega Defaults
@@ -71,9 +73,9 @@ Public NotInheritable Class QueryForm6
 
         Me.Enabled = True
 
-        If (Not fMostraFiltros And Me.vConsultaOk = NORRARA.Visual.SituacaoConsultas.Limpar) Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Depois)
+        If (Not Me.fErroConsulta And Not fMostraFiltros And Me.vConsultaOk = NORRARA.Visual.SituacaoConsultas.Limpar) Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Depois)
 
-        If fMostraFiltros Then Call ReportHelper.FinishPrintOutput(Me.vModoImpressao, True, False, False, String.Empty, False)
+        If fMostraFiltros And Not Me.fErroConsulta Then Call ReportHelper.FinishPrintOutput(Me.vModoImpressao, True, False, False, String.Empty, False)
 
         Me.BringToFront()
         Call NORRARA.Visual.Forms.Foco(Me, True, True)
@@ -140,7 +142,7 @@ Public NotInheritable Class QueryForm6
         vStatusSel = FormStateHelpers.JoinCheckedItemNames(Me.ResultsList, True, String.Empty)
 
         ' Consulta Sql para Flex Grid
-        Dim vSql As String = "EXEC DBO.stp_obtem_rpt_adeodon " & vCriterio & ", RTRIM('" & vStatusSel
+        Dim vSql As String = "EXEC DBO.stp_obtem_rpt_adeodon " & vCriterio & ", RTRIM('" & vStatusSel & "')"
 
         If Me.fConsultarManual Then
             Call AppHost.AppSession.vte.ConfigureSource("REL_ADESOES_ODONTO", vSql, New String() {"PESSOA|S|14|;CO_PROPOSTA|S|9|;TP_ADESAO|S|9|", New String("@"c, 40) & "|S|22|;TP_BENEFICIO|S|12|", "QTD|N|4|"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
@@ -152,6 +154,7 @@ Public NotInheritable Class QueryForm6
 
 TrataErro:
 
+        Me.fErroConsulta = True
         Call NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
 
     End Sub

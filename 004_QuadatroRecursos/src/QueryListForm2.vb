@@ -1,6 +1,7 @@
 Public NotInheritable Class QueryListForm2
     Private printMode As NORRARA.Visual.ModosImpressao
     Private previewMode As Boolean
+    Private queryFailed As Boolean
     Private binder As GridBinder
 
 #Region "Eventos dos Controls"
@@ -30,6 +31,7 @@ Public NotInheritable Class QueryListForm2
     End Sub
     Private Sub RunQuery(ByVal preview As Boolean)
         previewMode = preview
+        queryFailed = False
         ' The form stays disabled while the query runs, so every exit path must enable it again.
         Me.Enabled = False
         If Val(ComboSelector.Text) = 0 Then
@@ -44,8 +46,8 @@ Public NotInheritable Class QueryListForm2
             ExecuteQuery()
         End If
         Me.Enabled = True
-        If Not preview And vConsultaOk = NORRARA.Visual.SituacaoConsultas.OK Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Executado)
-        If preview Then ReportHelper.FinishPrintOutput(printMode, True, False, False, String.Empty, False)
+        If Not queryFailed And Not preview And vConsultaOk = NORRARA.Visual.SituacaoConsultas.OK Then FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Executado)
+        If preview And Not queryFailed Then ReportHelper.FinishPrintOutput(printMode, True, False, False, String.Empty, False)
         Me.BringToFront()
         NORRARA.Visual.Forms.Foco(Me, True, True)
     End Sub
@@ -84,16 +86,16 @@ Public NotInheritable Class QueryListForm2
 
         ' An empty search box adds no criterion; single quotes are doubled so the text stays
         ' inside the SQL literal.
-        Dim criteria As String = If(SearchBox.Text = String.Empty, String.Empty, "[TabelaOS].[NumeroDocumento] LIKE " & AppSession.GetDatabase().CarLike & Replace(SearchBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & ")")
+        Dim criteria As String = If(SearchBox.Text = String.Empty, String.Empty, "[TabelaOS].[NumeroDocumento] LIKE '" & AppSession.GetDatabase().CarLike & Replace(SearchBox.Text, "'", "''") & AppSession.GetDatabase().CarLike & "'")
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
         Dim fields As String = FormStateHelpers.JoinCheckedItemNames(ResultList, True, String.Empty)
-        Dim sql As String = "SELECT " & criteria & vbCrLf & _
+        Dim sql As String = "SELECT " & fields & vbCrLf & _
                         " FROM [QUADATRO].[dbo].[Documentos] [TabelaOS]" & vbCrLf & _
                         "LEFT JOIN [QUADATRO].[dbo].[SolicitacoesCompra] " & vbCrLf & _
                         "	ON [TabelaOS].RID = [QUADATRO].[dbo].[SolicitacoesCompra].[Num_Doc]" & vbCrLf & vbCrLf & _
-                        fields
+                        criteria
 
         If previewMode Then
             AppHost.AppSession.vte().ConfigureSource(Superior.Desktop.Constantes.Tabela_Ordens_Servico, sql, New String() {Superior.Constantes.Numero_Documento, New String("@"c, 40) + Superior.Constantes.Cliente}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
@@ -104,7 +106,8 @@ Public NotInheritable Class QueryListForm2
 
 ' Any error while building or running the query is shown, and the grid or preview is left as it
 ' was.
-L0:     NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
+L0:     queryFailed = True
+        NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
     Private Sub ResultGrid_DblClick(ByVal row As Integer, ByVal col As Integer) Handles ResultGrid.DblClick
         ' Errors while opening the record form or reading the cell are ignored.

@@ -115,8 +115,8 @@ Partial Public NotInheritable Class ReportBuilder2
                 ' column 10 according to totaliza_por_dia. The row values in those columns are
                 ' filled either way.
                 Coluns = {StringResources.GetCachedString(1276778758), StringResources.GetCachedString(1276819533), StringResources.GetCachedString(1276848519), StringResources.GetCachedString(1276847112), StringResources.GetCachedString(1276848524), _
-                          If(ocultar_rendimentos, StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276848611)), StringResources.GetCachedString(1276849884), If(ocultar_saldo_anterior, StringResources.GetCachedString(1276848620), StringResources.GetCachedString(1276644140)), _
-                          If(ocultar_saldo_anterior, StringResources.GetCachedString(1276848577), StringResources.GetCachedString(1276644140)), If(totaliza_por_dia, StringResources.GetCachedString(1276854135), StringResources.GetCachedString(1276644140))}
+                          If(ocultar_rendimentos, StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276848611)), StringResources.GetCachedString(1276849884), If(ocultar_saldo_anterior, StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276848620)), _
+                          If(ocultar_saldo_anterior, StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276848577)), If(totaliza_por_dia, StringResources.GetCachedString(1276854135), StringResources.GetCachedString(1276644140))}
                 Tamnhos = {StringResources.GetCachedString(1276849789), StringResources.GetCachedString(1276853148), StringResources.GetCachedString(1276849780), StringResources.GetCachedString(1276854309), StringResources.GetCachedString(1276854309), StringResources.GetCachedString(1276849780), StringResources.GetCachedString(1276854309), StringResources.GetCachedString(1276854309), StringResources.GetCachedString(1276854309), StringResources.GetCachedString(1276849789)}
                 Grupos = {New String("@"c, 13) + StringResources.GetCachedString(1276641638), New String("@"c, 40) + StringResources.GetCachedString(1276641638), _
                           StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276843871) & ReportHelper.BuildPaddedUnitText(True, True), _
@@ -189,7 +189,7 @@ Partial Public NotInheritable Class ReportBuilder2
                         ' customer block.
                         Nome_Resp = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645010), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1276645115) & rsItens.Value(StringResources.GetCachedString(1276684478)) & StringResources.GetCachedString(1276645067) & Val(rsCabecalho.Value(StringResources.GetCachedString(1276685264))), False))
                         If Nome_Resp <> String.Empty Then
-                            FDP &= ReportHelper.BuildRowsText(Coluns, Grupos, {String.Empty, StringResources.GetCachedString(1276851847) & Nome_Resp, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
+                            FDP &= ReportHelper.BuildRowsText(Coluns, Grupos, {String.Empty, StringResources.GetCachedString(1276851847) & Nome_Resp, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
                         End If
 
                     End If
@@ -248,7 +248,7 @@ Partial Public NotInheritable Class ReportBuilder2
                     If detalhar_grupos Then
                         Nome_Resp = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645010), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1276645115) & rsItensExtra.Value(StringResources.GetCachedString(1276684478)) & StringResources.GetCachedString(1276645067) & Val(rsCabecalho.Value(StringResources.GetCachedString(1276685264))), False))
                         If Nome_Resp <> String.Empty Then
-                            FDP &= ReportHelper.BuildRowsText(Coluns, Grupos, {String.Empty, StringResources.GetCachedString(1276851847) & Nome_Resp, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
+                            FDP &= ReportHelper.BuildRowsText(Coluns, Grupos, {String.Empty, StringResources.GetCachedString(1276851847) & Nome_Resp, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty}, False, True, True, 8, Nothing, False, True)
                         End If
                     End If
 

@@ -90,6 +90,31 @@ Public Class Group5Tests
     End Sub
 
     ''' <summary>
+    ''' The text report with line wrapping on, the last column's values as wide as its format: each
+    ''' row keeps its whole last value.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportHelper_RelatorioEmTextoComQuebraMantemOFimDasLinhas()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim paginas() As String = Nothing
+            Dim impressao() As String = Nothing
+            Dim rs As NORRARA.Dados.Recordset = Nothing
+            AppSession.GetDatabase().TBExecutaSql("SELECT Descricao, Codigo FROM Produtos ORDER BY Codigo", rs, "", False, "", False)
+            Dim impressora As NORRARA.Impressao.TextPrinter = Nothing
+            Caixas(Sub() ReportHelper.PrintRecordsetAsText("Produtos", "SELECT Descricao, Codigo FROM Produtos ORDER BY Codigo", {New String("@"c, 20), "@@@@"}, paginas, impressao,
+                                                           "Todos os produtos", True, True, 60, impressora, Nothing, False, rs, False, String.Empty))
+            Dim texto As String = String.Join(vbLf, paginas)
+            saida.WriteLine(texto)
+            Assert.Contains("P001", texto)
+            Assert.Contains("P002", texto)
+            Assert.Contains("P003", texto)
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The same rows as HTML: ReportHelper.PrintRecordsetAsHtml runs the query and writes one paged
     ''' table.
     ''' </summary>
@@ -272,6 +297,60 @@ Public Class Group5Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The styles of a label in the layout editor: a new label (the add button) is made italic and
+    ''' then bold with the style boxes; each box changes only its own style, so the label is both.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportEngine_NegritoMantemOItalicoDaEtiqueta()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim editor As ReportEngine = Nothing
+            Dim erro As Exception = Nothing
+            Dim vistas As List(Of String) = CaixasTudo(Sub()
+                                                           Try
+                                                               editor = New ReportEngine()
+                                                               editor.Initialize(True)
+                                                               GetType(ReportEngine).GetMethod("addLabelButton_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(editor, New Object() {editor.addLabelButton, EventArgs.Empty})
+                                                               editor.italicCheckBox.Checked = True
+                                                               editor.boldCheckBox.Checked = True
+                                                           Catch ex As Exception
+                                                               erro = ex
+                                                           End Try
+                                                       End Sub)
+            Mostra(vistas)
+            Assert.Null(erro)
+            Dim etiqueta As System.Windows.Forms.Label = editor.labelPanel.Controls.OfType(Of System.Windows.Forms.Label)().Single()
+            saida.WriteLine("font: " & etiqueta.Font.ToString())
+            Assert.True(etiqueta.Font.Italic)
+            Assert.True(etiqueta.Font.Bold)
+            editor.Dispose()
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The report file of an export: ReportFileWriter opens the file, writes a line and closes it;
+    ''' after the close it no longer says that a file is open.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportFileWriter_FechadoNaoFicaAberto()
+        Dim caminho As String = Path.Combine(Path.GetTempPath(), "g5-" & Guid.NewGuid().ToString("N") & ".txt")
+        Try
+            Dim escritor As New ReportFileWriter()
+            Dim erro As String = ""
+            escritor.SetFilePath(caminho)
+            Assert.True(escritor.TryOpenFile(erro), erro)
+            escritor.WriteLine("Linha do arquivo")
+            escritor.CloseFile()
+            Assert.False(escritor.IsFileOpen())
+            Assert.Equal("Linha do arquivo", File.ReadAllText(caminho).TrimEnd())
+        Finally
+            Try : File.Delete(caminho) : Catch : End Try
+        End Try
+    End Sub
+
     ' ---- The report screens (ReportForm*, ReportGridForm2), opened as the program opens them.
 
     ''' <summary>
@@ -384,6 +463,64 @@ Public Class Group5Tests
             Assert.True(aberta)
             ' Its Load stops at the same hidden control names as the other query screens.
             Assert.Contains(erros, Function(e) TypeOf e Is MissingMemberException AndAlso e.Message.Contains("#1276643883"))
+        Finally
+            FecharTelas(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' ReportForm7 with its second type ("Por Data Pre-definido") chosen and no line range typed:
+    ''' the search asks for the line range instead of running the first type's system-log query.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportForm7_SegundoTipoPedeALinha()
+        Dim arquivo As String = AbrirSessaoTelas(NORRARA.Licencas.Lorrania.EdicoesQuadatro.Extintores)
+        Try
+            Dim tela As ReportForm7 = Nothing
+            Dim erros As New List(Of Exception)
+            CaixasMenos(Sub()
+                            FormStateHelpers.OpenScreenByCode(True, StringResources.GetCachedString(1276646485))
+                            tela = System.Windows.Forms.Application.OpenForms.OfType(Of ReportForm7)().First()
+                        End Sub, erros, GetType(ReportForm7))
+            ' The type's handler stops at the hidden control names (as in the test above); the
+            ' index is set by then.
+            CaixasMenos(Sub() tela.ReportTypeCombo.SelectedIndex = 1, erros, GetType(ReportForm7))
+            Dim vistas As List(Of String) = CaixasMenos(Sub() tela.RunReport(False), erros, GetType(ReportForm7))
+            MostraErros(vistas, erros)
+            Assert.Equal(1, tela.ReportTypeCombo.SelectedIndex)
+            ' The warning that the line range is missing (OK only), not the error box of a query.
+            Assert.DoesNotContain(vistas, Function(v) v.Contains("Erro"))
+            Assert.Contains(vistas, Function(v) v.StartsWith("MessageBoxForm") AndAlso v.EndsWith("| OK"))
+        Finally
+            FecharTelas(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' ReportGridForm (the assets list) opens and colours the due dates: a row with no due date
+    ''' shows no error and the list loads.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportGridForm_AtivoSemVencimento()
+        Dim arquivo As String = AbrirSessaoTelas()
+        Try
+            Dim rs As NORRARA.Dados.Recordset = Nothing
+            Dim db As NORRARA.Dados.BaseDadosX = CType(AppSession.GetDatabase(), NORRARA.Dados.BaseDadosX)
+            AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
+            db.TBExecutaSql("CREATE TABLE Ativos (Codigo INTEGER, Descricao VARCHAR(40), Situacao VARCHAR(4), Vencimento VARCHAR(10), Local VARCHAR(20), Horas DOUBLE)", rs, "", False, "", False)
+            db.TBExecutaSql("INSERT INTO Ativos VALUES (1, 'Extintor da recepcao', 'pt', '', 'Recepcao', 1.5)", rs, "", False, "", False)
+            db.TBExecutaSql("INSERT INTO Ativos VALUES (2, 'Extintor da garagem', 'pt', '01/01/2020', 'Garagem', 2)", rs, "", False, "", False)
+            Dim tela As ReportGridForm = Nothing
+            Dim erros As New List(Of Exception)
+            Dim vistas As List(Of String) = CaixasMenos(
+                Sub()
+                    FormStateHelpers.ShowOrActivateForm(Quadatro.Recursos.My.MyProject.Forms.ReportGridForm, False, False, True, True, String.Empty, 0, System.Windows.Forms.DialogResult.None)
+                    tela = System.Windows.Forms.Application.OpenForms.OfType(Of ReportGridForm)().FirstOrDefault()
+                End Sub, erros, GetType(ReportGridForm))
+            MostraErros(vistas, erros)
+            Assert.NotNull(tela)
+            Assert.Equal(2, tela.flexClientes.Rows)
+            Assert.DoesNotContain(vistas, Function(v) v.Contains("Erro"))
         Finally
             FecharTelas(arquivo)
         End Try

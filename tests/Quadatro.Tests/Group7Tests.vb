@@ -218,6 +218,32 @@ Public Class Group7Tests
     End Sub
 
 
+    ''' <summary>
+    ''' RecordEditForm18 with a quantity and a code above the 32-bit maximum (the code box holds ten
+    ''' digits): LoadRecord does not stop on the code (CInt overflow) and ends with the form enabled.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordEditForm18_CodigoAcimaDoInteiro_CarregaSemTravar()
+        Using caixas As New FechaCaixas
+            Dim sessao As String = AbrirSessao()
+            Try
+                Dim tela As New RecordEditForm18()
+                Dim resultado As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
+                FormStateHelpers.ShowOrActivateForm(tela, False, False, False, False, String.Empty, DialogMode.None, resultado)
+                tela.LockButton.Checked = True
+                tela.QuantityBox.Text = "1"
+                tela.CodeBox.Text = "3000000000"
+                tela.LockButton.Checked = False
+                Dim falha As Exception = Record.Exception(Sub() tela.LoadRecord())
+                Anotar("ref18 ler: " & If(falha Is Nothing, "ok", falha.GetType().Name) & " / " & String.Join(" | ", caixas.Textos))
+                Assert.Null(falha)
+                Assert.True(tela.Enabled)
+            Finally
+                FecharSessao(sessao)
+            End Try
+        End Using
+    End Sub
+
     <Fact>
     Public Sub DialogoDeEndereco_CarregaEditaDevolve()
         Using caixas As New FechaCaixas
@@ -272,6 +298,36 @@ Public Class Group7Tests
                 Anotar("crf gravar: " & String.Join(" | ", caixas.Textos) & " / " & If(erro Is Nothing, "-", erro.GetType().Name))
                 Assert.Null(erro)
                 Assert.All(caixas.Textos, Sub(t) Assert.Contains(StringResources.GetCachedString(1276683099), t))
+            Finally
+                FecharSessao(sessao)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' RecordEditForm5's legal-basis routine with a ten-digit start number (the box allows ten digits)
+    ''' above the Integer range: the number is refused with the start-number message and the form is
+    ''' enabled again, instead of an overflow that leaves it disabled.
+    ''' </summary>
+    <Fact>
+    Public Sub Editor5_NumeroInicialDeDezDigitos()
+        Using caixas As New FechaCaixas
+            Dim sessao As String = AbrirSessao()
+            Try
+                Dim tela As New RecordEditForm5()
+                Dim resultado As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
+                FormStateHelpers.ShowOrActivateForm(tela, False, False, False, False, String.Empty, DialogMode.None, resultado)
+                tela.DocumentBox.Text = "SP"
+                tela.NameBox.Text = "3000000000"
+                tela.Remarks.Text = "Guia emitida para o cliente"
+                caixas.Textos.Clear()
+                ' RunButton_Click disables the form and runs the routine.
+                tela.Enabled = False
+                Dim falha As Exception = Record.Exception(Sub() GetType(RecordEditForm5).GetMethod("GerenciaBaseLegalEXCO", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tela, Nothing))
+                Anotar("editor5 numero: " & If(falha Is Nothing, "ok", falha.GetBaseException().GetType().Name) & " / " & String.Join(" | ", caixas.Textos))
+                Assert.Null(falha)
+                Assert.True(tela.Enabled)
+                Assert.Contains(caixas.Textos, Function(x) x.Contains("#1276440973"))
             Finally
                 FecharSessao(sessao)
             End Try

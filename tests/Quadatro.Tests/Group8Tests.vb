@@ -535,6 +535,32 @@ Public Class Group8Tests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' RecordForm13 (the route record, table Cadastro_Rota): a stored route of type 2 loads with the
+    ''' type combo on its third item, the index that the save stores.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordForm13_RotaGravada_CarregaOTipoGravado()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Try
+            For Each comando As String In {"CREATE TABLE Cadastro_Rota (Codigo INTEGER PRIMARY KEY, Nome VARCHAR(60), Obs VARCHAR(60), Tipo INTEGER, Padrao INTEGER)",
+                                           "INSERT INTO Cadastro_Rota VALUES (3, 'Rota Norte', '', 2, 0)"}
+                Dim rs As NORRARA.Dados.Recordset = Nothing
+                Dim erro As String = String.Empty
+                AppSession.GetDatabase().TBExecutaSql(comando, rs, erro, False)
+                Assert.True(erro = String.Empty, erro)
+            Next
+            Assert.Null(AbrirComoODespacho(Function() Quadatro.Recursos.My.MyProject.Forms.RecordForm13))
+            Dim tela As RecordForm13 = Quadatro.Recursos.My.MyProject.Forms.RecordForm13
+            Mensagens(Sub() NaTela(Sub() tela.TX_Codigo.Text = "3"))
+            Assert.Equal("Rota Norte", tela.IU_Nome.Text)
+            Assert.Equal(2, tela.IU_Tipo.SelectedIndex)
+            NaTela(Sub() FecharTelas())
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
     ''' <summary>SearchResultsForm (brought in by g8b) opened as the dispatcher opens it.</summary>
     <Fact>
     Public Sub SearchResultsForm_AbreComoODespacho()
@@ -602,6 +628,73 @@ Public Class Group8Tests
         Finally
             FecharSessao(sessao)
             Try : File.Delete(arquivo) : Catch : End Try
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The staff-codes screen (RecordMaintenanceForm6, table RegistosCodigos) on records written in the
+    ''' test: typing a code shows the record's stored type as the chosen entry of the type list.
+    ''' </summary>
+    <Fact>
+    Public Sub Registro_CodigosDePessoal_MostraOTipoGravado()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Try
+            Dim db As NORRARA.Dados.BaseDadosX = AppSession.GetDatabase()
+            Dim erro As String = String.Empty
+            For Each comando As String In {"CREATE TABLE RegistosCodigos (CODCorrente INTEGER PRIMARY KEY, Nome VARCHAR(60), Obs VARCHAR(200), Tipo INTEGER)",
+                             "INSERT INTO RegistosCodigos VALUES (1, 'Ana', '', 2)"}
+                Dim rs As NORRARA.Dados.Recordset = Nothing
+                db.TBExecutaSql(comando, rs, erro, False)
+                Assert.True(erro = String.Empty, erro)
+            Next
+            Dim tela As RecordMaintenanceForm6 = Quadatro.Recursos.My.MyProject.Forms.RecordMaintenanceForm6
+            Dim caixas As New List(Of String)
+            Dim naUi As List(Of Exception) = NaTela(Sub() caixas.AddRange(Mensagens(Sub() FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None))))
+            Assert.Empty(naUi)
+
+            Mensagens(Sub() tela.CodeBox.Text = "1")
+            Assert.Equal("Ana", tela.DescriptionBox.Text)
+            Assert.Equal("Enfermeiro", tela.TypeCombo.Text)
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The billing-condition picker (RecordPickerForm) on conditions written in the test: LoadItems
+    ''' lists the titles of the conditions of the billing kind asked for.
+    ''' </summary>
+    <Fact>
+    Public Sub Escolha_CondicoesDeFaturamento_ListaOsTitulos()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Try
+            Dim db As NORRARA.Dados.BaseDadosX = AppSession.GetDatabase()
+            Dim erro As String = String.Empty
+            For Each comando As String In {"CREATE TABLE CONDICAO_FORMA (CDFP_TIPO INTEGER, CDFP_TITULO_PADRAO VARCHAR(60))",
+                             "INSERT INTO CONDICAO_FORMA VALUES (4, '30 dias')",
+                             "INSERT INTO CONDICAO_FORMA VALUES (4, '60 dias')",
+                             "INSERT INTO CONDICAO_FORMA VALUES (1, '10 dias')"}
+                Dim rs As NORRARA.Dados.Recordset = Nothing
+                db.TBExecutaSql(comando, rs, erro, False)
+                Assert.True(erro = String.Empty, erro)
+            Next
+            Dim tela As New RecordPickerForm()
+            Dim itens As Short
+            Dim falha As Exception = Nothing
+            Dim caixas As List(Of String) = Mensagens(Sub()
+                                                          Try
+                                                              itens = tela.LoadItems(ReportEngine.ReportKind.Faturamento_Total, "7", 3)
+                                                          Catch ex As Exception
+                                                              falha = ex
+                                                          End Try
+                                                      End Sub)
+            saida.WriteLine("itens: " & String.Join(" / ", tela.cmbCondicoes.Items.Cast(Of Object)()) & " | " & String.Join(" / ", caixas) & " | " & If(falha Is Nothing, "-", falha.ToString()))
+            Assert.Null(falha)
+            Assert.Equal(2, itens)
+            Assert.Equal({"30 dias", "60 dias"}, tela.cmbCondicoes.Items.Cast(Of Object)().Select(Function(i) CStr(i)).ToArray())
+            tela.Dispose()
+        Finally
+            FecharSessao(sessao)
         End Try
     End Sub
 
