@@ -270,11 +270,11 @@ Public Class Group3Tests
     End Sub
 
     ''' <summary>
-    ''' ReportFileWriter2 writes the payer record (segment Q) with the guarantor the caller gives:
-    ''' the guarantor's document and name reach the line.
+    ''' ReportFileWriter2 writes the payer record (segment Q) with the guarantor the caller gives, and
+    ''' the remark record (segment R) of Banco do Brasil with the information text next to the message.
     ''' </summary>
     <Fact>
-    Public Sub ReportFileWriter2_RegistroDoPagadorLevaOAvalista()
+    Public Sub ReportFileWriter2_RegistrosLevamOAvalistaEAInformacao()
         Dim arquivo As String = AbrirBancoDaSessao("g3")
         Dim remessa As String = IO.Path.GetTempFileName()
         Try
@@ -283,39 +283,15 @@ Public Class Group3Tests
                 Sub()
                     Assert.True(escritor.OpenFile(DocumentKind.BancoDoBrasil, "BANCO DO BRASIL", remessa, True, CType(0, InterestMode), CType(0, ColumnSpec), CType(0, DocumentCode), False, CType(0, BankInfo), CType(0, CalcKind), 0, 0, 0, 0, GroupCode.NoProtest, 0, CType(0, IndexSpec), 0, CType(0, CalcKind), 0, 0))
                     escritor.WriteAddressRecord(False, "12345678909", "CLIENTE", "RUA A", "CENTRO", "01001000", "SAO PAULO", "SP", False, "98765432100", "MARIA SOUZA")
-                    escritor.CloseFile()
-                End Sub)
-            For Each v In vistas : saida.WriteLine("box: " & v) : Next
-            Dim linha As String = IO.File.ReadAllLines(remessa).Last()
-            saida.WriteLine(linha)
-            Assert.Contains("98765432100", linha)
-            Assert.Contains("MARIA SOUZA", linha)
-        Finally
-            FecharBancoDaSessao(arquivo)
-            Try : IO.File.Delete(remessa) : Catch : End Try
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' ReportFileWriter2 writes the remark record (segment R) of Banco do Brasil with the information
-    ''' text the caller gives, next to the message.
-    ''' </summary>
-    <Fact>
-    Public Sub ReportFileWriter2_RegistroDeMensagemLevaAInformacao()
-        Dim arquivo As String = AbrirBancoDaSessao("g3")
-        Dim remessa As String = IO.Path.GetTempFileName()
-        Try
-            Dim escritor As New ReportFileWriter2()
-            Dim vistas As List(Of String) = Caixas(
-                Sub()
-                    Assert.True(escritor.OpenFile(DocumentKind.BancoDoBrasil, "BANCO DO BRASIL", remessa, True, CType(0, InterestMode), CType(0, ColumnSpec), CType(0, DocumentCode), False, CType(0, BankInfo), CType(0, CalcKind), 0, 0, 0, 0, GroupCode.NoProtest, 0, CType(0, IndexSpec), 0, CType(0, CalcKind), 0, 0))
                     escritor.WriteRemark("PAGAVEL EM QUALQUER BANCO", "INFO123")
                     escritor.CloseFile()
                 End Sub)
             For Each v In vistas : saida.WriteLine("box: " & v) : Next
-            Dim linha As String = IO.File.ReadAllText(remessa)
-            saida.WriteLine(linha)
-            Assert.Contains("INFO123   PAGAVEL EM QUALQUER BANCO", linha)
+            Dim texto As String = IO.File.ReadAllText(remessa)
+            saida.WriteLine(texto)
+            Assert.Contains("98765432100", texto)
+            Assert.Contains("MARIA SOUZA", texto)
+            Assert.Contains("INFO123   PAGAVEL EM QUALQUER BANCO", texto)
         Finally
             FecharBancoDaSessao(arquivo)
             Try : IO.File.Delete(remessa) : Catch : End Try
