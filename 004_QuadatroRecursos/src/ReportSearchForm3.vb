@@ -210,7 +210,7 @@ Public Class ReportSearchForm3
                         ' 0, the separator and column 1. It is resolved to a record id together
                         ' with the customer code.
                         Dim key As String = ResultGrid.TextMatrix(row, 0) & If(Trim(ResultGrid.TextMatrix(row, 1)) = String.Empty, String.Empty, StringResources.GetCachedString(1276679318) & ResultGrid.TextMatrix(row, 1))
-                        If key = StringResources.GetCachedString(1276679318) Then
+                        If Trim(key) = String.Empty OrElse key = StringResources.GetCachedString(1276679318) Then
                             AppHost.AppSession.vls().NewRecord(Nothing, Nothing)
                         Else
                             AppHost.AppSession.vls().GetQuickSearchTextBox.Text = CStr(InstallmentData.SelectRecordId(String.Empty, True, key, CInt(Val(FilterTextBox.Text))))
@@ -309,8 +309,8 @@ Public Class ReportSearchForm3
         If Not print And vConsultaOk = NORRARA.Visual.SituacaoConsultas.Pendente Then
             FormStateHelpers.ApplyQueryStatusStyle(Me, NORRARA.Visual.SituacaoConsultas.Realizada)
         End If
-        ' The loaders for types 0 to 3 show their own errors and return normally, so this also
-        ' runs after a failed load.
+        ' The loaders show their own errors and return normally, so this also runs after a failed
+        ' load.
         If print Then
             ReportHelper.FinishPrintOutput(mModoImpressao, True, False, False, String.Empty, False)
         End If
@@ -457,10 +457,10 @@ L0:
 
     ''' <summary>
     ''' Builds the type 4 statement as HTML rows by hand and hands one paged page to the preview.
-    ''' Unlike the other loaders it has no error handler, so a failure leaves this method through
-    ''' ExecuteReport.
+    ''' Like the other loaders, errors are shown by ExibeErros and the method returns normally.
     ''' </summary>
     Private Sub LoadReportType4()
+        On Error GoTo L0
         Dim cellValue, line As String
         Dim rs As NORRARA.Dados.Recordset
         Dim cellClass As String
@@ -511,7 +511,7 @@ L0:
         If database.TBExecutaSql(sql, rs, message, True, String.Empty, False) > 0 Then
             previousValues = New Hashtable()
             Do While Not rs.EOF
-                firstRow = True
+                firstRow = previousValues.Count = 0 OrElse previousValues(StringResources.GetCachedString(1277059040)) <> rs.ValueStr(StringResources.GetCachedString(1277059040))
                 line = StringResources.GetCachedString(1276680178)
                 cellClass = String.Empty
                 If firstRow AndAlso rs.AbsolutePosition > 0 Then
@@ -682,6 +682,9 @@ L0:
         ' Report type 4 always ends in print preview, for both the search and the view button; it
         ' never fills ResultGrid.
         preview.AddPage(html, String.Empty, True, False)
+        Exit Sub
+L0:
+        NORRARA.Geral.ExibeErros(Err.GetException(), String.Empty)
     End Sub
 #End Region
 
