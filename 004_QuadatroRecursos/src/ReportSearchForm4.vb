@@ -348,8 +348,8 @@ Partial Public Class ReportSearchForm4
 
         ' Quotes in the name are doubled so the text stays inside one SQL string literal.
         sCriterios = If(Val(SecondCodeFilter.Text) <> 0, StringResources.GetCachedString(1276176962) & Val(SecondCodeFilter.Text), "") & _
-                     If(NameFilter.Text <> "", StringResources.GetCachedString(1276176989) & Replace(NameFilter.Text, "'", "''") & StringResources.GetCachedString(1276645316), "")
-        MontaCriterioFiliais()
+                     If(NameFilter.Text <> "", StringResources.GetCachedString(1276176989) & Replace(NameFilter.Text, "'", "''") & StringResources.GetCachedString(1276645316), "") & _
+                     MontaCriterioFiliais()
 
         sCriterios = AppSession.GetDatabase().MontaCriteriosSql(sCriterios, True)
 
