@@ -74,10 +74,10 @@ Public NotInheritable Class ReportSearchForm6
         '-----------------------------------------------------
         On Error GoTo Trata_Erro
         '-----------------------------------------------------
-        sSQL = String.Concat(If(Me.SearchText.Text <> String.Empty, String.Concat(" WHERE ", AppSession.GetDatabase().CarLike, Me.SearchText.Text.Replace("'", "''"), AppSession.GetDatabase().CarLike, StringResources.GetCachedString(1276645316)), String.Empty), If(Me.TypeCombo.Text <> "Nenhum", String.Concat(" GROUP BY ", CStr(Val(Me.TypeCombo.Text))), String.Empty))
+        sSQL = If(Me.SearchText.Text <> String.Empty, String.Concat(" WHERE ", AppSession.GetDatabase().CarLike, Me.SearchText.Text.Replace("'", "''"), AppSession.GetDatabase().CarLike, StringResources.GetCachedString(1276645316)), String.Empty)
         ' Quotes in the typed name are doubled before MontaCriteriosSql, so "O'Brien" becomes
         ' "O''Brien" inside the LIKE pattern.
-        sSQL = AppSession.GetDatabase().MontaCriteriosSql(sSQL, True)
+        sSQL = AppSession.GetDatabase().MontaCriteriosSql(sSQL, True) & If(Me.TypeCombo.Text <> "Nenhum", String.Concat(" GROUP BY ", Me.TypeCombo.Text), String.Empty)
         sVetParam = FormStateHelpers.JoinCheckedItemNames(Me.ResultList, True, String.Empty)
         sSQL = String.Concat("SELECT ", CStr(g_cds_Consultas_Arquivo_COD), ", ", CStr(g_cds_Consultas_Arquivo_NOME), ", ", CStr(g_cds_Consultas_Arquivo_TIPO), ", ", CStr(g_cds_Consultas_Arquivo_CRITERIO), " FROM " & c_DBNome_Consulta, sSQL, StringResources.GetCachedString(1276644595), sVetParam)
         sVetTitulos(0) = "Código"
