@@ -111,8 +111,8 @@ Public NotInheritable Class SearchDialog
 
 		prefix = "WHERE ("
 		operatorList = checkedOperators
-		' With no search text this yields "WHERE () AND (" followed by the joined operator names.
-		whereClause = (prefix & filter & ") AND (") & operatorList
+		' With no search text this yields "WHERE (" followed by the joined operator names and ")".
+		whereClause = (prefix & operatorList & ") ") & filter
 
 		' RunQuery sets isPreview before calling here.
 		If isPreview Then
