@@ -125,7 +125,7 @@ Public NotInheritable Class SearchForm
         'Situacao
 
         If Not Me.CBCDesdobramento.Text = "Com Qualquer Desdobramento" Then
-            If Val(Me.CBCDesdobramento.Text) = 1 Then
+            If Me.CBCDesdobramento.SelectedIndex = 1 Then
 
                 vSituacao = " AND NovaParcela.par_IsConta=1"
 
@@ -154,7 +154,7 @@ Public NotInheritable Class SearchForm
 
         ' Ordinals 10 and 11 are ctr_Titulo and ctr_Valor in the select list. They lead the sort
         ' only when at least one column is checked.
-        vOrderBy = " order by " & If(vOrderBy.Length <= 0, String.Empty, " 10,11,") & vOrderBy
+        vOrderBy = If(vOrderBy.Length <= 0, String.Empty, " order by  10,11," & vOrderBy)
 
         vSqlExec = "select 1 as Tipo, Empresa,Cliente,Pedido,par_Serie,ctr_NumParcela,ctr_DataEmissao,ctr_DataVencimento,ctr_DataVencimento2,ctr_Titulo,ctr_Valor" & vSql
 
