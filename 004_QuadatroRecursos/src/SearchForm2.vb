@@ -302,8 +302,9 @@ ErrorHandler:
           End If
         Case 1
           If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.ConfigForm, False, False, True, True, StringResources.Lookup(1276646021), DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
+            Err.Clear()
             AppHost.AppSession.ConfigForm.NotesTimedTextBox.Text = Me.ResultGrid.TextMatrix(ResultGrid.Row, 5)
-            AppHost.AppSession.ConfigForm.LoadRecord()
+            If Err.Number = 0 Then AppHost.AppSession.ConfigForm.LoadRecord()
           End If
         Case Else
           FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.ConfigForm, False, False, True, True, StringResources.Lookup(1276646021), DialogMode.Normal, System.Windows.Forms.DialogResult.None)
