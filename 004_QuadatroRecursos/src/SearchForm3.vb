@@ -16,7 +16,7 @@ Public NotInheritable Class SearchForm3
             ' The item keys are Funcionarios column names; ExecutaConsulta joins the checked ones
             ' into the ORDER BY clause.
             Me.ResultList.Items.Add("Matricula", "Matrícula", String.Empty)
-            ResultList.Items.Add("Nome", "Matrícula:", String.Empty)
+            ResultList.Items.Add("Nome", "Nome", String.Empty)
         End If
 
         ' Every column starts ticked, so the default order is Matricula, then Nome.
@@ -105,7 +105,7 @@ Public NotInheritable Class SearchForm3
         sCriterio = AppSession.GetDatabase().MontaCriteriosSql(sCriterio, True)
 
         Dim sCampos As String = FormStateHelpers.JoinCheckedItemNames(ResultList, True, String.Empty)
-        Dim sSql As String = "SELECT Matricula, Nome, Cargo FROM Funcionarios" & sCriterio & " ORDER BY " & sCampos
+        Dim sSql As String = "SELECT Matricula, Nome, Cargo FROM Funcionarios" & sCriterio & If(sCampos <> String.Empty, " ORDER BY " & sCampos, String.Empty)
 
         If mbImpressao Then
             My.Forms.PrintPreviewForm.ConfigureSource("Consulta", sSql, New String() {"Matrícula", New String("@"c, 60) & "Nome", "Cargo"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
