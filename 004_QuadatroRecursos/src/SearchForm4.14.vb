@@ -203,9 +203,9 @@ Partial Public NotInheritable Class SearchForm4
                         wPreco = AccountingRules.CalculatePercentage(CDbl(wDescItemPromo.GetSubtotal()), CDbl(wQuantProduto), wLimitePromocional)
                     End If
 
+                    wPreco = Math.Round(wPreco, 2)
                     wDescItemPromo.TaxRate = CDec(wPreco)
                     wListaPromocional(wCont) = wDescItemPromo
-                    wPreco = Math.Round(wPreco, 2)
                 End If
 
                 GridColumns.TextMatrix(wCont, 54) = CStr(wPreco)
@@ -403,7 +403,7 @@ Partial Public NotInheritable Class SearchForm4
                                     End If
 
                                 ElseIf CheckBoxActive.Checked = True Then
-                                    wVlCalc = wBaseCalc * (wPercReferenteCalc / 100.0) * (wPercReferenteCalc / 100.0)
+                                    wVlCalc = wBaseCalc * (wPercReferenteCalc / 100.0) * (wPercCfop / 100.0)
 
                                     wDescPromocional = Math.Round(wVlCalc * (wPercMkpPromoCalc / 100.0), 2)
 
@@ -519,11 +519,11 @@ Partial Public NotInheritable Class SearchForm4
 
             wDiferenca = wQuantProduto - wSomaPromo
 
-            If wDiferenca > 0D Then
+            If wDiferenca <> 0D Then
                 For wIndice = 0 To wListaPromocional.Count - 1
                     wItemCalc = wListaPromocional(wIndice)
 
-                    If (wDiferenca > 0D AndAlso wItemCalc.TaxRate > 0D) OrElse (wDiferenca < 0D AndAlso wItemCalc.TaxRate > wDiferenca) Then
+                    If (wDiferenca > 0D AndAlso wItemCalc.TaxRate > 0D) OrElse (wDiferenca < 0D AndAlso wItemCalc.TaxRate > -wDiferenca) Then
                         wItemCalc.TaxRate += wDiferenca
                         GridColumns.TextMatrix(wIndice, 54) = CStr(wItemCalc.TaxRate)
                         Exit For
