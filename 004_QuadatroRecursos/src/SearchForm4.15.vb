@@ -215,13 +215,13 @@ Partial Public NotInheritable Class SearchForm4
                 Else
 
                     'Faz a divisao pelos demais, arredondando para 2 casas decimais
-                    If months - changedRow = 0 Then
+                    If months - changedRow - 1 = 0 Then
                         share = 0
                     Else
                         ' Example: 10 months, changedRow 3, rows 0 to 3 summing 40 percent: (100 -
-                        ' 40) / (10 - 3) = 8.57 is written into every row after row 3. Rounding to
+                        ' 40) / (10 - 3 - 1) = 10 is written into every row after row 3. Rounding to
                         ' two places means the rows need not add back to exactly 100.
-                        share = (100 - percentTotal) / (months - changedRow)
+                        share = (100 - percentTotal) / (months - changedRow - 1)
                     End If
 
                     share = Math.Round(share, 2)
@@ -460,7 +460,7 @@ Partial Public NotInheritable Class SearchForm4
                             Me.BringToFront()
                             NORRARA.Visual.Forms.Foco(Me, True, True)
                             Exit Sub
-                        ElseIf selector.TotalLinhas <= 0 Then
+                        ElseIf selector.TotalLinhas = 1 Then
                             selector.Ok = True
                         Else
                             selector.ShowDialog()
