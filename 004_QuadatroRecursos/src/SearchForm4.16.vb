@@ -66,7 +66,6 @@ Partial Public NotInheritable Class SearchForm4
 
         If pPode Then
             GridColumns.SetValue(I, 7, ValEx(GridColumns.TextMatrix(I, 7)) + pQuantidade)
-            GridColumns.SetValue(I, 5, String.Empty)
 
             If Trim(pTipoProduto) <> String.Empty Then
                 If Trim(GridColumns.TextMatrix(I, 17)) = String.Empty Then
@@ -248,7 +247,7 @@ Partial Public NotInheritable Class SearchForm4
 
                     Return False
 
-                ElseIf I > 1 Then
+                ElseIf I > 0 Then
                     If CDate(ResultGrid.TextMatrix(I, 0)) <= CDate(ResultGrid.TextMatrix(I - 1, 0)) Then
                         If pMostrarAviso Then
                             AccountingRules.ShowMessage(StringResources.GetCachedString(1277138433), MsgBoxStyle.Exclamation)
