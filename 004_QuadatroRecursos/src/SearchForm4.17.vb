@@ -8,7 +8,7 @@ Partial Public NotInheritable Class SearchForm4
         Application.DoEvents()
         Dim count As Integer
         If FormMode > 0 Then
-            count = CInt(Val(AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1277111255), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & Trim(SearchKeyTextBox.Text) & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), False)))
+            count = CInt(Val(AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1277111255), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & Replace(Trim(SearchKeyTextBox.Text), "'", "''") & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), False)))
             Select Case FormMode
                 Case 1
                     If count > 0 Then
@@ -36,7 +36,7 @@ Partial Public NotInheritable Class SearchForm4
                     End If
             End Select
         Else
-            count = CInt(Val(AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1277138296), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & Trim(SearchKeyTextBox.Text) & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), False)))
+            count = CInt(Val(AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1277138296), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & Replace(Trim(SearchKeyTextBox.Text), "'", "''") & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), False)))
             If count > 0 Then
                 CountLabel.Text = StringResources.GetCachedString(1277138256) & CStr(count) & StringResources.GetCachedString(1277138696) & If(count > 1, StringResources.GetCachedString(1277138711), String.Empty)
                 HelpTips.SetToolTip(CountLabel, StringResources.GetCachedString(1277137568) & CStr(count) & StringResources.GetCachedString(1277138696) & If(count > 1, StringResources.GetCachedString(1277138711), String.Empty))
