@@ -131,9 +131,9 @@ Partial Public NotInheritable Class SearchForm4
         inIncompleteGroup = False
         For row = 0 To GridColumns.Rows - 1
 
-            If (inIncompleteGroup = True) And (rowToMove > 0) Then
+            If (inIncompleteGroup = True) And (rowToMove >= 0) Then
                 ' Each move shifts the next row up into this index, so the loop revisits rowToMove
-                ' instead of advancing (only when that index is above 0); pendingCount, not the
+                ' instead of advancing; pendingCount, not the
                 ' loop bound, ends the pass.
                 row = rowToMove
             End If
