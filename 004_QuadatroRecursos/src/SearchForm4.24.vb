@@ -249,10 +249,10 @@ Partial Public NotInheritable Class SearchForm4
         Dim difference As Double
 
         ' TextBoxTo and TextBoxFrom count only while their combos are past index 0.
-        ' DiscountValueBox is emptied when hidden, so it adds 0. TextBoxAmount is counted whatever
-        ' its visibility.
+        ' DiscountValueBox is emptied when hidden, so it adds 0. TextBoxAmount counts only while
+        ' ComboGroup is past index 0.
         total = CDec(NORRARA.Numeros.ValEx(Me.DiscountValueBox.Text, NORRARA.Numeros.TiposNumerosValEx.teDDFW_GetValDouble) + _
-                     NORRARA.Numeros.ValEx(Me.TextBoxAmount.Text, NORRARA.Numeros.TiposNumerosValEx.teDDFW_GetValDouble) + _
+                     If(Me.ComboGroup.SelectedIndex > 0, NORRARA.Numeros.ValEx(Me.TextBoxAmount.Text, NORRARA.Numeros.TiposNumerosValEx.teDDFW_GetValDouble), 0) + _
                      If(Me.ComboSort.SelectedIndex > 0, NORRARA.Numeros.ValEx(Me.TextBoxTo.Text, NORRARA.Numeros.TiposNumerosValEx.teDDFW_GetValDouble), 0) + _
                      If(Me.ComboOrder.SelectedIndex > 0, NORRARA.Numeros.ValEx(Me.TextBoxFrom.Text, NORRARA.Numeros.TiposNumerosValEx.teDDFW_GetValDouble), 0))
 
