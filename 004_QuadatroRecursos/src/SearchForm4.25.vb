@@ -71,7 +71,7 @@ Partial Public NotInheritable Class SearchForm4
                     ' partner code, then the code stored for that item number, then the item
                     ' number itself when it exists under the second key. An empty result after all
                     ' three marks the item as unmapped.
-                    lookupValue = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276684478), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1276826823) & SqlText(import.Entries(i).Item.Number) & StringResources.GetCachedString(1276645067) & CStr(Val(import.Sender.Code)), False))
+                    lookupValue = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276684478), StringResources.GetCachedString(1276645091), StringResources.GetCachedString(1276826823) & SqlText(import.Entries(i).Item.Number) & StringResources.GetCachedString(1276645067) & CStr(Val(import.Receiver.Code)), False))
                     If lookupValue = String.Empty Then
                         If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276826823) & SqlText(import.Entries(i).Item.Number) & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) = True Then
                             lookupValue = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276644844), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276826823) & SqlText(import.Entries(i).Item.Number) & StringResources.GetCachedString(1276645316), False)
