@@ -135,7 +135,7 @@ Partial Public NotInheritable Class SearchForm4
         ' Pega o dia de vencimento
         Do While Val(dayText) <= 0 Or Val(dayText) > 28
             If Not NORRARA.Visual.Forms.Digitar(StringResources.GetCachedString(1277104543), StringResources.GetCachedString(1277104586), dayText, 2) Then Exit Sub
-            If Val(dayText) < 0 Or Val(dayText) > 28 Then Geral.MsgBox(StringResources.GetCachedString(1277104419), MsgBoxStyle.Exclamation, String.Empty)
+            If Val(dayText) <= 0 Or Val(dayText) > 28 Then Geral.MsgBox(StringResources.GetCachedString(1277104419), MsgBoxStyle.Exclamation, String.Empty)
         Loop
         If Not startNextMonth Then
             ' If today's day of the month has already reached the chosen day, the first due date
@@ -162,9 +162,9 @@ Partial Public NotInheritable Class SearchForm4
                     dueDate = DateAdd(DateInterval.Month, row, DatePicker.Value)
                 End If
             End If
-            ' Visual Basic converts this day, month and year text to a Date using the current
+            ' The date is built from the day, month and year numbers, whatever the current
             ' culture's date order. Because the day is 1 to 28, the date exists in every month.
-            dueDate = Val(dayText) & StringResources.GetCachedString(1276685616) & Month(dueDate) & StringResources.GetCachedString(1276685616) & Year(dueDate)
+            dueDate = DateSerial(Year(dueDate), Month(dueDate), CInt(Val(dayText)))
             ResultGrid.SetValue(row, 0, Formata_Data(dueDate))
         Next
         Me.Enabled = True
@@ -310,7 +310,7 @@ Partial Public NotInheritable Class SearchForm4
         ' Verifica a marcação
         selector.ShowDialog(Me)
         ' Cancelling the selector leaves the grid untouched.
-        If Not selector.Ok Then selector = Nothing : Exit Sub
+        If Not selector.Ok Then selector.Dispose() : selector = Nothing : Exit Sub
 
 
         ' Gera a baixa
@@ -318,7 +318,7 @@ Partial Public NotInheritable Class SearchForm4
         Me.Enabled = False
         NORRARA.Visual.Forms.Cursor(Cursors.WaitCursor)
         Dim row As Integer
-        AppSession.ProgressPopup.Show(selector.TotalLinhas, String.Empty, String.Empty, True, True)
+        AppSession.ProgressPopup.Show(selector.TotalLinhas * 2, String.Empty, String.Empty, True, True)
         ' Redraw stays off until all entries are added, and is turned back on after the totals are
         ' recalculated.
         GridColumns.AutoRedraw = False
@@ -376,7 +376,7 @@ Partial Public NotInheritable Class SearchForm4
         ' Totals are recalculated once after all entries, while _recalcEnabled is still False.
         RecalculateTotals(False)
         GridColumns.AutoRedraw = True
-        selector = Nothing ' Libera tabela
+        selector.Dispose() : selector = Nothing ' Libera tabela
         AppSession.ProgressPopup.Hide(True)
         NORRARA.Visual.Forms.Cursor()
         Me.Enabled = True
@@ -419,14 +419,14 @@ Partial Public NotInheritable Class SearchForm4
 
         ' Verifica a marcação
         selector.ShowDialog(Me)
-        If Not selector.Ok Then selector = Nothing : Exit Sub
+        If Not selector.Ok Then selector.Dispose() : selector = Nothing : Exit Sub
 
         ' Gera a baixa
         _recalcEnabled = False
         Me.Enabled = False
         NORRARA.Visual.Forms.Cursor(Cursors.WaitCursor)
         Dim row As Integer
-        AppSession.ProgressPopup.Show(selector.TotalLinhas, String.Empty, String.Empty, True, True)
+        AppSession.ProgressPopup.Show(selector.TotalLinhas * 2, String.Empty, String.Empty, True, True)
         GridColumns.AutoRedraw = False
         AllowEdit = True
 
@@ -474,7 +474,7 @@ Partial Public NotInheritable Class SearchForm4
         AllowEdit = False
         RecalculateTotals(False)
         GridColumns.AutoRedraw = True
-        selector = Nothing ' Libera tabela
+        selector.Dispose() : selector = Nothing ' Libera tabela
         AppSession.ProgressPopup.Hide(True)
         NORRARA.Visual.Forms.Cursor()
         Me.Enabled = True
