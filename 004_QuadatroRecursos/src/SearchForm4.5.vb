@@ -8,10 +8,15 @@ Partial Public NotInheritable Class SearchForm4
 
         If skipValidation OrElse ValidateInput(isInsert) Then
             Me.Enabled = False
-            ' Val reads leading digits, so "12abc" gives 12 and "abc" gives 0; a value such as
-            ' "1e10" overflows CInt and throws.
-            result = AccountingRules.RemoveEntryWithDependents(Trim(Me.SearchKeyTextBox.Text), CInt(Val(Me.ValueTextBox.Text)), IsReadOnly, isInsert, False)
-            Me.Enabled = True
+            Try
+                ' Val reads leading digits, so "12abc" gives 12 and "abc" gives 0; a value such as
+                ' "1e10" overflows CInt and throws.
+                result = AccountingRules.RemoveEntryWithDependents(Trim(Me.SearchKeyTextBox.Text), CInt(Val(Me.ValueTextBox.Text)), IsReadOnly, isInsert, False)
+            Catch ex As OverflowException
+                result = False
+            Finally
+                Me.Enabled = True
+            End Try
             ' Success shows Complete; on failure a gray flag becomes Warning, otherwise Clear.
             Me.StatusFlag.Signal(If(result, NORRARA.Visual.InfoFlag.Flags.Complete, If(Me.StatusFlag.IsGray, NORRARA.Visual.InfoFlag.Flags.Warning, NORRARA.Visual.InfoFlag.Flags.Clear)))
 
