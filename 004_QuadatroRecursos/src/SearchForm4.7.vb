@@ -125,6 +125,7 @@ Partial Public NotInheritable Class SearchForm4
         ' Nine fixed entries, indices 0 to 8, are always added. Five of them join a resource
         ' string with a value read from AccountingRules at this moment.
         ComboDateType.Enabled = False
+        ComboDateType.Items.Clear()
 
         ComboDateType.Items.Add(StringResources.GetCachedString(1277126759))
         ComboDateType.Items.Add(StringResources.GetCachedString(1277126724))
