@@ -3,6 +3,9 @@ Imports NORRARA
 Partial Public NotInheritable Class SearchForm4
     Inherits Form
 
+    Private _lastDescription As String = String.Empty
+    Private _lastAmount As String = String.Empty
+
     Private Sub OnRowChanged(row As Integer, col As Integer)
 
         If GridColumns.IsReady Then
@@ -159,7 +162,7 @@ Partial Public NotInheritable Class SearchForm4
         Dim primaryCode As Integer = 0
         Dim secondaryCode As Integer = 0
 
-        If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086658), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & DescriptionTextBox.Text & StringResources.GetCachedString(1277086302) & Val(AmountTextBox.Text), False)) = BlockedStatus Then
+        If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086658), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & Replace(DescriptionTextBox.Text, "'", "''") & StringResources.GetCachedString(1277086302) & Val(AmountTextBox.Text), False)) = BlockedStatus Then
 
             If Not silent Then _
                 Geral.MsgBox(StringResources.GetCachedString(1277131506), MsgBoxStyle.Information, "")
@@ -180,6 +183,8 @@ Partial Public NotInheritable Class SearchForm4
 
         previousValue = Val(SearchTextBox.Text)
 
+        _lastDescription = DescriptionTextBox.Text
+        _lastAmount = AmountTextBox.Text
         DescriptionTextBox.Text = String.Empty
         AmountTextBox.Text = String.Empty
         VisualCheckBox2.Checked = False
@@ -438,9 +443,9 @@ Partial Public NotInheritable Class SearchForm4
 
     Private Function ValidateRowCodes(ByRef hasKnown As Boolean, ByRef hasUnknown As Boolean) As Boolean
 
-        Dim itemName As String = Trim(DescriptionTextBox.Text)
+        Dim itemName As String = Trim(_lastDescription)
         Dim rowIndex As Short
-        Dim itemCode As Short = Val(AmountTextBox.Text)
+        Dim itemCode As Short = Val(_lastAmount)
         Dim result As Boolean
 
         hasKnown = False
@@ -468,7 +473,7 @@ Partial Public NotInheritable Class SearchForm4
 
                         Case Else
 
-                            If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276843262), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & itemName & StringResources.GetCachedString(1277086302) & itemCode & StringResources.GetCachedString(1277130786), False)) = 10 Then
+                            If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276843262), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & Replace(itemName, "'", "''") & StringResources.GetCachedString(1277086302) & itemCode & StringResources.GetCachedString(1277130786), False)) = 10 Then
 
                                 hasKnown = True
 
