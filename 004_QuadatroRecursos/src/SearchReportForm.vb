@@ -184,43 +184,43 @@ Partial Public NotInheritable Class SearchReportForm
         ' so BuildNameFilter applies only when the code is 0.
         Dim String_SQL As String = If(Val(CustomerCodeBox.Text) <> 0, GetCachedString(1276560619) & Val(CustomerCodeBox.Text), BuildNameFilter()) & _
                                    If(Val(ProductCodeBox.Text) <> 0, GetCachedString(1276606939) & Val(ProductCodeBox.Text), String.Empty) & _
-                                   If(ScopeCombo.Text <> GetCachedString(1276644933), " Situacao" & If(Val(ScopeCombo.Text) = 1, " = 0 ", " <> 0 ") & " and ", String.Empty) & _
+                                   If(ScopeCombo.Text <> GetCachedString(1276644933), " Situacao" & If(ScopeCombo.SelectedIndex = 1, " = 0 ", " <> 0 ") & " and ", String.Empty) & _
                                    GetCachedString(1276606784) & BuildCollectionFilter(GetCachedString(1276708845))
 
         Dim String_SQL1 As String = If(Val(CustomerCodeBox.Text) <> 0, GetCachedString(1276589116) & Val(CustomerCodeBox.Text), BuildNameFilter()) & _
                                     If(Val(ProductCodeBox.Text) <> 0, GetCachedString(1276610218) & Val(ProductCodeBox.Text), String.Empty) & _
-                                    If(ScopeCombo.Text <> GetCachedString(1276644933), " lct.Situacao" & If(Val(ScopeCombo.Text) = 1, " = 0 ", " <> 0 ") & " and ", String.Empty) & _
+                                    If(ScopeCombo.Text <> GetCachedString(1276644933), " lct.Situacao" & If(ScopeCombo.SelectedIndex = 1, " = 0 ", " <> 0 ") & " and ", String.Empty) & _
                                     GetCachedString(1276610303) & BuildCollectionFilter(GetCachedString(1276710652))
 
         ' Status values 3, 5 and 4 take fixed clauses. Any other value except the
         ' GetCachedString(1276644933) entry is appended as its numeric value.
         If StatusCombo.Text <> GetCachedString(1276644933) Then
-            If Val(StatusCombo.Text) = 3 Then
+            If StatusCombo.SelectedIndex = 3 Then
                 String_SQL &= GetCachedString(1276580486)
                 String_SQL1 &= GetCachedString(1276589373)
-            ElseIf Val(StatusCombo.Text) = 5 Then
+            ElseIf StatusCombo.SelectedIndex = 5 Then
                 String_SQL &= GetCachedString(1276580572)
                 String_SQL1 &= GetCachedString(1276588707)
-            ElseIf Val(StatusCombo.Text) = 4 Then
+            ElseIf StatusCombo.SelectedIndex = 4 Then
                 String_SQL &= GetCachedString(1276610066)
                 String_SQL1 &= GetCachedString(1276610140)
             Else
-                String_SQL = String_SQL & GetCachedString(1276580707) & Val(StatusCombo.Text)
-                String_SQL1 = String_SQL1 & GetCachedString(1276588695) & Val(StatusCombo.Text)
+                String_SQL = String_SQL & GetCachedString(1276580707) & StatusCombo.SelectedIndex
+                String_SQL1 = String_SQL1 & GetCachedString(1276588695) & StatusCombo.SelectedIndex
             End If
         End If
 
         ' Only 3 and 5 take fixed clauses here. A type of 4 goes to the numeric branch.
         If TypeCombo.Text <> GetCachedString(1276644933) Then
-            If Val(TypeCombo.Text) = 3 Then
+            If TypeCombo.SelectedIndex = 3 Then
                 String_SQL &= GetCachedString(1276560001)
                 String_SQL1 &= GetCachedString(1276610449)
-            ElseIf Val(TypeCombo.Text) = 5 Then
+            ElseIf TypeCombo.SelectedIndex = 5 Then
                 String_SQL &= GetCachedString(1276559923)
                 String_SQL1 &= GetCachedString(1276610501)
             Else
-                String_SQL = String_SQL & GetCachedString(1276559977) & Val(TypeCombo.Text)
-                String_SQL1 = String_SQL1 & GetCachedString(1276610360) & Val(TypeCombo.Text)
+                String_SQL = String_SQL & GetCachedString(1276559977) & TypeCombo.SelectedIndex
+                String_SQL1 = String_SQL1 & GetCachedString(1276610360) & TypeCombo.SelectedIndex
             End If
         End If
 
@@ -647,8 +647,8 @@ Partial Public NotInheritable Class SearchReportForm
             PrintButton.Visible = True
             ' SelectAllButton is enabled unless the type value is 4, 1 or the first entry.
             ' ClearSelectionButton is enabled unless it is 4, 0 or the first entry.
-            SelectAllButton.Enabled = Val(TypeCombo.Text) <> 4 And Val(TypeCombo.Text) <> 1 And TypeCombo.Text <> GetCachedString(1276644933)
-            ClearSelectionButton.Enabled = Val(TypeCombo.Text) <> 4 And Val(TypeCombo.Text) <> 0 And TypeCombo.Text <> GetCachedString(1276644933)
+            SelectAllButton.Enabled = TypeCombo.SelectedIndex <> 4 And TypeCombo.SelectedIndex <> 1 And TypeCombo.Text <> GetCachedString(1276644933)
+            ClearSelectionButton.Enabled = TypeCombo.SelectedIndex <> 4 And TypeCombo.SelectedIndex <> 0 And TypeCombo.Text <> GetCachedString(1276644933)
             ExportMenuButton.Visible = True
             ' ----------------------------------------------------------------------------------------------
 
