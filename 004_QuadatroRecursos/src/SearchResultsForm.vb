@@ -11,7 +11,7 @@ Partial Public NotInheritable Class SearchResultsForm
         Else
             mndMenu.Title = "Tabela do campo: " & Me.ResultList.SelectedItem.Text
 
-            mndMenu.AddMenu("Abrir o subitem deste item", "Ok", False, False, True, True, _
+            mndMenu.AddMenu("Abrir o subitem deste item", "Abrir o subitem deste item", False, False, True, True, _
                                 Nothing)
 
             mndMenu.AddMenu("Pesquisar por outra tabela", "Ok", False, False, True, True, _
@@ -31,7 +31,7 @@ Partial Public NotInheritable Class SearchResultsForm
         End If
 
         Select Case sOpcao
-            Case "pesquisar por outra tabela"
+            Case "abrir o subitem deste item"
                 AbrirItemSelecionado()
             Case "ok"
                 AppHost.AppSession.TableSettingsForm.Initialize(True)
