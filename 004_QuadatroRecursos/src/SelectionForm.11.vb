@@ -62,6 +62,7 @@ Partial Public NotInheritable Class SelectionForm
 
         If Not (sqlLoaded) Then
             NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276122044) & title & StringResources.GetCachedString(1276641638), MsgBoxStyle.Exclamation, String.Empty)
+            selectionDialog.Dispose()
             selectionDialog = Nothing
             Exit Sub
         End If
@@ -74,6 +75,7 @@ Partial Public NotInheritable Class SelectionForm
 
         ' Cancelling the dialog exits before any record is written.
         If selectionDialog.Ok = False Then
+            selectionDialog.Dispose()
             selectionDialog = Nothing
             Exit Sub
         End If
@@ -107,6 +109,7 @@ Partial Public NotInheritable Class SelectionForm
                                     True, String.Empty)
         End If
 
+        selectionDialog.Dispose()
         selectionDialog = Nothing
         Me.Enabled = True
         NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
@@ -129,6 +132,7 @@ Partial Public NotInheritable Class SelectionForm
 ' Only the form state is restored here. Records already written before the error remain written.
 L0:
         '' fecha a tela de selecao
+        If selectionDialog IsNot Nothing Then selectionDialog.Dispose()
         selectionDialog = Nothing
 
         Me.Enabled = True
