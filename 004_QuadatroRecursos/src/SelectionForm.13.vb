@@ -539,7 +539,7 @@ Partial Public NotInheritable Class SelectionForm
                     foundRows = Nothing
                     If Me.GetResultsGrid().FindRow(0, rs.ValueStr("Produto"), foundRows) Then
 
-                        For index = 0 To foundRows.Length - 1
+                        For index = foundRows.Length - 1 To 0 Step -1
 
                             foundRow = foundRows(index)
 
