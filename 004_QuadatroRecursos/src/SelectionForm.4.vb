@@ -59,7 +59,7 @@ Partial Public NotInheritable Class SelectionForm
 		' Every imported row reuses the value in column 13 of the first data row. For example, 2.5
 		' there gives 2.5 on each new row, and an empty grid gives 1.
 		If GetResultsGrid.Rows > 0 Then
-			VLRAUXIL = NORRARA.Numeros.ValEx(GetResultsGrid.TextMatrix(1, 13), NORRARA.Numeros.TiposNumerosValEx.Normal)
+			VLRAUXIL = NORRARA.Numeros.ValEx(GetResultsGrid.TextMatrix(0, 13), NORRARA.Numeros.TiposNumerosValEx.Normal)
 		End If
 		
 		' A zero or negative value is replaced by 1, so imported rows never carry a value below 1.
