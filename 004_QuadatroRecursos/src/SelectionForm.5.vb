@@ -58,6 +58,7 @@ Partial Public NotInheritable Class SelectionForm
                 ' status message is added only when there is one.
                 If Not (selector.PassarSQL(AppSession.GetDatabase, StringResources.GetCachedString(1276143153) & Val(Me.GetReferenceTextBox.Text) & StringResources.GetCachedString(1276142603) & statusFilter & kindFilter & StringResources.GetCachedString(1276142994), False)) Then
                     Geral.MsgBox(StringResources.GetCachedString(1276142893) & If(String.IsNullOrWhiteSpace(statusMessage), String.Empty, StringResources.GetCachedString(1276644990) & statusMessage), MsgBoxStyle.Exclamation, String.Empty)
+                    selector.Dispose()
                     selector = Nothing
                     Exit Sub
                 End If
@@ -70,6 +71,7 @@ Partial Public NotInheritable Class SelectionForm
                 Else
                     CType(selector, System.Windows.Forms.Form).ShowDialog()
                     If Not selector.Ok Then
+                        selector.Dispose()
                         selector = Nothing
                         Exit Sub
                     End If
@@ -172,13 +174,12 @@ Partial Public NotInheritable Class SelectionForm
                 'somando serviços da ordem base
                 If Me.GetResultsGrid.Rows > 0 Then
                     My.Forms.SearchForm4.ServiceTypeTextBox.Text = String.Empty
-                    Dim total As Integer = 0
+                    Dim total As Double = 0
                     Dim issAtDestination As Boolean = False
                     Dim gridRow As Integer
                     For gridRow = 0 To Me.GetResultsGrid.Rows - 1
                         ' Column 33 is summed over every row of the grid, not only the marked
-                        ' ones. Each step stores the result back into an Integer, so fractional
-                        ' parts are rounded away as they are added.
+                        ' ones. Fractional parts are kept as they are added.
                         total += Val(Me.GetResultsGrid.TextMatrix(gridRow, 33))
                         ' One matching row is enough to mark the whole order as ISS paid at the
                         ' destination.
@@ -202,6 +203,7 @@ Partial Public NotInheritable Class SelectionForm
                     Visual.Forms.Foco(My.Forms.SearchForm4.ValueTextBox, True, True)
                 End If
                 selection = Nothing
+                selector.Dispose()
                 selector = Nothing
                 Visual.Forms.Cursor()
                 Me.Enabled = True
