@@ -699,7 +699,9 @@ Partial Public NotInheritable Class SelectionForm
                                                                      True, StringResources.GetCachedString(1276682617)) Then
 
                             Dim warrantyOrder As String = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276647699), StringResources.GetCachedString(1277014104), StringResources.GetCachedString(1277072852) + Val(GetReferenceTextBox.Text).ToString +
-                                                                                                    StringResources.GetCachedString(1276143841) + Val(GetResultsGrid.TextMatrix(i, 25)).ToString, False)
+                                                                                                    StringResources.GetCachedString(1276143841) + Val(GetResultsGrid.TextMatrix(i, 25)).ToString +
+                                                                                                    StringResources.GetCachedString(1276143810) +
+                                                                                                    CStr(If(Val(GetResultsGrid.TextMatrix(i, 24)) = 3, 1, Val(GetResultsGrid.TextMatrix(i, 24)))), False)
 
                             Geral.MsgBox(StringResources.GetCachedString(1276143660) + (i + 1).ToString + StringResources.GetCachedString(1276143712) + warrantyOrder + StringResources.GetCachedString(1276686285), MsgBoxStyle.Exclamation)
                             GetResultsGrid.Row = i
@@ -980,10 +982,10 @@ Partial Public NotInheritable Class SelectionForm
             AppSession.Session.FieldValues.GetAddressService().SaveEndereco(EnderecoService.TipoEntidade.OrdemServico, CInt(Val(GetReferenceTextBox.Text)), _address, EnderecoService.TipoRegistro.Entrega)
 
             'Grava Historico
-            If needsAuthorization AndAlso Trim(historyText) <> String.Empty Then
-                ' History is written only when needsAuthorization was set, so text added by the
-                ' forced-close login alone is not stored here. It goes into the header in a second
-                ' write after the main one.
+            If (needsAuthorization OrElse canForceClose) AndAlso Trim(historyText) <> String.Empty Then
+                ' History is written when needsAuthorization was set or a forced close applies, so
+                ' text added by the forced-close login alone is also stored here. It goes into the
+                ' header in a second write after the main one.
                 AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276936124), New String() {StringResources.GetCachedString(1276126527)}, New String() {historyText}, StringResources.GetCachedString(1276823411) + Val(GetReferenceTextBox.Text).ToString,
                                                          False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False, String.Empty)
             End If
