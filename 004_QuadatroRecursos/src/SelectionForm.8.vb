@@ -49,6 +49,7 @@ Partial Public NotInheritable Class SelectionForm
                     loaded = selectForm.PassarSQL(database, sql, False)
                     AppSession.SetDatabase(database)
                     If Not loaded Then
+                        DirectCast(selectForm, System.Windows.Forms.Form).Dispose()
                         selectForm = Nothing
                         NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276147890), MsgBoxStyle.Exclamation, String.Empty)
                         Exit Sub
@@ -61,6 +62,7 @@ Partial Public NotInheritable Class SelectionForm
                     ' Cancelling or leaving nothing ticked exits before ConfigForm is reset, so
                     ' that form's current record is left untouched.
                     If Not selectForm.Ok Or Not selectForm.TemLinhaMarcada Then
+                        DirectCast(selectForm, System.Windows.Forms.Form).Dispose()
                         selectForm = Nothing
                         Exit Sub
                     End If
@@ -81,6 +83,7 @@ Partial Public NotInheritable Class SelectionForm
                         End If
                     Next
                     selection = Nothing
+                    DirectCast(selectForm, System.Windows.Forms.Form).Dispose()
                     selectForm = Nothing
                     FormStateHelpers.ShowOrActivateForm(My.Forms.ConfigForm, False, False, True, True, StringResources.GetCachedString(1276646021), 0, DialogResult.None)
                 End If
