@@ -345,7 +345,7 @@ Partial Public Class SelectionForm
             _address = AppSession.Session.FieldValues.vcs().LoadEndereco(EnderecoService.TipoEntidade.pteEntrega,
                                          Val(ComplementTextBox.Text),
                                          EnderecoService.TipoRegistro.seAtivo)
-            EmailTextBox.Text = addressText
+            EmailTextBox.Text = MontaEnderecoTelas(_address, String.Empty, String.Empty, False)
 
             CountryTextBox.Text = recFornecedor.Value(StringResources.GetCachedString(1276684804))
             RegionTextBox.Text = recFornecedor.Value(StringResources.GetCachedString(1276679521))
