@@ -89,7 +89,7 @@ Partial Public NotInheritable Class SettingsForm
             End If
             ' The optional paths are checked only when filled in.
             If Trim(PluginPathTextBox.Text) <> String.Empty Then
-                If (GetDatabase().Info.Tipo = Dados.TiposDB.Access) AndAlso (Not Arquivos.ArquivoExiste(LogPathTextBox.Text, False)) Then
+                If (GetDatabase().Info.Tipo = Dados.TiposDB.Access) AndAlso (Not Arquivos.ArquivoExiste(PluginPathTextBox.Text, False)) Then
                     Geral.MsgBox(StringResources.GetCachedString(1276991216), MsgBoxStyle.Exclamation, String.Empty)
                     If tabAbas.TabPages.Contains(MappingTab) Then
                         tabAbas.SelectedTab = MappingTab
@@ -107,7 +107,7 @@ Partial Public NotInheritable Class SettingsForm
                 End If
             End If
             If Trim(txtCaminhoURLDBA.Text) <> String.Empty Then
-                If (GetDatabase().Info.Tipo = Dados.TiposDB.Access) AndAlso (Not Arquivos.ArquivoExiste(LogPathTextBox.Text, False)) Then
+                If (GetDatabase().Info.Tipo = Dados.TiposDB.Access) AndAlso (Not Arquivos.ArquivoExiste(txtCaminhoURLDBA.Text, False)) Then
                     Geral.MsgBox(StringResources.GetCachedString(1276991397), MsgBoxStyle.Exclamation, String.Empty)
                     If tabAbas.TabPages.Contains(MappingTab) Then
                         tabAbas.SelectedTab = MappingTab
@@ -125,7 +125,7 @@ Partial Public NotInheritable Class SettingsForm
                 End If
             End If
             If Trim(txtURLDBA.Text) <> String.Empty Then
-                If (GetDatabase().Info.Tipo = Dados.TiposDB.Access) AndAlso (Not Arquivos.ArquivoExiste(LogPathTextBox.Text, False)) Then
+                If (GetDatabase().Info.Tipo = Dados.TiposDB.Access) AndAlso (Not Arquivos.ArquivoExiste(txtURLDBA.Text, False)) Then
                     Geral.MsgBox(StringResources.GetCachedString(1276991262), MsgBoxStyle.Exclamation, String.Empty)
                     If tabAbas.TabPages.Contains(tbWeb2) Then
                         tabAbas.SelectedTab = MappingTab
@@ -384,7 +384,7 @@ Partial Public NotInheritable Class SettingsForm
             Session.FieldValues.WriteValue(StringResources.GetCachedString(1276642587), StringResources.GetCachedString(1276993250), Me.txtServidorDBA.Text, False)
             ' This reads the stored cache switch before the write further down replaces it. Keep
             ' the read ahead of that write, or the comparison would see the new value.
-            If Me.CacheCheck.Checked AndAlso ((Val(Session.FieldValues.ReadValue(StringResources.GetCachedString(1276685390), StringResources.GetCachedString(1276685404))) <> CInt(Me.CacheCheck.Checked)) Or ActiveHandle Is Nothing) Then
+            If Me.CacheCheck.Checked AndAlso ((Val(Session.FieldValues.ReadValue(StringResources.GetCachedString(1276685390), StringResources.GetCachedString(1276685404))) <> 1) Or ActiveHandle Is Nothing) Then
                 Geral.MsgBox(StringResources.GetCachedString(1276993271), MsgBoxStyle.Exclamation, String.Empty)
             End If
             Session.FieldValues.WriteValue(StringResources.GetCachedString(1276685390), StringResources.GetCachedString(1276685404), CStr(Me.CacheCheck.Checked), False)
