@@ -6,7 +6,8 @@ Partial Public NotInheritable Class SettingsForm
 
     ''' <summary>
     ''' Runs its setup only once. A later call does nothing unless emergencia is True, which forces
-    ''' the whole setup to run again. _isInitialized is set only as the last step, so if any step
+    ''' the setup to run again, keeping the grid columns and rows already added by a completed run.
+    ''' _isInitialized is set only as the last step, so if any step
     ''' throws, the next call repeats everything from the start.
     ''' </summary>
     Public Sub Initialize(Optional ByVal emergencia As Boolean = False)
@@ -109,21 +110,23 @@ Partial Public NotInheritable Class SettingsForm
         ' Columns are numbered in the order of the SetCol calls. Column 0 is this text column,
         ' which the row loop below fills. The 14 percentage columns after it all share the same
         ' second resource string.
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276989914), String.Empty, TiposDados.TextBox, True, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992446), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992404), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992486), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992496), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992450), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992460), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992478), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992296), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992314), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992260), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992278), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992352), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992370), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
-        Me.tblParentes.SetCol(StringResources.GetCachedString(1276992380), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+        If Not _isInitialized Then
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276989914), String.Empty, TiposDados.TextBox, True, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992446), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992404), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992486), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992496), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992450), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992460), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992478), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992296), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992314), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992260), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992278), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992352), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992370), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+            Me.tblParentes.SetCol(StringResources.GetCachedString(1276992380), StringResources.GetCachedString(1276992392), TiposDados.Percentual, False, 0, False, Nothing, False)
+        End If
         ' Users cannot add or remove rows, so the grid keeps exactly the rows the loop below
         ' creates.
         Me.tblParentes.AllowInsertRemoveRows = False
@@ -140,13 +143,15 @@ Partial Public NotInheritable Class SettingsForm
         ' Each pass adds two rows, eight in all. Each row label has y between a shared prefix and
         ' one of two suffixes. For example, the rows for y = 2 are the third and fourth ones
         ' added.
-        For y As Integer = 1 To 4
-            ' AddRow returns the new row's index, which SetValue then uses to address that row.
-            r = Me.tblParentes.AddRow()
-            Me.tblParentes.SetValue(r, 0, StringResources.GetCachedString(1276992334) & y & StringResources.GetCachedString(1276992347))
-            r = Me.tblParentes.AddRow()
-            Me.tblParentes.SetValue(r, 0, StringResources.GetCachedString(1276992334) & y & StringResources.GetCachedString(1276991654))
-        Next
+        If Not _isInitialized Then
+            For y As Integer = 1 To 4
+                ' AddRow returns the new row's index, which SetValue then uses to address that row.
+                r = Me.tblParentes.AddRow()
+                Me.tblParentes.SetValue(r, 0, StringResources.GetCachedString(1276992334) & y & StringResources.GetCachedString(1276992347))
+                r = Me.tblParentes.AddRow()
+                Me.tblParentes.SetValue(r, 0, StringResources.GetCachedString(1276992334) & y & StringResources.GetCachedString(1276991654))
+            Next
+        End If
         ' Every field in this group takes integers except btnAposentadorias, which uses
         ' TiposDados.Moeda.
         Me.btnNumLoja.Configura(TiposDados.Inteiro, Nothing, Nothing, 0, False)
