@@ -106,7 +106,6 @@ Public NotInheritable Class SignedRequestSender
                 Dim highSeries As Boolean = Val(barcode.GetWalletCode(accessKey)) >= 900
                 response = NfeEventService.InvokeEventService(certificate, document.DocumentElement, CByte(Val(stateCode)), isTestEnvironment, barcode.IsPaymentSlip(accessKey), highSeries, firstServiceOption, secondServiceOption, errorMessage)
                 barcode = Nothing
-                certificate = Nothing
                 If response Is Nothing Then Return False
                 Dim responseXml As String = response.OuterXml
                 ' Val gives 0 for a missing or non-numeric tag. That case falls through to Exit Do
@@ -156,6 +155,7 @@ Public NotInheritable Class SignedRequestSender
                 Exit Do
             Loop
 
+            certificate = Nothing
             response = Nothing
             Return False
         Catch ex As Exception
