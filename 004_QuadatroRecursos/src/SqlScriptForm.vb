@@ -38,9 +38,9 @@ errHandler:
         AppHost.AppSession.GetPrintPreview().ClearPages()
 
         If isRtf Then
-            ' Landscape is used only when the selected text parses to 1 through Val; anything else
+            ' Landscape is used only when the second print mode is selected; anything else
             ' prints in portrait.
-            If 1 = Val(Me.PrintModeCombo.Text) Then
+            If 1 = Me.PrintModeCombo.SelectedIndex Then
                 AppHost.AppSession.GetPrintPreview().Initialize(NORRARA.Visual.ModosImpressao.Landscape, True)
             Else
                 AppHost.AppSession.GetPrintPreview().Initialize(NORRARA.Visual.ModosImpressao.Portrait, True)
