@@ -263,7 +263,7 @@ Public NotInheritable Class TaskForm
                                                CStr(EndDatePicker.Value), CStr(StartDatePicker.Value),
                                                CStr(Numeros.ValEx(ConvHoraDecimal(StartTimePicker.GetTime(), False, True, String.Empty))),
                                                CStr(Numeros.ValEx(ConvHoraDecimal(EndTimePicker.GetTime(), False, True, String.Empty))),
-                                               TitleBox.Text, CStr(Val(TaskTypeCombo.Text)), CStr(Val(KindCombo.Text)),
+                                               TitleBox.Text, CStr(Val(TaskTypeCombo.Text)), CStr(KindCombo.SelectedIndex),
                                                NotesBox.Text, CStr(UrgentCheck.Checked), CStr(Val(SecondaryCodeBox.Text)), DescriptionBox.Text,
                                                CStr(NewRecordCheck.Checked), CStr(ViewRecordCheck.Checked), CStr(DeferredCheck.Checked), CStr(DeleteRecordCheck.Checked), CStr(EmailCheck.Checked)}
 
@@ -391,7 +391,7 @@ Public NotInheritable Class TaskForm
                 ' The stored value goes through a late-bound Numeros member before being converted
                 ' to a time.
                 StartTimePicker.SetTime(ConvDecimalHora(CDbl(NewLateBinding.LateGet(Nothing, GetType(Numeros), StringResources.GetCachedString(1276825081), New Object() {lrs.Value(StringResources.GetCachedString(1276685413))}, Nothing, Nothing, Nothing)), False, String.Empty, False))
-                KindCombo.SelectedIndex = Forms.LocalizaItemCombo(KindCombo, CStr(Val(lrs.Value(StringResources.GetCachedString(1276824784)))), True, True, -1)
+                KindCombo.SelectedIndex = CInt(Val(lrs.Value(StringResources.GetCachedString(1276824784))))
                 EndTimePicker.SetTime(ConvDecimalHora(CDbl(NewLateBinding.LateGet(Nothing, GetType(Numeros), StringResources.GetCachedString(1276825081), New Object() {lrs.Value(StringResources.GetCachedString(1276888171))}, Nothing, Nothing, Nothing)), False, String.Empty, False))
                 TitleBox.Text = lrs.Value(StringResources.GetCachedString(1276888486))
                 NotesBox.Text = lrs.Value(StringResources.GetCachedString(1276650351))
@@ -495,9 +495,9 @@ Public NotInheritable Class TaskForm
     Private Sub KindCombo_SelectedIndexChanged(ByVal psender As Object, ByVal e As System.EventArgs) Handles KindCombo.SelectedIndexChanged
         ' The Enabled guard skips this handler while Initialize fills the combo.
         If KindCombo.Enabled = True Then
-            ' For Val = 2, the urgent box is hidden and also unchecked, so no hidden True is
+            ' For the third kind, the urgent box is hidden and also unchecked, so no hidden True is
             ' saved.
-            If Val(KindCombo.Text) = 2 Then
+            If KindCombo.SelectedIndex = 2 Then
                 UrgentCheck.Visible = False
                 UrgentCheck.Enabled = False
                 UrgentCheck.Checked = False
