@@ -6,14 +6,16 @@ Partial Public NotInheritable Class TextReportWriter
     Private arquivo As New LogFileWriter(False)
     Private CodCliPadrao As String = String.Empty
     Private SomenteItens As Boolean = False
+    Private CaminhoSaida As String = String.Empty
     ''' <summary>Construtor de um gerador de arquivo.</summary>
     Public Sub New()
         ' The output path is fixed at construction, and GetOutput returns it.
         Me.arquivo.SetFilePath(NORRARA.Arquivos.RetornaPastaTemp(StringResources.GetCachedString(1276642015)) & StringResources.GetCachedString(1275720375))
+        Me.CaminhoSaida = Me.arquivo.GetFilePath()
     End Sub
     ''' <summary>Retorna o caminho para o arquivo gerado.</summary>
     Public Function GetOutput() As String
-        Return Me.arquivo.GetFilePath()
+        Return Me.CaminhoSaida
     End Function
     ''' <summary>Incorpora no arquivo a linha de cabeçalho do arquivo.</summary>
     ''' <param name="Filial">Código da filial.</param>
@@ -893,7 +895,7 @@ Partial Public NotInheritable Class TextReportWriter
                     Me.EntradaSaida_PRO(Serv.Record.Header.Number, Serv.Record.Totals.PaidTotal, Serv.Record.PaymentSummary)
                     Me.EntradaSaida_TOT(Serv.Record.TransportInfo)
                     For h As Integer = 0 To Serv.Record.Entries.Count() - 1
-                        Me.EntradaSaida_PRO(h, Serv.Record.Entries(h))
+                        Me.EntradaSaida_PRO(h + 1, Serv.Record.Entries(h))
                         Me.EntradaSaida_PROISS(Serv.Record.Entries(h))
                     Next
                     ' Primeiro is True only for the first CFOP row of a document. This lets the
@@ -1025,7 +1027,7 @@ Partial Public NotInheritable Class TextReportWriter
                 Mensagem = StringResources.GetCachedString(1275715809)
             End If
             ' After one run the writer is released, so each instance produces one file only. A
-            ' second Generate call, or GetOutput after Generate, finds arquivo set to Nothing.
+            ' second Generate call finds arquivo set to Nothing; GetOutput still returns the path.
             ' This line is reached only when OpenFile succeeded.
             Me.arquivo = Nothing
         End If
