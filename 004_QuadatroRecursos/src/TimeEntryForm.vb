@@ -162,6 +162,7 @@ Public NotInheritable Class TimeEntryForm
                     If Trim(ExtraReferenceBox.Text) = String.Empty OrElse NORRARA.DataHora.ConvHoraSegundos(ExtraReferenceBox.Text, False, True, String.Empty) <= 0 Then
                         NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276824711), MsgBoxStyle.Information, String.Empty)
                         NORRARA.Visual.Forms.Foco(ExtraReferenceBox, True, True)
+                        Exit Sub
                     End If
                 End If
                 ' The form stays disabled during the write to block a second click, and is enabled
