@@ -357,7 +357,7 @@ Public NotInheritable Class UserManager
 
         If IsPrivilegedLevel(database.TBLerCampoTabela(StringResources.Lookup(1276650883), StringResources.Lookup(1276645593),
          StringResources.Lookup(1276951563) + SqlText(login) + StringResources.Lookup(1276645316), logChanges)) Then
-            Return False
+            Return True
         End If
 
         ' Allowed means no restriction row exists for this login with this restriction code.
