@@ -31,7 +31,7 @@ Public NotInheritable Class WorkingDays
         Dim SomaFimSemana As Boolean = AppSession.GetDatabase().TBRegistroExiste("Parametros", "Valor", True, "SABDIT")
         diferenca = CInt(Math.Abs(DateDiff("d", data1, data2)))
         For i As Integer = 0 To diferenca
-            dia = DateAdd("d", i, data1)
+            dia = DateAdd("d", i, If(data1 < data2, data1, data2))
             diaSemana = Weekday(dia)
             If Not HasRecordOnDate(dia, True) AndAlso diaSemana <> 1 Then
                 If SomaFimSemana OrElse diaSemana <> 7 Then
