@@ -95,7 +95,7 @@ Public NotInheritable Class XmlFileSigner
             For Each noPai As XmlNode In listaNos
                 Dim noFilho As XmlNode
                 For Each noFilho In noPai.ChildNodes
-                    If assinarTodos OrElse noFilho.Name.Equals(tagFilha) Then
+                    If (assinarTodos AndAlso noFilho.NodeType = XmlNodeType.Element) OrElse noFilho.Name.Equals(tagFilha) Then
                         ' A child followed by a sibling with the looked-up name is skipped.
                         If Not HasSignatureAfter(noFilho) Then
 
