@@ -44,9 +44,10 @@ Public NotInheritable Class XmlValidator
 		Try
 			Dim OErrSVal As String = XML
 			Dim IsError As String = String.Empty
-			' A parse failure returns False here without writing OErr or showing a message. The
-			' parser text stays in IsError.
-			If (IsValidXml(OErrSVal, IsError, False) = False) Then
+			' A parse failure returns False here with the parser text copied to OErr. The
+			' parser text is first read into IsError.
+			If (IsValidXml(OErrSVal, IsError, MsgErr) = False) Then
+				OErr = IsError
 				Return False
 			End If
 			RetFlag = True
@@ -73,6 +74,7 @@ Public NotInheritable Class XmlValidator
 				Else
 					ResourceLoader.ExtractResourceFile("procNFeSefazProd_v1.01.xsd", ArqXsd)
 				End If
+				Caminho = Caminho & "\"
 				Dim ArqDsigXsd As String = Caminho & "xmldsig-core-schema.xsd"
 				ResourceLoader.ExtractResourceFile("xmldsig-core-schema.xsd", ArqDsigXsd)
 				Dim ArqTypesXsd As String = Caminho & "tiposBasico_v1.02.xsd"
@@ -145,9 +147,9 @@ Public NotInheritable Class XmlValidator
 					Sucesso = False
 				End If
 			Else
-				If (NORRARA.Arquivos.ArquivoExiste(ArqXsd, False) = True) Then OSchemaXML.SourceUri = ArqXsd
-				ODocXML.Schemas.Add(OSchemaXML)
+				If (NORRARA.Arquivos.ArquivoExiste(ArqXsd, False) = True) Then ODocXML.Schemas.Add(Nothing, ArqXsd)
 				ODocXML.LoadXml(XML)
+				If (ODocXML.Schemas.Count > 0) Then ODocXML.Validate(Nothing)
 			End If
 
 			OSchemaXML = Nothing
