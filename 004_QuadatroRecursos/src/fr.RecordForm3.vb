@@ -14,7 +14,7 @@ Public NotInheritable Class RecordForm3
             If Not NavTree.SelectedNode Is Nothing Then
                 If Not NavTree.SelectedNode.Name = "___q" Then
                     menu.AddMenu("Visualizar Subplano", "vs", False, False, True, True, Nothing)
-                    menu.AddMenu("Imprimir Subplano", "in", False, False, True, True, Nothing)
+                    menu.AddMenu("Apagar Subplano", "in", False, False, True, True, Nothing)
                 End If
             End If
         End If
