@@ -16,6 +16,7 @@ Partial Public NotInheritable Class ProductForm
         If LockCheck.Checked = False Then
             Me.Enabled = False
             StatusFlag.Disabled = True
+            Try
 
             Dim database As BaseDadosX = AppSession.GetDatabase()
             Dim sql As String
@@ -317,9 +318,9 @@ Partial Public NotInheritable Class ProductForm
                 _cachedContext.City = [String].Empty
                 _cachedContext.ZipCode = [String].Empty
 
-                ' Not-found is signalled with Desconhecido. A found record signals without a flag
-                ' at 182.
-                StatusFlag.Signal(InfoFlag.Flags.Desconhecido)
+                ' Not-found is signalled with Desconhecido, a failed query (its error already shown
+                ' by TBExecutaSql) with Erro. A found record signals without a flag at 182.
+                StatusFlag.Signal(If(errorText <> [String].Empty, InfoFlag.Flags.Erro, InfoFlag.Flags.Desconhecido))
             End If
 
             Call UpdateFieldVisibility()
@@ -337,9 +338,11 @@ Partial Public NotInheritable Class ProductForm
             Call RunRowCommand(0, 0, StringResources.GetCachedString(1275610366))
             Call UpdateResultText()
 
-            Me.Enabled = True
-            record = Nothing
-            StatusFlag.Disabled = False
+            Finally
+                Me.Enabled = True
+                record = Nothing
+                StatusFlag.Disabled = False
+            End Try
         End If
     End Sub
 
