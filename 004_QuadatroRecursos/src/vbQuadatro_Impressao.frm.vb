@@ -10,6 +10,7 @@ Partial Public NotInheritable Class QueryForm
     Private mvvOpcaoImpressao As ModosImpressao
     Private mvbChamadaPorBotaoVisualizar As Boolean
     Private mvoFormPesquisa As GridBinder
+    Private mvbErroConsulta As Boolean
 
     Public vConsultaOk As SituacaoConsultas
 #End Region 'Declarations
@@ -51,6 +52,7 @@ Partial Public NotInheritable Class QueryForm
         ' Kept in a field because MontaConsulta reads it to choose between the print preview and
         ' the grid.
         mvbChamadaPorBotaoVisualizar = vbChamadaPorBotaoVisualizar
+        mvbErroConsulta = False
 
         ' The form stays disabled while the query runs. Every exit path must re-enable it,
         ' including the cancelled print choice below.
@@ -78,7 +80,7 @@ Partial Public NotInheritable Class QueryForm
 
         ' Only the query button marks the results current. The print path leaves the status
         ' unchanged.
-        If Not vbChamadaPorBotaoVisualizar And vConsultaOk = SituacaoConsultas.ConsultaNaoOk Then
+        If Not vbChamadaPorBotaoVisualizar And Not mvbErroConsulta And vConsultaOk = SituacaoConsultas.ConsultaNaoOk Then
             Call FormStateHelpers.ApplyQueryStatusStyle(Me, SituacaoConsultas.ConsultaOk)
         End If
 
@@ -163,6 +165,7 @@ Partial Public NotInheritable Class QueryForm
 
 Tratar_Erros:
 
+        mvbErroConsulta = True
         Call NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)
 
     End Sub
