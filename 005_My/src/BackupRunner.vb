@@ -46,9 +46,9 @@ Public NotInheritable Class BackupRunner
         Else
           errorMessage = String.Empty
           If JobProcessor.TryProcessJob(settings, log, errorMessage) Then
-            Logger.hm(prefix & StringResolver.Lookup(1702741925), Nothing, String.Empty)
+            Logger.hm(prefix & StringResolver.Lookup(1702741925), log, String.Empty)
           Else
-            Logger.hn(prefix & StringResolver.Lookup(1702741974) & errorMessage, Nothing, String.Empty)
+            Logger.hn(prefix & StringResolver.Lookup(1702741974) & errorMessage, log, String.Empty)
             hasErrors = True
           End If
         End If
