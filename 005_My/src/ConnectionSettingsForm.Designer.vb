@@ -186,13 +186,13 @@ Partial Class ConnectionSettingsForm
         Me.Label4.BackColor = System.Drawing.SystemColors.Control
         Me.Label4.Cursor = System.Windows.Forms.Cursors.Default
         Me.Label4.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label4.Location = New System.Drawing.Point(29, 108)
+        Me.Label4.Location = New System.Drawing.Point(39, 108)
         Me.Label4.Margin = New System.Windows.Forms.Padding(0)
         Me.Label4.Name = "Label4"
         Me.Label4.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Label4.Size = New System.Drawing.Size(87, 13)
+        Me.Label4.Size = New System.Drawing.Size(77, 13)
         Me.Label4.TabIndex = 4
-        Me.Label4.Text = "Tipo do Servidor:"
+        Me.Label4.Text = "Base de Dados:"
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
         'Label5
@@ -201,13 +201,13 @@ Partial Class ConnectionSettingsForm
         Me.Label5.BackColor = System.Drawing.SystemColors.Control
         Me.Label5.Cursor = System.Windows.Forms.Cursors.Default
         Me.Label5.ForeColor = System.Drawing.SystemColors.ControlText
-        Me.Label5.Location = New System.Drawing.Point(39, 55)
+        Me.Label5.Location = New System.Drawing.Point(29, 55)
         Me.Label5.Margin = New System.Windows.Forms.Padding(0)
         Me.Label5.Name = "Label5"
         Me.Label5.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Label5.Size = New System.Drawing.Size(77, 13)
+        Me.Label5.Size = New System.Drawing.Size(87, 13)
         Me.Label5.TabIndex = 0
-        Me.Label5.Text = "Base de Dados:"
+        Me.Label5.Text = "Tipo do Servidor:"
         Me.Label5.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
         'Label7
