@@ -187,7 +187,7 @@ Partial Class ChartViewerForm
         'ExportMenu
         '
         Me.ExportMenu.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
-        Me.ExportMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExportImageItem, Me.ExportDataItem, Me.ExportSeparator})
+        Me.ExportMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ExportImageItem, Me.ExportSeparator, Me.ExportDataItem})
         Me.ExportMenu.Image = CType(resources.GetObject("ToolStripDropDownButton1.Image"), System.Drawing.Image)
         Me.ExportMenu.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ExportMenu.Name = "ToolStripDropDownButton1"
