@@ -82,7 +82,7 @@ Public NotInheritable Class ChartViewerForm
         Dim altura As Integer = img.Height
         Dim RLarguraAltura As Double = altura / largura
 
-        largura = CInt(largura * RLarguraAltura)
+        altura = CInt(largura * RLarguraAltura)
         e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
         e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.HighQuality
         e.Graphics.DrawImage(img, 0, 0, largura, altura)
@@ -122,7 +122,7 @@ Public NotInheritable Class ChartViewerForm
             If Arquivos.DialogoSalvarArquivo(arquivoGravacao, "*.jpeg", String.Empty, String.Empty, "Gravar Gráfico em Arquivo", True) Then
                 Arquivos.ApagarArquivo(arquivoGravacao, False, True, String.Empty)
                 Application.DoEvents()
-                Imagens.GravarImagemPng(arquivoGravacao, Me.ImagemGrafico)
+                Imagens.GravarImagemJpeg(arquivoGravacao, Me.ImagemGrafico, True, String.Empty)
             Else
                 ' Cancelling the dialog leaves without the missing-file message below.
                 Exit Sub
