@@ -191,6 +191,7 @@ Public NotInheritable Class ConsultaForm
             ' typed code stays inside its SQL string literal.
             WhereBusca = If(Val(ClientCodeBox.Text) <> 0, " and pv.cli_ent_cod = " & Val(ClientCodeBox.Text), String.Empty) & _
                 iObterPeriodo() & _
+                ListarFasesMarcadas() & _
                 If(DocumentNameBox.Text = String.Empty, String.Empty, _
                    ResourceStrings.Lookup(735107373) & DocumentBox.Text.Replace("'", "''") & ResourceStrings.Lookup(735107747))
 
@@ -260,8 +261,8 @@ Public NotInheritable Class ConsultaForm
     End Sub
 
     Private Function ListarFasesMarcadas() As String
-        ' An empty string means no phase filter.
-        If FieldChecklist.CheckedIndices.Count <= 0 Then
+        ' An empty string means no phase filter, as when nothing or "Todos" is checked.
+        If FieldChecklist.CheckedIndices.Count <= 0 OrElse FieldChecklist.GetItemChecked(0) Then
             Return String.Empty
         Else
             Dim vLista As String = String.Empty
