@@ -343,8 +343,8 @@ Partial Public NotInheritable Class CriteriaForm
         campo.Select()
         campo.Focus()
 
-        If resultado = ConfigurarLayout() Then
-            resultado = True
+        If Not ConfigurarLayout() Then
+            resultado = False
         End If
 
         ReportCode = codigoAtual
