@@ -139,7 +139,7 @@ Public NotInheritable Class DatabaseConfigForm
         If bd.DBAbrir(PathTextBox.Text, USUARIO_SISTEMA_ADMINISTRADOR.Text, SENHA_ADMINISTRADOR.Text, True,
                       HostTextBox.Text, MachineSelector.Text, CType(CShort(Val(DatabaseTypeSelector.Text)), TiposBaseDados),
                       True, True, ResourceStrings.Lookup(735100420), False, mensagemErro) Then
-            If AppRuntime.GetDatabase().Info.Tipo = TiposBaseDados.Firebird Then
+            If CType(CShort(Val(DatabaseTypeSelector.Text)), TiposBaseDados) = TiposBaseDados.Firebird Then
                 Dim erroSql As String = String.Empty
                 bd.TBExecutaSql(ResourceStrings.Lookup(735113886), True, 0, False, String.Empty, erroSql)
                 ' An empty error text from the test query counts as a successful connection.
@@ -327,6 +327,7 @@ Public NotInheritable Class DatabaseConfigForm
                 Dim erro As String = String.Empty
                 ' If creation fails, nothing is saved and the form stays open on the loaded slot.
                 If Not _bs.DBCriaBaseDados(pastab, erro) Then
+                    Geral.ExibeErros(erro)
                     Exit Sub
                 End If
             End If
