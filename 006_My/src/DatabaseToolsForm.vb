@@ -21,6 +21,11 @@ Public NotInheritable Class DatabaseToolsForm
     ''' </summary>
     Private bolInicializado As Boolean
 
+    ''' <summary>
+    ''' Set when the database does not allow its tables to be updated, so the analysis pass is skipped.
+    ''' </summary>
+    Private bolAtualizacaoNegada As Boolean
+
     Private Sub MenuButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MenuButton.Click
 
         Dim objMenu As New PopUpMenu
@@ -149,8 +154,9 @@ Public NotInheritable Class DatabaseToolsForm
     ''' </summary>
     Public Sub OnUpdateClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles UpdateButton.Click
 
+        bolAtualizacaoNegada = False
         CriarTabelas()
-        AnalisarBaseDados()
+        If Not bolAtualizacaoNegada Then AnalisarBaseDados()
 
     End Sub
 
@@ -246,6 +252,7 @@ Public NotInheritable Class DatabaseToolsForm
             HabilitarBotoes(False)
 
             If Not TabelasRepVendas.PermiteAtualizarTabela(AppRuntime.GetDatabase().Conexao) Then
+                bolAtualizacaoNegada = True
                 ExibeErros(ResourceStrings.Lookup(735064958))
             Else
                 ' One progress step per table and per view, for example 40 tables plus 5 views
@@ -290,9 +297,9 @@ Public NotInheritable Class DatabaseToolsForm
                 TabelasRepVendas.InformaVersaoTabela(AppRuntime.GetDatabase().Conexao)
 
                 AppRuntime.ProgressScreen.BarraProgressoFinaliza(True)
-            End If
 
-            If Me.Visible Then MsgBox(ResourceStrings.Lookup(735054942), MsgBoxStyle.Information, String.Empty)
+                If Me.Visible Then MsgBox(ResourceStrings.Lookup(735054942), MsgBoxStyle.Information, String.Empty)
+            End If
 
             HabilitarBotoes(True)
 
