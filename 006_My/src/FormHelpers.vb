@@ -268,14 +268,14 @@ Module FormHelpers
 
 			'Verifica se está marcado para buscar ou modificar
 			If e.Items(li_Loop).Checked AndAlso e.Items(li_Loop).Name <> String.Empty AndAlso LCase(Trim(as_ItemAtual)) <> LCase(Trim(e.Items(li_Loop).Name)) Then
-				' With "A" and "B" checked and as_ItemAtual "b", the result is "A','". With
-				' as_SelecionaTodos it is "'A','".
+				' With "A" and "B" checked and as_ItemAtual "b", the result is "A'". With
+				' as_SelecionaTodos it is "'A'".
 				ls_Erro = ls_Erro & e.Items(li_Loop).Name & "','"
 			End If
 		Next
 
-		If Right(ls_Erro, 1) = "','" Then
-			ls_Erro = Left(ls_Erro, Len(ls_Erro) - 1)
+		If Right(ls_Erro, 3) = "','" Then
+			ls_Erro = Left(ls_Erro, Len(ls_Erro) - 2)
 		End If
 
 		If Trim(ls_Erro) <> String.Empty And as_SelecionaTodos Then
