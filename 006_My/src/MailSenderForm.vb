@@ -165,11 +165,11 @@ Public NotInheritable Class MailSenderForm
                         Dim EMail() As String = Split(Replace(CStr(rs.Value("Red_Emails")), vbCrLf, ","), ",")
                         If EMail IsNot Nothing AndAlso EMail.Count > 0 Then
                             For i As Integer = 0 To EMail.Count - 1
-                                If Trim(EMail(i)) <> String.Empty AndAlso sbEmailsDestino.ToString.ToLower.Contains("<" & LCase(Trim(EMail(i))) & "<") = False Then
+                                If Trim(EMail(i)) <> String.Empty AndAlso (sbEmailsDestino.ToString.ToLower & vbCrLf).Contains("<" & LCase(Trim(EMail(i))) & vbCrLf) = False Then
                                     ' Each recipient is stored as "<" plus the address, with
                                     ' vbCrLf between entries and none before the first. For
                                     ' example, "<a@x" & vbCrLf & "<b@y".
-                                    sbEmailsDestino.Append(If(EMailsPreenchidos > 0, vbCrLf, String.Empty) & "<" & EMail(i))
+                                    sbEmailsDestino.Append(If(EMailsPreenchidos > 0, vbCrLf, String.Empty) & "<" & Trim(EMail(i)))
                                     EMailsPreenchidos += 1
                                 End If
                             Next
