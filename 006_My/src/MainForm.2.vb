@@ -113,7 +113,14 @@ Partial Public Class MainForm
             Me.SetSearchList.SmallImageList = Me.SetTreeImages
 
             Me.MainList.Visible = True
-        Catch
+        Catch ex As Exception
+            Me.MainList.LargeImageList = Me.SetListImages
+            Me.MainList.SmallImageList = Me.SetListImages
+            Me.MainTree.ImageList = Me.SetTreeImages
+            Me.SetSearchList.LargeImageList = Me.SetTreeImages
+            Me.SetSearchList.SmallImageList = Me.SetTreeImages
+            Me.MainList.Visible = True
+            NORRARA.Geral.ExibeErros(ex, String.Empty)
         End Try
 
     End Sub
