@@ -114,6 +114,7 @@ Partial Public NotInheritable Class MainForm
 
 
         Catch ex As Exception
+            AppRuntime.Config.IsBusy = False
             Geral.ExibeErros(ex, String.Empty)
         End Try
 
