@@ -195,7 +195,7 @@ Partial Class MovementsForm
 		Me.TabHost.ItemSize = New System.Drawing.Size(42, 18)
 		Me.TabHost.Location = New System.Drawing.Point(6, 101)
 		Me.TabHost.Name = "tabSistema"
-		Me.TabHost.SelectedIndex = 2
+		Me.TabHost.SelectedIndex = 0
 		Me.TabHost.Size = New System.Drawing.Size(732, 377)
 		Me.TabHost.TabIndex = 18
 		'
