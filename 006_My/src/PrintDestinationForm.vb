@@ -59,7 +59,7 @@ Public Class PrintDestinationForm
 
         ShowDialog()
 
-        If WasConfirmed() AndAlso AppRuntime.OutputKind = TiposSaida.Printer Then
+        If WasConfirmed() AndAlso AppRuntime.OutputKind = TiposSaida.Printer AndAlso lvImp.SelectedItem IsNot Nothing Then
 
             ' The chosen printer becomes the application default only when confirmed with printer
             ' output.
@@ -147,7 +147,7 @@ Public Class PrintDestinationForm
 
                 End If
 
-                .Visible = False
+                .Visible = True
 
             End With
 
