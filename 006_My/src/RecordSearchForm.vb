@@ -38,7 +38,7 @@ Partial Public NotInheritable Class RecordSearchForm
             Case "novo vendedor"
                 My.Forms.Vendedores_Detalhe.Initialize(True)
                 If Not ResultList.SelectedItem Is Nothing Then
-                    My.Forms.Vendedores_Detalhe.Vendedor = Trim(ResultList.SelectedItem.SubItems(4).Text)
+                    My.Forms.Vendedores_Detalhe.Vendedor = Trim(ResultList.SelectedItem.SubItems(0).Text)
                 End If
                 My.Forms.Vendedores_Detalhe.ADD_new = False
                 My.Forms.Vendedores_Detalhe.Consulta = "n"
