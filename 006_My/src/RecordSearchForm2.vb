@@ -286,6 +286,8 @@ Partial Public NotInheritable Class RecordSearchForm2
                   rsVariedade.Value(ResourceStrings.Lookup(735075927)))
                rsVariedade.MoveNext()
             Loop
+            rsVariedade.Dispose()
+            rsVariedade = Nothing
          End If
 
          'Lista Combo Tamanhos
