@@ -245,7 +245,7 @@ Partial Public NotInheritable Class MainForm
 
             ElseIf o_ListViewStyle = 2 Then
 
-                Me.ListModeItem.Checked = True
+                ' The menu has no small-icon item, so none is checked.
                 MainList.View = Windows.Forms.View.SmallIcon
                 MainList.ShowGroups = True
                 MainList.Alignment = Windows.Forms.ListViewAlignment.Top
