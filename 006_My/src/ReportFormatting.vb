@@ -405,10 +405,11 @@ Module ReportFormatting
                 Next
 
                 If QuebrarLinhas Then
-                    ' The last two characters are dropped before wrapping at 134. A line shorter
+                    ' When the last column is hidden, the trailing separator (last two characters)
+                    ' is dropped before wrapping at 134. A line shorter
                     ' than two characters, as when every column is hidden, makes Left raise
                     ' ArgumentException, and the Catch then ends the report.
-                    CorpoPagina = CorpoPagina & Formatacao.QuebraTexto(Left(Linha, Len(Linha) - 2), 134, String.Empty, False) & ResourceStrings.Lookup(735084264)
+                    CorpoPagina = CorpoPagina & Formatacao.QuebraTexto(If(ListaCampos(NumCampos - 1) <> ResourceStrings.Lookup(735082116), Linha, Left(Linha, Len(Linha) - 2)), 134, String.Empty, False) & ResourceStrings.Lookup(735084264)
                 Else
                     ' Without QuebrarLinhas, rows are kept whole and may be wider than 134
                     ' characters.
