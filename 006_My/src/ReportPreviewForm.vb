@@ -98,7 +98,7 @@ Public NotInheritable Class ReportPreviewForm
         If Imprimir Then
             _Caminho = RetornaPastaTemp("VendasAssistidasPlus") & "Print.txt"
         Else
-            If Val(ToolComboBoxImpresora.Text) = 1 Then
+            If ToolComboBoxImpresora.SelectedIndex = 1 Then
                 _Caminho = RetornaPastaTemp("VendasAssistidasPlus") & "Text.txt"
             Else
                 _Caminho = RetornaPastaTemp("VendasAssistidasPlus") & "Print.txt"
@@ -128,7 +128,7 @@ Public NotInheritable Class ReportPreviewForm
         Dim _Caminho As String
         ' Accents and symbols are stripped from the report name to form the file name. An empty
         ' name, or one containing "InternetUrl", becomes "ReportOutput.txt".
-        Dim _Name As String = If(ReportName.Equals(String.Empty) OrElse ReportName.Contains("InternetUrl"), "ReportOutput", Tira_Acentos(Tira_Simbolos(ReportName, False, False, True, String.Empty, False, False, True, False))) & ".txt"
+        Dim _Name As String = If(ReportName.Equals(String.Empty) OrElse ReportName.IndexOf("InternetUrl", StringComparison.OrdinalIgnoreCase) >= 0, "ReportOutput", Tira_Acentos(Tira_Simbolos(ReportName, False, False, True, String.Empty, False, False, True, False))) & ".txt"
         _Caminho = RetornaPastaTemp("VendasAssistidasPlus") & _Name
         GravarArquivoTexto(_Caminho, _FileText, False, True, Nothing, String.Empty)
         If Not ArquivoExiste(RetornaPastaTemp("VendasAssistidasPlus") & _Name, False) Then
@@ -153,8 +153,8 @@ Public NotInheritable Class ReportPreviewForm
         With MailSenderForm
             .FillEntryFromCode(Copies)
             If Trim(Assunto) <> String.Empty Then .AddEntryValue(Assunto)
-            ' This comparison ignores case. The file-name rules in IniciarVisualizadorHTML and
-            ' VisualizarHTML use a case-sensitive Contains("InternetUrl").
+            ' This comparison ignores case, as do the file-name rules in IniciarVisualizadorHTML and
+            ' VisualizarHTML.
             If ReportName.Equals("InternetURL", StringComparison.InvariantCultureIgnoreCase) Then
                 .SetToAddress("Internet Explorer")
             Else
@@ -400,10 +400,10 @@ Public NotInheritable Class ReportPreviewForm
             ' temporary file.
             newPath = RetornaPastaTemp("VendasAssistidasPlus") & "Relatorio.PDF"
         Else
-            Select Case Val(ToolComboBoxImpresora.Text)
-                Case 3
+            Select Case ToolComboBoxImpresora.Text
+                Case "Microsoft Word"
                     newPath = RetornaPastaTemp("VendasAssistidasPlus") & "Text.txt"
-                Case 1
+                Case "Internet Explorer"
                     newPath = RetornaPastaTemp("VendasAssistidasPlus") & "Relatório.PDF"
                 Case Else
                     newPath = RetornaPastaTemp("VendasAssistidasPlus") & "Relatorio.PDF"
@@ -416,10 +416,10 @@ Public NotInheritable Class ReportPreviewForm
             newPath = String.Empty
         Else
             If Not Email Then
-                If Val(ToolComboBoxImpresora.Text) = 2 Then
-                    ' Val(ToolComboBoxImpresora.Text) = 2 opens the file as an argument to the
-                    ' executable found by GetFileWindowsInstalled. Other values open the file with
-                    ' its associated program.
+                If ToolComboBoxImpresora.Text = "Microsoft Print to PDF (C/ Windows 10)" Then
+                    ' This option, listed only when GetFileWindowsInstalled finds a file, opens the
+                    ' file as an argument to that executable. Other options open the file with its
+                    ' associated program.
                     Geral.ExecutarCMD(GetFileWindowsInstalled(), newPath, False, True)
                 Else
                     Geral.ExecutarCMD(newPath, String.Empty, False, True)
@@ -436,7 +436,7 @@ Public NotInheritable Class ReportPreviewForm
             Return String.Empty
         End If
         _ArquivoSaida = DocumentText
-        Dim _Name As String = If(ReportName.Equals(String.Empty) OrElse ReportName.Contains("InternetUrl"), "ReportOutput", Tira_Acentos(Tira_Simbolos(ReportName, False, False, True, String.Empty, False, False, True, False))) & ".htm"
+        Dim _Name As String = If(ReportName.Equals(String.Empty) OrElse ReportName.IndexOf("InternetUrl", StringComparison.OrdinalIgnoreCase) >= 0, "ReportOutput", Tira_Acentos(Tira_Simbolos(ReportName, False, False, True, String.Empty, False, False, True, False))) & ".htm"
         ' The .htm copy is written as UTF-8, unlike the other temporary files here.
         GravarArquivoTexto(RetornaPastaTemp("VendasAssistidasPlus") & _Name, _ArquivoSaida, False, False, System.Text.Encoding.UTF8, String.Empty)
         If Not ArquivoExiste(RetornaPastaTemp("VendasAssistidasPlus") & _Name, False) Then
@@ -461,8 +461,11 @@ Public NotInheritable Class ReportPreviewForm
         ' The flag is cleared before Navigate, so Processar waits for this navigation's
         ' DocumentCompleted and not an earlier one.
         LoadWebDocument = False
-        ' Each call creates a new temporary file and keeps only its path. FormClosed deletes only
-        ' the path held in CaminhoHtml.
+        ' Each call deletes the previous temporary file, creates a new one and keeps its path.
+        ' FormClosed deletes the path held in CaminhoHtml.
+        If Trim(CaminhoHtml) <> String.Empty AndAlso ArquivoExiste(CaminhoHtml, False) Then
+            ApagarArquivo(CaminhoHtml, False, False, String.Empty)
+        End If
         CaminhoHtml = RetornaNovoArquivoTemp("Relatorio", "htm", False, String.Empty)
         GravarArquivoTexto(CaminhoHtml, DocumentText, False, True, Nothing, String.Empty)
         wbBrowser.Navigate(New Uri(CaminhoHtml))
@@ -510,7 +513,7 @@ Public NotInheritable Class ReportPreviewForm
             If RichTextBox.SelectionStart <= 0 Then
                 _Column = 1
             Else
-                _Column = InStrRev(RichTextBox.Text, vbNewLine, RichTextBox.SelectionStart)
+                _Column = InStrRev(RichTextBox.Text, vbLf, RichTextBox.SelectionStart)
                 _Column = RichTextBox.SelectionStart - _Column + 1
             End If
             ' GetLineFromCharIndex is 0-based, so 1 is added for display.
