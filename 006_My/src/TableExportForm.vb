@@ -50,8 +50,8 @@ Public NotInheritable Class TableExportForm
 
         Rst = Nothing
 
-        ' Opened with an empty error argument, so a failure here returns False with no error text.
-        BaseWeb = WebTableImportForm.OpenWebDatabase("")
+        ' A failure here returns False with the error text in ErrosEnviaDadosServidor.
+        BaseWeb = WebTableImportForm.OpenWebDatabase(ErrosEnviaDadosServidor)
 
         If (BaseWeb Is Nothing) Then
             Return False
@@ -266,8 +266,10 @@ Public NotInheritable Class TableExportForm
             Else
                 NORRARA.Geral.ExibeErros(strRetornoW)
             End If
+
+            BaseWeb.DBFechar()
         Else
-            NORRARA.Geral.MsgBox("Conexão com o banco de dados remoto realizada com sucesso", MsgBoxStyle.Information)
+            NORRARA.Geral.ExibeErros(ErrosEnviaDadosServidor)
         End If
 
         BaseWeb = Nothing
