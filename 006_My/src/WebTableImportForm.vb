@@ -310,8 +310,9 @@ Public NotInheritable Class WebTableImportForm
             Else
                 NORRARA.Geral.ExibeErros(errosExecucao)
             End If
+            HostDB.DBFechar()
         Else
-            NORRARA.Geral.MsgBox("Operação concluída.", MsgBoxStyle.Information, String.Empty)
+            NORRARA.Geral.ExibeErros(erro)
         End If
 
         HostDB = Nothing
