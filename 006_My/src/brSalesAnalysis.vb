@@ -143,7 +143,7 @@ Partial NotInheritable Class brSalesAnalysis
         lstTperiodo.Items.Clear()
         FormHelpers.ApplyConsultaStatusStyle(Me, SituacaoConsultas.Atualizada)
 
-        Select Case Val(cmbTipoData.Text)
+        Select Case cmbTipoData.SelectedIndex
             Case 0
                 lstTperiodo.Items.Add(ResourceStrings.Lookup(735056018), ResourceStrings.Lookup(735062240), String.Empty)
                 lstTperiodo.Items.Add(ResourceStrings.Lookup(735055992), ResourceStrings.Lookup(735062229), String.Empty)
@@ -276,7 +276,7 @@ Partial NotInheritable Class brSalesAnalysis
         Me.Enabled = False
 
         'Imprime baseado no tipo de Relatório
-        Select Case Val(cmbTipoData.Text)
+        Select Case cmbTipoData.SelectedIndex
 
             Case 0
                 If pImprimir Then
