@@ -119,7 +119,7 @@ Public Class PesquisaForm
 
         Dim sqlCmdRapido As String
 
-        sqlCmdRapido = "SELECT " & sqlCampos & sqlWhere & " ORDER BY " & sqlOrderBy
+        sqlCmdRapido = "SELECT " & sqlCampos & sqlWhere & If(sqlOrderBy <> String.Empty, " ORDER BY " & sqlOrderBy, String.Empty)
 
         ' vModosImp is set by Consultar. True sends the SQL to the preview and false fills the
         ' grid.
