@@ -140,7 +140,7 @@ Public NotInheritable Class PrintSelectionForm
                 "INNER JOIN EMPRESA EmpCl ON ItemO.COD_EMPRESA_CLIENTE = EmpCl.COD" & vbNewLine &
                 "LEFT JOIN EMPRESAPESSOA EPf ON EmpCl.COD = EPf.COD_EMPRESA " & vbNewLine &
                 "LEFT JOIN EMPRESAHOLDING EPo ON EmpCl.COD = EPo.COD_EMPRESA " & vbNewLine &
-                myFiltro & ") ORDER BY " & myOrdem
+                myFiltro & ")" & If(myOrdem <> String.Empty, " ORDER BY " & myOrdem, String.Empty)
         'FIM
         '--------------------------------------------------------------------
         If miFlagVisualizacaoImpressao Then
