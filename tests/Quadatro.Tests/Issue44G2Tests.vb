@@ -1,0 +1,39 @@
+Imports System.Reflection
+Imports Quadatro.Recursos
+
+''' <summary>
+''' Issue 44, group 2: SearchForm4 (the document screen), made as the program makes it, on a new
+''' SQLite session; its private steps are called as the screen's buttons call them.
+''' </summary>
+Public Class Issue44G2Tests
+
+    Private Shared Function Chama(alvo As Object, nome As String, ParamArray args() As Object) As Exception
+        Dim metodo As MethodInfo = alvo.GetType().GetMethods(BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).First(Function(m) m.Name = nome AndAlso m.GetParameters().Length = args.Length)
+        Try
+            metodo.Invoke(alvo, args)
+            Return Nothing
+        Catch ex As TargetInvocationException
+            Return ex.InnerException
+        End Try
+    End Function
+
+    ''' <summary>A save with a number too large for the record key fails, and the screen stays usable.</summary>
+    <Fact>
+    Public Sub GravarComNumeroGrandeDeixaATelaHabilitada()
+        Dim arquivo As String = AbrirSessaoSemLicenca("i44g2")
+        Try
+            Dim tela As SearchForm4 = Nothing
+            Caixas(Sub() tela = New SearchForm4())
+            tela.SearchKeyTextBox.Text = "NF"
+            tela.ValueTextBox.Text = "1e10"
+            Dim erro As Exception = Nothing
+            Caixas(Sub() erro = Chama(tela, "TrySave", False, True))
+            Assert.Null(erro)
+            Assert.True(tela.Enabled)
+            tela.Dispose()
+        Finally
+            FecharJanelasESessao(arquivo)
+        End Try
+    End Sub
+
+End Class
