@@ -36,4 +36,25 @@ Public Class Issue44G2Tests
         End Try
     End Sub
 
+    ''' <summary>With no payment type chosen, the hidden amount is not taken off the balance shown.</summary>
+    <Fact>
+    Public Sub SaldoIgnoraValorDoPagamentoSemTipo()
+        Dim arquivo As String = AbrirSessaoSemLicenca("i44g2")
+        Try
+            Dim tela As SearchForm4 = Nothing
+            Caixas(Sub() tela = New SearchForm4())
+            tela.ComboGroup.Items.AddRange(New Object() {"-", "Dinheiro"})
+            tela.ComboGroup.SelectedIndex = 1
+            tela.TextBoxAmount.Text = "150"
+            tela.ComboGroup.SelectedIndex = 0
+            tela.VisualTextBox20.Text = "500"
+            tela.DiscountValueBox.Text = "100"
+            Assert.Null(Chama(tela, "UpdateBalanceLabel"))
+            Assert.EndsWith(NORRARA.Formatacao.Formata_Numeros(400.0, 2, False, String.Empty), tela.LabelFrom.Text)
+            tela.Dispose()
+        Finally
+            FecharJanelasESessao(arquivo)
+        End Try
+    End Sub
+
 End Class
