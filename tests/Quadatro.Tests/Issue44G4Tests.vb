@@ -1,0 +1,31 @@
+Imports Quadatro.Recursos
+
+''' <summary>Issue 44, group 4: the mends a user sees, through the program's own screens.</summary>
+Public Class Issue44G4Tests
+
+    ''' <summary>
+    ''' TaskForm: choosing the third kind ("Ambos") hides and unticks the urgent box, and choosing
+    ''' the first kind shows it again.
+    ''' </summary>
+    <Fact>
+    Public Sub TaskForm_TerceiroTipoEscondeEDesmarcaUrgente()
+        Dim arquivo As String = AbrirSessaoSemLicenca("i44g4")
+        Try
+            Dim tela As TaskForm = Nothing
+            Caixas(Sub()
+                       tela = New TaskForm()
+                       tela.Initialize(True)
+                   End Sub)
+            tela.UrgentCheck.Checked = True
+            tela.KindCombo.SelectedIndex = 2
+            Assert.False(tela.UrgentCheck.Visible)
+            Assert.False(tela.UrgentCheck.Checked)
+            tela.KindCombo.SelectedIndex = 0
+            Assert.True(tela.UrgentCheck.Enabled)
+            tela.Dispose()
+        Finally
+            FecharJanelasESessao(arquivo)
+        End Try
+    End Sub
+
+End Class
