@@ -28,4 +28,24 @@ Public Class Issue44G4Tests
         End Try
     End Sub
 
+    ''' <summary>SqlScriptForm: an RTF script run with the second print mode chosen is previewed in landscape.</summary>
+    <Fact>
+    Public Sub SqlScriptForm_SegundoModoImprimeRtfEmPaisagem()
+        Dim arquivo As String = AbrirSessaoSemLicenca("i44g4")
+        Try
+            Dim tela As SqlScriptForm = Nothing
+            Caixas(Sub() tela = New SqlScriptForm())
+            tela.Initialize(True)
+            tela.PrintModeCombo.SelectedIndex = 1
+            tela.ScriptBox.Text = "{\rtf1 Teste de impressao}"
+            Dim previa As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+            Caixas(Sub() GetType(SqlScriptForm).GetMethod("RunButton_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tela, {tela.RunButton, EventArgs.Empty}))
+            Dim modo As Object = GetType(PrintPreviewForm).GetField("_printMode", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(previa)
+            Assert.Equal(NORRARA.Visual.ModosImpressao.Landscape, CType(modo, NORRARA.Visual.ModosImpressao))
+            tela.Dispose()
+        Finally
+            FecharJanelasESessao(arquivo)
+        End Try
+    End Sub
+
 End Class
