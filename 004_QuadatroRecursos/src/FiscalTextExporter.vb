@@ -37,9 +37,10 @@ Public NotInheritable Class FiscalTextExporter
         skipAccountCheck = False
         summaryMode = False
         includeAll = False
-        ' The output file goes in a temporary folder. GetOutputPath returns this path until
-        ' GenerateDocument clears the writer.
+        ' The output file goes in a temporary folder. GetOutputPath returns this path, also
+        ' after GenerateDocument clears the writer.
         writer.SetFilePath(NORRARA.Arquivos.RetornaPastaTemp(StringResources.GetCachedString(1276642015)) & StringResources.GetCachedString(1275719693))
+        outputPath = writer.GetFilePath()
     End Sub
 
 #Region " Variáveis internas "
@@ -55,6 +56,7 @@ Public NotInheritable Class FiscalTextExporter
     Public Event CfopResolver As CfopResolverHandler
 
     Private writer As LogFileWriter
+    Private outputPath As String
 
     Private defaultAccount As String
     Private skipAccountCheck As Boolean
@@ -72,7 +74,7 @@ Public NotInheritable Class FiscalTextExporter
     End Sub
 
     Public Function GetOutputPath() As String
-        Return writer.GetFilePath()
+        Return outputPath
     End Function
 
 #Region " Funções privadas "
@@ -2163,7 +2165,7 @@ Public NotInheritable Class FiscalTextExporter
             ' nothing was set.
             If Not result AndAlso message = String.Empty Then message = StringResources.GetCachedString(1275715809)
             ' After a run that opened the file, the instance has no writer. A new instance is
-            ' needed for another export, or before calling ResetWriter or GetOutputPath.
+            ' needed for another export, or before calling ResetWriter; GetOutputPath still works.
             writer = Nothing
 
         End If
