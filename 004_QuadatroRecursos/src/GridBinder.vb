@@ -49,7 +49,7 @@ Public NotInheritable Class GridBinder
     ''' entries. When it is Nothing, one is built from the field types. A caller's array can be
     ''' changed in place by the collapse step below, because arrays are passed by reference.
     ''' </summary>
-    Public Sub Fill(ByVal title As String, ByVal sqlText As String, ByVal formats As String(), ByVal reserved As Boolean, ByVal longFormat As Boolean, ByVal loadedCallback As EventHandler(Of EventArgs))
+    Public Function Fill(ByVal title As String, ByVal sqlText As String, ByVal formats As String(), ByVal reserved As Boolean, ByVal longFormat As Boolean, ByVal loadedCallback As EventHandler(Of EventArgs)) As Boolean
         Dim querying As Boolean = False
         Try
             Dim cellText As String
@@ -96,7 +96,7 @@ Public NotInheritable Class GridBinder
                 grid.AutoRedraw = True
                 grid.Visible = True
                 grid.ResumeLayout()
-                Exit Sub
+                Return True
             End If
 
             If loadedCallback IsNot Nothing Then
@@ -286,11 +286,12 @@ Public NotInheritable Class GridBinder
             grid.Visible = True
             grid.AutoRedraw = True
             grid.ResumeLayout()
-            ' Errors are not rethrown, so the caller cannot tell that Fill failed.
+            ' Errors are not rethrown; the False result tells the caller that Fill failed.
             Call NORRARA.Geral.ExibeErros(ex, String.Empty)
-            Exit Sub
+            Return False
         End Try
-    End Sub
+        Return True
+    End Function
 
     'Define o alinhamento da coluna conforme o formato
     Private Sub SetColumnAlignment(ByVal columnIndex As Integer, ByVal cellText As String, ByVal formatText As String)

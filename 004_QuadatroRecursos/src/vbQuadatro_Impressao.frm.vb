@@ -155,7 +155,7 @@ Partial Public NotInheritable Class QueryForm
                            New String() {Constantes.vbQuadatro.StoredProcedure.NomeCampoFiltro, New String("@"c, 40) & StringResources.GetCachedString(1276641638)}, _
                            String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
-            Call mvoFormPesquisa.Fill(Constantes.vbQuadatro.Relatorios.CasesVariacao & _
+            mvbErroConsulta = Not mvoFormPesquisa.Fill(Constantes.vbQuadatro.Relatorios.CasesVariacao & _
                           Constantes.vbQuadatro.SufixoReportFile, vvCriterios, _
                           New String() {Constantes.vbQuadatro.StoredProcedure.NomeCampoFiltro, New String("@"c, 40) & StringResources.GetCachedString(1276641638)}, _
                           True, True, Nothing)
