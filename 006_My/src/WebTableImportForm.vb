@@ -30,7 +30,7 @@ Public NotInheritable Class WebTableImportForm
 
     ''' <summary>
     ''' TotalMinirec is added to and never reset, so the caller must pass 0 to get this run's total.
-    ''' Returns False with errosTabelas empty when the connection cannot be opened.
+    ''' Returns False with the connection error in errosTabelas when the connection cannot be opened.
     ''' </summary>
     Public Function ImportTables(ByRef resultados As System.Text.StringBuilder, ByRef errosTabelas As String, ByRef TotalMinirec As Integer) As Boolean
 
@@ -46,9 +46,7 @@ Public NotInheritable Class WebTableImportForm
 
         'WebService
 
-        Dim e As String = String.Empty
-        ' The connection error text is not passed back to the caller of ImportTables.
-        HostDB = OpenWebDatabase(e)
+        HostDB = OpenWebDatabase(errosTabelas)
         If HostDB Is Nothing Then
             Return False
         End If
