@@ -50,7 +50,7 @@ Partial Public NotInheritable Class SearchForm4
                         DocumentTypeTextBox.Text.StartsWith(StringResources.GetCachedString(1277112020), System.StringComparison.InvariantCultureIgnoreCase) OrElse
                         DocumentTypeTextBox.Text.StartsWith(StringResources.GetCachedString(1277111844), System.StringComparison.InvariantCultureIgnoreCase))
 
-        exibirDeb = AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & SearchKeyTextBox.Text & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), True, StringResources.GetCachedString(1276682617))
+        exibirDeb = AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), True, StringResources.GetCachedString(1276682617))
 
 
         If tipoNota Then
@@ -204,7 +204,7 @@ Partial Public NotInheritable Class SearchForm4
         End If
 
         If exibirDeb AndAlso AccountingRules.IsThirdFlagEnabled() Then
-            If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277124605), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & SearchKeyTextBox.Text & StringResources.GetCachedString(1277079195) & Val(ValueTextBox.Text), False)) <> 1 AndAlso
+            If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277124605), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1277079195) & Val(ValueTextBox.Text), False)) <> 1 AndAlso
                 AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276689951), StringResources.GetCachedString(1277015593) & 3 & StringResources.GetCachedString(1277015612) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1277127831) & SearchKeyTextBox.Text & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
 
                 popAcoes.AddMenu(StringResources.GetCachedString(1277139377), StringResources.GetCachedString(1277139351))
@@ -311,7 +311,7 @@ Partial Public NotInheritable Class SearchForm4
             If Not String.IsNullOrWhiteSpace(companyInfo.Serial) Then
                 Select Case CType(FormMode, OutputKind)
                     Case OutputKind.estoque
-                        seletor = CInt(Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277141092), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & SearchKeyTextBox.Text & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), False)))
+                        seletor = CInt(Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277141092), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), False)))
                         If String.IsNullOrWhiteSpace(companyInfo.Complement) OrElse (seletor > 0 AndAlso Not String.IsNullOrWhiteSpace(companyInfo.Document)) Then
                             popAcoes.AddMenu(StringResources.GetCachedString(1276641573), StringResources.GetCachedString(1277141108))
                         End If
@@ -340,13 +340,13 @@ Partial Public NotInheritable Class SearchForm4
                     Select Case CType(FormMode, OutputKind)
                         Case OutputKind.estoque, OutputKind.estoque_oferta
 
-                            If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277112146), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & SearchKeyTextBox.Text & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), False)) = 4 Then
+                            If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277112146), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), False)) = 4 Then
                                 pmnMarcas = New NORRARA.Visual.PopUpMenu
                                 pmnMarcas.Title = StringResources.GetCachedString(1277144715)
                                 pmnMarcas.AddMenu(StringResources.GetCachedString(1277144804), StringResources.GetCachedString(1277144609))
                                 pmnMarcas.AddMenu(StringResources.GetCachedString(1276641573), StringResources.GetCachedString(1277144630))
 
-                                Dim tempBool2 As Boolean = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277144577), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & SearchKeyTextBox.Text & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), False)) > 0.0R
+                                Dim tempBool2 As Boolean = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277144577), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), False)) > 0.0R
                                 pmnMarcas.AddMenu(StringResources.GetCachedString(1277144599), StringResources.GetCachedString(1277144697), False, False, tempBool2, True)
 
                                 popAcoes.AddMenu(pmnMarcas.Title, StringResources.GetCachedString(1277144654), False, False, True, True, pmnMarcas)
@@ -364,7 +364,7 @@ Partial Public NotInheritable Class SearchForm4
 
         If AppSession.Session.FeatureFlags.vvv() = NORRARA.Licencas.Lorrania.EdicoesQuadatro.juridico_completo Then
             If LCase(Trim(QuickSearchTextBox.Text)) <> StringResources.GetCachedString(1277118821) Then
-                If exibirDeb And Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277120557), StringResources.GetCachedString(1277144989), StringResources.GetCachedString(1276870961) & SearchKeyTextBox.Text & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), False)) = 1 Or
+                If exibirDeb And Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277120557), StringResources.GetCachedString(1277144989), StringResources.GetCachedString(1276870961) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), False)) = 1 Or
                         Not exibirDeb And ItemsCheckBox.Checked Then
                     popAcoes.AddMenu(StringResources.GetCachedString(1276641573), StringResources.GetCachedString(1277145080))
                     popAcoes.AddMenu(StringResources.GetCachedString(1277145031), StringResources.GetCachedString(1277144868), False, _documentSettings.ujm)
