@@ -31,6 +31,7 @@ Partial Public NotInheritable Class SelectionForm
 		Selecao = New NORRARA.Visual.Telas.frmSelecionar
 		Selecao.Hide()
 		If Not Selecao.PassarSQL(AppSession.GetDatabase, NovaBusca, False) Then
+			Selecao.Dispose()
 			Selecao = Nothing
 			NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276141137), MsgBoxStyle.Exclamation, "")
 			Exit Sub
@@ -45,6 +46,7 @@ Partial Public NotInheritable Class SelectionForm
 		
 		' Cancelling or leaving no row marked ends the import with the grid unchanged.
 		If Not Selecao.Ok Or Not Selecao.TemLinhaMarcada Then
+			Selecao.Dispose()
 			Selecao = Nothing
 			Exit Sub
 		End If
@@ -76,6 +78,7 @@ Partial Public NotInheritable Class SelectionForm
 			Next 
 		End With
 		
+		Selecao.Dispose()
 		Selecao = Nothing
 		IsLoading = False
 		
