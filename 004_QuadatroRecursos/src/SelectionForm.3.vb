@@ -97,7 +97,7 @@ Partial Public NotInheritable Class SelectionForm
                     Do Until rows.EOF
                         Dim foundRows As Integer() = Nothing
                         If GetResultsGrid().FindRow(0, rows.ValueStr(StringResources.GetCachedString(1276139470)), foundRows, False) Then
-                            For Each rowIndex As Integer In foundRows
+                            For Each rowIndex As Integer In foundRows.Reverse()
                                 GetResultsGrid().RemoveRow(rowIndex)
                             Next
                         End If
