@@ -1,0 +1,63 @@
+Imports System.Reflection
+Imports Quadatro.Recursos
+
+''' <summary>
+''' Issue 44, group 3: SelectionForm (#1276647189) opened from the dispatcher, in the session a
+''' licensed login (Basica) leaves, on a SQLite file made here.
+''' </summary>
+Public Class Issue44G3Tests
+
+    ''' <summary>
+    ''' Runs the action while a timer answers Yes to the message boxes, closes other dialogs and the
+    ''' pop-up menus (SelectionForm's closing shows one); returns what the action threw.
+    ''' </summary>
+    Private Shared Function ComSim(acao As Action) As List(Of Exception)
+        Dim erros As New List(Of Exception)
+        Using relogio As New Timer() With {.Interval = 50}
+            AddHandler relogio.Tick,
+                Sub()
+                    For Each menu In CType(GetType(ToolStripManager).GetField("toolstrips", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing), IEnumerable).Cast(Of Object)().ToList()
+                        Dim aberto As ContextMenuStrip = TryCast(If(TypeOf menu Is WeakReference, DirectCast(menu, WeakReference).Target, menu), ContextMenuStrip)
+                        If aberto IsNot Nothing AndAlso aberto.Visible Then aberto.Close()
+                    Next
+                    For Each janela As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                        janela.DialogResult = If(janela.GetType().Name.Contains("MessageBox"), DialogResult.Yes, DialogResult.Cancel)
+                        janela.Close()
+                    Next
+                End Sub
+            relogio.Start()
+            Try : acao() : Catch ex As Exception : erros.Add(If(ex.InnerException, ex)) : End Try
+            relogio.Stop()
+        End Using
+        Return erros
+    End Function
+
+    ''' <summary>
+    ''' Returning an order's items (ImportRowsFromDatabase, answered Yes) when its product fills two
+    ''' grid rows: both rows go and the product comes back once (removed in ascending order, the
+    ''' second removal hit the grid's new row: InvalidOperationException).
+    ''' </summary>
+    <Fact>
+    Public Sub SelectionForm_RetornoDeItens_ProdutoEmDuasLinhasVoltaUmaVez()
+        Dim arquivo As String = AbrirSessaoLicenciada("g44g3", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica)
+        AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
+        Try
+            ComSim(Sub() FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276647189)))
+            Dim tela As SelectionForm = Quadatro.Recursos.My.MyProject.Forms.SelectionForm
+            Dim rs As NORRARA.Dados.Recordset = Nothing
+            AppSession.GetDatabase().TBExecutaSql("CREATE TABLE Fin_FichaMovimento (CodLancto INTEGER, Produto TEXT, TipoNota TEXT, CodBarra TEXT)", rs, "", False, "", False)
+            AppSession.GetDatabase().TBExecutaSql("INSERT INTO Fin_FichaMovimento VALUES (" & Val(tela.GetReferenceTextBox().Text) & ", 'P1', '1', '789')", rs, "", False, "", False)
+            tela.GetResultsGrid().Rows = 2
+            tela.GetResultsGrid().SetValue(0, 0, "P1")
+            tela.GetResultsGrid().SetValue(1, 0, "P1")
+            Dim erros = ComSim(Sub() GetType(SelectionForm).GetMethod("ImportRowsFromDatabase", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tela, Nothing))
+            Dim linhas As Integer = Enumerable.Range(0, tela.GetResultsGrid().Rows).Count(Function(r) tela.GetResultsGrid().TextMatrix(r, 0) = "P1")
+            ComSim(Sub() tela.Close())
+            Assert.Empty(erros)
+            Assert.Equal(1, linhas)
+        Finally
+            FecharJanelasESessao(arquivo)
+        End Try
+    End Sub
+
+End Class
