@@ -9,16 +9,20 @@ Public Class Issue44G3Tests
 
     ''' <summary>
     ''' Runs the action while a timer answers Yes to the message boxes, closes other dialogs and the
-    ''' pop-up menus (SelectionForm's closing shows one); returns what the action threw.
+    ''' pop-up menus (SelectionForm's closing shows one) or picks their item escolha; returns what
+    ''' the action threw.
     ''' </summary>
-    Private Shared Function ComSim(acao As Action) As List(Of Exception)
+    Private Shared Function ComSim(acao As Action, Optional escolha As String = Nothing) As List(Of Exception)
         Dim erros As New List(Of Exception)
         Using relogio As New Timer() With {.Interval = 50}
             AddHandler relogio.Tick,
                 Sub()
                     For Each menu In CType(GetType(ToolStripManager).GetField("toolstrips", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing), IEnumerable).Cast(Of Object)().ToList()
                         Dim aberto As ContextMenuStrip = TryCast(If(TypeOf menu Is WeakReference, DirectCast(menu, WeakReference).Target, menu), ContextMenuStrip)
-                        If aberto IsNot Nothing AndAlso aberto.Visible Then aberto.Close()
+                        If aberto Is Nothing OrElse Not aberto.Visible Then Continue For
+                        Dim item As ToolStripItem = aberto.Items.Cast(Of ToolStripItem)().FirstOrDefault(Function(i) i.Text = escolha)
+                        If item IsNot Nothing Then item.PerformClick()
+                        aberto.Close()
                     Next
                     For Each janela As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
                         janela.DialogResult = If(janela.GetType().Name.Contains("MessageBox"), DialogResult.Yes, DialogResult.Cancel)
@@ -55,6 +59,29 @@ Public Class Issue44G3Tests
             ComSim(Sub() tela.Close())
             Assert.Empty(erros)
             Assert.Equal(1, linhas)
+        Finally
+            FecharJanelasESessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' SearchResultsForm (#1276643488, edition Plus): picking "Abrir o subitem deste item" on a row
+    ''' opens the row's item (its Tag 1: RecordForm11; every item had the key "Ok", which opens the
+    ''' table settings: NotSupportedException).
+    ''' </summary>
+    <Fact>
+    Public Sub SearchResultsForm_AbrirOSubitem_AbreOItem()
+        Dim arquivo As String = AbrirSessaoLicenciada("g44g3", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Plus)
+        AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
+        Try
+            ComSim(Sub() FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276643488)))
+            Dim busca As SearchResultsForm = Application.OpenForms.OfType(Of SearchResultsForm)().Single()
+            Dim linha As ListViewItem = busca.ResultList.Items.Add("Item")
+            linha.Tag = "1" : linha.SubItems.Add("Sub").Tag = "7"
+            linha.Selected = True
+            Dim erros = ComSim(Sub() GetType(SearchResultsForm).GetMethod("submenu", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(busca, New Object() {Nothing}), "Abrir o subitem deste item")
+            Assert.Empty(erros)
+            Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is RecordForm11 AndAlso f.Visible)
         Finally
             FecharJanelasESessao(arquivo)
         End Try
