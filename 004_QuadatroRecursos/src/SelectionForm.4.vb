@@ -31,6 +31,7 @@ Partial Public NotInheritable Class SelectionForm
 		Selecao = New NORRARA.Visual.Telas.frmSelecionar
 		Selecao.Hide()
 		If Not Selecao.PassarSQL(AppSession.GetDatabase, NovaBusca, False) Then
+			Selecao.Dispose()
 			Selecao = Nothing
 			NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276141137), MsgBoxStyle.Exclamation, "")
 			Exit Sub
@@ -45,6 +46,7 @@ Partial Public NotInheritable Class SelectionForm
 		
 		' Cancelling or leaving no row marked ends the import with the grid unchanged.
 		If Not Selecao.Ok Or Not Selecao.TemLinhaMarcada Then
+			Selecao.Dispose()
 			Selecao = Nothing
 			Exit Sub
 		End If
@@ -59,7 +61,7 @@ Partial Public NotInheritable Class SelectionForm
 		' Every imported row reuses the value in column 13 of the first data row. For example, 2.5
 		' there gives 2.5 on each new row, and an empty grid gives 1.
 		If GetResultsGrid.Rows > 0 Then
-			VLRAUXIL = NORRARA.Numeros.ValEx(GetResultsGrid.TextMatrix(1, 13), NORRARA.Numeros.TiposNumerosValEx.Normal)
+			VLRAUXIL = NORRARA.Numeros.ValEx(GetResultsGrid.TextMatrix(0, 13), NORRARA.Numeros.TiposNumerosValEx.Normal)
 		End If
 		
 		' A zero or negative value is replaced by 1, so imported rows never carry a value below 1.
@@ -76,6 +78,7 @@ Partial Public NotInheritable Class SelectionForm
 			Next 
 		End With
 		
+		Selecao.Dispose()
 		Selecao = Nothing
 		IsLoading = False
 		
