@@ -103,25 +103,19 @@ Partial Public Class MainForm
                 Next
             Next
             MedtArquivos = Nothing
-
-            Me.MainList.LargeImageList = Me.SetListImages
-            Me.MainList.SmallImageList = Me.SetListImages
-            Me.MainTree.ImageList = Me.SetTreeImages
-
-            ' The search list reuses the 16-pixel tree images, not the list images.
-            Me.SetSearchList.LargeImageList = Me.SetTreeImages
-            Me.SetSearchList.SmallImageList = Me.SetTreeImages
-
-            Me.MainList.Visible = True
         Catch ex As Exception
-            Me.MainList.LargeImageList = Me.SetListImages
-            Me.MainList.SmallImageList = Me.SetListImages
-            Me.MainTree.ImageList = Me.SetTreeImages
-            Me.SetSearchList.LargeImageList = Me.SetTreeImages
-            Me.SetSearchList.SmallImageList = Me.SetTreeImages
-            Me.MainList.Visible = True
             NORRARA.Geral.ExibeErros(ex, String.Empty)
         End Try
+
+        Me.MainList.LargeImageList = Me.SetListImages
+        Me.MainList.SmallImageList = Me.SetListImages
+        Me.MainTree.ImageList = Me.SetTreeImages
+
+        ' The search list reuses the 16-pixel tree images, not the list images.
+        Me.SetSearchList.LargeImageList = Me.SetTreeImages
+        Me.SetSearchList.SmallImageList = Me.SetTreeImages
+
+        Me.MainList.Visible = True
 
     End Sub
 
