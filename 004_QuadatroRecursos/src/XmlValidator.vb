@@ -53,7 +53,6 @@ Public NotInheritable Class XmlValidator
 			RetFlag = True
 
 			Dim ODocXML As New XmlDocument
-			Dim OSchemaXML As New System.Xml.Schema.XmlSchema
 			Dim Caminho As String = NORRARA.Arquivos.RetornaPastaTemp(StringResources.GetCachedString(1276642015)) & "\NFe"
 			Dim CaminhoPasta As String = Caminho
 			Dim IDSFW As String = String.Empty
@@ -152,7 +151,6 @@ Public NotInheritable Class XmlValidator
 				If (ODocXML.Schemas.Count > 0) Then ODocXML.Validate(Nothing)
 			End If
 
-			OSchemaXML = Nothing
 			ODocXML = Nothing
 			RetFlag = Sucesso
 		Catch ex As Exception
