@@ -1525,11 +1525,11 @@ Partial Public NotInheritable Class Formatacao
         AAAA_MM_DD = Japones
         AnoMesDia = Japones
         Completa = DataLonga
-        ' Names 004's finance screens use (group 3): day/month/year.
+        ' Names 004's finance screens use: day/month/year.
         DDMMAAAA = Brasil
         DD_MM_AAAA = Brasil
         DiaMesAno = Brasil
-        ' Names 004's report engine uses (group 5): day/month/year, year first, the long date.
+        ' Names 004's report engine uses: day/month/year, year first, the long date.
         Data = Brasil
         DataCurta = Brasil
         fmd_Padrao = Padrao
@@ -1546,25 +1546,25 @@ Partial Public NotInheritable Class Formatacao
         EF = Padrao
         ' Names used by 006_My (RepVendas).
         DataHoraSemSeg = Padrao
-        ' Names 004 uses (group 7).
+        ' Names 004's record editors use.
         Extenso = DataLonga
-        ' Format 004 names (group 7) that matches none above: a value of its own (Formata_Data gives it its default).
+        ' Format 004's record editors name that matches none above: a value of its own (Formata_Data gives it its default).
         Vetorial = 8
-        ' Names 004 uses (group 6): month/year.
+        ' Names 004's report and query screens use: month/year.
         dsdt = Brasil
         MesAno = MonthYear
-        ' Names 004 uses (group 8): year-month-day and day/month/two-digit year (time not shown).
+        ' Names 004's record and consulta screens use: year-month-day and day/month/two-digit year (time not shown).
         AAMMDD = Japones
         DD_MM_AA_HH_MM = dd_mm_aa
-        ' Name 004 uses (group 5, ReportForm's monthly report): month/year.
+        ' Name 004 uses (ReportForm's monthly report): month/year.
         fdMes = MonthYear
-        ' Name 004's ReportForm3 (group 5) uses in its period captions: the abbreviated date.
+        ' Name 004's ReportForm3 uses in its period captions: the abbreviated date.
         DataAbreviada = dd_mm_aa
-        ' Name 004's ReportGridForm2 (group 5) uses: day/month/year, as Data.
+        ' Name 004's ReportGridForm2 uses: day/month/year, as Data.
         Datas = Brasil
     End Enum
 
-    ''' <summary>Names 004 uses (group 6): the date of a field as text, plain or in a given format.</summary>
+    ''' <summary>Names 004's report and query screens use: the date of a field as text, plain or in a given format.</summary>
     Public Shared Function FormataData(ByVal Texto As Object) As String
         Return Formata_Data(CStr(Texto))
     End Function

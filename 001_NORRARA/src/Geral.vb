@@ -452,7 +452,7 @@ Public NotInheritable Class Geral
         ' Nomes usados por 002: saída e código de retorno capturados, como CmdEx_2.
         Erro = CmdEx_2
         MensagemFinal = CmdEx_2
-        ' Name 004's stock screens use (group 4): run without showing the console window.
+        ' Name 004's stock screens use: run without showing the console window.
         Oculto = CmdEx
     End Enum
 

@@ -11,9 +11,9 @@ Partial Public NotInheritable Class Numeros
         ' Names 003 and 004 use for the plain number parsing.
         Padrao = ValExNumero
         Normal = ValExNumero
-        ' Name 004 uses (group 2, FiscalItemRules): plain number, sign or not.
+        ' Name 004 uses (FiscalItemRules): plain number, sign or not.
         ValExComOuSemSinal = ValExNumero
-        ' Names 004's stock screens (group 4) use: plain number, money.
+        ' Names 004's stock screens use: plain number, money.
         Nenhum = ValExNumero
         ConverterVirgulaEmPonto = ValExNumero
         teDDFW_GetValDouble = ValExNumero
@@ -21,14 +21,14 @@ Partial Public NotInheritable Class Numeros
         Valor = ValExMoeda
         ' Names used by 006_My (RepVendas).
         cnFloat = ValExNumero
-        ' Names 004 uses (group 7): plain number parsing.
+        ' Names 004's record editors use: plain number parsing.
         [Decimal] = ValExNumero
         Duplo = ValExNumero
-        ' Name 004 uses (group 7, RecordEditForm15): plain number parsing.
+        ' Name 004 uses (RecordEditForm15): plain number parsing.
         CastForcado = ValExNumero
-        ' Name 004's report builders (group 5) use for a quantity: a plain number.
+        ' Name 004's report builders use for a quantity: a plain number.
         Quantidade = ValExNumero
-        ' Names 004 uses (group 8): plain number (integer parsing, no sign).
+        ' Names 004's record and consulta screens use: plain number (integer parsing, no sign).
         Inteiro = ValExNumero
         [Integer] = ValExNumero
         sem_sinal = ValExNumero
@@ -693,7 +693,7 @@ Partial Public NotInheritable Class Numeros
     End Function
 
     ''' <summary>
-    ''' Names 004 uses (group 6) for the number held in a field's value: they hand on to Valor.
+    ''' Names 004's report and query screens use for the number held in a field's value: they hand on to Valor.
     ''' </summary>
     Public Shared Function ValorSngDouble(ByVal Numero As Object) As Double
         Return Valor(Numero)
@@ -707,7 +707,7 @@ Partial Public NotInheritable Class Numeros
         Return Valor(Numero)
     End Function
 
-    ''' <summary>Name 004 uses (group 6): the number held in a field's value, as text.</summary>
+    ''' <summary>Name 004's report and query screens use: the number held in a field's value, as text.</summary>
     Public Overloads Shared Function ToString(ByVal Numero As Object) As String
         Return CStr(Valor(Numero))
     End Function

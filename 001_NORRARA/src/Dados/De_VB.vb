@@ -31,7 +31,7 @@ Namespace Dados
         [Default] = Access
         ' Name 004 uses for a local Access file (added for 004).
         Local_MDB = Access
-        ' Name 004's SettingsForm uses for SQL Server (group 1).
+        ' Name 004's SettingsForm uses for SQL Server.
         MSSQLServer = SqlServer
     End Enum
 
@@ -88,7 +88,7 @@ Namespace Dados
         tMoney = dbDouble
         tDate = dbDate
         tDateTime = dbDate
-        ' Field-type names 004's report engine compares Recordset.FieldType with (added for 004, group 5).
+        ' Field-type names 004's report engine compares Recordset.FieldType with (added for 004).
         wsfCurrency = dbDouble
         wsfDouble = dbDouble
         wsfNumeric = dbDouble
@@ -108,17 +108,17 @@ Namespace Dados
         Config
         ' Name 004 uses (added for 004).
         InsercaoRegistro = Gravar
-        ' Names 004's finance files use (group 3).
+        ' Names 004's finance files use.
         Informacao = Outros
         Complemento = Outros
-        ' Names 004's stock screens (group 4) use.
+        ' Names 004's stock screens use.
         Alteracao = Gravar
-        ' Name 004 uses (group 7).
+        ' Name 004's record editors use.
         Adicao = Gravar
-        ' Names 004's record screens use (group 8).
+        ' Names 004's record screens use.
         Gravacao = Gravar
         Sistema = Outros
-        ' Name 004's SettingsForm uses (group 1).
+        ' Name 004's SettingsForm uses.
         Diversos = Outros
     End Enum
 
@@ -132,17 +132,17 @@ Namespace Dados
         bteGComMovRegistroAnterior = Anterior
         bteGComMovProximoRegistro = Proximo
         bteGComMovUltimoRegistro = Ultimo
-        ' Names 004's finance screens use (group 3).
+        ' Names 004's finance screens use.
         mvPrimeiro = Primeiro
         mvAnterior = Anterior
         mvProximo = Proximo
         mvUltimo = Ultimo
-        ' Names 004 uses (group 2, CertificadoFundoForm).
+        ' Names 004 uses (CertificadoFundoForm).
         First = Primeiro
         Previous = Anterior
         [Next] = Proximo
         Last = Ultimo
-        ' Names 004's stock screens (group 4) use: navigation, and the kinds of a stock movement.
+        ' Names 004's stock screens use: navigation, and the kinds of a stock movement.
         PrimeiroReg = Primeiro
         eMovPrimeiro = Primeiro
         eMovAnterior = Anterior
@@ -158,7 +158,7 @@ Namespace Dados
         MovSaida = 9
         MovTrfEnv = 10
         MovTrfRec = 11
-        ' Names 004 uses (group 7, record editors) for the same four moves.
+        ' Names 004's record editors use for the same four moves.
         VaiPrimeiro = Primeiro
         tmPrimeiro = Primeiro
         tmFirst = Primeiro
@@ -178,19 +178,19 @@ Namespace Dados
         tmLast = Ultimo
         MovFim = Ultimo
         Final = Ultimo
-        ' Kinds 004 passes under this type (group 7): the edit states are group 4's Eh* kinds; the others get values of their own.
+        ' Kinds 004's record editors pass under this type: the edit states are the stock screens' Eh* kinds; the others get values of their own.
         movUp = 12
         movDown = 13
         enuDefault = 14
         enuInclusao = EhInclusao
         enuEdicao = EhAlteracao
         enuExclusao = EhExclusao
-        ' Names 004 uses (group 6, PrintPreviewForm's page buttons).
+        ' Names 004 uses (PrintPreviewForm's page buttons).
         PrimeiroRegistro = Primeiro
         AnteriorRegistro = Anterior
         ProximoRegistro = Proximo
         UltimoRegistro = Ultimo
-        ' Names 004's record screens use (group 8): navigation, and the movement kinds
+        ' Names 004's record screens use: navigation, and the movement kinds
         ' RecordMaintenanceForm3 registers (new values after the four moves).
         TipoPrimeiro = Primeiro
         TipoAnterior = Anterior
@@ -290,11 +290,11 @@ Namespace Visual
         ' Page orientations 004 gives the print preview (added for 004).
         Portrait
         Landscape
-        ' Layouts 004's finance reports ask for (group 3).
+        ' Layouts 004's finance reports ask for.
         Lista
         UmaTabelaPorPagina
         UmaTabelaPorPessoa
-        ' Names 004's stock screens (group 4) use (other versions' vocabulary; Cancelado = no mode chosen).
+        ' Names 004's stock screens use (other versions' vocabulary; Cancelado = no mode chosen).
         Cancelado = Nenhum
         Manual = 9
         Automatico = 10
@@ -304,21 +304,21 @@ Namespace Visual
         Tela = 14
         Imprimir = 15
         Visualizar = 16
-        ' Names 004 uses (group 7): quick / dot-matrix printing is the text mode, graphic printing the HTML one.
+        ' Names 004's record editors use: quick / dot-matrix printing is the text mode, graphic printing the HTML one.
         Rapida = Texto
         ImpMatricial = Texto
-        ' Names 004's report screens use (group 6). PrintOptionsDialog answers Padrao (standard
+        ' Names 004's report screens use. PrintOptionsDialog answers Padrao (standard
         ' print), Visualizacao (preview), Duplex, Raw or Nenhum (cancelled); the screens compare the
         ' answer with Texto/HTML under these names: the printer copy is text, the preview is HTML.
         Duplex
         Raw
-        ' Print modes 004 names (group 7) that match none above: values of their own.
+        ' Print modes 004's record editors name that match none above: values of their own.
         ImpTela
         ImpNewPage
         ImpMV
         ComCusto
         SemCusto
-        ' Modes of 004's report engine (group 5) that the code tells apart: values of their own.
+        ' Modes of 004's report engine that the code tells apart: values of their own.
         VisualizarExcel
         Direta
         Epson
@@ -336,13 +336,13 @@ Namespace Visual
         Assinaturas = HTML
         Relatorio = HTML
         Excel = XLS
-        ' Name 004's report screens (group 5) use: the export to a spreadsheet (ReportForm4).
+        ' Name 004's report screens use: the export to a spreadsheet (ReportForm4).
         Exportar = XLS
         Cancelada = Nenhum
         Cancelar = Nenhum
         mCancelar = Nenhum
         ImprimirCancelar = Nenhum
-        ' Name 004's ReportForm3 (group 5) compares with when the print-mode choice is cancelled.
+        ' Name 004's ReportForm3 compares with when the print-mode choice is cancelled.
         NaoImprimir = Nenhum
         Abortar = Nenhum
         Fechado = Nenhum
@@ -350,14 +350,14 @@ Namespace Visual
         nulo = Nenhum
         mipNada = Nenhum
         Todos = Nenhum
-        ' Names of 004's report builders (group 5, ReportBuilder2): miTexto is the text preview (one piece
+        ' Names of 004's report builders (ReportBuilder2): miTexto is the text preview (one piece
         ' passes it where another passes Padrao); VisualInstancia the other preview; the statement's layouts.
         miTexto = Texto
         VisualInstancia = HTML
         ImpressaoTexto = Texto
         ImpressaoFormatada = HTML
-        ' Print modes 004 names (group 7) that match none above: values of their own, for the report helpers (004 group 5) to tell apart.
-        ' Names 004's record/consulta screens use (group 8): a cancelled choice (Nenhum), the page
+        ' Print modes 004's record editors name that match none above: values of their own, for the report helpers to tell apart.
+        ' Names 004's record/consulta screens use: a cancelled choice (Nenhum), the page
         ' orientations, and the graphic (HTML) or text output. NaTela/NaImpressora/Imprimir: the
         ' screen is the HTML preview, the printer and "print" the text output (guess from the names).
         Cancel = Nenhum
@@ -382,12 +382,12 @@ Namespace Visual
         Ativa = 4
         Desativada = 5
         Suspensa = 6
-        ' Names 004's stock screens (group 4) use.
+        ' Names 004's stock screens use.
         NaoConsultado = NaoTem
         Pendente = Desatualizada
         Consultado = Pronta
         Atualizada = Pronta
-        ' Names 004's query screens use (group 6): each screen sets its own first name on load
+        ' Names 004's query screens use: each screen sets its own first name on load
         ' (the value 1 where others write CType(1, ...)) and, after a grid query while it still
         ' holds that, its second name (the value 2). The names a screen sets when a report type
         ' changes the style are the third state.
@@ -455,13 +455,13 @@ Namespace Visual
         NaoDisponivel = Processando
         NaoAplicavel = Processando
         SomaScalar = Processando
-        ' Names 004's ReportForm3 (group 5) uses: the style off / on when the report type changes
+        ' Names 004's ReportForm3 uses: the style off / on when the report type changes
         ' (ApplyQueryStatusStyle's Desativada / Ativa), and its load / after-query pair.
         Desabilitada = Desativada
         Habilitada = Ativa
         JaListado = Desatualizada
         ListandoAgora = Pronta
-        ' Names 004's consulta screens use (group 8). Each screen has its own pair: the state it
+        ' Names 004's consulta screens use. Each screen has its own pair: the state it
         ' sets while the criteria are new or changed (here Desatualizada) and the state after the
         ' query ran (Pronta); the screens only compare with the first of their pair.
         scInicial = Desatualizada
@@ -493,7 +493,7 @@ Namespace Visual
         Desbloqueado = Pronta
         TodosCabecalhos = Desatualizada
         TodosItens = Pronta
-        ' Names 004's ReportForm uses (group 5): the pair it sets when a report type changes (as
+        ' Names 004's ReportForm uses: the pair it sets when a report type changes (as
         ' Bloqueado/Desbloqueado), the state after a grid query, and the one it sets after printing
         ' from that state (the third state, as NaoAplicavel; no value shown).
         Bloqueada = Desatualizada
@@ -534,7 +534,7 @@ Namespace Visual
         tdCaracter = Texto
         TipoString = Texto
         Geral = Texto
-        ' Name 004's report screens (group 5) use for key columns kept as text (ReportForm4).
+        ' Name 004's report screens use for key columns kept as text (ReportForm4).
         tdPreFixacao = Texto
         Padrao = Texto
         Inteiro = Inteiros
@@ -594,11 +594,11 @@ Namespace Visual
         dsBase = Texto
         BooleanNumerico = Check
         Perodo
-        ' Names 004's finance screens use (group 3): a code column, a free column, a hidden one.
+        ' Names 004's finance screens use: a code column, a free column, a hidden one.
         tdCodigo = Texto
         Auto = Texto
         Hide = Bloqueado
-        ' Names 004's stock screens (group 4) use.
+        ' Names 004's stock screens use.
         Caracter2 = Texto
         CaractereTexto = Texto
         Memo = Texto
@@ -613,9 +613,9 @@ Namespace Visual
         Coringa = 14
         MesAno = 15
         Automatico = 16
-        ' Name 004's ConfigForm (group 1) gives its code boxes (taken as text).
+        ' Name 004's ConfigForm gives its code boxes (taken as text).
         CodigoAuxiliar = Texto
-        ' Names 004 uses (group 7, record editors).
+        ' Names 004's record editors use.
         IDProprio = Inteiros
         Numero_SemLateralEsquerda = Inteiros
         Inteiro64bits = Inteiros
@@ -630,13 +630,13 @@ Namespace Visual
         Tx = Texto
         TextoEspecial = Texto
         Nenhum = Texto
-        ' Names 004 uses for code boxes (group 7, RecordEditorForm6/10): whole numbers.
+        ' Names 004 uses for code boxes (RecordEditorForm6/10): whole numbers.
         tdOrdens = Inteiros
         Tipo = Inteiros
-        ' Kinds 004 names (group 7) that match none above: values of their own.
+        ' Kinds 004's record editors name that match none above: values of their own.
         TipoFormula = 17
         Nota = 18
-        ' Names 004's report screens use (group 6).
+        ' Names 004's report screens use.
         Characters = Texto
         dbText = Texto
         tdPath = Texto
@@ -653,15 +653,15 @@ Namespace Visual
         dbDouble = Decimais
         Marcacao = Check
         Associado_CodigoOuNome = NumerosLetras
-        ' Name 004's ReportForm3 (group 5) gives its reference box (a code quoted as text).
+        ' Name 004's ReportForm3 gives its reference box (a code quoted as text).
         ListaValida = Texto
-        ' Names 004's ReportGridForm2 (group 5) uses: a value/quantity column (decimals), whole
+        ' Names 004's ReportGridForm2 uses: a value/quantity column (decimals), whole
         ' numbers, and a code box for a general search (code or name, as Associado_CodigoOuNome).
         VlrQtd = Decimais
         NumericoInteiros = Inteiros
         Parametro_BuscaGeral = NumerosLetras
         Natureza_CodigoOuNome = NumerosLetras
-        ' Names 004's record/consulta screens use (group 8).
+        ' Names 004's record/consulta screens use.
         TextBox = Texto
         TextBoxAuto = Texto
         TextoSemAcentos = Texto
@@ -683,7 +683,7 @@ Namespace Visual
         TextoSimNao = Check
         EscondidoNum = Bloqueado
         OculParOrdem = Bloqueado
-        ' Names 004's ReportForm uses (group 5): any value (the free type); a CPF box (a value of its own).
+        ' Names 004's ReportForm uses: any value (the free type); a CPF box (a value of its own).
         [Variant] = Livre
         Cpf = 19
     End Enum
@@ -694,14 +694,14 @@ Namespace Visual
         ' Outputs 004 uses (added for 004).
         PDF
         Excel
-        ' Name 004's finance screens use (group 3): the output shown on screen.
+        ' Name 004's finance screens use: the output shown on screen.
         Visualizar = Tela
-        ' No output chosen (004 group 2, CertificadoFundoForm resets the mode to it).
+        ' No output chosen (004's CertificadoFundoForm resets the mode to it).
         Nenhuma
-        ' Names 004's stock screens (group 4) use.
+        ' Names 004's stock screens use.
         Video = Tela
         SaidaTela = Tela
-        ' Name 004's report screens (group 5) use: printed output.
+        ' Name 004's report screens use: printed output.
         Impresso = Impressora
         Preview = Tela
         enParaImpressora = Impressora
@@ -713,19 +713,19 @@ Namespace Visual
         SaidaFormulario = 5
         Grade = 6
         Indefinido = 7
-        ' Name 004's ConfigForm (group 1) gives the output of its report (taken as the screen).
+        ' Name 004's ConfigForm gives the output of its report (taken as the screen).
         maizena = Tela
-        ' Names 004 uses (group 7).
+        ' Names 004's record editors use.
         vazio = Nenhuma
-        ' Outputs 004 names (group 7) that match none above: values of their own.
+        ' Outputs 004's record editors name that match none above: values of their own.
         WordDoc = 8
         Disp = 9
         telaTotem = 10
-        ' Names 004 uses (group 6): printing now or to the printer, on screen or preview, and
+        ' Names 004's report screens use: printing now or to the printer, on screen or preview, and
         ' the reset after printing (the field's first value).
         Imediato = Impressora
         Nenhum = Tela
-        ' Names 004's record screens use (group 8): straight to the printer, and the two output
+        ' Names 004's record screens use: straight to the printer, and the two output
         ' modes QuickSave switches between (the program's own video output, the legacy default).
         Direto = Impressora
         SistemaQUADATROVideo
@@ -736,7 +736,7 @@ Namespace Visual
         CalView_Compact = 0
         CalView_Reduced = 1
         CalView_Normal = 2
-        ' Name 004 uses (group 6, CalendarReportForm).
+        ' Name 004 uses (CalendarReportForm).
         Normal = CalView_Normal
     End Enum
 End Namespace
@@ -750,7 +750,7 @@ Namespace Visual.Chart
         ChartBarsHorizontal
         ChartCombinedBars
         ChartCombinedBarsHorizontal
-        ' Name 004 uses (group 6, ReportFilterForm4).
+        ' Name 004 uses (ReportFilterForm4).
         Linha = ChartLines
     End Enum
 

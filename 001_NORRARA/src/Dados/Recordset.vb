@@ -278,12 +278,12 @@ Namespace Dados
       End Get
     End Property
 
-    ''' <summary>Whether the recordset has a column of that name (added for 004, group 5: PdfReportBuilder).</summary>
+    ''' <summary>Whether the recordset has a column of that name (added for 004: PdfReportBuilder).</summary>
     Public Function FieldExists(ByVal FieldName As String) As Boolean
       Return FieldIndex(FieldName) >= 0
     End Function
 
-    ''' <summary>The rows whose field equals the value (added for 004, group 5: ReportForm3), as ExtrairRecordset.</summary>
+    ''' <summary>The rows whose field equals the value (added for 004: ReportForm3), as ExtrairRecordset.</summary>
     Public Function SubSet(ByVal CampoTestar As String, ByVal ValorTestar As Object, Optional ByVal CampoRetornar As String = "") As Recordset
       Return ExtrairRecordset(CampoTestar, ValorTestar, CampoRetornar)
     End Function

@@ -200,7 +200,7 @@ Public Class FlexGrid
 
     ''' <summary>
     ''' Acrescenta uma linha com os valores dados, um por coluna; um Boolean marca ou desmarca a célula
-    ''' (added for 004, group 7: RecordEditForm2 fills a selection grid with it).
+    ''' (added for 004: RecordEditForm2 fills a selection grid with it).
     ''' </summary>
     Public Sub SetRow(ByVal Valores() As Object)
         Dim Linha As Integer = Me.AddRow()
@@ -422,7 +422,7 @@ Public Class FlexGrid
 
     ''' <summary>
     ''' Insere logo abaixo da linha dada uma cópia dela (o texto de cada coluna) e devolve o índice
-    ''' da cópia (added for 004, group 5: ReportGridForm2 splits a row in two).
+    ''' da cópia (added for 004: ReportGridForm2 splits a row in two).
     ''' </summary>
     Public Function DuplicateRow(ByVal Row As Integer) As Integer
         Dim copia As Integer = Me.InsertRow(Row + 1)

@@ -28,18 +28,18 @@ Namespace Visual
             AguardandoConfirmacao = Yellow
             Amarelo = Yellow
             Atencao = Yellow
-            ' Names 004's finance screens use (group 3): changed and not saved red, saved or nothing
+            ' Names 004's finance screens use: changed and not saved red, saved or nothing
             ' to save green, deleted back to new (gray).
             NotSaved = Red
             Modified = Red
             Info = Green
             NoData = Green
             Deleted = Gray
-            ' Names 004 uses (group 2, CertificadoFundoForm): saved, attention, gray (new/unchanged).
+            ' Names 004 uses (CertificadoFundoForm): saved, attention, gray (new/unchanged).
             Normal = Green
             Attention = Yellow
             Read_Only = Gray
-            ' Names 004's stock screens (group 4) use: saved/ok green, changed/error red, new/empty gray, warning yellow.
+            ' Names 004's stock screens use: saved/ok green, changed/error red, new/empty gray, warning yellow.
             Saved = Green
             eFlagOK = Green
             sucesso = Green
@@ -69,11 +69,11 @@ Namespace Visual
             ParteFile = Yellow
             CampoPrincipal = Yellow
             Blue = Yellow
-            ' Names 004's ConfigForm (group 1) uses: expanded yes green, no red, blinking (gray state) yellow.
+            ' Names 004's ConfigForm uses: expanded yes green, no red, blinking (gray state) yellow.
             Yes = Green
             No = Red
             Blink = Yellow
-            ' Names 004 uses (group 7, record editors). Each editor signals after saving
+            ' Names 004's record editors use. Each editor signals after saving
             ' If(saved, A, If(IsGray, B, C)) and after deleting If(deleted, C, If(IsGray, B, A)):
             ' A is the saved sign (green), B the new-record sign (gray), C the changed sign (red).
             Aguardando = Gray
@@ -124,7 +124,7 @@ Namespace Visual
             [Up] = Green
             Vazio = Green
             Void = Gray
-            ' Names 004's record screens use (group 8): saved/found green; changed, not saved or
+            ' Names 004's record screens use: saved/found green; changed, not saved or
             ' failed red; new, empty or read-only gray; data missing or not coherent yellow.
             Registrado = Green
             Registered = Green
