@@ -1,5 +1,5 @@
 ''' <summary>
-''' Names 004's report engine (group 5) uses (added for 004): FormataDatas, FormatoData and FormatData
+''' Names 004's report engine uses (added for 004): FormataDatas, FormatoData and FormatData
 ''' and Formata are FormataData (a field value as a date, empty when there is none); FormatoNumero and bgk are
 ''' Formata_Numeros; Formata_Moeda with a number of decimals formats with that many.
 ''' </summary>

@@ -1,6 +1,7 @@
 ''' <summary>
-''' Names 004's report builders (group 5) use to read a field value as a number (added for 004): each
-''' takes the value as the recordset hands it (text, number or DBNull) and hands on to Val.
+''' Names 004 uses to read a field value as a number (added for 004): the report builders' names
+''' take the value as the recordset hands it (text, number or DBNull) and hand on to Val;
+''' RecordMaintenanceForm4's FormataPrevenda reads it through ValEx.
 ''' </summary>
 Partial Public NotInheritable Class Numeros
 
@@ -9,7 +10,7 @@ Partial Public NotInheritable Class Numeros
         Return Val(Convert.ToString(Valor))
     End Function
 
-    ' ReportForm4 (004 group 5): amounts of the cash-flow rows.
+    ' ReportForm4: amounts of the cash-flow rows.
     Public Shared Function ValorInt(Valor As Object) As Double
         Return ValorCampo(Valor)
     End Function
@@ -42,7 +43,7 @@ Partial Public NotInheritable Class Numeros
         Return ValorCampo(Valor)
     End Function
 
-    ' ReportForm (004 group 5): amounts of the monthly report's rows.
+    ' ReportForm: amounts of the monthly report's rows.
     Public Shared Function AjustaDecimais(Valor As Object) As Double
         Return ValorCampo(Valor)
     End Function
@@ -69,6 +70,14 @@ Partial Public NotInheritable Class Numeros
 
     Public Shared Function Formata_Numero(Valor As Object) As Double
         Return ValorCampo(Valor)
+    End Function
+
+    ' RecordMaintenanceForm4: reads a stored amount before FormatEx. Its save writes the same field
+    ' with FormatEx(CStr(ValEx(box, Padrao)), same format): the stored value is read back the same
+    ' way, through ValEx.
+    Public Shared Function FormataPrevenda(Valor As Object) As String
+        If Valor Is Nothing OrElse IsDBNull(Valor) Then Return "0"
+        Return CStr(ValEx(Convert.ToString(Valor), TiposNumerosValEx.Padrao))
     End Function
 
 End Class
