@@ -273,7 +273,7 @@ Namespace Dados
                     TopPosFim += 1
                 End While
                 ' A count above 32767 does not fit in a Short.
-                Descricao.TopLimit = CInt(Numeros.ValInt(Digitos))
+                Descricao.TopLimit = Numeros.ValInt(Digitos)
                 posAfterSql = Math.Max(posAfterSql, TopPosFim)
             End If
             Select Case Descricao.Tipo
