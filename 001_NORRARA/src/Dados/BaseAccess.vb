@@ -111,7 +111,7 @@ Namespace Dados
 
                 ' With ProcessarSQL False the text is run as given, which callers building their
                 ' own DDL rely on.
-                SQLPosProcessada = If(ProcessarSQL, ac.fg(SQL), SQL)
+                SQLPosProcessada = If(ProcessarSQL, ConversorAccess.Converter(SQL), SQL)
 
                 Dim vLinhasSQL = SqlAnalisa.DesmontaSqlLote(SQLPosProcessada)
 
@@ -448,7 +448,7 @@ Namespace Dados
 
                 ' Only the view body goes through StringSQL. The full statement is run with
                 ' ProcessarSQL False, so it is not processed twice.
-                TBExecutaSql("CREATE VIEW " & NomeView & " AS " & ac.fg(SQLView), ErrosRetorno, String.Empty, Nothing, False)
+                TBExecutaSql("CREATE VIEW " & NomeView & " AS " & ConversorAccess.Converter(SQLView), ErrosRetorno, String.Empty, Nothing, False)
 
                 DBCriaView = String.IsNullOrWhiteSpace(ErrosRetorno)
             Catch ex As Exception

@@ -2,30 +2,29 @@ Namespace Dados
 
     ''' <summary>
     ''' Conversores do SQL escrito pelo programa para o dialeto de cada banco, usados por Recordset e pelos motores.
-    ''' ak: SQL Server; ag: MySQL; ao: SQLite; ac: Access (OleDb) e demais.
     ''' SQL Server e SQLite usam os mesmos conversores que BaseSqlServer e BaseSqLite aplicam em TBExecutaSql;
     ''' MySQL e Access recebem o SQL como está (parâmetros "@nome" já são aceitos pelos dois provedores).
     ''' </summary>
-    Friend NotInheritable Class ak
-        Public Shared Function hy(ByVal Sql As String) As String
+    Friend NotInheritable Class ConversorSqlServer
+        Public Shared Function Converter(ByVal Sql As String) As String
             Return TextNormalizer2.Normalize(Sql)
         End Function
     End Class
 
-    Friend NotInheritable Class ag
-        Public Shared Function gd(ByVal Sql As String, Optional ByVal Minusculas As Boolean = False) As String
+    Friend NotInheritable Class ConversorMySql
+        Public Shared Function Converter(ByVal Sql As String, Optional ByVal Minusculas As Boolean = False) As String
             Return DadosUtil.ProcessarSQLMySql(Sql, Minusculas)
         End Function
     End Class
 
-    Friend NotInheritable Class ao
-        Public Shared Function jf(ByVal Sql As String, Optional ByVal Minusculas As Boolean = False) As String
+    Friend NotInheritable Class ConversorSqLite
+        Public Shared Function Converter(ByVal Sql As String, Optional ByVal Minusculas As Boolean = False) As String
             Return TextTransformer.Normalize(Sql, Minusculas)
         End Function
     End Class
 
-    Friend NotInheritable Class ac
-        Public Shared Function fg(ByVal Sql As String) As String
+    Friend NotInheritable Class ConversorAccess
+        Public Shared Function Converter(ByVal Sql As String) As String
             Return Sql
         End Function
     End Class

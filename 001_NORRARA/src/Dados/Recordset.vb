@@ -60,16 +60,16 @@ Namespace Dados
 
       If ConverterSql Then
         If TypeOf (Conexao) Is System.Data.SqlClient.SqlConnection Then
-          Sql = ak.hy(Sql)
+          Sql = ConversorSqlServer.Converter(Sql)
         ElseIf TypeOf (Conexao) Is MySql.Data.MySqlClient.MySqlConnection Then
-          Sql = ag.gd(Sql, converterComandosTabelasMinusculas)
+          Sql = ConversorMySql.Converter(Sql, converterComandosTabelasMinusculas)
         ElseIf TypeOf (Conexao) Is System.Data.SQLite.SQLiteConnection Then
-          Sql = ao.jf(Sql, converterComandosTabelasMinusculas)
+          Sql = ConversorSqLite.Converter(Sql, converterComandosTabelasMinusculas)
         ElseIf TypeOf (Conexao) Is NORRARA.Dados.WebDbClient.WebDbConnection Then
         Else
           ' This branch takes any connection not matched above. A WebDbConnection hits the empty
           ' branch and runs its SQL unconverted.
-          Sql = ac.fg(Sql)
+          Sql = ConversorAccess.Converter(Sql)
         End If
       End If
 
