@@ -62,12 +62,4 @@ Public NotInheritable Class ConfigWriter
         End Try
     End Function
 
-    Public Function bt(ByVal id As Integer, ByRef agenda As String, ByVal filtro As String) As Boolean
-        Return Ler_parms(id, agenda, filtro)
-    End Function
-
-    Public Function bt(ByVal alvo As StorageTarget, ByRef agenda As String, ByRef erro As String, ByVal substituir As Boolean) As Boolean
-        Return Salvar(alvo, agenda, erro, substituir)
-    End Function
-
 End Class

@@ -149,7 +149,7 @@ Partial Public NotInheritable Class DatabaseConnectionForm
         Dim obRNEmp As New ConfigWriter
         Dim lsCodigos As String = String.Empty
 
-        obRNEmp.bt(Me.RecordId, lsCodigos, String.Empty)
+        obRNEmp.Ler_parms(Me.RecordId, lsCodigos, String.Empty)
 
         ' The second call runs only for an enabled record with a time slot chosen. If it fails,
         ' the error is shown but the dialog still closes with OK.
@@ -159,7 +159,7 @@ Partial Public NotInheritable Class DatabaseConnectionForm
 
             ' Obtém o código
             Dim obEmp As New IniConfig(SyncEntry.ActiveDatabase, Me.RecordId, lsCodigos)
-            If Not obRNEmp.bt(obEmp.GetRecord(), lsCodigos, lsErro, True) Then
+            If Not obRNEmp.Salvar(obEmp.GetRecord(), lsCodigos, lsErro, True) Then
                 NORRARA.Geral.ExibeErros("Não é possível mapear [" & lsCodigos & "]: " & lsErro)
             End If
         End If

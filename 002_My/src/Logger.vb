@@ -91,7 +91,7 @@ Public NotInheritable Class Logger
     ''' <summary>
     ''' E-mail de teste: devolve True quando NÃO foi possível enviar (a mensagem fica em msg).
     ''' </summary>
-    Public Shared Function bw(ByVal acesso As AcessoSMTP, ByVal assunto As String, ByVal corpo As String, ByRef msg As String, ByVal copiaPara As String, ByVal remetente As String) As Boolean
+    Public Shared Function FalhouEnvioTeste(ByVal acesso As AcessoSMTP, ByVal assunto As String, ByVal corpo As String, ByRef msg As String, ByVal copiaPara As String, ByVal remetente As String) As Boolean
         Return Not SendMail(acesso, assunto, corpo, msg, copiaPara, remetente)
     End Function
 

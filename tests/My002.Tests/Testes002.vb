@@ -124,7 +124,7 @@ Public Class Testes002
     <SmtpFact>
     Public Sub Email_TesteERelatorio_Enviados()
         Dim msg As String = String.Empty
-        Assert.False(Logger.bw(ContaLocal(), "Teste", "Corpo do teste", msg, String.Empty, String.Empty), msg)
+        Assert.False(Logger.FalhouEnvioTeste(ContaLocal(), "Teste", "Corpo do teste", msg, String.Empty, String.Empty), msg)
         Assert.True(Logger.SendMail(ContaLocal(), "Relatório", "Log da execução", msg, "copia@teste.local", String.Empty), msg)
     End Sub
 
