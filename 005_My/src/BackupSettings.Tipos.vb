@@ -14,16 +14,8 @@ Partial Public NotInheritable Class BackupSettings
             Return IsDefined() AndAlso Kind <> PathKind.Nada
         End Function
 
-        Public Function nd() As Boolean
-            Return IsValid()
-        End Function
-
         Public Function GetPath() As String
             Return If(Path, String.Empty).Trim()
-        End Function
-
-        Public Function kw() As String
-            Return GetPath()
         End Function
 
         ''' <summary>Conexão de base de dados guardada em XML no caminho.</summary>
@@ -33,21 +25,12 @@ Partial Public NotInheritable Class BackupSettings
             Return info
         End Function
 
-        Public Function nc() As NORRARA.Dados.InfoDB
-            Return GetDatabase()
-        End Function
-
     End Structure
 
     Partial Structure BackupRecord
 
         Private Const TagAtivo As String = "Ativo"
         Private Const TagDados As String = "Dados"
-
-        ''' <summary>Envio à nuvem ligado.</summary>
-        Public Function lc() As Boolean
-            Return IsValid
-        End Function
 
         Public Function HasData() As Boolean
             Return Not String.IsNullOrWhiteSpace(Data)

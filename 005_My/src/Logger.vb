@@ -31,19 +31,11 @@ Public NotInheritable Class Logger
         End Try
     End Sub
 
-    Public Shared Sub hn(ByVal msg As String, ByVal sb As StringBuilder, ByVal detalhe As String)
-        Registrar(msg, True, sb, detalhe)
-    End Sub
-
-    Public Shared Sub hn(ByVal msg As String, ByVal bErro As Boolean, ByVal sb As StringBuilder, ByVal detalhe As String)
+    Public Shared Sub GravarErro(ByVal msg As String, ByVal bErro As Boolean, ByVal sb As StringBuilder, ByVal detalhe As String)
         Registrar(msg, bErro, sb, detalhe)
     End Sub
 
-    Public Shared Sub hm(ByVal msg As String, ByVal sb As StringBuilder, ByVal detalhe As String)
-        Registrar(msg, False, sb, detalhe)
-    End Sub
-
-    Public Shared Sub hm(ByVal msg As String, ByVal bErro As Boolean, ByVal sb As StringBuilder, ByVal detalhe As String)
+    Public Shared Sub GravarLog(ByVal msg As String, ByVal bErro As Boolean, ByVal sb As StringBuilder, ByVal detalhe As String)
         Registrar(msg, bErro, sb, detalhe)
     End Sub
 
@@ -81,10 +73,6 @@ Public NotInheritable Class Logger
         Return cliente.EnviarEmailSmtp(acesso.Servidor, acesso.Email, acesso.Senha, acesso.Email, assunto, corpo, Nothing, erro,
                                        acesso.Porta, acesso.UsarSSL, 720, If(copiaPara, String.Empty).Trim(), String.Empty, String.Empty,
                                        String.Empty, If(acesso.LoginSMTP, String.Empty), Net.Mail.DeliveryNotificationOptions.None, acesso.GerarMessageId)
-    End Function
-
-    Public Shared Function hm(ByVal acesso As NORRARA.Rede.Mail.AcessoSMTP, ByVal assunto As String, ByVal corpo As String, ByRef erro As String, ByVal copiaPara As String) As Boolean
-        Return SendEmail(acesso, assunto, corpo, erro, copiaPara)
     End Function
 
     ''' <summary>

@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class ToolsForm
 
     Public Sub LoadValues()
         Dim registro As BackupSettings.BackupRecord = BackupSettings.LoadRecord()
-        Me.AtivoCheck.Checked = registro.lc()
+        Me.AtivoCheck.Checked = registro.IsValid
         Me.ChaveTextBox.Text = If(registro.Data, String.Empty)
     End Sub
 

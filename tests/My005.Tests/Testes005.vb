@@ -30,7 +30,7 @@ Public Class Testes005
         Assert.Equal(BackupSettings.BackupMode.n7zip, lido.GetMode())
         Assert.Equal(New Byte() {0, 1}, lido.GetUsedSlots())
         Assert.Equal(BackupSettings.PathKind.Pasta, lido.LoadSlot(0).Kind)
-        Assert.Equal(pasta, lido.LoadSlot(0).kw())
+        Assert.Equal(pasta, lido.LoadSlot(0).GetPath())
 
         BackupSettings.DeleteSlotFiles(5)
         Assert.Equal(String.Empty, New BackupSettings(5).GetName())
@@ -155,7 +155,7 @@ Public Class Testes005
                                                                           .Senha = String.Empty, .LoginSMTP = String.Empty, .UsarSSL = TriState.False}
         Dim msg As String = String.Empty
         Assert.True(Logger.SendEmail(conta, "Teste", "Corpo", msg, String.Empty), msg)
-        Assert.True(Logger.hm(conta, "Relatório", "Log", msg, "copia@teste.local"), msg)
+        Assert.True(Logger.SendEmail(conta, "Relatório", "Log", msg, "copia@teste.local"), msg)
     End Sub
 
     ' 5. Configuração de e-mail gravada cifrada e lida de volta.
