@@ -11,9 +11,9 @@ Partial Public NotInheritable Class TabelasQuadatro
     ''' <summary>
     ''' Adds the Oblano edition's tables and views to listaTabelas and listaViews. When
     ''' VersaoQuadatro is any other edition it returns without adding anything, so calling both this
-    ''' and ol() registers the schema of one edition only.
+    ''' and ObterTabelasDratevik() registers the schema of one edition only.
     ''' </summary>
-    Private Sub ok()
+    Private Sub ObterTabelasOblano()
 
         ' This guard must stay first: anything placed above it would also be registered for the
         ' other edition.
@@ -156,7 +156,7 @@ Partial Public NotInheritable Class TabelasQuadatro
             .Nome = "entrada"
             .Descricao = "Parcelas de entrada."
 
-            ' entrada is defined identically in ol(). A change to its fields or index has to be
+            ' entrada is defined identically in ObterTabelasDratevik(). A change to its fields or index has to be
             ' made in both places, or the two editions' schemas drift apart.
             .Campos = InfoTabela.CamposPorArray({FC_idloja, FC_cadastro, FC_origem_nt, FC_valor, FC_cobrado})
 
@@ -320,7 +320,7 @@ Partial Public NotInheritable Class TabelasQuadatro
     ''' Adds the Dratevik edition's tables and views. It returns at once for any other VersaoQuadatro
     ''' value.
     ''' </summary>
-    Private Sub ol()
+    Private Sub ObterTabelasDratevik()
 
         ' Same rule as the Oblano guard: nothing may be registered above this check.
         If VersaoQuadatro <> NORRARA.Licencas.Lorrania.VersoesQuadatro.Dratevik Then
@@ -411,7 +411,7 @@ Partial Public NotInheritable Class TabelasQuadatro
             .Nome = "entrada"
             .Descricao = "Parcelas de entrada."
 
-            ' Must match the entrada definition in ok() field for field. Both use FC_origem_nt as
+            ' Must match the entrada definition in ObterTabelasOblano() field for field. Both use FC_origem_nt as
             ' the only index.
             .Campos = InfoTabela.CamposPorArray({FC_idloja, FC_cadastro, FC_origem_nt, FC_valor, FC_cobrado})
 
@@ -513,7 +513,7 @@ Partial Public NotInheritable Class TabelasQuadatro
 
         'view do pedido
         Dim vPedido As New InfoView
-        ' Same definition as vpedido in ok(), except that a line break follows the filter here.
+        ' Same definition as vpedido in ObterTabelasOblano(), except that a line break follows the filter here.
         ' The same union column rules apply to both.
         With vPedido
             .Nome = "vpedido"

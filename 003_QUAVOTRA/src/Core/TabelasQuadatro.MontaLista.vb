@@ -343,11 +343,11 @@ Namespace Core
             Me.listaTabelas.Add(X)
 
             ' These calls run only after every table and view above is already in the lists: the
-            ' builders of the other pieces of this class, in the order of their files.
-            Me.oi()
+            ' builders in the other files of this class.
+            Me.ObterTabelasGerais()
             Me.ObterTabelas()
-            Me.ok()
-            Me.ol()
+            Me.ObterTabelasOblano()
+            Me.ObterTabelasDratevik()
             Me.ICQuadatro1()
             Me.ICQuadatro4()
             Me.ICQuadatro7()

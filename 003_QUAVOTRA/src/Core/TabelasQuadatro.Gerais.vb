@@ -17,7 +17,7 @@ Namespace Core
         ''' one InfoTabela or InfoView and appends it to listaTabelas or listaViews. The sub only
         ''' fills those two lists with names, fields, indexes, hidden flags and view SQL.
         ''' </summary>
-        Private Sub oi()
+        Private Sub ObterTabelasGerais()
 
             ' Below version 2 the sub does nothing, so none of the tables or views registered here
             ' exist for older schema versions. Anything that must be registered for every version
@@ -733,7 +733,7 @@ Namespace Core
                 infov = New InfoView
                 infov.Nome = ob(1125885241)
                 infov.Descricao = ob(1125885268)
-                ' Both views in this region get their SQL from oi with a Boolean argument, which
+                ' Both views in this region get their SQL from CriaTabelaOperacoesCaixa with a Boolean argument, which
                 ' returns the text assigned to Sql. They differ in name and description and in the
                 ' flag passed: False here, True for the next view.
                 infov.Sql = CriaTabelaOperacoesCaixa(False)
