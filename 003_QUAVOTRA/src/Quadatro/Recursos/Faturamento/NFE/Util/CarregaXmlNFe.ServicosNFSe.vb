@@ -16,16 +16,16 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
 
 #Region " LeNFe - Leitura do XML (Retorna lista de produtos) "
         ''' <summary>
-        ''' Walks pb along caminhoNodes, then turns every "produto" child of the node reached into
+        ''' Walks NodeXML along caminhoNodes, then turns every "produto" child of the node reached into
         ''' one service line. Returns Nothing when a path step is missing or no "produto" node
         ''' exists; quantidadeItens gets the item count.
         ''' </summary>
-        Private Function pf(ByRef caminhoNodes() As String, ByRef quantidadeItens As Integer) As EstruturaNFe.NFeProdutosNF()
+        Private Function LeServicosNFSe(ByRef caminhoNodes() As String, ByRef quantidadeItens As Integer) As EstruturaNFe.NFeProdutosNF()
             Dim produtos As EstruturaNFe.NFeProdutosNF() = Nothing
             ' Zeroed first so every early Return leaves a count of zero.
             quantidadeItens = 0
 
-            Dim noAtual As XmlNode = pb
+            Dim noAtual As XmlNode = NodeXML
             Dim i As Integer
             Dim isNFe As Boolean = False
             Try
@@ -36,7 +36,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                 isNFe = False
             End Try
             For i = 0 To UBound(caminhoNodes)
-                ' "NFe" entries are not descended into; the walk starts at pb itself.
+                ' "NFe" entries are not descended into; the walk starts at NodeXML itself.
                 If caminhoNodes(i) Is Nothing Then Return Nothing
                 If Not caminhoNodes(i).Equals("NFe") Then
                     noAtual = RetornaNodeXML(noAtual, caminhoNodes(i), String.Empty, isNFe, False)

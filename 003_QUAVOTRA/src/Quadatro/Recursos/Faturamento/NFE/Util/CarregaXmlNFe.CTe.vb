@@ -221,9 +221,9 @@ Partial Public NotInheritable Class CarregaXmlNFe
             .Endereco.CEP = Formatacao.So_Numeros(LeCampoXML(EstruturaNFe.TAG_NFeCTe_Emitente_CEP, FullPath, String.Empty, False, False), False)
         End With
 
-        NotaFiscal.CTe.NFOrigem = pd({EstruturaNFe.TAG_NFeCTe_CTe, EstruturaNFe.TAG_NFeCTe_InfCte, EstruturaNFe.TAG_NFeCTe_InfCTeNorm, EstruturaNFe.TAG_NFeCTe_InfCTeNorm_DocNotasFiscais})
+        NotaFiscal.CTe.NFOrigem = LeReferenciasCTe({EstruturaNFe.TAG_NFeCTe_CTe, EstruturaNFe.TAG_NFeCTe_InfCte, EstruturaNFe.TAG_NFeCTe_InfCTeNorm, EstruturaNFe.TAG_NFeCTe_InfCTeNorm_DocNotasFiscais})
         ' When infCTeNorm lists no origin notes, they are read from under the sender node instead.
-        If NotaFiscal.CTe.NFOrigem.Length = 0 Then NotaFiscal.CTe.NFOrigem = pd({EstruturaNFe.TAG_NFeCTe_CTe, EstruturaNFe.TAG_NFeCTe_InfCte, EstruturaNFe.TAG_NFeCTe_Rem})
+        If NotaFiscal.CTe.NFOrigem.Length = 0 Then NotaFiscal.CTe.NFOrigem = LeReferenciasCTe({EstruturaNFe.TAG_NFeCTe_CTe, EstruturaNFe.TAG_NFeCTe_InfCte, EstruturaNFe.TAG_NFeCTe_Rem})
 
         ' The referenced notes are left empty for a CT-e.
         ReDim NotaFiscal.Cabecalho.NFsReferenciadas(-1)
@@ -244,7 +244,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
         FullPath = {EstruturaNFe.TAG_NFeCTe_CTe, EstruturaNFe.TAG_NFeCTe_InfCte}
         ' The tax loop below runs over TotalProdutos, so the products must be loaded before the
         ' totals.
-        NotaFiscal.ListaProdutos = pd(FullPath, NotaFiscal.TotalProdutos, NotaFiscal.Cabecalho.CFOP)
+        NotaFiscal.ListaProdutos = LeProdutosCTe(FullPath, NotaFiscal.TotalProdutos, NotaFiscal.Cabecalho.CFOP)
 
         With NotaFiscal.Totais
             FullPath = {EstruturaNFe.TAG_NFeCTe_CTe, EstruturaNFe.TAG_NFeCTe_InfCte, EstruturaNFe.TAG_NFeCTe_InfCTeNorm, EstruturaNFe.TAG_NFeCTe_InfCTeNorm_InfCarga}

@@ -4,14 +4,6 @@ Imports NORRARA
 Namespace Quadatro.Recursos.Faturamento.NFE.Util
 Partial Public NotInheritable Class CarregaXmlNFe
     ''' <summary>
-    ''' Root node that LeXMLDuplicatas walks from; it has to be set before that call.
-    ''' </summary>
-    Private ReadOnly Property nodeLeitura As XmlNode
-        Get
-            Return NodeXML
-        End Get
-    End Property
-    ''' <summary>
     ''' Fills every part of NotaFiscal from the node tree and always returns True. Each lookup
     ''' passes String.Empty as the default, so absent tags yield empty text.
     ''' </summary>
@@ -150,7 +142,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
         ' Carrega os dados dos PRODUTOS
         '********************************************
         Sections = New String() {lfen, ltfp, lfni}
-        NotaFiscal.ListaProdutos = Me.pf(Sections, NotaFiscal.TotalProdutos)
+        NotaFiscal.ListaProdutos = Me.LeServicosNFSe(Sections, NotaFiscal.TotalProdutos)
         If NotaFiscal.Cabecalho.CFOP = String.Empty Then
             If NotaFiscal.Emitente.Endereco.PaisBACEN <> NotaFiscal.Terceiro.Endereco.PaisBACEN OrElse UCase(Trim(NotaFiscal.Emitente.Endereco.UF)) = "EX" Then
                 NotaFiscal.Cabecalho.CFOP = "7.949"
@@ -305,7 +297,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
         End Try
 
         ' Acha a secao das notas/parcelas/duplicatas
-        X = nodeLeitura
+        X = NodeXML
         For I = 0 To UBound(Secao)
             If Not Secao(I).Equals("Dados de Faturamento") Then
                 X = FuncoesNFe.RetornaNodeXML(X, Secao(I), String.Empty, SeparadoPelaPasta, False)

@@ -5,20 +5,20 @@ Partial Public NotInheritable Class CarregaXmlNFe
 #Region "Leitura"
 
     ''' <summary>
-    ''' Walks the path in e from pb down to the referenced-documents group and returns one record
+    ''' Walks the path in e from NodeXML down to the referenced-documents group and returns one record
     ''' per recognised child. It returns an empty array, never Nothing, when the group is absent or
     ''' has no children.
     ''' </summary>
-    Private Function pd(e() As String) As EstruturaNFe.NFeReferCTe()
+    Private Function LeReferenciasCTe(e() As String) As EstruturaNFe.NFeReferCTe()
         Dim RefCTE As EstruturaNFe.NFeReferCTe()
-        Dim NodeReferencias As System.Xml.XmlNode = pb
+        Dim NodeReferencias As System.Xml.XmlNode = NodeXML
         Dim dep1 As String, TipoDoc As Integer, TipoRef As EstruturaNFe.NFeReferTipos
         Dim nDeps As New List(Of EstruturaNFe.NFeReferCTe)
         Dim ch As String, Serie As String, ii As Integer
         'Localizar nodes com o CTE's referenciados
         For ii = 0 To UBound(e)
             ' Each segment is searched under the node found by the previous one, so e must list
-            ' the path in order from the root. An empty e leaves pb itself as the group.
+            ' the path in order from the root. An empty e leaves NodeXML itself as the group.
             NodeReferencias = FuncoesNFe.RetornaNodeXML(NodeReferencias, e(ii), String.Empty, False, False)
             If NodeReferencias Is Nothing Then
                 RefCTE = New EstruturaNFe.NFeReferCTe(-1) {}
@@ -30,9 +30,9 @@ Partial Public NotInheritable Class CarregaXmlNFe
             Return RefCTE
         End If
         'Ler grupos
-        dep1 = FuncoesNFe.LeCampoXML_R(pb, "infNFeSupl\formaAcompanhamento", {"nfeProc\protNFe\infProt\chNFe", "nfeProc\protNFe\chNFe", "NFe\infNFe@Id"})
+        dep1 = FuncoesNFe.LeCampoXML_R(NodeXML, "infNFeSupl\formaAcompanhamento", {"nfeProc\protNFe\infProt\chNFe", "nfeProc\protNFe\chNFe", "NFe\infNFe@Id"})
         If dep1.Length = 0 Then
-            dep1 = FuncoesNFe.LeCampoXML_R(pb, "nfeProc\protNFe\chNFe", {"nfeProc\protNFe\infProt\chNFe", "nfeProc\protNFe\chNFe", "NFe\infNFe@Id"})
+            dep1 = FuncoesNFe.LeCampoXML_R(NodeXML, "nfeProc\protNFe\chNFe", {"nfeProc\protNFe\infProt\chNFe", "nfeProc\protNFe\chNFe", "NFe\infNFe@Id"})
         End If
         For Each nodeDfs As System.Xml.XmlNode In NodeReferencias.ChildNodes
             ' Names are trimmed and lower-cased before matching, so tag case does not matter.

@@ -4,33 +4,33 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
 Partial Public NotInheritable Class CarregaXmlNFe
 
     ''' <summary>
-    ''' Builds a one-element product array from the XML under pb. The item gets fixed defaults, unit
+    ''' Builds a one-element product array from the XML under NodeXML. The item gets fixed defaults, unit
     ''' values summed from matching children, and ICMS fields from the first Imposto sibling. It
-    ''' returns Nothing with am = 0 when the path cannot be walked, and otherwise returns the array
-    ''' with am = 1.
+    ''' returns Nothing with quantidade = 0 when the path cannot be walked, and otherwise returns the array
+    ''' with quantidade = 1.
     ''' </summary>
-    Private Function pd(ByRef e As String(), ByRef am As Integer, ByVal an As String) As EstruturaNFe.NFeProdutosNF()
+    Private Function LeProdutosCTe(ByRef e As String(), ByRef quantidade As Integer, ByVal cfop As String) As EstruturaNFe.NFeProdutosNF()
         Dim d As Integer
         Dim NfeProds() As EstruturaNFe.NFeProdutosNF
         Dim sXPath, sXPathProd As String
         Dim XmlNode, XMLImposto, XmlPROD, XMLNODEAUX As System.Xml.XmlNode
 
-        ' Early exits return through pd, so they yield Nothing. Assigning NfeProds before those
+        ' Early exits return through LeProdutosCTe, so they yield Nothing. Assigning NfeProds before those
         ' exits does not change the result.
-        pd = Nothing
+        LeProdutosCTe = Nothing
 
-        ' am stays 0 on every early exit and becomes 1 only on the final return, so callers can
+        ' quantidade stays 0 on every early exit and becomes 1 only on the final return, so callers can
         ' test it instead of the array.
-        am = 0
+        quantidade = 0
 
-        XmlNode = pb
+        XmlNode = NodeXML
 
         ' e is ByRef, so the caller's array keeps the appended "Produto" element after the call. e
         ' must not be Nothing, since UBound is taken on it.
         ReDim Preserve e(UBound(e) + 1)
         e(UBound(e)) = "Produto"
 
-        ' Each name in e is resolved below the node found by the previous one, starting at pb. One
+        ' Each name in e is resolved below the node found by the previous one, starting at NodeXML. One
         ' missing step stops the walk.
         For d = 0 To UBound(e)
             XmlNode = FuncoesNFe.RetornaNodeXML(XmlNode, e(d), String.Empty, False, False)
@@ -50,11 +50,11 @@ Partial Public NotInheritable Class CarregaXmlNFe
         ReDim NfeProds(0)
 
         ' These defaults keep the item usable when the XML lacks detail: code "1", quantity 1,
-        ' unit "UN", and the fiscal operation code passed in as an.
+        ' unit "UN", and the fiscal operation code passed in as cfop.
         With NfeProds(0).Produto
             .Codigo = "1"
             .Descricao = "*ITEM SEM DESCRIÇÃO*"
-            .CFOP = an
+            .CFOP = cfop
             .Unidade = "UN"
             .Quantidade = 1
             .SomaTotalProdutos = True
@@ -103,7 +103,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
                     XMLImposto = FuncoesNFe.RetornaNodeXML(XmlPROD, "ICMS", String.Empty, False, False)
 
                     ' Without an ICMS group the tax fields keep their defaults, but the item is
-                    ' still returned with am = 1.
+                    ' still returned with quantidade = 1.
                     If XMLImposto Is Nothing Then
                         Exit For
                     End If
@@ -343,7 +343,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
         Next
 
         ' This is reached whenever the product path resolved, with or without tax data.
-        am = 1
+        quantidade = 1
         Return NfeProds
     End Function
 

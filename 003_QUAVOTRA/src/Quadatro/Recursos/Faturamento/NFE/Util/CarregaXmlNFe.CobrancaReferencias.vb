@@ -11,12 +11,6 @@ Imports System.Security
 Namespace Quadatro.Recursos.Faturamento.NFE.Util
 Partial Public NotInheritable Class CarregaXmlNFe
 
-    Private ReadOnly Property pb As Xml.XmlNode
-        Get
-            Return NodeXML
-        End Get
-    End Property
-
     ''' <summary>
     ''' This returns Nothing if any step of caminho is missing, and also when no duplicata with a
     ''' non-empty nDup is found; quantidade is 0 in both cases. valorTipo4 is only written when a
@@ -38,7 +32,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
         indiceContraApresentacao = -1
         quantidade = 0
 
-        nodeAtual = pb
+        nodeAtual = NodeXML
         For i = 0 To UBound(caminho)
             nodeAtual = RetornaNodeXML(nodeAtual, caminho(i), String.Empty, False, False)
             If nodeAtual Is Nothing Then
@@ -141,7 +135,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
         Dim nodePagto As Xml.XmlNode
         Dim nomeTag As String
 
-        nodeAtual = pb
+        nodeAtual = NodeXML
         For i = 0 To UBound(caminho)
             nodeAtual = RetornaNodeXML(nodeAtual, caminho(i), String.Empty, False, False)
             If nodeAtual Is Nothing Then
@@ -225,7 +219,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
         Dim nodeAtual As Xml.XmlNode
         Dim i As Integer
 
-        nodeAtual = pb
+        nodeAtual = NodeXML
         For i = 0 To UBound(caminho)
             nodeAtual = RetornaNodeXML(nodeAtual, caminho(i), String.Empty, False, False)
             If nodeAtual Is Nothing Then
@@ -307,7 +301,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
         Dim nodeEvento As Xml.XmlNode
         Dim nomeTag As String
 
-        nodeAtual = pb
+        nodeAtual = NodeXML
         For i = 0 To UBound(caminho)
             nodeAtual = RetornaNodeXML(nodeAtual, caminho(i), String.Empty, False, False)
             If nodeAtual Is Nothing Then
