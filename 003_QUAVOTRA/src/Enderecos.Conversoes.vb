@@ -1,6 +1,6 @@
 ''' <summary>
 ''' QUAVOTRA's Enderecos and 001's NORRARA.Enderecos are near twins (the same address record and
-''' helpers). The record is joined here: an address of either kind converts to the other field by
+''' helpers). An address of either kind converts to the other here, field by
 ''' field, so an address read by 004's address helpers (EnderecoService.LoadEndereco, which keep
 ''' NORRARA.Enderecos.DadosEndereco) fills a QUAVOTRA address and the other way round.
 ''' </summary>
