@@ -5,7 +5,7 @@ Namespace ResLib
 
     ''' <summary>
     ''' Resolves resource names to files embedded in this library's assembly. Every lookup passes
-    ''' the name through rw first, which appends ".png" when the name has no dot. That is why most
+    ''' the name through ComExtensaoPng first, which appends ".png" when the name has no dot. That is why most
     ''' constants below have no extension and only the non-PNG ones carry their own.
     ''' </summary>
     Public Class AppResLib
@@ -30,7 +30,7 @@ Namespace ResLib
 #End Region
 
         ''' <summary>
-        ''' Already has a dot, so rw leaves it unchanged. ImagensUsuarios also loads it as the icon
+        ''' Already has a dot, so ComExtensaoPng leaves it unchanged. ImagensUsuarios also loads it as the icon
         ''' for that extra entry.
         ''' </summary>
         Public Const vImg_Logo_Inicia As String = "logo_inicia.png"
@@ -65,14 +65,14 @@ Namespace ResLib
         Public Const vImg_Form_selecao_ou_opcao As String = "form_selecao_ou_opcao"
         Public Const vImg_Form_impressora As String = "form_impressora"
         ''' <summary>
-        ''' The dot makes rw leave this name untouched, so the "%1" marker and the ".BMP" extension
+        ''' The dot makes ComExtensaoPng leave this name untouched, so the "%1" marker and the ".BMP" extension
         ''' pass through exactly as written.
         ''' </summary>
         Public Const vImg_LogoEtiquetaArgoX As String = "LogoEtiquetaArgoX%1.BMP"
         Public Const vImg_pm_rs_caxias_logo As String = "pm-rs-caxias-logo.png"
         Public Const vImg_pm_rs_caxias_logocor As String = "pm-rs-caxias-logo-cor.png"
         ''' <summary>
-        ''' Non-image resources keep their own extension because rw only adds ".png" to names
+        ''' Non-image resources keep their own extension because ComExtensaoPng only adds ".png" to names
         ''' without a dot.
         ''' </summary>
         Public Const vStr_pm_rs_caxias_ata As String = "pm-rs-caxias-ata.html"
@@ -152,7 +152,7 @@ Namespace ResLib
         Public Const vImg_NFSePeq As String = "NFSePeq"
         Public Const vImg_IntegracaoRepVendas As String = "IntegracaoRepVendas"
         ''' <summary>
-        ''' Carries ".png" explicitly. Without it, rw would append the same suffix, so both forms
+        ''' Carries ".png" explicitly. Without it, ComExtensaoPng would append the same suffix, so both forms
         ''' resolve to the same resource.
         ''' </summary>
         Public Const vImg_BaixarDados As String = "BaixarDados.png"
@@ -352,43 +352,43 @@ Namespace ResLib
         ''' Only resources embedded here are found, whoever the caller is.
         ''' </summary>
         Public Shared Function RecBytes(ByVal NomeRecurso As String, Optional ByVal ExibirErros As Boolean = True) As IO.Stream
-            NomeRecurso = rw(NomeRecurso)
+            NomeRecurso = ComExtensaoPng(NomeRecurso)
             Return NORRARA.Recursos.RecBytes(NomeRecurso, ExibirErros, Assembly.GetExecutingAssembly)
         End Function
 
         Public Shared Sub RecArquivo(ByVal NomeRecurso As String, Optional ByRef sArquivo As String = "")
-            NomeRecurso = rw(NomeRecurso)
+            NomeRecurso = ComExtensaoPng(NomeRecurso)
             NORRARA.Recursos.RecArquivo(NomeRecurso, sArquivo, Assembly.GetExecutingAssembly())
         End Sub
 
         Public Shared Function RecImagem(ByVal NomeArquivoImagem As String) As System.Drawing.Image
-            NomeArquivoImagem = rw(NomeArquivoImagem)
+            NomeArquivoImagem = ComExtensaoPng(NomeArquivoImagem)
             Return NORRARA.Recursos.RecImagem(NomeArquivoImagem, Assembly.GetExecutingAssembly())
         End Function
 
         Public Shared Function RecIcone(ByVal NomeArquivoImagem As String) As System.Drawing.Icon
-            NomeArquivoImagem = rw(NomeArquivoImagem)
+            NomeArquivoImagem = ComExtensaoPng(NomeArquivoImagem)
             Return NORRARA.Recursos.RecIcone(NomeArquivoImagem, Assembly.GetExecutingAssembly())
         End Function
 
         Public Shared Function RecDados(ByVal NomeArquivo As String) As Byte()
-            NomeArquivo = rw(NomeArquivo)
+            NomeArquivo = ComExtensaoPng(NomeArquivo)
             Return NORRARA.Recursos.RecDados(NomeArquivo, Assembly.GetExecutingAssembly())
         End Function
 
         'Método para recuperar um Arquivo TXT de Recurso Específico
         Public Shared Function RecArquivoTexto(ByVal NomeArquivo As String) As String
-            NomeArquivo = rw(NomeArquivo)
+            NomeArquivo = ComExtensaoPng(NomeArquivo)
             Return NORRARA.Recursos.RecArquivoTexto(NomeArquivo, Assembly.GetExecutingAssembly, True, Nothing)
         End Function
 
         ''' <summary>
         ''' NumeroImagem is not range-checked; ImagensUsuarios only loads 1 through
-        ''' vTotal_ImagensUsuarios. rw runs here and again inside RecImagem. The second call adds
+        ''' vTotal_ImagensUsuarios. ComExtensaoPng runs here and again inside RecImagem. The second call adds
         ''' nothing, because after the first call the name always contains a dot.
         ''' </summary>
         Public Shared Function RetornaImagemUsuario_X(ByVal NumeroImagem As Integer) As System.Drawing.Image
-            Return AppResLib.RecImagem(rw(vImg_Usuarios & D_S & NORRARA.Formatacao.ImpZeros(CStr(NumeroImagem), 3, False, True, False)))
+            Return AppResLib.RecImagem(ComExtensaoPng(vImg_Usuarios & D_S & NORRARA.Formatacao.ImpZeros(CStr(NumeroImagem), 3, False, True, False)))
         End Function
 
         ''' <summary>
@@ -397,7 +397,7 @@ Namespace ResLib
         ''' "logo_sobre.jpg" is unchanged. Applying it twice gives the same result as applying it
         ''' once. A Nothing name throws NullReferenceException.
         ''' </summary>
-        Private Shared Function rw(ByVal e As String) As String
+        Private Shared Function ComExtensaoPng(ByVal e As String) As String
             Return e & If(e.Contains(".") = False, ".png", String.Empty)
         End Function
 
@@ -418,7 +418,7 @@ Namespace ResLib
                 vListaImagens.Images.Clear()
                 vListaImagens.ImageSize = New Size(iTamanho, iTamanho)
                 For vIndex As Int32 = 1 To vTotal_ImagensUsuarios
-                    ' The key is this name as built, before RecIcone applies rw, so lookups in the
+                    ' The key is this name as built, before RecIcone applies ComExtensaoPng, so lookups in the
                     ' list must use the same form.
                     vCaminho = vImg_Usuarios & D_S & NORRARA.Formatacao.ImpZeros(CStr(vIndex), 3, False, True, False)
                     vIco = RecIcone(vCaminho)
@@ -426,7 +426,7 @@ Namespace ResLib
                 Next
                 If bAdicionarMestre Then
                     ' The key is vImg_Usuario_X followed by "0". The icon comes from
-                    ' vImg_Logo_Inicia, whose dot keeps rw from changing it.
+                    ' vImg_Logo_Inicia, whose dot keeps ComExtensaoPng from changing it.
                     vListaImagens.Images.Add(vImg_Usuario_X & 0, RecIcone(vImg_Logo_Inicia))
                 End If
                 Return True
