@@ -21,7 +21,7 @@ Public NotInheritable Class TabelasRepVendas
     Public Const VersaoCoreTabelas As Int64 = 201811182326  'yyyyMMddHHnn
 
     'Var
-    Dim ot As Boolean = False   'Incluir Tabelas OffLine ?
+    Dim bIncluirTabelasOffLine As Boolean = False   'Incluir Tabelas OffLine ?
     'PARA EVITAR CONFUSION... se o proprietario do Core nao mandar este parametro ENTAO nao incluiremos as tabelas OffLine
 
     Public Sub New(ByVal TipoBaseDados As Dados.TiposBaseDados, ByVal CarLike As String, ByVal CarData As String, Optional ByVal IncluirTabelasOffLine As Boolean = False)
@@ -30,10 +30,10 @@ Public NotInheritable Class TabelasRepVendas
         MyBase.New(TipoBaseDados, CarLike, CarData, Not IncluirTabelasOffLine)
 
         'Incluir OFFLINE ?
-        ot = IncluirTabelasOffLine
+        bIncluirTabelasOffLine = IncluirTabelasOffLine
 
         'Monta as tabelas laz TB
-        If ot Then MontaLista()
+        If bIncluirTabelasOffLine Then MontaLista()
 
     End Sub
 
@@ -85,11 +85,11 @@ Public NotInheritable Class TabelasRepVendas
         End With
         ListaTabelas.Add(I)
 
-        ' ot holds True only after the constructor has assigned it, which happens after MyBase.New
+        ' bIncluirTabelasOffLine holds True only after the constructor has assigned it, which happens after MyBase.New
         ' returns. These two hidden tables therefore appear only in the list built by the
         ' constructor's own call. Any build of the list that runs during MyBase.New sees False and
         ' leaves them out.
-        If ot Then
+        If bIncluirTabelasOffLine Then
             I = New Dados.ITabelas.InfoTabela
             With I
                 .Nome = "TXT_899136"

@@ -18,7 +18,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
 #Region "Declarations"
 
-        Private rr As String = "2.01"
+        Private sVersaoAplicativo As String = "2.01"
         Private Const sQt As String = """"
         Private Const sVersaoWebserviceNFe As String = "1.00"
 
@@ -28,10 +28,10 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
 
         Public Property VersaoAplicativo() As String
             Get
-                Return Me.rr
+                Return Me.sVersaoAplicativo
             End Get
             Set(ByVal value As String)
-                Me.rr = value
+                Me.sVersaoAplicativo = value
             End Set
         End Property
 
@@ -122,7 +122,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                         "<descEvento>" & sDescricaoEvento & "</descEvento>" &
                         "<cOrgaoAutor>" & cUF & "</cOrgaoAutor>" &
                         "<tpAutor>1</tpAutor>" &
-                        "<verAplic>" & rr & "</verAplic>" &
+                        "<verAplic>" & sVersaoAplicativo & "</verAplic>" &
                         "<dhEmi>" & NORRARA.Formatacao.Formata_DataHoraUTC(vNFe.Cabecalho.DataEmissao, vNFe.Cabecalho.HoraEmissao) & "</dhEmi>" &
                         "<tpNF>" & If(vNFe.Cabecalho.TipoEntrada, "0", "1") & "</tpNF>" &
                         "<IE>" & NORRARA.Formatacao.So_Numeros(vNFe.Emitente.IE, False) & "</IE>" &
