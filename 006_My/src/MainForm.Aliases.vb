@@ -1,5 +1,5 @@
 ''' <summary>
-''' MainForm's pieces name the designer's controls (MainForm.2.designer.vb and the fields of
+''' MainForm's pieces name the designer's controls (MainForm.Controls.Designer.vb and the fields of
 ''' RepVendas.DK.Eventos.VB.Formularios.vb) under several names; these members hand each name on
 ''' to its control. The constructor builds the designer's controls and wires their events to the
 ''' handlers of the pieces.
