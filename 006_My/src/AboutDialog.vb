@@ -6,21 +6,21 @@ Public NotInheritable Class AboutDialog
 
     Private Sub Sobre_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = QUAVOTRA.ResLib.AppResLib.RecIcone("Sobre.ico")
-        LabelCopyright.Text = Replace(LabelCopyright.Text, "{nome_empresa}", AppHost.bhr().Info.Copyright)
+        LabelCopyright.Text = Replace(LabelCopyright.Text, "{nome_empresa}", My.Application.Info.Copyright)
         Dim sup As New Suporte(AppRuntime.Config.aad.dh(), AppRuntime.Config.aad.bfw())
         LinkSupport.Text = sup.SiteSuporte(False)
         sup = Nothing
         Me.LinkQuadatro.Text = Suporte.SiteQuadatro(False, Suporte.TipoSite.cnPadrao)
-        If AppHost.bhr().Info.Title <> String.Empty Then
-            LabelTitle.Text = AppHost.bhr().Info.Title
-            LabelDescription.Text = AppHost.bhr().Info.Description
+        If My.Application.Info.Title <> String.Empty Then
+            LabelTitle.Text = My.Application.Info.Title
+            LabelDescription.Text = My.Application.Info.Description
         Else
             ' Without a title, the window shows the assembly file name and the description keeps
             ' its designer text.
-            LabelTitle.Text = System.IO.Path.GetFileNameWithoutExtension(AppHost.bhr().Info.AssemblyName)
+            LabelTitle.Text = System.IO.Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName)
         End If
         Me.Text = LabelTitle.Text
-        With AppHost.bhr().Info.Version
+        With My.Application.Info.Version
             Me.LabelVersion.Text = String.Format(Me.LabelVersion.Text, .Major, .Minor, .Revision)
         End With
         Me.PictureLogo.BackgroundImage = QUAVOTRA.ResLib.AppResLib.RecImagem("Sobre.png")
@@ -41,8 +41,8 @@ Public NotInheritable Class AboutDialog
     Private Sub btCopiar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonActivate.Click
         ' The main window and license are refreshed only when the login loop reports success.
         If LicenseManager.RunLoginLoop(True) Then
-            AppHost.bht().bio().SetWindowCaption()
-            AppHost.bht().bio().RefreshTree(False)
+            AppHost.Instance().MainWindow().SetWindowCaption()
+            AppHost.Instance().MainWindow().RefreshTree(False)
             AtualizaLicenca()
             Sobre_Load(Me, New System.EventArgs())
         End If

@@ -1,17 +1,9 @@
 ''' <summary>
-''' The program's application objects under the names some screens call them: the application
-''' (My.Application), its main window, the report preview, the list selector and the open-window
-''' list of the main window. Each member hands on to the My object or MainForm member.
+''' The program's application objects under the names some screens call them: its main window, the
+''' report preview, the list selector and the open-window list of the main window. Each member
+''' hands on to the My object or MainForm member.
 ''' </summary>
 Friend Module AppHost
-
-    Public Function bhr() As Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
-        Return My.Application
-    End Function
-
-    Public Function bht() As AppInstance
-        Return AppInstance.Current
-    End Function
 
     Public Function Instance() As AppInstance
         Return AppInstance.Current
@@ -30,10 +22,6 @@ Friend Module AppHost
     ''' <summary>The open forms of the program as the screens reach them.</summary>
     Friend NotInheritable Class AppInstance
         Friend Shared ReadOnly Current As New AppInstance
-
-        Public Function bio() As MainForm
-            Return My.Forms.MainForm
-        End Function
 
         Public Function MainWindow() As MainForm
             Return My.Forms.MainForm

@@ -156,12 +156,6 @@ Public NotInheritable Class RuntimePaths
         End Get
     End Property
 
-    Public ReadOnly Property aae As SessionUser
-        Get
-            Return Session
-        End Get
-    End Property
-
     Public ReadOnly Property CurrentUser As SessionUser
         Get
             Return Session
@@ -200,12 +194,6 @@ Public NotInheritable Class SessionUser
         End Get
     End Property
 
-    Public ReadOnly Property bad As TiposUsuarios
-        Get
-            Return UserType
-        End Get
-    End Property
-
     ''' <summary>The user's number: the login is the number of the row in table usuario.</summary>
     Public ReadOnly Property UsuarioId As Integer
         Get
@@ -216,12 +204,6 @@ Public NotInheritable Class SessionUser
     Public ReadOnly Property Code As String
         Get
             Return CStr(UsuarioId)
-        End Get
-    End Property
-
-    Public ReadOnly Property uid As String
-        Get
-            Return Code
         End Get
     End Property
 

@@ -1,10 +1,6 @@
 Partial Public NotInheritable Class MainForm
 
-    ' Other names under which screens report to the open-window list.
-    Public Sub ajz(ByVal formText As String, ByVal formType As String, ByVal keepList As Boolean)
-        RefreshFormList(formText, formType, keepList)
-    End Sub
-
+    ' Another name under which screens report to the open-window list.
     Public Sub ApendMsgProcess(ByVal formText As String, ByVal formType As String, ByVal keepList As Boolean)
         RefreshFormList(formText, formType, keepList)
     End Sub

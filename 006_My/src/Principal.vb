@@ -174,7 +174,7 @@ Module LicenseManager
         Dim MsgErro As String = String.Empty
         BD.TBGravaRegistro("logeventos", _
                            New String() {"loguid", "logtabela", "logMaquina", "logoperacao", "logdata", "logTipoEvento", "logDescricaoEvento", "logHora", "logObservacao"}, _
-                           New String() {AppRuntime.Config.goUsuario.uid, TabelaLog, Geral.RetornaNomeMaquina(), Trim(Slq).Replace("'"c, "|"c), CStr(Now.Date), CStr(TipoEvento), TipoEvento.ToString.ToUpper.Replace("TIPOSLOGEVENTOS.", String.Empty), DateTime.Now.TimeOfDay.ToString, Observacao _
+                           New String() {AppRuntime.Config.goUsuario.Code, TabelaLog, Geral.RetornaNomeMaquina(), Trim(Slq).Replace("'"c, "|"c), CStr(Now.Date), CStr(TipoEvento), TipoEvento.ToString.ToUpper.Replace("TIPOSLOGEVENTOS.", String.Empty), DateTime.Now.TimeOfDay.ToString, Observacao _
                                        }, String.Empty, False, True, ResourceStrings.Lookup(735076440), ResourceStrings.Lookup(735076411), False, True, False, String.Empty, MsgErro)
 
     End Sub

@@ -104,9 +104,9 @@ Partial Public NotInheritable Class RecordSearchForm2
       '------------------------
       'define sql de criterios
       '------------------------
-      If ((AppRuntime.Paths.aae.bad = TiposUsuarios.AdminMaster OrElse
-           AppRuntime.Paths.aae.bad = TiposUsuarios.AdminRep OrElse
-           AppRuntime.Paths.aae.bad = TiposUsuarios.AdminSql)) Then
+      If ((AppRuntime.Paths.CurrentUser.UserType = TiposUsuarios.AdminMaster OrElse
+           AppRuntime.Paths.CurrentUser.UserType = TiposUsuarios.AdminRep OrElse
+           AppRuntime.Paths.CurrentUser.UserType = TiposUsuarios.AdminSql)) Then
          ' Only AdminMaster, AdminRep and AdminSql search without the base criterion from lookup
          ' 735065414.
          sSQLPesq = String.Empty
@@ -177,7 +177,7 @@ Partial Public NotInheritable Class RecordSearchForm2
       '-----------------------------------------------------
       'sinaliza que formulario foi aberto
       '-----------------------------------------------------
-      AppHost.bht().bio().ajz(Text, Name, False)
+      AppHost.Instance().MainWindow().RefreshFormList(Text, Name, False)
       '----------------------------------------
 
       '----------------------------------------------
@@ -198,7 +198,7 @@ Partial Public NotInheritable Class RecordSearchForm2
       '-----------------------------------------------------
       'sinaliza que formulario foi fechado
       '-----------------------------------------------------
-      AppHost.bht().bio().ajz(Text, Name, False)
+      AppHost.Instance().MainWindow().RefreshFormList(Text, Name, False)
       '----------------------------------------
 
       MyBase.Dispose()
@@ -257,10 +257,10 @@ Partial Public NotInheritable Class RecordSearchForm2
          '------------------------------------------------------------------
          'Inicializa combo de pesquisas em campos
          '------------------------------------------------------------------
-         Dim bAcessoMaster As Boolean = AppRuntime.Paths.aae.bad = TiposUsuarios.SuperMaster OrElse
-                                        AppRuntime.Paths.aae.bad = TiposUsuarios.AdminMaster OrElse
-                                        AppRuntime.Paths.aae.bad = TiposUsuarios.AdminRep OrElse
-                                        AppRuntime.Paths.aae.bad = TiposUsuarios.AdminSql
+         Dim bAcessoMaster As Boolean = AppRuntime.Paths.CurrentUser.UserType = TiposUsuarios.SuperMaster OrElse
+                                        AppRuntime.Paths.CurrentUser.UserType = TiposUsuarios.AdminMaster OrElse
+                                        AppRuntime.Paths.CurrentUser.UserType = TiposUsuarios.AdminRep OrElse
+                                        AppRuntime.Paths.CurrentUser.UserType = TiposUsuarios.AdminSql
          '------------------------------------------------------------------------
          'Lista Combo Variedade
          '------------------------------------------------------------------------
