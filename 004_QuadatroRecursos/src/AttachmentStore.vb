@@ -438,12 +438,12 @@ Partial Public NotInheritable Class AttachmentStore
 		FundosCertificados
 		' The company's logo is kept among the company's attachments.
 		ImagemLogo = Empresa
-		' ProductForm's image panel (group 4) names the product images so; the same panel's other calls
+		' ProductForm's image panel names the product images so; the same panel's other calls
 		' pass ImagensProdutos.
 		VerificacaoVencimentoPlanoTratamentoUnidadeMedida = ImagensProdutos
-		' The document templates ReportExporter2 (group 5) fills in are the contract templates.
+		' The document templates ReportExporter2 fills in are the contract templates.
 		ReportTemplate = ModelosContratos
-		' Images ReportBuilder2 (group 5) reads by a code (guesses from the reports: a registration's sheet,
+		' Images ReportBuilder2 reads by a code (guesses from the reports: a registration's sheet,
 		' a production receipt, a record's page).
 		Foto = AnexosFichas
 		Relatorio = AnexosFichas

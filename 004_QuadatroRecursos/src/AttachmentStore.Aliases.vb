@@ -2,7 +2,7 @@ Partial Public NotInheritable Class AttachmentStore
 
     Partial Public Structure AttachmentRecord
         ''' <summary>
-        ''' ReportEngine.SaveModel (group 5) clears this before filling Code, Content, Date,
+        ''' ReportEngine.SaveModel clears this before filling Code, Content, Date,
         ''' Extension, FileName, Category and Sequencial: the one text field it leaves, FilePath.
         ''' </summary>
         Public Property png As String
@@ -20,7 +20,7 @@ End Class
 Partial Public NotInheritable Class AttachmentStore
 
     ''' <summary>
-    ''' Name ReportBuilder2 (group 5) uses, with the shape of EncodeImageBase64 (code, sequence,
+    ''' Name ReportBuilder2 uses, with the shape of EncodeImageBase64 (code, sequence,
     ''' wrap, size): the item's image as base64 for an HTML page.
     ''' </summary>
     Public Function pmy(code As String, sequence As Integer, wrap As Boolean, size As Integer) As String

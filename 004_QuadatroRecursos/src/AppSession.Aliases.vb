@@ -1,5 +1,5 @@
 ''' <summary>
-''' Other names under which the report and query screens (group 6) reach the session: the progress
+''' Other names under which the report and query screens reach the session: the progress
 ''' popup (ProgressOverlay = ProgressPopup), the open database whose SQL markers they read
 ''' (CriteriaProvider = GetDatabase) and the name of the icon QueryForm22 loads (par_Form: nothing
 ''' in the program sets it, so the form gets the blank icon).
