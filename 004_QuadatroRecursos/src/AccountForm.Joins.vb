@@ -14,4 +14,12 @@ Partial Public Class AccountForm
         End Get
     End Property
 
+    ' ReportGridForm2 types an account code into this screen under this name: the code box CodeBox
+    ' (ProductForm copies an account code into it the same way).
+    Public ReadOnly Property AccountCodeTextBox As System.Windows.Forms.TextBox
+        Get
+            Return CodeBox
+        End Get
+    End Property
+
 End Class

@@ -1,4 +1,4 @@
-' Names group 6's screens fill after opening this screen (title #1276645522, the code its own lookup and
+' Names the report and query screens fill after opening this screen (title #1276645522, the code its own lookup and
 ' the dispatcher use for it): the key box CodeTextBox, whose TextChanged loads the record. The other callers
 ' with that title fill CodeTextBox/CodeBox the same way; QueryForm23's GetCompanyBox is a numeric code.
 ' Also CodeBox (RecordEditForm4, RecordEntryForm2, TaskForm, CalendarReportForm, FreightReportForm, ReportSearchForm5,
@@ -33,6 +33,31 @@ Partial Public Class CustomerForm2
     End Function
 
     Public Function NumberTextBox() As NORRARA.Visual.TextBox
+        Return CodeTextBox
+    End Function
+
+    ' Names the record, lookup and consulta screens use for the same key box.
+    Public Function Code() As NORRARA.Visual.TextBox
+        Return CodeTextBox
+    End Function
+
+    Public Function CustomerCode() As NORRARA.Visual.TextBox
+        Return CodeTextBox
+    End Function
+
+    Public Function CodeText() As NORRARA.Visual.TextBox
+        Return CodeTextBox
+    End Function
+
+    Public Function TextBoxCode() As NORRARA.Visual.TextBox
+        Return CodeTextBox
+    End Function
+
+    Public Function ne14fc6a017799058806b4046() As NORRARA.Visual.TextBox
+        Return CodeTextBox
+    End Function
+
+    Public Function __ne14fc6a017799058806b4046() As NORRARA.Visual.TextBox
         Return CodeTextBox
     End Function
 

@@ -1,4 +1,4 @@
-' Names group 8's screens use for DocumentEntryForm's second key box: its keys are {CodigoDocBox, SerieBox,
+' Names the record, lookup and consulta screens use for DocumentEntryForm's second key box: its keys are {CodigoDocBox, SerieBox,
 ' NumeroBox, CodigoAlvoBox} (TBMovimenta), and RecordSearchForm/DocumentSearchForm/BatchGenerationForm fill
 ' {CodigoDocBox, CodigoEmitidoBox|AgenciaBox|SerieDocBox, NumeroBox, CodigoAlvoBox} in the same order.
 Partial Public Class DocumentEntryForm
@@ -12,6 +12,12 @@ Partial Public Class DocumentEntryForm
     End Function
 
     Public Function AgenciaBox() As NORRARA.Visual.TextBox
+        Return SerieBox
+    End Function
+
+    ' The name RecordEditForm3 uses for the second key box: it fills {CodigoDocBox, BancoBox, NumeroBox,
+    ' CodigoAlvoBox} in the key order of TBMovimenta.
+    Public Function BancoBox() As NORRARA.Visual.TextBox
         Return SerieBox
     End Function
 

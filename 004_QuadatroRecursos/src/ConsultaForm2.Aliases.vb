@@ -1,4 +1,4 @@
-' Names RecordEditorForm5 (group 7) uses on ConsultaForm2: its code and document boxes and its "closed"
+' Names RecordEditorForm5 uses on ConsultaForm2: its code and document boxes and its "closed"
 ' filter, each under a Get prefix; the tab control it selects no designer declares (declared as its use shows).
 Partial Public Class ConsultaForm2
 

@@ -1,4 +1,4 @@
-' Names the record screens (group 8) use for BillingCalculator.RegisterScoreEvent: the same 23
+' Names the record screens use for BillingCalculator.RegisterScoreEvent: the same 23
 ' arguments in the same order (text, amount, notes, proportional, kind, ... adjust mode).
 Partial Public Class BillingCalculator
 

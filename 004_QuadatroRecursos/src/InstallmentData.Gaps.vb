@@ -1,4 +1,4 @@
-' What RecordEditForm2 (group 7) asks of InstallmentData and that no part holds: the start period of
+' What RecordEditForm2 asks of InstallmentData and that no part holds: the start period of
 ' an installment plan and, on a ledger line, its available amount and pending items.
 Partial Public NotInheritable Class InstallmentData
 

@@ -1,4 +1,4 @@
-' Names RecordSearchForm2 (group 8) uses for ClientRecordForm's boxes; evidence in /work/wt/notes/i14b.md.
+' Names RecordSearchForm2 uses for ClientRecordForm's boxes.
 Partial Public NotInheritable Class ClientRecordForm
 
     ' Filled when the customer's flag (1275731182) is not 1: the box SaveRecord pairs with SearchFilterBox in that case.

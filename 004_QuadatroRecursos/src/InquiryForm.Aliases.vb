@@ -1,5 +1,5 @@
 ''' <summary>
-''' Names group 5's ReportGridForm2 sets before it shows this screen as a dialog: Caption is the
+''' Names ReportGridForm2 sets before it shows this screen as a dialog: Caption is the
 ''' window's title (Text); ShowAll, Filter and Detail are options of another version of the screen
 ''' that no code of this one reads.
 ''' </summary>

@@ -1,4 +1,4 @@
-' Boxes RecordMaintenanceForm3 (group 8) fills on ItemSelectionForm when it imports the selected items
+' Boxes RecordMaintenanceForm3 fills on ItemSelectionForm when it imports the selected items
 ' (ImportSelectedItems) and that no ItemSelectionForm file declares under any name found: the type
 ' their use shows, made here (not placed on the form).
 Partial Public NotInheritable Class ItemSelectionForm
