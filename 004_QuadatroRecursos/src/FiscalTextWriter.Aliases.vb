@@ -2,7 +2,7 @@ Partial Public NotInheritable Class FiscalTextWriter
 
     ' Other names the program's files use for fields of these records. Each hands on to the field
     ' that BuildDocumentText writes in that element of the NF-e (the element order of the layout
-    ' shows which field is which; see notes g2: several declared names don't say what a field holds).
+    ' shows which field is which: several declared names don't say what a field holds).
 
     Partial Public Structure InvoiceHeader
         ''' <summary>cNF: written from Number (8 digits) by BuildDocumentText.</summary>
@@ -208,6 +208,26 @@ Partial Public NotInheritable Class FiscalTextWriter
             Set(value As Double)
                 IcmsStValue = value
             End Set
+        End Property
+    End Structure
+
+    ' Names QueryForm15 uses for fields of these records when it hands a downloaded NF-e
+    ' to the item import: the header's key is its access key; the sender's id is its document
+    ' (guess: the record keeps no other identifier of the party).
+
+    Partial Public Structure InvoiceHeader
+        Public ReadOnly Property Key As String
+            Get
+                Return AccessKey
+            End Get
+        End Property
+    End Structure
+
+    Partial Public Structure Party
+        Public ReadOnly Property Id As String
+            Get
+                Return Document
+            End Get
         End Property
     End Structure
 

@@ -1,13 +1,13 @@
 Partial Public NotInheritable Class FiscalTextWriter
 
     ' Fields the fiscal exports (FiscalTextExporter, TextReportWriter, FiscalReportExporter) read
-    ' under names of another version of these records (notes/i8d.md). Joined where the code shows
+    ' under names of another version of these records. Joined where the code shows
     ' the declared field holding the same thing (said at each); the rest are own fields, which the
     ' builders of this version leave empty.
 
     ' InvoiceBuilder fills the company's Address from EnderecoService: StateRegistration =
     ' Numero, Neighborhood = Bairro, State = CEP (BuildDocumentText writes them as nro, xBairro
-    ' and CEP, notes/g2.md); the exporters read them as Number, District and PostalCode.
+    ' and CEP); the exporters read them as Number, District and PostalCode.
     Partial Public Structure Address
         Public Property Number As String
             Get

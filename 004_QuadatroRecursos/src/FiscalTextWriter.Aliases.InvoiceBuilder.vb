@@ -1,7 +1,7 @@
 Partial Public NotInheritable Class FiscalTextWriter
 
     ' Names InvoiceBuilder (and the fiscal exports built on it) uses for fields of these records.
-    ' Evidence (notes i8a): BuildDocumentText writes an item's value and the matching total with the
+    ' Evidence: BuildDocumentText writes an item's value and the matching total with the
     ' same tag key, so the item field that sums to a total is shown by the key; InvoiceBuilder adds
     ' Product.Surcharge/PisRate/IcmsRate/IpiRate into the totals the writer writes with those keys.
     ' Fields marked "own field" have no field of the writer shown to hold them: they are kept apart.

@@ -1,7 +1,7 @@
 Partial Public NotInheritable Class FiscalTextWriter
 
     ' Fields of FiscalNoteService.2-.5 (LoadEntryDocument/FillInvoiceItems, FillDocument/AppendTaxItems) that no
-    ' declared field is shown to hold (notes i8e). Where the code shows the same element (the same column key or
+    ' declared field is shown to hold. Where the code shows the same element (the same column key or
     ' constant in the same branch of AppendTaxItems, the only field of an enum type), the name was renamed in the
     ' file to the declared field instead; these are the rest, kept apart.
 

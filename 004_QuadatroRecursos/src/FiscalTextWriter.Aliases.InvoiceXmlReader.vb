@@ -2,8 +2,8 @@ Partial Public NotInheritable Class FiscalTextWriter
 
     ' Names InvoiceXmlReader (NF-e .2, CT-e .5, NFS-e/events .8) uses for fields of these records.
     ' Joined (alias) only where the code shows the same element: another piece of the reader, the
-    ' PDF or a caller of the reader puts the same tag key / the same thing in the declared field
-    ' (notes i8c). Every other name is the reader's own field: no declared field is shown to hold it.
+    ' PDF or a caller of the reader puts the same tag key / the same thing in the declared field.
+    ' Every other name is the reader's own field: no declared field is shown to hold it.
 
     Partial Public Structure InvoiceHeader
         ''' <summary>The reader's document kind (Invoice/Event/Other): EmissionKind, the only OutputKind field;
