@@ -1,9 +1,9 @@
-' Dialogs group 4's screens open through My.Forms and no class of the sources declares (looked for
+' Dialogs the stock screens open through My.Forms and no class of the sources declares (looked for
 ' under other names: none has the members the callers use). Each is written from its callers:
 ' SearchForm4 (InvoiceDetailsForm, ActivationDialog, RegistrationForm) and ProductForm (FormHolder).
 
 ''' <summary>A small OK/Cancel dialog laid out as a column of captioned fields.</summary>
-Public Class Group4FieldDialog
+Public Class FieldDialog
     Inherits System.Windows.Forms.Form
 
     Protected ReadOnly Fields As New System.Windows.Forms.TableLayoutPanel
@@ -61,7 +61,7 @@ End Class
 
 ''' <summary>The authorisation data of a cancelled document (SearchForm4.EditFilter).</summary>
 Public Class InvoiceDetailsForm
-    Inherits Group4FieldDialog
+    Inherits FieldDialog
 
     Private ReadOnly _number As System.Windows.Forms.TextBox = AddField("Número", New System.Windows.Forms.TextBox)
     Private ReadOnly _issueDate As System.Windows.Forms.DateTimePicker = AddField("Emissão", New System.Windows.Forms.DateTimePicker)
@@ -150,7 +150,7 @@ End Class
 ''' <summary>The activation data of a record (SearchForm4.SaveDocument): active, deleted, created
 ''' at/by, gift, expiry and notes, with the dates of the record's grid for reference.</summary>
 Public Class ActivationDialog
-    Inherits Group4FieldDialog
+    Inherits FieldDialog
 
     Private ReadOnly _isActive As System.Windows.Forms.CheckBox = AddField("Ativo", New System.Windows.Forms.CheckBox)
     Private ReadOnly _isDeleted As System.Windows.Forms.CheckBox = AddField("Excluído", New System.Windows.Forms.CheckBox)
@@ -241,7 +241,7 @@ End Class
 
 ''' <summary>Registers a key/value pair of a record (SearchForm4: type, key, value, notes).</summary>
 Public Class RegistrationForm
-    Inherits Group4FieldDialog
+    Inherits FieldDialog
 
     Private ReadOnly _type As System.Windows.Forms.ComboBox = AddField("Tipo", New System.Windows.Forms.ComboBox With {.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList})
     Private ReadOnly _key As System.Windows.Forms.TextBox = AddField("Chave", New System.Windows.Forms.TextBox)

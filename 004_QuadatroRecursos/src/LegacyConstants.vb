@@ -1,10 +1,10 @@
 ''' <summary>
-''' Names that the old code of some report and query screens (group 6) uses and that no file of the
+''' Names that the old code of some report and query screens uses and that no file of the
 ''' suite declares: constants and globals of the applications those screens came from. No file shows
 ''' their values, so, like the hidden strings, they are placeholders that decode nothing: "#" and
 ''' the name. Only names that are their own value get it (vAspasFechamentoSimples = "'", the SQL
 ''' operator And = " AND ", PrintCHR16 = character 16). Screens that build SQL or captions from the
-''' placeholders run but find nothing (see the notes of group 6).
+''' placeholders run but find nothing.
 ''' </summary>
 Namespace Superior
 

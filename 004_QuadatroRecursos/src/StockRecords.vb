@@ -117,7 +117,7 @@ Public Enum GiftStatus
 End Enum
 
 ''' <summary>
-''' Activation data SearchForm4 keeps for a record. SearchForm4.11 loads the same stored fields under
+''' Activation data SearchForm4 keeps for a record. another piece of SearchForm4 loads the same stored fields under
 ''' the names FirstFlag/SecondFlag/FirstDate/FirstNote/SecondDate/SecondNote that SaveDocument writes
 ''' back from IsActive/IsDeleted/CreatedAt/CreatedBy/ExpiresAt/Notes (same field keys), so those
 ''' names are properties handing on to the fields.
