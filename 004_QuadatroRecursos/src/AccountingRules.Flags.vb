@@ -2,9 +2,9 @@ Imports NORRARA
 
 Partial Public NotInheritable Class AccountingRules
 
-    ' Moved here from AccountingRules.9.vb and AccountingRules.7.vb (same class): the catalog of
+    ' Moved here from AccountingRules.DataSync.vb and AccountingRules.Records.vb (same class): the catalog of
     ' screens (LicenseCatalog) and the maintenance window ask these options, so they are built with
-    ' the core of the program; the rest of the class comes with its own group.
+    ' the core of the program.
 
     Public Shared Function IsFeatureEnabled2() As Object
 

@@ -471,10 +471,10 @@ Partial Class AddressForm
     Friend WithEvents lblCode As System.Windows.Forms.Label
     Friend WithEvents txtPrice As NORRARA.Visual.TextBox
     Friend WithEvents lblPrice As System.Windows.Forms.Label
-    ' Boxes other editors fill under these names (group 7).
+    ' Boxes other editors fill under these names.
     Friend WithEvents FieldBox As New NORRARA.Visual.TextBox
     Friend WithEvents NameBox As New NORRARA.Visual.TextBox
-    ' Names other screens use on this form (group 7).
+    ' Names other screens use on this form.
     Friend WithEvents TextBoxCodigo1 As New NORRARA.Visual.TextBox
     Friend WithEvents TextBoxCodigo2 As New NORRARA.Visual.TextBox
     Friend WithEvents CountryCodeTextBox As New NORRARA.Visual.TextBox

@@ -114,7 +114,7 @@ Partial Public NotInheritable Class ClientRecordForm
     Public CanDelete As Boolean
     Public CanPrint As Boolean
 
-    ' Controls and accessors the code uses that no designer declared (group 7).
+    ' Controls and accessors the code uses that no designer declared.
     Friend WithEvents CreditorCodeText As New NORRARA.Visual.TextBox
     Friend WithEvents DetailDateBox As New NORRARA.Visual.TextBox
     Friend WithEvents ExtraInfoLabel As New System.Windows.Forms.Label
@@ -170,7 +170,7 @@ Partial Public NotInheritable Class ClientRecordForm
     Friend Function GetTertiaryLinkLabel() As NORRARA.Visual.LinkLabel
         Return TertiaryLinkLabel
     End Function
-    ' InitializeComponent was missing (group 7): it builds the controls the code uses and wires the
+    ' InitializeComponent was missing: it builds the controls the code uses and wires the
     ' handlers nothing wired whose control the code shows.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()

@@ -1,6 +1,6 @@
 Partial Class ConfigForm
 
-    ' Controls ConfigForm.2.Designer.vb creates that no file declared.
+    ' Controls ConfigForm.InitializeComponent.Designer.vb creates that no file declared.
     Friend WithEvents GetTitleLabel As System.Windows.Forms.Label
     Friend WithEvents GetSelectorBox As System.Windows.Forms.ComboBox
     Friend WithEvents NotesTabPage As System.Windows.Forms.TabPage

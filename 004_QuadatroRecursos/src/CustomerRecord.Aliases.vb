@@ -1,14 +1,14 @@
 Partial Public NotInheritable Class CustomerRecord
 
-    ' The slip renderers (BankSlipRenderer.2/.3/.5/.6) and ReceiptGenerator read the loaded record
+    ' The slip renderers (BankSlipRenderer's RenderReceipt, DrawBankSlip, DrawLabel and DrawSlip) and ReceiptGenerator read the loaded record
     ' under other names. Each name hands on to the getter holding the same value; the mapping is
     ' read from the callers: the RecordChanged/FieldsChanged handlers fill _Number/_Variant (bank
     ' number and digit: Left(gfu(), 3) is the bank code), _RegistrationCode (the logo file the
     ' renderer extracts), _StatusMessage, _LastSearchCode (our number) and _SourceKey (agency/
     ' code); BankSlip2 reads the wallet from GetFullName and the due factor from GetBirthDate;
-    ' BankSlipRenderer.6 names the same cells as .5 in plain words (payer, installment, instructions).
+    ' DrawSlip names the same cells as DrawLabel in plain words (payer, installment, instructions).
     ' Where the cells alone decide (dates, amounts, address parts) the boleto's field order is
-    ' followed: see the notes.
+    ' followed.
 
     Public Function gfp() As String
         Return GetDocumentNumber()

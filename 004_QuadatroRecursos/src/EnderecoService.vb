@@ -15,7 +15,7 @@ Partial Public NotInheritable Class EnderecoService
 		Item = 4
 		TodosSeguro = 5
 		Empresa = 6
-		' More kinds the program names (added with group 3); values continue the sequence.
+		' More kinds the program names; values continue the sequence.
 		Avalista = 7
 		Cadastro = 8
 		Cliente = 9
@@ -60,7 +60,7 @@ Partial Public NotInheritable Class EnderecoService
 		DocumentoCodigo = 9
 		DocumentoCodigoNumero = 10
 		Todos = 11
-		' More kinds the program names (added with group 3); values continue the sequence.
+		' More kinds the program names; values continue the sequence.
 		Busca_Cod_User = 12
 		Cobranca = 13
 		Codigo = 14

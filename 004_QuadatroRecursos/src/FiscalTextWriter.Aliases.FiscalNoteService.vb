@@ -1,6 +1,6 @@
 Partial Public NotInheritable Class FiscalTextWriter
 
-    ' Fields of FiscalNoteService.2-.5 (LoadEntryDocument/FillInvoiceItems, FillDocument/AppendTaxItems) that no
+    ' Fields of FiscalNoteService (LoadEntryDocument/FillInvoiceItems, FillDocument/AppendTaxItems) that no
     ' declared field is shown to hold. Where the code shows the same element (the same column key or
     ' constant in the same branch of AppendTaxItems, the only field of an enum type), the name was renamed in the
     ' file to the declared field instead; these are the rest, kept apart.
@@ -41,7 +41,7 @@ Partial Public NotInheritable Class FiscalTextWriter
         Public Data As Date
     End Structure
 
-    ' FiscalNoteService.2's Header.Info and .4's Header.Notes (access key, protocol status As ProtocolFlag) are
+    ' LoadEntryDocument's Header.Info and FillDocument's Header.Notes (access key, protocol status As ProtocolFlag) are
     ' renamed to Identity in the files (its Flag is the only ProtocolFlag field); their notes are these.
     Partial Public Structure Identity
         Public TaxpayerNotes, FiscoNotes, ContributorInfo, FiscalInfo, Reference As String

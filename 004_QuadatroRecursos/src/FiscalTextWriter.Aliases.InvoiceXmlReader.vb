@@ -1,13 +1,13 @@
 Partial Public NotInheritable Class FiscalTextWriter
 
-    ' Names InvoiceXmlReader (NF-e .2, CT-e .5, NFS-e/events .8) uses for fields of these records.
+    ' Names InvoiceXmlReader (its NF-e, CT-e and NFS-e/event readers) uses for fields of these records.
     ' Joined (alias) only where the code shows the same element: another piece of the reader, the
     ' PDF or a caller of the reader puts the same tag key / the same thing in the declared field.
     ' Every other name is the reader's own field: no declared field is shown to hold it.
 
     Partial Public Structure InvoiceHeader
         ''' <summary>The reader's document kind (Invoice/Event/Other): EmissionKind, the only OutputKind field;
-        ''' .2 leaves it as ParseResponse set it unless the model is 55/65; InvoicePdfReport takes it from EmissionKind.</summary>
+        ''' the NF-e reader leaves it as ParseResponse set it unless the model is 55/65; InvoicePdfReport takes it from EmissionKind.</summary>
         Public Property Kind As OutputKind
             Get
                 Return EmissionKind
@@ -19,7 +19,7 @@ Partial Public NotInheritable Class FiscalTextWriter
     End Structure
 
     Partial Public Structure Address
-        ''' <summary>.5's name for key 1276400461, which .2 and .8 read into Complement.</summary>
+        ''' <summary>The CT-e reader's name for key 1276400461, which the NF-e and NFS-e readers read into Complement.</summary>
         Public Property Supplement As String
             Get
                 Return Complement
@@ -28,7 +28,7 @@ Partial Public NotInheritable Class FiscalTextWriter
                 Complement = value
             End Set
         End Property
-        ''' <summary>.5's name for key 1276400455 (.2/.8: Number).</summary>
+        ''' <summary>The CT-e reader's name for key 1276400455 (NF-e and NFS-e readers: Number).</summary>
         Public Property StreetNumber As String
             Get
                 Return Number
@@ -44,7 +44,7 @@ Partial Public NotInheritable Class FiscalTextWriter
     End Structure
 
     Partial Public Structure ChangeInfo
-        ''' <summary>.2's name for key 1276403245, which .5 reads into Description.</summary>
+        ''' <summary>The NF-e reader's name for key 1276403245, which the CT-e reader reads into Description.</summary>
         Public Property Number As String
             Get
                 Return Description
@@ -53,7 +53,7 @@ Partial Public NotInheritable Class FiscalTextWriter
                 Description = value
             End Set
         End Property
-        ''' <summary>.2's name for key 1276403256, which .5 reads into Value.</summary>
+        ''' <summary>The NF-e reader's name for key 1276403256, which the CT-e reader reads into Value.</summary>
         Public Property Amount As Double
             Get
                 Return Value
@@ -65,7 +65,7 @@ Partial Public NotInheritable Class FiscalTextWriter
     End Structure
 
     Partial Public Structure ServiceTotals
-        ''' <summary>.2's name for key 1276399933, which .8 reads into IssBase.</summary>
+        ''' <summary>The NF-e reader's name for key 1276399933, which the NFS-e reader reads into IssBase.</summary>
         Public Property TaxAmount As Double
             Get
                 Return IssBase
@@ -83,7 +83,7 @@ Partial Public NotInheritable Class FiscalTextWriter
     End Structure
 
     Partial Public Structure TaxAmounts
-        ''' <summary>.2's name for key 1276399972 (.8: TaxAmount).</summary>
+        ''' <summary>The NF-e reader's name for key 1276399972 (NFS-e reader: TaxAmount).</summary>
         Public Property Value As Double
             Get
                 Return TaxAmount
@@ -102,7 +102,7 @@ Partial Public NotInheritable Class FiscalTextWriter
     End Structure
 
     Partial Public Structure Shipment
-        ''' <summary>The CT-e's referenced documents (ReadRecords): References, where ItemSelectionForm.14 reads
+        ''' <summary>The CT-e's referenced documents (ReadRecords): References, where ItemSelectionForm.ImportInvoice reads
         ''' them back (Model, AccessKey, Protocol, Sequence: the fields ReadRecords fills).</summary>
         Public Property Records As ReferenceDocument()
             Get
@@ -150,7 +150,7 @@ Partial Public NotInheritable Class FiscalTextWriter
         Public CST As Integer
     End Structure
 
-    ''' <summary>An item's CT-e amounts (.5 sums them into the totals).</summary>
+    ''' <summary>An item's CT-e amounts (the CT-e reader sums them into the totals).</summary>
     Public Structure ItemAmounts
         Public BaseAmount As Double
         Public TaxAmount As Double
@@ -162,7 +162,7 @@ Partial Public NotInheritable Class FiscalTextWriter
 
     Partial Public Structure ItemEntry
         Public Amounts As ItemAmounts
-        ''' <summary>An item's freight and insurance (.2 sums them into Summary.FreightTotal/InsuranceTotal).</summary>
+        ''' <summary>An item's freight and insurance (the NF-e reader sums them into Summary.FreightTotal/InsuranceTotal).</summary>
         Public Taxes As TaxSummary
     End Structure
 

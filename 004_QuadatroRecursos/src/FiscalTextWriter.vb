@@ -2170,7 +2170,7 @@ Partial Public NotInheritable Class FiscalTextWriter
         TipoECF = 3
         ''Conhecimento eletrônico de transporte
         TipoCTe = 4
-        ''Veiculo referenciado (nomes de FiscalNoteService.2)
+        ''Veiculo referenciado (nomes de FiscalNoteService.LoadEntryDocument)
         VeiculoATerceiro = 5
         VeiculoDoEmitente = 6
     End Enum

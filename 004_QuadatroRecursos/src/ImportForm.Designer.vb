@@ -95,7 +95,7 @@ Partial Public NotInheritable Class ImportForm
     Friend WithEvents StatusCombo As System.Windows.Forms.ComboBox
     Friend WithEvents CaptionLabel As System.Windows.Forms.Label
     Friend WithEvents RefreshButton As System.Windows.Forms.Button
-    ' made in InitializeComponent (ImportForm.3.Designer.vb) but declared in no designer: the type it makes them with
+    ' made in InitializeComponent (ImportForm.InitializeComponent.Designer.vb) but declared in no designer: the type it makes them with
     Friend WithEvents BlockedLabel As System.Windows.Forms.Label
     Friend WithEvents EventDateLabel As System.Windows.Forms.Label
     Friend WithEvents FooterGroup As System.Windows.Forms.GroupBox

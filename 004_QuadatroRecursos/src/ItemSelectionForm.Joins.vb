@@ -1,8 +1,8 @@
 Partial Public NotInheritable Class ItemSelectionForm
 
     ''' <summary>
-    ''' The totals the document's total options 5 and 4 use (ItemSelectionForm.10). No piece
-    ''' declares them under these names; the two grid sums of ItemSelectionForm.16 that nothing else
+    ''' The totals the document's total options 5 and 4 use (RecalculateTotals). No piece
+    ''' declares them under these names; the two grid sums of ItemSelectionForm.Shares.vb that nothing else
     ''' calls are the totals of the other groups and of the current group.
     ''' </summary>
     Private Function GetAlternateTotal() As Double
@@ -24,8 +24,8 @@ Partial Public NotInheritable Class ItemSelectionForm
     End Function
 
     ''' <summary>
-    ''' The share percentages ItemSelectionForm.10 asks for as ComputeSecondaryTotals: the
-    ''' calculation of ItemSelectionForm.16 with that shape (two bases, the second percentage back
+    ''' The share percentages RecalculateTotals asks for as ComputeSecondaryTotals: the
+    ''' calculation of ItemSelectionForm.Shares.vb with that shape (two bases, the second percentage back
     ''' by reference), which nothing else calls.
     ''' </summary>
     Private Function ComputeSecondaryTotals(ByVal mainBase As Double, ByVal secondBase As Double, ByRef secondPercent As Double) As Double
@@ -45,7 +45,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         _isLoading = Not updating
     End Sub
 
-    ''' <summary>Set while a status change recalculates the points (ItemSelectionForm.6); nothing
+    ''' <summary>Set while a status change recalculates the points (ItemSelectionForm.RowInput.vb); nothing
     ''' reads it.</summary>
     Private DisparandoPontos As Boolean
 

@@ -3,7 +3,7 @@ Imports Quadatro.Recursos
 ''' <summary>
 ''' 004 group 2: InvoiceXmlReader, the NF-e/CT-e/NFS-e reader, through the callers the program uses:
 ''' the DANFE job (NfeGateway.SaveFile -> InvoicePdfReport -> ParseResponse) and the import of an
-''' NF-e file (NfeGateway.FetchResult, as ItemSelectionForm.14 calls it). Session: the database of
+''' NF-e file (NfeGateway.FetchResult, as ItemSelectionForm.ImportInvoice calls it). Session: the database of
 ''' the session, as the login leaves it (the licence stand-in refuses; nothing goes around it).
 ''' </summary>
 Public Class Group2XmlReaderTests
@@ -128,7 +128,7 @@ Public Class Group2XmlReaderTests
     End Sub
 
     ''' <summary>
-    ''' Importing an NF-e file as ItemSelectionForm.14 does (NfeGateway.FetchResult with the two
+    ''' Importing an NF-e file as ItemSelectionForm.ImportInvoice does (NfeGateway.FetchResult with the two
     ''' callbacks): the reader stops at the hidden root name before the first party, so neither
     ''' callback is called, no document comes back and the reader's warning is in the message.
     ''' </summary>

@@ -17,7 +17,7 @@ Namespace Faturamento
         Servico
         OutrosInsumos
         Outros = 99
-        ' Names ProductForm uses (group 4): a service item, labour (also a service).
+        ' Names ProductForm uses: a service item, labour (also a service).
         Prestacao_de_Servico = Servico
         Mao_de_Obra = Servico
     End Enum
