@@ -1,4 +1,4 @@
-' Names ItemSelectionForm uses to fill RecordForm10's keys (group 8): the reverse of what RecordForm10
+' Names ItemSelectionForm uses to fill RecordForm10's keys: the reverse of what RecordForm10
 ' hands ItemSelectionForm (lk_nivel: box 04 = codativo, 01 = vcodconta, 05 = codigo); the fourth key,
 ' which it clears, is codconta.
 Partial Public NotInheritable Class RecordForm10
@@ -19,7 +19,7 @@ Partial Public NotInheritable Class RecordForm10
         Return codconta
     End Function
 
-    ' ReportFilterForm5 (group 6) fills four boxes: process code, first instalment, series, process
+    ' ReportFilterForm5 fills four boxes: process code, first instalment, series, process
     ' number. Guess: RecordForm10's own lookup order {codativo, codigo, vcodconta, -, codconta}.
     Public Function ProcessCodeBox() As NORRARA.Visual.TextBox
         Return codativo

@@ -1,7 +1,7 @@
 ' The constants RecordForm12 names (the collector table, its access area and module, its icon and
 ' its record SQL) are declared in no file of the sources. Their values are not known: like the
 ' hidden strings of the placeholder resolver (StringResources) they hold "#" & their name and
-' decode nothing, so the screen reaches the database with names that are not there (group 8).
+' decode nothing, so the screen reaches the database with names that are not there.
 Partial Public NotInheritable Class RecordForm12
     Private Const TabColetor As String = "#TabColetor"
     Private Const PROJETO As String = "#PROJETO"

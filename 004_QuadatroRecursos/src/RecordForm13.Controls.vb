@@ -1,4 +1,4 @@
-' Name ItemRegistrationForm uses for RecordForm13's key box, TX_Codigo (group 8).
+' Name ItemRegistrationForm uses for RecordForm13's key box, TX_Codigo.
 Partial Public NotInheritable Class RecordForm13
 
     Public Function GetCodeBox() As NORRARA.Visual.TextBox

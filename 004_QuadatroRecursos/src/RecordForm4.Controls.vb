@@ -1,5 +1,5 @@
 ' Names other screens (ConfigForm, ProductForm, ItemRegistrationForm, GridEditForm) use for RecordForm4's key box,
-' NumberTextBox, whose TextChanged loads the record (group 8).
+' NumberTextBox, whose TextChanged loads the record.
 Partial Public NotInheritable Class RecordForm4
 
     Public Function CodeField() As NORRARA.Visual.TextBox

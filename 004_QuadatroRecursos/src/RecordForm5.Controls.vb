@@ -1,4 +1,4 @@
-' Name group 6's QueryForm4 uses for RecordForm5's key box, CodeBox (its TextChanged loads).
+' Name QueryForm4 uses for RecordForm5's key box, CodeBox (its TextChanged loads).
 Partial Public Class RecordForm5
 
     Public Function CodeText() As NORRARA.Visual.TextBox

@@ -1,5 +1,5 @@
 ' Names RecordForm6's pieces and other screens use for the designer's controls (RecordForm6.2.Designer.vb) and for
-' its handlers. The GetXxx accessors hand back the designer's Xxx; the other joins and their evidence are in the notes (i14a).
+' its handlers. The GetXxx accessors hand back the designer's Xxx.
 Partial Public NotInheritable Class RecordForm6
 
     Public Function GetSearchTextBox() As NORRARA.Visual.TextBox

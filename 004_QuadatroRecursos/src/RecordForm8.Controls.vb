@@ -1,5 +1,5 @@
 ' Names RecordForm8's pieces (and RecordEditForm4.7) use for the designer's boxes (RecordForm8.2.designer.vb), and
-' handlers the pieces call under other names. Evidence for each join is in the notes (i14a).
+' handlers the pieces call under other names.
 Partial Public NotInheritable Class RecordForm8
 
     ''' <summary>TxCod_Cliente: Configura'd with SearchButton (made beside it) and ReportLink; field #1276682548,

@@ -1,4 +1,4 @@
-' Name group 6's QueryForm13 uses for RecordMaintenanceForm's key box, TextBoxCode (its TextChanged loads).
+' Name QueryForm13 uses for RecordMaintenanceForm's key box, TextBoxCode (its TextChanged loads).
 Partial Public Class RecordMaintenanceForm
 
     Public Function txtCodigo() As Object

@@ -1,4 +1,4 @@
-' Name group 7's screens (CustomerForm2, RecordEditorForm3) use for RecordMaintenanceForm2's key box,
+' Name other screens (CustomerForm2, RecordEditorForm3) use for RecordMaintenanceForm2's key box,
 ' CodeTextBox (its TextChanged loads the product group).
 Partial Public NotInheritable Class RecordMaintenanceForm2
 

@@ -1,5 +1,5 @@
 ' Names RecordMaintenanceForm3's code (and ImportForm) uses for the controls its InitializeComponent makes.
-' GetX = X. The field keys of its own save and load settle the others (evidence in /work/wt/notes/i14b.md):
+' GetX = X. The field keys of its own save and load settle the others:
 ' ClientBox/RelatedCodeBox/LookupBox = ClientCodeBox (field 1276685597; ClientBox is configured with
 ' ClientLookupButton, made beside ClientCodeBox); FinalAmountBox/GrandTotalBox = ReferenceBox (1276893796);
 ' AmountBox/StockValueBox = PhoneBox (1277124150), made as ContractDateBox (its place among the totals).

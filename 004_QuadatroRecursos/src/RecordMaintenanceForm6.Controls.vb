@@ -1,4 +1,4 @@
-' Names group 6's screens (QueryForm12, QueryForm20) use for RecordMaintenanceForm6's key box, CodeBox (its TextChanged loads).
+' Names other screens (QueryForm12, QueryForm20) use for RecordMaintenanceForm6's key box, CodeBox (its TextChanged loads).
 Partial Public Class RecordMaintenanceForm6
 
     Public Function __n7824207d710dc84bdedf64be() As NORRARA.Visual.TextBox

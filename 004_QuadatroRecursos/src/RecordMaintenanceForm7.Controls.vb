@@ -1,4 +1,4 @@
-' Name group 6's ReportQueryForm5 uses for RecordMaintenanceForm7's key box, CodeTextBox (its TextChanged loads).
+' Name ReportQueryForm5 uses for RecordMaintenanceForm7's key box, CodeTextBox (its TextChanged loads).
 Partial Public Class RecordMaintenanceForm7
 
     Public Function vTextBoxCodigo() As Object

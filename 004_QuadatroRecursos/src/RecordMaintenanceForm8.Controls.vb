@@ -1,4 +1,4 @@
-' Accessor other screens call on RecordMaintenanceForm8 (group 8): BatchGenerationForm fills the
+' Accessor other screens call on RecordMaintenanceForm8: BatchGenerationForm fills the
 ' record's code box (txtCode, whose TextChanged loads the record); DocumentSearchForm settles documents.
 Partial Public NotInheritable Class RecordMaintenanceForm8
 

@@ -1,4 +1,4 @@
-' Enums RecordSearchForm2 names and no file declares (group 8).
+' Enums RecordSearchForm2 names and no file declares.
 Partial Public NotInheritable Class RecordSearchForm2
 
     ''' <summary>List mode read from ModeCombo (GetListMode: 1 = batch include, 2 = batch edit, otherwise individual).</summary>

@@ -9,7 +9,7 @@ Partial Public NotInheritable Class RecordState
         Hora = 4
         Foto = 5
         EANBarCode = 6
-        ' Kinds PdfReportBuilder formats (group 5): a CEP and a CPF/CNPJ.
+        ' Kinds PdfReportBuilder formats: a CEP and a CPF/CNPJ.
         CEP = 7
         CPF = 8
     End Enum

@@ -323,7 +323,7 @@ Partial Class RegistryForm
     Friend WithEvents KeyLabel As System.Windows.Forms.Label
     Friend WithEvents LastCodeLabel As System.Windows.Forms.Label
     Friend WithEvents LookupLink As NORRARA.Visual.LinkLabel
-    ' Names other screens use on this form (group 7).
+    ' Names other screens use on this form.
     Friend Function GetKeyBox() As NORRARA.Visual.TextBox
         Return KeyBox
     End Function

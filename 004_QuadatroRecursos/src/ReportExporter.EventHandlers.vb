@@ -1,6 +1,6 @@
 Partial Public NotInheritable Class ReportExporter
 
-    ' ReportFilterForm6 attaches its handlers through these (the placeholder offered them): each
+    ' ReportFilterForm6 attaches its handlers through these: each
     ' adds the handler to the event of the same name.
 
     Public Sub AddProgressChanged(ByVal handler As Action(Of Integer, String))
