@@ -744,7 +744,7 @@ Public NotInheritable Class ItemRegistrationForm
 
     Private Sub CalculatedValueLinkLabel_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles CalculatedValueLinkLabel.LinkClicked
         If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordForm4, False, False, True, True, StringResources.GetCachedString(1276646371), DialogMode.Normal, DialogResult.None) Then
-            AppHost.AppSession.RecordForm4.__nfad5cf1e597943a3e0dc8b94.Text = CodeInputBox.Text
+            AppHost.AppSession.RecordForm4.CodeTextBox.Text = CodeInputBox.Text
         End If
     End Sub
 End Class

@@ -137,7 +137,7 @@ ErrorHandler:
             done = FormStateHelpers.ShowOrActivateForm(My.Forms.RecordMaintenanceForm6, False, False, True, True, StringResources.GetCachedString(1276646269), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
             If done Then
                 ' Val keeps only the leading number of column 0 of the current row.
-                My.Forms.RecordMaintenanceForm6.__n7824207d710dc84bdedf64be.Text = CStr(Val(ReportGrid.TextMatrix(ReportGrid.Row, 0)))
+                My.Forms.RecordMaintenanceForm6.CodeTextBox.Text = CStr(Val(ReportGrid.TextMatrix(ReportGrid.Row, 0)))
             End If
         End If
         On Error GoTo 0

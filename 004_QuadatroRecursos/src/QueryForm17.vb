@@ -187,7 +187,7 @@ Trata_Erro:
         vHost.klo(CType(vTela, RecordForm))
         If vOk Then
             ' The code is copied only when the form was shown or activated successfully.
-            AppHost.AppSession.vkt().__n17d1e07e5575dab0dda6fe18.Text = CodeFromBox.Text
+            AppHost.AppSession.vkt().CodeTextBox.Text = CodeFromBox.Text
         End If
     End Sub
 

@@ -1,7 +1,7 @@
 ' Names other screens (QueryForm17, QueryForm22, QueryPrintForm) use for RecordForm's key box, TexTBCodigo (its TextChanged loads).
 Partial Public Class RecordForm
 
-    Public Function __n17d1e07e5575dab0dda6fe18() As NORRARA.Visual.TextBox
+    Public Function CodeTextBox() As NORRARA.Visual.TextBox
         Return TexTBCodigo
     End Function
 

@@ -14,7 +14,7 @@ Partial Public NotInheritable Class RecordForm4
         Return NumberTextBox
     End Function
 
-    Public Function __nfad5cf1e597943a3e0dc8b94() As NORRARA.Visual.TextBox
+    Public Function CodeTextBox() As NORRARA.Visual.TextBox
         Return NumberTextBox
     End Function
 

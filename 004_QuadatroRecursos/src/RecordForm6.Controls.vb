@@ -109,7 +109,7 @@ Partial Public NotInheritable Class RecordForm6
         Return StatusComboBox
     End Function
 
-    Public ReadOnly Property __nea2edfd006e24fca43b50fd0 As System.Windows.Forms.ComboBox
+    Public ReadOnly Property TypeComboBox As System.Windows.Forms.ComboBox
         Get
             Return StatusComboBox
         End Get

@@ -1,7 +1,7 @@
 ' Names other screens (QueryForm12, QueryForm20) use for RecordMaintenanceForm6's key box, CodeBox (its TextChanged loads).
 Partial Public Class RecordMaintenanceForm6
 
-    Public Function __n7824207d710dc84bdedf64be() As NORRARA.Visual.TextBox
+    Public Function CodeTextBox() As NORRARA.Visual.TextBox
         Return CodeBox
     End Function
 

@@ -519,10 +519,10 @@ Partial Public NotInheritable Class SearchReportForm
                         ' Marking selects index 1 and sets the date. Clearing selects index 0 and
                         ' leaves the date as it is.
                         If vc_Resposta = True Then
-                            vr_CadTitulosPagamento.__nea2edfd006e24fca43b50fd0.SelectedIndex = 1
+                            vr_CadTitulosPagamento.TypeComboBox.SelectedIndex = 1
                             vr_CadTitulosPagamento.GetExpiryDatePicker.Value = vc_DataProcessamento
                         Else
-                            vr_CadTitulosPagamento.__nea2edfd006e24fca43b50fd0.SelectedIndex = 0
+                            vr_CadTitulosPagamento.TypeComboBox.SelectedIndex = 0
                         End If
 
                         vr_CadTitulosPagamento.SaveClick(Nothing, Nothing)
