@@ -1,4 +1,4 @@
-' Names RecordForm6's pieces and other screens use for the designer's controls (RecordForm6.2.Designer.vb) and for
+' Names RecordForm6's pieces and other screens use for the designer's controls (RecordForm6.Layout.Designer.vb) and for
 ' its handlers. The GetXxx accessors hand back the designer's Xxx.
 Partial Public NotInheritable Class RecordForm6
 

@@ -25,7 +25,7 @@ Partial Class RecordMaintenanceForm3
     Friend WithEvents historyLinkLabel As NORRARA.Visual.LinkLabel
     Friend WithEvents labelOwner As System.Windows.Forms.Label
     Friend WithEvents labelKind As System.Windows.Forms.Label
-    ' made in InitializeComponent (RecordMaintenanceForm3.2.vb) but declared in no designer: the type it makes them with
+    ' made in InitializeComponent (RecordMaintenanceForm3.Layout.vb) but declared in no designer: the type it makes them with
     Friend WithEvents OkButton As System.Windows.Forms.Button
     Friend WithEvents SelectorCombo As System.Windows.Forms.ComboBox
     Friend WithEvents SelectorLabel As System.Windows.Forms.Label

@@ -1,5 +1,5 @@
-' Enum RecordMaintenanceForm3 names and no file declares. The menu (RecordMaintenanceForm3.3)
-' passes Current, Batch, Compose, List; SelectAndUpdateRecords (RecordMaintenanceForm3.6) tests
+' Enum RecordMaintenanceForm3 names and no file declares. The menu (RecordMaintenanceForm3.ActionMenu)
+' passes Current, Batch, Compose, List; SelectAndUpdateRecords (RecordMaintenanceForm3.Totals) tests
 ' Recebimento, Reforma, Equipamento, PedidoConserto: two vocabularies for the same four actions, joined
 ' in the order both files list them (the pairing is read from that order only).
 Partial Public NotInheritable Class RecordMaintenanceForm3

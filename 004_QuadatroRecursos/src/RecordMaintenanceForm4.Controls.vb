@@ -1,4 +1,4 @@
-' Names RecordMaintenanceForm4's code (RecordMaintenanceForm4.2/.3, Dados.frm.vb) and other screens use on it.
+' Names RecordMaintenanceForm4's code (RecordMaintenanceForm4.Handlers/.Loading, Dados.frm.vb) and other screens use on it.
 ' GetX = X (the control InitializeComponents makes). The others are made by no file: declared with the type
 ' their use shows, made here (not placed on the form). txtDesc/txtID (ConsultationForm) = KeyCodeTextBox/
 ' KeyNumberTextBox: both fill the key pair of the lookup #1276646599 in that order.
