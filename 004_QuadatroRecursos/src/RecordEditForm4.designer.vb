@@ -244,7 +244,7 @@ Partial NotInheritable Class RecordEditForm4
     Friend Function GetQuickSearchButton() As NORRARA.Visual.ButtonPesqRapida
         Return QuickSearchButton
     End Function
-    ' The code box other screens fill before LoadRecord (SelectionForm.12): the one LoadRecord reads.
+    ' The code box other screens fill before LoadRecord (SelectionForm.RowRules): the one LoadRecord reads.
     Friend Function CodeBox() As NORRARA.Visual.TextBox
         Return IdTextBox
     End Function

@@ -1,12 +1,12 @@
 ' Names the pieces of ReportForm (written against other versions of the screen) and its callers use
 ' for the report list, cboReport (the list Initialize fills with the numbered reports):
-' - _reportTypeTextBox (ReportForm.2, ReportSelectionChanged): read with Val for the same report
+' - _reportTypeTextBox (ReportForm.ReportSelection, ReportSelectionChanged): read with Val for the same report
 '   numbers GenerateReport reads from cboReport (0 to 38, 99), and its rebuild runs only while the box is
 '   enabled, as Initialize disables cboReport while it fills it and calls ReportSelectionChanged(cboReport)
 '   after enabling it.
-' - ReportTypeComboBox (ReportForm.6, SelectRecord): Val of it picks the grid columns per report number.
+' - ReportTypeComboBox (ReportForm.Criteria, SelectRecord): Val of it picks the grid columns per report number.
 ' - ReportComboBox (GridForm): the caller opens this screen and selects a report by index.
-' ResultGrid (ReportForm.6, SelectRecord: the row and columns it reads depend on the report number) is
+' ResultGrid (ReportForm.Criteria, SelectRecord: the row and columns it reads depend on the report number) is
 ' grdResults, the grid Initialize gives the report runner (GridBinder) that the reports fill.
 Partial Public Class ReportForm
 

@@ -1,7 +1,7 @@
 ' Names the pieces of ReportForm2 (written against other versions of the screen) and the main
 ' window (MainForm.3: dtpPeriodoFinal) use for controls the designer builds under other names:
-' - ValidityClassCombo = CategoryCombo, FinalDatePicker = EndDatePicker: ReportForm2.4 builds the
-'   same criteria (same keys, same order, between SortCombo and StartDatePicker) as ReportForm2.6/.7
+' - ValidityClassCombo = CategoryCombo, FinalDatePicker = EndDatePicker: ReportForm2.Initialize builds the
+'   same criteria (same keys, same order, between SortCombo and StartDatePicker) as ReportForm2.HierarchyReport/.LoadReports
 '   build from CategoryCombo and StartDatePicker..EndDatePicker; dtpPeriodoFinal is the period's end.
 ' - QuickSearchLinkLabel = AccountLinkLabel: the link label AccountTextBox is configured with
 '   (the designer's only link label no code names).

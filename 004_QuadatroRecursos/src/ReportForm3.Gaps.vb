@@ -129,7 +129,7 @@ Partial Public NotInheritable Class ReportForm3
     End Function
 
     ' The report-type filter (the criteria keys #1276559977/#1276560001/#1276559923 beside it in
-    ' every piece; ReportForm3.8 names it BranchComboBox, as the designer).
+    ' every piece; ReportForm3.BuildAndSend names it BranchComboBox, as the designer).
     Public Function GetTypeComboBox() As System.Windows.Forms.ComboBox
         Return BranchComboBox
     End Function

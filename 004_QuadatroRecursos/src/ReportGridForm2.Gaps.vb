@@ -5,7 +5,7 @@
 ' name, with their evidence, are listed in notes/i11b.md.
 Partial Public NotInheritable Class ReportGridForm2
 
-    ''' <summary>The state names ReportGridForm2.2/.8 pass to SetViewState: None is the state of that
+    ''' <summary>The state names ReportGridForm2.Closing/.Filters pass to SetViewState: None is the state of that
     ''' name; All has a value of its own (SetViewState then shows the pages and all their buttons).</summary>
     Public Enum RefreshKind
         [None] = FormStateHelpers.DialogAction.None
@@ -52,9 +52,9 @@ Partial Public NotInheritable Class ReportGridForm2
         Return CheckCompactColumns
     End Function
 
-    ' The settings this screen and QueryForm8 hand each other (ReportGridForm2.3 copies each grid1_*
+    ' The settings this screen and QueryForm8 hand each other (ReportGridForm2.Selection copies each grid1_*
     ' control into one of QueryForm8's; QueryForm8 copies the same ones back through these names;
-    ' ReportGridForm2.5 passes them in the places QueryForm8 passes its own).
+    ' ReportGridForm2.LoadData passes them in the places QueryForm8 passes its own).
     Public Function GetShowDetailsCheck() As NORRARA.Visual.CheckBox
         Return grid1_chk_Faturamento
     End Function
