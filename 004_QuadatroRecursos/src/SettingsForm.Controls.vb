@@ -1,6 +1,6 @@
-' The controls SettingsForm.2-.6 use that neither SettingsForm.vb nor SettingsForm.Designer.vb declares (the rest of
+' The controls SettingsForm's pieces use that neither SettingsForm.vb nor SettingsForm.Designer.vb declares (the rest of
 ' the form's designer is in no file), with the type their use shows; accessors and handler names the pieces call,
-' joined to the controls/handlers they name (see notes/s1.md for the evidence of each join).
+' joined to the controls/handlers they name.
 Partial Public NotInheritable Class SettingsForm
     Friend WithEvents AdminAccessCheck As NORRARA.Visual.CheckBox
     Friend WithEvents CodeTextBox1 As System.Windows.Forms.TextBox
