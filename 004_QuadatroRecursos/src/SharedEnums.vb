@@ -1,5 +1,7 @@
-' Enums used across the program's groups and declared in no file of it. Members are the ones
+' Enums used across the program and declared in no file of it. Members are the ones
 ' the code names; values are sequential except where the code shows one (Normal/None = 0).
+' Types used only as parameter or field types (no member named anywhere) get a single
+' [None] = 0: the code passes them numbers through CType and writes them with CStr.
 
 ''' <summary>Modes in which a screen is opened or asked for (access checks, dialogs).</summary>
 Public Enum DialogMode
@@ -280,7 +282,7 @@ Public Enum RecordKind
     [Cst54] = 34
     [Cst55] = 35
     [New] = 36
-    ' Name group 4's item screens use.
+    ' Name ItemSelectionForm uses.
     Exempt = 37
 End Enum
 
@@ -422,7 +424,7 @@ Public Enum DocumentCode
     [Csosn500] = 62
     [Csosn900] = 63
     [Cst00] = 64
-    ' Names group 4's item screens use (tax situation of an item).
+    ' Names ItemSelectionForm uses (tax situation of an item).
     Standard = 65
     Exempt = 66
     ExemptRetained = 67
@@ -435,7 +437,7 @@ Public Structure ValidationFlags
     Public IsValid As Boolean
     Public HasWarnings As Boolean
 
-    ' Names the delete and edit checks use (group 4): the record-level rights GetRecordRights clears
+    ' Names the delete and edit checks use: the record-level rights GetRecordRights clears
     ' when the user has no rights row for the record (IsValid, HasErrors).
     Public ReadOnly Property Allowed As Boolean
         Get
@@ -519,4 +521,113 @@ Public Enum ActionKind
     Reforma = 9
     Equipamento = 10
     PedidoConserto = 11
+End Enum
+
+''' <summary>Kind of a bar code / document model (BoletoBarcode returns the model numbers it reads).</summary>
+Public Enum BarcodeKind
+    [None] = 0
+    [Custom] = 1
+    [ServiceInvoice] = 2
+End Enum
+
+''' <summary>Which limit of a product part an item record carries.</summary>
+Public Enum LimitKind
+    [None] = 0
+    [Minimum] = 1
+    [Maximum] = 2
+End Enum
+
+''' <summary>Role of an invoice batch (InvoiceBatch.Responsible, read as a number from the database).</summary>
+Public Enum ItemKind
+    [None] = 0
+    [Principal] = 1
+End Enum
+
+' a single [None] = 0: the code passes them numbers through CType and writes them with CStr.
+
+''' <summary>Bank data code of the CNAB writers (WriteRecord/OpenFile; ReportSearchForm passes 9).</summary>
+Public Enum BankInfo
+    [None] = 0
+End Enum
+
+''' <summary>Index code of the CNAB writers (ReportSearchForm passes 1 or 2).</summary>
+Public Enum IndexSpec
+    [None] = 0
+End Enum
+
+''' <summary>Field kind of a CNAB detail line (ReportSearchForm passes 1).</summary>
+Public Enum FieldKind
+    [None] = 0
+End Enum
+
+''' <summary>Occurrence code of a CNAB return line (two vocabularies: PaymentReportWriter, ReportFileWriter2).</summary>
+Public Enum ErrorSource
+    EntryRejected
+    ChangeRejected
+    InstructionRejected
+    EntradaRejeitada
+    AlteracaoRejeitada
+    InstrucaoRejeitada
+    Liquidacao
+    LiquidacaoCartorio
+    LiquidacaoAposBaixa
+    Baixa
+    DebitoTarifas
+End Enum
+
+' BarcodeKind (BoletoBarcode's result) is declared above, with the fiscal kinds.
+
+''' <summary>Adjustment mode of a financial entry (BillingCalculator and its callers).</summary>
+Public Enum ChoiceMode
+    [None] = 0
+    Active
+    Blocked
+    Exempt
+    Insert
+End Enum
+
+''' <summary>Group of an installment schedule (BillingCalculator.GenerateInstallmentSchedule).</summary>
+Public Enum GroupKind
+    General
+    QL_Matriz
+    QL_SP
+End Enum
+
+''' <summary>Period of an installment schedule (BillingCalculator.GenerateInstallmentSchedule).</summary>
+Public Enum PeriodKind
+    Current
+    [Next]
+    MD_MesCorrente
+    MES_Mensal
+End Enum
+
+''' <summary>Status of a document (AccountingRules.ResolveStatusFlag); the names give 120 and 123.</summary>
+Public Enum DocumentStatus
+    Cancelada
+    OSPausada_120 = 120
+    TratativaPausada_123 = 123
+End Enum
+
+''' <summary>What a double click on a row of the second-copy list opens (QueryForm8).</summary>
+Public Enum PrintAction
+    OpenRecord
+    OpenEditor
+    OpenGrid
+End Enum
+
+' Field types of the report records in ReportModels (dvSegundasCobrancas.vb); no member named.
+Public Enum ContractKind
+    [None] = 0
+End Enum
+
+Public Enum PersonKind
+    [None] = 0
+End Enum
+
+Public Enum NegotiationKind
+    [None] = 0
+End Enum
+
+Public Enum ReadingModel
+    [None] = 0
 End Enum

@@ -1,5 +1,4 @@
-' Records used across the program's groups and declared in no file of it, with the fields the
-' code uses.
+' Records used across the program and declared in no file of it, with the fields the code uses.
 
 ''' <summary>A user of the program as UserManager loads and saves it.</summary>
 Public Structure RecordData
@@ -46,4 +45,55 @@ End Structure
 ''' <summary>A group code of a user.</summary>
 Public Structure Counter
     Public Value As Integer
+End Structure
+
+' InvoiceBuilder fills the next two records and FiscalTextExporter writes them.
+''' <summary>One statement of the fiscal text export: a title, its date and total, and its lines.</summary>
+Public Structure MonthlyStatement
+    Public Title As String
+    Public [Date] As Date
+    Public Total As Double
+    Public Items() As StatementLine
+End Structure
+
+''' <summary>One line of a MonthlyStatement.</summary>
+Public Structure StatementLine
+    Public [Date] As Date
+    Public Description As String
+    Public Value As Double
+End Structure
+
+''' <summary>
+''' A payment line read by AccountingRules.LoadItemsByCode/LoadItemsByFilter (ReceiptPrinter and
+''' the report builders read it). Not FiscalTextWriter.PaymentEntry, which holds Method/Amount.
+''' </summary>
+Public Structure PaymentEntry
+    Public Id As Integer
+    Public Description As String
+    Public Amount As Double
+    Public [Date] As Date
+End Structure
+
+''' <summary>A quoted item checked by AccountingRules.SendUnmatchedAlert.</summary>
+Public Structure PriceQuote
+    Public Code As String
+    Public Name As String
+    Public Price As Double
+    Public Discount As Double
+End Structure
+
+''' <summary>An id and its label (InstallmentData.BuildInstallmentSchedule).</summary>
+Public Structure LookupKey
+    Public Id As Integer
+    Public Label As String
+End Structure
+
+''' <summary>
+''' One tier of a billed item (BillingItem.Parts, AccountingRules.LoadProductDetails, InvoiceBuilder):
+''' a code and the amounts kept as Minimum or Maximum.
+''' </summary>
+Public Structure Range
+    Public Count As Integer
+    Public Minimum As Double
+    Public Maximum As Double
 End Structure

@@ -1,4 +1,4 @@
-' RecordData (SharedRecords.vb) as RecordForm14 (group 8) reads and writes it: its obfuscated field
+' RecordData (SharedRecords.vb) as RecordForm14 reads and writes it: its obfuscated field
 ' names follow the declared field order exactly (exl = Login ... eyn = Counters), as UserManager loads
 ' and saves the same user; eyo/vgg look an item's rights and a group up by code.
 Partial Public Structure RecordData
