@@ -1,5 +1,5 @@
 ''' <summary>
-''' Names SearchForm4's pieces call that no piece declares (group 4): the grid's cell-change handler
+''' Names SearchForm4's pieces call that no piece declares: the grid's cell-change handler
 ''' (OnCellValueChanged, same shape) under the other names the pieces use.
 ''' </summary>
 Partial Public Class SearchForm4

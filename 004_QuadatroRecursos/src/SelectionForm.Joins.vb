@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Names SelectionForm's pieces (and ItemRegistrationForm3) call that no piece declares; each hands
-''' on to the piece that does the job (group 4; joins read from the callers, see notes/g4.md).
+''' on to the piece that does the job (joins read from the callers).
 ''' </summary>
 Partial Public NotInheritable Class SelectionForm
 

@@ -1,7 +1,7 @@
 Partial Public NotInheritable Class SearchForm4
 
     ''' <summary>
-    ''' ReportFilterForm2 (group 6) drives this screen as its delinquency calculator and names a
+    ''' ReportFilterForm2 drives this screen as its delinquency calculator and names a
     ''' calculation-type combo and a process handler that SearchForm4 does not have (no control or
     ''' handler of the screen matches them): they fail when used.
     ''' </summary>
