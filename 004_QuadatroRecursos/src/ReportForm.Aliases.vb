@@ -34,7 +34,7 @@ Partial Public Class ReportForm
         End Get
     End Property
 
-    ' MainForm.3 calls it after setting cboOrdenado, txtPesquisa and cboPesquisar (names of another
+    ' MainForm.OpenSelectedEntry calls it after setting cboOrdenado, txtPesquisa and cboPesquisar (names of another
     ' version of this screen); no piece holds its body and no code shows what it loads.
     Public Sub Prc_Carrega_Dados_Arquivo()
         Throw New NotSupportedException("ReportForm.Prc_Carrega_Dados_Arquivo: in no source of this screen")

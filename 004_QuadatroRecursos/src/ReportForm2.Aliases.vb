@@ -1,5 +1,5 @@
 ' Names the pieces of ReportForm2 (written against other versions of the screen) and the main
-' window (MainForm.3: dtpPeriodoFinal) use for controls the designer builds under other names:
+' window (MainForm.OpenSelectedEntry: dtpPeriodoFinal) use for controls the designer builds under other names:
 ' - ValidityClassCombo = CategoryCombo, FinalDatePicker = EndDatePicker: ReportForm2.Initialize builds the
 '   same criteria (same keys, same order, between SortCombo and StartDatePicker) as ReportForm2.HierarchyReport/.LoadReports
 '   build from CategoryCombo and StartDatePicker..EndDatePicker; dtpPeriodoFinal is the period's end.

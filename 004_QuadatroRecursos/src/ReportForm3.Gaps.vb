@@ -1,7 +1,6 @@
-' ReportForm3 (group 5): the names its pieces use for the designer's controls. The pieces come
+' ReportForm3: the names its pieces use for the designer's controls. The pieces come
 ' from versions of the screen that reached the controls through accessor functions (GetX/SetX) or
-' under other field names; each name below hands on to the control the designer builds. Joins
-' that are not the same name, with their evidence, are listed in notes/i11b.md.
+' under other field names; each name below hands on to the control the designer builds.
 Partial Public NotInheritable Class ReportForm3
 
     ' Same name as the designer's control.

@@ -1135,7 +1135,7 @@ Partial Public NotInheritable Class ReportGridForm2
     Friend WithEvents btnVisImpresao As NORRARA.Visual.ButtonVisImpressao
     Friend WithEvents btnImprimir As NORRARA.Visual.ButtonImprimir
     Friend WithEvents grpRecebimento As System.Windows.Forms.GroupBox
-    ' Controls the code uses and no designer builds (type from their use; see notes/i11b.md).
+    ' Controls the code uses and no designer builds (type from their use).
     Friend WithEvents Grid1 As NORRARA.Visual.FlexGrid
     Friend WithEvents GridEntries As NORRARA.Visual.FlexGrid
     Friend WithEvents GridReport As NORRARA.Visual.FlexGrid

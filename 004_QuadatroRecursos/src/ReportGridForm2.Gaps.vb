@@ -1,8 +1,7 @@
-' ReportGridForm2 (group 5): the names its pieces use for the form's controls. The pieces come from
+' ReportGridForm2: the names its pieces use for the form's controls. The pieces come from
 ' versions of the screen that reached the controls through accessor functions (GetX) or under other
 ' field names; each name below hands on to the control the designer builds (or, where none does,
-' to the control declared at the end of ReportGridForm2.Designer.vb). Joins that are not the same
-' name, with their evidence, are listed in notes/i11b.md.
+' to the control declared at the end of ReportGridForm2.Designer.vb).
 Partial Public NotInheritable Class ReportGridForm2
 
     ''' <summary>The state names ReportGridForm2.Closing/.Filters pass to SetViewState: None is the state of that

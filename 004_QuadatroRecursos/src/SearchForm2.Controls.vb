@@ -1,4 +1,4 @@
-' Accessors the main window (MainForm.3, OpenSelectedEntry) calls on SearchForm2 (group 8).
+' Accessors the main window (MainForm.OpenSelectedEntry) calls on SearchForm2.
 Partial Public NotInheritable Class SearchForm2
 
     Public Function GetReportTypeCombo() As System.Windows.Forms.ComboBox

@@ -1,8 +1,8 @@
-' SearchForm4 had designer declarations but no InitializeComponent (group 4): this one creates
+' SearchForm4 had designer declarations but no InitializeComponent: this one creates
 ' every control the declarations and the code name, puts the tab pages in the main tab control
 ' and the other controls in a scrolling panel on the first page, and wires the handlers whose
 ' control the code shows (keys, save, new, print, the search box's lookup). The original layout is
-' not in the sources; the other handlers of the pieces stay unwired (notes/g4.md).
+' not in the sources; the other handlers of the pieces stay unwired.
 Partial Public Class SearchForm4
 
     <System.Diagnostics.DebuggerStepThrough()>
