@@ -10,10 +10,11 @@ Partial Public NotInheritable Class ReportForm
 #Region "Métodos"
 
 ''' <summary>
-''' Public entry point that runs the report in the first mode without a click. It passes Nothing for
-''' both handler arguments, which ChooseLinkedRecord does not read.
+''' Public entry point that does what the customer link does, without a click. With Nothing for both
+''' arguments the call binds to the link handler ChooseLinkedRecord (ReportForm.ExportReports), which
+''' opens the customer form with the linked code and reads neither argument.
 ''' </summary>
-Public Sub egm()
+Public Sub OpenLinkedCustomer()
 
    ChooseLinkedRecord(Nothing, Nothing)
 
@@ -629,20 +630,20 @@ End Sub
 #End Region
 
 ''' <summary>
-''' Runs the report in the first mode. It differs from ChooseSecondaryLinkedRecord only in the False
+''' Runs the report as a query (the query button). It differs from PreviewButton_Click only in the False
 ''' passed to GenerateReport.
 ''' </summary>
-Private Sub ChooseLinkedRecord(ByVal am As Object, ByVal an As System.EventArgs) Handles btnLimpar.Click
+Private Sub QueryButton_Click(ByVal am As Object, ByVal an As System.EventArgs) Handles btnLimpar.Click
 
    GenerateReport(False)
 
 End Sub
 
 ''' <summary>
-''' Runs the report in the second mode by passing True to GenerateReport. Everything else matches
-''' ChooseLinkedRecord.
+''' Runs the report as a preview (the preview button) by passing True to GenerateReport. Everything else
+''' matches QueryButton_Click.
 ''' </summary>
-Private Sub ChooseSecondaryLinkedRecord(ByVal am As Object, ByVal an As System.EventArgs) Handles bvCurso.Click
+Private Sub PreviewButton_Click(ByVal am As Object, ByVal an As System.EventArgs) Handles bvCurso.Click
 
    GenerateReport(True)
 

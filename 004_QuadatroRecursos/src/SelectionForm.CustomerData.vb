@@ -30,7 +30,7 @@ Partial Public Class SelectionForm
                     Me.Enabled = True
                     IsLoading = False
                     AccessControl.ShowInfo(StringResources.GetCachedString(1276148220))
-                    npe(NewButton, New System.EventArgs)
+                    NewButton_Click(NewButton, New System.EventArgs)
                     Exit Sub
                 End If
 
@@ -263,11 +263,11 @@ Partial Public Class SelectionForm
 
             ResultsGrid.AutoRedraw = True
 
-            ' IsLoading is cleared before nov() and the row selection, so anything those trigger
+            ' IsLoading is cleared before RefreshAlertButton() and the row selection, so anything those trigger
             ' runs as a normal edit rather than a load.
             IsLoading = False
 
-            nov()
+            RefreshAlertButton()
 
             ' Selecting row 0 is guarded because an empty grid has no row to select.
             If ResultsGrid.Rows > 0 Then
@@ -326,7 +326,7 @@ Partial Public Class SelectionForm
         End If
     End Sub
     Private Sub RefreshList(ByVal sender As Object, ByVal e As EventArgs)
-        nov()
+        RefreshAlertButton()
     End Sub
     ''' <summary>
     ''' Fills the supplier's name, location and address fields from the id in ComplementTextBox.

@@ -22,7 +22,7 @@ Partial Public NotInheritable Class SelectionForm
         NewCode_Click(sender, e)
     End Sub
 
-    Private Sub npe(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NewButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         NewCode_Click(sender, e)
     End Sub
 
@@ -37,7 +37,7 @@ Partial Public NotInheritable Class SelectionForm
 
     ''' <summary>Called after a customer is loaded and by RefreshList: the alert button refresh of the
     ''' same piece, which nothing else calls.</summary>
-    Private Sub nov()
+    Private Sub RefreshAlertButton()
         UpdateAlertButton()
     End Sub
 
