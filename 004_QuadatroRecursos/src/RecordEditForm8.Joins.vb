@@ -4,6 +4,8 @@
 ' Also CodeEntryBox (RecordEditForm15), GetCodeTextBox (RecordEditorForm8, ReportForm3), GetReferenceCodeBox
 ' (RecordEditForm3), SearchCodeBox (ItemSearchForm): each opens this screen with #1276643818 and then hands one
 ' code, as ControlHandle and RecordForm6 do to CodeTextBox.
+' GetBankCodeBox: the name RecordImportForm uses for CodeTextBox (it opens this screen with its dispatcher
+' code #1276643818 and hands it the bank layout code).
 Partial Public Class RecordEditForm8
 
     Public Function CodeBox() As NORRARA.Visual.TextBox
@@ -27,6 +29,10 @@ Partial Public Class RecordEditForm8
     End Function
 
     Public Function SearchCodeBox() As NORRARA.Visual.TextBox
+        Return CodeTextBox
+    End Function
+
+    Public Function GetBankCodeBox() As NORRARA.Visual.TextBox
         Return CodeTextBox
     End Function
 
