@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The members of PriceRecalculator's records that the calculations call and no piece of the class
-''' declared (group 4). Each is written from its caller; the notes of group 4 say what is inferred.
+''' declared. Each is written from its caller.
 ''' </summary>
 Partial Public NotInheritable Class PriceRecalculator
 

@@ -1,4 +1,4 @@
-' Controls and accessors of ProductForm that its code names and no designer declared (group 4).
+' Controls and accessors of ProductForm that its code names and no designer declared.
 ' Controls no designer creates are created here (not placed on the form), so the code that
 ' reads them finds a control.
 ' Accessor pairs: each Set/Get name the designer uses is joined to the control it creates

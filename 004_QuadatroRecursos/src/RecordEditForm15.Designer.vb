@@ -825,6 +825,6 @@ Partial Class RecordEditForm15
     Friend WithEvents StateBox As Global.NORRARA.Visual.TextBox
     Friend WithEvents StateLabel As System.Windows.Forms.Label
 
-    ' Controls and accessors the code uses that no designer declared (group 7).
+    ' Controls and accessors the code uses that no designer declared.
     Friend WithEvents GetReferenceEntryBox As New NORRARA.Visual.TextBox
 End Class

@@ -27,7 +27,7 @@ Partial Public NotInheritable Class RecordEditForm2
     Friend WithEvents detailsLinkLabel As NORRARA.Visual.LinkLabel
     Friend WithEvents historyLinkLabel As NORRARA.Visual.LinkLabel
 
-    ' Controls and accessors the code uses that no designer declared (group 7).
+    ' Controls and accessors the code uses that no designer declared.
     Friend WithEvents QuickLinkValue As New NORRARA.Visual.LinkLabel
     Friend WithEvents NonExactSearchOption As New NORRARA.Visual.CheckBox
     Friend Function GetNonExactSearchOption() As NORRARA.Visual.CheckBox

@@ -57,7 +57,7 @@ Partial Public NotInheritable Class RecordEditForm3
     Friend WithEvents _recordNoteLabel As System.Windows.Forms.Label
     Friend WithEvents _recordNoteLink As NORRARA.Visual.LinkLabel
 
-    ' Controls and accessors the code uses that no designer declared (group 7).
+    ' Controls and accessors the code uses that no designer declared.
     Friend WithEvents BatchModeCheck As New NORRARA.Visual.CheckBox
     Friend WithEvents BranchCodeBox As New NORRARA.Visual.TextBox
     Friend WithEvents ChargeDatePicker As New NORRARA.Visual.DatePicker

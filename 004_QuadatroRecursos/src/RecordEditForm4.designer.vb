@@ -70,7 +70,7 @@ Partial NotInheritable Class RecordEditForm4
     Public IsLoaded As Boolean
     Private _discountRulesEnabled As Boolean
 
-    ' Controls and accessors the code uses that no designer declared (group 7).
+    ' Controls and accessors the code uses that no designer declared.
     Friend WithEvents AddressTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents btnAtualizar As New System.Windows.Forms.Button
     Friend WithEvents cmdEscolherProduto As New System.Windows.Forms.Button

@@ -330,7 +330,7 @@ Partial Class RecordEditForm7
 
     End Sub
 
-    ' Names other screens use on this form (group 7).
+    ' Names other screens use on this form.
     Friend Function GetCodeTextBox() As NORRARA.Visual.TextBox
         Return CodeTextBox
     End Function

@@ -274,7 +274,7 @@ Partial Class RecordEditorForm10
     Friend WithEvents DescriptionLabel As System.Windows.Forms.Label
     Friend WithEvents CodeLabel As System.Windows.Forms.Label
 
-    ' Names other screens use on this form (group 7).
+    ' Names other screens use on this form.
     Friend Function GetCodeBox() As NORRARA.Visual.TextBox
         Return CodeBox
     End Function

@@ -227,7 +227,7 @@ Partial Public NotInheritable Class RecordEditorForm5
     Private _hasAttachment As Boolean
     Private _initialized As Boolean
 
-    ' Controls and accessors the code uses that no designer declared (group 7).
+    ' Controls and accessors the code uses that no designer declared.
     Friend WithEvents ActiveRadioButton As New System.Windows.Forms.RadioButton
     Friend WithEvents AmountBox As New NORRARA.Visual.TextBox
     Friend WithEvents BlockedRadioButton As New System.Windows.Forms.RadioButton

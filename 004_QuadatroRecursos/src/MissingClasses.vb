@@ -1,5 +1,5 @@
 ' Classes that the code names and no file of the six parts declares, and RecordEditorForm2's
-' stand-in (its file is left out of the build). Issue 21 looked for each under other names; the
+' stand-in (its file is left out of the build). Each was looked for under other names; the
 ' joins found are made at the callers: DriverListForm is DocumentSearchForm (MainForm.3),
 ' DailySummaryForm is BalanceAdjustmentForm (RecordEditorForm), QueryForm26 is FreightReportForm
 ' (My/MyForms.Joins.vb). What stays here has no counterpart: the screens in no file open as empty
@@ -62,9 +62,9 @@ Partial Public Class ReportForm9
     Inherits System.Windows.Forms.Form
 End Class
 
-' --- AccessChecker2 (in no file; named by groups 2, 3, 4, 6, 7 and 8: the fiscal
-' document store - loads/saves documents, company info, imports). Its members throw, except
-' LoadDocument(record, number, series, ...), which hands on to FiscalNoteService.FillDocument (AccessChecker2.FillDocument.vb).
+' --- AccessChecker2 (in no file; the fiscal document store - loads/saves documents, company
+' info, imports). Its members throw, except LoadDocument(record, number, series, ...), which hands
+' on to FiscalNoteService.FillDocument (AccessChecker2.FillDocument.vb).
 Partial Public Class AccessChecker2
     Public Enum ImportMode
         [Complete] = 0
@@ -142,7 +142,7 @@ Partial Public Class AccessChecker2
     End Function
 End Class
 
-' --- DayCalendar (in no file; named by groups 4, 5, 7)
+' --- DayCalendar (in no file)
 Partial Public Class DayCalendar
     Public Function Process(ParamArray args() As Object) As Object
         Throw New NotSupportedException("DayCalendar.Process: DayCalendar is in no file")
@@ -181,7 +181,7 @@ Partial Public Class ListaConsulta
     End Function
 End Class
 
-' --- PrintSelectionForm2 (in no file; ReportHelper.ShowPrintOptions (group 5) shows it
+' --- PrintSelectionForm2 (in no file; ReportHelper.ShowPrintOptions shows it
 ' through My.Forms: Initialize, printerList, ShowPrinterSelection).
 Partial Public Class PrintSelectionForm2
     Inherits System.Windows.Forms.Form

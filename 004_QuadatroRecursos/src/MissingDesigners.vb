@@ -1,5 +1,5 @@
 ''' <summary>
-''' For the forms whose sources hold no InitializeComponent (group 7: RecordEditorForm5, RecordEditForm2):
+''' For the forms whose sources hold no InitializeComponent (RecordEditorForm5, RecordEditForm2):
 ''' makes every control field the form's code uses that is still empty (its WithEvents property, so
 ''' Handles clauses bind), puts the tab pages in the main tab control (or in the inner one named for
 ''' them) and every other control without a parent in one scrolling panel above the tabs.

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The name under which group 5's ReportForm3 fills this screen's supplier box: KeyCodeBox, the box
+''' The name under which ReportForm3 fills this screen's supplier box: KeyCodeBox, the box
 ''' this screen looks up with the supplier lookup (#1276643818, as ReportForm3's supplier box) and
 ''' whose code restricts the reference lookup of CodeEntryBox (as ReportForm3 restricts its own).
 ''' </summary>

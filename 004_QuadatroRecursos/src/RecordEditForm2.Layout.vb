@@ -1,4 +1,4 @@
-' RecordEditForm2 (group 7): the sources hold no InitializeComponent for it. The controls are made and
+' RecordEditForm2: the sources hold no InitializeComponent for it. The controls are made and
 ' placed by MissingDesigners.MakeControls; the save, delete and new buttons go to the handlers whose
 ' bodies save (OnSaveClick), delete (DeleteRecord) and start a new record (NewRecord).
 Partial Public NotInheritable Class RecordEditForm2

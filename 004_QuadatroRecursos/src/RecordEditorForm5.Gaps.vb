@@ -1,8 +1,7 @@
-' RecordEditorForm5 (group 7): what its pieces and the other screens need that no piece holds. The
-' evidence for each join is in /work/wt/notes/i13.md.
+' RecordEditorForm5: what its pieces and the other screens need that no piece holds.
 Partial Public NotInheritable Class RecordEditorForm5
 
-    ' Written for group 7 (the sources hold no InitializeComponent for this form): the controls are
+    ' The sources hold no InitializeComponent for this form: the controls are
     ' made and placed by MissingDesigners.MakeControls (InnerTabOne/Two in InnerTabs); the save and
     ' delete buttons go to the handlers whose bodies save (OnSaveClicked) and delete (OnSaveClick) this
     ' screen's record (screen #1276646232).
