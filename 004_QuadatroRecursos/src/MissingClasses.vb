@@ -1,6 +1,6 @@
 ' Classes that the code names and no file of the six parts declares, and RecordEditorForm2's
 ' stand-in (its file is left out of the build). Each was looked for under other names; the
-' joins found are made at the callers: DriverListForm is DocumentSearchForm (MainForm.3),
+' joins found are made at the callers: DriverListForm is DocumentSearchForm (MainForm.Commands),
 ' DailySummaryForm is BalanceAdjustmentForm (RecordEditorForm), QueryForm26 is FreightReportForm
 ' (My/MyForms.Joins.vb). What stays here has no counterpart: the screens in no file open as empty
 ' windows, and members whose work is in no file throw NotSupportedException.

@@ -1,7 +1,7 @@
 Partial Public NotInheritable Class QueryForm8
 
     ' The pieces of this form reach its controls through these accessors. Each returns the control
-    ' InitializeComponent (QueryForm8.2.vb) creates; the Set accessors put back a control that was
+    ' InitializeComponent (QueryForm8.Designer.vb) creates; the Set accessors put back a control that was
     ' handed out ByRef. Controls the code names and no designer declared are created in
     ' InitializeExtraControls, which also wires the handlers nothing else wires.
 

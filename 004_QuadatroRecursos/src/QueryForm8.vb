@@ -11,7 +11,7 @@ Partial Public NotInheritable Class QueryForm8
     Private _components As System.ComponentModel.IContainer
 
     Public HelpTooltip As System.Windows.Forms.ToolTip
-    ' The controls are declared beside InitializeComponent, in QueryForm8.2.vb.
+    ' The controls are declared beside InitializeComponent, in QueryForm8.Designer.vb.
     Friend _printMode As NORRARA.Visual.ModosImpressao
 
     ''' <summary>

@@ -289,7 +289,7 @@ Partial Public NotInheritable Class RecordEditForm2
 
     Private Function GetGridCategory(row As Short) As String
         ' The category grid (CategoryGrid: 12 preset rows whose column 0 is a list of exactly these
-        ' five values, RecordEditForm2.6 Initialize); ItemsGrid's column 0 is the item code.
+        ' five values, RecordEditForm2.Setup Initialize); ItemsGrid's column 0 is the item code.
         GetGridCategory = UCase(Trim(CategoryGrid.TextMatrix(row, 0)))            ' Obtém o texto da coluna
         Select Case GetGridCategory
             ' This list of allowed values must stay identical to the one in SetGridCategory. A

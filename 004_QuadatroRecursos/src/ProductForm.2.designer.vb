@@ -1,4 +1,0 @@
-Partial Public NotInheritable Class ProductForm
-    Inherits System.Windows.Forms.Form
-
-End Class

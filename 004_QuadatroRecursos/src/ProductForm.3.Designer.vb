@@ -1,4 +1,0 @@
-Partial Class ProductForm
-    Inherits System.Windows.Forms.Form
-
-End Class
