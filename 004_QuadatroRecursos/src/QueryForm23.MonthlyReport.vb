@@ -103,7 +103,7 @@ Partial Public NotInheritable Class QueryForm23
             vlrTotalMes(loop1) = vlrMes
         Next
         '
-        Dim ano As String = "Per?odo De " & Formatacao.Formata_Data(fim, CType(3, Formatacao.FormatoDatas)) & " a " & Formatacao.Formata_Data(inicio, CType(3, Formatacao.FormatoDatas)) & StringResources.GetCachedString(1276837057)
+        Dim ano As String = "Per?odo De " & Formatacao.Formata_Data(fim, Formatacao.FormatoDatas.Brasil) & " a " & Formatacao.Formata_Data(inicio, Formatacao.FormatoDatas.Brasil) & StringResources.GetCachedString(1276837057)
         '
         ' Conta total de linhas por página
         '

@@ -209,7 +209,7 @@ Partial Public NotInheritable Class RecordEditorForm5
             Next
         End If
         rs = Nothing
-        DirectCast(frm, System.Windows.Forms.Form).Dispose()
+        frm.Dispose()
         frm = Nothing
     End Sub
 
