@@ -64,14 +64,14 @@ Partial Public NotInheritable Class RecordForm8
         End Get
     End Property
 
-    ''' <summary>RecordEditForm4.7 fills it with its notes; no box of this form can be placed for it.</summary>
+    ''' <summary>RecordEditForm4.Menu fills it with its notes; no box of this form can be placed for it.</summary>
     Public ReadOnly Property NotesBox As System.Windows.Forms.TextBox
         Get
             Throw New NotSupportedException("RecordForm8.NotesBox: no control of the form is known under this name")
         End Get
     End Property
 
-    ''' <summary>The new-number handler under the names Initialize, LoadRecord and RecordEditForm4.7 use.</summary>
+    ''' <summary>The new-number handler under the names Initialize, LoadRecord and RecordEditForm4.Menu use.</summary>
     Private Sub NewRecordOnClick(ByVal sender As Object, ByVal e As EventArgs)
         GenerateNewCode(sender, e)
     End Sub

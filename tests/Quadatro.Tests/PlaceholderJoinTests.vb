@@ -82,7 +82,7 @@ Public Class PlaceholderJoinTests
     End Function
 
     ''' <summary>
-    ''' The main window's alert entry #1275820394 (DriverListForm in MainForm.3) sets up
+    ''' The main window's alert entry #1275820394 (DriverListForm in MainForm.Commands) sets up
     ''' DocumentSearchForm: its Initialize runs and stops where it builds the period's end date
     ''' from hidden strings ("31#1276685616...": InvalidCastException), before the filters are
     ''' preset and the screen shown. That is as far as the entry gets here.
