@@ -2,8 +2,8 @@
 ' screen with #1276643613: the record number box MainCodeBox, as ReportForm4 (case 1) fills RecordCodeBox there
 ' (GetProductCodeBox "Doc.", then RecordCodeBox "Lancto", LoadRecord); RecordEditForm10's case 12 hands the same
 ' tag #1276514313 where ReportForm4's case 12 hands "Lancto".
-' Other names RecordEditForm3's own pieces and other screens use on this form for controls and members it
-' holds under other names follow.
+' The members after ReferenceBox: names RecordEditForm3's own pieces and other screens use on this form for
+' controls and members it holds under other names.
 Partial Class RecordEditForm3
 
     Public Function ReferenceBox() As NORRARA.Visual.TextBox
