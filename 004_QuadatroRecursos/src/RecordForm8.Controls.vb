@@ -1,4 +1,4 @@
-' Names RecordForm8's pieces (and RecordEditForm4.7) use for the designer's boxes (RecordForm8.Layout.designer.vb), and
+' Names RecordForm8's pieces (and RecordEditForm4.Menu) use for the designer's boxes (RecordForm8.Layout.designer.vb), and
 ' handlers the pieces call under other names.
 Partial Public NotInheritable Class RecordForm8
 
