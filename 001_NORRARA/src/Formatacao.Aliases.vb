@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Names 004's report engine uses (added for 004): FormataDatas, FormatoData and FormatData
-''' and Formata are FormataData (a field value as a date, empty when there is none); FormatoNumero and bgk are
+''' and Formata are FormataData (a field value as a date, empty when there is none); FormatoNumero is
 ''' Formata_Numeros; Formata_Moeda with a number of decimals formats with that many.
 ''' </summary>
 Partial Public NotInheritable Class Formatacao
@@ -22,10 +22,6 @@ Partial Public NotInheritable Class Formatacao
     End Function
 
     Public Shared Function FormatoNumero(ByVal Numero As Double, Optional ByVal Decimais As Integer = 2) As String
-        Return Formata_Numeros(Numero, Decimais)
-    End Function
-
-    Public Shared Function bgk(ByVal Numero As Double, Optional ByVal Decimais As Integer = 2) As String
         Return Formata_Numeros(Numero, Decimais)
     End Function
 

@@ -39,10 +39,6 @@ Partial Public NotInheritable Class Numeros
         Return ValorCampo(Valor)
     End Function
 
-    Public Shared Function bff(Valor As Object) As Double
-        Return ValorCampo(Valor)
-    End Function
-
     ' ReportForm: amounts of the monthly report's rows.
     Public Shared Function AjustaDecimais(Valor As Object) As Double
         Return ValorCampo(Valor)
@@ -57,10 +53,6 @@ Partial Public NotInheritable Class Numeros
     End Function
 
     Public Shared Function FormatoDecimal15Digitos(Valor As Object) As Double
-        Return ValorCampo(Valor)
-    End Function
-
-    Public Shared Function mep(Valor As Object) As Double
         Return ValorCampo(Valor)
     End Function
 

@@ -62,8 +62,8 @@ Module AccessControl
         role = UserRole.Comum
 
         If userName = StringResources.GetCachedString(1276644140) Then
-            userName = AppSession.Session.Logger.vii
-            role = AppSession.Session.Logger.vij
+            userName = AppSession.Session.Logger.GetUserName()
+            role = AppSession.Session.Logger.GetAccessLevel
         Else
             role = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276683020), StringResources.GetCachedString(1276644517), StringResources.GetCachedString(1276644532) & Replace(userName, "'", "''") & StringResources.GetCachedString(1276645316), False))
         End If
@@ -258,11 +258,11 @@ Module AccessControl
     End Function
 
     Public Function HasFullAccess() As Boolean
-        Return AppSession.Session.Logger.vil > 0 AndAlso AppSession.Session.Logger.ghc(4)
+        Return AppSession.Session.Logger.GetRowCount > 0 AndAlso AppSession.Session.Logger.ghc(4)
     End Function
 
     Public Function CanUseDesktopMode() As Boolean
-        Return CBool(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276682561), StringResources.GetCachedString(1276682573))) AndAlso Not AppSession.Session.Logger.viq
+        Return CBool(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276682561), StringResources.GetCachedString(1276682573))) AndAlso Not AppSession.Session.Logger.IsReadOnly
     End Function
 
     Private Function ValidateCredentials( _

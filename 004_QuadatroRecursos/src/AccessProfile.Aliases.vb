@@ -66,10 +66,6 @@ Partial Public NotInheritable Class AccessProfile
         Return ReadInt(fieldName)
     End Function
 
-    Public Function vij() As UserRole
-        Return GetAccessLevel()
-    End Function
-
     Public Function GetRole() As UserRole
         Return GetAccessLevel()
     End Function
@@ -79,10 +75,6 @@ Partial Public NotInheritable Class AccessProfile
     End Function
 
     ''' <summary>The user's login (the name the profile was loaded for).</summary>
-    Public Function vii() As String
-        Return GetModuleName()
-    End Function
-
     Public Function GetUserName() As String
         Return GetModuleName()
     End Function
@@ -103,14 +95,6 @@ Partial Public NotInheritable Class AccessProfile
     ''' <summary>True when the profile row names no profile, so the session is shown by its role.</summary>
     Public Function IsRoleBased() As Boolean
         Return ReadValue(StringResources.GetCachedString(1276649654)).Length = 0
-    End Function
-
-    Public Function viq() As Boolean
-        Return IsReadOnly()
-    End Function
-
-    Public Function vil() As Integer
-        Return GetRowCount()
     End Function
 
     Public Sub LogAction(ByVal action As String, ByVal description As String, ByVal logType As NORRARA.Dados.TiposLog, ByVal detail As String)
@@ -200,11 +184,6 @@ Partial Public NotInheritable Class AccessProfile
         Return IsGranted(itemId)
     End Function
 
-    ''' <summary>Whether the user's level is a privileged one (vik/IsAdministrator).</summary>
-    Public Function vik() As Boolean
-        Return IsFullAccess()
-    End Function
-
     Public Function CurrentUserId() As String
         Return GetUserId()
     End Function
@@ -255,7 +234,7 @@ Partial Public NotInheritable Class AccessProfile
         Return GetAccessLevel()
     End Function
 
-    ''' <summary>The login the profile was loaded for (as vii/GetUserName).</summary>
+    ''' <summary>The login the profile was loaded for (as GetUserName).</summary>
     Public Function UserName() As String
         Return GetModuleName()
     End Function
@@ -276,7 +255,7 @@ Partial Public NotInheritable Class AccessProfile
     ' Names the record editors use (the profile is CurrentState.Logger): Write/WriteLog = LogEvent;
     ' CurrentRole = GetAccessLevel; GetUserField = ReadValue; IsDenied/IsRestricted/TemRestricao(item) =
     ' the right is not granted; CurrentUserId/GetUserCode/GetUserKey = GetModuleName (the login the
-    ' profile was loaded for, as vii/GetUserId); IsPrivileged = the coordinator and master levels.
+    ' profile was loaded for, as GetUserId); IsPrivileged = the coordinator and master levels.
     Public Function GetUserField(ByVal fieldName As String) As String
         Return ReadValue(fieldName)
     End Function
@@ -312,7 +291,7 @@ Partial Public NotInheritable Class AccessProfile
     End Function
 
     ' Names the record, lookup and consulta screens call.
-    ''' <summary>The login the profile was loaded for (as GetUserName/vii).</summary>
+    ''' <summary>The login the profile was loaded for (as GetUserName).</summary>
     Public ReadOnly Property CurrentUser As String
         Get
             Return GetModuleName()
@@ -349,14 +328,14 @@ Partial Public NotInheritable Class AccessProfile
         Return ReadValue(fieldName)
     End Function
 
-    ' Names RecordForm8 (F_doc.ItensDocumento) calls: the user's number (vil), as SelectionForm compares
+    ' Names RecordForm8 (F_doc.ItensDocumento) calls: the user's number (GetRowCount), as SelectionForm compares
     ' it with field #1276682506 under HasFullAccess and SearchForm4 adds it to its filter.
     Public Function CurrentStockId() As Integer
-        Return vil()
+        Return GetRowCount()
     End Function
 
     Public Function GetCurrentId() As Integer
-        Return vil()
+        Return GetRowCount()
     End Function
 
 End Class

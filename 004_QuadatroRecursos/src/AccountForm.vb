@@ -248,12 +248,12 @@ Partial Public NotInheritable Class AccountForm
 
     Private Sub AccountForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        My.Forms.MainForm.gpe(Me.Text, Me.Name, False)
+        My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Me.Initialize(False)
     End Sub
 
     Private Sub AccountForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        My.Forms.MainForm.gpe(Me.Text, Me.Name, False)
+        My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -98,7 +98,7 @@ Partial Public NotInheritable Class AddressProfile
 
     ' Names the finance files use: ReadSetting (entity, key) reads a stored value; Setting
     ' with one name reads a field of the company, with four arguments it writes a stored value;
-    ' vcs/GetAddressService/Addresses are the address loader; CompanyAddress is the company's
+    ' GetAddressLoader/GetAddressService/Addresses are the address loader; CompanyAddress is the company's
     ' address.
 
     Public Function ReadSetting(ByVal entity As String, ByVal key As String) As String
@@ -111,10 +111,6 @@ Partial Public NotInheritable Class AddressProfile
 
     Public Function Setting(ByVal entity As String, ByVal key As String, ByVal value As String, ByVal updateCache As Boolean) As Boolean
         Return Me.SaveValue(entity, key, value, updateCache)
-    End Function
-
-    Public Function vcs() As EnderecoService
-        Return Me.GetAddressLoader()
     End Function
 
     Public Function GetAddressService() As EnderecoService
@@ -165,7 +161,7 @@ Partial Public NotInheritable Class AddressProfile
 
     ' Names the report engine uses: ReadField(name)
     ' reads a field of the company's record (ReportExporter2 fills a document's company data with
-    ' it, and ReportBuilder2 under GetField); vcr() is the attachment store (ReportEngine loads and saves label layouts in it).
+    ' it, and ReportBuilder2 under GetField); GetAttachmentStore() is the attachment store (ReportEngine loads and saves label layouts in it).
 
     Public Function ReadField(ByVal fieldName As String) As String
         Return Me.GetAddressField(fieldName)
@@ -173,10 +169,6 @@ Partial Public NotInheritable Class AddressProfile
 
     Public Function GetField(ByVal fieldName As String) As String
         Return Me.GetAddressField(fieldName)
-    End Function
-
-    Public Function vcr() As AttachmentStore
-        Return Me.GetAttachmentStore()
     End Function
 
     ' Name the record and lookup screens call.

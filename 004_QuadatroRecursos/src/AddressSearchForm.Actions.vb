@@ -54,7 +54,7 @@ Partial Public NotInheritable Class AddressSearchForm
                     ' Nothing compares equal to String.Empty here. For example, "" becomes just
                     ' the appended clause, while "A" becomes "A", then the separator, then the
                     ' clause. Each call appends again, because nothing here resets ExtraCriteria.
-                    ExtraCriteria = ExtraCriteria & If(ExtraCriteria = String.Empty, String.Empty, StringResources.GetCachedString(1276685770)) & StringResources.GetCachedString(1276934592) & CStr(AppSession.Session.Logger.vil()) & StringResources.GetCachedString(1276644595)
+                    ExtraCriteria = ExtraCriteria & If(ExtraCriteria = String.Empty, String.Empty, StringResources.GetCachedString(1276685770)) & StringResources.GetCachedString(1276934592) & CStr(AppSession.Session.Logger.GetRowCount()) & StringResources.GetCachedString(1276644595)
                 End If
             Case StringResources.GetCachedString(1276646449)
                 ConfigureField(1, StringResources.GetCachedString(1276823479), CType(1, NORRARA.Visual.TiposDados), 10, StringResources.GetCachedString(1276934436), String.Empty, StringResources.GetCachedString(1276683989), False, String.Empty, False, String.Empty, String.Empty, String.Empty, String.Empty, String.Empty, Nothing, String.Empty)

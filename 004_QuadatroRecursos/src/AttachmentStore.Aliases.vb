@@ -19,12 +19,4 @@ End Class
 
 Partial Public NotInheritable Class AttachmentStore
 
-    ''' <summary>
-    ''' Name ReportBuilder2 uses, with the shape of EncodeImageBase64 (code, sequence,
-    ''' wrap, size): the item's image as base64 for an HTML page.
-    ''' </summary>
-    Public Function pmy(code As String, sequence As Integer, wrap As Boolean, size As Integer) As String
-        Return Me.EncodeImageBase64(code, sequence, wrap, size)
-    End Function
-
 End Class

@@ -42,8 +42,8 @@ Partial Public NotInheritable Class BankSlipRenderer
         y = top + 5.0
 
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 12, PDFFontStl.PDF_STL_BOLD)
-        ' The stub shows only the first three characters of gfu; the right slip prints it whole.
-        PdfCreator().PDFTextOut(StringResources.GetCachedString(1276851965) & Left(RecordSource().gfu(), 3) & StringResources.GetCachedString(1276851965), x, y)
+        ' The stub shows only the first three characters of GetNumberWithVariant; the right slip prints it whole.
+        PdfCreator().PDFTextOut(StringResources.GetCachedString(1276851965) & Left(RecordSource().GetNumberWithVariant(), 3) & StringResources.GetCachedString(1276851965), x, y)
 
         x += 8.0
         y = top
@@ -91,13 +91,13 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_RIGHT)
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 6)
-        PdfCreator().PDFCell(RecordSource().vhw() & StringResources.GetCachedString(1276651139) & RecordSource().vhs() _
+        PdfCreator().PDFCell(RecordSource().GetParcelNumber() & StringResources.GetCachedString(1276651139) & RecordSource().GetParcelCount() _
                             , x, y, w, h, , 5.0)
 
         x = 34.6
         w = 22.8
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_RIGHT)
-        PdfCreator().PDFCell(Formatacao.Formata_Data(RecordSource().vho()) _
+        PdfCreator().PDFCell(Formatacao.Formata_Data(RecordSource().GetBirthDate()) _
                            , x, y, w, h, , 5.0)
 
         x = 5.0
@@ -123,7 +123,7 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_RIGHT)
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 6)
-        PdfCreator().PDFCell(RecordSource().gfy() _
+        PdfCreator().PDFCell(RecordSource().GetSourceKey() _
                             , x, y, w, h, , 5.0)
 
         x = 5.0
@@ -185,14 +185,14 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_LEFT)
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 6)
-        PdfCreator().PDFCell(RecordSource().ggl(), x, y, w, h, , 5.0)
+        PdfCreator().PDFCell(RecordSource().GetBankName(), x, y, w, h, , 5.0)
 
         x = 34.6
         w = 23.4
 
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_RIGHT)
-        ' A zero or negative vic prints blank rather than a number.
-        PdfCreator().PDFCell(If(RecordSource().vic() <= 0, String.Empty, CStr(RecordSource().vic())) _
+        ' A zero or negative GetInstallments prints blank rather than a number.
+        PdfCreator().PDFCell(If(RecordSource().GetInstallments() <= 0, String.Empty, CStr(RecordSource().GetInstallments())) _
                             , x, y, w, h, , 5.0)
 
         x = 5.0
@@ -218,7 +218,7 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_RIGHT)
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 6)
-        PdfCreator().PDFCell(Formatacao.Formata_Numeros((RecordSource().vht()), 2) _
+        PdfCreator().PDFCell(Formatacao.Formata_Numeros((RecordSource().GetBalance()), 2) _
                             , x, y, w, h, , 5.0)
 
         x = 5.0
@@ -267,7 +267,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 6)
         ' The amount prints only when ValEx gives more than 0. Zero and negative values leave the
         ' cell empty.
-        PdfCreator().PDFCell(If((Numeros.ValEx((RecordSource().vhz())) > 0), (Formatacao.Formata_Numeros((RecordSource().vhz()), 2)), String.Empty) _
+        PdfCreator().PDFCell(If((Numeros.ValEx((RecordSource().GetDiscountAmount())) > 0), (Formatacao.Formata_Numeros((RecordSource().GetDiscountAmount()), 2)), String.Empty) _
                             , x, y, w, h, , 5.0)
 
         x = 5.0
@@ -314,7 +314,7 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_RIGHT)
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 6)
-        PdfCreator().PDFCell(If((Numeros.ValEx((RecordSource().vhx())) > 0), (Formatacao.Formata_Numeros((RecordSource().vhx()), 2)), String.Empty) _
+        PdfCreator().PDFCell(If((Numeros.ValEx((RecordSource().GetFineAmount())) > 0), (Formatacao.Formata_Numeros((RecordSource().GetFineAmount()), 2)), String.Empty) _
                            , x, y, w, h, , 5.0)
 
         x = 5.0
@@ -353,7 +353,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_CENTER)
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 5)
 
-        text = StringResources.GetCachedString(1275686659) & RecordSource().ggb()
+        text = StringResources.GetCachedString(1275686659) & RecordSource().GetTradeName()
         ' One trailing character is dropped per pass until the text fits w - 3.6 (54.2 for w =
         ' 57.8). The loop always ends: at worst the string is empty, its width is 0, and Left
         ' never gets a negative length.
@@ -363,7 +363,7 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         PdfCreator().PDFCell(text, x, y + 0.6, w, h, , 5.0)
 
-        text = StringResources.GetCachedString(1275686672) & RecordSource().gfx()
+        text = StringResources.GetCachedString(1275686672) & RecordSource().GetUpperGroupName()
         Do Until Not PdfCreator().PDFGetStringWidthMM(text, PDFFontTypeName.PDF_FONT_HELVETICA, PDFFontesArquivos.PDF_FONT_NOT_SUBSET, 5) > w - 0.6 - 3
             text = Left(text, Len(text) - 1)
         Loop
@@ -437,7 +437,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         y = top + 5.0
 
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 12, PDFFontStl.PDF_STL_BOLD)
-        PdfCreator().PDFTextOut(StringResources.GetCachedString(1276851965) & RecordSource().gfu() & StringResources.GetCachedString(1276851965), x, y)
+        PdfCreator().PDFTextOut(StringResources.GetCachedString(1276851965) & RecordSource().GetNumberWithVariant() & StringResources.GetCachedString(1276851965), x, y)
 
         x += 10.0
         y = top
@@ -479,7 +479,7 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_CENTER)
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 6)
-        PdfCreator().PDFCell(RecordSource().ggc() _
+        PdfCreator().PDFCell(RecordSource().GetSearchName() _
                             , x, y, w, h, , 5.0)
 
         ' Values start at pageWidth - 21.6 and run 26 wide, so right-aligned text ends at
@@ -488,7 +488,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         w = 26.0
 
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_RIGHT)
-        PdfCreator().PDFCell(Formatacao.Formata_Data(RecordSource().vho()) _
+        PdfCreator().PDFCell(Formatacao.Formata_Data(RecordSource().GetBirthDate()) _
                            , x, y, w, h, , 5.0)
 
         x = 69.0
@@ -526,7 +526,7 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_CENTER)
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 6)
-        PdfCreator().PDFCell(RecordSource().gfx() _
+        PdfCreator().PDFCell(RecordSource().GetUpperGroupName() _
                             , x, y, w, h, , 5.0)
 
         x = 143.7
@@ -541,7 +541,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         w = 26.0
 
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_RIGHT)
-        PdfCreator().PDFCell(RecordSource().gfy() _
+        PdfCreator().PDFCell(RecordSource().GetSourceKey() _
                            , x, y, w, h, , 5.0)
 
         x = 69.0
@@ -567,7 +567,7 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_CENTER)
 
-        text = AppSession.Session.FieldValues.vcs().GetAddressMemo(1, EnderecoService.TipoEntidade.Empresa, EnderecoService.TipoRegistro.Cobranca, True, True)
+        text = AppSession.Session.FieldValues.GetAddressLoader().GetAddressMemo(1, EnderecoService.TipoEntidade.Empresa, EnderecoService.TipoRegistro.Cobranca, True, True)
         fontSize = 6
         ' This field shrinks the font one step per pass, starting from 6, instead of dropping
         ' characters.
@@ -633,12 +633,12 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_LEFT)
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 6)
-        PdfCreator().PDFCell(Formatacao.Formata_Data(RecordSource().vhy()) _
+        PdfCreator().PDFCell(Formatacao.Formata_Data(RecordSource().GetIssueDate()) _
                             , x, y, w, h, , 5.0)
 
         x += 25.0
         w = 25.0
-        PdfCreator().PDFCell(RecordSource().ggd() _
+        PdfCreator().PDFCell(RecordSource().GetReference() _
                             , x, y, w, h, , 5.0)
         ' Value-row dividers start at sectionTop + 7.6, the same point as the label-row dividers,
         ' so both halves of the row share one line.
@@ -646,20 +646,20 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         x += 25.0
         w = 12.0
-        PdfCreator().PDFCell(RecordSource().ggm() _
+        PdfCreator().PDFCell(RecordSource().GetStatusMessage() _
                             , x, y, w, h, , 5.0)
         PdfCreator().PDFDrawLineVer(x - 0.6, y + 2.0 + 0.6, 5.6)
 
         x += 12.0
         w = 12.0
-        ' vhp selects between two fixed strings.
-        PdfCreator().PDFCell(If(RecordSource().vhp(), StringResources.GetCachedString(1277018737), StringResources.GetCachedString(1276989734)) _
+        ' IsActive selects between two fixed strings.
+        PdfCreator().PDFCell(If(RecordSource().IsActive(), StringResources.GetCachedString(1277018737), StringResources.GetCachedString(1276989734)) _
                             , x, y, w, h, , 5.0)
         PdfCreator().PDFDrawLineVer(x - 0.6, y + 2.0 + 0.6, 5.6)
 
         x += 12.0
         w = pageWidth - 26.0 - x
-        PdfCreator().PDFCell(Formatacao.Formata_Data(RecordSource().vib()) _
+        PdfCreator().PDFCell(Formatacao.Formata_Data(RecordSource().GetOpenedAt()) _
                             , x, y, w, h, , 5.0)
         PdfCreator().PDFDrawLineVer(x - 0.6, y + 2.0 + 0.6, 5.6)
 
@@ -725,31 +725,31 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         x += 25.0
         w = 25.0
-        PdfCreator().PDFCell(RecordSource().gge() _
+        PdfCreator().PDFCell(RecordSource().GetFullName() _
                             , x, y, w, h, , 5.0)
 
         x += 25.0
         w = 12.0
-        PdfCreator().PDFCell(RecordSource().ggl() _
+        PdfCreator().PDFCell(RecordSource().GetBankName() _
                             , x, y, w, h, , 5.0)
 
         x += 12.0
         w = 12.0
-        PdfCreator().PDFCell(If(RecordSource().vic() <= 0, String.Empty, CStr(RecordSource().vic())) _
+        PdfCreator().PDFCell(If(RecordSource().GetInstallments() <= 0, String.Empty, CStr(RecordSource().GetInstallments())) _
                             , x, y, w, h, , 5.0)
 
         x += 12.0
         w = pageWidth - 26.0 - x
-        ' This amount stays blank when ggl equals resource string 1276851941. The value column
+        ' This amount stays blank when GetBankName equals resource string 1276851941. The value column
         ' always shows it.
-        PdfCreator().PDFCell(If(RecordSource().ggl() <> StringResources.GetCachedString(1276851941), Formatacao.Formata_Numeros((RecordSource().vht()), 2), String.Empty) _
+        PdfCreator().PDFCell(If(RecordSource().GetBankName() <> StringResources.GetCachedString(1276851941), Formatacao.Formata_Numeros((RecordSource().GetBalance()), 2), String.Empty) _
                             , x, y, w, h, , 5.0)
 
         x = 5.0 + pageWidth - 26.0 - 0.6
         w = 26.0
 
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_RIGHT)
-        PdfCreator().PDFCell(Formatacao.Formata_Numeros((RecordSource().vht()), 2) _
+        PdfCreator().PDFCell(Formatacao.Formata_Numeros((RecordSource().GetBalance()), 2) _
                             , x, y, w, h, , 5.0)
 
         x = 69.0
@@ -777,12 +777,12 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_CENTER)
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 6)
 
-        ' The vif and vig texts are joined by the separator only when vig is non-empty. Every
+        ' The GetDescriptionText and GetObservation texts are joined by the separator only when GetObservation is non-empty. Every
         ' occurrence of a second marker string then becomes that same separator, so Split below
         ' sees a single delimiter.
-        text = Replace((Trim(RecordSource().vif(True)) & If(Trim(RecordSource().vig(True)) = String.Empty, String.Empty, StringResources.GetCachedString(1276644135)) & Trim(RecordSource().vig(True))), StringResources.GetCachedString(1276679749), StringResources.GetCachedString(1276644135))
+        text = Replace((Trim(RecordSource().GetDescriptionText(True)) & If(Trim(RecordSource().GetObservation(True)) = String.Empty, String.Empty, StringResources.GetCachedString(1276644135)) & Trim(RecordSource().GetObservation(True))), StringResources.GetCachedString(1276679749), StringResources.GetCachedString(1276644135))
 
-        Select Case RecordSource().vhq()
+        Select Case RecordSource().GetRecordKind()
             Case DocumentKind.Banrisul
                 text &= StringResources.GetCachedString(1275686586)
         End Select
@@ -847,7 +847,7 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         ' The cell starts at pageWidth - 25.4 and is 29.9 wide, so right-aligned amounts end at
         ' pageWidth + 4.5.
-        PdfCreator().PDFCell(If((Numeros.ValEx((RecordSource().vhz())) > 0), (Formatacao.Formata_Numeros((RecordSource().vhz()), 2)), String.Empty) _
+        PdfCreator().PDFCell(If((Numeros.ValEx((RecordSource().GetDiscountAmount())) > 0), (Formatacao.Formata_Numeros((RecordSource().GetDiscountAmount()), 2)), String.Empty) _
                             , x, y + 3.0, w + 5.0 - 0.6 - 0.5, h, , 5.0)
 
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 5)
@@ -886,7 +886,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().SetAlignment(PDFAlignValue.PDF_ALIGN_RIGHT)
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 6)
 
-        PdfCreator().PDFCell(If(Numeros.ValEx((RecordSource().vhx())) > 0, (Formatacao.Formata_Numeros((RecordSource().vhx()), 2)), String.Empty) _
+        PdfCreator().PDFCell(If(Numeros.ValEx((RecordSource().GetFineAmount())) > 0, (Formatacao.Formata_Numeros((RecordSource().GetFineAmount()), 2)), String.Empty) _
                                                         , x, y + 3.0, w + 5.0 - 0.6 - 0.5, h, , 5.0)
 
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 5)
@@ -930,14 +930,14 @@ Partial Public NotInheritable Class BankSlipRenderer
         x = 86.0
         y = sectionTop + 2.0 + 0.6
         w = 73.0
-        PdfCreator().PDFCell(RecordSource().ggb() _
+        PdfCreator().PDFCell(RecordSource().GetTradeName() _
                             , x, y, w, h, , 5.0)
 
-        PdfCreator().PDFCell(Trim(RecordSource().ggf()) _
+        PdfCreator().PDFCell(Trim(RecordSource().GetFormattedDocument()) _
                             , x + 65.0, y, 50.0, h, , 5.0)
 
         y = sectionTop + 5.0
-        text = RecordSource().gfr(False)
+        text = RecordSource().GetStreetAndState(False)
         ' The text is cut to 71 so it stays inside the 73-wide cell.
         Do Until Not PdfCreator().PDFGetStringWidthMM(text, PDFFontTypeName.PDF_FONT_HELVETICA, PDFFontesArquivos.PDF_FONT_NOT_SUBSET, 6) > 71.0
             text = Left(text, Len(text) - 1)
@@ -947,7 +947,7 @@ Partial Public NotInheritable Class BankSlipRenderer
                             , x, y, w, h, , 5.0)
 
         ' Caixa Econômica slips leave this cell empty instead of showing dueDate.
-        PdfCreator().PDFCell(Trim(If(RecordSource().vhq() = DocumentKind.CaixaEconomica, String.Empty, dueDate)) _
+        PdfCreator().PDFCell(Trim(If(RecordSource().GetRecordKind() = DocumentKind.CaixaEconomica, String.Empty, dueDate)) _
                             , x + 65.0, y, 50.0, h, , 5.0)
 
         y = sectionTop + 5.0 + 2.0
@@ -968,7 +968,7 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 6)
 
-        PdfCreator().PDFCell(RecordSource().gfr() _
+        PdfCreator().PDFCell(RecordSource().GetStreetAndState(False) _
                             , x + 16.0, y, w, h, , 5.0)
 
         PdfCreator().SetFont(PDFFontTypeName.PDF_FONT_HELVETICA, 5)
@@ -1022,7 +1022,7 @@ Partial Public NotInheritable Class BankSlipRenderer
             PdfCreator().PDFImage(text, x, y)
         End If
 
-        If RecordSource().vhq() = DocumentKind.Bradesco Then 'plotação do logotipo adicional do banco
+        If RecordSource().GetRecordKind() = DocumentKind.Bradesco Then 'plotação do logotipo adicional do banco
             ' The extra logo is 25 wide starting at pageWidth - 22, so it ends at pageWidth + 3,
             ' and it sits 13 above the barcode's top.
             x = pageWidth - 5.0 - 17.0

@@ -98,7 +98,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         ce = 10.6 : by += 2 : ba = 133.8
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        df = RecordSource().ggb()
+        df = RecordSource().GetTradeName()
         ' Drops one trailing character at a time until the text fits. It is measured at the
         ' 6-point size the cell uses and must fit ba less the 0.6 inset and 3 of padding: 133.8 -
         ' 3.6 = 130.2 here.
@@ -121,7 +121,7 @@ Partial Public NotInheritable Class BankSlipRenderer
 
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        df = Trim((Trim(RecordSource().ggg()) & StringResources.GetCachedString(1275685920) & Trim(RecordSource().ggh()) & StringResources.GetCachedString(1276641789) & Trim(RecordSource().ggi()) & StringResources.GetCachedString(1276685616) & RecordSource().ggj()))
+        df = Trim((Trim(RecordSource().GetStreetAddress()) & StringResources.GetCachedString(1275685920) & Trim(RecordSource().GetStreet()) & StringResources.GetCachedString(1276641789) & Trim(RecordSource().GetAddressNumber()) & StringResources.GetCachedString(1276685616) & RecordSource().GetZipCode()))
         While PdfCreator().PDFGetStringWidthMM(df, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.faNenhum, 6) > (ba - 0.6) - 3
             df = Left(df, Len(df) - 1)
         End While
@@ -134,9 +134,9 @@ Partial Public NotInheritable Class BankSlipRenderer
         ce = 140 - ba
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        ' The label is chosen by how many characters So_Numeros leaves in ggf: 11 or fewer, or
+        ' The label is chosen by how many characters So_Numeros leaves in GetFormattedDocument: 11 or fewer, or
         ' more. The stub applies the same rule, so both sections agree.
-        PdfCreator().PDFCell(If(Len(NORRARA.Formatacao.So_Numeros(RecordSource().ggf(), False)) <= 11, StringResources.GetCachedString(1276837341), StringResources.GetCachedString(1276896832)) & StringResources.GetCachedString(1276955847) & RecordSource().ggf(), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
+        PdfCreator().PDFCell(If(Len(NORRARA.Formatacao.So_Numeros(RecordSource().GetFormattedDocument(), False)) <= 11, StringResources.GetCachedString(1276837341), StringResources.GetCachedString(1276896832)) & StringResources.GetCachedString(1276955847) & RecordSource().GetFormattedDocument(), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
         PdfCreator().PDFDrawRectangle(ce, by + 5 + 2, ba, 5, "")
 
         di += ba + 1.2
@@ -156,7 +156,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().PDFCell(StringResources.GetCachedString(1275685936), ce, by, ba, cf, "", 3)
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        PdfCreator().PDFCell(RecordSource().vhw() & StringResources.GetCachedString(1276651139) & RecordSource().vhs(), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
+        PdfCreator().PDFCell(RecordSource().GetParcelNumber() & StringResources.GetCachedString(1276651139) & RecordSource().GetParcelCount(), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
         PdfCreator().PDFDrawRectangle(ce, by + 5 + 2, ba, 5, "")
 
         di += ba + 1.2
@@ -167,7 +167,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().PDFCell(StringResources.GetCachedString(1275685890), ce, by, ba, cf, "", 3)
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        df = RecordSource().gfq()
+        df = RecordSource().GetLastSearchCode()
         While PdfCreator().PDFGetStringWidthMM(df, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.faNenhum, 6) > (ba - 0.6) - 3
             df = Left(df, Len(df) - 1)
         End While
@@ -205,7 +205,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().PDFCell(StringResources.GetCachedString(1275685901), ce, by, ba, cf, "", 3)
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Data(RecordSource().vhu(), NORRARA.Formatacao.FormatoDatas.DDMMAAAA), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
+        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Data(RecordSource().GetDueDate(), NORRARA.Formatacao.FormatoDatas.DDMMAAAA), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
         PdfCreator().PDFDrawRectangle(ce, by + 5 + 2, ba, 5, "")
 
         di += ba + 1.2
@@ -218,7 +218,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         ' inset, so its right edge lines up with the box.
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alRight)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Numeros(RecordSource().vhl(), 2, False, ""), ce, by + 0.6 + 2, ba, cf, "", 5)
+        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Numeros(RecordSource().GetTotalAmount(), 2, False, ""), ce, by + 0.6 + 2, ba, cf, "", 5)
         PdfCreator().PDFDrawRectangle(ce, by + 5 + 2, ba, 5, "")
 
         di += ba + 1.2
@@ -229,7 +229,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().PDFCell(StringResources.GetCachedString(1275686006), ce, by, ba, cf, "", 3)
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        PdfCreator().PDFCell(RecordSource().ggd(), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
+        PdfCreator().PDFCell(RecordSource().GetReference(), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
         PdfCreator().PDFDrawRectangle(ce, by + 5 + 2, ba, 5, "")
 
         di += ba + 1.2
@@ -240,7 +240,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().PDFCell(StringResources.GetCachedString(1275685955), ce, by, ba, cf, "", 3)
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Data(RecordSource().vho(), NORRARA.Formatacao.FormatoDatas.DDMMAAAA), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
+        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Data(RecordSource().GetBirthDate(), NORRARA.Formatacao.FormatoDatas.DDMMAAAA), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
         PdfCreator().PDFDrawRectangle(ce, by + 5 + 2, ba, 5, "")
 
         di += ba + 1.2
@@ -251,7 +251,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().PDFCell(StringResources.GetCachedString(1275685968), ce, by, ba, cf, "", 3)
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alRight)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Numeros(RecordSource().vht(), 2, False, ""), ce, by + 0.6 + 2, ba, cf, "", 5)
+        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Numeros(RecordSource().GetBalance(), 2, False, ""), ce, by + 0.6 + 2, ba, cf, "", 5)
         PdfCreator().PDFDrawRectangle(ce, by + 5 + 2, ba, 5, "")
 
         di += ba + 1.2
@@ -263,13 +263,13 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 4, NORRARA.PDF.PDFCreator.PDFFontStl.flBold, "")
         ' Space(50) pads between the two header texts inside one centred cell.
-        PdfCreator().PDFCell(StringResources.GetCachedString(1275686308) & Space(50) & StringResources.GetCachedString(1276894784) & RecordSource().gfp(), ce, by, ba, cf, "", 3)
+        PdfCreator().PDFCell(StringResources.GetCachedString(1275686308) & Space(50) & StringResources.GetCachedString(1276894784) & RecordSource().GetDocumentNumber(), ce, by, ba, cf, "", 3)
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 5, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        ' The vig part is joined with the separator only when it is non-empty. The two Replace
+        ' The GetObservation part is joined with the separator only when it is non-empty. The two Replace
         ' calls turn both alternative delimiters into that same separator, so the Split below
         ' yields one entry per printed row.
-        df = Replace(Trim(RecordSource().vif(True)) & If(Trim(RecordSource().vig(True)) = String.Empty, String.Empty, StringResources.GetCachedString(1276644135)) & Trim(RecordSource().vig(True)), StringResources.GetCachedString(1276679749), StringResources.GetCachedString(1276644135))
+        df = Replace(Trim(RecordSource().GetDescriptionText(True)) & If(Trim(RecordSource().GetObservation(True)) = String.Empty, String.Empty, StringResources.GetCachedString(1276644135)) & Trim(RecordSource().GetObservation(True)), StringResources.GetCachedString(1276679749), StringResources.GetCachedString(1276644135))
         df = Replace(df, StringResources.GetCachedString(1276644990), StringResources.GetCachedString(1276644135))
 
         by = by - 1.2
@@ -353,12 +353,12 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().PDFCell(StringResources.GetCachedString(1275686082) & am, ce, by, ba, cf, "", 3)
 
 
-        ' Stub copy of the ggb text, inset 0.6 and dk - 1.2 wide, so the text is cut at dk - 4.8.
+        ' Stub copy of the GetTradeName text, inset 0.6 and dk - 1.2 wide, so the text is cut at dk - 4.8.
         ce = 145.6 : by += 2 : ba = dk - 1.2
 
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        df = RecordSource().ggb()
+        df = RecordSource().GetTradeName()
         While PdfCreator().PDFGetStringWidthMM(df, NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, NORRARA.PDF.PDFCreatorFonts.PDFFontesArquivos.faNenhum, 6) > (ba - 0.6) - 3
             df = Left(df, Len(df) - 1)
         End While
@@ -377,7 +377,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().PDFCell(StringResources.GetCachedString(1275685901), ce, by, ba, cf, "", 3)
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Data(RecordSource().vhu(), NORRARA.Formatacao.FormatoDatas.DDMMAAAA), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
+        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Data(RecordSource().GetDueDate(), NORRARA.Formatacao.FormatoDatas.DDMMAAAA), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
         PdfCreator().PDFDrawRectangle(ce, by + 5 + 2, ba, 5, "")
 
         di += ba + 1.2
@@ -386,10 +386,10 @@ Partial Public NotInheritable Class BankSlipRenderer
         ce = 145 + di : ba = dk - di
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 5, NORRARA.PDF.PDFCreator.PDFFontStl.flBold, "")
-        PdfCreator().PDFCell(If(Len(NORRARA.Formatacao.So_Numeros(RecordSource().ggf(), False)) <= 11, StringResources.GetCachedString(1276837341), StringResources.GetCachedString(1276896832)), ce, by, ba, cf, "", 3)
+        PdfCreator().PDFCell(If(Len(NORRARA.Formatacao.So_Numeros(RecordSource().GetFormattedDocument(), False)) <= 11, StringResources.GetCachedString(1276837341), StringResources.GetCachedString(1276896832)), ce, by, ba, cf, "", 3)
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        PdfCreator().PDFCell(RecordSource().ggf(), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
+        PdfCreator().PDFCell(RecordSource().GetFormattedDocument(), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
         PdfCreator().PDFDrawRectangle(ce, by + 5 + 2, ba, 5, "")
 
         di += ba + 1.2
@@ -403,7 +403,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().PDFCell(StringResources.GetCachedString(1275685936), ce, by, ba, cf, "", 3)
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        PdfCreator().PDFCell(RecordSource().vhw() & StringResources.GetCachedString(1276651139) & RecordSource().vhs(), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
+        PdfCreator().PDFCell(RecordSource().GetParcelNumber() & StringResources.GetCachedString(1276651139) & RecordSource().GetParcelCount(), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
         PdfCreator().PDFDrawRectangle(ce, by + 5 + 2, ba, 5, "")
 
         di += ba + 1.2
@@ -414,7 +414,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().PDFCell(StringResources.GetCachedString(1275686006), ce, by, ba, cf, "", 3)
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        PdfCreator().PDFCell(RecordSource().ggd(), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
+        PdfCreator().PDFCell(RecordSource().GetReference(), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
         PdfCreator().PDFDrawRectangle(ce, by + 5 + 2, ba, 5, "")
 
         di += ba + 1.2
@@ -428,7 +428,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().PDFCell(StringResources.GetCachedString(1275685955), ce, by, ba, cf, "", 3)
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Data(RecordSource().vho(), NORRARA.Formatacao.FormatoDatas.DDMMAAAA), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
+        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Data(RecordSource().GetBirthDate(), NORRARA.Formatacao.FormatoDatas.DDMMAAAA), ce + 0.6, by + 0.6 + 2, ba, cf, "", 5)
         PdfCreator().PDFDrawRectangle(ce, by + 5 + 2, ba, 5, "")
 
         di += ba + 1.2
@@ -439,7 +439,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         PdfCreator().PDFCell(StringResources.GetCachedString(1275686189), ce, by, ba, cf, "", 3)
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alRight)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 6, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Numeros(RecordSource().vht(), 2, False, ""), ce, by + 0.6 + 2, ba, cf, "", 5)
+        PdfCreator().PDFCell(NORRARA.Formatacao.Formata_Numeros(RecordSource().GetBalance(), 2, False, ""), ce, by + 0.6 + 2, ba, cf, "", 5)
         PdfCreator().PDFDrawRectangle(ce, by + 5 + 2, ba, 5, "")
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         di += ba + 1.2

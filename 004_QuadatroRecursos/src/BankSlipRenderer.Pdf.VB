@@ -33,7 +33,7 @@ Partial Public NotInheritable Class BankSlipRenderer
         Dim msg As String = String.Empty 'Mensagem devolvida pela fonte de registros.
         ExportPdf = False
 
-        If RecordSource().gfp(tela, zoom, _isGroupByMode, msg) Then
+        If RecordSource().LoadRecord(tela, zoom, _isGroupByMode, msg) Then
             ExportPdf = TryWriteRecord(doublePage, msg, numericScale)
             If Not ExportPdf AndAlso Not Trim(msg) = String.Empty Then Geral.ExibeErros(msg)
         Else

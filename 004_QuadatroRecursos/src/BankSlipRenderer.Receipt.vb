@@ -31,7 +31,7 @@ Partial Public NotInheritable Class BankSlipRenderer
             PdfCreator.PDFImage(Arquivos.RetornaPastaTemp(0) & RecordSource.gfs, x1, y1, x2, 0, "")
             x1 = 45 : y1 = SY + 8
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 18, PDFCreator.PDFFontStl.Bold)
-            PdfCreator.PDFTextOut("1" & "" & RecordSource.gfu & "" & "1", x1, y1)
+            PdfCreator.PDFTextOut("1" & "" & RecordSource.GetNumberWithVariant & "" & "1", x1, y1)
             ' With x1 at 65, the width 5+(mx-x1) makes the header cell end at the right margin.
             x1 += 20 : y1 = SY : y2 = 5 : x2 = 5 + (mx - x1)
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Right)
@@ -58,10 +58,10 @@ Partial Public NotInheritable Class BankSlipRenderer
             x1 = 6 : y1 = h1 + 8 : x2 = mx - 38 ' LINHA 2
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Center)
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 9, PDFCreator.PDFFontStl.Normal)
-            PdfCreator.PDFCell(RecordSource.ggc, x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(RecordSource.GetSearchName, x1, y1, x2, y2, "", 8)
             x1 = 5 + mx - 38 - 1 : x2 = 38
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Right)
-            PdfCreator.PDFCell(Formatacao.Formata_Data(RecordSource.vho, Formatacao.FormatoDatas.DDMMAAAA), x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(Formatacao.Formata_Data(RecordSource.GetBirthDate, Formatacao.FormatoDatas.DDMMAAAA), x1, y1, x2, y2, "", 8)
             ' With h1 = SY this line is at SY+20, one row below the frame top.
             x1 = 5 : y1 += 12 : x2 = mx
             PdfCreator.PDFDrawLineHor(x1, y1, x2)
@@ -79,14 +79,14 @@ Partial Public NotInheritable Class BankSlipRenderer
             x1 = 6 : y1 = h1 + 8 : x2 = 100 ' LINHA 4
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Center)
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 9, PDFCreator.PDFFontStl.Normal)
-            PdfCreator.PDFCell(RecordSource.gfx, x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(RecordSource.GetUpperGroupName, x1, y1, x2, y2, "", 8)
             x1 = 126 : x2 = mx - 38 - 120
             ' A marker of 1 in adu(4) formats adu(3) as a CPF, and any other value formats it as a
             ' CNPJ.
             PdfCreator.PDFCell(If(Numeros.Val(AppSession.Session.FieldValues.adu(4)) = 1, Formatacao.Formata_CPF(AppSession.Session.FieldValues.adu(3)), Formatacao.Formata_CNPJ(AppSession.Session.FieldValues.adu(3))), x1, y1, x2, y2, "", 8)
             x1 = 5 + mx - 38 - 1 : x2 = 38
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Right)
-            PdfCreator.PDFCell(RecordSource.gfy, x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(RecordSource.GetSourceKey, x1, y1, x2, y2, "", 8)
             x1 = 5 : y1 += 12 : x2 = mx
             PdfCreator.PDFDrawLineHor(x1, y1, x2)
 
@@ -101,7 +101,7 @@ Partial Public NotInheritable Class BankSlipRenderer
 
             Dim UsoDO As String
             Dim ptoi As Integer
-            UsoDO = AppSession.Session.FieldValues.vcs.GetAddressMemo(1, EnderecoService.TipoEntidade.Empresa, EnderecoService.TipoRegistro.Principal, True, True)
+            UsoDO = AppSession.Session.FieldValues.GetAddressLoader.GetAddressMemo(1, EnderecoService.TipoEntidade.Empresa, EnderecoService.TipoRegistro.Principal, True, True)
             ptoi = 9
             ' Shrinks the font one point at a time until the address fits the cell width less 4.
             ' The clamp below keeps the size at 1 or more.
@@ -138,18 +138,18 @@ Partial Public NotInheritable Class BankSlipRenderer
             x1 = 6 : y1 = h1 + 8 : x2 = 40  ' LINHA 8
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Left)
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 9, PDFCreator.PDFFontStl.Normal)
-            PdfCreator.PDFCell(Formatacao.Formata_Data(RecordSource.vhy, Formatacao.FormatoDatas.DDMMAAAA), x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(Formatacao.Formata_Data(RecordSource.GetIssueDate, Formatacao.FormatoDatas.DDMMAAAA), x1, y1, x2, y2, "", 8)
             x1 = x1 + 40 : x2 = 40
-            PdfCreator.PDFCell(RecordSource.ggd, x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(RecordSource.GetReference, x1, y1, x2, y2, "", 8)
             PdfCreator.PDFDrawLineVer(x1 - 1, y1 + 4 - 1, 9)
             x1 = x1 + 40 : x2 = 20
-            PdfCreator.PDFCell(RecordSource.ggm, x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(RecordSource.GetStatusMessage, x1, y1, x2, y2, "", 8)
             PdfCreator.PDFDrawLineVer(x1 - 1, y1 + 4 - 1, 9)
             x1 = x1 + 20 : x2 = 20
-            PdfCreator.PDFCell(If(RecordSource.vhp, 105, 102), x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(If(RecordSource.IsActive, 105, 102), x1, y1, x2, y2, "", 8)
             PdfCreator.PDFDrawLineVer(x1 - 1, y1 + 4 - 1, 9)
             x1 = x1 + 20 : x2 = mx - 38 - x1
-            PdfCreator.PDFCell(Formatacao.Formata_Data(RecordSource.vib, Formatacao.FormatoDatas.DDMMAAAA), x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(Formatacao.Formata_Data(RecordSource.GetOpenedAt, Formatacao.FormatoDatas.DDMMAAAA), x1, y1, x2, y2, "", 8)
             PdfCreator.PDFDrawLineVer(x1 - 1, y1 + 4 - 1, 9)
             x1 = 5 + mx - 38 - 1 : x2 = 38
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Right)
@@ -184,18 +184,18 @@ Partial Public NotInheritable Class BankSlipRenderer
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Left)
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 9, PDFCreator.PDFFontStl.Normal)
             x1 += 40 : x2 = 40
-            PdfCreator.PDFCell(RecordSource.gge, x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(RecordSource.GetFullName, x1, y1, x2, y2, "", 8)
             x1 += 40 : x2 = 20
-            PdfCreator.PDFCell(RecordSource.ggl, x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(RecordSource.GetBankName, x1, y1, x2, y2, "", 8)
             x1 += 20 : x2 = 20
             ' A quantity of zero or less leaves the cell blank.
-            PdfCreator.PDFCell(If(RecordSource.vic <= 0, "", RecordSource.vic), x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(If(RecordSource.GetInstallments <= 0, "", RecordSource.GetInstallments), x1, y1, x2, y2, "", 8)
             x1 += 20 : x2 = mx - 38 - x1
-            ' This column stays empty when ggl is "31".
-            PdfCreator.PDFCell(If(RecordSource.ggl <> "31", Formatacao.Formata_Numeros(RecordSource.vht, 2), ""), x1, y1, x2, y2, "", 8)
+            ' This column stays empty when GetBankName is "31".
+            PdfCreator.PDFCell(If(RecordSource.GetBankName <> "31", Formatacao.Formata_Numeros(RecordSource.GetBalance, 2), ""), x1, y1, x2, y2, "", 8)
             x1 = 5 + mx - 38 - 1 : x2 = 38
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Right)
-            PdfCreator.PDFCell(Formatacao.Formata_Numeros(RecordSource.vht, 2), x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(Formatacao.Formata_Numeros(RecordSource.GetBalance, 2), x1, y1, x2, y2, "", 8)
             x1 = 5 : y1 += 12 : x2 = mx
             PdfCreator.PDFDrawLineHor(x1, y1, x2)
 
@@ -208,14 +208,14 @@ Partial Public NotInheritable Class BankSlipRenderer
             x1 = 6 : y1 = h1 + 8 : x2 = mx - 38 ' LINHA 13
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Center)
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 9, PDFCreator.PDFFontStl.Normal)
-            ' For example, vif "A", vig "B" and gfq "C" give "A | B |  - C". An empty vif drops
-            ' its separator, and gfq only adds " | " when vif or vig has text.
-            UsoDO = Trim(RecordSource.vif(True)) & If(Trim(RecordSource.vif(True)) = "", "", " | ") & Trim(RecordSource.vig(True)) & If((Trim(RecordSource.gfq) <> "") AndAlso (Trim(RecordSource.vif(True)) <> "" OrElse Trim(RecordSource.vig(True)) <> ""), " | ", "") & If(Trim(RecordSource.gfq) <> "", " - " & RecordSource.gfq, "")
+            ' For example, GetDescriptionText "A", GetObservation "B" and GetLastSearchCode "C" give "A | B |  - C". An empty GetDescriptionText drops
+            ' its separator, and GetLastSearchCode only adds " | " when GetDescriptionText or GetObservation has text.
+            UsoDO = Trim(RecordSource.GetDescriptionText(True)) & If(Trim(RecordSource.GetDescriptionText(True)) = "", "", " | ") & Trim(RecordSource.GetObservation(True)) & If((Trim(RecordSource.GetLastSearchCode) <> "") AndAlso (Trim(RecordSource.GetDescriptionText(True)) <> "" OrElse Trim(RecordSource.GetObservation(True)) <> ""), " | ", "") & If(Trim(RecordSource.GetLastSearchCode) <> "", " - " & RecordSource.GetLastSearchCode, "")
             ' The " #| " marker lets the user's separators and the line breaks replaced below be
             ' split in one pass. The SEFIP suffix is added before the split, so it stays on the
             ' last segment.
             UsoDO = Replace(UsoDO, " | ", " #| ", 1, , vbTextCompare)
-            Select Case RecordSource.vhq
+            Select Case RecordSource.GetRecordKind
                 Case DocumentKind.MestreCargasSefip
                     UsoDO += " - SEFIP"
             End Select
@@ -265,7 +265,7 @@ Partial Public NotInheritable Class BankSlipRenderer
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 9, PDFCreator.PDFFontStl.Normal)
             ' The amount is printed only when it is above zero, one step below the label, in a
             ' cell 3 units wider than the label.
-            PdfCreator.PDFCell(If(Numeros.ValEx(RecordSource.vhz) > 0, Formatacao.Formata_Numeros(RecordSource.vhz, 2), ""), x1, y1 + 4, x2 + 5 - 2, y2, "", 8)
+            PdfCreator.PDFCell(If(Numeros.ValEx(RecordSource.GetDiscountAmount) > 0, Formatacao.Formata_Numeros(RecordSource.GetDiscountAmount, 2), ""), x1, y1 + 4, x2 + 5 - 2, y2, "", 8)
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 7, PDFCreator.PDFFontStl.Normal)
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Center)
 
@@ -291,7 +291,7 @@ Partial Public NotInheritable Class BankSlipRenderer
             PdfCreator.PDFCell("", x1, y1, x2, y2, "", 8)
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Right)
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 9, PDFCreator.PDFFontStl.Normal)
-            PdfCreator.PDFCell(If(Numeros.ValEx(RecordSource.vhx) > 0, Formatacao.Formata_Numeros(RecordSource.vhx, 2), ""), x1, y1 + 4, x2 + 5 - 2, y2, "", 8)
+            PdfCreator.PDFCell(If(Numeros.ValEx(RecordSource.GetFineAmount) > 0, Formatacao.Formata_Numeros(RecordSource.GetFineAmount, 2), ""), x1, y1 + 4, x2 + 5 - 2, y2, "", 8)
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 7, PDFCreator.PDFFontStl.Normal)
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Center)
 
@@ -316,11 +316,11 @@ Partial Public NotInheritable Class BankSlipRenderer
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 9, PDFCreator.PDFFontStl.Normal)
             x1 = 30 : y1 = h1 + 4
             x2 = 180
-            PdfCreator.PDFCell(Formatacao.ImpEsp(RecordSource.ggb, 80, Formatacao.IEsp.Normal, 2), x1, y1, x2, y2, "", 8)
-            PdfCreator.PDFCell(Microsoft.VisualBasic.Trim(RecordSource.ggf), x1 + 101, y1, 50, y2, "", 8)
+            PdfCreator.PDFCell(Formatacao.ImpEsp(RecordSource.GetTradeName, 80, Formatacao.IEsp.Normal, 2), x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(Microsoft.VisualBasic.Trim(RecordSource.GetFormattedDocument), x1 + 101, y1, 50, y2, "", 8)
 
 
-            y1 = h1 + 8 : UsoDO = RecordSource.gfr(False)
+            y1 = h1 + 8 : UsoDO = RecordSource.GetStreetAndState(False)
             While (1)
                 ' Payer lines are cut to 101 wide because the right part of the row, at x1+101,
                 ' holds another field.
@@ -332,7 +332,7 @@ Partial Public NotInheritable Class BankSlipRenderer
             PdfCreator.PDFCell(UsoDO, x1, y1, x2, y2, "", 8)
 
             ' The nossoNumero value is hidden for RemessaSENDCREDS documents.
-            PdfCreator.PDFCell(Microsoft.VisualBasic.Trim(If(RecordSource.vhq = DocumentKind.RemessaSENDCREDS, "", nossoNumero)), x1 + 101, y1, 50, y2, "", 8)
+            PdfCreator.PDFCell(Microsoft.VisualBasic.Trim(If(RecordSource.GetRecordKind = DocumentKind.RemessaSENDCREDS, "", nossoNumero)), x1 + 101, y1, 50, y2, "", 8)
 
             y1 = h1 + 8 + 4 : UsoDO = RecordSource.gfs(False)
             While (1)
@@ -346,7 +346,7 @@ Partial Public NotInheritable Class BankSlipRenderer
             x1 = 6 : y1 = h1 + 16
             PdfCreator.PDFCell("", x1, y1, x2, y2, "", 8)
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 9, PDFCreator.PDFFontStl.Normal)
-            PdfCreator.PDFCell(RecordSource.gfr, x1 + 24, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(RecordSource.GetStreetAndState(False), x1 + 24, y1, x2, y2, "", 8)
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 7, PDFCreator.PDFFontStl.Normal)
 
             If z1 = 1 Then
@@ -368,7 +368,7 @@ Partial Public NotInheritable Class BankSlipRenderer
             PdfCreator.PDFDrawLineVer(5 + mx - 38 - 5, SY + 11, h1 - SY)
 
 
-            If RecordSource.vhq = DocumentKind.ImpostoCSLL Then
+            If RecordSource.GetRecordKind = DocumentKind.ImpostoCSLL Then
                 x1 = mx - 5 - 17
                 ' These positions come from the page height, not SY, so one image lands near the
                 ' bottom of each half whichever pass draws it.

@@ -11,7 +11,7 @@ Public NotInheritable Class CadastroForm
         '
         ' Libera os recursos que o Formulário pode estar usando.
         '
-        AppHost.AppSession.vsy().gpe(Text, Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
         Dispose()
     End Sub
 
@@ -20,7 +20,7 @@ Public NotInheritable Class CadastroForm
         ' Realiza a configuração inicial da Tela.
         '
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276958693), 0)
-        AppHost.AppSession.vsy().gpe(Text, Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
         Initialize(False)
     End Sub
 
@@ -132,23 +132,23 @@ Public NotInheritable Class CadastroForm
         ' The address dialog instance is shared. It is reinitialised and refilled from this
         ' address before each use, so values from an earlier call do not carry over.
         AppHost.AppSession.vru().Initialize(False)
-        AppHost.AppSession.vru().kzl(enderecoCobranca.Rua, enderecoCobranca.Numero, enderecoCobranca.Complemento, enderecoCobranca.Bairro, enderecoCobranca.Cidade, enderecoCobranca.CEP, enderecoCobranca.UF, enderecoCobranca.Pais, enderecoCobranca.Obs, enderecoCobranca.CodigoIBGE, StringResources.GetCachedString(1276939663))
+        AppHost.AppSession.vru().CarregaEndereco(enderecoCobranca.Rua, enderecoCobranca.Numero, enderecoCobranca.Complemento, enderecoCobranca.Bairro, enderecoCobranca.Cidade, enderecoCobranca.CEP, enderecoCobranca.UF, enderecoCobranca.Pais, enderecoCobranca.Obs, enderecoCobranca.CodigoIBGE, StringResources.GetCachedString(1276939663))
         AppHost.AppSession.vru().ShowDialog(Me)
         Dim dados As ClientRecord = AppHost.AppSession.vru()
         ' The fields are copied only when the dialog reports a confirmed edit. Otherwise the
         ' address in memory and its box stay as they were.
         If dados.vtz() Then
             enderecoCobranca.Rua = dados.vub()
-            enderecoCobranca.Numero = dados.kzs()
-            enderecoCobranca.Complemento = dados.kzt()
-            enderecoCobranca.Bairro = dados.vuc()
-            enderecoCobranca.Cidade = dados.kzn()
+            enderecoCobranca.Numero = dados.Numero
+            enderecoCobranca.Complemento = dados.Complemento
+            enderecoCobranca.Bairro = dados.Bairro
+            enderecoCobranca.Cidade = dados.Cidade
             enderecoCobranca.CEP = dados.kzo()
             enderecoCobranca.UF = dados.kzp()
-            enderecoCobranca.Pais = dados.kzq()
+            enderecoCobranca.Pais = dados.Pais
             enderecoCobranca.Obs = dados.kzr()
             EnderecoCobrancaBox.Text = NORRARA.Enderecos.MontaEnderecoTelas(enderecoCobranca, String.Empty, String.Empty, False)
-            enderecoCobranca.CodigoIBGE = dados.vua()
+            enderecoCobranca.CodigoIBGE = dados.CodigoIBGE
             ' Every confirmed edit of the billing address also replaces the delivery address with
             ' it. A delivery address that differs must therefore be edited after the billing one.
             enderecoEntrega = enderecoCobranca
@@ -163,21 +163,21 @@ Public NotInheritable Class CadastroForm
     '
     Public Sub EditEnderecoSecundario(ByVal am As System.Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkEnderecoSecundario.LinkClicked
         AppHost.AppSession.vru().Initialize(False)
-        AppHost.AppSession.vru().kzl(enderecoEntrega.Rua, enderecoEntrega.Numero, enderecoEntrega.Complemento, enderecoEntrega.Bairro, enderecoEntrega.Cidade, enderecoEntrega.CEP, enderecoEntrega.UF, enderecoEntrega.Pais, enderecoEntrega.Obs, enderecoEntrega.CodigoIBGE, StringResources.GetCachedString(1276939663))
+        AppHost.AppSession.vru().CarregaEndereco(enderecoEntrega.Rua, enderecoEntrega.Numero, enderecoEntrega.Complemento, enderecoEntrega.Bairro, enderecoEntrega.Cidade, enderecoEntrega.CEP, enderecoEntrega.UF, enderecoEntrega.Pais, enderecoEntrega.Obs, enderecoEntrega.CodigoIBGE, StringResources.GetCachedString(1276939663))
         AppHost.AppSession.vru().ShowDialog(Me)
         Dim dados As ClientRecord = AppHost.AppSession.vru()
         If dados.vtz() Then
             enderecoEntrega.Rua = dados.vub()
-            enderecoEntrega.Numero = dados.kzs()
-            enderecoEntrega.Complemento = dados.kzt()
-            enderecoEntrega.Bairro = dados.vuc()
-            enderecoEntrega.Cidade = dados.kzn()
+            enderecoEntrega.Numero = dados.Numero
+            enderecoEntrega.Complemento = dados.Complemento
+            enderecoEntrega.Bairro = dados.Bairro
+            enderecoEntrega.Cidade = dados.Cidade
             enderecoEntrega.CEP = dados.kzo()
             enderecoEntrega.UF = dados.kzp()
-            enderecoEntrega.Pais = dados.kzq()
+            enderecoEntrega.Pais = dados.Pais
             enderecoEntrega.Obs = dados.kzr()
             EnderecoEntregaBox.Text = NORRARA.Enderecos.MontaEnderecoTelas(enderecoEntrega, String.Empty, String.Empty, False)
-            enderecoEntrega.CodigoIBGE = dados.vua()
+            enderecoEntrega.CodigoIBGE = dados.CodigoIBGE
         End If
         dados = Nothing
         AppHost.AppSession.klo(CType(Nothing, ClientRecord))

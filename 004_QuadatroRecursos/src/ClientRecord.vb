@@ -40,10 +40,6 @@ Partial Public Class ClientRecord
         CarregaEndereco(street, number, complement, district, city, zipCode, state, country, notes, ibgeCode, title)
     End Sub
 
-    Public Sub kzl(ByVal street As String, ByVal number As String, ByVal complement As String, ByVal district As String, ByVal city As String, ByVal zipCode As String, ByVal state As String, ByVal country As String, ByVal notes As String, ByVal ibgeCode As Integer, ByVal title As String)
-        CarregaEndereco(street, number, complement, district, city, zipCode, state, country, notes, ibgeCode, title)
-    End Sub
-
     ''' <summary>True once the user confirmed the edit with OK.</summary>
     Public ReadOnly Property Confirmado As Boolean
         Get
@@ -201,32 +197,14 @@ Partial Public Class ClientRecord
     Public Function vub() As String
         Return Rua
     End Function
-    Public Function kzs() As String
-        Return Numero
-    End Function
-    Public Function kzt() As String
-        Return Complemento
-    End Function
-    Public Function vuc() As String
-        Return Bairro
-    End Function
-    Public Function kzn() As String
-        Return Cidade
-    End Function
     Public Function kzo() As String
         Return CEP
     End Function
     Public Function kzp() As String
         Return UF
     End Function
-    Public Function kzq() As String
-        Return Pais
-    End Function
     Public Function kzr() As String
         Return Obs
-    End Function
-    Public Function vua() As Integer
-        Return CodigoIBGE
     End Function
 
     Private Sub OkButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OkButton.Click

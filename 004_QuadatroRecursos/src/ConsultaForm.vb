@@ -54,11 +54,11 @@ Public NotInheritable Class ConsultaForm
     End Sub
     Private Sub ConsultaForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon("ConsultaProdutoFormula.ico", 0)
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Me.Initialize(False)
     End Sub
     Private Sub ConsultaForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Me.Dispose()
     End Sub
     Public Sub Initialize(Optional ByVal reload As Boolean = False)

@@ -26,11 +26,11 @@ Partial Public NotInheritable Class ConsultaForm7
 
     Private Sub ConsultaForm7_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon("RelPacientes.ico", 0)
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Me.Initialize()
     End Sub
     Private Sub ConsultaForm7_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         ' After this Dispose, the instance cannot be shown again, so a new form is needed to
         ' reopen the screen.
         MyBase.Dispose()

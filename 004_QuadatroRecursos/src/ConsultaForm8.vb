@@ -68,14 +68,14 @@ Partial Public NotInheritable Class ConsultaForm8
     Private Sub ConsultaForm8_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.vsy().gpe(Text, Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
         Initialize()
 
     End Sub
 
     Private Sub ConsultaForm8_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
-        AppHost.AppSession.vsy().gpe(Text, Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
         MyBase.Dispose()
 
     End Sub

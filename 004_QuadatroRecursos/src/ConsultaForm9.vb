@@ -67,7 +67,7 @@ Public NotInheritable Class ConsultaForm9
 	Handles MyBase.Load
 		Me.Icon() = ResourceLoader.LoadIcon("Consultas", 0)
 		Call NORRARA.Visual.Forms.Foco(Me.txtArqXLS, True, True)
-		Call AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+		Call AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 		Call Me.Initialize(False)
 	End Sub
 	''' -----------------------------------------------------------------------------
@@ -79,7 +79,7 @@ Public NotInheritable Class ConsultaForm9
 	''' -----------------------------------------------------------------------------
 	Private Sub SeleciomentoTabelas_Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) _
 	   Handles MyBase.FormClosed
-		AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+		AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 		Call MyBase.Dispose()
 	End Sub
 	''' -----------------------------------------------------------------------------

@@ -345,12 +345,12 @@ Partial Public NotInheritable Class DocumentEntryForm
     Private Sub DocumentEntryForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
         AbrirButton.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1277127616), 0)
-        AppHost.AppSession.vsy.gpe(Text, Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Text, Name, False)
         Initialize(False)
     End Sub
 
     Private Sub DocumentEntryForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy.gpe(Text, Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Text, Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -224,7 +224,7 @@ Public NotInheritable Class DocumentMailForm
                 TEMP_TextoEmail = Trim( _
                                     AppSession.GetDatabase().TBLerCampoTabela("View_Talvetor_Staff", "E_Mail", "" _
                                          + CStr(Val(AppSession.GetDatabase().TBLerCampoTabela("TVIA_Usuario", "Usuario_Staff_Cod", "Where Usuario_Cod = " _
-                                                                     + AppSession.Session.Logger.vii() + " ", False))) _
+                                                                     + AppSession.Session.Logger.GetUserName() + " ", False))) _
                                         , False))
 
                 If Trim(TEMP_TextoEmail) = String.Empty Then

@@ -255,12 +255,12 @@ Module FormStateHelpers
         combo.Items.Clear()
         If addAnyItem Then combo.Items.Add(StringResources.GetCachedString(1276644933))
         With AppSession.GetDatabase()
-            Dim sql As String = StringResources.GetCachedString(1276644951) & If(AppSession.Session.Logger.vij() = UserRole.Mestre OrElse AppSession.Session.Logger.vij() = UserRole.Dba OrElse AppSession.Session.Logger.vij() = UserRole.Coordenador OrElse AppSession.Session.Logger.vij() = UserRole.Revenda OrElse AppSession.Session.Logger.vij() = UserRole.Suporte, String.Empty, StringResources.GetCachedString(1276645363) & AppSession.Session.Logger.vii() & StringResources.GetCachedString(1276645316)) & StringResources.GetCachedString(1276645324)
+            Dim sql As String = StringResources.GetCachedString(1276644951) & If(AppSession.Session.Logger.GetAccessLevel() = UserRole.Mestre OrElse AppSession.Session.Logger.GetAccessLevel() = UserRole.Dba OrElse AppSession.Session.Logger.GetAccessLevel() = UserRole.Coordenador OrElse AppSession.Session.Logger.GetAccessLevel() = UserRole.Revenda OrElse AppSession.Session.Logger.GetAccessLevel() = UserRole.Suporte, String.Empty, StringResources.GetCachedString(1276645363) & AppSession.Session.Logger.GetUserName() & StringResources.GetCachedString(1276645316)) & StringResources.GetCachedString(1276645324)
             Dim errorText As String = String.Empty
             If .TBExecutaSql(sql, rs, errorText, True, String.Empty, False) > 0 Then
                 combo.Enabled = False
                 Dim roleSuffix As String = StringResources.GetCachedString(1276645158)
-                Select Case AppSession.Session.Logger.vij()
+                Select Case AppSession.Session.Logger.GetAccessLevel()
                     Case UserRole.Operador : roleSuffix = StringResources.GetCachedString(1276645170)
                     Case UserRole.Coordenador : roleSuffix = StringResources.GetCachedString(1276645181)
                     Case UserRole.Revenda : roleSuffix = StringResources.GetCachedString(1276645139)
@@ -268,8 +268,8 @@ Module FormStateHelpers
                     Case UserRole.Mestre : roleSuffix = StringResources.GetCachedString(1276645231)
                     Case UserRole.Dba : roleSuffix = StringResources.GetCachedString(1276645240)
                 End Select
-                If ownLoginOnly AndAlso CInt(AppSession.Session.Logger.vij()) = 0 Then
-                    combo.Items.Add(StringResources.GetCachedString(1276645193) & AppSession.Session.Logger.vii() & StringResources.GetCachedString(1276645201) & Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276644517), StringResources.GetCachedString(1276644532) & AppSession.Session.Logger.vii() & StringResources.GetCachedString(1276645316), False)) & StringResources.GetCachedString(1276644486) & roleSuffix)
+                If ownLoginOnly AndAlso CInt(AppSession.Session.Logger.GetAccessLevel()) = 0 Then
+                    combo.Items.Add(StringResources.GetCachedString(1276645193) & AppSession.Session.Logger.GetUserName() & StringResources.GetCachedString(1276645201) & Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276644517), StringResources.GetCachedString(1276644532) & AppSession.Session.Logger.GetUserName() & StringResources.GetCachedString(1276645316), False)) & StringResources.GetCachedString(1276644486) & roleSuffix)
                 Else
                     Do Until rs.EOF
                         combo.Items.Add(StringResources.GetCachedString(1276645193) & rs.Value(StringResources.GetCachedString(1276644496)) & StringResources.GetCachedString(1276645201) & Trim(rs.Value(StringResources.GetCachedString(1276645214))) & StringResources.GetCachedString(1276644486) & Trim(Right(rs.Value(StringResources.GetCachedString(1276644508)), Len(rs.Value(StringResources.GetCachedString(1276644508))) - 4)))
@@ -277,7 +277,7 @@ Module FormStateHelpers
                     Loop
                 End If
                 If combo.Items.Count > 0 Then combo.SelectedIndex = 0
-                combo.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(combo, StringResources.GetCachedString(1276645193) & AppSession.Session.Logger.vii() & StringResources.GetCachedString(1276645201) & Trim(AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276645214))) & StringResources.GetCachedString(1276644486) & roleSuffix, False, False, -1)
+                combo.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(combo, StringResources.GetCachedString(1276645193) & AppSession.Session.Logger.GetUserName() & StringResources.GetCachedString(1276645201) & Trim(AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276645214))) & StringResources.GetCachedString(1276644486) & roleSuffix, False, False, -1)
                 rs = Nothing
                 combo.Enabled = True
             End If
@@ -319,7 +319,7 @@ Module FormStateHelpers
     Public Sub LoadQueryComboItems(ByRef combo As ComboBox, ByVal includeExtra As Boolean, ByVal addAnyItem As Boolean)
         Dim rs As NORRARA.Dados.Recordset = Nothing
         combo.Items.Clear()
-        If AppSession.Session.Logger.vij() = UserRole.Mestre OrElse AppSession.Session.Logger.vij() = UserRole.Dba OrElse AppSession.Session.Logger.vij() = UserRole.Coordenador OrElse AppSession.Session.Logger.vij() = UserRole.Revenda OrElse AppSession.Session.Logger.vij() = UserRole.Suporte Then
+        If AppSession.Session.Logger.GetAccessLevel() = UserRole.Mestre OrElse AppSession.Session.Logger.GetAccessLevel() = UserRole.Dba OrElse AppSession.Session.Logger.GetAccessLevel() = UserRole.Coordenador OrElse AppSession.Session.Logger.GetAccessLevel() = UserRole.Revenda OrElse AppSession.Session.Logger.GetAccessLevel() = UserRole.Suporte Then
             If addAnyItem Then combo.Items.Add(StringResources.GetCachedString(1276644933))
         End If
         With AppSession.GetDatabase()
@@ -486,7 +486,7 @@ Module FormStateHelpers
             Else
                 targetForm.Show()
             End If
-            If refreshMain Then My.Forms.MainForm.gpe(String.Empty, String.Empty, False)
+            If refreshMain Then My.Forms.MainForm.RefreshAndSelectWindow(String.Empty, String.Empty, False)
             If Not modal Then targetForm.BringToFront()
             Return Not modal
         End If
@@ -510,7 +510,7 @@ Module FormStateHelpers
                 Try : CallByName(openedForm, StringResources.GetCachedString(1276644215), CallType.Method) : Catch : End Try
                 openedForm.Text &= sQtdTela
                 If refreshMain Then
-                    My.Forms.MainForm.gpe(String.Empty, String.Empty, False)
+                    My.Forms.MainForm.RefreshAndSelectWindow(String.Empty, String.Empty, False)
                 End If
                 If showForm Then
                     If modal Then

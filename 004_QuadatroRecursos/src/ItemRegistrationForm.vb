@@ -229,13 +229,13 @@ Public NotInheritable Class ItemRegistrationForm
     Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
 
-        Call AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        Call AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Me.Initialize(False)
     End Sub
 
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Call AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        Call AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Call MyBase.Dispose()
     End Sub
 
@@ -572,7 +572,7 @@ Public NotInheritable Class ItemRegistrationForm
             pop.AddMenu(StringResources.GetCachedString(1276634453), StringResources.GetCachedString(1276633787), False, False, True, True, Nothing)
             pop.AddMenu(StringResources.GetCachedString(1276633741), StringResources.GetCachedString(1276633852), False, False, True, True, Nothing)
         End If
-        If AppSession.Session.Logger.vik() Then
+        If AppSession.Session.Logger.IsFullAccess() Then
             pop.AddSep()
             pop.AddMenu(StringResources.GetCachedString(1276633820), StringResources.GetCachedString(1276633605), False, False, True, True, Nothing)
         End If
@@ -580,7 +580,7 @@ Public NotInheritable Class ItemRegistrationForm
             pop.AddSep()
             pop.AddMenu(StringResources.GetCachedString(1276633628), StringResources.GetCachedString(1276633727), False, False, True, True, Nothing)
         End If
-        If HasRecord AndAlso AppSession.Session.Logger.vik() Then
+        If HasRecord AndAlso AppSession.Session.Logger.IsFullAccess() Then
             pop.AddSep()
             pop.AddMenu(StringResources.GetCachedString(1276633687), StringResources.GetCachedString(1276633984), False, False, True, True, Nothing)
         End If

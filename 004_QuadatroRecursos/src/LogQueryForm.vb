@@ -75,7 +75,7 @@ Public NotInheritable Class LogQueryForm
 		Dim cond As String
 		' Coordenador, Revenda and Suporte get no fixed condition. Every other role, Dba included,
 		' gets the extra condition.
-		If AppSession.Session.Logger.vij() = UserRole.Coordenador OrElse AppSession.Session.Logger.vij() = UserRole.Revenda OrElse AppSession.Session.Logger.vij() = UserRole.Suporte Then
+		If AppSession.Session.Logger.GetAccessLevel() = UserRole.Coordenador OrElse AppSession.Session.Logger.GetAccessLevel() = UserRole.Revenda OrElse AppSession.Session.Logger.GetAccessLevel() = UserRole.Suporte Then
 			cond = String.Empty
 		Else
 			cond = StringResources.GetCachedString(1276956862)
@@ -101,13 +101,13 @@ Public NotInheritable Class LogQueryForm
 
 	Private Sub Action_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276956933), 0)
-		AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+		AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
 		Initialize()
 	End Sub
 
 	Private Sub act_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-		AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+		AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
 		MyBase.Dispose()
 	End Sub
@@ -156,7 +156,7 @@ Public NotInheritable Class LogQueryForm
 		EndDatePicker.Value = Today
 
 		' Admin roles see the wider operator list and the delete button.
-		Dim eAdm As Boolean = AppSession.Session.Logger.vij() = UserRole.Dba OrElse AppSession.Session.Logger.vij() = UserRole.Coordenador OrElse AppSession.Session.Logger.vij() = UserRole.Revenda OrElse AppSession.Session.Logger.vij() = UserRole.Suporte
+		Dim eAdm As Boolean = AppSession.Session.Logger.GetAccessLevel() = UserRole.Dba OrElse AppSession.Session.Logger.GetAccessLevel() = UserRole.Coordenador OrElse AppSession.Session.Logger.GetAccessLevel() = UserRole.Revenda OrElse AppSession.Session.Logger.GetAccessLevel() = UserRole.Suporte
 
 		FormStateHelpers.LoadOperatorComboItems(FilterComboBox, False, eAdm)
 

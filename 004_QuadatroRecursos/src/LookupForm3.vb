@@ -86,12 +86,12 @@ Partial Public NotInheritable Class LookupForm3
     'Configurações iniciais sobre o formulário 
     Private Sub LookupForm3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.vsy().gpe(Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
         Initialize(False)
     End Sub
 
     Private Sub LookupForm3_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().gpe(Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -107,12 +107,12 @@ Public NotInheritable Class LookupForm5
 
     Private Sub Formulario_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Initialize()
     End Sub
 
     Private Sub Formulario_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -183,7 +183,7 @@ Partial Public Class MainForm
             ' group 18. previousNodeName is then cleared so the restore loop below does not
             ' override that choice.
             If selectDefault Then
-                If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276650271), StringResources.GetCachedString(1276650384) & AppSession.Session.Logger.vii() & StringResources.GetCachedString(1276645316), False, StringResources.GetCachedString(1276650374)) Then
+                If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276650271), StringResources.GetCachedString(1276650384) & AppSession.Session.Logger.GetUserName() & StringResources.GetCachedString(1276645316), False, StringResources.GetCachedString(1276650374)) Then
                     Me.GetNavigationTree().SelectedNode = Me.GetNavigationTree().Nodes.Find(StringResources.GetCachedString(1276948628) & 17, True)(0)
                     Me.LoadListItems()
                 Else
@@ -272,7 +272,7 @@ Partial Public Class MainForm
                 Case 17
                     records = Nothing
 
-                    If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276650151) & AppSession.Session.Logger.vii() & StringResources.GetCachedString(1276650129), records, String.Empty, True, String.Empty, False) > 0 Then
+                    If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276650151) & AppSession.Session.Logger.GetUserName() & StringResources.GetCachedString(1276650129), records, String.Empty, True, String.Empty, False) > 0 Then
 
                         While Not records.EOF()
                             rowCatalog = New LicenseCatalog

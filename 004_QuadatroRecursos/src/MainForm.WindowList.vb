@@ -1,14 +1,5 @@
 Partial Public Class MainForm
 
-    ''' <summary>
-    ''' Other names under which the screens (finance, stock, report, query, print, record and lookup
-    ''' screens) ask the main window, on load and on close, to rebuild its list of open windows and
-    ''' select one (caption, form name, skip refresh); each hands on to RefreshAndSelectWindow.
-    ''' </summary>
-    Public Sub gpe(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
-        RefreshAndSelectWindow(caption, typeName, skipRefresh)
-    End Sub
-
     Public Sub UpdateWindowList(ByVal caption As String, ByVal typeName As String, ByVal skipRefresh As Boolean)
         RefreshAndSelectWindow(caption, typeName, skipRefresh)
     End Sub

@@ -23,9 +23,9 @@ Partial Public NotInheritable Class MainForm2
                      False, False, True, True, Nothing)
       End If
     End If
-    ' Every entry below needs viq(); without it the menu offers only the handle checks added
+    ' Every entry below needs IsReadOnly(); without it the menu offers only the handle checks added
     ' above. Initialize uses the same test to show the advanced buttons.
-    If AppSession.Session.Logger.viq() Then
+    If AppSession.Session.Logger.IsReadOnly() Then
       menu.AddSep()
       menu.AddMenu(StringResources.GetCachedString(1276959418), StringResources.GetCachedString(1276959483),
                    False, False, True, True, Nothing)
@@ -307,7 +307,7 @@ Partial Public NotInheritable Class MainForm2
     picDatabase.Image = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276960952),
                                   32).ToBitmap
 
-    AppHost.AppSession.vsy().gpe(Me.Text,
+    AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text,
                            Me.Name,
                            False)
     Me.Initialize(False)
@@ -316,7 +316,7 @@ Partial Public NotInheritable Class MainForm2
 
   Private Sub OnFormClosed(ByVal sender As Object,
                    ByVal e As System.Windows.Forms.FormClosedEventArgs)
-    AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+    AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
     Me.Dispose()
   End Sub
 
@@ -331,7 +331,7 @@ Partial Public NotInheritable Class MainForm2
       btnAction3.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1276960915), 0)
       btnAction4.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1276960915), 0)
 
-      Dim showAdvanced As Boolean = AppSession.Session.Logger.viq()
+      Dim showAdvanced As Boolean = AppSession.Session.Logger.IsReadOnly()
       btnAdvanced1.Visible = showAdvanced
       btnAdvanced1.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1276961002), 0)
       btnAdvanced2.Visible = showAdvanced

@@ -64,7 +64,7 @@ verr:   Call NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)          '
 
     Private Sub PageQueryForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Initialize()
 
     End Sub
@@ -150,7 +150,7 @@ verr:   Call NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)          '
     End Sub
 
     Private Sub PageQueryForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 End Class

@@ -63,12 +63,12 @@ Public NotInheritable Class QueryForm10
 
     Private Sub QueryForm10_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon("res/PIC.ICO", 0)
-        AppHost.AppSession.vsy().gpe(Text, Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
         Initialize(False)
     End Sub
 
     Private Sub QueryForm10_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.vsy().gpe(Text, Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
         MyBase.Dispose()
     End Sub
 

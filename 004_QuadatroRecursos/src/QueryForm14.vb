@@ -31,14 +31,14 @@ Public NotInheritable Class QueryForm14
     Private Sub QueryForm14_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Replaces the icon assigned in the designer.
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         ' Runs without force, so a later outside call does nothing unless it passes True.
         Me.Initialize(False)
     End Sub
 
     Private Sub QueryForm14_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         ' The form disposes itself once closed, so this instance cannot be shown again; reopening
         ' needs a new instance.
@@ -476,7 +476,7 @@ Public NotInheritable Class QueryForm14
                             AppHost.AppSession.vnq().GetSearchTextBox().Text = CStr(Val(Replace(Replace(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, Me.ResultGrid.Cols - 1), StringResources.GetCachedString(1276645193), String.Empty), StringResources.GetCachedString(1276644587), StringResources.GetCachedString(1276644595))))
                         End If
                         ' Called only after all three boxes are filled.
-                        AppHost.AppSession.vnq().fzy()
+                        AppHost.AppSession.vnq().LoadRecord()
                     End If
                 Case 6
                     host = AppHost.AppSession
@@ -487,7 +487,7 @@ Public NotInheritable Class QueryForm14
                         AppHost.AppSession.vnq().GetNotesTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
                         AppHost.AppSession.vnq().GetDescriptionTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
                         AppHost.AppSession.vnq().GetSearchTextBox().Text = CStr(Val(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 5)))
-                        AppHost.AppSession.vnq().fzy()
+                        AppHost.AppSession.vnq().LoadRecord()
                     End If
                 Case 1
                     host = AppHost.AppSession
@@ -498,7 +498,7 @@ Public NotInheritable Class QueryForm14
                         AppHost.AppSession.vnq().GetNotesTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
                         AppHost.AppSession.vnq().GetDescriptionTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
                         AppHost.AppSession.vnq().GetSearchTextBox().Text = CStr(Val(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 3)))
-                        AppHost.AppSession.vnq().fzy()
+                        AppHost.AppSession.vnq().LoadRecord()
                     End If
                 Case 2
                     host = AppHost.AppSession
@@ -509,7 +509,7 @@ Public NotInheritable Class QueryForm14
                         AppHost.AppSession.vnq().GetNotesTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
                         AppHost.AppSession.vnq().GetDescriptionTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
                         AppHost.AppSession.vnq().GetSearchTextBox().Text = CStr(Val(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 5)))
-                        AppHost.AppSession.vnq().fzy()
+                        AppHost.AppSession.vnq().LoadRecord()
                     End If
                 ' Modes 4 and 5 open the screen without filling it.
                 Case Else

@@ -78,12 +78,12 @@ Partial Public NotInheritable Class QueryForm17
 
     Private Sub vgForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon("GraficosVerdes.ico", 0)
-        AppHost.AppSession.vsy().gpe(Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
         Call Initialize(False)
     End Sub
 
     Private Sub vgForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().gpe(Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -63,12 +63,12 @@ Partial Public NotInheritable Class QueryForm18
 
     Private Sub QueryForm18_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon("Templates.gif", 0)
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Initialize(False)
     End Sub
 
     Private Sub QueryForm18_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -65,14 +65,14 @@ Partial Public NotInheritable Class QueryForm21
         Me.Icon = ResourceLoader.LoadIcon("Consultas", 0)
 
         '1 - aplica instância do form
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         '2 - inicializa componentes do form
         Me.Initialize(False)
     End Sub
 
     Private Sub QueryForm21_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Dispose()
     End Sub
 

@@ -85,7 +85,7 @@ Public NotInheritable Class QueryForm6
     Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Icon = ResourceLoader.LoadIcon("REC311.ico", 0)
-        AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Me.Initialize()
 
@@ -93,7 +93,7 @@ Public NotInheritable Class QueryForm6
 
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
-        AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
 
     End Sub

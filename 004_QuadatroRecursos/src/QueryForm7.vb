@@ -108,14 +108,14 @@ Partial Public NotInheritable Class QueryForm7
 			   ByVal e As System.EventArgs) _
 			   Handles MyBase.Load
 		Icon = ResourceLoader.LoadIcon("cpo.ico", 0)
-		AppHost.AppSession.vsy().gpe(Text, Name, False)
+		AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
 		Initialize(False)
 	End Sub
 
 	Private Sub QueryForm7_FormClosed(ByVal sender As Object, _
 			   ByVal e As System.Windows.Forms.FormClosedEventArgs) _
 			   Handles Me.FormClosed
-		AppHost.AppSession.vsy().gpe(Text, Name, False)
+		AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
 		MyBase.Dispose()
 	End Sub
 

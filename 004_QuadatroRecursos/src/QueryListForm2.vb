@@ -56,11 +56,11 @@ Public NotInheritable Class QueryListForm2
 #Region "Eventos do Form"
     Private Sub Form_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon("iGerarSolRap", 0)
-        AppHost.AppSession.vsy().gpe(Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
         Initialize(False)
     End Sub
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().gpe(Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 #End Region

@@ -4,7 +4,7 @@ Public NotInheritable Class RecordEditForm5
     Private Sub RecordEditForm5_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' The form is disposed as soon as it closes. Callers must create a new instance rather
         ' than show this one again.
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         MyBase.Dispose()
     End Sub
@@ -19,7 +19,7 @@ Public NotInheritable Class RecordEditForm5
         ' The icon loaded at run time replaces the one set in the designer.
         Me.Icon = ResourceLoader.LoadIcon("Favicon", 0)
 
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Me.Initialize(False)
     End Sub
@@ -134,7 +134,7 @@ Public NotInheritable Class RecordEditForm5
 
                 ' Only these three roles see the end-number box. GerenciaBaseLegalEXCO reads that
                 ' box only for the same roles.
-                Select Case AppSession.Session.Logger.vij()
+                Select Case AppSession.Session.Logger.GetAccessLevel()
                     Case UserRole.STIL_4964_93
                         HiddenBox.Visible = True
                     Case UserRole.STIL_No_8078_90
@@ -500,7 +500,7 @@ Public NotInheritable Class RecordEditForm5
         intFinal = 0
         Dim strTipo As String
 
-        Select Case AppSession.Session.Logger.vij()
+        Select Case AppSession.Session.Logger.GetAccessLevel()
             ' This role list must match the one that shows HiddenBox in EscolhaCombo. Otherwise
             ' the end number the user typed is silently ignored.
             Case UserRole.STIL_4964_93, UserRole.STIL_No_8078_90, UserRole.STIL_No_8078_90_RS

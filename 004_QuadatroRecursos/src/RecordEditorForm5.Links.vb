@@ -5,22 +5,22 @@ Partial Class RecordEditorForm5
         ' vru is used for both addresses, so it is reset and reloaded with this address before
         ' each showing.
         AppHost.AppSession.vru.Initialize(False)
-        AppHost.AppSession.vru.kzl(_addressTwo.Rua, _addressTwo.Numero, _addressTwo.Complemento, _addressTwo.Bairro, _addressTwo.Cidade, _addressTwo.CEP, _addressTwo.UF, _addressTwo.Pais, _addressTwo.Obs, _addressTwo.CodigoIBGE, StringResources.GetCachedString(1275623192))
+        AppHost.AppSession.vru.CarregaEndereco(_addressTwo.Rua, _addressTwo.Numero, _addressTwo.Complemento, _addressTwo.Bairro, _addressTwo.Cidade, _addressTwo.CEP, _addressTwo.UF, _addressTwo.Pais, _addressTwo.Obs, _addressTwo.CodigoIBGE, StringResources.GetCachedString(1275623192))
         AppHost.AppSession.vru.ShowDialog(Me)
         ' Fields are copied back only when vtz is True; otherwise the stored address keeps its
         ' earlier values.
         If AppHost.AppSession.vru.vtz = True Then
             _addressTwo.Rua = AppHost.AppSession.vru.vub
-            _addressTwo.Numero = AppHost.AppSession.vru.kzs
-            _addressTwo.Complemento = AppHost.AppSession.vru.kzt
-            _addressTwo.Bairro = AppHost.AppSession.vru.vuc
-            _addressTwo.Cidade = AppHost.AppSession.vru.kzn
+            _addressTwo.Numero = AppHost.AppSession.vru.Numero
+            _addressTwo.Complemento = AppHost.AppSession.vru.Complemento
+            _addressTwo.Bairro = AppHost.AppSession.vru.Bairro
+            _addressTwo.Cidade = AppHost.AppSession.vru.Cidade
             _addressTwo.CEP = AppHost.AppSession.vru.kzo
             _addressTwo.UF = AppHost.AppSession.vru.kzp
-            _addressTwo.Pais = AppHost.AppSession.vru.kzq
+            _addressTwo.Pais = AppHost.AppSession.vru.Pais
             _addressTwo.Obs = AppHost.AppSession.vru.kzr
             TextBoxSlot51.Text = NORRARA.Enderecos.MontaEnderecoTelas(_addressTwo, String.Empty, String.Empty, False)
-            _addressTwo.CodigoIBGE = AppHost.AppSession.vru.vua
+            _addressTwo.CodigoIBGE = AppHost.AppSession.vru.CodigoIBGE
         End If
         ' This runs whether or not the dialog was confirmed.
         Call AppHost.AppSession.klo(CType(Nothing, ClientRecord))
@@ -29,20 +29,20 @@ Partial Class RecordEditorForm5
 
     Public Sub EditSecondaryAddress(ByVal am As Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         AppHost.AppSession.vru.Initialize(False)
-        AppHost.AppSession.vru.kzl(_addressThree.Rua, _addressThree.Numero, _addressThree.Complemento, _addressThree.Bairro, _addressThree.Cidade, _addressThree.CEP, _addressThree.UF, _addressThree.Pais, _addressThree.Obs, _addressThree.CodigoIBGE, StringResources.GetCachedString(1275623290))
+        AppHost.AppSession.vru.CarregaEndereco(_addressThree.Rua, _addressThree.Numero, _addressThree.Complemento, _addressThree.Bairro, _addressThree.Cidade, _addressThree.CEP, _addressThree.UF, _addressThree.Pais, _addressThree.Obs, _addressThree.CodigoIBGE, StringResources.GetCachedString(1275623290))
         AppHost.AppSession.vru.ShowDialog(Me)
         If AppHost.AppSession.vru.vtz = True Then
             _addressThree.Rua = AppHost.AppSession.vru.vub
-            _addressThree.Numero = AppHost.AppSession.vru.kzs
-            _addressThree.Complemento = AppHost.AppSession.vru.kzt
-            _addressThree.Bairro = AppHost.AppSession.vru.vuc
-            _addressThree.Cidade = AppHost.AppSession.vru.kzn
+            _addressThree.Numero = AppHost.AppSession.vru.Numero
+            _addressThree.Complemento = AppHost.AppSession.vru.Complemento
+            _addressThree.Bairro = AppHost.AppSession.vru.Bairro
+            _addressThree.Cidade = AppHost.AppSession.vru.Cidade
             _addressThree.CEP = AppHost.AppSession.vru.kzo
             _addressThree.UF = AppHost.AppSession.vru.kzp
-            _addressThree.Pais = AppHost.AppSession.vru.kzq
+            _addressThree.Pais = AppHost.AppSession.vru.Pais
             _addressThree.Obs = AppHost.AppSession.vru.kzr
             TextBoxSlot65.Text = NORRARA.Enderecos.MontaEnderecoTelas(_addressThree, String.Empty, String.Empty, False)
-            _addressThree.CodigoIBGE = AppHost.AppSession.vru.vua
+            _addressThree.CodigoIBGE = AppHost.AppSession.vru.CodigoIBGE
         End If
         Call AppHost.AppSession.klo(CType(Nothing, ClientRecord))
 

@@ -30,7 +30,7 @@ Public Class RecordForm14
 
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
 
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Call Initialize(False)
 
@@ -41,7 +41,7 @@ Public Class RecordForm14
         '// Desalocação variaveis privadas
         xtMov = Nothing
 
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Me.Dispose()
 
@@ -278,7 +278,7 @@ Public Class RecordForm14
     ''' </summary>
     Private Sub TimestampCheck_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         If timestampCheck.Checked Then
-            infoTextBox.Text = AppSession.CurrentState.Logger.vii() & StringResources.GetCachedString(1276949010) & CStr(Now) & StringResources.GetCachedString(1276647805) & NORRARA.Rede.HttpTCP.PegaIP(False)
+            infoTextBox.Text = AppSession.CurrentState.Logger.GetUserName() & StringResources.GetCachedString(1276949010) & CStr(Now) & StringResources.GetCachedString(1276647805) & NORRARA.Rede.HttpTCP.PegaIP(False)
             infoTextBox.Visible = True
         Else
             infoTextBox.Text = String.Empty

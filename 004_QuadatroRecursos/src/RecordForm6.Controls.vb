@@ -166,11 +166,6 @@ Partial Public NotInheritable Class RecordForm6
         BalanceTextBox = box
     End Sub
 
-    ''' <summary>Loading the record of the three key boxes, under the names the callers use after filling them.</summary>
-    Public Sub fzy()
-        LoadRecord()
-    End Sub
-
     Public Sub RunSearch()
         LoadRecord()
     End Sub

@@ -118,7 +118,7 @@ Public NotInheritable Class RecordForm9
                     Dim oConexao As NORRARA.Dados.BaseDados = AppSession.GetDatabase().Conexao
 
                     If Not AccessControl.WriteLogEntry(oConexao, _
-                                                       AppSession.Session.Logger.vii(), _
+                                                       AppSession.Session.Logger.GetUserName(), _
                                                        StringResources.GetCachedString(1276692697), _
                                                        StringResources.GetCachedString(1277088939), _
                                                        CType(0, NORRARA.Dados.TiposLog), _
@@ -204,7 +204,7 @@ Public NotInheritable Class RecordForm9
 
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
 
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Call Initialize(False)
 
@@ -212,7 +212,7 @@ Public NotInheritable Class RecordForm9
 
     Private Sub RecordForm9_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         MyBase.Dispose()
 
@@ -405,7 +405,7 @@ Public NotInheritable Class RecordForm9
 
         ' The menu entry is added only when this check passes. Without it, no selection can match
         ' the case below.
-        If AppSession.Session.Logger.vik() Then
+        If AppSession.Session.Logger.IsFullAccess() Then
             pmMenu.AddMenu(StringResources.GetCachedString(1276630607), _
                            StringResources.GetCachedString(1276630944), _
                            False, _

@@ -21,7 +21,7 @@ Public NotInheritable Class RecordMaintenanceForm8
 #Region "Rotinas Privadas"
 
     Private Sub RecordMaintenanceForm8_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
-        My.Forms.MainForm.gpe(Me.Text, Me.Name, False)
+        My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         ' Libera o formulário da memória
         MyBase.Dispose()
@@ -200,7 +200,7 @@ Public NotInheritable Class RecordMaintenanceForm8
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
         btnAppendNotes.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1277127616), 0)
 
-        My.Forms.MainForm.gpe(Me.Text, Me.Name, False)
+        My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         '------------------------------------------------------------------------------------------------
         ' inicializa as propriedades do formulário

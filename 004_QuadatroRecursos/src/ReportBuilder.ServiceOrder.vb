@@ -219,28 +219,28 @@ Partial Public NotInheritable Class ReportBuilder
                     If bValorConsistente Then
                         ' Line cost is the field shown in the fourth column times the unit cost,
                         ' rounded to two places, e.g. 3 × 4.127 = 12.381 → 12.38.
-                        CustoItem = Math.Round((Numeros.bff(rsS.Value(StringResources.GetCachedString(1276847112))) * Preco_Custo_Serv), 2)
+                        CustoItem = Math.Round((Numeros.ValorNumerico(rsS.Value(StringResources.GetCachedString(1276847112))) * Preco_Custo_Serv), 2)
                     Else
                         ' Otherwise the cost is derived through two percentage steps, starting
                         ' from ResolveDefaultValue with 100 as its fallback argument.
                         ValorBase = FiscalItemRules.ResolveDefaultValue(CStr(rsS.Value(StringResources.GetCachedString(1276684478))), 100)
-                        ValorBase = Numeros.CalculaPercentual(CDbl(Numeros.bff(rsS.Value(StringResources.GetCachedString(1276849739)))), ValorBase, False, False)
+                        ValorBase = Numeros.CalculaPercentual(CDbl(Numeros.ValorNumerico(rsS.Value(StringResources.GetCachedString(1276849739)))), ValorBase, False, False)
                         CustoItem = Numeros.CalculaPercentual(ValorBase, Preco_Custo_Serv, False, False)
                     End If
                 End If
 
                 'Atualiza colunas soma
-                TotalPreco = TotalPreco + Numeros.bff(rsS.Value(StringResources.GetCachedString(1276847112)))
+                TotalPreco = TotalPreco + Numeros.ValorNumerico(rsS.Value(StringResources.GetCachedString(1276847112)))
 
                 ' These sums feed the table's total row and, after the adjustment further down,
                 ' the summary table.
-                TotalQuantidade = TotalQuantidade + Numeros.bff(rsS.Value(StringResources.GetCachedString(1276849739)))
+                TotalQuantidade = TotalQuantidade + Numeros.ValorNumerico(rsS.Value(StringResources.GetCachedString(1276849739)))
 
                 If Not NaoImprimeVencimentoData Then
                     ' Charged total per line = fourth-column field × price field × (percentage
                     ' field / 100), e.g. 2 × 50 × (10 / 100) = 10. It is summed only when the date
                     ' column is printed, and its cell in the total row is blank otherwise.
-                    TotalPreco_Cobranca = TotalPreco_Cobranca + (Numeros.bff(rsS.Value(StringResources.GetCachedString(1276847112))) * Numeros.bff(rsS.Value(StringResources.GetCachedString(1276848496))) * (Numeros.bff(rsS.Value(StringResources.GetCachedString(1276848453))) / 100))
+                    TotalPreco_Cobranca = TotalPreco_Cobranca + (Numeros.ValorNumerico(rsS.Value(StringResources.GetCachedString(1276847112))) * Numeros.ValorNumerico(rsS.Value(StringResources.GetCachedString(1276848496))) * (Numeros.ValorNumerico(rsS.Value(StringResources.GetCachedString(1276848453))) / 100))
                 End If
 
                 TotalCusto = TotalCusto + CustoItem
@@ -421,11 +421,11 @@ Partial Public NotInheritable Class ReportBuilder
             strConteudoFinal = strConteudoFinal & ReportHelper.BuildRowsText(vetTitulos, vetLargu, Nothing, True, True, True, 8, vetAlinh, False, True)
 
             Do While Not rsP.EOF
-                TotalPreco = TotalPreco + Numeros.bff(rsP.Value(StringResources.GetCachedString(1276847112)))
-                TotalQuantidadeProduto = TotalQuantidadeProduto + Numeros.bff(rsP.Value(StringResources.GetCachedString(1276849739)))
+                TotalPreco = TotalPreco + Numeros.ValorNumerico(rsP.Value(StringResources.GetCachedString(1276847112)))
+                TotalQuantidadeProduto = TotalQuantidadeProduto + Numeros.ValorNumerico(rsP.Value(StringResources.GetCachedString(1276849739)))
 
                 If Not NaoImprimeVencimentoData Then
-                    TotalPreco_Cobranca = TotalPreco_Cobranca + (Numeros.bff(rsP.Value(StringResources.GetCachedString(1276847112))) * Numeros.bff(rsP.Value(StringResources.GetCachedString(1276848496))) * (Numeros.bff(rsP.Value(StringResources.GetCachedString(1276848453))) / 100))
+                    TotalPreco_Cobranca = TotalPreco_Cobranca + (Numeros.ValorNumerico(rsP.Value(StringResources.GetCachedString(1276847112))) * Numeros.ValorNumerico(rsP.Value(StringResources.GetCachedString(1276848496))) * (Numeros.ValorNumerico(rsP.Value(StringResources.GetCachedString(1276848453))) / 100))
                 End If
 
                 ' Reset on each pass for the same reason as in the service loop, because block
@@ -539,33 +539,33 @@ Partial Public NotInheritable Class ReportBuilder
                 StringResources.GetCachedString(1276844944),
                 StringResources.GetCachedString(1276319640)
             }
-            ' Three summary rows of header amounts, each formatted by Formatacao.bgk with 3 as its
+            ' Three summary rows of header amounts, each formatted by Formatacao.FormatoNumero with 3 as its
             ' second argument.
-            strConteudoFinal = strConteudoFinal & ReportHelper.BuildRowsText(vetTitulos, vetLargu, {"", StringResources.GetCachedString(1276319688), StringResources.GetCachedString(1276964131), CStr(Formatacao.bgk(Numeros.bff(rs.Value(StringResources.GetCachedString(1277124291))), 3))}, False, True, True, 8, Nothing, False, True)
-            strConteudoFinal = strConteudoFinal & ReportHelper.BuildRowsText(vetTitulos, vetLargu, {"", StringResources.GetCachedString(1276319539), StringResources.GetCachedString(1276964131), CStr(Formatacao.bgk(Numeros.bff(rs.Value(StringResources.GetCachedString(1277124307))), 3))}, False, True, True, 8, Nothing, False, True)
-            strConteudoFinal = strConteudoFinal & ReportHelper.BuildRowsText(vetTitulos, vetLargu, {"", StringResources.GetCachedString(1276319501), StringResources.GetCachedString(1276963539), CStr(Formatacao.bgk(Numeros.bff(rs.Value(StringResources.GetCachedString(1276146449))), 3))}, False, True, True, 8, Nothing, False, True)
+            strConteudoFinal = strConteudoFinal & ReportHelper.BuildRowsText(vetTitulos, vetLargu, {"", StringResources.GetCachedString(1276319688), StringResources.GetCachedString(1276964131), CStr(Formatacao.FormatoNumero(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1277124291))), 3))}, False, True, True, 8, Nothing, False, True)
+            strConteudoFinal = strConteudoFinal & ReportHelper.BuildRowsText(vetTitulos, vetLargu, {"", StringResources.GetCachedString(1276319539), StringResources.GetCachedString(1276964131), CStr(Formatacao.FormatoNumero(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1277124307))), 3))}, False, True, True, 8, Nothing, False, True)
+            strConteudoFinal = strConteudoFinal & ReportHelper.BuildRowsText(vetTitulos, vetLargu, {"", StringResources.GetCachedString(1276319501), StringResources.GetCachedString(1276963539), CStr(Formatacao.FormatoNumero(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276146449))), 3))}, False, True, True, 8, Nothing, False, True)
             strConteudoFinal = strConteudoFinal & StringResources.GetCachedString(1276853170)
         End If
 
         ' This runs after both tables have printed their total rows. Those rows show the raw sums,
         ' while the summary below shows the sums adjusted by the header value that is also the
         ' divisor further down. Moving it earlier would change what the table total rows print.
-        TotalQuantidade = Numeros.CalculaPercentual(TotalQuantidade, CDbl(Numeros.bff(rs.Value(StringResources.GetCachedString(1277121366)))), True, False)
-        TotalQuantidadeProduto = Numeros.CalculaPercentual(TotalQuantidadeProduto, CDbl(Numeros.bff(rs.Value(StringResources.GetCachedString(1277121366)))), True, False)
-        TotalCusto = Numeros.CalculaPercentual(TotalCusto, CDbl(Numeros.bff(rs.Value(StringResources.GetCachedString(1277121366)))), True, False)
+        TotalQuantidade = Numeros.CalculaPercentual(TotalQuantidade, CDbl(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1277121366)))), True, False)
+        TotalQuantidadeProduto = Numeros.CalculaPercentual(TotalQuantidadeProduto, CDbl(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1277121366)))), True, False)
+        TotalCusto = Numeros.CalculaPercentual(TotalCusto, CDbl(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1277121366)))), True, False)
 
         If ExibeServico Then
-            If Numeros.bff(rs.Value(StringResources.GetCachedString(1277121366))) > 0 Then
+            If Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1277121366))) > 0 Then
                 Dim TotalDescontoRecorrenciaMaisUnica As Double
                 ' Two header amounts are added and scaled by 100 / (100 − p), where p is the
                 ' header value tested above. For example, amounts 30 and 15 with p = 10 give 100 ×
                 ' 45 / 90 = 50. Only p > 0 is checked; p of exactly 100 makes the divisor zero,
                 ' and Double division then gives infinity instead of raising.
-                TotalDescontoRecorrenciaMaisUnica = Math.Round(100 * (Numeros.bff(rs.Value(StringResources.GetCachedString(1276119412))) + Numeros.bff(rs.Value(StringResources.GetCachedString(1277124150)))) / (100 - Numeros.bff(rs.Value(StringResources.GetCachedString(1277121366)))), 2)
+                TotalDescontoRecorrenciaMaisUnica = Math.Round(100 * (Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276119412))) + Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1277124150)))) / (100 - Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1277121366)))), 2)
                 ' When the header text field is blank, the number p is printed. Otherwise that
                 ' text is printed after a substitution.
                 If Trim(CStr(rs.Value(StringResources.GetCachedString(1277121350)))) = String.Empty Then
-                    strConteudoFinal = strConteudoFinal & StringResources.GetCachedString(1276321523) & Formatacao.FormatEx(CStr(TotalDescontoRecorrenciaMaisUnica), StringResources.GetCachedString(1276676894), False, True, False, False) & StringResources.GetCachedString(1276319575) & Formatacao.FormatEx(CStr(Numeros.bff(rs.Value(StringResources.GetCachedString(1277121366)))), StringResources.GetCachedString(1276842724) & ReportHelper.BuildFooterDelimiter(True), False, True, False, False) & StringResources.GetCachedString(1276321280)
+                    strConteudoFinal = strConteudoFinal & StringResources.GetCachedString(1276321523) & Formatacao.FormatEx(CStr(TotalDescontoRecorrenciaMaisUnica), StringResources.GetCachedString(1276676894), False, True, False, False) & StringResources.GetCachedString(1276319575) & Formatacao.FormatEx(CStr(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1277121366)))), StringResources.GetCachedString(1276842724) & ReportHelper.BuildFooterDelimiter(True), False, True, False, False) & StringResources.GetCachedString(1276321280)
                 Else
                     strConteudoFinal = strConteudoFinal & StringResources.GetCachedString(1276321523) & Formatacao.FormatEx(CStr(TotalDescontoRecorrenciaMaisUnica), StringResources.GetCachedString(1276676894), False, True, False, False) & StringResources.GetCachedString(1276319575) & Replace(Trim(CStr(rs.Value(StringResources.GetCachedString(1277121350)))), StringResources.GetCachedString(1276919283), StringResources.GetCachedString(1276318870)) & StringResources.GetCachedString(1276321304)
                 End If
@@ -691,14 +691,14 @@ Partial Public NotInheritable Class ReportBuilder
                         vetTitulos,
                         vetLargu,
                         {
-                            CStr(Numeros.bff(rs.Value(StringResources.GetCachedString(1276146576)))),
-                            CStr(Numeros.bff(rs.Value(StringResources.GetCachedString(1276852153)))),
-                            CStr(Numeros.bff(rs.Value(StringResources.GetCachedString(1276852110)))),
-                            CStr(Numeros.bff(rs.Value(StringResources.GetCachedString(1276852194)))),
+                            CStr(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276146576)))),
+                            CStr(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276852153)))),
+                            CStr(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276852110)))),
+                            CStr(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276852194)))),
                             CStr(TotalQuantidade),
                             CStr(TotalQuantidadeProduto),
                             CStr(TotalQuantidade + TotalQuantidadeProduto),
-                            CStr(TotalQuantidade + TotalQuantidadeProduto + TotalCusto + Numeros.bff(rs.Value(StringResources.GetCachedString(1276852153))) + Numeros.bff(rs.Value(StringResources.GetCachedString(1276852110))) + Numeros.bff(rs.Value(StringResources.GetCachedString(1276852194))) + Numeros.bff(rs.Value(StringResources.GetCachedString(1276146576))))
+                            CStr(TotalQuantidade + TotalQuantidadeProduto + TotalCusto + Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276852153))) + Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276852110))) + Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276852194))) + Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276146576))))
                         },
                 False,
                 True,
@@ -709,8 +709,8 @@ Partial Public NotInheritable Class ReportBuilder
                 True)
             Else
                 ' Both discount amounts are read from the header and shown in their own columns.
-                Dim TotalDescontoProduto As Double = Numeros.bff(rs.Value(StringResources.GetCachedString(1276146464)))
-                Dim TotalDescontoServico As Double = Numeros.bff(rs.Value(StringResources.GetCachedString(1276146632)))
+                Dim TotalDescontoProduto As Double = Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276146464)))
+                Dim TotalDescontoServico As Double = Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276146632)))
 
                 strConteudoFinal =
                     strConteudoFinal &
@@ -718,17 +718,17 @@ Partial Public NotInheritable Class ReportBuilder
                         vetTitulos,
                         vetLargu,
                         {
-                            CStr(Numeros.bff(rs.Value(StringResources.GetCachedString(1276146576)))),
-                            CStr(Numeros.bff(rs.Value(StringResources.GetCachedString(1276852153)))),
-                            CStr(Numeros.bff(rs.Value(StringResources.GetCachedString(1276852110)))),
-                            CStr(Numeros.bff(rs.Value(StringResources.GetCachedString(1276852194)))),
+                            CStr(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276146576)))),
+                            CStr(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276852153)))),
+                            CStr(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276852110)))),
+                            CStr(Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276852194)))),
                             CStr(TotalQuantidade),
                             CStr(TotalQuantidadeProduto),
                             CStr(TotalQuantidade + TotalQuantidadeProduto),
                             CStr(TotalCusto),
                             CStr(TotalDescontoProduto),
                             CStr(TotalDescontoServico),
-                            CStr(TotalQuantidade + TotalQuantidadeProduto + TotalCusto + TotalDescontoServico + Numeros.bff(rs.Value(StringResources.GetCachedString(1276852153))) + Numeros.bff(rs.Value(StringResources.GetCachedString(1276852110))) + Numeros.bff(rs.Value(StringResources.GetCachedString(1276852194))) + Numeros.bff(rs.Value(StringResources.GetCachedString(1276146576))))
+                            CStr(TotalQuantidade + TotalQuantidadeProduto + TotalCusto + TotalDescontoServico + Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276852153))) + Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276852110))) + Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276852194))) + Numeros.ValorNumerico(rs.Value(StringResources.GetCachedString(1276146576))))
                         },
                 False,
                 True,

@@ -78,7 +78,7 @@ Partial Public NotInheritable Class ReportBuilder2
         ' -----------------------------------------------------------------------------------
         ' Dados do destinatário
         ' -----------------------------------------------------------------------------------
-        Destino = AppSession.Session.FieldValues.vcs().LoadEndereco(EnderecoService.TipoEntidade.Cliente, CInt(Val(tRst.Value(StringResources.GetCachedString(1276685264)))), EnderecoService.TipoRegistro.Principal)
+        Destino = AppSession.Session.FieldValues.GetAddressLoader().LoadEndereco(EnderecoService.TipoEntidade.Cliente, CInt(Val(tRst.Value(StringResources.GetCachedString(1276685264)))), EnderecoService.TipoRegistro.Principal)
         ' Destino was loaded above with this same id. When the id is 0, the loaded UF and Pais are
         ' overwritten with session values and no street block is printed. ComputeEntryTotal below
         ' then receives the session's state and country for every item.
@@ -196,7 +196,7 @@ Partial Public NotInheritable Class ReportBuilder2
                 aliquotaItem = FiscalItemRules.ComputeItemRates(CStr(cRst.Value(StringResources.GetCachedString(1276684478))), CStr(cRst.Value(StringResources.GetCachedString(1276842564))), CInt(Val(tRst.Value(StringResources.GetCachedString(1276685264))))).TaxRateA
 
                 texto.Append(StringResources.GetCachedString(1276680178))
-                texto.Append(StringResources.GetCachedString(1276894677) & AppSession.Session.FieldValues.vcr().pmy(CStr(cRst.Value(StringResources.GetCachedString(1276684478))), 1, True, 150) & StringResources.GetCachedString(1276679197))
+                texto.Append(StringResources.GetCachedString(1276894677) & AppSession.Session.FieldValues.GetAttachmentStore().EncodeImageBase64(CStr(cRst.Value(StringResources.GetCachedString(1276684478))), 1, True, 150) & StringResources.GetCachedString(1276679197))
                 texto.Append(StringResources.GetCachedString(1276885811) & descricaoItem & StringResources.GetCachedString(1276679197))
                 texto.Append(StringResources.GetCachedString(1276894517) & NewLateBinding.LateGet(Nothing, GetType(Strings), StringResources.GetCachedString(1276840543), New Object() {cRst.Value(StringResources.GetCachedString(1276843879))}, Nothing, Nothing, Nothing) & StringResources.GetCachedString(1276679197))
                 texto.Append(StringResources.GetCachedString(1276894517) & CStr(NORRARA.Numeros.ValEx(ReportHelper.FormatUnitCell(CStr(cRst.ValueDouble(StringResources.GetCachedString(1276847112), 9)), String.Empty, True), NORRARA.Numeros.TiposNumerosValEx.Padrao)) & StringResources.GetCachedString(1276679197))
@@ -269,7 +269,7 @@ Partial Public NotInheritable Class ReportBuilder2
         rodape.Append(UCase(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276645214))) & StringResources.GetCachedString(1276679749))
 
         ' The company address is always loaded with id 1.
-        Origem = AppSession.Session.FieldValues.vcs().LoadEndereco(EnderecoService.TipoEntidade.Empresa, 1, EnderecoService.TipoRegistro.Principal)
+        Origem = AppSession.Session.FieldValues.GetAddressLoader().LoadEndereco(EnderecoService.TipoEntidade.Empresa, 1, EnderecoService.TipoRegistro.Principal)
         rodape.Append(NORRARA.Enderecos.MontaEndereco(Origem.Rua, Origem.Numero, Origem.Complemento, StringResources.GetCachedString(1276647805)) & quebralinha & AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276647716)) & StringResources.GetCachedString(1276685616) & UCase(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276647743))))
 
         ' This follows the same rule as the recipient: 1 selects CPF, and anything else selects

@@ -24,7 +24,7 @@ Partial NotInheritable Class ReportBuilder3
 		html &= "CLIENTE: " & Val(orderData.Value("CO_CLIENTE")) & " - " & HtmlText(orderData.Value("NO_CLIENTE")) & "<br>"
 		html &= StringResources.GetCachedString(1276334300) & HtmlText(orderData.Value(StringResources.GetCachedString(1276679521))) & If(orderData.Value("CO_COMPLEMENTO") = String.Empty, String.Empty, " " & HtmlText(orderData.Value("CO_COMPLEMENTO")))
 		html &= If(orderData.ValueStr("CO_BAIRRO") = String.Empty, String.Empty, "BAIRRO: " & HtmlText(orderData.ValueStr("CO_BAIRRO"))) & StringResources.GetCachedString(1276334127) & HtmlText(orderData.Value(StringResources.GetCachedString(1276681375))) & "<br>"
-		addressNote = Trim(AppSession.Session.FieldValues.vcs().LoadEndereco(EnderecoService.TipoEntidade.Cliente, CInt(Val(orderData.Value("CO_CLIENTE"))), EnderecoService.TipoRegistro.Natureza).Obs)
+		addressNote = Trim(AppSession.Session.FieldValues.GetAddressLoader().LoadEndereco(EnderecoService.TipoEntidade.Cliente, CInt(Val(orderData.Value("CO_CLIENTE"))), EnderecoService.TipoRegistro.Natureza).Obs)
 		' The note is wrapped only when non-empty, so an address without Obs adds nothing after
 		' END.
 		If addressNote <> String.Empty Then addressNote = StringResources.GetCachedString(1276334082) & HtmlText(addressNote) & StringResources.GetCachedString(1276334099)

@@ -37,7 +37,7 @@ Public Class ReportEngine
 
       LoadModel = False
 
-      Dim strCaminhoArquivoModelo As String = AppSession.Session.FieldValues.vcr().ExtractFileToTemp(AttachmentStore.AttachmentCategory.ModelosEtiquetas, strNomeModelo, shtNumeroRelatorio, True, String.Empty)
+      Dim strCaminhoArquivoModelo As String = AppSession.Session.FieldValues.GetAttachmentStore().ExtractFileToTemp(AttachmentStore.AttachmentCategory.ModelosEtiquetas, strNomeModelo, shtNumeroRelatorio, True, String.Empty)
       If Arquivos.ArquivoExiste(strCaminhoArquivoModelo, False) Then
          LoadModel = LoadFromText(Arquivos.LerArquivoTexto(strCaminhoArquivoModelo, True, Nothing, String.Empty, False))
          ' The temporary copy is deleted once its text has been loaded.
@@ -50,12 +50,12 @@ Public Class ReportEngine
 
    Private Sub ReportEngine_Load(ByVal Sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
       Me.Icon = ResourceLoader.LoadIcon("etiqueta.ico", 0)
-      AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+      AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
       Call Initialize(False)
    End Sub
 
    Private Sub ReportEngine_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-      AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+      AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
       ' Disposing here means a closed instance cannot be shown again; create a new ReportEngine
       ' instead.
       MyBase.Dispose()
@@ -195,7 +195,7 @@ Public Class ReportEngine
          mySegmento.Category = AttachmentStore.AttachmentCategory.ModelosEtiquetas
          mySegmento.Sequencial = Me.shtNumeroRelatorio
 
-         If AppSession.Session.FieldValues.vcr().SaveRecord(AttachmentStore.AttachmentCategory.ModelosEtiquetas, Me.strNomeModeloEtiqueta, Me.shtNumeroRelatorio, mySegmento, String.Empty) Then
+         If AppSession.Session.FieldValues.GetAttachmentStore().SaveRecord(AttachmentStore.AttachmentCategory.ModelosEtiquetas, Me.strNomeModeloEtiqueta, Me.shtNumeroRelatorio, mySegmento, String.Empty) Then
             Dim myBaseDados As NORRARA.Dados.BaseDadosX = AppSession.GetDatabase()
             myBaseDados.TBGravaRegistro("EtiquetasModelos", New String() {"PadraoImpressora"}, New Double() {Val(Me.paperSizeCombo.Text)}, "Campo='" & Replace(Me.strNomeModeloEtiqueta, "'", "''") & "'", False, True, "SqlScript", "DbType", True, False, False, String.Empty, String.Empty)
             Forms.Cursor(Nothing, Nothing)

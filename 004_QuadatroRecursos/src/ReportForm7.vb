@@ -204,7 +204,7 @@ Public NotInheritable Class ReportForm7
     Private Sub ReportForm7_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
 
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Me.Initialize(False)
     End Sub
 
@@ -212,7 +212,7 @@ Public NotInheritable Class ReportForm7
     ''' The form disposes itself on close, so this instance cannot be shown again afterwards.
     ''' </summary>
     Private Sub ReportForm7_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

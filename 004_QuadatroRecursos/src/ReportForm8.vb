@@ -17,17 +17,17 @@ Partial Public NotInheritable Class ReportForm8
     Private Sub ReportForm8_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
 
-        AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Call Initialize(False)
     End Sub
 
     ''' <summary>
-    ''' The same gpe call is made when the form opens and when it closes, and the form is then
+    ''' The same RefreshAndSelectWindow call is made when the form opens and when it closes, and the form is then
     ''' disposed.
     ''' </summary>
     Private Sub ReportForm8_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         MyBase.Dispose()
     End Sub

@@ -33,7 +33,7 @@ Handles MyBase.Load
         'Aponta o ícone de identidade do formulário
         Me.Icon = ResourceLoader.LoadIcon("formularios.ico", 0)
 
-        AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         'Inicializa o formulário
         Call Initialize(False)
@@ -44,7 +44,7 @@ Handles MyBase.Load
     ''' it raises ObjectDisposedException.
     ''' </summary>
     Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         MyBase.Dispose()
     End Sub
@@ -438,7 +438,7 @@ PROTECAO_Consultas:
             ' Tag and Text both come from the "1.2.6" key, so keep them in step if the key
             ' changes.
             AppHost.AppSession.vns.__n06b2ecfc21cac64f895f82ab.Tag = "1.2.6"
-            AppHost.AppSession.vns.__n06b2ecfc21cac64f895f82ab.Text = AppSession.Session.FieldValues.vcs.sjt("1.2.6")
+            AppHost.AppSession.vns.__n06b2ecfc21cac64f895f82ab.Text = AppSession.Session.FieldValues.GetAddressLoader.sjt("1.2.6")
             AppHost.AppSession.vns.__n1843a8633d08797e96317014.Text = Me.CodeToBox.Text
         End If
     End Sub

@@ -17,14 +17,14 @@ Public Class ReportSearchForm3
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
 
     Private Sub ReportSearchForm3_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Call AppHost.AppSession.vsy.gpe(Text, Name, False)
+        Call AppHost.AppSession.vsy.RefreshAndSelectWindow(Text, Name, False)
         Me.Dispose()
     End Sub
 
 #Region "     INICIALIZAÇÃO      "
     Private Sub ReportSearchForm3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        Call AppHost.AppSession.vsy.gpe(Text, Name, False)
+        Call AppHost.AppSession.vsy.RefreshAndSelectWindow(Text, Name, False)
         Call Me.Initialize(False)
     End Sub
 
@@ -442,7 +442,7 @@ L0:
                 GetAddressText(-1) &
                 If(mModoImpressao = ModosImpressao.Html, StringResources.GetCachedString(1276679749), StringResources.GetCachedString(1276644135)) &
                 StringResources.GetCachedString(1276680402) &
-                AppSession.Session.FieldValues.vcs().GetAddressMemo(CInt(Val(FilterTextBox.Text)), EnderecoService.TipoEntidade.Cliente, EnderecoService.TipoRegistro.Principal, False, True) &
+                AppSession.Session.FieldValues.GetAddressLoader().GetAddressMemo(CInt(Val(FilterTextBox.Text)), EnderecoService.TipoEntidade.Cliente, EnderecoService.TipoRegistro.Principal, False, True) &
                 If(mModoImpressao = ModosImpressao.Html, StringResources.GetCachedString(1276679749), StringResources.GetCachedString(1276644135)) &
                 StringResources.GetCachedString(1277034630) &
                 FormatReferenceDate(StringResources.GetCachedString(1276643175), StringResources.GetCachedString(1277040814)))
@@ -671,7 +671,7 @@ L0:
         subtitle = StringResources.GetCachedString(1277058219) & FilterTextBox.Text &
             StringResources.GetCachedString(1276645201) & DescriptionTextBox.Text &
             StringResources.GetCachedString(1277049639) & GetAddressText(-1) &
-            StringResources.GetCachedString(1277049659) & AppSession.Session.FieldValues.vcs().GetAddressMemo(CInt(Val(FilterTextBox.Text)), EnderecoService.TipoEntidade.Cliente, EnderecoService.TipoRegistro.Principal, False, True) &
+            StringResources.GetCachedString(1277049659) & AppSession.Session.FieldValues.GetAddressLoader().GetAddressMemo(CInt(Val(FilterTextBox.Text)), EnderecoService.TipoEntidade.Cliente, EnderecoService.TipoRegistro.Principal, False, True) &
             StringResources.GetCachedString(1277058201) & FormatReferenceDate(StringResources.GetCachedString(1276643175), StringResources.GetCachedString(1277040814))
         tableStyle = StringResources.GetCachedString(1277058292)
         Dim preview As PrintPreviewForm = AppHost.AppSession.vte()

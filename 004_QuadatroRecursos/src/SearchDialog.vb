@@ -37,12 +37,12 @@ Public NotInheritable Class SearchDialog
 
 	Private Sub SearchDialog_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-		My.Forms.MainForm.gpe(Me.Text, Me.Name, False)
+		My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 		Me.Initialize(False)
 	End Sub
 
 	Private Sub SearchDialog_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-		My.Forms.MainForm.gpe(Me.Text, Me.Name, False)
+		My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 		MyBase.Dispose()
 	End Sub
 

@@ -9,14 +9,14 @@ Public NotInheritable Class SearchForm
 
         Me.Icon = ResourceLoader.LoadIcon("MNUContasReceber", 0)
 
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Call Initialize(False)
 
     End Sub
 
     Private Sub RelContasReceber_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
-        AppHost.AppSession.vsy().gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
 
     End Sub
@@ -55,7 +55,7 @@ Public NotInheritable Class SearchForm
             If AccessControl.HasFullAccess() Then
                 Me.CBXCliente.ReadOnly = True
                 Me.ButtonPesqRapida1.Enabled = False
-                Me.CBXCliente.Text = CStr(AppSession.Session.Logger.vil())
+                Me.CBXCliente.Text = CStr(AppSession.Session.Logger.GetRowCount())
 
             End If
 

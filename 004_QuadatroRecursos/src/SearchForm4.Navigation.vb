@@ -57,7 +57,7 @@ Partial Public NotInheritable Class SearchForm4
         ' criterion is empty when the key is blank.
         criteria = If(Trim(SearchKeyTextBox.Text) <> String.Empty, StringResources.GetCachedString(1277079172) + Replace(SearchKeyTextBox.Text, "'", "''") + StringResources.GetCachedString(1276645316), String.Empty)
 
-        If AccessControl.HasFullAccess Then criteria &= StringResources.GetCachedString(1277127257) & AppSession.Session.Logger.vil
+        If AccessControl.HasFullAccess Then criteria &= StringResources.GetCachedString(1277127257) & AppSession.Session.Logger.GetRowCount
 
         ' Held true while the key and value boxes are rewritten, and cleared before LoadRecord
         ' runs.
@@ -232,7 +232,7 @@ Partial Public NotInheritable Class SearchForm4
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
         SearchButton.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1277127616), 0)
         ClearButton.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1277127616), 0)
-        AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Initialize(False)
         ' When the feature is off the code box is also emptied, so a hidden code cannot carry into
@@ -242,7 +242,7 @@ Partial Public NotInheritable Class SearchForm4
 
     Private Sub OnFormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' The same call runs on load and on close with these arguments.
-        AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         MyBase.Dispose()
 

@@ -17,13 +17,13 @@ Partial Public NotInheritable Class SearchReportForm
 
     Private Sub Consulta_Leituras_Load(sender As Object, e As EventArgs) Handles Me.Load
         Icon = ResourceLoader.LoadIcon(GetCachedString(1276945963), 0)
-        My.Forms.vsy.gpe(Text, Me.Name, False)
+        My.Forms.vsy.RefreshAndSelectWindow(Text, Me.Name, False)
         ' Passing False means later loads skip setup once InitMe is set.
         Initialize(False)
     End Sub
 
     Private Sub Consulta_Leituras_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        My.Forms.vsy.gpe(Text, Me.Name, False)
+        My.Forms.vsy.RefreshAndSelectWindow(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 
@@ -59,7 +59,7 @@ Partial Public NotInheritable Class SearchReportForm
         pi_DadosAImprimir.Title = "Funcionários"
 
         ' Only these roles get the menu item. For other users the menu is empty and nothing runs.
-        Select Case AppSession.Session.Logger.vij()
+        Select Case AppSession.Session.Logger.GetAccessLevel()
             Case UserRole.Mestre, UserRole.Revenda, UserRole.Suporte, UserRole.Coordenador, UserRole.Dba
                 pi_DadosAImprimir.AddMenu("Dados do Funcionário", "dados do funcionário", False, False, True, True)
         End Select
@@ -384,7 +384,7 @@ Partial Public NotInheritable Class SearchReportForm
             If AccessControl.HasFullAccess() = True Then
                 Me.ProductCodeBox.ReadOnly = True
                 Me.ProductSearchButton.Enabled = False
-                Me.ProductCodeBox.Text = CStr(AppSession.Session.Logger.vil())
+                Me.ProductCodeBox.Text = CStr(AppSession.Session.Logger.GetRowCount())
             End If
 
             InitMe = True
@@ -513,7 +513,7 @@ Partial Public NotInheritable Class SearchReportForm
                         vr_CadTitulosPagamento.GetSearchTextBox.Text = ResultsGrid.TextMatrix(II, 6)
                         vr_CadTitulosPagamento.GetDescriptionTextBox.Text = ResultsGrid.TextMatrix(II, 4)
                         vr_CadTitulosPagamento.GetLockButton.Checked = False
-                        vr_CadTitulosPagamento.fzy()
+                        vr_CadTitulosPagamento.LoadRecord()
                         vr_CadTitulosPagamento.IsProcessing = True
 
                         ' Marking selects index 1 and sets the date. Clearing selects index 0 and
@@ -591,7 +591,7 @@ Partial Public NotInheritable Class SearchReportForm
                     My.Forms.RecordForm6.GetNotesTextBox.Text = ResultsGrid.TextMatrix(vc_Linha, 5)
                     My.Forms.RecordForm6.GetSearchTextBox.Text = CStr(ValEx(ResultsGrid.TextMatrix(vc_Linha, 6)))
                     My.Forms.RecordForm6.GetDescriptionTextBox.Text = CStr(ValEx(ResultsGrid.TextMatrix(vc_Linha, 4)))
-                    My.Forms.RecordForm6.fzy()
+                    My.Forms.RecordForm6.LoadRecord()
                 End If
 
             Case "marca todo o vazio"

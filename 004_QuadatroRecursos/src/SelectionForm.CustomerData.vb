@@ -26,7 +26,7 @@ Partial Public Class SelectionForm
                 ' user code (the same field shown in UserCodeTextBox), the record is not shown.
                 ' The NewButton handler runs and the method exits before any field or grid is
                 ' filled.
-                If AccessControl.HasFullAccess() AndAlso AppSession.Session.Logger.vil() <> Val(recCadastro.Value(StringResources.GetCachedString(1276682506))) Then
+                If AccessControl.HasFullAccess() AndAlso AppSession.Session.Logger.GetRowCount() <> Val(recCadastro.Value(StringResources.GetCachedString(1276682506))) Then
                     Me.Enabled = True
                     IsLoading = False
                     AccessControl.ShowInfo(StringResources.GetCachedString(1276148220))
@@ -47,7 +47,7 @@ Partial Public Class SelectionForm
                 ComplementTextBox.Text = recCadastro.Value(StringResources.GetCachedString(1276685264))
                 AmountTextBox.Text = ReportHelper.FormatTwoDecimals(recCadastro.Value(StringResources.GetCachedString(1276146576)), String.Empty)
 
-                _address = AppSession.Session.FieldValues.vcs().LoadEndereco(EnderecoService.TipoEntidade.teTodosEnderecos,
+                _address = AppSession.Session.FieldValues.GetAddressLoader().LoadEndereco(EnderecoService.TipoEntidade.teTodosEnderecos,
                                          Val(ReferenceTextBox.Text),
                                          EnderecoService.TipoRegistro.seAtivo)
                 EmailTextBox.Text = MontaEnderecoTelas(_address, String.Empty, String.Empty, False)
@@ -339,10 +339,10 @@ Partial Public Class SelectionForm
         PhoneTextBox.Text = String.Empty
 
         If AppSession.GetDatabase().TBExecutaSql(StringResources.GetCachedString(1276150382) & Val(ComplementTextBox.Text), recFornecedor, String.Empty, True, String.Empty, False) > 0 Then
-            Dim addressText As String = AppSession.Session.FieldValues.vcs().GetCidadeUfPais(Val(ComplementTextBox.Text), EnderecoService.TipoEntidade.pteEntrega, EnderecoService.TipoRegistro.ecPrincipalEntrega)
+            Dim addressText As String = AppSession.Session.FieldValues.GetAddressLoader().GetCidadeUfPais(Val(ComplementTextBox.Text), EnderecoService.TipoEntidade.pteEntrega, EnderecoService.TipoRegistro.ecPrincipalEntrega)
             ' The displayed text is the name, a separator and the city, state and country text.
             NumberTextBox.Text = recFornecedor.Value(StringResources.GetCachedString(1276645214)) & StringResources.GetCachedString(1276644135) & addressText
-            _address = AppSession.Session.FieldValues.vcs().LoadEndereco(EnderecoService.TipoEntidade.pteEntrega,
+            _address = AppSession.Session.FieldValues.GetAddressLoader().LoadEndereco(EnderecoService.TipoEntidade.pteEntrega,
                                          Val(ComplementTextBox.Text),
                                          EnderecoService.TipoRegistro.seAtivo)
             EmailTextBox.Text = MontaEnderecoTelas(_address, String.Empty, String.Empty, False)

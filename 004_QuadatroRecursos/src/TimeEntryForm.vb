@@ -248,11 +248,11 @@ Public NotInheritable Class TimeEntryForm
     Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
         Me.RecalcButton.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1276824873), 0)
-        AppHost.AppSession.vsy.gpe(Me.Text, Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Name, False)
         Me.Initialize()
     End Sub
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy.gpe(Me.Text, Name, False)
+        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Name, False)
         MyBase.Dispose()
     End Sub
     ''' <summary>

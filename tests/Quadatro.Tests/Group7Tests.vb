@@ -252,7 +252,7 @@ Public Class Group7Tests
                 ' The editors open it as AppHost.AppSession.vru / AddressEditor / My.Forms.ClientRecord.
                 Dim dialogo As ClientRecord = AppHost.AppSession.vru()
                 dialogo.Initialize(False)
-                dialogo.kzl("Rua A", "1", "ap 2", "Centro", "Campinas", "13010000", "SP", "", "", 3509502, "Endereço de cobrança")
+                dialogo.CarregaEndereco("Rua A", "1", "ap 2", "Centro", "Campinas", "13010000", "SP", "", "", 3509502, "Endereço de cobrança")
                 Assert.Equal("BR", dialogo.Pais)
                 Assert.False(dialogo.vtz())
                 dialogo.Show()

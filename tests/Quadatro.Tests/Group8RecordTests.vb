@@ -130,7 +130,7 @@ Public Class Group8RecordTests
 
     ''' <summary>
     ''' A record written in the test looked up the way QueryForm14 hands a row to RecordForm6
-    ''' (AppSession.vnq(): the three key boxes, then fzy). The record's SQL is a hidden key
+    ''' (AppSession.vnq(): the three key boxes, then LoadRecord). The record's SQL is a hidden key
     ''' (#1276531389) with the keys typed: SQLite refuses it and the screen clears its boxes for a
     ''' new record; the load then stops in BillingCalculator.LookupNumericValue, whose own SQL is a
     ''' hidden key too and which reads a field of the result it did not get (NullReferenceException).
@@ -152,7 +152,7 @@ Public Class Group8RecordTests
                 AppHost.AppSession.vnq().GetNotesTextBox().Text = "P1"
                 AppHost.AppSession.vnq().GetDescriptionTextBox().Text = "11"
                 AppHost.AppSession.vnq().GetSearchTextBox().Text = "2024"
-                Dim falha As Exception = Record.Exception(Sub() AppHost.AppSession.vnq().fzy())
+                Dim falha As Exception = Record.Exception(Sub() AppHost.AppSession.vnq().LoadRecord())
                 saida.WriteLine("procura: " & String.Join(" // ", caixas.Textos) & " | " & If(falha Is Nothing, "", falha.ToString()))
 
                 Assert.Contains(caixas.Textos, Function(t) t.Contains(StringResources.GetCachedString(1276531389) & "11"))
