@@ -1,10 +1,10 @@
 Imports K = UserLicenceTable.LicenceKind
 
 ''' <summary>
-''' Issue 44, group 8: what the user sees after the mend of brSalesAnalysis.
+''' What the user sees of brSalesAnalysis.
 ''' </summary>
 <Collection("UI")>
-Public Class Issue44G8Tests
+Public Class SalesAnalysisTests
 
     Public Sub New()
         Session.Enter()

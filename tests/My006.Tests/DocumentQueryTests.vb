@@ -6,7 +6,7 @@ Imports K = UserLicenceTable.LicenceKind
 ''' SQLite provider's command events, so it sees the statement as the code built it.
 ''' </summary>
 <Collection("UI")>
-Public Class Issue44G6Tests
+Public Class DocumentQueryTests
 
     Public Sub New()
         Session.Enter()

@@ -1,11 +1,11 @@
 Imports K = UserLicenceTable.LicenceKind
 
 ''' <summary>
-''' Issue 44, group 7: the checked-name list of the queries and the database tools' update, on the
+''' The checked-name list of the queries and the database tools' update, on the
 ''' test's session.
 ''' </summary>
 <Collection("UI")>
-Public Class Issue44G7Tests
+Public Class CheckedNamesAndDatabaseToolsTests
 
     Public Sub New()
         Session.Enter()
