@@ -1,11 +1,11 @@
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' Names other screens fill on a screen after opening it (key boxes joined by JoinTests' issue:
+''' Names other screens fill on a screen after opening it (key boxes:
 ''' CustomerForm2, RecordEditForm7/8/14, RecordEditorForm/3/7, TimeEntryForm, AccountForm,
 ''' ContractForm), driven through the callers' own code, on a SQLite database made here.
 ''' </summary>
-Public Class JoinTests
+Public Class CallerKeyBoxesTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 

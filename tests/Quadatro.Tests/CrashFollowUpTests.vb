@@ -1,7 +1,7 @@
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004: screens whose crashes were followed to their cause (issue 21), opened through the dispatcher
+''' 004: screens whose crashes were followed to their cause, opened through the dispatcher
 ''' (FormStateHelpers.OpenScreenByCode) behind the licence check: the session a licensed login leaves
 ''' (Janelas.AbrirSessaoLicenciada) and the progress pop-up the login makes before any screen opens
 ''' (DatabaseLoginForm). CalendarReportForm is not here: its holiday check shows error boxes without

@@ -1,12 +1,12 @@
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 2: the invoice PDF (DANFE), asked of NfeGateway as the program's screens make it (the
+''' 004: the invoice PDF (DANFE), asked of NfeGateway as the program's screens make it (the
 ''' company's document from the session's stored values), for an NF-e written here. The session is
 ''' the one the login leaves (database of the session; the licence stand-in refuses, nothing goes
 ''' around it).
 ''' </summary>
-Public Class Group2PdfTests
+Public Class DanfePdfTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 
@@ -55,7 +55,7 @@ Public Class Group2PdfTests
             ' file asked for, names its output from two hidden strings (prefix and extension)
             ' and hands that name back. Then it gives the text to the NF-e reader (InvoiceXmlReader),
             ' which looks for the NF-e root under hidden element names, finds none and hands its
-            ' warning back in the message (Group2XmlReaderTests), with no box: nothing is drawn and
+            ' warning back in the message (InvoiceXmlReaderTests), with no box: nothing is drawn and
             ' no file is written.
             saida.WriteLine("pdf: " & pdf)
             saida.WriteLine("mensagem: " & mensagem)

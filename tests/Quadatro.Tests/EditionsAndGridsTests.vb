@@ -211,7 +211,7 @@ Public Class EditionsAndGridsTests
     End Sub
 
     ''' <summary>
-    ''' RecordForm14 and ReportForm in query mode (issue 21): a column added to a grid that holds its
+    ''' RecordForm14 and ReportForm in query mode: a column added to a grid that holds its
     ''' new row (RecordForm14's check columns; the address grid ReportForm's closing fills) no longer
     ''' stops under Mono (ArgumentOutOfRangeException): the older API adds it with that row left
     ''' out, as ConfigCol does.
@@ -231,7 +231,7 @@ Public Class EditionsAndGridsTests
     End Sub
 
     ''' <summary>
-    ''' SelectionForm (issue 21) opens from the dispatcher: its ColVisible(37) is the last of its 38
+    ''' SelectionForm opens from the dispatcher: its ColVisible(37) is the last of its 38
     ''' columns (32 asked, 6 of them with their button column, its two date columns' included).
     ''' </summary>
     <Fact>

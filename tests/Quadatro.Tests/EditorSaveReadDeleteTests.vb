@@ -1,11 +1,11 @@
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 7: the editors brought into the build by issue 13 (RecordEditForm3, RecordEditorForm5,
-''' RecordEditForm2), through the
+''' 004: the editors RecordEditForm3, RecordEditorForm5 and
+''' RecordEditForm2, through the
 ''' program's own code, on a SQLite database made here as the session's database.
 ''' </summary>
-Public Class Group7EditorTests
+Public Class EditorSaveReadDeleteTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 

@@ -3,13 +3,13 @@ Imports System.Windows.Forms
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 3 (finance, bank slips and billing), through the program's own classes. The tests
+''' 004's finance classes (bank slips and billing), through the program's own classes. The tests
 ''' begin behind the licence check (its stand-in always refuses): they set up what the login would
 ''' have set (the session's database, a SQLite file made here). Where a hidden string
 ''' (StringResources placeholder) stops a job, the test shows how far it got; the message boxes the
 ''' program shows on the way are closed and kept (Caixas).
 ''' </summary>
-Public Class Group3Tests
+Public Class FinanceTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 

@@ -2,15 +2,15 @@ Imports System.Reflection
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 2, the fiscal document store (AccessChecker2, no class in the sources): the one job of it
+''' 004: the fiscal document store (AccessChecker2, no class in the sources): the one job of it
 ''' that real code does. InvoiceBuilder loads each of the period's documents read with their record
 ''' (BuildInvoiceData's second list, AppendCfopSummary) through AccessChecker2.LoadDocument(record,
 ''' number, series, document, message, show message), which hands on to FiscalNoteService.FillDocument.
 ''' Through BuildInvoiceData the call is not reached today: the builder's own query of the period's
-''' documents is a hidden string (Group2InvoiceTests), so the tests make the builder's call themselves,
+''' documents is a hidden string (InvoiceBuilderTests), so the tests make the builder's call themselves,
 ''' behind the licence, on the session's SQLite database (Janelas.AbrirBancoDaSessao).
 ''' </summary>
-Public Class Group2DocumentStoreTests
+Public Class FiscalDocumentStoreTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 

@@ -2,14 +2,14 @@ Imports System.Reflection
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 2, the fiscal exports built on InvoiceBuilder, through the program's own path: the
+''' 004: the fiscal exports built on InvoiceBuilder, through the program's own path: the
 ''' fiscal export screen (ReportFilterForm6, shown as the dispatch shows it) hands the period to
 ''' ReportExporter, which has InvoiceBuilder gather the period's documents and then writes the file
 ''' of the chosen mode. The tests begin behind the licence check (its stand-in always refuses):
 ''' they set up what the login would have set (the session's database, a SQLite file made here
 ''' holding a sale, the licence object with no licence restored, the progress popup).
 ''' </summary>
-Public Class Group2InvoiceTests
+Public Class InvoiceBuilderTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 
@@ -83,7 +83,7 @@ Public Class Group2InvoiceTests
     ''' (#1275710689 ...), so no document line comes back, and the company's own data (read under
     ''' hidden keys) stays empty. FiscalReportExporter then writes its file on the desktop up to
     ''' the closing TT record, whose hidden record codes overflow its padding (ArgumentException from
-    ''' Space; Group5ExportTests shows the file).
+    ''' Space; ReportExporterTests shows the file).
     ''' </summary>
     <Fact>
     Public Sub NotaFiscal_XmlDaVenda_InvoiceBuilderParaNaConsultaOculta()

@@ -1,12 +1,12 @@
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 2: InvoiceXmlReader, the NF-e/CT-e/NFS-e reader, through the callers the program uses:
+''' 004: InvoiceXmlReader, the NF-e/CT-e/NFS-e reader, through the callers the program uses:
 ''' the DANFE job (NfeGateway.SaveFile -> InvoicePdfReport -> ParseResponse) and the import of an
 ''' NF-e file (NfeGateway.FetchResult, as ItemSelectionForm.ImportInvoice calls it). Session: the database of
 ''' the session, as the login leaves it (the licence stand-in refuses; nothing goes around it).
 ''' </summary>
-Public Class Group2XmlReaderTests
+Public Class InvoiceXmlReaderTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 
@@ -14,7 +14,7 @@ Public Class Group2XmlReaderTests
         Me.saida = saida
     End Sub
 
-    ''' <summary>The authorised NF-e of Group2PdfTests (nfeProc with its protocol).</summary>
+    ''' <summary>The authorised NF-e of DanfePdfTests (nfeProc with its protocol).</summary>
     Private Const NotaAutorizada As String =
         "<?xml version=""1.0"" encoding=""UTF-8""?>" &
         "<nfeProc versao=""4.00"" xmlns=""http://www.portalfiscal.inf.br/nfe""><NFe><infNFe Id=""NFe35261211222333000181550010000001231123456780"" versao=""4.00"">" &

@@ -2,12 +2,12 @@ Imports System.Windows.Forms
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 8, the maintenance screens brought in by i14b (ImportForm's buttons, RecordSearchForm2,
+''' 004: the maintenance screens (ImportForm's buttons, RecordSearchForm2,
 ''' RecordMaintenanceForm3, RecordMaintenanceForm4), through the program's own code, behind the
 ''' licence check (its stand-in always refuses, so the screens are shown the way the dispatcher shows
 ''' them once its check has passed). Where a hidden string stops an action, the test shows how far it got.
 ''' </summary>
-Public Class Group8MaintenanceTests
+Public Class MaintenanceScreensTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 
@@ -259,7 +259,7 @@ Public Class Group8MaintenanceTests
             Assert.Contains(caixas, Function(t) t.Contains("#127613321212"))
             ' Then the alert history of record 12 is read from the test's table (no SQL error), and
             ' under Mono the grid stops while it makes the columns for those rows (001's FlexGrid.AddSql:
-            ' DataGridView.AutoResizeColumns, the Mono fault listed in the g8 notes).
+            ' DataGridView.AutoResizeColumns, a Mono fault).
             Assert.DoesNotContain(caixas, Function(t) t.Contains("Alertas_Caixa"))
             Assert.IsType(Of ArgumentOutOfRangeException)(falha)
             Assert.Contains("FlexGrid.AddSql", falha.StackTrace)

@@ -2,13 +2,13 @@ Imports System.Reflection
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 5: the report screens ReportForm3 and ReportGridForm2, opened as the program's
+''' 004: the report screens ReportForm3 and ReportGridForm2, opened as the program's
 ''' dispatch opens them (FormStateHelpers.OpenScreenByCode, behind the licence check: the session
 ''' as the login leaves it, the built-in administrator, the licence a restored activation holds),
 ''' their reports built from rows written here. Where a hidden string (StringResources placeholder)
 ''' stops the job, the test shows how far it got.
 ''' </summary>
-Public Class Group5GridTests
+Public Class MovementReportsTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 

@@ -3,15 +3,15 @@ Imports System.Windows.Forms
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 6 (report, query and print screens), through the program's own classes. The tests
+''' 004's report, query and print screens, through the program's own classes. The tests
 ''' begin behind the licence check (its stand-in always refuses): they set up what the login would
 ''' have set - the session's database (a SQLite file made here), the company's stored values, the
 ''' built-in administrator's profile and the licence a restored activation would hold. Where a
-''' hidden string (StringResources placeholder) or a class of another group that is not in the
+''' hidden string (StringResources placeholder) or a class that is not in the
 ''' build yet stops a job, the test shows how far it got; the message boxes the program shows on
 ''' the way are closed and kept.
 ''' </summary>
-Public Class Group6Tests
+Public Class QueryAndPrintScreensTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 
@@ -114,7 +114,7 @@ Public Class Group6Tests
     ''' <summary>
     ''' Open a query screen from the program's dispatch (FormStateHelpers.OpenScreenByCode with the
     ''' code the main window's list gives QueryForm21). AccessControl lets the administrator through
-    ''' and the screen is shown; its Load then stops where every query screen of the group stops:
+    ''' and the screen is shown; its Load then stops where every query screen stops:
     ''' FormStateHelpers.ApplyQueryStatusStyle reaches the screen's controls by hidden names
     ''' (#1276643883 ...), which no control has.
     ''' </summary>
@@ -280,7 +280,7 @@ Public Class Group6Tests
     ''' <summary>
     ''' The print preview shows a result. A text report (CarReportForm, QueryForm23 ...) builds its
     ''' pages and hands each to PrintPreviewForm.AddPage; the preview shows the page in its text
-    ''' viewer and counts it. A query handed to ConfigureSource goes through group 5's ReportHelper
+    ''' viewer and counts it. A query handed to ConfigureSource goes through ReportHelper
     ''' (PrintRecordsetAsText), which is not in the build yet: the test shows that step stops there.
     ''' </summary>
     <Fact>
@@ -338,11 +338,11 @@ Public Class Group6Tests
     End Sub
 
     ''' <summary>
-    ''' Open every report, query and print screen of the group from the program's dispatch
+    ''' Open every report, query and print screen from the program's dispatch
     ''' (OpenScreenByCode with the code the main window's list gives it): the screen is shown (a modal
     ''' one is closed as it shows), or the dispatch says why not in a box (a licence option the
     ''' edition lacks). Exceptions raised while the screen loads (the hidden control names of
-    ''' ApplyQueryStatusStyle, classes of group 5 not in the build yet) are listed.
+    ''' ApplyQueryStatusStyle, report-engine classes not in the build yet) are listed.
     ''' CalendarReportForm is not in the list: its load (a calendar query per day, each with
     ''' placeholder SQL) did not end within minutes under the test's box closer.
     ''' </summary>
@@ -400,7 +400,7 @@ Public Class Group6Tests
     <InlineData(1276645522, "ReportSearchForm5", True, False)>
     <InlineData(1276643559, "ReportSearchForm6", True, False)>
     <InlineData(1276643617, "SearchReportForm", True, False)>
-    Public Sub Despacho_AbreCadaTelaDoGrupo(chave As Integer, tela As String, consulta As Boolean, modal As Boolean)
+    Public Sub Despacho_AbreCadaTelaDeConsultaEImpressao(chave As Integer, tela As String, consulta As Boolean, modal As Boolean)
         Dim arquivo As String = AbrirSessao()
         Try
             Dim tipo As Type = GetType(QueryForm21).Assembly.GetType("Quadatro.Recursos." & tela)

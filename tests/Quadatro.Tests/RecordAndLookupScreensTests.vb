@@ -2,13 +2,13 @@ Imports System.Windows.Forms
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 8 (record, lookup and consulta screens), through the program's own code. The tests
+''' 004's record, lookup and consulta screens, through the program's own code. The tests
 ''' begin behind the licence check (its stand-in always refuses): they set up what the login would
 ''' have set (the session's SQLite database made here, the user's profile, the company's stored
 ''' values and the licence manager with no licence restored). Where a hidden string
 ''' (StringResources placeholder) stops an action, the test shows how far it got.
 ''' </summary>
-Public Class Group8Tests
+Public Class RecordAndLookupScreensTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 
@@ -111,7 +111,7 @@ Public Class Group8Tests
         Return vistas
     End Function
 
-    ''' <summary>The dispatcher's screen codes (FormStateHelpers.OpenScreenByCode) that open a group-8 screen: code, query mode, screen.</summary>
+    ''' <summary>The dispatcher's screen codes (FormStateHelpers.OpenScreenByCode) that open a record, lookup or consulta screen: code, query mode, screen.</summary>
     Private Shared Function CodigosDoDespacho() As List(Of Tuple(Of String, Boolean, String))
         Return New List(Of Tuple(Of String, Boolean, String)) From {
             Tuple.Create("#1276643488", False, "SearchResultsForm"),
@@ -177,9 +177,9 @@ Public Class Group8Tests
     End Function
 
     ''' <summary>
-    ''' The screens of group 8 in the build, as the dispatcher reaches them (My.Forms). Not here:
-    ''' BatchProcessForm: its designer makes a SearchForm4 (group 4), whose making asks ReportHelper
-    ''' (group 5, not in the build yet: its placeholder throws) after starting a refresh timer that
+    ''' The record, lookup and consulta screens in the build, as the dispatcher reaches them (My.Forms). Not here:
+    ''' BatchProcessForm: its designer makes a SearchForm4, whose making asks ReportHelper
+    ''' (not in the build yet: its placeholder throws) after starting a refresh timer that
     ''' would go on ticking.
     ''' </summary>
     Private Shared Function Telas() As List(Of Func(Of Form))
@@ -233,13 +233,13 @@ Public Class Group8Tests
     End Function
 
     ''' <summary>
-    ''' Every group-8 code of the dispatcher, as a Mestre user after the login: the access check runs
+    ''' Every record, lookup and consulta screen code of the dispatcher, as a Mestre user after the login: the access check runs
     ''' first and, with no licence restored (edition 0), refuses every catalogued screen with the
     ''' edition message (#1276683099; the CNAB import with the option message #1276683106). Codes
     ''' the catalogue does not list reach the screen.
     ''' </summary>
     <Fact>
-    Public Sub Despacho_TelasDoGrupo8_ParamNaLicencaOuAbrem()
+    Public Sub Despacho_TelasDeRegistroEConsulta_ParamNaLicencaOuAbrem()
         Dim sessao As String = AbrirSessao(UserRole.Mestre)
         Try
             Dim recusadas As Integer = 0, abertas As Integer = 0
@@ -280,7 +280,7 @@ Public Class Group8Tests
     End Sub
 
     ''' <summary>
-    ''' Each group-8 screen in the build opened the way the dispatcher opens it once the access check
+    ''' Each record, lookup and consulta screen in the build opened the way the dispatcher opens it once the access check
     ''' has passed (FormStateHelpers.ShowOrActivateForm with My.Forms). Every screen is made and shown;
     ''' the consulta screens stop in their first criteria change, where
     ''' FormStateHelpers.ApplyQueryStatusStyle reaches the status controls by hidden names (#1276643883).
@@ -595,7 +595,7 @@ Public Class Group8Tests
             Assert.True(tela.Visible)
             Assert.Contains(abrir, Function(t) t.Contains("#1276122639"))
             Dim erro As Exception = Nothing
-            ' The record number first: its 500 ms timer (wired since i14b) reloads the record and empties the grid.
+            ' The record number first: its 500 ms timer reloads the record and empties the grid.
             Mensagens(Sub()
                           tela.FilterBox.Text = "1"
                           Dim fim As Date = Now.AddSeconds(1)

@@ -1,7 +1,7 @@
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 7 (record editors and registers), through the program's own classes. The tests begin
+''' 004's record editors and registers, through the program's own classes. The tests begin
 ''' behind the licence check (its stand-in always refuses and the dispatcher then stops at the
 ''' edition message): they set up what the login would have set (the session's SQLite database made
 ''' here, the user's profile, the stored values, the licence manager) and open each editor the way
@@ -9,7 +9,7 @@ Imports Quadatro.Recursos
 ''' strings (StringResources placeholders), so a save or read reaches the database with a "#key"
 ''' name and fails there; each test shows how far the job got.
 ''' </summary>
-Public Class Group7Tests
+Public Class RecordEditorsTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 

@@ -1,13 +1,13 @@
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 8: RecordForm8 (document items, F_doc.ItensDocumento) and RecordForm6 (the record of
+''' 004: RecordForm8 (document items, F_doc.ItensDocumento) and RecordForm6 (the record of
 ''' three keys), through the program's own code, behind the licence check (session as the login
 ''' leaves it, no licence restored). Table, field and SQL texts are hidden strings (StringResources
 ''' placeholders): each lookup reaches the database with a "#key" text and the tests show how far
 ''' it gets.
 ''' </summary>
-Public Class Group8RecordTests
+Public Class RecordForms6And8Tests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 

@@ -2,14 +2,14 @@ Imports System.Reflection
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 5 (report engine), through the program's own classes. The tests begin behind the
+''' 004's report engine, through the program's own classes. The tests begin behind the
 ''' licence check (its stand-in always refuses): they set up what the login would have set (the
 ''' session's database, a SQLite file made here with the rows of the report, the company's stored
 ''' values, the licence object with no licence restored, the user's profile and the progress
 ''' popup). Where a hidden string (StringResources placeholder) stops a job, the test shows how far
 ''' it got; the message boxes the program shows on the way are closed and kept (Caixas).
 ''' </summary>
-Public Class Group5Tests
+Public Class ReportEngineTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 

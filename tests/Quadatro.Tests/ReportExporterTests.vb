@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 groups 5 and 2: the period's text files, through the program's own caller. ReportFilterForm6
+''' 004: the period's text files, through the program's own caller. ReportFilterForm6
 ''' (the fiscal export screen) hands the period to ReportExporter, which has InvoiceBuilder gather
 ''' the period's documents and hands them to the writer of the chosen mode: mode 2 TextReportWriter
 ''' (ExportWorkbook), mode 3 FiscalTextExporter (ExportDocument), mode 4 FiscalReportExporter
@@ -13,7 +13,7 @@ Imports Quadatro.Recursos
 ''' sale never reaches the files: each file holds what the writer writes for an empty period.
 ''' The files are zipped (or written) on the desktop, which the tests make where it is missing.
 ''' </summary>
-Public Class Group5ExportTests
+Public Class ReportExporterTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 
@@ -104,7 +104,7 @@ Public Class Group5ExportTests
     End Function
 
     ''' <summary>
-    ''' Export to text (issue 11; the screen's mode 2): ReportExporter.ExportWorkbook runs
+    ''' Export to text (the screen's mode 2): ReportExporter.ExportWorkbook runs
     ''' InvoiceBuilder and hands its data to TextReportWriter, which writes the period's file (its name
     ''' is a hidden string, #1275720375) and zips it on the desktop; the screen's message names the
     ''' zip. The sale written here is not in it: the builder's query of the period's sales is hidden
@@ -142,7 +142,7 @@ Public Class Group5ExportTests
     End Sub
 
     ''' <summary>
-    ''' The fiscal text file (issue 8; the screen's mode 3): ReportExporter.ExportDocument runs
+    ''' The fiscal text file (the screen's mode 3): ReportExporter.ExportDocument runs
     ''' InvoiceBuilder and hands its data to FiscalTextExporter, which writes the whole file of the
     ''' period (record keys and its name, #1275719693, are hidden strings) and zips it on the desktop.
     ''' With the builder's queries hidden the period is empty: the opening record, the company's

@@ -2,13 +2,13 @@ Imports System.Reflection
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 5: ReportForm (the numbered reports screen), opened as the program's dispatch opens it,
+''' 004: ReportForm (the numbered reports screen), opened as the program's dispatch opens it,
 ''' behind the licence check (its stand-in always refuses): the session is set up as the login and a
 ''' restored activation would leave it (a SQLite file made here with the rows, the administrator with
 ''' role Dba, edition Basica, which the catalogue asks of it). Where a hidden string stops the report,
 ''' the test shows how far it got.
 ''' </summary>
-Public Class Group5ReportFormTests
+Public Class ReportFormTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 
@@ -133,7 +133,7 @@ Public Class Group5ReportFormTests
 
     ''' <summary>
     ''' The view button asks for the print mode first (ReportHelper.SelectPrintMode shows
-    ''' PrintOptionsDialog, group 6). Answered with OK, the dialog hides itself in its own FormClosing,
+    ''' PrintOptionsDialog). Answered with OK, the dialog hides itself in its own FormClosing,
     ''' which under Mono leaves its result Cancel: no mode, so the screen comes back enabled and no
     ''' preview is made. (With a mode, the preview would get the report's hidden SQL.)
     ''' </summary>

@@ -1,12 +1,12 @@
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' Issue 21: the screens the code names under names no file declares, joined to the screens that
+''' The screens the code names under names no file declares, joined to the screens that
 ''' hold them (DriverListForm = DocumentSearchForm, DailySummaryForm = BalanceAdjustmentForm,
 ''' QueryForm26 = FreightReportForm), and ListViewerForm (in no file) opened by the dispatch. Each is
 ''' reached through its caller, behind the licence as a licensed login leaves it (Janelas).
 ''' </summary>
-Public Class PlaceholderJoinTests
+Public Class ScreenAliasesTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 

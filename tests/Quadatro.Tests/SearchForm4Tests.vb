@@ -2,10 +2,10 @@ Imports System.Reflection
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' Issue 44, group 2: SearchForm4 (the document screen), made as the program makes it, on a new
+''' SearchForm4 (the document screen), made as the program makes it, on a new
 ''' SQLite session; its private steps are called as the screen's buttons call them.
 ''' </summary>
-Public Class Issue44G2Tests
+Public Class SearchForm4Tests
 
     Private Shared Function Chama(alvo As Object, nome As String, ParamArray args() As Object) As Exception
         Dim metodo As MethodInfo = alvo.GetType().GetMethods(BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).First(Function(m) m.Name = nome AndAlso m.GetParameters().Length = args.Length)

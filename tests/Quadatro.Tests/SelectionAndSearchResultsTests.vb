@@ -2,10 +2,10 @@ Imports System.Reflection
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' Issue 44, group 3: SelectionForm (#1276647189) opened from the dispatcher, in the session a
+''' SelectionForm (#1276647189) opened from the dispatcher, in the session a
 ''' licensed login (Basica) leaves, on a SQLite file made here.
 ''' </summary>
-Public Class Issue44G3Tests
+Public Class SelectionAndSearchResultsTests
 
     ''' <summary>
     ''' Runs the action while a timer answers Yes to the message boxes, closes other dialogs and the

@@ -2,12 +2,12 @@ Imports Quadatro.Recursos
 Imports Xunit
 
 ''' <summary>
-''' 004 group 1: the options screen (SettingsForm), behind the licence as TestesGrupo1 opens the session: a new SQLite
+''' 004: the options screen (SettingsForm), behind the licence as TestesSessaoSemLicenca opens the session: a new SQLite
 ''' database as the program's database, the user's profile and the licence manager of a start that found no licence
 ''' (edition 0; no licence can be had here and no key is made).
 ''' </summary>
 <Collection("Sessao")>
-Public Class Group1SettingsTests
+Public Class SettingsFormTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 

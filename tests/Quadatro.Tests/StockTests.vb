@@ -3,14 +3,14 @@ Imports System.Windows.Forms
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004 group 4 (stock, products and item selection), through the program's own classes. The
+''' 004's stock classes (products and item selection), through the program's own classes. The
 ''' tests begin behind the licence check (its stand-in always refuses): they set up what the login
 ''' would have set (the session's database, a SQLite file made here, the company's stored values,
 ''' the licence object with no licence restored and the user's profile). Where a hidden string
 ''' (StringResources placeholder) stops a job, the test shows how far it got; the message boxes the
 ''' program shows on the way are closed and kept (Caixas).
 ''' </summary>
-Public Class Group4Tests
+Public Class StockTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 
@@ -146,7 +146,7 @@ Public Class Group4Tests
             Assert.Null(erro)
             Assert.Contains(vistas, Function(v) v.StartsWith("Informação"))
 
-            ' With the licence the login restores: the form's own set-up stops at group 5's
+            ' With the licence the login restores: the form's own set-up stops at
             ' ReportHelper (not in the build yet); the save passes the licence and the user's rights
             ' and stops at the database, whose table and field names are hidden strings: the error
             ' box of 001's database layer, and no product is written.

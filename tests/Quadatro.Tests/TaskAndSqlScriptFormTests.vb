@@ -1,7 +1,7 @@
 Imports Quadatro.Recursos
 
-''' <summary>Issue 44, group 4: the mends a user sees, through the program's own screens.</summary>
-Public Class Issue44G4Tests
+''' <summary>TaskForm and SqlScriptForm: what a user sees, through the program's own screens.</summary>
+Public Class TaskAndSqlScriptFormTests
 
     ''' <summary>
     ''' TaskForm: choosing the third kind ("Ambos") hides and unticks the urgent box, and choosing

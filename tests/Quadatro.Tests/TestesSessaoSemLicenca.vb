@@ -2,12 +2,13 @@ Imports Quadatro.Recursos
 Imports Xunit
 
 ''' <summary>
-''' The jobs of group 1 behind the licence check, through the program's own code. No licence can be
+''' The core jobs (main window, licence dialog, database schema, ConfigForm) behind the licence check,
+''' through the program's own code. No licence can be
 ''' had here (the licence server's stand-in refuses every activation, and no key is made), so the
 ''' session runs with the licence manager of a start that found no licence: edition 0.
 ''' </summary>
 <Collection("Sessao")>
-Public Class TestesGrupo1
+Public Class TestesSessaoSemLicenca
 
     Private Shared ReadOnly Areas As LicenseCatalog.ModuleKind() = {
         LicenseCatalog.ModuleKind.Administracao, LicenseCatalog.ModuleKind.Cadastros, LicenseCatalog.ModuleKind.Servicos,

@@ -1,10 +1,10 @@
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' Issue 44, group 5: XmlValidator's schema check, in the mode the NF-e builders call it with
+''' XmlValidator's schema check, in the mode the NF-e builders call it with
 ''' (FiscalTextWriter: Padrao).
 ''' </summary>
-Public Class Issue44G5Tests
+Public Class XmlValidatorTests
 
     ''' <summary>Malformed XML is refused with the parser's message in the error text.</summary>
     <Fact>
