@@ -7,7 +7,7 @@ Imports Quadatro.Recursos
 ''' (DatabaseLoginForm). CalendarReportForm is not here: its holiday check shows error boxes without
 ''' end (README, "Where hidden strings stop a job").
 ''' </summary>
-Public Class CrashFollowUpTests
+Public Class SearchResultsAndEntryEditFormTests
 
     Private ReadOnly saida As Abstractions.ITestOutputHelper
 

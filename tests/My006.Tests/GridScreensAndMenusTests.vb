@@ -5,7 +5,7 @@ Imports K = UserLicenceTable.LicenceKind
 ''' record search), About, and MainForm's own menus, on the test's SQLite database.
 ''' </summary>
 <Collection("UI")>
-Public Class MoreJobTests
+Public Class GridScreensAndMenusTests
 
     Public Sub New()
         Session.Enter()
