@@ -20,7 +20,7 @@ Public Class SearchForm4Tests
     ''' <summary>A save with a number too large for the record key fails, and the screen stays usable.</summary>
     <Fact>
     Public Sub GravarComNumeroGrandeDeixaATelaHabilitada()
-        Dim arquivo As String = AbrirSessaoSemLicenca("i44g2")
+        Dim arquivo As String = AbrirSessaoSemLicenca("documento")
         Try
             Dim tela As SearchForm4 = Nothing
             Caixas(Sub() tela = New SearchForm4())
@@ -39,7 +39,7 @@ Public Class SearchForm4Tests
     ''' <summary>With no payment type chosen, the hidden amount is not taken off the balance shown.</summary>
     <Fact>
     Public Sub SaldoIgnoraValorDoPagamentoSemTipo()
-        Dim arquivo As String = AbrirSessaoSemLicenca("i44g2")
+        Dim arquivo As String = AbrirSessaoSemLicenca("documento")
         Try
             Dim tela As SearchForm4 = Nothing
             Caixas(Sub() tela = New SearchForm4())

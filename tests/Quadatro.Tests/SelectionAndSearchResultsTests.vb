@@ -43,7 +43,7 @@ Public Class SelectionAndSearchResultsTests
     ''' </summary>
     <Fact>
     Public Sub SelectionForm_RetornoDeItens_ProdutoEmDuasLinhasVoltaUmaVez()
-        Dim arquivo As String = AbrirSessaoLicenciada("g44g3", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica)
+        Dim arquivo As String = AbrirSessaoLicenciada("selecao", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica)
         AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
         Try
             ComSim(Sub() FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276647189)))
@@ -71,7 +71,7 @@ Public Class SelectionAndSearchResultsTests
     ''' </summary>
     <Fact>
     Public Sub SearchResultsForm_AbrirOSubitem_AbreOItem()
-        Dim arquivo As String = AbrirSessaoLicenciada("g44g3", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Plus)
+        Dim arquivo As String = AbrirSessaoLicenciada("selecao", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Plus)
         AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
         Try
             ComSim(Sub() FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276643488)))

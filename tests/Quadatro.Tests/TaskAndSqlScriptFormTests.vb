@@ -9,7 +9,7 @@ Public Class TaskAndSqlScriptFormTests
     ''' </summary>
     <Fact>
     Public Sub TaskForm_TerceiroTipoEscondeEDesmarcaUrgente()
-        Dim arquivo As String = AbrirSessaoSemLicenca("i44g4")
+        Dim arquivo As String = AbrirSessaoSemLicenca("tarefa")
         Try
             Dim tela As TaskForm = Nothing
             Caixas(Sub()
@@ -31,7 +31,7 @@ Public Class TaskAndSqlScriptFormTests
     ''' <summary>SqlScriptForm: an RTF script run with the second print mode chosen is previewed in landscape.</summary>
     <Fact>
     Public Sub SqlScriptForm_SegundoModoImprimeRtfEmPaisagem()
-        Dim arquivo As String = AbrirSessaoSemLicenca("i44g4")
+        Dim arquivo As String = AbrirSessaoSemLicenca("tarefa")
         Try
             Dim tela As SqlScriptForm = Nothing
             Caixas(Sub() tela = New SqlScriptForm())
