@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004's finance classes (bank slips and billing), through the program's own classes. The tests
+''' 004's finance jobs (bank slips and billing), through the program's own classes. The tests
 ''' begin behind the licence check (its stand-in always refuses): they set up what the login would
 ''' have set (the session's database, a SQLite file made here). Where a hidden string
 ''' (StringResources placeholder) stops a job, the test shows how far it got; the message boxes the

@@ -10,7 +10,7 @@ Imports Org.BouncyCastle.Security
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004's fiscal classes (invoices and NF-e), through the program's own classes. The tests begin
+''' 004's fiscal jobs (invoices and NF-e), through the program's own classes. The tests begin
 ''' behind the licence check (its stand-in always refuses): they set up what the login would have
 ''' set (the open database of the session, a SQLite file made here). Every job stops at a hidden
 ''' string (StringResources placeholders) or at a class not in the build; each test shows where.

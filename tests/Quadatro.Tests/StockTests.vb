@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Quadatro.Recursos
 
 ''' <summary>
-''' 004's stock classes (products and item selection), through the program's own classes. The
+''' 004's stock jobs (products and item selection), through the program's own classes. The
 ''' tests begin behind the licence check (its stand-in always refuses): they set up what the login
 ''' would have set (the session's database, a SQLite file made here, the company's stored values,
 ''' the licence object with no licence restored and the user's profile). Where a hidden string
