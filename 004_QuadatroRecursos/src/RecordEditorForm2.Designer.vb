@@ -683,7 +683,7 @@ Partial Class RecordEditorForm2
     Friend WithEvents TemplateCombo As System.Windows.Forms.ComboBox
     Friend WithEvents TemplateLabel As System.Windows.Forms.Label
 
-    ' Controls and accessors the code uses that no designer declared (group 7).
+    ' Controls and accessors the code uses that no designer declared.
     Friend WithEvents gbCampos As New System.Windows.Forms.GroupBox
     Friend WithEvents gbString As New System.Windows.Forms.GroupBox
     Friend WithEvents gbTables As New System.Windows.Forms.GroupBox
