@@ -1,7 +1,7 @@
 ''' <summary>
 ''' SelectionForm opens AppHost.AppSession.AddressForm as the address dialog (LoadAddress, Confirmed,
 ''' Street...). AddressForm is the country register; the address dialog of the editors is ClientRecord
-''' (AppHost.AppSession.AddressEditor / vru). These names fail, so the mismatch shows where it is used.
+''' (AppHost.AppSession.AddressEditor). These names fail, so the mismatch shows where it is used.
 ''' </summary>
 Partial Public Class AddressForm
 

@@ -55,10 +55,6 @@ Partial Friend NotInheritable Class AppHost
             My.Forms.MainForm = value
         End Sub
 
-        Public Function vsy() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
         Public Function GetOpenWindows() As MainForm
             Return My.Forms.MainForm
         End Function
@@ -464,12 +460,12 @@ Partial Friend NotInheritable Class AppHost
         Public Sub Finish(ByVal value As Object)
         End Sub
 
-        ' Names the report engine uses for the print preview: vte() is the preview the
+        ' Names the report engine uses for the print preview: GetPrintPreview() is the preview the
         ' report builders add pages to (AddPage, ConfigureSource: PrintPreviewForm's members);
         ' ClosePreview(Nothing) drops the preview's default instance, as ReleasePrintPreview.
 
         ' Names ReportForm3 opens its lookup screens by (the same screens as the names the stock and
-        ' report screens use: RecordEditForm17, vkv, vlm).
+        ' report screens use: RecordEditForm17, GetRecordEditForm8, GetCategoryLookupForm).
         Public Function GetRecordEditForm17() As RecordEditForm17
             Return My.Forms.RecordEditForm17
         End Function
@@ -490,19 +486,13 @@ Partial Friend NotInheritable Class AppHost
         ''' <summary>The screen ReportForm7 opens on a row of its first report (CodeBox): the edit
         ''' screen the dispatch pairs with ReportForm7 under the same code (#1276646485), as
         ''' ReportForm6 opens RecordForm9, its pair.</summary>
-        Public Function vnh() As RecordEditForm9
+        Public Function RecordEditForm9() As RecordEditForm9
             Return My.Forms.RecordEditForm9
-        End Function
-
-        ''' <summary>The customer screen ReportForm8 opens on a row (GetClientCodeBox): the edit screen the
-        ''' dispatch pairs with ReportForm8 under the same code (#1276643792).</summary>
-        Public Function vlv() As RecordEditForm10
-            Return My.Forms.RecordEditForm10
         End Function
 
         ''' <summary>The chart window ReportForm8 fills (Initialize, pqd, ShowDialog; set to Nothing to drop
         ''' it): ChartBuilder, the chart the other report screens fill through the same pqd.</summary>
-        Public Property vsb As ChartBuilder
+        Public Property ChartBuilder As ChartBuilder
             Get
                 Return My.Forms.ChartBuilder
             End Get
@@ -510,13 +500,6 @@ Partial Friend NotInheritable Class AppHost
                 My.Forms.ChartBuilder = value
             End Set
         End Property
-
-        ''' <summary>The customer selection screen ReportForm7 opens on a row's reference (screen code
-        ''' #1276647189, whose edit screen in the dispatch is SelectionForm: ReferenceTextBox,
-        ''' LoadCustomerData).</summary>
-        Public Function vmv() As SelectionForm
-            Return My.Forms.SelectionForm
-        End Function
 
         ' Screens ReportForm4 opens on a row of the ledger (by the row's module; the others are named with
         ' the record, lookup and consulta screens' names).
@@ -557,7 +540,7 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        ' Names the report, query and print screens use. The short names (vte, vnm, ...) are read from the
+        ' Names the report, query and print screens use. The names (GetPrintPreview, RecordEditorForm5, ...) are read from the
         ' callers: the form each one's result is cast to (klo) or the members used on it.
         Public Property ContractForm2 As ContractForm2
             Get
@@ -732,64 +715,16 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.MainForm
         End Function
 
-        Public Function vkt() As RecordForm
-            Return My.Forms.RecordForm
-        End Function
-
-        Public Function vkv() As RecordEditForm8
-            Return My.Forms.RecordEditForm8
-        End Function
-
-        Public Function vkw() As RecordEditForm12
-            Return My.Forms.RecordEditForm12
-        End Function
-
-        Public Function vlm() As CategoryLookupForm
-            Return My.Forms.CategoryLookupForm
-        End Function
-
-        Public Function vlo() As RecordMaintenanceForm5
-            Return My.Forms.RecordMaintenanceForm5
-        End Function
-
-        Public Function vls() As RecordEditForm2
-            Return My.Forms.RecordEditForm2
-        End Function
-
-        Public Function vlu() As FichaEditForm
+        Public Function FichaEditForm() As FichaEditForm
             Return My.Forms.FichaEditForm
         End Function
 
-        Public Function vmg() As ItemRegistrationForm2
-            Return My.Forms.ItemRegistrationForm2
-        End Function
-
-        Public Function vml() As EntryForm2
+        Public Function EntryForm2() As EntryForm2
             Return My.Forms.EntryForm2
         End Function
 
-        Public Function vmz() As ProductForm
-            Return My.Forms.ProductForm
-        End Function
-
-        Public Function vna() As RecordEditor
-            Return My.Forms.RecordEditor
-        End Function
-
-        Public Function vnj() As RecordEditForm17
-            Return My.Forms.RecordEditForm17
-        End Function
-
-        Public Function vnl() As RecordEditForm
+        Public Function RecordEditForm() As RecordEditForm
             Return My.Forms.RecordEditForm
-        End Function
-
-        Public Function vnm() As RecordEditorForm5
-            Return My.Forms.RecordEditorForm5
-        End Function
-
-        Public Function vnq() As RecordForm6
-            Return My.Forms.RecordForm6
         End Function
 
         ''' <summary>The print preview window.</summary>
@@ -857,8 +792,8 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        ' Names the record editors use (AddressEditor / vru = the address dialog ClientRecord; PreviewForm /
-        ' vte = the print preview; the window-list names = the main window).
+        ' Names the record editors use (AddressEditor = the address dialog ClientRecord; PreviewForm /
+        ' GetPrintPreview = the print preview; the window-list names = the main window).
         Public Property AddressEditor As ClientRecord
             Get
                 Return My.Forms.ClientRecord
@@ -1044,14 +979,6 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.PrintPreviewForm
         End Function
 
-        Public Function vru() As ClientRecord
-            Return My.Forms.ClientRecord
-        End Function
-
-        Public Function vte() As PrintPreviewForm
-            Return My.Forms.PrintPreviewForm
-        End Function
-
         Public Sub SetAccountForm(ByVal value As AccountForm)
             My.Forms.AccountForm = value
         End Sub
@@ -1201,24 +1128,20 @@ Partial Friend NotInheritable Class AppHost
         End Function
 
         ''' <summary>ConsultaForm's record form: callers cast it to RecordForm14 and fill its shortCodeInput.</summary>
-        Public Function vnu() As RecordForm14
+        Public Function RecordForm14() As RecordForm14
             Return My.Forms.RecordForm14
         End Function
 
         ''' <summary>LookupForm5's record form: callers cast it to RecordEditForm15 and fill its CodeEntryBox.</summary>
-        Public Function vkx() As RecordEditForm15
+        Public Function RecordEditForm15() As RecordEditForm15
             Return My.Forms.RecordEditForm15
         End Function
 
         ' Obfuscated names of record forms, read from the form each caller casts the same
         ' instance to right beside (FormHost.klo(CType(frm, X))) or from the members it fills.
-        ''' <summary>ConsultaForm8's editor: its caption key (1276646352) is the one ItemSelectionForm opens RecordEditorForm10 with.</summary>
-        Public Function vnt() As RecordEditorForm10
-            Return My.Forms.RecordEditorForm10
-        End Function
 
         ''' <summary>SearchForm's record editor: the dispatcher pairs SearchForm (query) with RecordForm8 (edit) under one code (#1276647273); RecordForm8 has ProductBox and LoadRecord.</summary>
-        Public ReadOnly Property vmw As RecordForm8
+        Public ReadOnly Property RecordForm8 As RecordForm8
             Get
                 Return My.Forms.RecordForm8
             End Get
@@ -1231,19 +1154,11 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        Public Function vmi() As RecordEditorForm3
-            Return My.Forms.RecordEditorForm3
-        End Function
-
-        Public Function vlq() As EntryEditForm
+        Public Function EntryEditForm() As EntryEditForm
             Return My.Forms.EntryEditForm
         End Function
 
-        Public Function vng() As RegistryForm
-            Return My.Forms.RegistryForm
-        End Function
-
-        ''' <summary>The product form (caption "Produto"; its PhoneBox is filled, as through vmz).</summary>
+        ''' <summary>The product form (caption "Produto"; its PhoneBox is filled, as through ProductForm).</summary>
         Public ReadOnly Property MasterFormAtivo As ProductForm
             Get
                 Return My.Forms.ProductForm

@@ -11,7 +11,7 @@ Public NotInheritable Class CadastroForm
         '
         ' Libera os recursos que o Formulário pode estar usando.
         '
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
         Dispose()
     End Sub
 
@@ -20,7 +20,7 @@ Public NotInheritable Class CadastroForm
         ' Realiza a configuração inicial da Tela.
         '
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276958693), 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
         Initialize(False)
     End Sub
 
@@ -131,10 +131,10 @@ Public NotInheritable Class CadastroForm
     Public Sub EditEnderecoPrincipal(ByVal am As System.Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkEnderecoPrincipal.LinkClicked
         ' The address dialog instance is shared. It is reinitialised and refilled from this
         ' address before each use, so values from an earlier call do not carry over.
-        AppHost.AppSession.vru().Initialize(False)
-        AppHost.AppSession.vru().CarregaEndereco(enderecoCobranca.Rua, enderecoCobranca.Numero, enderecoCobranca.Complemento, enderecoCobranca.Bairro, enderecoCobranca.Cidade, enderecoCobranca.CEP, enderecoCobranca.UF, enderecoCobranca.Pais, enderecoCobranca.Obs, enderecoCobranca.CodigoIBGE, StringResources.GetCachedString(1276939663))
-        AppHost.AppSession.vru().ShowDialog(Me)
-        Dim dados As ClientRecord = AppHost.AppSession.vru()
+        AppHost.AppSession.AddressEditor().Initialize(False)
+        AppHost.AppSession.AddressEditor().CarregaEndereco(enderecoCobranca.Rua, enderecoCobranca.Numero, enderecoCobranca.Complemento, enderecoCobranca.Bairro, enderecoCobranca.Cidade, enderecoCobranca.CEP, enderecoCobranca.UF, enderecoCobranca.Pais, enderecoCobranca.Obs, enderecoCobranca.CodigoIBGE, StringResources.GetCachedString(1276939663))
+        AppHost.AppSession.AddressEditor().ShowDialog(Me)
+        Dim dados As ClientRecord = AppHost.AppSession.AddressEditor()
         ' The fields are copied only when the dialog reports a confirmed edit. Otherwise the
         ' address in memory and its box stay as they were.
         If dados.vtz() Then
@@ -162,10 +162,10 @@ Public NotInheritable Class CadastroForm
     ' Controla o acionamento do endereço de Entrega.
     '
     Public Sub EditEnderecoSecundario(ByVal am As System.Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkEnderecoSecundario.LinkClicked
-        AppHost.AppSession.vru().Initialize(False)
-        AppHost.AppSession.vru().CarregaEndereco(enderecoEntrega.Rua, enderecoEntrega.Numero, enderecoEntrega.Complemento, enderecoEntrega.Bairro, enderecoEntrega.Cidade, enderecoEntrega.CEP, enderecoEntrega.UF, enderecoEntrega.Pais, enderecoEntrega.Obs, enderecoEntrega.CodigoIBGE, StringResources.GetCachedString(1276939663))
-        AppHost.AppSession.vru().ShowDialog(Me)
-        Dim dados As ClientRecord = AppHost.AppSession.vru()
+        AppHost.AppSession.AddressEditor().Initialize(False)
+        AppHost.AppSession.AddressEditor().CarregaEndereco(enderecoEntrega.Rua, enderecoEntrega.Numero, enderecoEntrega.Complemento, enderecoEntrega.Bairro, enderecoEntrega.Cidade, enderecoEntrega.CEP, enderecoEntrega.UF, enderecoEntrega.Pais, enderecoEntrega.Obs, enderecoEntrega.CodigoIBGE, StringResources.GetCachedString(1276939663))
+        AppHost.AppSession.AddressEditor().ShowDialog(Me)
+        Dim dados As ClientRecord = AppHost.AppSession.AddressEditor()
         If dados.vtz() Then
             enderecoEntrega.Rua = dados.vub()
             enderecoEntrega.Numero = dados.Numero
@@ -300,12 +300,12 @@ Public NotInheritable Class CadastroForm
             Select Case opcao
                 Case 1
                     ReportHelper.ShowPrintPreview(NORRARA.Visual.ModosImpressao.Impressora)
-                    AppHost.AppSession.vte().AddPage(relatorio.BuildCompanyDataReport(False, False), relatorio.BuildCompanyDataReport(True, False), True, False)
+                    AppHost.AppSession.GetPrintPreview().AddPage(relatorio.BuildCompanyDataReport(False, False), relatorio.BuildCompanyDataReport(True, False), True, False)
                     relatorio = Nothing
                     ReportHelper.FinishPrintOutput(NORRARA.Visual.ModosImpressao.Impressora, True, False, False, String.Empty, False)
                 Case 2
                     ReportHelper.ShowPrintPreview(NORRARA.Visual.ModosImpressao.Visualizacao)
-                    AppHost.AppSession.vte().AddPage(relatorio.BuildCompanyDataReport(False, True), String.Empty, True, False)
+                    AppHost.AppSession.GetPrintPreview().AddPage(relatorio.BuildCompanyDataReport(False, True), String.Empty, True, False)
                     relatorio = Nothing
                     ReportHelper.FinishPrintOutput(NORRARA.Visual.ModosImpressao.Visualizacao, True, False, False, String.Empty, False)
             End Select

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The address dialog the record editors open (My.Forms.ClientRecord, also AppHost.AppSession.vru /
+''' The address dialog the record editors open (My.Forms.ClientRecord, also AppHost.AppSession.AddressEditor /
 ''' AddressEditor): it is filled with one address (CarregaEndereco and its other names), edited, and
 ''' read back field by field once Confirmado. Written from its callers: no class of the sources
 ''' holds it.

@@ -54,11 +54,11 @@ Public NotInheritable Class ConsultaForm
     End Sub
     Private Sub ConsultaForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon("ConsultaProdutoFormula.ico", 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Me.Initialize(False)
     End Sub
     Private Sub ConsultaForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Me.Dispose()
     End Sub
     Public Sub Initialize(Optional ByVal reload As Boolean = False)
@@ -98,7 +98,7 @@ Public NotInheritable Class ConsultaForm
         If isPrinting Then
             ' This column list matches the one in binder.Fill. Change both together so the
             ' printout and the grid show the same columns.
-            AppHost.AppSession.vte().ConfigureSource("General..PRODUTO",
+            AppHost.AppSession.GetPrintPreview().ConfigureSource("General..PRODUTO",
                     sql,
                     New String() {"grid", New String("@"c, 40) & ("RIGHT(Codigo_Completo_Produto, 40)" & " AS " & """" & "Código" & """"), "descricao" & " AS " & """" & "Descrição" & """", "codigo" & " AS " & """" & "Código" & """"},
                     String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
@@ -116,23 +116,23 @@ TratarErro:
         Dim frm As Form
         ' A negative row opens the record form without filling in a code.
         If row < 0 Then
-            frm = AppHost.AppSession.vnu()
+            frm = AppHost.AppSession.RecordForm14()
             FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, "Posicione o cursor sobre o item a ser selecionado.", 0, System.Windows.Forms.DialogResult.None)
             AppHost.AppSession.klo(DirectCast(frm, RecordForm14))
             Exit Sub
         End If
         Select Case Val(BranchComboBox.Text)
             Case 0
-                frm = AppHost.AppSession.vnu()
+                frm = AppHost.AppSession.RecordForm14()
                 Dim selected As Boolean = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, "Posicione o cursor sobre o item a ser selecionado.", 0, System.Windows.Forms.DialogResult.None)
                 AppHost.AppSession.klo(DirectCast(frm, RecordForm14))
                 If selected Then
                     ' The code comes from column 0 of the grid's current row, not from the row
                     ' argument. It is filled only when ShowOrActivateForm returns True.
-                    AppHost.AppSession.vnu().shortCodeInput.Text = DetailGrid.TextMatrix(DetailGrid.Row, 0)
+                    AppHost.AppSession.RecordForm14().shortCodeInput.Text = DetailGrid.TextMatrix(DetailGrid.Row, 0)
                 End If
             Case Else
-                frm = AppHost.AppSession.vnu()
+                frm = AppHost.AppSession.RecordForm14()
                 FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, "Posicione o cursor sobre o item a ser selecionado.", 0, System.Windows.Forms.DialogResult.None)
                 AppHost.AppSession.klo(DirectCast(frm, RecordForm14))
         End Select

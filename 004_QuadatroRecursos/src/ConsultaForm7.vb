@@ -26,11 +26,11 @@ Partial Public NotInheritable Class ConsultaForm7
 
     Private Sub ConsultaForm7_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon("RelPacientes.ico", 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Me.Initialize()
     End Sub
     Private Sub ConsultaForm7_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         ' After this Dispose, the instance cannot be shown again, so a new form is needed to
         ' reopen the screen.
         MyBase.Dispose()
@@ -187,7 +187,7 @@ Partial Public NotInheritable Class ConsultaForm7
             ' New String("@"c, n) builds n at-signs ahead of the shared suffix. For example, 10
             ' gives @@@@@@@@@@. Exit Sub skips Fill, so the grid keeps its previous rows in
             ' preview mode.
-            AppHost.AppSession.vte().ConfigureSource(StringResources.GetCachedString(1275763773), sSql, _
+            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1275763773), sSql, _
                 New String() {StringResources.GetCachedString(1276829225), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1275763783), _
                               StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1275763783), _
                               New String("@"c, 10) & StringResources.GetCachedString(1276641638), New String("@"c, 30) & StringResources.GetCachedString(1276641638), _
@@ -233,7 +233,7 @@ L0:
         sSql = sSql & StringResources.GetCachedString(1275762866) & sWHERE & StringResources.GetCachedString(1275763159)
         sSql = sSql & StringResources.GetCachedString(1276644595) & sOrderBy
         If VisualizarTela Then
-            AppHost.AppSession.vte().ConfigureSource(StringResources.GetCachedString(1275762944), sSql, _
+            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1275762944), sSql, _
                 New String() {CStr(-1), CStr(-1), StringResources.GetCachedString(1276829225), StringResources.GetCachedString(1276829242), _
                               StringResources.GetCachedString(1275763783), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1275763783), _
                               New String("@"c, 10) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1275763019), _
@@ -271,7 +271,7 @@ L0:
         sOrderBy = FormStateHelpers.JoinCheckedItemNames(ResultList, True, String.Empty)
         sSql = StringResources.GetCachedString(1275766300) & sWHERE & StringResources.GetCachedString(1275766553) & sOrderBy
         If VisualizarTela Then
-            AppHost.AppSession.vte().ConfigureSource(StringResources.GetCachedString(1275766620), sSql, _
+            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1275766620), sSql, _
                 New String() {StringResources.GetCachedString(1275765889), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276479501)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
@@ -290,13 +290,13 @@ L0:
     Public Sub OpenClientLookup(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) _
         Handles ClientLink.LinkClicked
         Dim oHost As AppHost.FormHost = AppHost.AppSession
-        Dim frmTela As System.Windows.Forms.Form = oHost.vnm()
+        Dim frmTela As System.Windows.Forms.Form = oHost.RecordEditorForm5()
         ' CType throws if the returned form is not a RecordEditorForm5. The client code is passed
         ' to the opened screen only when bOk is True, even if the code box is empty.
         Dim bOk As Boolean = FormStateHelpers.ShowOrActivateForm(frmTela, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.Normal, System.Windows.Forms.DialogResult.None)
         oHost.klo(CType(frmTela, RecordEditorForm5))
         If bOk Then
-            AppHost.AppSession.vnm().__ne1df2de1f8a5f074dfad31ab().Text = ClientCodeBox.Text
+            AppHost.AppSession.RecordEditorForm5().__ne1df2de1f8a5f074dfad31ab().Text = ClientCodeBox.Text
         End If
     End Sub
 
@@ -316,13 +316,13 @@ L0:
     Public Sub OpenItemLookup(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) _
         Handles ItemLink.LinkClicked
         Dim oHost As AppHost.FormHost = AppHost.AppSession
-        Dim frmTela As System.Windows.Forms.Form = oHost.vmi()
+        Dim frmTela As System.Windows.Forms.Form = oHost.RecordEditorForm3()
         Dim bOk As Boolean = FormStateHelpers.ShowOrActivateForm(frmTela, False, False, True, True, StringResources.GetCachedString(1276646052), DialogMode.Normal, System.Windows.Forms.DialogResult.None)
         ' CType throws if the returned form is not a RecordEditorForm3. The item code is passed on
         ' only when bOk is True.
         oHost.klo(CType(frmTela, RecordEditorForm3))
         If bOk Then
-            AppHost.AppSession.vmi().__n6eed9cfbf6ce60ecfe8c486d().Text = ItemCodeBox.Text
+            AppHost.AppSession.RecordEditorForm3().__n6eed9cfbf6ce60ecfe8c486d().Text = ItemCodeBox.Text
         End If
     End Sub
 
@@ -360,22 +360,22 @@ L0:
         Dim oHost As AppHost.FormHost
         If Qtde < 0 Then
             oHost = AppHost.AppSession
-            frmTela = oHost.vlq()
+            frmTela = oHost.EntryEditForm()
             FormStateHelpers.ShowOrActivateForm(frmTela, False, False, True, True, "Rua", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
             oHost.klo(CType(frmTela, EntryEditForm))
         Else
             Select Case ReportTypeCombo.SelectedIndex
                 Case 0, 1
                     oHost = AppHost.AppSession
-                    frmTela = oHost.vlq()
+                    frmTela = oHost.EntryEditForm()
                     Dim bOk As Boolean = FormStateHelpers.ShowOrActivateForm(frmTela, False, False, True, True, "Rua", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
                     oHost.klo(CType(frmTela, EntryEditForm))
                     If bOk Then
-                        AppHost.AppSession.vlq().Id.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
+                        AppHost.AppSession.EntryEditForm().Id.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
                     End If
                 Case Else
                     oHost = AppHost.AppSession
-                    frmTela = oHost.vlq()
+                    frmTela = oHost.EntryEditForm()
                     FormStateHelpers.ShowOrActivateForm(frmTela, False, False, True, True, "Rua", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
                     oHost.klo(CType(frmTela, EntryEditForm))
             End Select

@@ -68,14 +68,14 @@ Partial Public NotInheritable Class ConsultaForm8
     Private Sub ConsultaForm8_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
         Initialize()
 
     End Sub
 
     Private Sub ConsultaForm8_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
         MyBase.Dispose()
 
     End Sub
@@ -111,7 +111,7 @@ Partial Public NotInheritable Class ConsultaForm8
         Dim cf As String = StringResources.GetCachedString(1275675892) & ce & StringResources.GetCachedString(1276644595) & cm
 
         If mbVisualizacao Then
-            AppHost.AppSession.vte().ConfigureSource("pessoas",
+            AppHost.AppSession.GetPrintPreview().ConfigureSource("pessoas",
                                                      cf,
                                                      New String() {"PAC_PES.PES_CODI", New String("@"c, 40) & " WHERE PES_CODI = ''"},
                                                      String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
@@ -131,17 +131,17 @@ TrataErro:
         On Error Resume Next
         ' A negative column opens the editor without filling a code.
         If iCol < 0 Then
-            FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vnt, False, False, True, True,
+            FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm10, False, False, True, True,
                                                 StringResources.GetCachedString(1276646352), DialogMode.Normal, DialogResult.None)
         Else
             Select Case Val(Me.GetFilterCombo.Text)
                 Case 0
                     ' The code from column 0 of the current row is filled only when the editor
                     ' opens.
-                    If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vnt, False, False, True, True,
-                                                           StringResources.GetCachedString(1276646352), DialogMode.Normal, DialogResult.None) Then AppHost.AppSession.vnt.GetCodeBox.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
+                    If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm10, False, False, True, True,
+                                                           StringResources.GetCachedString(1276646352), DialogMode.Normal, DialogResult.None) Then AppHost.AppSession.RecordEditorForm10.GetCodeBox.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
                 Case Else
-                    FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vnt, False, False, True, True,
+                    FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm10, False, False, True, True,
                                                         StringResources.GetCachedString(1276646352), DialogMode.Normal, DialogResult.None)
             End Select
         End If

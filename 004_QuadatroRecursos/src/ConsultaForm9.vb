@@ -67,7 +67,7 @@ Public NotInheritable Class ConsultaForm9
 	Handles MyBase.Load
 		Me.Icon() = ResourceLoader.LoadIcon("Consultas", 0)
 		Call NORRARA.Visual.Forms.Foco(Me.txtArqXLS, True, True)
-		Call AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+		Call AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 		Call Me.Initialize(False)
 	End Sub
 	''' -----------------------------------------------------------------------------
@@ -79,7 +79,7 @@ Public NotInheritable Class ConsultaForm9
 	''' -----------------------------------------------------------------------------
 	Private Sub SeleciomentoTabelas_Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) _
 	   Handles MyBase.FormClosed
-		AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+		AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 		Call MyBase.Dispose()
 	End Sub
 	''' -----------------------------------------------------------------------------
@@ -120,7 +120,7 @@ Public NotInheritable Class ConsultaForm9
 		Dim stCampos As String = FormStateHelpers.JoinCheckedItemNames(lsvConsultas, True, String.Empty)
 		Dim SQL As String = "SELECT RowLabelNum, Codigo_Papel_Meta, " & stWhere & " FROM (" & stCampos
 		If xCallFromInclude Then
-			With AppHost.AppSession.vte
+			With AppHost.AppSession.GetPrintPreview
 				.ConfigureSource("Áreas Jurídicas", SQL,
 						 New String() {"&Papel", New String("@"c, 40) & " AS Papel"},
 						 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
@@ -146,14 +146,14 @@ ErroMontaSQL:
 		Select Case iMode
 			' A negative mode only shows the confirmation and sends no value back.
 			Case Is < 0
-				Call FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vkv, False, False, True, True, "Confirma Esta Seleção?",
+				Call FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.GetRecordEditForm8, False, False, True, True, "Confirma Esta Seleção?",
 				DialogMode.Normal, System.Windows.Forms.DialogResult.None)
 			Case Else
 				Select Case Val(cboImportados.Text)
 					Case 0
-						If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vkv, False, False, True, True, "Confirma Esta Seleção?",
+						If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.GetRecordEditForm8, False, False, True, True, "Confirma Esta Seleção?",
 						DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
-							With AppHost.AppSession.vkv
+							With AppHost.AppSession.GetRecordEditForm8
 								' Column 0 of the current row is written back, and only after the
 								' confirmation returns True.
 								.__n1468e43124befd82f1a15d69.Text =
@@ -161,7 +161,7 @@ ErroMontaSQL:
 							End With
 						End If
 					Case Else
-						Call FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vkv, False, False, True, True, "Confirma Esta Seleção?",
+						Call FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.GetRecordEditForm8, False, False, True, True, "Confirma Esta Seleção?",
 						DialogMode.Normal, System.Windows.Forms.DialogResult.None)
 				End Select
 		End Select

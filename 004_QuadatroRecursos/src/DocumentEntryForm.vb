@@ -345,12 +345,12 @@ Partial Public NotInheritable Class DocumentEntryForm
     Private Sub DocumentEntryForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
         AbrirButton.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1277127616), 0)
-        AppHost.AppSession.vsy.RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Text, Name, False)
         Initialize(False)
     End Sub
 
     Private Sub DocumentEntryForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy.RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Text, Name, False)
         MyBase.Dispose()
     End Sub
 
@@ -401,8 +401,8 @@ Partial Public NotInheritable Class DocumentEntryForm
     End Sub
 
     Public Sub OpenClienteLink(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkCliente.LinkClicked
-        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vkv, False, False, True, True, StringResources.GetCachedString(1276643818), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.vkv.__n1468e43124befd82f1a15d69().Text = CodigoDocBox.Text
+        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.GetRecordEditForm8, False, False, True, True, StringResources.GetCachedString(1276643818), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
+            AppHost.AppSession.GetRecordEditForm8.__n1468e43124befd82f1a15d69().Text = CodigoDocBox.Text
         End If
     End Sub
 
@@ -413,14 +413,14 @@ Partial Public NotInheritable Class DocumentEntryForm
     End Sub
 
     Public Sub OpenContaLink(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkFornecedor.LinkClicked
-        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vlm, False, False, True, True, StringResources.GetCachedString(1276643678), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.vlm.CodeTextBox.Text = CodigoItemBox.Text
+        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.GetCategoryLookupForm, False, False, True, True, StringResources.GetCachedString(1276643678), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
+            AppHost.AppSession.GetCategoryLookupForm.CodeTextBox.Text = CodigoItemBox.Text
         End If
     End Sub
 
     Public Sub OpenProdutoLink(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkCodigo.LinkClicked
-        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vnm, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.vnm.__ne1df2de1f8a5f074dfad31ab().Text = ContaBox.Text
+        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm5, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
+            AppHost.AppSession.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab().Text = ContaBox.Text
         End If
     End Sub
 
@@ -583,7 +583,7 @@ Partial Public NotInheritable Class DocumentEntryForm
             relatorio = New ReportBuilder2()
             If escolha = 1 Then
                 ReportHelper.ShowPrintPreview(NORRARA.Visual.ModosImpressao.Grafico)
-                Dim visualizador As PrintPreviewForm = AppHost.AppSession.vte
+                Dim visualizador As PrintPreviewForm = AppHost.AppSession.GetPrintPreview
                 primeiroTexto = relatorio.BuildPrintReport(CInt(Val(CodigoDocBox.Text)), SerieBox.Text, NumeroBox.Text, CInt(Val(CodigoAlvoBox.Text)), False, NORRARA.Visual.ModosImpressao.Grafico)
                 segundoTexto = relatorio.BuildPrintReport(CInt(Val(CodigoDocBox.Text)), SerieBox.Text, NumeroBox.Text, CInt(Val(CodigoAlvoBox.Text)), True, NORRARA.Visual.ModosImpressao.Grafico)
                 confirmar = True
@@ -592,7 +592,7 @@ Partial Public NotInheritable Class DocumentEntryForm
                 ReportHelper.FinishPrintOutput(NORRARA.Visual.ModosImpressao.Grafico, True, False, False, String.Empty, False)
             ElseIf escolha = 2 Then
                 ReportHelper.ShowPrintPreview(NORRARA.Visual.ModosImpressao.Texto)
-                Dim visualizador As PrintPreviewForm = AppHost.AppSession.vte
+                Dim visualizador As PrintPreviewForm = AppHost.AppSession.GetPrintPreview
                 primeiroTexto = relatorio.BuildPrintReport(CInt(Val(CodigoDocBox.Text)), SerieBox.Text, NumeroBox.Text, CInt(Val(CodigoAlvoBox.Text)), False, NORRARA.Visual.ModosImpressao.Texto)
                 segundoTexto = String.Empty
                 confirmar = True

@@ -229,13 +229,13 @@ Public NotInheritable Class ItemRegistrationForm
     Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
 
-        Call AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        Call AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Me.Initialize(False)
     End Sub
 
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Call AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        Call AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Call MyBase.Dispose()
     End Sub
 

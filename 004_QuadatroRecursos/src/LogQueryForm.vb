@@ -101,13 +101,13 @@ Public NotInheritable Class LogQueryForm
 
 	Private Sub Action_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276956933), 0)
-		AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+		AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
 		Initialize()
 	End Sub
 
 	Private Sub act_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-		AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+		AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
 		MyBase.Dispose()
 	End Sub

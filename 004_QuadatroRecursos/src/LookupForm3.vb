@@ -86,12 +86,12 @@ Partial Public NotInheritable Class LookupForm3
     'Configurações iniciais sobre o formulário 
     Private Sub LookupForm3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Me.Name, False)
         Initialize(False)
     End Sub
 
     Private Sub LookupForm3_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 
@@ -136,7 +136,7 @@ Partial Public NotInheritable Class LookupForm3
         If blVisualizar Then
             ' The preview and the grid get the same six-entry format array, so keep both calls in
             ' step when changing either.
-            Dim frmVisualizar As PrintPreviewForm = AppHost.AppSession.vte()
+            Dim frmVisualizar As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
             frmVisualizar.ConfigureSource(StringResources.GetCachedString(1275777646), SQL_Principal, New String() {StringResources.GetCachedString(1276834912), New String("@"c, 30) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276834912), New String("@"c, 38) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276856608) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276856608) & ReportHelper.BuildDelimiterText(True)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             vGrade.Fill(StringResources.GetCachedString(1275777646), SQL_Principal, New String() {StringResources.GetCachedString(1276834912), New String("@"c, 30) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276834912), New String("@"c, 38) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276856608) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276856608) & ReportHelper.BuildDelimiterText(True)}, True, True, Nothing)
@@ -151,12 +151,12 @@ ErrorHandler:
     'Subrotina responsável por levantar o formulário do código informado
     Public Sub OnClearLinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         Dim oHost As AppHost.FormHost = AppHost.AppSession
-        Dim frm As System.Windows.Forms.Form = oHost.vmz()
+        Dim frm As System.Windows.Forms.Form = oHost.ProductForm()
         Dim blAberto As Boolean = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276646325), DialogMode.Normal, DialogResult.None)
         ' klo is called whether or not the form opened; the code is copied only when it did.
         oHost.klo(CType(frm, ProductForm))
         If blAberto Then
-            AppHost.AppSession.vmz().PhoneBox.Text = CodeBox.Text
+            AppHost.AppSession.ProductForm().PhoneBox.Text = CodeBox.Text
         End If
     End Sub
 
@@ -177,24 +177,24 @@ ErrorHandler:
         ' A negative row opens the registration form without passing a key.
         If vLinha < 0 Then
             oHost = AppHost.AppSession
-            frm = oHost.vng()
+            frm = oHost.RegistryForm()
             FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276646727), DialogMode.Normal, DialogResult.None)
             oHost.klo(CType(frm, RegistryForm))
         Else
             Select Case Val(GetCompanyCombo.Text)
                 Case 0
                     oHost = AppHost.AppSession
-                    frm = oHost.vng()
+                    frm = oHost.RegistryForm()
                     Dim blAberto As Boolean = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276646727), DialogMode.Normal, DialogResult.None)
                     oHost.klo(CType(frm, RegistryForm))
                     If blAberto Then
                         ' The key comes from column 0 of the current grid row, not from vLinha.
-                        AppHost.AppSession.vng().GetKeyBox.Text = GetDetailGrid.TextMatrix(GetDetailGrid.Row, 0)
+                        AppHost.AppSession.RegistryForm().GetKeyBox.Text = GetDetailGrid.TextMatrix(GetDetailGrid.Row, 0)
                     End If
                 ' For a nonzero company, the form opens without a key.
                 Case Else
                     oHost = AppHost.AppSession
-                    frm = oHost.vng()
+                    frm = oHost.RegistryForm()
                     FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276646727), DialogMode.Normal, DialogResult.None)
                     oHost.klo(CType(frm, RegistryForm))
             End Select

@@ -107,12 +107,12 @@ Public NotInheritable Class LookupForm5
 
     Private Sub Formulario_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Initialize()
     End Sub
 
     Private Sub Formulario_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 
@@ -160,21 +160,21 @@ Public NotInheritable Class LookupForm5
         Dim blnAberto As Boolean
 
         If intLinha < 0 Then
-            objForm = AppHost.AppSession.vkx()
+            objForm = AppHost.AppSession.RecordEditForm15()
             objResult = DialogResult.None
             FormStateHelpers.ShowOrActivateForm(objForm, False, False, True, True, StringResources.GetCachedString(1276643831), CType(0, DialogMode), objResult)
             AppHost.AppSession.klo(CType(objForm, RecordEditForm15))
         Else
             Select Case Val(TypeCombo.Text)
                 Case 0
-                    objForm = AppHost.AppSession.vkx()
+                    objForm = AppHost.AppSession.RecordEditForm15()
                     objResult = DialogResult.None
                     blnAberto = FormStateHelpers.ShowOrActivateForm(objForm, False, False, True, True, StringResources.GetCachedString(1276643831), CType(0, DialogMode), objResult)
                     AppHost.AppSession.klo(CType(objForm, RecordEditForm15))
                     If blnAberto = True Then _
-                        AppHost.AppSession.vkx().CodeEntryBox.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
+                        AppHost.AppSession.RecordEditForm15().CodeEntryBox.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
                 Case Else
-                    objForm = AppHost.AppSession.vkx()
+                    objForm = AppHost.AppSession.RecordEditForm15()
                     objResult = DialogResult.None
                     FormStateHelpers.ShowOrActivateForm(objForm, False, False, True, True, StringResources.GetCachedString(1276643831), CType(0, DialogMode), objResult)
                     AppHost.AppSession.klo(CType(objForm, RecordEditForm15))
@@ -240,7 +240,7 @@ Public NotInheritable Class LookupForm5
         If blnEXecConsulta = True Then
             ' The column definitions here must match the grid branch so that the report and the
             ' grid show the same columns.
-            AppHost.AppSession.vte().ConfigureSource(StringResources.GetCachedString(1276538134), strSQL, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277068487), StringResources.GetCachedString(1277068487), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276538134), strSQL, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277068487), StringResources.GetCachedString(1277068487), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             aoConsultaOut.Fill(StringResources.GetCachedString(1276538134), strSQL, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277068487), StringResources.GetCachedString(1277068487), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True)}, True, True, Nothing)
         End If
@@ -258,14 +258,14 @@ pegaerro:
         Dim objResult As DialogResult
         Dim blnAberto As Boolean
 
-        objForm = AppHost.AppSession.vkv()
+        objForm = AppHost.AppSession.GetRecordEditForm8()
         objResult = DialogResult.None
         blnAberto = FormStateHelpers.ShowOrActivateForm(objForm, False, False, True, True, StringResources.GetCachedString(1276643818), CType(0, DialogMode), objResult)
         AppHost.AppSession.klo(CType(objForm, RecordEditForm8))
 
         If blnAberto Then
             ' The code is copied only when the screen reports that it was opened.
-            AppHost.AppSession.vkv().__n1468e43124befd82f1a15d69().Text = CodeTextBox.Text
+            AppHost.AppSession.GetRecordEditForm8().__n1468e43124befd82f1a15d69().Text = CodeTextBox.Text
         End If
     End Sub
 

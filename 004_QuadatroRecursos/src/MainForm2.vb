@@ -307,7 +307,7 @@ Partial Public NotInheritable Class MainForm2
     picDatabase.Image = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276960952),
                                   32).ToBitmap
 
-    AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text,
+    AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text,
                            Me.Name,
                            False)
     Me.Initialize(False)
@@ -316,7 +316,7 @@ Partial Public NotInheritable Class MainForm2
 
   Private Sub OnFormClosed(ByVal sender As Object,
                    ByVal e As System.Windows.Forms.FormClosedEventArgs)
-    AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+    AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
     Me.Dispose()
   End Sub
 

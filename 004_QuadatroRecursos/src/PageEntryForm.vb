@@ -5,13 +5,13 @@ Partial Public NotInheritable Class PageEntryForm
     Private Sub PageEntryForm_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Adiciona o ícone ao formulário
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
 
         Call Initialize()
     End Sub
 
     Private Sub PageEntryForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
         ' Exclui formulário da tela
         MyBase.Dispose()
     End Sub

@@ -13,18 +13,18 @@ Public NotInheritable Class PageQueryForm
         On Error Resume Next
 
         If bobFalha < 0 Then
-            FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vml, False, False, True, True, StringResources.GetCachedString(1276647397), DialogMode.Normal, System.Windows.Forms.DialogResult.None)
+            FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.EntryForm2, False, False, True, True, StringResources.GetCachedString(1276647397), DialogMode.Normal, System.Windows.Forms.DialogResult.None)
         Else
             ' The row's year (column 0) and month (column 1) are copied into the opened form only
             ' when the year text yields 0 under Val.
             Select Case Val(YearCombo.Text)
                 Case 0
-                    If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vml, False, False, True, True, StringResources.GetCachedString(1276647397), DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
-                        AppHost.AppSession.vml.YearBox.Text = Val(DataGrid.TextMatrix(DataGrid.Row, 0))
-                        AppHost.AppSession.vml.MonthBox.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(AppHost.AppSession.vml.MonthBox, Val(DataGrid.TextMatrix(DataGrid.Row, 1)), True, True)
+                    If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.EntryForm2, False, False, True, True, StringResources.GetCachedString(1276647397), DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
+                        AppHost.AppSession.EntryForm2.YearBox.Text = Val(DataGrid.TextMatrix(DataGrid.Row, 0))
+                        AppHost.AppSession.EntryForm2.MonthBox.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(AppHost.AppSession.EntryForm2.MonthBox, Val(DataGrid.TextMatrix(DataGrid.Row, 1)), True, True)
                     End If
                 Case Else
-                    FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vml, False, False, True, True, StringResources.GetCachedString(1276647397), DialogMode.Normal, System.Windows.Forms.DialogResult.None)
+                    FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.EntryForm2, False, False, True, True, StringResources.GetCachedString(1276647397), DialogMode.Normal, System.Windows.Forms.DialogResult.None)
             End Select
         End If
 
@@ -49,7 +49,7 @@ Public NotInheritable Class PageQueryForm
 
         If _toPrint Then
 
-            AppHost.AppSession.vte.ConfigureSource(StringResources.GetCachedString(1276184307), _sql, _
+            AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276184307), _sql, _
                                 {StringResources.GetCachedString(1276676932), StringResources.GetCachedString(1276944192), StringResources.GetCachedString(1276881001)}, "", -1, _
                                 False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
@@ -64,7 +64,7 @@ verr:   Call NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)          '
 
     Private Sub PageQueryForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Initialize()
 
     End Sub
@@ -150,7 +150,7 @@ verr:   Call NORRARA.Geral.ExibeErros(Err.GetException, String.Empty)          '
     End Sub
 
     Private Sub PageQueryForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 End Class

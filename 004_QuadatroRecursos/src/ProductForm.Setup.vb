@@ -79,12 +79,12 @@ Partial Public NotInheritable Class ProductForm
     ''' </summary>
     Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Me.Name, False)
         Initialize(False)
     End Sub
 
     Private Sub OnFormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Me.Name, False)
         ' After closing, this instance is disposed and cannot be shown again; a new instance is
         ' needed.
         MyBase.Dispose()

@@ -63,12 +63,12 @@ Public NotInheritable Class QueryForm10
 
     Private Sub QueryForm10_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon("res/PIC.ICO", 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
         Initialize(False)
     End Sub
 
     Private Sub QueryForm10_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
         MyBase.Dispose()
     End Sub
 
@@ -102,7 +102,7 @@ Public NotInheritable Class QueryForm10
         If vVisualizar Then
             ' Preview only sets up the report source; FinishPrintOutput in Consultar(Boolean)
             ' produces the output afterwards.
-            AppHost.AppSession.vte().ConfigureSource("Grupo", rCampos, {"CODGRUPO", New String("@"c, 40) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.GetPrintPreview().ConfigureSource("Grupo", rCampos, {"CODGRUPO", New String("@"c, 40) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
         End If
         vEditor.Fill("Grupo", rCampos, {"CODGRUPO", New String("@"c, 40) & StringResources.GetCachedString(1276641638)}, True, True, Nothing)

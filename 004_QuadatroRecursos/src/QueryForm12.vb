@@ -37,13 +37,13 @@ Public NotInheritable Class QueryForm12
     Private Sub QueryForm12_Load(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
         Call Visual.Forms.Foco(txtBuscas, True, True)
-        Call My.Forms.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        Call My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Call Me.Initialize(False)
     End Sub
 
     Private Sub QueryForm12_FormClosed(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Call My.Forms.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        Call My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Call MyBase.Dispose()
     End Sub
 #End Region

@@ -31,14 +31,14 @@ Public NotInheritable Class QueryForm14
     Private Sub QueryForm14_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Replaces the icon assigned in the designer.
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         ' Runs without force, so a later outside call does nothing unless it passes True.
         Me.Initialize(False)
     End Sub
 
     Private Sub QueryForm14_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         ' The form disposes itself once closed, so this instance cannot be shown again; reopening
         ' needs a new instance.
@@ -342,47 +342,47 @@ Public NotInheritable Class QueryForm14
     End Sub
 
     ''' <summary>
-    ''' Opens or activates the screen returned by vnm and copies ClientCodeBox into it only if
-    ''' ShowOrActivateForm reports it opened. The cast requires vnm to return a RecordEditorForm5;
+    ''' Opens or activates the screen returned by RecordEditorForm5 and copies ClientCodeBox into it only if
+    ''' ShowOrActivateForm reports it opened. The cast requires it to return a RecordEditorForm5;
     ''' any other type throws InvalidCastException here.
     ''' </summary>
     Public Sub OpenClientSearch(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ServiceLink.LinkClicked
         Dim host As AppHost.FormHost = AppHost.AppSession
-        Dim frm As System.Windows.Forms.Form = host.vnm()
+        Dim frm As System.Windows.Forms.Form = host.RecordEditorForm5()
         Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276646232), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
         host.klo(CType(frm, RecordEditorForm5))
         If opened Then
-            AppHost.AppSession.vnm().__ne1df2de1f8a5f074dfad31ab().Text = Me.ClientCodeBox.Text
+            AppHost.AppSession.RecordEditorForm5().__ne1df2de1f8a5f074dfad31ab().Text = Me.ClientCodeBox.Text
         End If
     End Sub
 
     Public Sub OpenCodeSearch(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ExtraLink.LinkClicked
         Dim host As AppHost.FormHost = AppHost.AppSession
-        Dim frm As System.Windows.Forms.Form = host.vkv()
+        Dim frm As System.Windows.Forms.Form = host.GetRecordEditForm8()
         Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276643818), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
         host.klo(CType(frm, RecordEditForm8))
         If opened Then
-            AppHost.AppSession.vkv().__n1468e43124befd82f1a15d69().Text = Me.CodeBox.Text
+            AppHost.AppSession.GetRecordEditForm8().__n1468e43124befd82f1a15d69().Text = Me.CodeBox.Text
         End If
     End Sub
 
     Public Sub OpenContractSearch(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ContractLink.LinkClicked
         Dim host As AppHost.FormHost = AppHost.AppSession
-        Dim frm As System.Windows.Forms.Form = host.vna()
+        Dim frm As System.Windows.Forms.Form = host.RecordEditor()
         Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276646083), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
         host.klo(CType(frm, RecordEditor))
         If opened Then
-            AppHost.AppSession.vna().PrimaryCodeBox.Text = Me.ContractCodeBox.Text
+            AppHost.AppSession.RecordEditor().PrimaryCodeBox.Text = Me.ContractCodeBox.Text
         End If
     End Sub
 
     Public Sub OpenServiceSearch(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ClientLink.LinkClicked
         Dim host As AppHost.FormHost = AppHost.AppSession
-        Dim frm As System.Windows.Forms.Form = host.vlm()
+        Dim frm As System.Windows.Forms.Form = host.GetCategoryLookupForm()
         Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276643678), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
         host.klo(CType(frm, CategoryLookupForm))
         If opened Then
-            AppHost.AppSession.vlm().CodeTextBox.Text = Me.ServiceCodeBox.Text
+            AppHost.AppSession.GetCategoryLookupForm().CodeTextBox.Text = Me.ServiceCodeBox.Text
         End If
     End Sub
 
@@ -392,11 +392,11 @@ Public NotInheritable Class QueryForm14
     ''' </summary>
     Public Sub OpenListSearch(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles CodeLink.LinkClicked
         Dim host As AppHost.FormHost = AppHost.AppSession
-        Dim frm As System.Windows.Forms.Form = host.vnj()
+        Dim frm As System.Windows.Forms.Form = host.RecordEditForm17()
         Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276646650), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
         host.klo(CType(frm, RecordEditForm17))
         If opened AndAlso Me.ListCombo.Text <> StringResources.GetCachedString(1276644933) Then
-            AppHost.AppSession.vnj().GetCodeBox().Text = FormStateHelpers.TrimAtDelimiter(Me.ListCombo.Text, True)
+            AppHost.AppSession.RecordEditForm17().GetCodeBox().Text = FormStateHelpers.TrimAtDelimiter(Me.ListCombo.Text, True)
         End If
     End Sub
 
@@ -450,7 +450,7 @@ Public NotInheritable Class QueryForm14
         ' A negative row only opens the screen, with nothing filled.
         If row < 0 Then
             host = AppHost.AppSession
-            frm = host.vnq()
+            frm = host.RecordForm6()
             FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276643702), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
             host.klo(CType(frm, RecordForm6))
         Else
@@ -461,60 +461,60 @@ Public NotInheritable Class QueryForm14
                 ' reads the last column.
                 Case 0, 3
                     host = AppHost.AppSession
-                    frm = host.vnq()
+                    frm = host.RecordForm6()
                     opened = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276643702), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
                     host.klo(CType(frm, RecordForm6))
                     If opened Then
-                        AppHost.AppSession.vnq().GetNotesTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
-                        AppHost.AppSession.vnq().GetDescriptionTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
+                        AppHost.AppSession.RecordForm6().GetNotesTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
+                        AppHost.AppSession.RecordForm6().GetDescriptionTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
                         If Val(Me.ModeCombo.Text) = 0 Then
-                            AppHost.AppSession.vnq().GetSearchTextBox().Text = CStr(Val(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 7)))
+                            AppHost.AppSession.RecordForm6().GetSearchTextBox().Text = CStr(Val(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 7)))
                         Else
                             ' Mode 3 reads its number from the last column after two replacements.
                             ' Val then takes only the leading number, so any text the replacements
                             ' miss cuts the value short.
-                            AppHost.AppSession.vnq().GetSearchTextBox().Text = CStr(Val(Replace(Replace(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, Me.ResultGrid.Cols - 1), StringResources.GetCachedString(1276645193), String.Empty), StringResources.GetCachedString(1276644587), StringResources.GetCachedString(1276644595))))
+                            AppHost.AppSession.RecordForm6().GetSearchTextBox().Text = CStr(Val(Replace(Replace(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, Me.ResultGrid.Cols - 1), StringResources.GetCachedString(1276645193), String.Empty), StringResources.GetCachedString(1276644587), StringResources.GetCachedString(1276644595))))
                         End If
                         ' Called only after all three boxes are filled.
-                        AppHost.AppSession.vnq().LoadRecord()
+                        AppHost.AppSession.RecordForm6().LoadRecord()
                     End If
                 Case 6
                     host = AppHost.AppSession
-                    frm = host.vnq()
+                    frm = host.RecordForm6()
                     opened = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276643702), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
                     host.klo(CType(frm, RecordForm6))
                     If opened Then
-                        AppHost.AppSession.vnq().GetNotesTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
-                        AppHost.AppSession.vnq().GetDescriptionTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
-                        AppHost.AppSession.vnq().GetSearchTextBox().Text = CStr(Val(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 5)))
-                        AppHost.AppSession.vnq().LoadRecord()
+                        AppHost.AppSession.RecordForm6().GetNotesTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
+                        AppHost.AppSession.RecordForm6().GetDescriptionTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
+                        AppHost.AppSession.RecordForm6().GetSearchTextBox().Text = CStr(Val(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 5)))
+                        AppHost.AppSession.RecordForm6().LoadRecord()
                     End If
                 Case 1
                     host = AppHost.AppSession
-                    frm = host.vnq()
+                    frm = host.RecordForm6()
                     opened = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276643702), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
                     host.klo(CType(frm, RecordForm6))
                     If opened Then
-                        AppHost.AppSession.vnq().GetNotesTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
-                        AppHost.AppSession.vnq().GetDescriptionTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
-                        AppHost.AppSession.vnq().GetSearchTextBox().Text = CStr(Val(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 3)))
-                        AppHost.AppSession.vnq().LoadRecord()
+                        AppHost.AppSession.RecordForm6().GetNotesTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
+                        AppHost.AppSession.RecordForm6().GetDescriptionTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
+                        AppHost.AppSession.RecordForm6().GetSearchTextBox().Text = CStr(Val(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 3)))
+                        AppHost.AppSession.RecordForm6().LoadRecord()
                     End If
                 Case 2
                     host = AppHost.AppSession
-                    frm = host.vnq()
+                    frm = host.RecordForm6()
                     opened = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276643702), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
                     host.klo(CType(frm, RecordForm6))
                     If opened Then
-                        AppHost.AppSession.vnq().GetNotesTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
-                        AppHost.AppSession.vnq().GetDescriptionTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
-                        AppHost.AppSession.vnq().GetSearchTextBox().Text = CStr(Val(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 5)))
-                        AppHost.AppSession.vnq().LoadRecord()
+                        AppHost.AppSession.RecordForm6().GetNotesTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
+                        AppHost.AppSession.RecordForm6().GetDescriptionTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
+                        AppHost.AppSession.RecordForm6().GetSearchTextBox().Text = CStr(Val(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 5)))
+                        AppHost.AppSession.RecordForm6().LoadRecord()
                     End If
                 ' Modes 4 and 5 open the screen without filling it.
                 Case Else
                     host = AppHost.AppSession
-                    frm = host.vnq()
+                    frm = host.RecordForm6()
                     opened = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276643702), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
                     host.klo(CType(frm, RecordForm6))
             End Select
@@ -578,7 +578,7 @@ Public NotInheritable Class QueryForm14
         If Me.showPreview Then
             ' Preview and grid take the same title and column list. Change both together,
             ' including the '@' run lengths (28 and 31 here).
-            AppHost.AppSession.vte().ConfigureSource(StringResources.GetCachedString(1276591851), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277048789), New String("@"c, 28) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1277051744), StringResources.GetCachedString(1276830526) & ReportHelper.BuildPaddedUnitText(True, True), New String("@"c, 31) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276181513)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276591851), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277048789), New String("@"c, 28) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1277051744), StringResources.GetCachedString(1276830526) & ReportHelper.BuildPaddedUnitText(True, True), New String("@"c, 31) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276181513)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             Me.resultBinder.Fill(StringResources.GetCachedString(1276591851), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277048789), New String("@"c, 28) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1277051744), StringResources.GetCachedString(1276830526) & ReportHelper.BuildPaddedUnitText(True, True), New String("@"c, 31) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276181513)}, True, True, Nothing)
         End If
@@ -637,7 +637,7 @@ L0:
         ssSql = ssSql & StringResources.GetCachedString(1276644595) & ssordem
 
         If Me.showPreview Then
-            AppHost.AppSession.vte().ConfigureSource(StringResources.GetCachedString(1276590218), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276590293), StringResources.GetCachedString(1276829242), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), New String("@"c, 26) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276830526) & ReportHelper.BuildPaddedUnitText(True, True), StringResources.GetCachedString(1277035333)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276590218), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276590293), StringResources.GetCachedString(1276829242), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), New String("@"c, 26) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276830526) & ReportHelper.BuildPaddedUnitText(True, True), StringResources.GetCachedString(1277035333)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             ' Nine columns. ResultGrid_DblClick reads column 3 for this mode.
             Me.resultBinder.Fill(StringResources.GetCachedString(1276590218), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276590293), StringResources.GetCachedString(1276829242), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), New String("@"c, 26) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276830526) & ReportHelper.BuildPaddedUnitText(True, True), StringResources.GetCachedString(1277035333)}, True, True, Nothing)
@@ -714,7 +714,7 @@ L0:
         ssSql = ssSql & StringResources.GetCachedString(1276644595) & ssordem
 
         If Me.showPreview Then
-            AppHost.AppSession.vte().ConfigureSource(StringResources.GetCachedString(1276593969), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277038934), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276829225), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276593969), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277038934), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276829225), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             ' ResultGrid_DblClick reads column 5 for this mode.
             Me.resultBinder.Fill(StringResources.GetCachedString(1276593969), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277038934), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276829225), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True)}, True, True, Nothing)
@@ -770,7 +770,7 @@ L0:
         ssSql = ssSql & StringResources.GetCachedString(1276644595) & ssordem
 
         If Me.showPreview Then
-            AppHost.AppSession.vte().ConfigureSource(StringResources.GetCachedString(1276592455), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277038934), New String("@"c, 21) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276149530), New String("@"c, 15) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277051744), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 22) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276592455), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277038934), New String("@"c, 21) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276149530), New String("@"c, 15) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277051744), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 22) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             ' Thirteen columns. ResultGrid_DblClick reads the last one for this mode, so adding a
             ' column at the end changes what it reads.
@@ -861,7 +861,7 @@ L0:
         ' Only a preview shows the built text. A grid run still performs the updates above and
         ' leaves ResultGrid untouched.
         If Me.showPreview Then
-            AppHost.AppSession.vte().AddPage(sbs.ToString(), String.Empty, True, False)
+            AppHost.AppSession.GetPrintPreview().AddPage(sbs.ToString(), String.Empty, True, False)
         End If
         sbs = Nothing
         Exit Sub
@@ -916,7 +916,7 @@ L0:
         ssSql = ssSql & StringResources.GetCachedString(1276644595) & ssordem
 
         If Me.showPreview Then
-            AppHost.AppSession.vte().ConfigureSource(StringResources.GetCachedString(1276595184), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277048789), New String("@"c, 28) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1277051744), StringResources.GetCachedString(1276830526) & ReportHelper.BuildPaddedUnitText(True, True), New String("@"c, 31) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276181513)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276595184), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277048789), New String("@"c, 28) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1277051744), StringResources.GetCachedString(1276830526) & ReportHelper.BuildPaddedUnitText(True, True), New String("@"c, 31) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276181513)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             ' Eleven columns. Double-clicking in mode 5 does not read from the grid.
             Me.resultBinder.Fill(StringResources.GetCachedString(1276595184), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277048789), New String("@"c, 28) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1277051744), StringResources.GetCachedString(1276830526) & ReportHelper.BuildPaddedUnitText(True, True), New String("@"c, 31) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276181513)}, True, True, Nothing)
@@ -989,7 +989,7 @@ L0:
         ssSql = ssSql & StringResources.GetCachedString(1276644595) & ssordem
 
         If Me.showPreview Then
-            AppHost.AppSession.vte().ConfigureSource(StringResources.GetCachedString(1276598045), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277048789), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276830526) & ReportHelper.BuildPaddedUnitText(True, True), New String("@"c, 40) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276598045), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277048789), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276830526) & ReportHelper.BuildPaddedUnitText(True, True), New String("@"c, 40) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             Me.resultBinder.Fill(StringResources.GetCachedString(1276598045), ssSql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277048789), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276830526) & ReportHelper.BuildPaddedUnitText(True, True), New String("@"c, 40) & StringResources.GetCachedString(1276641638)}, True, True, Nothing)
         End If

@@ -78,12 +78,12 @@ Partial Public NotInheritable Class QueryForm17
 
     Private Sub vgForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon("GraficosVerdes.ico", 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Me.Name, False)
         Call Initialize(False)
     End Sub
 
     Private Sub vgForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 
@@ -158,7 +158,7 @@ Partial Public NotInheritable Class QueryForm17
         If vbConsultada Then
             ' Keep this column array identical to the one passed to Fill, so preview and grid show
             ' the same columns.
-            AppHost.AppSession.vte().ConfigureSource("NAFFPerdasOrig", vSelect, _
+            AppHost.AppSession.GetPrintPreview().ConfigureSource("NAFFPerdasOrig", vSelect, _
                 New String() {"Num_Ordem", "CD_Posto", New String("@"c, 40) & "|", New String("@"c, 20) & "|", "Num_Ordem", "Data_Perda", "Status", New String("@"c, 16) & "|"}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
@@ -181,35 +181,35 @@ Trata_Erro:
     ''' </summary>
     Public Sub OnNumberFromLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles CodeFromLink.LinkClicked
         Dim vHost As AppHost.FormHost = AppHost.AppSession
-        Dim vTela As System.Windows.Forms.Form = vHost.vkt()
+        Dim vTela As System.Windows.Forms.Form = vHost.RecordForm()
         Dim vResult As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
         Dim vOk As Boolean = FormStateHelpers.ShowOrActivateForm(vTela, False, False, True, True, "btndata2", 0, vResult)
         vHost.klo(CType(vTela, RecordForm))
         If vOk Then
             ' The code is copied only when the form was shown or activated successfully.
-            AppHost.AppSession.vkt().CodeTextBox.Text = CodeFromBox.Text
+            AppHost.AppSession.RecordForm().CodeTextBox.Text = CodeFromBox.Text
         End If
     End Sub
 
     Public Sub OnNumberToLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles NumberToLink.LinkClicked
         Dim vHost As AppHost.FormHost = AppHost.AppSession
-        Dim vTela As System.Windows.Forms.Form = vHost.vnm()
+        Dim vTela As System.Windows.Forms.Form = vHost.RecordEditorForm5()
         Dim vResult As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
         Dim vOk As Boolean = FormStateHelpers.ShowOrActivateForm(vTela, False, False, True, True, "btndata1", 0, vResult)
         vHost.klo(CType(vTela, RecordEditorForm5))
         If vOk Then
-            AppHost.AppSession.vnm().__ne1df2de1f8a5f074dfad31ab.Text = NumberToBox.Text
+            AppHost.AppSession.RecordEditorForm5().__ne1df2de1f8a5f074dfad31ab.Text = NumberToBox.Text
         End If
     End Sub
 
     Public Sub OnCodeFromLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles NumberFromLink.LinkClicked
         Dim vHost As AppHost.FormHost = AppHost.AppSession
-        Dim vTela As System.Windows.Forms.Form = vHost.vlo()
+        Dim vTela As System.Windows.Forms.Form = vHost.RecordMaintenance()
         Dim vResult As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
         Dim vOk As Boolean = FormStateHelpers.ShowOrActivateForm(vTela, False, False, True, True, "btndata3", 0, vResult)
         vHost.klo(CType(vTela, RecordMaintenanceForm5))
         If vOk Then
-            AppHost.AppSession.vlo().CodeBox.Text = NumberFromBox.Text
+            AppHost.AppSession.RecordMaintenance().CodeBox.Text = NumberFromBox.Text
         End If
     End Sub
 
@@ -235,7 +235,7 @@ Trata_Erro:
         ' A negative column opens the sheet without passing a code.
         If Col < 0 Then
             Dim vHost As AppHost.FormHost = AppHost.AppSession
-            vTela = vHost.vlu()
+            vTela = vHost.FichaEditForm()
             vResult = System.Windows.Forms.DialogResult.None
             FormStateHelpers.ShowOrActivateForm(vTela, False, False, True, True, "btnFicha", 0, vResult)
             vHost.klo(CType(vTela, FichaEditForm))
@@ -243,18 +243,18 @@ Trata_Erro:
             Select Case Val(StatusCombo.Text)
                 Case 0
                     Dim vHost As AppHost.FormHost = AppHost.AppSession
-                    vTela = vHost.vlu()
+                    vTela = vHost.FichaEditForm()
                     vResult = System.Windows.Forms.DialogResult.None
                     Dim vOk As Boolean = FormStateHelpers.ShowOrActivateForm(vTela, False, False, True, True, "btnFicha", 0, vResult)
                     vHost.klo(CType(vTela, FichaEditForm))
                     If vOk Then
                         ' This uses the grid's current Row rather than Lin, and reads column 0,
                         ' which the column arrays list as Num_Ordem.
-                        AppHost.AppSession.vlu().FichaCode.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
+                        AppHost.AppSession.FichaEditForm().FichaCode.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
                     End If
                 Case Else
                     Dim vHost As AppHost.FormHost = AppHost.AppSession
-                    vTela = vHost.vlu()
+                    vTela = vHost.FichaEditForm()
                     vResult = System.Windows.Forms.DialogResult.None
                     Dim vOk As Boolean = FormStateHelpers.ShowOrActivateForm(vTela, False, False, True, True, "btnFicha", 0, vResult)
                     vHost.klo(CType(vTela, FichaEditForm))

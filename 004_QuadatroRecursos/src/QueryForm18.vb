@@ -63,12 +63,12 @@ Partial Public NotInheritable Class QueryForm18
 
     Private Sub QueryForm18_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon("Templates.gif", 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Initialize(False)
     End Sub
 
     Private Sub QueryForm18_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 
@@ -93,7 +93,7 @@ Partial Public NotInheritable Class QueryForm18
         StrWhere = "" & Ordenacao & "" & Fera
 
         If FEstaImpresso Then
-            Dim TabelaRel As PrintPreviewForm = AppHost.AppSession.vte()
+            Dim TabelaRel As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
             TabelaRel.ConfigureSource("Feriados", StrWhere, New String() {"Feriados", New String("@"c, 40) & "", "", "", "", "Dados1", "Dados1", "", "Dados1"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             OClasseAcoes.Fill("Feriados", StrWhere, New String() {"Feriados", New String("@"c, 40) & "", "", "", "", "Dados1", "Dados1", "", "Dados1"}, True, True, Nothing)
@@ -111,22 +111,22 @@ Chave:
         Dim Tela As Form
         If Linha < 0 Then
             Host = AppHost.AppSession
-            Tela = Host.vnl()
+            Tela = Host.RecordEditForm()
             FormStateHelpers.ShowOrActivateForm(Tela, False, False, True, True, "", DialogMode.Normal, DialogResult.None)
             Host.klo(CType(Tela, RecordEditForm))
         Else
             Select Case Val(SearchCombo.Text)
                 Case 0
                     Host = AppHost.AppSession
-                    Tela = Host.vnl()
+                    Tela = Host.RecordEditForm()
                     Dim Abriu As Boolean = FormStateHelpers.ShowOrActivateForm(Tela, False, False, True, True, "", DialogMode.Normal, DialogResult.None)
                     Host.klo(CType(Tela, RecordEditForm))
                     If Abriu Then
-                        AppHost.AppSession.vnl().codeTextBox.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
+                        AppHost.AppSession.RecordEditForm().codeTextBox.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
                     End If
                 Case Else
                     Host = AppHost.AppSession
-                    Tela = Host.vnl()
+                    Tela = Host.RecordEditForm()
                     FormStateHelpers.ShowOrActivateForm(Tela, False, False, True, True, "", DialogMode.Normal, DialogResult.None)
                     Host.klo(CType(Tela, RecordEditForm))
             End Select

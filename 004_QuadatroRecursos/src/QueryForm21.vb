@@ -65,14 +65,14 @@ Partial Public NotInheritable Class QueryForm21
         Me.Icon = ResourceLoader.LoadIcon("Consultas", 0)
 
         '1 - aplica instância do form
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         '2 - inicializa componentes do form
         Me.Initialize(False)
     End Sub
 
     Private Sub QueryForm21_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Dispose()
     End Sub
 
@@ -125,7 +125,7 @@ Partial Public NotInheritable Class QueryForm21
         ' se grid estiver vazia, abre página principal
         If Row < 0 Then
 
-            vForm = AppHost.AppSession.vkw()
+            vForm = AppHost.AppSession.RecordEditForm12()
             FormStateHelpers.ShowOrActivateForm(vForm, False, False, True, True, "Produto", 0, DialogResult.None)
             AppHost.AppSession.klo(CType(vForm, RecordEditForm12))
 
@@ -133,17 +133,17 @@ Partial Public NotInheritable Class QueryForm21
 
             Select Case Val(Me.SourceCombo.Text)
                 Case 0
-                    vForm = AppHost.AppSession.vkw()
+                    vForm = AppHost.AppSession.RecordEditForm12()
                     vAberto = FormStateHelpers.ShowOrActivateForm(vForm, False, False, True, True, "Produto", 0, DialogResult.None)
                     AppHost.AppSession.klo(CType(vForm, RecordEditForm12))
                     If vAberto Then
                         ' The code is copied only when the editor was actually shown. It reads the
                         ' grid's current row, not the Row argument.
-                        AppHost.AppSession.vkw().CodeBox.Text = DetailGrid.TextMatrix(DetailGrid.Row, 0)
+                        AppHost.AppSession.RecordEditForm12().CodeBox.Text = DetailGrid.TextMatrix(DetailGrid.Row, 0)
                     End If
 
                 Case Else
-                    vForm = AppHost.AppSession.vkw()
+                    vForm = AppHost.AppSession.RecordEditForm12()
                     vAberto = FormStateHelpers.ShowOrActivateForm(vForm, False, False, True, True, "Produto", 0, DialogResult.None)
                     AppHost.AppSession.klo(CType(vForm, RecordEditForm12))
 
@@ -214,7 +214,7 @@ Partial Public NotInheritable Class QueryForm21
         ' In preview mode the SQL only configures the report source, and FinishPrintOutput in the
         ' caller produces the output. _impressora must already be set before this overload runs.
         If _impressora Then
-            AppHost.AppSession.vte().ConfigureSource("Consulta", vSql, New String() {"Campo", New String("@"c, 40) & "Descrição"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.GetPrintPreview().ConfigureSource("Consulta", vSql, New String() {"Campo", New String("@"c, 40) & "Descrição"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
         End If
 

@@ -108,14 +108,14 @@ Partial Public NotInheritable Class QueryForm7
 			   ByVal e As System.EventArgs) _
 			   Handles MyBase.Load
 		Icon = ResourceLoader.LoadIcon("cpo.ico", 0)
-		AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+		AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
 		Initialize(False)
 	End Sub
 
 	Private Sub QueryForm7_FormClosed(ByVal sender As Object, _
 			   ByVal e As System.Windows.Forms.FormClosedEventArgs) _
 			   Handles Me.FormClosed
-		AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+		AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
 		MyBase.Dispose()
 	End Sub
 
@@ -180,7 +180,7 @@ Partial Public NotInheritable Class QueryForm7
 
 		If (printRequested) Then
 
-			AppHost.AppSession.vte().ConfigureSource("XPESVLRTRIMESTRE", ord, _
+			AppHost.AppSession.GetPrintPreview().ConfigureSource("XPESVLRTRIMESTRE", ord, _
 						   New String() {"crc", New String("@"c, 40) & "Simulador", "crc", New String("@"c, 40) & "Simulador"}, _
 						   String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
 
@@ -252,7 +252,7 @@ ResposeMode:
 
 		If (printRequested) Then
 
-			AppHost.AppSession.vte().ConfigureSource("WXRELSIMULACAO", sql, _
+			AppHost.AppSession.GetPrintPreview().ConfigureSource("WXRELSIMULACAO", sql, _
 						   New String() {-1, -1, "@", New String("@"c, 40) & "Simulador"}, _
 						   String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
 

@@ -56,11 +56,11 @@ Public NotInheritable Class QueryListForm2
 #Region "Eventos do Form"
     Private Sub Form_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon("iGerarSolRap", 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Me.Name, False)
         Initialize(False)
     End Sub
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 #End Region
@@ -98,7 +98,7 @@ Public NotInheritable Class QueryListForm2
                         criteria
 
         If previewMode Then
-            AppHost.AppSession.vte().ConfigureSource(Superior.Desktop.Constantes.Tabela_Ordens_Servico, sql, New String() {Superior.Constantes.Numero_Documento, New String("@"c, 40) + Superior.Constantes.Cliente}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.GetPrintPreview().ConfigureSource(Superior.Desktop.Constantes.Tabela_Ordens_Servico, sql, New String() {Superior.Constantes.Numero_Documento, New String("@"c, 40) + Superior.Constantes.Cliente}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             binder.Fill(Superior.Desktop.Constantes.Tabela_Ordens_Servico, sql, New String() {Superior.Constantes.Numero_Documento, New String("@"c, 40) + Superior.Constantes.Cliente}, True, True, Nothing)
         End If

@@ -76,11 +76,11 @@ Partial Public Class QueryListForm3
     End Sub
     Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon("", 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Initialize(False)
     End Sub
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
     ''' <summary>
@@ -155,7 +155,7 @@ Partial Public Class QueryListForm3
         ' Print and grid get the same source name, statement and column array. Change both
         ' together or the report and the grid will differ.
         If isPrint Then
-            AppHost.AppSession.vte().ConfigureSource(StringResources.GetCachedString(1276557110), aNumTrans, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276829225), New String("@"c, 35) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), New String("@"c, 23) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 20) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276557110), aNumTrans, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276829225), New String("@"c, 35) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), New String("@"c, 23) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 20) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             binder.Fill(StringResources.GetCachedString(1276557110), aNumTrans, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276829225), New String("@"c, 35) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), New String("@"c, 23) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 20) & StringResources.GetCachedString(1276641638)}, True, True, Nothing)
         End If
@@ -167,8 +167,8 @@ Err_btnVisualizar_Click_Click:
     End Sub
     Public Sub ProductLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ProductLink.LinkClicked
         ' The code is copied only when ShowOrActivateForm returns True.
-        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vnm, False, False, True, True, "F_CFOP", DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.vnm.__ne1df2de1f8a5f074dfad31ab.Text = ProductCodeBox.Text
+        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm5, False, False, True, True, "F_CFOP", DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
+            AppHost.AppSession.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab.Text = ProductCodeBox.Text
         End If
     End Sub
     Public Sub SupplierLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles SupplierLink.LinkClicked
@@ -190,8 +190,8 @@ Err_btnVisualizar_Click_Click:
         FormStateHelpers.ShowLookupDialog("f_ptable", ClientCodeBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
     Public Sub ClientLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ClientLink.LinkClicked
-        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vlm, False, False, True, True, "f_ptable", DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.vlm.CodeTextBox.Text = ClientCodeBox.Text
+        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.GetCategoryLookupForm, False, False, True, True, "f_ptable", DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
+            AppHost.AppSession.GetCategoryLookupForm.CodeTextBox.Text = ClientCodeBox.Text
         End If
     End Sub
     Private Sub ClientCodeBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ClientCodeBox.TextChanged
@@ -245,7 +245,7 @@ Err_btnVisualizar_Click_Click:
         If isPrint Then
             ' This array has two '@' runs, of 13 and 15, where LoadQuotes has one run of 20, so it
             ' has one more entry. The print and grid arrays must stay identical.
-            AppHost.AppSession.vte().ConfigureSource(StringResources.GetCachedString(1276556549), aNumTrans, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276829225), New String("@"c, 35) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), New String("@"c, 23) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 13) & StringResources.GetCachedString(1276641638), New String("@"c, 15) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276556549), aNumTrans, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276829225), New String("@"c, 35) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), New String("@"c, 23) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 13) & StringResources.GetCachedString(1276641638), New String("@"c, 15) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             binder.Fill(StringResources.GetCachedString(1276556549), aNumTrans, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276829225), New String("@"c, 35) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829242), New String("@"c, 23) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 13) & StringResources.GetCachedString(1276641638), New String("@"c, 15) & StringResources.GetCachedString(1276641638)}, True, True, Nothing)
         End If

@@ -11,12 +11,12 @@ Public NotInheritable Class RecordEditForm11
 
 	Private Sub rk_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 		Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-		AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+		AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 		Me.Initialize(False)
 	End Sub
 
 	Private Sub rk_Closed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-		AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+		AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 		MyBase.Dispose()
 	End Sub
 

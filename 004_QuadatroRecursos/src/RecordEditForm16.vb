@@ -132,12 +132,12 @@ Partial Public NotInheritable Class RecordEditForm16
 
     Private Sub RecordEditForm16_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
         Initialize(False)
     End Sub
 
     Private Sub RecordEditForm16_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -354,13 +354,13 @@ Public NotInheritable Class RecordEditForm17
     ''' override.
     ''' </summary>
     Private Sub RecordEditForm17_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 
     Private Sub RecordEditForm17_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Me.Name, False)
         Initialize(False)
     End Sub
 

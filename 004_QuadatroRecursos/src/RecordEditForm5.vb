@@ -4,7 +4,7 @@ Public NotInheritable Class RecordEditForm5
     Private Sub RecordEditForm5_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' The form is disposed as soon as it closes. Callers must create a new instance rather
         ' than show this one again.
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         MyBase.Dispose()
     End Sub
@@ -19,7 +19,7 @@ Public NotInheritable Class RecordEditForm5
         ' The icon loaded at run time replaces the one set in the designer.
         Me.Icon = ResourceLoader.LoadIcon("Favicon", 0)
 
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Me.Initialize(False)
     End Sub

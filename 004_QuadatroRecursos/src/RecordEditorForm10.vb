@@ -174,7 +174,7 @@ Public NotInheritable Class RecordEditorForm10
         ' Carrega o Ícone
         Me.Icon = ResourceLoader.LoadIcon("TIPOCF", 0)
         ' Adiciona a lista de forms da Política de Processamento de Dados
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         ' Inicializa os controles
         Me.Initialize(False)
     End Sub
@@ -185,7 +185,7 @@ Public NotInheritable Class RecordEditorForm10
     Private Sub RecordEditorForm10_FormClosed(ByVal sender As System.Object, _
                 ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' Atualiza a lista de forms da Política de Processamento de Dados
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         ' Libera o Form
         MyBase.Dispose()
     End Sub

@@ -2,25 +2,25 @@ Partial Class RecordEditorForm5
     Inherits System.Windows.Forms.Form
 
     Public Sub EditPrimaryAddress(ByVal am As Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        ' vru is used for both addresses, so it is reset and reloaded with this address before
+        ' AddressEditor is used for both addresses, so it is reset and reloaded with this address before
         ' each showing.
-        AppHost.AppSession.vru.Initialize(False)
-        AppHost.AppSession.vru.CarregaEndereco(_addressTwo.Rua, _addressTwo.Numero, _addressTwo.Complemento, _addressTwo.Bairro, _addressTwo.Cidade, _addressTwo.CEP, _addressTwo.UF, _addressTwo.Pais, _addressTwo.Obs, _addressTwo.CodigoIBGE, StringResources.GetCachedString(1275623192))
-        AppHost.AppSession.vru.ShowDialog(Me)
+        AppHost.AppSession.AddressEditor.Initialize(False)
+        AppHost.AppSession.AddressEditor.CarregaEndereco(_addressTwo.Rua, _addressTwo.Numero, _addressTwo.Complemento, _addressTwo.Bairro, _addressTwo.Cidade, _addressTwo.CEP, _addressTwo.UF, _addressTwo.Pais, _addressTwo.Obs, _addressTwo.CodigoIBGE, StringResources.GetCachedString(1275623192))
+        AppHost.AppSession.AddressEditor.ShowDialog(Me)
         ' Fields are copied back only when vtz is True; otherwise the stored address keeps its
         ' earlier values.
-        If AppHost.AppSession.vru.vtz = True Then
-            _addressTwo.Rua = AppHost.AppSession.vru.vub
-            _addressTwo.Numero = AppHost.AppSession.vru.Numero
-            _addressTwo.Complemento = AppHost.AppSession.vru.Complemento
-            _addressTwo.Bairro = AppHost.AppSession.vru.Bairro
-            _addressTwo.Cidade = AppHost.AppSession.vru.Cidade
-            _addressTwo.CEP = AppHost.AppSession.vru.kzo
-            _addressTwo.UF = AppHost.AppSession.vru.kzp
-            _addressTwo.Pais = AppHost.AppSession.vru.Pais
-            _addressTwo.Obs = AppHost.AppSession.vru.kzr
+        If AppHost.AppSession.AddressEditor.vtz = True Then
+            _addressTwo.Rua = AppHost.AppSession.AddressEditor.vub
+            _addressTwo.Numero = AppHost.AppSession.AddressEditor.Numero
+            _addressTwo.Complemento = AppHost.AppSession.AddressEditor.Complemento
+            _addressTwo.Bairro = AppHost.AppSession.AddressEditor.Bairro
+            _addressTwo.Cidade = AppHost.AppSession.AddressEditor.Cidade
+            _addressTwo.CEP = AppHost.AppSession.AddressEditor.kzo
+            _addressTwo.UF = AppHost.AppSession.AddressEditor.kzp
+            _addressTwo.Pais = AppHost.AppSession.AddressEditor.Pais
+            _addressTwo.Obs = AppHost.AppSession.AddressEditor.kzr
             TextBoxSlot51.Text = NORRARA.Enderecos.MontaEnderecoTelas(_addressTwo, String.Empty, String.Empty, False)
-            _addressTwo.CodigoIBGE = AppHost.AppSession.vru.CodigoIBGE
+            _addressTwo.CodigoIBGE = AppHost.AppSession.AddressEditor.CodigoIBGE
         End If
         ' This runs whether or not the dialog was confirmed.
         Call AppHost.AppSession.klo(CType(Nothing, ClientRecord))
@@ -28,21 +28,21 @@ Partial Class RecordEditorForm5
     End Sub
 
     Public Sub EditSecondaryAddress(ByVal am As Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        AppHost.AppSession.vru.Initialize(False)
-        AppHost.AppSession.vru.CarregaEndereco(_addressThree.Rua, _addressThree.Numero, _addressThree.Complemento, _addressThree.Bairro, _addressThree.Cidade, _addressThree.CEP, _addressThree.UF, _addressThree.Pais, _addressThree.Obs, _addressThree.CodigoIBGE, StringResources.GetCachedString(1275623290))
-        AppHost.AppSession.vru.ShowDialog(Me)
-        If AppHost.AppSession.vru.vtz = True Then
-            _addressThree.Rua = AppHost.AppSession.vru.vub
-            _addressThree.Numero = AppHost.AppSession.vru.Numero
-            _addressThree.Complemento = AppHost.AppSession.vru.Complemento
-            _addressThree.Bairro = AppHost.AppSession.vru.Bairro
-            _addressThree.Cidade = AppHost.AppSession.vru.Cidade
-            _addressThree.CEP = AppHost.AppSession.vru.kzo
-            _addressThree.UF = AppHost.AppSession.vru.kzp
-            _addressThree.Pais = AppHost.AppSession.vru.Pais
-            _addressThree.Obs = AppHost.AppSession.vru.kzr
+        AppHost.AppSession.AddressEditor.Initialize(False)
+        AppHost.AppSession.AddressEditor.CarregaEndereco(_addressThree.Rua, _addressThree.Numero, _addressThree.Complemento, _addressThree.Bairro, _addressThree.Cidade, _addressThree.CEP, _addressThree.UF, _addressThree.Pais, _addressThree.Obs, _addressThree.CodigoIBGE, StringResources.GetCachedString(1275623290))
+        AppHost.AppSession.AddressEditor.ShowDialog(Me)
+        If AppHost.AppSession.AddressEditor.vtz = True Then
+            _addressThree.Rua = AppHost.AppSession.AddressEditor.vub
+            _addressThree.Numero = AppHost.AppSession.AddressEditor.Numero
+            _addressThree.Complemento = AppHost.AppSession.AddressEditor.Complemento
+            _addressThree.Bairro = AppHost.AppSession.AddressEditor.Bairro
+            _addressThree.Cidade = AppHost.AppSession.AddressEditor.Cidade
+            _addressThree.CEP = AppHost.AppSession.AddressEditor.kzo
+            _addressThree.UF = AppHost.AppSession.AddressEditor.kzp
+            _addressThree.Pais = AppHost.AppSession.AddressEditor.Pais
+            _addressThree.Obs = AppHost.AppSession.AddressEditor.kzr
             TextBoxSlot65.Text = NORRARA.Enderecos.MontaEnderecoTelas(_addressThree, String.Empty, String.Empty, False)
-            _addressThree.CodigoIBGE = AppHost.AppSession.vru.CodigoIBGE
+            _addressThree.CodigoIBGE = AppHost.AppSession.AddressEditor.CodigoIBGE
         End If
         Call AppHost.AppSession.klo(CType(Nothing, ClientRecord))
 

@@ -30,7 +30,7 @@ Public Class RecordForm14
 
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
 
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Call Initialize(False)
 
@@ -41,7 +41,7 @@ Public Class RecordForm14
         '// Desalocação variaveis privadas
         xtMov = Nothing
 
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Me.Dispose()
 
@@ -153,7 +153,7 @@ Public Class RecordForm14
         Dim bLinha As Short
         Dim lNodes As New List(Of TreeNode)
 
-        NORRARA.Visual.Forms.ListaNodes(AppHost.AppSession.vsy().__n9b67c7062544336af7ecbd2f.Nodes, lNodes)
+        NORRARA.Visual.Forms.ListaNodes(AppHost.AppSession.MainWindow().__n9b67c7062544336af7ecbd2f.Nodes, lNodes)
 
         For Each oNode In lNodes
             ' Nodes whose name digits give 16, 17 or 18 get no row, so their flags are never shown

@@ -204,7 +204,7 @@ Public NotInheritable Class RecordForm9
 
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
 
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Call Initialize(False)
 
@@ -212,7 +212,7 @@ Public NotInheritable Class RecordForm9
 
     Private Sub RecordForm9_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         MyBase.Dispose()
 

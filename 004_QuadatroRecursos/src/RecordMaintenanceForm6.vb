@@ -105,13 +105,13 @@ Partial Public NotInheritable Class RecordMaintenanceForm6
     Private Sub CamposTabela_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
 
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
 
         Initialize()
     End Sub
 
     Private Sub CamposTabela_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Name, False)
         MyBase.Dispose()
     End Sub
 

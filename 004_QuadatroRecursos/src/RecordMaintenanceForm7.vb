@@ -69,11 +69,11 @@ Partial Public NotInheritable Class RecordMaintenanceForm7
     End Sub
     Private Sub RecordMaintenanceForm7_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Me.Name, False)
         Initialize(False)
     End Sub
     Private Sub RecordMaintenanceForm7_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

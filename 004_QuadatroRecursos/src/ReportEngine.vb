@@ -50,12 +50,12 @@ Public Class ReportEngine
 
    Private Sub ReportEngine_Load(ByVal Sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
       Me.Icon = ResourceLoader.LoadIcon("etiqueta.ico", 0)
-      AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+      AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
       Call Initialize(False)
    End Sub
 
    Private Sub ReportEngine_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-      AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+      AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
       ' Disposing here means a closed instance cannot be shown again; create a new ReportEngine
       ' instead.
       MyBase.Dispose()

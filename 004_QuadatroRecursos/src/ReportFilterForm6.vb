@@ -270,13 +270,13 @@ Public NotInheritable Class ReportFilterForm6
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276961002), 0)
         Me.LogoPicture.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1276674329), 0)
 
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Me.Initialize(False)
     End Sub
 
     Private Sub ReportFilterForm6_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         MyBase.Dispose()
     End Sub

@@ -33,7 +33,7 @@ Public NotInheritable Partial Class ReportFilterForm7
 
     Private Sub ocx__Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        My.Forms.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Me.Initialize(False)
 
         ' Without the feature, the second code is hidden and emptied. ocx_ObterCriterioPessoa
@@ -54,7 +54,7 @@ Public NotInheritable Partial Class ReportFilterForm7
     End Sub
 
     Private Sub ocx__Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        My.Forms.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         ' The instance is disposed once it is closed. An access through My.Forms afterwards
         ' creates a new instance.
         MyBase.Dispose()

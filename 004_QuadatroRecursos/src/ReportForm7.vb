@@ -204,7 +204,7 @@ Public NotInheritable Class ReportForm7
     Private Sub ReportForm7_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
 
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Me.Initialize(False)
     End Sub
 
@@ -212,7 +212,7 @@ Public NotInheritable Class ReportForm7
     ''' The form disposes itself on close, so this instance cannot be shown again afterwards.
     ''' </summary>
     Private Sub ReportForm7_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 
@@ -263,10 +263,10 @@ Public NotInheritable Class ReportForm7
     Private Sub ResultGrid_DblClick(TabelaLinhasNumeroBase As Integer, totalLinhasNovas As Integer) Handles ResultGrid.DblClick
         On Error Resume Next
 
-        ' A negative first argument opens the vnh form with no record loaded.
+        ' A negative first argument opens the RecordEditForm9 form with no record loaded.
         If TabelaLinhasNumeroBase < 0 Then
             With AppHost.AppSession
-                FormStateHelpers.ShowOrActivateForm(.vnh, False, False, True, True, "blocoLancamento", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
+                FormStateHelpers.ShowOrActivateForm(.RecordEditForm9, False, False, True, True, "blocoLancamento", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
             End With
         Else
             Select Case Me.ReportTypeCombo.SelectedIndex
@@ -274,24 +274,24 @@ Public NotInheritable Class ReportForm7
                     With AppHost.AppSession
                         ' The code in column 0 is copied only when the form was shown or
                         ' activated.
-                        If FormStateHelpers.ShowOrActivateForm(.vnh, False, False, True, True, "blocoLancamento", DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then AppHost.AppSession.vnh.CodeBox.Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
+                        If FormStateHelpers.ShowOrActivateForm(.RecordEditForm9, False, False, True, True, "blocoLancamento", DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then AppHost.AppSession.RecordEditForm9.CodeBox.Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 0)
                     End With
 
                 Case 3
-                    ' A positive value in column 1 opens vmv with that reference and loads its
-                    ' data. Otherwise vls opens with column 3 as its quick-search text.
+                    ' A positive value in column 1 opens SelectionForm with that reference and loads its
+                    ' data. Otherwise GetRecordEditForm2 opens with column 3 as its quick-search text.
                     If Val(Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)) > 0 Then
                         With AppHost.AppSession
-                            If FormStateHelpers.ShowOrActivateForm(.vmv, False, False, True, True, StringResources.GetCachedString(1276647189), DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
-                                AppHost.AppSession.vmv.ReferenceTextBox.Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
-                                AppHost.AppSession.vmv.LoadCustomerData()
+                            If FormStateHelpers.ShowOrActivateForm(.SelectionForm, False, False, True, True, StringResources.GetCachedString(1276647189), DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
+                                AppHost.AppSession.SelectionForm.ReferenceTextBox.Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 1)
+                                AppHost.AppSession.SelectionForm.LoadCustomerData()
                             End If
                         End With
 
                     Else
                         With AppHost.AppSession
-                            If FormStateHelpers.ShowOrActivateForm(.vls, False, False, True, True, StringResources.GetCachedString(1276646869), DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
-                                AppHost.AppSession.vls.GetQuickSearchTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 3)
+                            If FormStateHelpers.ShowOrActivateForm(.GetRecordEditForm2, False, False, True, True, StringResources.GetCachedString(1276646869), DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
+                                AppHost.AppSession.GetRecordEditForm2.GetQuickSearchTextBox().Text = Me.ResultGrid.TextMatrix(Me.ResultGrid.Row, 3)
                             End If
                         End With
                     End If
@@ -299,7 +299,7 @@ Public NotInheritable Class ReportForm7
 
                 Case Else
                     With AppHost.AppSession
-                        FormStateHelpers.ShowOrActivateForm(.vnh, False, False, True, True, "blocoLancamento", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
+                        FormStateHelpers.ShowOrActivateForm(.RecordEditForm9, False, False, True, True, "blocoLancamento", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
                     End With
             End Select
         End If
@@ -335,7 +335,7 @@ Public NotInheritable Class ReportForm7
         Variavel = StringResources.GetCachedString(1277057477) & Criterio & StringResources.GetCachedString(1276644595) & vHistorico
 
         If Me.printing Then
-            With AppHost.AppSession.vte()
+            With AppHost.AppSession.GetPrintPreview()
                 .ConfigureSource("Geral.qeOpcoes.Guia.Logs", Variavel,
                      New String() {New String("@"c, 20) & StringResources.GetCachedString(1276641638), New String("@"c, 20) & StringResources.GetCachedString(1276641638), "dd/mm/yyyy", "dd/mm/yyyy"},
                      String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
@@ -544,7 +544,7 @@ Erro:
                 Formatacao.Formata_Data(Me.StartDatePicker.Value, FormatoDatas.Data) &
                 StringResources.GetCachedString(1277059611) & Formatacao.Formata_Data(Me.EndDatePicker.Value, FormatoDatas.Data) & StringResources.GetCachedString(1276644207)
 
-            With AppHost.AppSession.vte()
+            With AppHost.AppSession.GetPrintPreview()
                 Dim vCabecalho As ReportHelper.ReportHeader = Nothing
 
                 .AddPage(XHtml.GeraHtmlPaginadoTabela(StringResources.GetCachedString(1277059660), vMsg, StringResources.GetCachedString(1277060019), vTextoTot.ToString(),
@@ -800,7 +800,7 @@ Erro:
         ' The HTML is always built, but only a print run adds it as a page.
         If Not Me.printing Then Exit Sub
 
-        AppHost.AppSession.vte().AddPage(vHtml, String.Empty, True, False)
+        AppHost.AppSession.GetPrintPreview().AddPage(vHtml, String.Empty, True, False)
 
         Exit Sub
 Erro:
@@ -879,7 +879,7 @@ Erro:
         End If
 
         If Me.printing Then
-            With AppHost.AppSession.vte()
+            With AppHost.AppSession.GetPrintPreview()
                 .ConfigureSource("Geral.qeOpcoes.ListaManual.Logs", Variavel, vFormatos,
                     String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             End With
@@ -904,7 +904,7 @@ Erro:
 
         Dim vCabeçalho1() As String = New String() {New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276858993)}
         If Me.printing Then
-            With AppHost.AppSession.vte()
+            With AppHost.AppSession.GetPrintPreview()
                 .ConfigureSource("Geral.qeOpcoes.Frase.Despedida", vObs, vCabeçalho1, "vPesquisa:Data;" & Now.ToString,
                     -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             End With

@@ -17,7 +17,7 @@ Partial Public NotInheritable Class ReportForm8
     Private Sub ReportForm8_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
 
-        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Call Initialize(False)
     End Sub
@@ -27,7 +27,7 @@ Partial Public NotInheritable Class ReportForm8
     ''' disposed.
     ''' </summary>
     Private Sub ReportForm8_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         MyBase.Dispose()
     End Sub
@@ -183,7 +183,7 @@ Partial Public NotInheritable Class ReportForm8
     End Sub
 
     Private Sub RunQuery(ByVal toPrinter As Boolean)
-        ' The Show* methods read printing to choose between registering the query with vte and
+        ' The Show* methods read printing to choose between registering the query with GetPrintPreview and
         ' filling the grid. It has to be set before any of them run.
         Me.printing = toPrinter
         ' The form stays disabled while a report runs, so a second click cannot start another run.
@@ -193,11 +193,11 @@ Partial Public NotInheritable Class ReportForm8
         If reportIndex = 1 Then
             ' The chart window is prepared before BuildChart writes its series into it. When
             ' BuildChart fails, it is dropped instead of being shown.
-            Call AppHost.AppSession.vsb.Initialize(True)
+            Call AppHost.AppSession.ChartBuilder.Initialize(True)
             If BuildChart() Then
-                Call AppHost.AppSession.vsb.ShowDialog()
+                Call AppHost.AppSession.ChartBuilder.ShowDialog()
             Else
-                AppHost.AppSession.vsb = Nothing
+                AppHost.AppSession.ChartBuilder = Nothing
             End If
             Me.Enabled = True
             Exit Sub
@@ -321,7 +321,7 @@ Partial Public NotInheritable Class ReportForm8
         End If
 
         ' Print output is finished once here, after the Show* method or page printer has
-        ' configured vte.
+        ' configured GetPrintPreview.
         If toPrinter Then Call ReportHelper.FinishPrintOutput(Me.printMode, True, False, False, String.Empty, False)
 
         Me.BringToFront()
@@ -378,10 +378,10 @@ Partial Public NotInheritable Class ReportForm8
         If Me.printing Then
             ' The column formats are listed twice, once for printing and once for the grid. Keep
             ' both arrays in step with the columns of the query.
-            Call AppHost.AppSession.vte.ConfigureSource(StringResources.GetCachedString(1276547809), sql, _
+            Call AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276547809), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), New String("@"c, 20) & StringResources.GetCachedString(1276641638), New String("@"c, 27) & StringResources.GetCachedString(1276641638), New String("@"c, 27) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276547784), StringResources.GetCachedString(1276547784), StringResources.GetCachedString(1276181513)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
-            ' When printing, the query is only registered with vte, and the grid keeps its
+            ' When printing, the query is only registered with GetPrintPreview, and the grid keeps its
             ' previous contents.
             Exit Sub
         End If
@@ -508,11 +508,11 @@ Sair:
 
             ' The series are added in this order: paid, received, then balance. Each one is added
             ' only when its direction was queried.
-            AppHost.AppSession.vsb.pqd(CType(0, Visual.Chart.enChartType), StringResources.GetCachedString(1276547853), True, title)
+            AppHost.AppSession.ChartBuilder.pqd(CType(0, Visual.Chart.enChartType), StringResources.GetCachedString(1276547853), True, title)
 
-            If hasPaid Then AppHost.AppSession.vsb.pqd(paidList, System.Drawing.KnownColor.Red, StringResources.GetCachedString(1276547967), 2)
-            If hasReceived Then AppHost.AppSession.vsb.pqd(receivedList, System.Drawing.KnownColor.Blue, StringResources.GetCachedString(1276547912), 2)
-            If hasReceived And hasPaid Then AppHost.AppSession.vsb.pqd(balanceList, System.Drawing.KnownColor.Lime, StringResources.GetCachedString(1276547931), 2)
+            If hasPaid Then AppHost.AppSession.ChartBuilder.pqd(paidList, System.Drawing.KnownColor.Red, StringResources.GetCachedString(1276547967), 2)
+            If hasReceived Then AppHost.AppSession.ChartBuilder.pqd(receivedList, System.Drawing.KnownColor.Blue, StringResources.GetCachedString(1276547912), 2)
+            If hasReceived And hasPaid Then AppHost.AppSession.ChartBuilder.pqd(balanceList, System.Drawing.KnownColor.Lime, StringResources.GetCachedString(1276547931), 2)
 
             receivedList = Nothing
             paidList = Nothing
@@ -527,16 +527,16 @@ Sair:
 
     Public Sub OnFirstLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles FirstLink.LinkClicked
         Dim result As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
-        Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vlm, False, False, True, True, StringResources.GetCachedString(1276643678), DialogMode.None, result)
+        Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.GetCategoryLookupForm, False, False, True, True, StringResources.GetCachedString(1276643678), DialogMode.None, result)
         ' The code is copied only when the form actually opened. The same pattern is used by the
         ' other link handlers.
-        If opened Then AppHost.AppSession.vlm.CodeTextBox.Text = Me.FirstCode.Text
+        If opened Then AppHost.AppSession.GetCategoryLookupForm.CodeTextBox.Text = Me.FirstCode.Text
     End Sub
 
     Public Sub OnThirdLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ThirdLink.LinkClicked
         Dim result As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
-        Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vnm, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.None, result)
-        If opened Then AppHost.AppSession.vnm.__ne1df2de1f8a5f074dfad31ab.Text = Me.ThirdCode.Text
+        Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm5, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.None, result)
+        If opened Then AppHost.AppSession.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab.Text = Me.ThirdCode.Text
     End Sub
 
     Public Sub OnFourthLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles FourthLink.LinkClicked
@@ -569,8 +569,8 @@ Sair:
 
     Public Sub OnSecondLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles SecondLink.LinkClicked
         Dim result As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
-        Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vna, False, False, True, True, StringResources.GetCachedString(1276646083), DialogMode.None, result)
-        If opened Then AppHost.AppSession.vna.PrimaryCodeBox.Text = Me.SecondCode.Text
+        Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditor, False, False, True, True, StringResources.GetCachedString(1276646083), DialogMode.None, result)
+        If opened Then AppHost.AppSession.RecordEditor.PrimaryCodeBox.Text = Me.SecondCode.Text
     End Sub
 
     Private Sub PrintMonthlyComparison()
@@ -681,7 +681,7 @@ Sair:
                 ' AddPage receives the page twice: plain, and with the printer's Compactado prefix
                 ' in front.
                 printer = New Impressao.TextPrinterEsc(CType(ReportHelper.IsTextPrintEnabled(AppSession.DefaultPrinter.DeviceName), Impressao.TextPrinterEsc.PadroesImpressaoModoTexto))
-                Call AppHost.AppSession.vte.AddPage(pageText, printer.Compactado & pageText, True, False)
+                Call AppHost.AppSession.GetPrintPreview.AddPage(pageText, printer.Compactado & pageText, True, False)
                 pageText = String.Empty
                 lineCount = 0
                 pageNumber += 1
@@ -832,7 +832,7 @@ Sair:
                            New String("-"c, 134) & StringResources.GetCachedString(1276207630) & Space(94) & StringResources.GetCachedString(1276210983) & _
                            New String("-"c, 134) & StringResources.GetCachedString(1276644135) & pageText
                 printer = New Impressao.TextPrinterEsc(CType(ReportHelper.IsTextPrintEnabled(AppSession.DefaultPrinter.DeviceName), Impressao.TextPrinterEsc.PadroesImpressaoModoTexto))
-                Call AppHost.AppSession.vte.AddPage(pageText, printer.Compactado & pageText, True, False)
+                Call AppHost.AppSession.GetPrintPreview.AddPage(pageText, printer.Compactado & pageText, True, False)
                 pageText = String.Empty
                 lineCount = 0
                 pageNumber += 1
@@ -905,7 +905,7 @@ Sair:
         sql = sql & StringResources.GetCachedString(1276644595) & checkedItems
 
         If Me.printing Then
-            Call AppHost.AppSession.vte.ConfigureSource(StringResources.GetCachedString(1276549368), sql, _
+            Call AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276549368), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276216808), StringResources.GetCachedString(1276549169), StringResources.GetCachedString(1276549182), StringResources.GetCachedString(1276549182), StringResources.GetCachedString(1276549137)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
@@ -1003,7 +1003,7 @@ Sair:
         If Me.printing Then
             ' The title names the account code and description when one is entered, and uses a
             ' fixed text otherwise.
-            Call AppHost.AppSession.vte.ConfigureSource(StringResources.GetCachedString(1276551623) & If(Val(Me.FourthCode.Text) = 0, StringResources.GetCachedString(1276551470), StringResources.GetCachedString(1276645193) & Val(Me.FourthCode.Text) & StringResources.GetCachedString(1276645201) & Me.FourthDescription.Text), sql, _
+            Call AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276551623) & If(Val(Me.FourthCode.Text) = 0, StringResources.GetCachedString(1276551470), StringResources.GetCachedString(1276645193) & Val(Me.FourthCode.Text) & StringResources.GetCachedString(1276645201) & Me.FourthDescription.Text), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276551424), New String("@"c, 30) & StringResources.GetCachedString(1276641638), New String("@"c, 20) & StringResources.GetCachedString(1276641638), New String("@"c, 20) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276680204), New String("@"c, 12) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276843871) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276676439)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
@@ -1027,26 +1027,26 @@ Sair:
         Dim result As System.Windows.Forms.DialogResult
         If row < 0 Then
             result = System.Windows.Forms.DialogResult.None
-            Call FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vlv, False, False, True, True, StringResources.GetCachedString(1276643792), DialogMode.None, result)
+            Call FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditForm10, False, False, True, True, StringResources.GetCachedString(1276643792), DialogMode.None, result)
         Else
             ' Only reports 0 and 5 copy the row's code into the opened form. The other reports
             ' only open it.
             Select Case Val(Me.ReportType.Text)
                 Case 0
                     result = System.Windows.Forms.DialogResult.None
-                    Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vlv, False, False, True, True, StringResources.GetCachedString(1276643792), DialogMode.None, result)
+                    Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditForm10, False, False, True, True, StringResources.GetCachedString(1276643792), DialogMode.None, result)
                     If opened Then
-                        AppHost.AppSession.vlv.GetClientCodeBox.Text = Me.DataGrid.TextMatrix(Me.DataGrid.Row, 0)
+                        AppHost.AppSession.RecordEditForm10.GetClientCodeBox.Text = Me.DataGrid.TextMatrix(Me.DataGrid.Row, 0)
                     End If
                 Case 5
                     result = System.Windows.Forms.DialogResult.None
-                    Dim shown As Boolean = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vlv, False, False, True, True, StringResources.GetCachedString(1276643792), DialogMode.None, result)
+                    Dim shown As Boolean = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditForm10, False, False, True, True, StringResources.GetCachedString(1276643792), DialogMode.None, result)
                     If shown Then
-                        AppHost.AppSession.vlv.GetClientCodeBox.Text = Me.DataGrid.TextMatrix(Me.DataGrid.Row, 0)
+                        AppHost.AppSession.RecordEditForm10.GetClientCodeBox.Text = Me.DataGrid.TextMatrix(Me.DataGrid.Row, 0)
                     End If
                 Case Else
                     result = System.Windows.Forms.DialogResult.None
-                    Call FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vlv, False, False, True, True, StringResources.GetCachedString(1276643792), DialogMode.None, result)
+                    Call FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditForm10, False, False, True, True, StringResources.GetCachedString(1276643792), DialogMode.None, result)
             End Select
         End If
         On Error GoTo 0
@@ -1077,7 +1077,7 @@ Sair:
         sql = sql & StringResources.GetCachedString(1276644595) & checkedItems
 
         If Me.printing Then
-            Call AppHost.AppSession.vte.ConfigureSource(StringResources.GetCachedString(1276554448), sql, _
+            Call AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276554448), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276551424), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276547784), StringResources.GetCachedString(1276547784), StringResources.GetCachedString(1276547784)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
@@ -1124,7 +1124,7 @@ Sair:
         sql = sql & StringResources.GetCachedString(1276644595) & checkedItems
 
         If Me.printing Then
-            Call AppHost.AppSession.vte.ConfigureSource(StringResources.GetCachedString(1276553809), sql, _
+            Call AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276553809), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), New String("@"c, 20) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276547784)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
@@ -1161,7 +1161,7 @@ Sair:
         sql = sql & StringResources.GetCachedString(1276644595) & checkedItems
 
         If Me.printing Then
-            Call AppHost.AppSession.vte.ConfigureSource(StringResources.GetCachedString(1276554043), sql, _
+            Call AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276554043), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), New String("@"c, 20) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276881001)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub

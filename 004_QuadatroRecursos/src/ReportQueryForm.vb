@@ -33,7 +33,7 @@ Handles MyBase.Load
         'Aponta o ícone de identidade do formulário
         Me.Icon = ResourceLoader.LoadIcon("formularios.ico", 0)
 
-        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         'Inicializa o formulário
         Call Initialize(False)
@@ -44,7 +44,7 @@ Handles MyBase.Load
     ''' it raises ObjectDisposedException.
     ''' </summary>
     Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         MyBase.Dispose()
     End Sub
@@ -341,7 +341,7 @@ Handles MyBase.Load
         If emitirRelatorio Then
             ' The name, command and twelve column entries match the Fill call below, so change
             ' both together.
-            AppHost.AppSession.vte.ConfigureSource(StringResources.GetCachedString(1276302604) & If(porFornecedor, StringResources.GetCachedString(1276302708), String.Empty), comando,
+            AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276302604) & If(porFornecedor, StringResources.GetCachedString(1276302708), String.Empty), comando,
                 New String() {StringResources.GetCachedString(1276858993),
                     StringResources.GetCachedString(1277050649),
                     New String("@"c, 10) & StringResources.GetCachedString(1276641638),
@@ -471,14 +471,14 @@ PROTECAO_Consultas:
     End Sub
 
     Public Sub OnDescriptionLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ClearProductLink.LinkClicked
-        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vmz, False, False, True, True, StringResources.GetCachedString(1276646325), 0, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.vmz.PhoneBox.Text = Me.PhoneBox.Text
+        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.ProductForm, False, False, True, True, StringResources.GetCachedString(1276646325), 0, System.Windows.Forms.DialogResult.None) Then
+            AppHost.AppSession.ProductForm.PhoneBox.Text = Me.PhoneBox.Text
         End If
     End Sub
 
     Public Sub OnDocumentLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ClearDescriptionLink.LinkClicked
-        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vnm, False, False, True, True, StringResources.GetCachedString(1276646232), 0, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.vnm.__ne1df2de1f8a5f074dfad31ab.Text = Me.DocumentBox.Text
+        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm5, False, False, True, True, StringResources.GetCachedString(1276646232), 0, System.Windows.Forms.DialogResult.None) Then
+            AppHost.AppSession.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab.Text = Me.DocumentBox.Text
         End If
     End Sub
 

@@ -17,14 +17,14 @@ Public Class ReportSearchForm3
     Public vConsultaOk As NORRARA.Visual.SituacaoConsultas
 
     Private Sub ReportSearchForm3_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Call AppHost.AppSession.vsy.RefreshAndSelectWindow(Text, Name, False)
+        Call AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Text, Name, False)
         Me.Dispose()
     End Sub
 
 #Region "     INICIALIZAÇÃO      "
     Private Sub ReportSearchForm3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        Call AppHost.AppSession.vsy.RefreshAndSelectWindow(Text, Name, False)
+        Call AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Text, Name, False)
         Call Me.Initialize(False)
     End Sub
 
@@ -156,13 +156,13 @@ Public Class ReportSearchForm3
 
     Public Sub OnHelpLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles HelpLinkLabel.LinkClicked
         Dim host As AppHost.FormHost = AppHost.AppSession
-        Dim editor As Form = host.vnm()
+        Dim editor As Form = host.RecordEditorForm5()
         Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(editor, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.Normal, DialogResult.None)
         host.klo(CType(editor, RecordEditorForm5))
         ' The filter code is pushed into the editor only when ShowOrActivateForm reports that it
         ' opened.
         If opened Then
-            AppHost.AppSession.vnm().__ne1df2de1f8a5f074dfad31ab().Text = FilterTextBox.Text
+            AppHost.AppSession.RecordEditorForm5().__ne1df2de1f8a5f074dfad31ab().Text = FilterTextBox.Text
         End If
     End Sub
 
@@ -185,24 +185,24 @@ Public Class ReportSearchForm3
         ' A negative row opens the item registration form without passing a code.
         If row < 0 Then
             host = AppHost.AppSession
-            editor = host.vmg()
+            editor = host.ItemRegistrationForm2()
             FormStateHelpers.ShowOrActivateForm(editor, False, False, True, True, StringResources.GetCachedString(1276646811), DialogMode.Normal, DialogResult.None)
             host.klo(CType(editor, ItemRegistrationForm2))
         Else
             Select Case Val(ReportTypeComboBox.Text)
                 Case 3
                     host = AppHost.AppSession
-                    editor = host.vls()
+                    editor = host.GetRecordEditForm2()
                     Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(editor, False, False, True, True, StringResources.GetCachedString(1276646869), DialogMode.Normal, DialogResult.None)
                     host.klo(CType(editor, RecordEditForm2))
                     If opened Then
                         ' Type 3 reads the last grid column of ResultGrid.Row, not of the row
                         ' argument.
-                        AppHost.AppSession.vls().GetQuickSearchTextBox.Text = ResultGrid.TextMatrix(ResultGrid.Row, ResultGrid.Cols - 1)
+                        AppHost.AppSession.GetRecordEditForm2().GetQuickSearchTextBox.Text = ResultGrid.TextMatrix(ResultGrid.Row, ResultGrid.Cols - 1)
                     End If
                 Case 2
                     host = AppHost.AppSession
-                    editor = host.vls()
+                    editor = host.GetRecordEditForm2()
                     Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(editor, False, False, True, True, StringResources.GetCachedString(1276646869), DialogMode.Normal, DialogResult.None)
                     host.klo(CType(editor, RecordEditForm2))
                     If opened Then
@@ -211,23 +211,23 @@ Public Class ReportSearchForm3
                         ' with the customer code.
                         Dim key As String = ResultGrid.TextMatrix(row, 0) & If(Trim(ResultGrid.TextMatrix(row, 1)) = String.Empty, String.Empty, StringResources.GetCachedString(1276679318) & ResultGrid.TextMatrix(row, 1))
                         If Trim(key) = String.Empty OrElse key = StringResources.GetCachedString(1276679318) Then
-                            AppHost.AppSession.vls().NewRecord(Nothing, Nothing)
+                            AppHost.AppSession.GetRecordEditForm2().NewRecord(Nothing, Nothing)
                         Else
-                            AppHost.AppSession.vls().GetQuickSearchTextBox.Text = CStr(InstallmentData.SelectRecordId(String.Empty, True, key, CInt(Val(FilterTextBox.Text))))
+                            AppHost.AppSession.GetRecordEditForm2().GetQuickSearchTextBox.Text = CStr(InstallmentData.SelectRecordId(String.Empty, True, key, CInt(Val(FilterTextBox.Text))))
                         End If
                     End If
                 Case 0, 1
                     host = AppHost.AppSession
-                    editor = host.vmg()
+                    editor = host.ItemRegistrationForm2()
                     Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(editor, False, False, True, True, StringResources.GetCachedString(1276646811), DialogMode.Normal, DialogResult.None)
                     host.klo(CType(editor, ItemRegistrationForm2))
                     If opened Then
                         ' Types 0 and 1 take the code from column 0 of ResultGrid.Row.
-                        AppHost.AppSession.vmg().CodeTextBox.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
+                        AppHost.AppSession.ItemRegistrationForm2().CodeTextBox.Text = ResultGrid.TextMatrix(ResultGrid.Row, 0)
                     End If
                 Case Else
                     host = AppHost.AppSession
-                    editor = host.vmg()
+                    editor = host.ItemRegistrationForm2()
                     FormStateHelpers.ShowOrActivateForm(editor, False, False, True, True, StringResources.GetCachedString(1276646811), DialogMode.Normal, DialogResult.None)
                     host.klo(CType(editor, ItemRegistrationForm2))
             End Select
@@ -333,7 +333,7 @@ Public Class ReportSearchForm3
         sql = StringResources.GetCachedString(1277054833) & criteria & StringResources.GetCachedString(1276644595) & orderBy
         ' A print run stops after configuring the preview and never touches the grid.
         If PermitePesquisaAnalitica Then
-            Dim preview As PrintPreviewForm = AppHost.AppSession.vte()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
             preview.ConfigureSource(StringResources.GetCachedString(1277054031), sql,
                 New String() {StringResources.GetCachedString(1276858993), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276858993), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277054351)},
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
@@ -359,7 +359,7 @@ L0:
         orderBy = FormStateHelpers.JoinCheckedItemNames(ResultListView, True, String.Empty)
         sql = StringResources.GetCachedString(1277054363) & criteria & StringResources.GetCachedString(1276644595) & orderBy
         If PermitePesquisaAnalitica Then
-            Dim preview As PrintPreviewForm = AppHost.AppSession.vte()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
             preview.ConfigureSource(StringResources.GetCachedString(1277053646), sql,
                 New String() {StringResources.GetCachedString(1276858993), StringResources.GetCachedString(1276858993), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276858993), New String("@"c, 40) & StringResources.GetCachedString(1276641638), New String("@"c, 10) & StringResources.GetCachedString(1276641638)},
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
@@ -429,7 +429,7 @@ L0:
             If(detailed, StringResources.GetCachedString(1277056400), StringResources.GetCachedString(1276641573))}
         Dim title, header As String
         If PermitePesquisaAnalitica Then
-            Dim preview As PrintPreviewForm = AppHost.AppSession.vte()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
             title = StringResources.GetCachedString(1277056481)
             ' Text mode gets no header. HTML wraps the customer line in extra markup and uses HTML
             ' breaks between lines where other modes use a plain token.
@@ -674,7 +674,7 @@ L0:
             StringResources.GetCachedString(1277049659) & AppSession.Session.FieldValues.GetAddressLoader().GetAddressMemo(CInt(Val(FilterTextBox.Text)), EnderecoService.TipoEntidade.Cliente, EnderecoService.TipoRegistro.Principal, False, True) &
             StringResources.GetCachedString(1277058201) & FormatReferenceDate(StringResources.GetCachedString(1276643175), StringResources.GetCachedString(1277040814))
         tableStyle = StringResources.GetCachedString(1277058292)
-        Dim preview As PrintPreviewForm = AppHost.AppSession.vte()
+        Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
         Dim html As String = NORRARA.XHtml.GeraHtmlPaginadoTabela(title, String.Empty, columnHeaders, rows.ToString(),
             ReportHelper.BuildReportHeader(title, subtitle, True, -1, True, True, True, False, False, Nothing),
             columnCount, True, False, tableStyle, 8, String.Empty, String.Empty,

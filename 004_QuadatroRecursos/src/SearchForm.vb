@@ -9,14 +9,14 @@ Public NotInheritable Class SearchForm
 
         Me.Icon = ResourceLoader.LoadIcon("MNUContasReceber", 0)
 
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Call Initialize(False)
 
     End Sub
 
     Private Sub RelContasReceber_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
-        AppHost.AppSession.vsy().RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshAndSelectWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
 
     End Sub
@@ -169,7 +169,7 @@ Public NotInheritable Class SearchForm
         vParametro = New String() {"Contas a Receber", "-", "Emissão", "-", New String("@"c, 40) & "Cliente", "Título", "Valor"}
 
         If vImpressaoAutomatica Then
-            Call AppHost.AppSession.vte().ConfigureSource("Contas a Receber", vSqlExec, vParametro, String.Empty, -1, False, False, True, 0, -1, AddressOf Log_RelatorioOk, String.Empty, String.Empty)
+            Call AppHost.AppSession.GetPrintPreview().ConfigureSource("Contas a Receber", vSqlExec, vParametro, String.Empty, -1, False, False, True, 0, -1, AddressOf Log_RelatorioOk, String.Empty, String.Empty)
 
         Else
             Call vRelDinamico.Fill("Contas a Receber", vSqlExec, vParametro, True, True, AddressOf Log_RelatorioOk)
@@ -273,11 +273,11 @@ Public NotInheritable Class SearchForm
 
         Dim Continua As Boolean
 
-        Continua = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vnm, False, False, True, True, "NovaParcela", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
+        Continua = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm5, False, False, True, True, "NovaParcela", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
 
         If Continua = True Then
 
-            AppHost.AppSession.vnm.__ne1df2de1f8a5f074dfad31ab.Text = Me.MEDesdobramento.Text
+            AppHost.AppSession.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab.Text = Me.MEDesdobramento.Text
         End If
 
     End Sub
@@ -297,18 +297,18 @@ Public NotInheritable Class SearchForm
 
         ' A negative row only opens the form, with no record loaded.
         If Row < 0 Then
-            Call FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vmw, False, False, True, True, "Produto", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
+            Call FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordForm8, False, False, True, True, "Produto", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
         Else
             Select Case Val(Me.CBRelatorio.Text)
                 Case 0
-                    Continua = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vmw, False, False, True, True, "Produto", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
+                    Continua = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordForm8, False, False, True, True, "Produto", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
                     If Continua Then
                         ' Reads column 0 of the grid's current row, not the Row argument.
-                        AppHost.AppSession.vmw.ProductBox.Text = Me.FGRelatorio.TextMatrix(Me.FGRelatorio.Row, 0)
-                        AppHost.AppSession.vmw.LoadRecord()
+                        AppHost.AppSession.RecordForm8.ProductBox.Text = Me.FGRelatorio.TextMatrix(Me.FGRelatorio.Row, 0)
+                        AppHost.AppSession.RecordForm8.LoadRecord()
                     End If
                 Case Else
-                    Continua = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vmw, False, False, True, True, "Produto", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
+                    Continua = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordForm8, False, False, True, True, "Produto", DialogMode.Normal, System.Windows.Forms.DialogResult.None)
             End Select
         End If
 

@@ -232,7 +232,7 @@ Partial Public NotInheritable Class SearchForm4
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
         SearchButton.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1277127616), 0)
         ClearButton.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1277127616), 0)
-        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Initialize(False)
         ' When the feature is off the code box is also emptied, so a hidden code cannot carry into
@@ -242,7 +242,7 @@ Partial Public NotInheritable Class SearchForm4
 
     Private Sub OnFormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' The same call runs on load and on close with these arguments.
-        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         MyBase.Dispose()
 

@@ -17,13 +17,13 @@ Partial Public NotInheritable Class SearchReportForm
 
     Private Sub Consulta_Leituras_Load(sender As Object, e As EventArgs) Handles Me.Load
         Icon = ResourceLoader.LoadIcon(GetCachedString(1276945963), 0)
-        My.Forms.vsy.RefreshAndSelectWindow(Text, Me.Name, False)
+        My.Forms.MainForm.RefreshAndSelectWindow(Text, Me.Name, False)
         ' Passing False means later loads skip setup once InitMe is set.
         Initialize(False)
     End Sub
 
     Private Sub Consulta_Leituras_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        My.Forms.vsy.RefreshAndSelectWindow(Text, Me.Name, False)
+        My.Forms.MainForm.RefreshAndSelectWindow(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

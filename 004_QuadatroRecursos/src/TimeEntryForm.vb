@@ -248,11 +248,11 @@ Public NotInheritable Class TimeEntryForm
     Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
         Me.RecalcButton.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1276824873), 0)
-        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Name, False)
         Me.Initialize()
     End Sub
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy.RefreshAndSelectWindow(Me.Text, Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Name, False)
         MyBase.Dispose()
     End Sub
     ''' <summary>
@@ -282,20 +282,20 @@ Public NotInheritable Class TimeEntryForm
         End If
     End Sub
     ''' <summary>
-    ''' Opens or activates the form held in AppHost.AppSession.vna and copies the numeric reference
+    ''' Opens or activates the form held in AppHost.AppSession.RecordEditor and copies the numeric reference
     ''' into its PrimaryCodeBox; nothing is copied when ShowOrActivateForm returns False.
     ''' </summary>
     Public Sub PickReference(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ThirdLink.LinkClicked
-        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vna, False, False, True, True, StringResources.GetCachedString(1276646083), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.vna.PrimaryCodeBox.Text = Val(ReferenceBox.Text)
+        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditor, False, False, True, True, StringResources.GetCachedString(1276646083), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
+            AppHost.AppSession.RecordEditor.PrimaryCodeBox.Text = Val(ReferenceBox.Text)
         End If
     End Sub
     ''' <summary>
-    ''' Same pattern for AppHost.AppSession.vnm with the primary code.
+    ''' Same pattern for AppHost.AppSession.RecordEditorForm5 with the primary code.
     ''' </summary>
     Public Sub PickPrimaryCode(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles FirstLink.LinkClicked
-        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vnm, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.vnm.__ne1df2de1f8a5f074dfad31ab.Text = Val(PrimaryCodeBox.Text)
+        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm5, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
+            AppHost.AppSession.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab.Text = Val(PrimaryCodeBox.Text)
         End If
     End Sub
     ''' <summary>

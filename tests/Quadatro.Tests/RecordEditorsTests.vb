@@ -249,8 +249,8 @@ Public Class RecordEditorsTests
         Using caixas As New FechaCaixas
             Dim sessao As String = AbrirSessao()
             Try
-                ' The editors open it as AppHost.AppSession.vru / AddressEditor / My.Forms.ClientRecord.
-                Dim dialogo As ClientRecord = AppHost.AppSession.vru()
+                ' The editors open it as AppHost.AppSession.AddressEditor / My.Forms.ClientRecord.
+                Dim dialogo As ClientRecord = AppHost.AppSession.AddressEditor()
                 dialogo.Initialize(False)
                 dialogo.CarregaEndereco("Rua A", "1", "ap 2", "Centro", "Campinas", "13010000", "SP", "", "", 3509502, "Endereço de cobrança")
                 Assert.Equal("BR", dialogo.Pais)

@@ -63,7 +63,7 @@ Public Class RecordForms6And8Tests
 
     ''' <summary>
     ''' A document written in the test looked up the way SearchForm hands a row to its editor
-    ''' (AppSession.vmw: ProductBox, then LoadRecord). The record's SQL is a hidden key followed by
+    ''' (AppSession.RecordForm8: ProductBox, then LoadRecord). The record's SQL is a hidden key followed by
     ''' the number typed (#1276158093 &amp; 7): SQLite refuses it, the screen takes the "new document"
     ''' branch (today's date, empty boxes) and the items' SQL (#1276157980 &amp; 7) fails the same way;
     ''' the stored observation never reaches the screen.
@@ -76,13 +76,13 @@ Public Class RecordForms6And8Tests
             Try
                 GravarRegistro("CREATE TABLE Documento (Numero INTEGER PRIMARY KEY, Obs VARCHAR(60), Cliente INTEGER)",
                                "INSERT INTO Documento VALUES (7, 'Entregue', 3)")
-                tela = AppHost.AppSession.vmw
+                tela = AppHost.AppSession.RecordForm8
                 FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None)
                 tela.DatePicker.Value = #1/2/2020#
                 caixas.Textos.Clear()
 
-                AppHost.AppSession.vmw.ProductBox.Text = "7"
-                AppHost.AppSession.vmw.LoadRecord()
+                AppHost.AppSession.RecordForm8.ProductBox.Text = "7"
+                AppHost.AppSession.RecordForm8.LoadRecord()
                 saida.WriteLine("procura: " & String.Join(" // ", caixas.Textos))
 
                 Assert.Contains(caixas.Textos, Function(t) t.Contains(StringResources.GetCachedString(1276158093) & "7"))
@@ -130,7 +130,7 @@ Public Class RecordForms6And8Tests
 
     ''' <summary>
     ''' A record written in the test looked up the way QueryForm14 hands a row to RecordForm6
-    ''' (AppSession.vnq(): the three key boxes, then LoadRecord). The record's SQL is a hidden key
+    ''' (AppSession.RecordForm6(): the three key boxes, then LoadRecord). The record's SQL is a hidden key
     ''' (#1276531389) with the keys typed: SQLite refuses it and the screen clears its boxes for a
     ''' new record; the load then stops in BillingCalculator.LookupNumericValue, whose own SQL is a
     ''' hidden key too and which reads a field of the result it did not get (NullReferenceException).
@@ -143,16 +143,16 @@ Public Class RecordForms6And8Tests
             Try
                 GravarRegistro("CREATE TABLE Registro (Conta VARCHAR(20), Patrimonio VARCHAR(20), Ano INTEGER, Codigo INTEGER, Obs VARCHAR(60))",
                                "INSERT INTO Registro VALUES ('11', 'P1', 2024, 5, 'Quitado')")
-                tela = AppHost.AppSession.vnq()
+                tela = AppHost.AppSession.RecordForm6()
                 FormStateHelpers.ShowOrActivateForm(tela, False, False, True, True, String.Empty, 0, DialogResult.None)
                 tela.CodeTextBox.Text = "99"
                 tela.StartDatePicker.Value = #1/2/2020#
                 caixas.Textos.Clear()
 
-                AppHost.AppSession.vnq().GetNotesTextBox().Text = "P1"
-                AppHost.AppSession.vnq().GetDescriptionTextBox().Text = "11"
-                AppHost.AppSession.vnq().GetSearchTextBox().Text = "2024"
-                Dim falha As Exception = Record.Exception(Sub() AppHost.AppSession.vnq().LoadRecord())
+                AppHost.AppSession.RecordForm6().GetNotesTextBox().Text = "P1"
+                AppHost.AppSession.RecordForm6().GetDescriptionTextBox().Text = "11"
+                AppHost.AppSession.RecordForm6().GetSearchTextBox().Text = "2024"
+                Dim falha As Exception = Record.Exception(Sub() AppHost.AppSession.RecordForm6().LoadRecord())
                 saida.WriteLine("procura: " & String.Join(" // ", caixas.Textos) & " | " & If(falha Is Nothing, "", falha.ToString()))
 
                 Assert.Contains(caixas.Textos, Function(t) t.Contains(StringResources.GetCachedString(1276531389) & "11"))

@@ -19,12 +19,6 @@ Namespace My
 
             ' Names under which the report and query screens reach the main window through My.Forms (names
             ' of the program's older main windows): each is the program's MainForm.
-            Public ReadOnly Property vsy As Global.Quadatro.Recursos.MainForm
-                Get
-                    Return Me.MainForm
-                End Get
-            End Property
-
             Public ReadOnly Property Local_Desktop As Global.Quadatro.Recursos.MainForm
                 Get
                     Return Me.MainForm
