@@ -188,7 +188,7 @@ Public Class RecordForm14
 
         moduleList.CheckBoxes = True
         ' The number after the key prefix is the group code. Save stores it, and ApplyRights looks
-        ' it up through vgg. Only item 5 is always listed. The others depend on feature flags, and
+        ' it up through IsInGroup. Only item 5 is always listed. The others depend on feature flags, and
         ' only listed items can be saved.
         moduleList.Items.Add(StringResources.GetCachedString(1276948628) & 5, StringResources.GetCachedString(1276948636), StringResources.GetCachedString(1276648123))
 
@@ -343,49 +343,49 @@ Public Class RecordForm14
 
             ' This runs even when the load fails. A false result restores the default warning
             ' text.
-            UpdateWarningLabel(bValidado, dDados.exo)
+            UpdateWarningLabel(bValidado, dDados.PasswordHash)
 
-            nameBox.Text = dDados.exm
-            notesBox.Text = dDados.exn
-            codeInput.Text = CStr(dDados.exp)
+            nameBox.Text = dDados.FullName
+            notesBox.Text = dDados.Department
+            codeInput.Text = CStr(dDados.CompanyId)
 
             ' Out-of-range stored icons fall back to the first entry. With 82 items, a stored
             ' value of 82 or -1 shows index 0, and 5 shows index 5.
-            iconCombo.SelectedIndex = If(dDados.exq < 0, 0, If(dDados.exq < iconCombo.Items.Count, dDados.exq, 0))
+            iconCombo.SelectedIndex = If(dDados.AccessLevel < 0, 0, If(dDados.AccessLevel < iconCombo.Items.Count, dDados.AccessLevel, 0))
 
-            profileCombo.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(profileCombo, CStr(CInt(dDados.exr)), True, True, -1)
+            profileCombo.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(profileCombo, CStr(CInt(dDados.Role)), True, True, -1)
             ' Called directly because assigning the same SelectedIndex raises no
             ' SelectedIndexChanged, and the tabs must still match the loaded profile.
             ProfileCombo_SelectedIndexChanged(profileCombo, New EventArgs)
 
-            optionCheck2.Checked = dDados.exs
-            optionCheck1.Checked = dDados.ext
-            optionCheck3.Checked = dDados.exu
-            optionCheck7.Checked = dDados.exv
-            activeCheck.Checked = dDados.exw
-            optionCheck6.Checked = dDados.exx
+            optionCheck2.Checked = dDados.Permission01
+            optionCheck1.Checked = dDados.Permission02
+            optionCheck3.Checked = dDados.Permission03
+            optionCheck7.Checked = dDados.Permission04
+            activeCheck.Checked = dDados.Permission05
+            optionCheck6.Checked = dDados.Permission06
 
-            optionCheck8.Checked = dDados.exy
-            optionCheck9.Checked = dDados.exz
-            optionCheck4.Checked = dDados.eya
-            trackCheck.Checked = dDados.eyb
-            optionCheck5.Checked = dDados.eyc
-            flagCheck.Checked = dDados.eyd
+            optionCheck8.Checked = dDados.Permission07
+            optionCheck9.Checked = dDados.Permission08
+            optionCheck4.Checked = dDados.Permission09
+            trackCheck.Checked = dDados.Permission10
+            optionCheck5.Checked = dDados.Permission11
+            flagCheck.Checked = dDados.Permission12
 
-            timestampCheck.Checked = dDados.eye
+            timestampCheck.Checked = dDados.Permission13
             TimestampCheck_CheckedChanged(timestampCheck, New EventArgs)
             ' Must come after the call above. That call builds a fresh text and sets visibility,
             ' and this line then replaces the text with the stored value.
-            infoTextBox.Text = dDados.eyf
+            infoTextBox.Text = dDados.Notes
 
-            limitBox.Text = dDados.eyg
-            contactBox.Text = dDados.eyh
-            addressBox.Text = dDados.eyi
-            passwordBox.Text = dDados.eyj
-            typeCombo.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(typeCombo, CStr(dDados.eyk), True, True, -1)
-            enableCheck.Checked = dDados.eyl
+            limitBox.Text = dDados.SmtpServer
+            contactBox.Text = dDados.EmailAddress
+            addressBox.Text = dDados.EmailSender
+            passwordBox.Text = dDados.EmailPassword
+            typeCombo.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(typeCombo, CStr(dDados.SmtpPort), True, True, -1)
+            enableCheck.Checked = dDados.UsesEmail
 
-            ' Called directly for the same reason: Checked may not change. When eyl is false, this
+            ' Called directly for the same reason: Checked may not change. When UsesEmail is false, this
             ' also blanks the credential fields that were just loaded.
             EnableCheck_CheckedChanged(Nothing, Nothing)
 
@@ -430,7 +430,7 @@ Public Class RecordForm14
             If (bTag = TriState.UseDefault) Then
 
                 ' Flags are looked up by the code in the row's column 0 tag, not by row position.
-                auxReg = dDados.eyo(NORRARA.Numeros.ValInt(itemGrid.CellTag(bIndice, 0)))
+                auxReg = dDados.GetItemRights(NORRARA.Numeros.ValInt(itemGrid.CellTag(bIndice, 0)))
 
                 itemGrid.CellChecked(bIndice, 1) = auxReg.IsVisible
                 itemGrid.CellChecked(bIndice, 2) = auxReg.IsActive
@@ -450,7 +450,7 @@ Public Class RecordForm14
 
         For dIndice = 0 To moduleList.Items.Count - 1
             If (bTag = TriState.UseDefault) Then
-                moduleList.Items(dIndice).Checked = dDados.vgg(NORRARA.Numeros.ValInt(NORRARA.Formatacao.So_Numeros(moduleList.Items(dIndice).Name, False)))
+                moduleList.Items(dIndice).Checked = dDados.IsInGroup(NORRARA.Numeros.ValInt(NORRARA.Formatacao.So_Numeros(moduleList.Items(dIndice).Name, False)))
 
             Else
                 ' Module checks take the opposite of bCheck. TriState.True clears them all and
@@ -566,37 +566,37 @@ Public Class RecordForm14
 
             dAuxTipo = New RecordData
 
-            dAuxTipo.exl = shortCodeInput.Text
-            dAuxTipo.exm = nameBox.Text
-            dAuxTipo.exn = notesBox.Text
+            dAuxTipo.Login = shortCodeInput.Text
+            dAuxTipo.FullName = nameBox.Text
+            dAuxTipo.Department = notesBox.Text
 
-            dAuxTipo.exq = iconCombo.SelectedIndex
-            dAuxTipo.exo = String.Empty
-            dAuxTipo.exr = Val(profileCombo.Text)
-            dAuxTipo.eye = timestampCheck.Checked
-            dAuxTipo.eyf = infoTextBox.Text
+            dAuxTipo.AccessLevel = iconCombo.SelectedIndex
+            dAuxTipo.PasswordHash = String.Empty
+            dAuxTipo.Role = Val(profileCombo.Text)
+            dAuxTipo.Permission13 = timestampCheck.Checked
+            dAuxTipo.Notes = infoTextBox.Text
 
-            dAuxTipo.exp = Val(codeInput.Text)
-            dAuxTipo.eyd = flagCheck.Checked
-            dAuxTipo.exv = optionCheck7.Checked
-            dAuxTipo.exx = optionCheck6.Checked
-            dAuxTipo.exs = optionCheck2.Checked
-            dAuxTipo.ext = optionCheck1.Checked
-            dAuxTipo.exu = optionCheck3.Checked
-            dAuxTipo.exz = optionCheck9.Checked
-            dAuxTipo.exy = optionCheck8.Checked
-            dAuxTipo.eya = optionCheck4.Checked
-            dAuxTipo.eyb = trackCheck.Checked
-            dAuxTipo.eyc = optionCheck5.Checked
-            dAuxTipo.eyg = limitBox.Text
-            dAuxTipo.eyh = contactBox.Text
-            dAuxTipo.eyj = passwordBox.Text
+            dAuxTipo.CompanyId = Val(codeInput.Text)
+            dAuxTipo.Permission12 = flagCheck.Checked
+            dAuxTipo.Permission04 = optionCheck7.Checked
+            dAuxTipo.Permission06 = optionCheck6.Checked
+            dAuxTipo.Permission01 = optionCheck2.Checked
+            dAuxTipo.Permission02 = optionCheck1.Checked
+            dAuxTipo.Permission03 = optionCheck3.Checked
+            dAuxTipo.Permission08 = optionCheck9.Checked
+            dAuxTipo.Permission07 = optionCheck8.Checked
+            dAuxTipo.Permission09 = optionCheck4.Checked
+            dAuxTipo.Permission10 = trackCheck.Checked
+            dAuxTipo.Permission11 = optionCheck5.Checked
+            dAuxTipo.SmtpServer = limitBox.Text
+            dAuxTipo.EmailAddress = contactBox.Text
+            dAuxTipo.EmailPassword = passwordBox.Text
             ' Val keeps only the leading number of the item text. An item that does not start with
             ' digits saves 0.
-            dAuxTipo.eyk = Val(typeCombo.Text)
-            dAuxTipo.eyl = enableCheck.Checked
-            dAuxTipo.eyi = addressBox.Text
-            dAuxTipo.exw = activeCheck.Checked
+            dAuxTipo.SmtpPort = Val(typeCombo.Text)
+            dAuxTipo.UsesEmail = enableCheck.Checked
+            dAuxTipo.EmailSender = addressBox.Text
+            dAuxTipo.Permission05 = activeCheck.Checked
 
             '
             'Carrega riscos no array
@@ -614,7 +614,7 @@ Public Class RecordForm14
                     .IsDeleted = itemGrid.CellChecked(i, 4)})
             Next
 
-            dAuxTipo.eym = bListUser.ToArray()
+            dAuxTipo.Items = bListUser.ToArray()
             bListUser = Nothing
 
             Dim cListCarrGrupos As New List(Of Counter)
@@ -632,7 +632,7 @@ Public Class RecordForm14
                     cListCarrGrupos.Add(New Counter With {.Value = CInt(Val(NORRARA.Formatacao.So_Numeros(moduleList.Items(bIncide).Name, False)))})
                 End If
             Next
-            dAuxTipo.eyn = cListCarrGrupos.ToArray()
+            dAuxTipo.Counters = cListCarrGrupos.ToArray()
             cListCarrGrupos = Nothing
 
             Me.Enabled = False
