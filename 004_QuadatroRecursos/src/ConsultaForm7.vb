@@ -296,7 +296,7 @@ L0:
         Dim bOk As Boolean = FormStateHelpers.ShowOrActivateForm(frmTela, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.Normal, System.Windows.Forms.DialogResult.None)
         oHost.klo(CType(frmTela, RecordEditorForm5))
         If bOk Then
-            AppHost.AppSession.RecordEditorForm5().__ne1df2de1f8a5f074dfad31ab().Text = ClientCodeBox.Text
+            AppHost.AppSession.RecordEditorForm5().RecordKeyBox.Text = ClientCodeBox.Text
         End If
     End Sub
 
@@ -309,7 +309,7 @@ L0:
         ' only when bOk is True.
         oHost.klo(CType(frmTela, CustomerForm2))
         If bOk Then
-            AppHost.AppSession.vlx().__ne14fc6a017799058806b4046().Text = SupplierCodeBox.Text
+            AppHost.AppSession.vlx().CodeTextBox.Text = SupplierCodeBox.Text
         End If
     End Sub
 
@@ -322,7 +322,7 @@ L0:
         ' only when bOk is True.
         oHost.klo(CType(frmTela, RecordEditorForm3))
         If bOk Then
-            AppHost.AppSession.RecordEditorForm3().__n6eed9cfbf6ce60ecfe8c486d().Text = ItemCodeBox.Text
+            AppHost.AppSession.RecordEditorForm3().txtDescTipo.Text = ItemCodeBox.Text
         End If
     End Sub
 

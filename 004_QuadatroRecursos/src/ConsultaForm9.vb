@@ -156,7 +156,7 @@ ErroMontaSQL:
 							With AppHost.AppSession.GetRecordEditForm8
 								' Column 0 of the current row is written back, and only after the
 								' confirmation returns True.
-								.__n1468e43124befd82f1a15d69.Text =
+								.CodeTextBox.Text =
 								 flgPreview.TextMatrix(flgPreview.Row, 0)
 							End With
 						End If

@@ -53,12 +53,4 @@ Partial Public Class CustomerForm2
         Return CodeTextBox
     End Function
 
-    Public Function ne14fc6a017799058806b4046() As NORRARA.Visual.TextBox
-        Return CodeTextBox
-    End Function
-
-    Public Function __ne14fc6a017799058806b4046() As NORRARA.Visual.TextBox
-        Return CodeTextBox
-    End Function
-
 End Class

@@ -402,7 +402,7 @@ Partial Public NotInheritable Class DocumentEntryForm
 
     Public Sub OpenClienteLink(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkCliente.LinkClicked
         If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.GetRecordEditForm8, False, False, True, True, StringResources.GetCachedString(1276643818), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.GetRecordEditForm8.__n1468e43124befd82f1a15d69().Text = CodigoDocBox.Text
+            AppHost.AppSession.GetRecordEditForm8.CodeTextBox.Text = CodigoDocBox.Text
         End If
     End Sub
 
@@ -420,7 +420,7 @@ Partial Public NotInheritable Class DocumentEntryForm
 
     Public Sub OpenProdutoLink(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkCodigo.LinkClicked
         If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm5, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab().Text = ContaBox.Text
+            AppHost.AppSession.RecordEditorForm5.RecordKeyBox.Text = ContaBox.Text
         End If
     End Sub
 
@@ -736,7 +736,7 @@ Partial Public NotInheritable Class DocumentEntryForm
         If opcao = StringResources.GetCachedString(1277126930) Then
             If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vnp, False, False, True, True, StringResources.GetCachedString(1276643613), DialogMode.None, System.Windows.Forms.DialogResult.None) AndAlso (linha >= 0 And coluna >= 0) Then
                 AppHost.AppSession.vnp.GetProductCodeBox().Text = ItensGrid.TextMatrix(linha, 0)
-                AppHost.AppSession.vnp.__ncec3870dee350148b12dbf69().Text = ItensGrid.TextMatrix(linha, 2)
+                AppHost.AppSession.vnp.MainCodeBox.Text = ItensGrid.TextMatrix(linha, 2)
                 AppHost.AppSession.vnp.LoadRecord()
             End If
         ElseIf opcao = StringResources.GetCachedString(1276507615) Then

@@ -451,7 +451,7 @@ Module FormStateHelpers
         My.Forms.OutputTarget.qyv(options)
         My.Forms.OutputTarget.Text = title
         My.Forms.OutputTarget.qyv(text)
-        My.Forms.OutputTarget.__n3e3b449dadc609b7db75a6d7().UsarCtrlEnter = True
+        My.Forms.OutputTarget.ConfirmButton.UsarCtrlEnter = True
         My.Forms.OutputTarget.ShowDialog()
         If My.Forms.OutputTarget.wbo() Then
             text = My.Forms.OutputTarget.wbp()

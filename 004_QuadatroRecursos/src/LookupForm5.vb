@@ -265,7 +265,7 @@ pegaerro:
 
         If blnAberto Then
             ' The code is copied only when the screen reports that it was opened.
-            AppHost.AppSession.GetRecordEditForm8().__n1468e43124befd82f1a15d69().Text = CodeTextBox.Text
+            AppHost.AppSession.GetRecordEditForm8().CodeTextBox.Text = CodeTextBox.Text
         End If
     End Sub
 

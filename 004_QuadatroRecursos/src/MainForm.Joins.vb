@@ -9,11 +9,6 @@ Partial Public Class MainForm
         End Get
     End Property
 
-    ''' <summary>The same 16x16 images under the name PrintOptionsDialog uses for its printer list.</summary>
-    Public Function __n58fbb7e2d756d75d79ad2298() As System.Windows.Forms.ImageList
-        Return GetSmallImages()
-    End Function
-
     ''' <summary>
     ''' Four main-window actions RecordEditorForm5's menu calls as event handlers; which of the main
     ''' window's actions they are is not known (the menu texts are hidden strings), so they fail.
@@ -33,10 +28,5 @@ Partial Public Class MainForm
     Public Sub RunFourthOption(ByVal sender As Object, ByVal e As EventArgs)
         Throw New NotSupportedException("MainForm.RunFourthOption: the main-window action is not known")
     End Sub
-
-    ''' <summary>The navigation tree (RecordForm14 lists its nodes under this obfuscated name).</summary>
-    Public Function __n9b67c7062544336af7ecbd2f() As System.Windows.Forms.TreeView
-        Return GetNavigationTree()
-    End Function
 
 End Class

@@ -32,11 +32,6 @@ Public NotInheritable Class OutputTarget
         TextInputBox.Text = text
     End Sub
 
-    ''' <summary>The confirm button (Ctrl+Enter confirms while the text takes plain Enter).</summary>
-    Public Function __n3e3b449dadc609b7db75a6d7() As NORRARA.Visual.ButtonOk
-        Return ConfirmButton
-    End Function
-
     ''' <summary>True when the dialog was closed with the confirm button.</summary>
     Public Function wbo() As Boolean
         Return _confirmed

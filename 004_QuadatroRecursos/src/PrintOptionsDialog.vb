@@ -173,7 +173,7 @@ Public NotInheritable Class PrintOptionsDialog
         Dim lde As Object
 
         If AppSession.OutputMode = NORRARA.Visual.TiposSaida.Impressora Then
-            printerList.ImageList = AppHost.AppSession.MainWindow().__n58fbb7e2d756d75d79ad2298()
+            printerList.ImageList = AppHost.AppSession.MainWindow().GetSmallImages()
             printerList.Items.Clear()
             For Each lde In NORRARA.Impressao.Printer.InstalledPrinters
                 ' Only the default printer gets its DeviceName as text, the "printer" image and

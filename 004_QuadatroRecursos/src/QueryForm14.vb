@@ -352,7 +352,7 @@ Public NotInheritable Class QueryForm14
         Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276646232), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
         host.klo(CType(frm, RecordEditorForm5))
         If opened Then
-            AppHost.AppSession.RecordEditorForm5().__ne1df2de1f8a5f074dfad31ab().Text = Me.ClientCodeBox.Text
+            AppHost.AppSession.RecordEditorForm5().RecordKeyBox.Text = Me.ClientCodeBox.Text
         End If
     End Sub
 
@@ -362,7 +362,7 @@ Public NotInheritable Class QueryForm14
         Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.GetCachedString(1276643818), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
         host.klo(CType(frm, RecordEditForm8))
         If opened Then
-            AppHost.AppSession.GetRecordEditForm8().__n1468e43124befd82f1a15d69().Text = Me.CodeBox.Text
+            AppHost.AppSession.GetRecordEditForm8().CodeTextBox.Text = Me.CodeBox.Text
         End If
     End Sub
 

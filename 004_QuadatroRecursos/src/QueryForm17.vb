@@ -198,7 +198,7 @@ Trata_Erro:
         Dim vOk As Boolean = FormStateHelpers.ShowOrActivateForm(vTela, False, False, True, True, "btndata1", 0, vResult)
         vHost.klo(CType(vTela, RecordEditorForm5))
         If vOk Then
-            AppHost.AppSession.RecordEditorForm5().__ne1df2de1f8a5f074dfad31ab.Text = NumberToBox.Text
+            AppHost.AppSession.RecordEditorForm5().RecordKeyBox.Text = NumberToBox.Text
         End If
     End Sub
 

@@ -168,7 +168,7 @@ Err_btnVisualizar_Click_Click:
     Public Sub ProductLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ProductLink.LinkClicked
         ' The code is copied only when ShowOrActivateForm returns True.
         If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm5, False, False, True, True, "F_CFOP", DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab.Text = ProductCodeBox.Text
+            AppHost.AppSession.RecordEditorForm5.RecordKeyBox.Text = ProductCodeBox.Text
         End If
     End Sub
     Public Sub SupplierLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles SupplierLink.LinkClicked

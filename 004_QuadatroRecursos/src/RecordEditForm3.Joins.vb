@@ -94,10 +94,6 @@ Partial Class RecordEditForm3
         Return MainCodeBox
     End Function
 
-    Public Function __ncec3870dee350148b12dbf69() As NORRARA.Visual.TextBox
-        Return MainCodeBox
-    End Function
-
     ' Callers hold the form while they fill the keys, then call LoadRecord: SetConfirmed stops the
     ' key boxes' timers and LoadRecord leaves while it is set; LoadLockCheck is the check that
     ' LoadRecord also leaves on.
@@ -108,10 +104,6 @@ Partial Class RecordEditForm3
     Public Sub SetLoading(ByVal loading As Boolean)
         SetConfirmed(loading)
     End Sub
-
-    Public Function __nab73f14bbae8a94564ed70ab() As NORRARA.Visual.CheckBox
-        Return LoadLockCheck
-    End Function
 
     Public Function GetFilterCheck() As NORRARA.Visual.CheckBox
         Return LoadLockCheck

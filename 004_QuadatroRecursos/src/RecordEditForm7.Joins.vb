@@ -13,10 +13,6 @@ Partial Public Class RecordEditForm7
         Return CodeBox
     End Function
 
-    Public Function __n7038e54ee5d47378e49faac5() As NORRARA.Visual.TextBox
-        Return CodeBox
-    End Function
-
     Public Function CodeTextBox() As NORRARA.Visual.TextBox
         Return CodeBox
     End Function

@@ -12,10 +12,6 @@ Partial Public Class RecordEditForm8
         Return CodeTextBox
     End Function
 
-    Public Function __n1468e43124befd82f1a15d69() As NORRARA.Visual.TextBox
-        Return CodeTextBox
-    End Function
-
     Public Function CodeEntryBox() As NORRARA.Visual.TextBox
         Return CodeTextBox
     End Function

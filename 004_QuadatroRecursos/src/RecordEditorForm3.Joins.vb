@@ -3,8 +3,7 @@
 ' Also CodeTextBox (ClientRecordForm, RecordEditForm6, QueryForm2 with column 0 of its row), CodeBox
 ' (FreightReportForm; RecordEditorForm6's grid menu, caption #1276646052, column 0) and Id (EntryEditForm): each
 ' opens this screen with #1276646052, this screen's code, and then hands one code, as ReportQueryForm4 does.
-' __n6eed9cfbf6ce60ecfe8c486d: the name ConsultaForm7 uses for txtDescTipo (the key of its TBMovimenta; its
-' TextChanged loads the record).
+' ConsultaForm7 fills txtDescTipo itself.
 Partial Public Class RecordEditorForm3
 
     Public Function SupplierCodeTextBox() As NORRARA.Visual.TextBox
@@ -20,10 +19,6 @@ Partial Public Class RecordEditorForm3
     End Function
 
     Public Function Id() As NORRARA.Visual.TextBox
-        Return txtDescTipo
-    End Function
-
-    Public Function __n6eed9cfbf6ce60ecfe8c486d() As Object
         Return txtDescTipo
     End Function
 

@@ -168,14 +168,6 @@ Partial Public NotInheritable Class RecordEditorForm5
         Return RecordKeyBox
     End Function
 
-    Public Function __ne1df2de1f8a5f074dfad31ab() As NORRARA.Visual.TextBox
-        Return RecordKeyBox
-    End Function
-
-    Public Function ne1df2de1f8a5f074dfad31ab() As NORRARA.Visual.TextBox
-        Return RecordKeyBox
-    End Function
-
     ' ReloadRecord: the parameterless load no piece calls (as RecordEditForm3.ReloadRecord calls its
     ' LoadRecord). ExecuteGridAction(row, col, command): the grid command handler of the same shape.
     Private Sub ReloadRecord()

@@ -153,7 +153,7 @@ Public Class RecordForm14
         Dim bLinha As Short
         Dim lNodes As New List(Of TreeNode)
 
-        NORRARA.Visual.Forms.ListaNodes(AppHost.AppSession.MainWindow().__n9b67c7062544336af7ecbd2f.Nodes, lNodes)
+        NORRARA.Visual.Forms.ListaNodes(AppHost.AppSession.MainWindow().GetNavigationTree().Nodes, lNodes)
 
         For Each oNode In lNodes
             ' Nodes whose name digits give 16, 17 or 18 get no row, so their flags are never shown
@@ -228,7 +228,7 @@ Public Class RecordForm14
         AppHost.AppSession.klo(CType(oForm, CustomerForm2))
 
         If bAberto Then
-            AppHost.AppSession.vlx().__ne14fc6a017799058806b4046.Text = codeInput.Text
+            AppHost.AppSession.vlx().CodeTextBox.Text = codeInput.Text
         End If
 
     End Sub

@@ -90,13 +90,13 @@ Public NotInheritable Class RecordMaintenanceForm8
 
     Public Sub lnkRep_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkRep.LinkClicked
         If FormStateHelpers.ShowOrActivateForm(My.Forms.CustomerForm2, False, False, True, True, StringResources.GetCachedString(1276645522), DialogMode.None, DialogResult.None) Then
-            My.Forms.CustomerForm2.ne14fc6a017799058806b4046.Text = txtRepCode.Text
+            My.Forms.CustomerForm2.CodeTextBox.Text = txtRepCode.Text
         End If
     End Sub
 
     Public Sub lnkBranch_LinkClicked(sender As Object, e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkBranch.LinkClicked
         If FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditorForm5, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.None, DialogResult.None) Then
-            My.Forms.RecordEditorForm5.ne1df2de1f8a5f074dfad31ab.Text = txtBranchCode.Text
+            My.Forms.RecordEditorForm5.RecordKeyBox.Text = txtBranchCode.Text
         End If
     End Sub
 

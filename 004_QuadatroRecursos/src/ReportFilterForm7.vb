@@ -373,7 +373,7 @@ Public NotInheritable Partial Class ReportFilterForm7
 
     Public Sub OpenNameLookup(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles NameLookupLink.LinkClicked
         If FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditForm7, False, False, True, True, StringResources.GetCachedString(1276646155), DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
-            My.Forms.RecordEditForm7.__n7038e54ee5d47378e49faac5.Text = Me.SecondCodeTextBox.Text
+            My.Forms.RecordEditForm7.CodeBox.Text = Me.SecondCodeTextBox.Text
         End If
     End Sub
 

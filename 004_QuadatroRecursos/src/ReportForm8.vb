@@ -536,7 +536,7 @@ Sair:
     Public Sub OnThirdLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ThirdLink.LinkClicked
         Dim result As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
         Dim opened As Boolean = FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm5, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.None, result)
-        If opened Then AppHost.AppSession.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab.Text = Me.ThirdCode.Text
+        If opened Then AppHost.AppSession.RecordEditorForm5.RecordKeyBox.Text = Me.ThirdCode.Text
     End Sub
 
     Public Sub OnFourthLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles FourthLink.LinkClicked

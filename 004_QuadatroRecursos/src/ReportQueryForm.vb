@@ -478,7 +478,7 @@ PROTECAO_Consultas:
 
     Public Sub OnDocumentLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ClearDescriptionLink.LinkClicked
         If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm5, False, False, True, True, StringResources.GetCachedString(1276646232), 0, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab.Text = Me.DocumentBox.Text
+            AppHost.AppSession.RecordEditorForm5.RecordKeyBox.Text = Me.DocumentBox.Text
         End If
     End Sub
 

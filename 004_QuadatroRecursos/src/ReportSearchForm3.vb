@@ -162,7 +162,7 @@ Public Class ReportSearchForm3
         ' The filter code is pushed into the editor only when ShowOrActivateForm reports that it
         ' opened.
         If opened Then
-            AppHost.AppSession.RecordEditorForm5().__ne1df2de1f8a5f074dfad31ab().Text = FilterTextBox.Text
+            AppHost.AppSession.RecordEditorForm5().RecordKeyBox.Text = FilterTextBox.Text
         End If
     End Sub
 

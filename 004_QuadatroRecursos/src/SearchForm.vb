@@ -277,7 +277,7 @@ Public NotInheritable Class SearchForm
 
         If Continua = True Then
 
-            AppHost.AppSession.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab.Text = Me.MEDesdobramento.Text
+            AppHost.AppSession.RecordEditorForm5.RecordKeyBox.Text = Me.MEDesdobramento.Text
         End If
 
     End Sub

@@ -415,7 +415,7 @@ Partial Public NotInheritable Class SearchReportForm
         Dim vl_Resultado As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
 
         If FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditorForm5, False, False, True, True, GetCachedString(1276646232), DialogMode.Consultar, vl_Resultado) Then
-            My.Forms.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab.Text = CustomerCodeBox.Text
+            My.Forms.RecordEditorForm5.RecordKeyBox.Text = CustomerCodeBox.Text
         End If
     End Sub
 
@@ -529,10 +529,10 @@ Partial Public NotInheritable Class SearchReportForm
 
                     Else
 
-                        vr_CadTitulos.__nab73f14bbae8a94564ed70ab.Checked = True
+                        vr_CadTitulos.LoadLockCheck.Checked = True
                         vr_CadTitulos.GetProductCodeBox.Text = ResultsGrid.TextMatrix(II, 5)
-                        vr_CadTitulos.__ncec3870dee350148b12dbf69.Text = CStr(ValEx(ResultsGrid.TextMatrix(II, 4)))
-                        vr_CadTitulos.__nab73f14bbae8a94564ed70ab.Checked = False
+                        vr_CadTitulos.MainCodeBox.Text = CStr(ValEx(ResultsGrid.TextMatrix(II, 4)))
+                        vr_CadTitulos.LoadLockCheck.Checked = False
                         vr_CadTitulos.LoadRecord()
                         vr_CadTitulos.IsPreviewOn = True
 
@@ -578,7 +578,7 @@ Partial Public NotInheritable Class SearchReportForm
                     ' Loads the default editor instance, using the row's column 5 and the numeric
                     ' value of column 4 as its keys.
                     My.Forms.RecordEditForm3.GetProductCodeBox.Text = ResultsGrid.TextMatrix(vc_Linha, 5)
-                    My.Forms.RecordEditForm3.__ncec3870dee350148b12dbf69.Text = CStr(ValEx(ResultsGrid.TextMatrix(vc_Linha, 4)))
+                    My.Forms.RecordEditForm3.MainCodeBox.Text = CStr(ValEx(ResultsGrid.TextMatrix(vc_Linha, 4)))
                     My.Forms.RecordEditForm3.LoadRecord()
                 End If
 

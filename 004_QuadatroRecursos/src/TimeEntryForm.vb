@@ -295,7 +295,7 @@ Public NotInheritable Class TimeEntryForm
     ''' </summary>
     Public Sub PickPrimaryCode(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles FirstLink.LinkClicked
         If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm5, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab.Text = Val(PrimaryCodeBox.Text)
+            AppHost.AppSession.RecordEditorForm5.RecordKeyBox.Text = Val(PrimaryCodeBox.Text)
         End If
     End Sub
     ''' <summary>
@@ -384,7 +384,7 @@ Public NotInheritable Class TimeEntryForm
     ''' </summary>
     Public Sub PickSecondaryLink(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles SecondLink.LinkClicked
         If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vlx, False, False, True, True, StringResources.GetCachedString(1276645522), DialogMode.None, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.vlx.__ne14fc6a017799058806b4046.Text = Val(SecondaryCodeBox.Text)
+            AppHost.AppSession.vlx.CodeTextBox.Text = Val(SecondaryCodeBox.Text)
         End If
     End Sub
     Private Sub ReferenceBox_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ReferenceBox.TextChanged

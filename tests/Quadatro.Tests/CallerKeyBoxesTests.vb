@@ -136,7 +136,7 @@ Public Class CallerKeyBoxesTests
     ''' <summary>
     ''' ConsultaForm9, RecordEditForm8's query screen (its own query is malformed, so the row is put
     ''' in its grid here): the double click asks access with a plain name (passes), shows
-    ''' RecordEditForm8 and hands it column 0 through __n1468e43124befd82f1a15d69; the editor loads
+    ''' RecordEditForm8 and hands it column 0 through its CodeTextBox; the editor loads
     ''' the printer written here (its SQL is plain).
     ''' </summary>
     <Fact>
@@ -264,7 +264,7 @@ Public Class CallerKeyBoxesTests
     ''' RecordEditForm7: QueryListForm (its query screen; the row is put in its grid here) and
     ''' ReportFilterForm7's name link ask access with the hidden code #1276646155, which the licence
     ''' lets through; each shows the editor and hands it the code (RegistroATUAL,
-    ''' __n7038e54ee5d47378e49faac5): its load sends it in SQL of hidden words ("#1276627965" and the
+    ''' CodeBox): its load sends it in SQL of hidden words ("#1276627965" and the
     ''' code) and stops there.
     ''' </summary>
     <Fact>
