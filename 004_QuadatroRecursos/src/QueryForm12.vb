@@ -37,13 +37,13 @@ Public NotInheritable Class QueryForm12
     Private Sub QueryForm12_Load(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
         Call Visual.Forms.Foco(txtBuscas, True, True)
-        Call My.Forms.vsy.gpe(Me.Text, Me.Name, False)
+        Call My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         Call Me.Initialize(False)
     End Sub
 
     Private Sub QueryForm12_FormClosed(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Call My.Forms.vsy.gpe(Me.Text, Me.Name, False)
+        Call My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Call MyBase.Dispose()
     End Sub
 #End Region
@@ -137,7 +137,7 @@ ErrorHandler:
             done = FormStateHelpers.ShowOrActivateForm(My.Forms.RecordMaintenanceForm6, False, False, True, True, StringResources.GetCachedString(1276646269), CType(0, DialogMode), System.Windows.Forms.DialogResult.None)
             If done Then
                 ' Val keeps only the leading number of column 0 of the current row.
-                My.Forms.RecordMaintenanceForm6.__n7824207d710dc84bdedf64be.Text = CStr(Val(ReportGrid.TextMatrix(ReportGrid.Row, 0)))
+                My.Forms.RecordMaintenanceForm6.CodeTextBox.Text = CStr(Val(ReportGrid.TextMatrix(ReportGrid.Row, 0)))
             End If
         End If
         On Error GoTo 0

@@ -70,7 +70,7 @@ Partial NotInheritable Class RecordEditForm4
     Public IsLoaded As Boolean
     Private _discountRulesEnabled As Boolean
 
-    ' Controls and accessors the code uses that no designer declared (group 7).
+    ' Controls and accessors the code uses that no designer declared.
     Friend WithEvents AddressTextBox As New NORRARA.Visual.TextBox
     Friend WithEvents btnAtualizar As New System.Windows.Forms.Button
     Friend WithEvents cmdEscolherProduto As New System.Windows.Forms.Button
@@ -244,7 +244,7 @@ Partial NotInheritable Class RecordEditForm4
     Friend Function GetQuickSearchButton() As NORRARA.Visual.ButtonPesqRapida
         Return QuickSearchButton
     End Function
-    ' The code box other screens fill before LoadRecord (SelectionForm.12): the one LoadRecord reads.
+    ' The code box other screens fill before LoadRecord (SelectionForm.RowRules): the one LoadRecord reads.
     Friend Function CodeBox() As NORRARA.Visual.TextBox
         Return IdTextBox
     End Function

@@ -1,5 +1,5 @@
-' Names RecordForm6's pieces and other screens use for the designer's controls (RecordForm6.2.Designer.vb) and for
-' its handlers. The GetXxx accessors hand back the designer's Xxx; the other joins and their evidence are in the notes (i14a).
+' Names RecordForm6's pieces and other screens use for the designer's controls (RecordForm6.Layout.Designer.vb) and for
+' its handlers. The GetXxx accessors hand back the designer's Xxx.
 Partial Public NotInheritable Class RecordForm6
 
     Public Function GetSearchTextBox() As NORRARA.Visual.TextBox
@@ -109,7 +109,7 @@ Partial Public NotInheritable Class RecordForm6
         Return StatusComboBox
     End Function
 
-    Public ReadOnly Property __nea2edfd006e24fca43b50fd0 As System.Windows.Forms.ComboBox
+    Public ReadOnly Property TypeComboBox As System.Windows.Forms.ComboBox
         Get
             Return StatusComboBox
         End Get
@@ -164,11 +164,6 @@ Partial Public NotInheritable Class RecordForm6
 
     Private Sub SetBalanceTextBox(ByVal box As NORRARA.Visual.TextBox)
         BalanceTextBox = box
-    End Sub
-
-    ''' <summary>Loading the record of the three key boxes, under the names the callers use after filling them.</summary>
-    Public Sub fzy()
-        LoadRecord()
     End Sub
 
     Public Sub RunSearch()

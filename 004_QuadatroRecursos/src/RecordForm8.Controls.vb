@@ -1,5 +1,5 @@
-' Names RecordForm8's pieces (and RecordEditForm4.7) use for the designer's boxes (RecordForm8.2.designer.vb), and
-' handlers the pieces call under other names. Evidence for each join is in the notes (i14a).
+' Names RecordForm8's pieces (and RecordEditForm4.Menu) use for the designer's boxes (RecordForm8.Layout.designer.vb), and
+' handlers the pieces call under other names.
 Partial Public NotInheritable Class RecordForm8
 
     ''' <summary>TxCod_Cliente: Configura'd with SearchButton (made beside it) and ReportLink; field #1276682548,
@@ -64,14 +64,14 @@ Partial Public NotInheritable Class RecordForm8
         End Get
     End Property
 
-    ''' <summary>RecordEditForm4.7 fills it with its notes; no box of this form can be placed for it.</summary>
+    ''' <summary>RecordEditForm4.Menu fills it with its notes; no box of this form can be placed for it.</summary>
     Public ReadOnly Property NotesBox As System.Windows.Forms.TextBox
         Get
             Throw New NotSupportedException("RecordForm8.NotesBox: no control of the form is known under this name")
         End Get
     End Property
 
-    ''' <summary>The new-number handler under the names Initialize, LoadRecord and RecordEditForm4.7 use.</summary>
+    ''' <summary>The new-number handler under the names Initialize, LoadRecord and RecordEditForm4.Menu use.</summary>
     Private Sub NewRecordOnClick(ByVal sender As Object, ByVal e As EventArgs)
         GenerateNewCode(sender, e)
     End Sub

@@ -33,7 +33,7 @@ Public NotInheritable Partial Class ReportFilterForm7
 
     Private Sub ocx__Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        My.Forms.vsy.gpe(Me.Text, Me.Name, False)
+        My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         Me.Initialize(False)
 
         ' Without the feature, the second code is hidden and emptied. ocx_ObterCriterioPessoa
@@ -54,7 +54,7 @@ Public NotInheritable Partial Class ReportFilterForm7
     End Sub
 
     Private Sub ocx__Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        My.Forms.vsy.gpe(Me.Text, Me.Name, False)
+        My.Forms.MainForm.RefreshAndSelectWindow(Me.Text, Me.Name, False)
         ' The instance is disposed once it is closed. An access through My.Forms afterwards
         ' creates a new instance.
         MyBase.Dispose()
@@ -373,7 +373,7 @@ Public NotInheritable Partial Class ReportFilterForm7
 
     Public Sub OpenNameLookup(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles NameLookupLink.LinkClicked
         If FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditForm7, False, False, True, True, StringResources.GetCachedString(1276646155), DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
-            My.Forms.RecordEditForm7.__n7038e54ee5d47378e49faac5.Text = Me.SecondCodeTextBox.Text
+            My.Forms.RecordEditForm7.CodeBox.Text = Me.SecondCodeTextBox.Text
         End If
     End Sub
 

@@ -1,7 +1,6 @@
-' ReportForm3 (group 5): the names its pieces use for the designer's controls. The pieces come
+' ReportForm3: the names its pieces use for the designer's controls. The pieces come
 ' from versions of the screen that reached the controls through accessor functions (GetX/SetX) or
-' under other field names; each name below hands on to the control the designer builds. Joins
-' that are not the same name, with their evidence, are listed in notes/i11b.md.
+' under other field names; each name below hands on to the control the designer builds.
 Partial Public NotInheritable Class ReportForm3
 
     ' Same name as the designer's control.
@@ -129,7 +128,7 @@ Partial Public NotInheritable Class ReportForm3
     End Function
 
     ' The report-type filter (the criteria keys #1276559977/#1276560001/#1276559923 beside it in
-    ' every piece; ReportForm3.8 names it BranchComboBox, as the designer).
+    ' every piece; ReportForm3.BuildAndSend names it BranchComboBox, as the designer).
     Public Function GetTypeComboBox() As System.Windows.Forms.ComboBox
         Return BranchComboBox
     End Function

@@ -33,7 +33,7 @@ Handles MyBase.Load
         'Aponta o ícone de identidade do formulário
         Me.Icon = ResourceLoader.LoadIcon("formularios.ico", 0)
 
-        AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         'Inicializa o formulário
         Call Initialize(False)
@@ -44,7 +44,7 @@ Handles MyBase.Load
     ''' it raises ObjectDisposedException.
     ''' </summary>
     Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.vsy.gpe(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.RefreshAndSelectWindow(Me.Text, Me.Name, False)
 
         MyBase.Dispose()
     End Sub
@@ -341,7 +341,7 @@ Handles MyBase.Load
         If emitirRelatorio Then
             ' The name, command and twelve column entries match the Fill call below, so change
             ' both together.
-            AppHost.AppSession.vte.ConfigureSource(StringResources.GetCachedString(1276302604) & If(porFornecedor, StringResources.GetCachedString(1276302708), String.Empty), comando,
+            AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276302604) & If(porFornecedor, StringResources.GetCachedString(1276302708), String.Empty), comando,
                 New String() {StringResources.GetCachedString(1276858993),
                     StringResources.GetCachedString(1277050649),
                     New String("@"c, 10) & StringResources.GetCachedString(1276641638),
@@ -438,7 +438,7 @@ PROTECAO_Consultas:
             ' Tag and Text both come from the "1.2.6" key, so keep them in step if the key
             ' changes.
             AppHost.AppSession.vns.__n06b2ecfc21cac64f895f82ab.Tag = "1.2.6"
-            AppHost.AppSession.vns.__n06b2ecfc21cac64f895f82ab.Text = AppSession.Session.FieldValues.vcs.sjt("1.2.6")
+            AppHost.AppSession.vns.__n06b2ecfc21cac64f895f82ab.Text = AppSession.Session.FieldValues.GetAddressLoader.sjt("1.2.6")
             AppHost.AppSession.vns.__n1843a8633d08797e96317014.Text = Me.CodeToBox.Text
         End If
     End Sub
@@ -471,14 +471,14 @@ PROTECAO_Consultas:
     End Sub
 
     Public Sub OnDescriptionLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ClearProductLink.LinkClicked
-        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vmz, False, False, True, True, StringResources.GetCachedString(1276646325), 0, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.vmz.PhoneBox.Text = Me.PhoneBox.Text
+        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.ProductForm, False, False, True, True, StringResources.GetCachedString(1276646325), 0, System.Windows.Forms.DialogResult.None) Then
+            AppHost.AppSession.ProductForm.PhoneBox.Text = Me.PhoneBox.Text
         End If
     End Sub
 
     Public Sub OnDocumentLinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ClearDescriptionLink.LinkClicked
-        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vnm, False, False, True, True, StringResources.GetCachedString(1276646232), 0, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.vnm.__ne1df2de1f8a5f074dfad31ab.Text = Me.DocumentBox.Text
+        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.RecordEditorForm5, False, False, True, True, StringResources.GetCachedString(1276646232), 0, System.Windows.Forms.DialogResult.None) Then
+            AppHost.AppSession.RecordEditorForm5.RecordKeyBox.Text = Me.DocumentBox.Text
         End If
     End Sub
 

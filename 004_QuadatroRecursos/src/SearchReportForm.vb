@@ -17,13 +17,13 @@ Partial Public NotInheritable Class SearchReportForm
 
     Private Sub Consulta_Leituras_Load(sender As Object, e As EventArgs) Handles Me.Load
         Icon = ResourceLoader.LoadIcon(GetCachedString(1276945963), 0)
-        My.Forms.vsy.gpe(Text, Me.Name, False)
+        My.Forms.MainForm.RefreshAndSelectWindow(Text, Me.Name, False)
         ' Passing False means later loads skip setup once InitMe is set.
         Initialize(False)
     End Sub
 
     Private Sub Consulta_Leituras_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        My.Forms.vsy.gpe(Text, Me.Name, False)
+        My.Forms.MainForm.RefreshAndSelectWindow(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 
@@ -59,7 +59,7 @@ Partial Public NotInheritable Class SearchReportForm
         pi_DadosAImprimir.Title = "Funcionários"
 
         ' Only these roles get the menu item. For other users the menu is empty and nothing runs.
-        Select Case AppSession.Session.Logger.vij()
+        Select Case AppSession.Session.Logger.GetAccessLevel()
             Case UserRole.Mestre, UserRole.Revenda, UserRole.Suporte, UserRole.Coordenador, UserRole.Dba
                 pi_DadosAImprimir.AddMenu("Dados do Funcionário", "dados do funcionário", False, False, True, True)
         End Select
@@ -384,7 +384,7 @@ Partial Public NotInheritable Class SearchReportForm
             If AccessControl.HasFullAccess() = True Then
                 Me.ProductCodeBox.ReadOnly = True
                 Me.ProductSearchButton.Enabled = False
-                Me.ProductCodeBox.Text = CStr(AppSession.Session.Logger.vil())
+                Me.ProductCodeBox.Text = CStr(AppSession.Session.Logger.GetRowCount())
             End If
 
             InitMe = True
@@ -415,7 +415,7 @@ Partial Public NotInheritable Class SearchReportForm
         Dim vl_Resultado As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
 
         If FormStateHelpers.ShowOrActivateForm(My.Forms.RecordEditorForm5, False, False, True, True, GetCachedString(1276646232), DialogMode.Consultar, vl_Resultado) Then
-            My.Forms.RecordEditorForm5.__ne1df2de1f8a5f074dfad31ab.Text = CustomerCodeBox.Text
+            My.Forms.RecordEditorForm5.RecordKeyBox.Text = CustomerCodeBox.Text
         End If
     End Sub
 
@@ -513,26 +513,26 @@ Partial Public NotInheritable Class SearchReportForm
                         vr_CadTitulosPagamento.GetSearchTextBox.Text = ResultsGrid.TextMatrix(II, 6)
                         vr_CadTitulosPagamento.GetDescriptionTextBox.Text = ResultsGrid.TextMatrix(II, 4)
                         vr_CadTitulosPagamento.GetLockButton.Checked = False
-                        vr_CadTitulosPagamento.fzy()
+                        vr_CadTitulosPagamento.LoadRecord()
                         vr_CadTitulosPagamento.IsProcessing = True
 
                         ' Marking selects index 1 and sets the date. Clearing selects index 0 and
                         ' leaves the date as it is.
                         If vc_Resposta = True Then
-                            vr_CadTitulosPagamento.__nea2edfd006e24fca43b50fd0.SelectedIndex = 1
+                            vr_CadTitulosPagamento.TypeComboBox.SelectedIndex = 1
                             vr_CadTitulosPagamento.GetExpiryDatePicker.Value = vc_DataProcessamento
                         Else
-                            vr_CadTitulosPagamento.__nea2edfd006e24fca43b50fd0.SelectedIndex = 0
+                            vr_CadTitulosPagamento.TypeComboBox.SelectedIndex = 0
                         End If
 
                         vr_CadTitulosPagamento.SaveClick(Nothing, Nothing)
 
                     Else
 
-                        vr_CadTitulos.__nab73f14bbae8a94564ed70ab.Checked = True
+                        vr_CadTitulos.LoadLockCheck.Checked = True
                         vr_CadTitulos.GetProductCodeBox.Text = ResultsGrid.TextMatrix(II, 5)
-                        vr_CadTitulos.__ncec3870dee350148b12dbf69.Text = CStr(ValEx(ResultsGrid.TextMatrix(II, 4)))
-                        vr_CadTitulos.__nab73f14bbae8a94564ed70ab.Checked = False
+                        vr_CadTitulos.MainCodeBox.Text = CStr(ValEx(ResultsGrid.TextMatrix(II, 4)))
+                        vr_CadTitulos.LoadLockCheck.Checked = False
                         vr_CadTitulos.LoadRecord()
                         vr_CadTitulos.IsPreviewOn = True
 
@@ -578,7 +578,7 @@ Partial Public NotInheritable Class SearchReportForm
                     ' Loads the default editor instance, using the row's column 5 and the numeric
                     ' value of column 4 as its keys.
                     My.Forms.RecordEditForm3.GetProductCodeBox.Text = ResultsGrid.TextMatrix(vc_Linha, 5)
-                    My.Forms.RecordEditForm3.__ncec3870dee350148b12dbf69.Text = CStr(ValEx(ResultsGrid.TextMatrix(vc_Linha, 4)))
+                    My.Forms.RecordEditForm3.MainCodeBox.Text = CStr(ValEx(ResultsGrid.TextMatrix(vc_Linha, 4)))
                     My.Forms.RecordEditForm3.LoadRecord()
                 End If
 
@@ -591,7 +591,7 @@ Partial Public NotInheritable Class SearchReportForm
                     My.Forms.RecordForm6.GetNotesTextBox.Text = ResultsGrid.TextMatrix(vc_Linha, 5)
                     My.Forms.RecordForm6.GetSearchTextBox.Text = CStr(ValEx(ResultsGrid.TextMatrix(vc_Linha, 6)))
                     My.Forms.RecordForm6.GetDescriptionTextBox.Text = CStr(ValEx(ResultsGrid.TextMatrix(vc_Linha, 4)))
-                    My.Forms.RecordForm6.fzy()
+                    My.Forms.RecordForm6.LoadRecord()
                 End If
 
             Case "marca todo o vazio"

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Names SelectionForm's pieces (and ItemRegistrationForm3) call that no piece declares; each hands
-''' on to the piece that does the job (group 4; joins read from the callers, see notes/g4.md).
+''' on to the piece that does the job (joins read from the callers).
 ''' </summary>
 Partial Public NotInheritable Class SelectionForm
 
@@ -22,7 +22,7 @@ Partial Public NotInheritable Class SelectionForm
         NewCode_Click(sender, e)
     End Sub
 
-    Private Sub npe(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NewButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         NewCode_Click(sender, e)
     End Sub
 
@@ -37,7 +37,7 @@ Partial Public NotInheritable Class SelectionForm
 
     ''' <summary>Called after a customer is loaded and by RefreshList: the alert button refresh of the
     ''' same piece, which nothing else calls.</summary>
-    Private Sub nov()
+    Private Sub RefreshAlertButton()
         UpdateAlertButton()
     End Sub
 

@@ -60,16 +60,16 @@ Namespace Dados
 
       If ConverterSql Then
         If TypeOf (Conexao) Is System.Data.SqlClient.SqlConnection Then
-          Sql = ak.hy(Sql)
+          Sql = ConversorSqlServer.Converter(Sql)
         ElseIf TypeOf (Conexao) Is MySql.Data.MySqlClient.MySqlConnection Then
-          Sql = ag.gd(Sql, converterComandosTabelasMinusculas)
+          Sql = ConversorMySql.Converter(Sql, converterComandosTabelasMinusculas)
         ElseIf TypeOf (Conexao) Is System.Data.SQLite.SQLiteConnection Then
-          Sql = ao.jf(Sql, converterComandosTabelasMinusculas)
+          Sql = ConversorSqLite.Converter(Sql, converterComandosTabelasMinusculas)
         ElseIf TypeOf (Conexao) Is NORRARA.Dados.WebDbClient.WebDbConnection Then
         Else
           ' This branch takes any connection not matched above. A WebDbConnection hits the empty
           ' branch and runs its SQL unconverted.
-          Sql = ac.fg(Sql)
+          Sql = ConversorAccess.Converter(Sql)
         End If
       End If
 
@@ -278,12 +278,12 @@ Namespace Dados
       End Get
     End Property
 
-    ''' <summary>Whether the recordset has a column of that name (added for 004, group 5: PdfReportBuilder).</summary>
+    ''' <summary>Whether the recordset has a column of that name (added for 004: PdfReportBuilder).</summary>
     Public Function FieldExists(ByVal FieldName As String) As Boolean
       Return FieldIndex(FieldName) >= 0
     End Function
 
-    ''' <summary>The rows whose field equals the value (added for 004, group 5: ReportForm3), as ExtrairRecordset.</summary>
+    ''' <summary>The rows whose field equals the value (added for 004: ReportForm3), as ExtrairRecordset.</summary>
     Public Function SubSet(ByVal CampoTestar As String, ByVal ValorTestar As Object, Optional ByVal CampoRetornar As String = "") As Recordset
       Return ExtrairRecordset(CampoTestar, ValorTestar, CampoRetornar)
     End Function
