@@ -137,7 +137,7 @@ Public NotInheritable Class CadastroForm
         Dim dados As ClientRecord = AppHost.AppSession.AddressEditor()
         ' The fields are copied only when the dialog reports a confirmed edit. Otherwise the
         ' address in memory and its box stay as they were.
-        If dados.vtz() Then
+        If dados.IsConfirmed() Then
             enderecoCobranca.Rua = dados.vub()
             enderecoCobranca.Numero = dados.Numero
             enderecoCobranca.Complemento = dados.Complemento
@@ -166,7 +166,7 @@ Public NotInheritable Class CadastroForm
         AppHost.AppSession.AddressEditor().CarregaEndereco(enderecoEntrega.Rua, enderecoEntrega.Numero, enderecoEntrega.Complemento, enderecoEntrega.Bairro, enderecoEntrega.Cidade, enderecoEntrega.CEP, enderecoEntrega.UF, enderecoEntrega.Pais, enderecoEntrega.Obs, enderecoEntrega.CodigoIBGE, StringResources.GetCachedString(1276939663))
         AppHost.AppSession.AddressEditor().ShowDialog(Me)
         Dim dados As ClientRecord = AppHost.AppSession.AddressEditor()
-        If dados.vtz() Then
+        If dados.IsConfirmed() Then
             enderecoEntrega.Rua = dados.vub()
             enderecoEntrega.Numero = dados.Numero
             enderecoEntrega.Complemento = dados.Complemento

@@ -56,7 +56,7 @@ Partial Public Class ClientRecord
             Return _confirmado
         End Get
     End Property
-    Public Function vtz() As Boolean
+    Public Function IsConfirmed() As Boolean
         Return _confirmado
     End Function
 

@@ -448,13 +448,13 @@ Module FormStateHelpers
     Public Function ShowTextEditorDialog(ByVal title As String, ByRef text As String, ByVal options As OutputTarget.InputOptions) As Boolean
         Dim confirmed As Boolean = False
         My.Forms.OutputTarget.Initialize(False)
-        My.Forms.OutputTarget.qyv(options)
+        My.Forms.OutputTarget.SetInputOptions(options)
         My.Forms.OutputTarget.Text = title
-        My.Forms.OutputTarget.qyv(text)
+        My.Forms.OutputTarget.SetText(text)
         My.Forms.OutputTarget.ConfirmButton.UsarCtrlEnter = True
         My.Forms.OutputTarget.ShowDialog()
-        If My.Forms.OutputTarget.wbo() Then
-            text = My.Forms.OutputTarget.wbp()
+        If My.Forms.OutputTarget.IsConfirmed() Then
+            text = My.Forms.OutputTarget.GetText()
             confirmed = True
         End If
         My.Forms.OutputTarget = Nothing

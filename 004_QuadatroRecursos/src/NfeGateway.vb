@@ -229,10 +229,10 @@ Partial Public NotInheritable Class NfeGateway
                     If Trim(Evento).ToLower().Contains(StringResources.GetCachedString(1276397878)) Then
                         tipoRequisicao = NfseGateway.RequestKind.Alternate
                     End If
-                    SubmitInvoice = (New NfseGateway).TryTransmitInvoice(Uf, CodigoMunicipio, Me.pServiceBasicParameters.Endpoint, Me.pServiceBasicParameters.pdr(), Chave, tipoRequisicao, Producao, Retorno, Mensagem, XmlRetorno)
+                    SubmitInvoice = (New NfseGateway).TryTransmitInvoice(Uf, CodigoMunicipio, Me.pServiceBasicParameters.Endpoint, Me.pServiceBasicParameters.IsCpf(), Chave, tipoRequisicao, Producao, Retorno, Mensagem, XmlRetorno)
 
                 Case Else
-                    SubmitInvoice = (New SignedRequestSender).TrySendRequest(Uf, Me.pServiceBasicParameters.Endpoint, Me.pServiceBasicParameters.pdr(), Chave, ConteudoXml, Evento, Producao, Retorno, Mensagem, XmlRetorno, ContingenciaA, ContingenciaB)
+                    SubmitInvoice = (New SignedRequestSender).TrySendRequest(Uf, Me.pServiceBasicParameters.Endpoint, Me.pServiceBasicParameters.IsCpf(), Chave, ConteudoXml, Evento, Producao, Retorno, Mensagem, XmlRetorno, ContingenciaA, ContingenciaB)
 
             End Select
 
@@ -250,7 +250,7 @@ Partial Public NotInheritable Class NfeGateway
         Try
 
             ' Unlike SubmitInvoice, this passes Uf through without deriving or checking it.
-            SubmitShortInvoice = (New NfeEventService).SendEvent(Uf, Me.pServiceBasicParameters.Endpoint, Me.pServiceBasicParameters.pdr(), Chave, Texto, Sequencia, Producao, Retorno, Mensagem, XmlRetorno, ContingenciaA, ContingenciaB)
+            SubmitShortInvoice = (New NfeEventService).SendEvent(Uf, Me.pServiceBasicParameters.Endpoint, Me.pServiceBasicParameters.IsCpf(), Chave, Texto, Sequencia, Producao, Retorno, Mensagem, XmlRetorno, ContingenciaA, ContingenciaB)
 
             If Not SubmitShortInvoice AndAlso Mensagem = StringResources.GetCachedString(1276388171) Then
                 ServicoIndisponivel = True
@@ -265,7 +265,7 @@ Partial Public NotInheritable Class NfeGateway
     Public Function QueryStatus(ByVal Uf As String, ByVal Identificador As String, ByVal Texto As String, ByVal Numero As Integer, ByVal Valor As Double, ByVal Incluir As Boolean, ByVal Serie As Short, ByVal Producao As Boolean, ByRef Retorno As String, ByRef Mensagem As String, ByRef XmlRetorno As String, ByRef ServicoIndisponivel As Boolean, ByVal ContingenciaA As Boolean, ByVal ContingenciaB As Boolean) As Boolean
         Try
 
-            QueryStatus = (New DocumentSubmitter).SendDocument(Uf, Me.pServiceBasicParameters.Endpoint, Me.pServiceBasicParameters.pdr(), Identificador, Texto, Numero, Valor, Serie, Incluir, Producao, Retorno, Mensagem, XmlRetorno, ContingenciaA, ContingenciaB)
+            QueryStatus = (New DocumentSubmitter).SendDocument(Uf, Me.pServiceBasicParameters.Endpoint, Me.pServiceBasicParameters.IsCpf(), Identificador, Texto, Numero, Valor, Serie, Incluir, Producao, Retorno, Mensagem, XmlRetorno, ContingenciaA, ContingenciaB)
 
             If Not QueryStatus AndAlso Mensagem = StringResources.GetCachedString(1276388171) Then
                 ServicoIndisponivel = True
@@ -280,7 +280,7 @@ Partial Public NotInheritable Class NfeGateway
     Public Function QueryShortStatus(ByVal Uf As String, ByVal Identificador As String, ByVal Texto As String, ByVal Complemento As String, ByVal Serie As Short, ByVal Producao As Boolean, ByRef Retorno As String, ByRef Mensagem As String, ByRef XmlRetorno As String, ByRef ServicoIndisponivel As Boolean, ByVal ContingenciaA As Boolean, ByVal ContingenciaB As Boolean) As Boolean
         Try
 
-            QueryShortStatus = (New DocumentSubmitter).SubmitDocument(Uf, Me.pServiceBasicParameters.Endpoint, Me.pServiceBasicParameters.pdr(), Identificador, Texto, Complemento, Serie, Producao, Retorno, Mensagem, XmlRetorno, ContingenciaA, ContingenciaB)
+            QueryShortStatus = (New DocumentSubmitter).SubmitDocument(Uf, Me.pServiceBasicParameters.Endpoint, Me.pServiceBasicParameters.IsCpf(), Identificador, Texto, Complemento, Serie, Producao, Retorno, Mensagem, XmlRetorno, ContingenciaA, ContingenciaB)
 
             If Not QueryShortStatus AndAlso Mensagem = StringResources.GetCachedString(1276388171) Then
                 ServicoIndisponivel = True

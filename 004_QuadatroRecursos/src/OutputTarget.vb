@@ -23,22 +23,22 @@ Public NotInheritable Class OutputTarget
     End Sub
 
     ''' <summary>Sets how the text is shown.</summary>
-    Public Sub qyv(ByVal options As InputOptions)
+    Public Sub SetInputOptions(ByVal options As InputOptions)
         TextInputBox.ReadOnly = (options = InputOptions.ReadOnlyText)
     End Sub
 
     ''' <summary>Sets the text shown.</summary>
-    Public Sub qyv(ByVal text As String)
+    Public Sub SetText(ByVal text As String)
         TextInputBox.Text = text
     End Sub
 
     ''' <summary>True when the dialog was closed with the confirm button.</summary>
-    Public Function wbo() As Boolean
+    Public Function IsConfirmed() As Boolean
         Return _confirmed
     End Function
 
     ''' <summary>The text as the dialog holds it.</summary>
-    Public Function wbp() As String
+    Public Function GetText() As String
         Return TextInputBox.Text
     End Function
 

@@ -7,9 +7,9 @@ Partial Class RecordEditorForm5
         AppHost.AppSession.AddressEditor.Initialize(False)
         AppHost.AppSession.AddressEditor.CarregaEndereco(_addressTwo.Rua, _addressTwo.Numero, _addressTwo.Complemento, _addressTwo.Bairro, _addressTwo.Cidade, _addressTwo.CEP, _addressTwo.UF, _addressTwo.Pais, _addressTwo.Obs, _addressTwo.CodigoIBGE, StringResources.GetCachedString(1275623192))
         AppHost.AppSession.AddressEditor.ShowDialog(Me)
-        ' Fields are copied back only when vtz is True; otherwise the stored address keeps its
+        ' Fields are copied back only when IsConfirmed is True; otherwise the stored address keeps its
         ' earlier values.
-        If AppHost.AppSession.AddressEditor.vtz = True Then
+        If AppHost.AppSession.AddressEditor.IsConfirmed = True Then
             _addressTwo.Rua = AppHost.AppSession.AddressEditor.vub
             _addressTwo.Numero = AppHost.AppSession.AddressEditor.Numero
             _addressTwo.Complemento = AppHost.AppSession.AddressEditor.Complemento
@@ -31,7 +31,7 @@ Partial Class RecordEditorForm5
         AppHost.AppSession.AddressEditor.Initialize(False)
         AppHost.AppSession.AddressEditor.CarregaEndereco(_addressThree.Rua, _addressThree.Numero, _addressThree.Complemento, _addressThree.Bairro, _addressThree.Cidade, _addressThree.CEP, _addressThree.UF, _addressThree.Pais, _addressThree.Obs, _addressThree.CodigoIBGE, StringResources.GetCachedString(1275623290))
         AppHost.AppSession.AddressEditor.ShowDialog(Me)
-        If AppHost.AppSession.AddressEditor.vtz = True Then
+        If AppHost.AppSession.AddressEditor.IsConfirmed = True Then
             _addressThree.Rua = AppHost.AppSession.AddressEditor.vub
             _addressThree.Numero = AppHost.AppSession.AddressEditor.Numero
             _addressThree.Complemento = AppHost.AppSession.AddressEditor.Complemento

@@ -254,7 +254,7 @@ Public Class RecordEditorsTests
                 dialogo.Initialize(False)
                 dialogo.CarregaEndereco("Rua A", "1", "ap 2", "Centro", "Campinas", "13010000", "SP", "", "", 3509502, "Endereço de cobrança")
                 Assert.Equal("BR", dialogo.Pais)
-                Assert.False(dialogo.vtz())
+                Assert.False(dialogo.IsConfirmed())
                 dialogo.Show()
                 dialogo.RuaBox.Text = "Rua B"
                 dialogo.OkButton.PerformClick()
