@@ -128,7 +128,7 @@ Public NotInheritable Class CadastroForm
     '
     ' Controla o acionamento do endereço de Cobrança.
     '
-    Public Sub EditEnderecoPrincipal(ByVal am As System.Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkEnderecoPrincipal.LinkClicked
+    Public Sub EditEnderecoPrincipal(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkEnderecoPrincipal.LinkClicked
         ' The address dialog instance is shared. It is reinitialised and refilled from this
         ' address before each use, so values from an earlier call do not carry over.
         AppHost.AppSession.AddressEditor().Initialize(False)
@@ -161,7 +161,7 @@ Public NotInheritable Class CadastroForm
     '
     ' Controla o acionamento do endereço de Entrega.
     '
-    Public Sub EditEnderecoSecundario(ByVal am As System.Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkEnderecoSecundario.LinkClicked
+    Public Sub EditEnderecoSecundario(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkEnderecoSecundario.LinkClicked
         AppHost.AppSession.AddressEditor().Initialize(False)
         AppHost.AppSession.AddressEditor().CarregaEndereco(enderecoEntrega.Rua, enderecoEntrega.Numero, enderecoEntrega.Complemento, enderecoEntrega.Bairro, enderecoEntrega.Cidade, enderecoEntrega.CEP, enderecoEntrega.UF, enderecoEntrega.Pais, enderecoEntrega.Obs, enderecoEntrega.CodigoIBGE, StringResources.GetCachedString(1276939663))
         AppHost.AppSession.AddressEditor().ShowDialog(Me)
@@ -186,7 +186,7 @@ Public NotInheritable Class CadastroForm
     '
     ' Controla o acionamento do link do site.
     '
-    Public Sub OpenSite(ByVal am As System.Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkSite.LinkClicked
+    Public Sub OpenSite(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkSite.LinkClicked
         If Trim(SiteBox.Text) <> String.Empty Then
             ' The prefix is added only when it appears nowhere in the text, compared without case.
             ' The box itself keeps the prefixed text, so a later save stores it.
@@ -200,15 +200,15 @@ Public NotInheritable Class CadastroForm
     '
     ' Controla o acionamento do link do e-mail.
     '
-    Public Sub OpenEmail(ByVal am As System.Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkEmail.LinkClicked
+    Public Sub OpenEmail(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkEmail.LinkClicked
         NORRARA.Geral.ExecutarCMD(StringResources.GetCachedString(1276957884) & EmailBox.Text, String.Empty, False, True)
     End Sub
 
-    Private Sub TipoPessoa_Click(ByVal am As System.Object, ByVal an As System.EventArgs)
+    Private Sub TipoPessoa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         TipoPessoa_Changed(RadioCnpj, New System.EventArgs())
     End Sub
 
-    Private Sub TipoPessoa_Changed(ByVal am As System.Object, ByVal an As System.EventArgs)
+    Private Sub TipoPessoa_Changed(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
     Private Sub AtualizaTipoPessoa()
@@ -263,14 +263,14 @@ Public NotInheritable Class CadastroForm
         AnexosControl.TemAnexo = AppSession.Session.FieldValues.HasPicture()
     End Sub
 
-    Private Sub EmailBox_KeyDown(ByVal am As System.Object, ByVal an As System.Windows.Forms.KeyEventArgs) Handles EmailBox.KeyDown
-        If an.KeyCode = Keys.F4 Then
+    Private Sub EmailBox_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles EmailBox.KeyDown
+        If e.KeyCode = Keys.F4 Then
             OpenEmail(Nothing, Nothing)
         End If
     End Sub
 
-    Private Sub SiteBox_KeyDown(ByVal am As System.Object, ByVal an As System.Windows.Forms.KeyEventArgs) Handles SiteBox.KeyDown
-        If an.KeyCode = Keys.F4 Then
+    Private Sub SiteBox_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SiteBox.KeyDown
+        If e.KeyCode = Keys.F4 Then
             OpenSite(Nothing, Nothing)
         End If
     End Sub
@@ -278,7 +278,7 @@ Public NotInheritable Class CadastroForm
     '
     ' Chama Relatório na Impressora Padrão.
     '
-    Private Sub ImprimirButton_Click(ByVal am As System.Object, ByVal an As System.EventArgs) Handles ImprimirButton.Click
+    Private Sub ImprimirButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImprimirButton.Click
         ' Printing reuses the preview handler with the output mode set to the printer. The mode is
         ' set back to the screen afterwards.
         AppSession.OutputMode = NORRARA.Visual.TiposSaida.Impressora
@@ -289,7 +289,7 @@ Public NotInheritable Class CadastroForm
     '
     ' Chama Relatório na Tela.
     '
-    Private Sub VisualizarButton_Click(ByVal am As System.Object, ByVal an As System.EventArgs) Handles VisualizarButton.Click
+    Private Sub VisualizarButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VisualizarButton.Click
         Dim relatorio As ReportBuilder2
         Dim opcao As Integer = ReportHelper.ShowPrintOptions(New String() {StringResources.GetCachedString(1276957902), StringResources.GetCachedString(1276957745)}, Nothing, Name, 0, 0, String.Empty, False)
 
@@ -316,20 +316,20 @@ Public NotInheritable Class CadastroForm
         End If
     End Sub
 
-    Private Sub EnderecoCobrancaBox_KeyDown(ByVal am As System.Object, ByVal an As System.Windows.Forms.KeyEventArgs) Handles EnderecoCobrancaBox.KeyDown
+    Private Sub EnderecoCobrancaBox_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles EnderecoCobrancaBox.KeyDown
         ' Both address boxes are read-only, so F2 or F4 opens the address editor instead.
-        If an.KeyCode = Keys.F2 OrElse an.KeyCode = Keys.F4 Then
+        If e.KeyCode = Keys.F2 OrElse e.KeyCode = Keys.F4 Then
             EditEnderecoPrincipal(Nothing, Nothing)
         End If
     End Sub
 
-    Private Sub EnderecoEntregaBox_KeyDown(ByVal am As System.Object, ByVal an As System.Windows.Forms.KeyEventArgs) Handles EnderecoEntregaBox.KeyDown
-        If an.KeyCode = Keys.F2 OrElse an.KeyCode = Keys.F4 Then
+    Private Sub EnderecoEntregaBox_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles EnderecoEntregaBox.KeyDown
+        If e.KeyCode = Keys.F2 OrElse e.KeyCode = Keys.F4 Then
             EditEnderecoSecundario(Nothing, Nothing)
         End If
     End Sub
 
-    Private Sub GravarButton_Click(ByVal am As System.Object, ByVal an As System.EventArgs) Handles GravarButton.Click
+    Private Sub GravarButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GravarButton.Click
         Dim chave As String = StringResources.GetCachedString(1276954941)
         ' The name is the only required field. Without it nothing further is checked or saved.
         If FormStateHelpers.ValidateRequiredFields(New String() {StringResources.GetCachedString(1276954986)}, New System.Windows.Forms.TextBox() {NomeBox}, True) Then

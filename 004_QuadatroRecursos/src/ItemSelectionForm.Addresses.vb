@@ -1,7 +1,7 @@
 Partial Public NotInheritable Class ItemSelectionForm
     Inherits Form
 
-    Private Sub HandleLoad(am As Object, an As EventArgs)
+    Private Sub HandleLoad(sender As Object, e As EventArgs)
         RecalculateTotals()
     End Sub
 
@@ -13,7 +13,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         RefreshView()
     End Sub
 
-    Private Sub UpdateStatusColor(am As Object, an As EventArgs)
+    Private Sub UpdateStatusColor(sender As Object, e As EventArgs)
         ' Matching is exact and case-sensitive: one status turns the box red, either of two others
         ' turns it yellow, and any other text, including empty, restores the system control
         ' colour.
@@ -26,7 +26,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         End If
     End Sub
 
-    Private Sub LoadAddressRecord(am As Object, an As EventArgs)
+    Private Sub LoadAddressRecord(sender As Object, e As EventArgs)
         Dim rs As NORRARA.Dados.Recordset = Nothing
         Dim bd As NORRARA.Dados.BaseDadosX = AppSession.GetDatabase()
         ' Val turns the partner number into a number, so text that is not numeric, or an empty
@@ -105,7 +105,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         RefreshView()
     End Sub
 
-    Private Sub UpdatePrimaryStatus(am As Object, an As EventArgs)
+    Private Sub UpdatePrimaryStatus(sender As Object, e As EventArgs)
         If GetInputTextBox11().Text = StringResources.GetCachedString(1276974306) Then
             GetCaptionLabel8().Text = StringResources.GetCachedString(1276837341)
             GetCaptionLabel7().Text = StringResources.GetCachedString(1276837128)
@@ -115,7 +115,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         End If
     End Sub
 
-    Private Sub UpdateSecondaryStatus(am As Object, an As EventArgs)
+    Private Sub UpdateSecondaryStatus(sender As Object, e As EventArgs)
         If GetTextBox09().Text = StringResources.GetCachedString(1276974306) Then
             GetContactCaptionLabel().Text = StringResources.GetCachedString(1276837341)
             GetContactLabel().Text = StringResources.GetCachedString(1276837128)
@@ -125,7 +125,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         End If
     End Sub
 
-    Private Sub LoadContactRecord(am As Object, an As EventArgs)
+    Private Sub LoadContactRecord(sender As Object, e As EventArgs)
         Dim rs As NORRARA.Dados.Recordset = Nothing
         Dim rs2 As NORRARA.Dados.Recordset = Nothing
         Dim bd As NORRARA.Dados.BaseDadosX = AppSession.GetDatabase()
@@ -176,7 +176,7 @@ Partial Public NotInheritable Class ItemSelectionForm
         rs = Nothing
     End Sub
 
-    Private Sub LookupCountryName(am As Object, an As EventArgs)
+    Private Sub LookupCountryName(sender As Object, e As EventArgs)
         ' The place name is looked up by the quote-escaped postal code together with the country
         ' code normalised from the Tag.
         GetInputTextBox6().Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276938390), StringResources.GetCachedString(1276648071) & Replace(GetInputTextBox7().Text, "'", "''") & StringResources.GetCachedString(1276938435) & NORRARA.Enderecos.ProcessaSiglaPais(GetInputTextBox12().Tag) & StringResources.GetCachedString(1276645316), False)
@@ -186,10 +186,10 @@ Partial Public NotInheritable Class ItemSelectionForm
     ''' F2 and F4 call their handlers with Nothing as sender and arguments, so those handlers must
     ''' not rely on either.
     ''' </summary>
-    Private Sub HandleShortcutKeys(am As Object, an As KeyEventArgs)
-        If an.KeyCode = Keys.F2 Then
+    Private Sub HandleShortcutKeys(sender As Object, e As KeyEventArgs)
+        If e.KeyCode = Keys.F2 Then
             ProcessFirstTextBox(Nothing, Nothing)
-        ElseIf an.KeyCode = Keys.F4 Then
+        ElseIf e.KeyCode = Keys.F4 Then
             OpenDialogFromLinkB(Nothing, Nothing)
         End If
     End Sub
@@ -197,10 +197,10 @@ Partial Public NotInheritable Class ItemSelectionForm
     ''' <summary>
     ''' Same keys as HandleShortcutKeys, routed to the second set of handlers.
     ''' </summary>
-    Private Sub HandlePageKeys(am As Object, an As KeyEventArgs)
-        If an.KeyCode = Keys.F2 Then
+    Private Sub HandlePageKeys(sender As Object, e As KeyEventArgs)
+        If e.KeyCode = Keys.F2 Then
             ProcessSecondTextBox(Nothing, Nothing)
-        ElseIf an.KeyCode = Keys.F4 Then
+        ElseIf e.KeyCode = Keys.F4 Then
             OpenDialogFromLinkA(Nothing, Nothing)
         End If
     End Sub

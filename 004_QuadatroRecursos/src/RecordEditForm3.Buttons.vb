@@ -5,7 +5,7 @@ Imports frm = NORRARA.Visual.Forms
 Partial Public NotInheritable Class RecordEditForm3
     Inherits Form
 
-    Private Sub OnSearchClick(am As Object, an As EventArgs)
+    Private Sub OnSearchClick(sender As Object, e As EventArgs)
         Dim lookupBox As Object = GetBranchNameBox()
         FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276643831), lookupBox,
                                           StringResources.GetCachedString(1276526326) & Val(GetCodeTextBox().Text),
@@ -13,13 +13,13 @@ Partial Public NotInheritable Class RecordEditForm3
         SetBranchNameBox(CType(lookupBox, NORRARA.Visual.TextBox))
     End Sub
 
-    Private Sub OnConvertClick(am As Object, an As EventArgs)
+    Private Sub OnConvertClick(sender As Object, e As EventArgs)
         ' Val reads leading digits, so "12abc" becomes 12 and non-numeric text becomes 0 before
         ' the next code is looked up.
         GetPeriodTextBox().Text = BillingCalculator.GetNextAvailableCode(CInt(Val(GetCodeTextBox().Text)))
     End Sub
 
-    Private Sub HandleFormClosing(am As Object, an As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub HandleFormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         GetProductCodeBox().DesativaTimer()
         GetFieldNameBox().DesativaTimer()
         Dim tabs As TabControl = GetMainTabControl()
@@ -27,7 +27,7 @@ Partial Public NotInheritable Class RecordEditForm3
         SetMainTabControl(tabs)
     End Sub
 
-    Private Sub OnSaveClick(am As Object, an As EventArgs) Handles _deleteButton.Click
+    Private Sub OnSaveClick(sender As Object, e As EventArgs) Handles _deleteButton.Click
         If AccessControl.CheckAccess(StringResources.GetCachedString(1276643613), StringResources.GetCachedString(1276644140), DialogMode.Incompleto, True, String.Empty, False) Then
             ' Doubling apostrophes keeps the product code inside one quoted literal. A matching
             ' existing record stops the delete before anything changes.

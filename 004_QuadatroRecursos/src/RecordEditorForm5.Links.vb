@@ -1,7 +1,7 @@
 Partial Class RecordEditorForm5
     Inherits System.Windows.Forms.Form
 
-    Public Sub EditPrimaryAddress(ByVal am As Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Public Sub EditPrimaryAddress(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         ' AddressEditor is used for both addresses, so it is reset and reloaded with this address before
         ' each showing.
         AppHost.AppSession.AddressEditor.Initialize(False)
@@ -27,7 +27,7 @@ Partial Class RecordEditorForm5
 
     End Sub
 
-    Public Sub EditSecondaryAddress(ByVal am As Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Public Sub EditSecondaryAddress(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         AppHost.AppSession.AddressEditor.Initialize(False)
         AppHost.AppSession.AddressEditor.CarregaEndereco(_addressThree.Rua, _addressThree.Numero, _addressThree.Complemento, _addressThree.Bairro, _addressThree.Cidade, _addressThree.CEP, _addressThree.UF, _addressThree.Pais, _addressThree.Obs, _addressThree.CodigoIBGE, StringResources.GetCachedString(1275623290))
         AppHost.AppSession.AddressEditor.ShowDialog(Me)
@@ -48,14 +48,14 @@ Partial Class RecordEditorForm5
 
     End Sub
 
-    Public Sub PickPrimaryItem(ByVal am As Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Public Sub PickPrimaryItem(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         ' The typed value is passed on only when the lookup form was shown or activated.
         If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vne, False, False, True, True, StringResources.GetCachedString(1276645988), Nothing, DialogResult.None) Then
             AppHost.AppSession.vne.CodeTextBox.Text = GetNameTextBox.Text
         End If
     End Sub
 
-    Public Sub CascadeFormPosition(ByVal am As Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Public Sub CascadeFormPosition(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Dim f As RecordEditorForm5 = Nothing
         ' Opens another instance of this same form type and returns it in f; the rest runs only
         ' when that call returns True.
@@ -69,38 +69,38 @@ Partial Class RecordEditorForm5
         End If
     End Sub
 
-    Public Sub PickSecondaryItem(ByVal am As Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Public Sub PickSecondaryItem(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.vnr, False, False, True, True, StringResources.GetCachedString(1276645901), Nothing, DialogResult.None) Then
             AppHost.AppSession.vnr.CodeBox.Text = GetFilterTextBox.Text
         End If
     End Sub
 
-    Private Sub UpdateLookupOne(ByVal am As Object, ByVal an As System.EventArgs)
+    Private Sub UpdateLookupOne(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Val turns the code into a number before it joins the condition, so "12abc" looks up 12
         ' and empty or non-numeric text looks up 0.
         AddressBox.Text = AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276685574), StringResources.GetCachedString(1276644309) & Val(IdBox.Text), False)
     End Sub
 
-    Private Sub UpdateLookupTwo(ByVal am As Object, ByVal an As System.EventArgs)
+    Private Sub UpdateLookupTwo(ByVal sender As Object, ByVal e As System.EventArgs)
         TextBoxSlot49.Text = AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & Val(GetTotalTextBox.Text), False)
     End Sub
 
-    Private Sub UpdateLookupThree(ByVal am As Object, ByVal an As System.EventArgs)
+    Private Sub UpdateLookupThree(ByVal sender As Object, ByVal e As System.EventArgs)
         GetDescriptionTextBox.Text = AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276660816), StringResources.GetCachedString(1276644309) & Val(GetNotesTextBox.Text), False)
     End Sub
 
-    Private Sub UpdateLookupFour(ByVal am As Object, ByVal an As System.EventArgs)
+    Private Sub UpdateLookupFour(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Single quotes are doubled so typed text stays inside the quoted literal of the lookup
         ' condition; for example, it's becomes it''s.
         ReferenceDescriptionBox.Text = AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276702072), StringResources.GetCachedString(1276648071) & GetReferenceTextBox.Text.Replace("'", "''") & StringResources.GetCachedString(1276645316), False)
     End Sub
 
-    Private Sub OnCombinedLookupChangedA(ByVal am As Object, ByVal an As System.EventArgs)
+    Private Sub OnCombinedLookupChangedA(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Shares one refresh with the other field's handler.
         RefreshCombinedLookup()
     End Sub
 
-    Private Sub OnCombinedLookupChangedB(ByVal am As Object, ByVal an As System.EventArgs)
+    Private Sub OnCombinedLookupChangedB(ByVal sender As Object, ByVal e As System.EventArgs)
         RefreshCombinedLookup()
     End Sub
 
@@ -110,12 +110,12 @@ Partial Class RecordEditorForm5
         TextBoxSlot53.Text = AppSession.GetDatabase.TBLerCampoTabela(StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & GetCityTextBox.Text.Replace("'", "''") & StringResources.GetCachedString(1277086302) & Val(GetStateTextBox.Text), False)
     End Sub
 
-    Private Sub OnSecondLookupChangedA(ByVal am As Object, ByVal an As System.EventArgs)
+    Private Sub OnSecondLookupChangedA(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Shares one refresh with the other field's handler.
         RefreshSecondLookup()
     End Sub
 
-    Private Sub OnSecondLookupChangedB(ByVal am As Object, ByVal an As System.EventArgs)
+    Private Sub OnSecondLookupChangedB(ByVal sender As Object, ByVal e As System.EventArgs)
         RefreshSecondLookup()
     End Sub
 

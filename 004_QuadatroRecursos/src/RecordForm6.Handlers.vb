@@ -21,7 +21,7 @@ Partial Public NotInheritable Class RecordForm6
         End If
     End Sub
 
-    Private Sub OnTypeChanged(ByVal am As Object, ByVal an As EventArgs) Handles StatusComboBox.TextChanged
+    Private Sub OnTypeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles StatusComboBox.TextChanged
         If Val(TypeTextBox.Text) = 1 Then
             ExpiryDateLabel.Visible = True
             GetExpiryDatePicker.Visible = True
@@ -33,18 +33,18 @@ Partial Public NotInheritable Class RecordForm6
         End If
     End Sub
 
-    Private Sub OnClearClick(ByVal am As Object, ByVal an As EventArgs) Handles ClearButton.Click
+    Private Sub OnClearClick(ByVal sender As Object, ByVal e As EventArgs) Handles ClearButton.Click
         FormStateHelpers.AppendLookupValue(LookupTextBox, False, True)
     End Sub
 
-    Private Sub OnFormClosing(ByVal am As Object, ByVal an As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         GetNotesTextBox.DesativaTimer()
         GetDescriptionTextBox.DesativaTimer()
         GetSearchTextBox.DesativaTimer()
         FormStateHelpers.SaveSelectedTab(GetTabControl)
     End Sub
 
-    Private Sub OnDeleteClick(ByVal am As Object, ByVal an As EventArgs)
+    Private Sub OnDeleteClick(ByVal sender As Object, ByVal e As EventArgs)
         Dim bm As Boolean = AccessControl.CheckAccess(StringResources.GetCachedString(1276643702), StringResources.GetCachedString(1276644140), DialogMode.YesNo, True, String.Empty, False)
 
         If (bm = True) Then

@@ -16,7 +16,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
     ''' shows its message, focuses the field or grid cell, and returns. Nothing reaches the database
     ''' until every check has passed.
     ''' </summary>
-    Public Sub SaveRecord(ByVal am As Object, ByVal an As EventArgs) Handles SaveButton.Click
+    Public Sub SaveRecord(ByVal sender As Object, ByVal e As EventArgs) Handles SaveButton.Click
         If AccessControl.CheckAccess(StringResources.GetCachedString(1276646625), StringResources.GetCachedString(1276644140), DialogMode.Edit, True, String.Empty, False) Then
             ' Cleared here so that any early return, or a failed header write, leaves it False. It
             ' becomes True only after the item rows and the recalculations have finished.

@@ -24,7 +24,7 @@ End Sub
 ''' Runs on FormClosed, after the form has closed. It opens the lookup dialog with
 ''' txtLinkedCode as the field to fill.
 ''' </summary>
-Private Sub HandleFormClosed(ByVal am As Object, ByVal an As System.EventArgs) Handles Me.FormClosed
+Private Sub HandleFormClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FormClosed
 
    FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645988), txtLinkedCode, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
 
@@ -34,7 +34,7 @@ End Sub
 ''' Opens the lookup dialog with txtSecondaryLinkedCode as the field to fill. The other arguments are
 ''' the same empty values and FieldSlot.None as the first lookup.
 ''' </summary>
-Private Sub EditFirstValue(ByVal am As Object, ByVal an As System.EventArgs)
+Private Sub EditFirstValue(ByVal sender As Object, ByVal e As System.EventArgs)
 
    FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645901), txtSecondaryLinkedCode, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
 
@@ -44,7 +44,7 @@ End Sub
 ''' The text returned by the choice menu is copied into _choiceTextBox unless it equals the string
 ''' for id 1276644140. In that case the box keeps its current text.
 ''' </summary>
-Private Sub EditSecondValue(ByVal am As Object, ByVal an As System.EventArgs)
+Private Sub EditSecondValue(ByVal sender As Object, ByVal e As System.EventArgs)
 
    Dim ba As String
 
@@ -61,7 +61,7 @@ Private Sub EditSecondValue(ByVal am As Object, ByVal an As System.EventArgs)
 
 End Sub
 
-Private Sub ReportSelectionChanged(ByVal am As Object, ByVal an As System.EventArgs) Handles cboReport.SelectedIndexChanged
+Private Sub ReportSelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboReport.SelectedIndexChanged
 
    ' The whole rebuild runs only while _reportTypeTextBox is enabled. When it is disabled, nothing
    ' here changes, and the column list and every field keep whatever the previous kind left them
@@ -633,7 +633,7 @@ End Sub
 ''' Runs the report as a query (the query button). It differs from PreviewButton_Click only in the False
 ''' passed to GenerateReport.
 ''' </summary>
-Private Sub QueryButton_Click(ByVal am As Object, ByVal an As System.EventArgs) Handles btnLimpar.Click
+Private Sub QueryButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLimpar.Click
 
    GenerateReport(False)
 
@@ -643,7 +643,7 @@ End Sub
 ''' Runs the report as a preview (the preview button) by passing True to GenerateReport. Everything else
 ''' matches QueryButton_Click.
 ''' </summary>
-Private Sub PreviewButton_Click(ByVal am As Object, ByVal an As System.EventArgs) Handles bvCurso.Click
+Private Sub PreviewButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles bvCurso.Click
 
    GenerateReport(True)
 

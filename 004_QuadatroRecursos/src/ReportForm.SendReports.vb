@@ -78,7 +78,7 @@ Erro:
   ''' <summary>
   ''' Abre tabela do banco
   ''' </summary>
-  Public Sub PickFirstForm(ByVal am As Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+  Public Sub PickFirstForm(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
     ' Every argument is passed as a named local so the meaning of each position in
     ' ShowOrActivateForm is visible.
     Dim showModal As Boolean = False
@@ -94,7 +94,7 @@ Erro:
   ''' <summary>
   ''' Abre tabela da agência
   ''' </summary>
-  Public Sub EditFirstValue(ByVal am As Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+  Public Sub EditFirstValue(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
     Dim showModal As Boolean = False
     Dim hideCurrent As Boolean = False
     Dim allowNew As Boolean = True
@@ -110,7 +110,7 @@ Erro:
   ''' <summary>
   ''' Abre tabela da conta
   ''' </summary>
-  Public Sub EditSecondValue(ByVal am As Object, ByVal an As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+  Public Sub EditSecondValue(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
     Dim showModal As Boolean = False
     Dim hideCurrent As Boolean = False
     Dim allowNew As Boolean = True
@@ -127,7 +127,7 @@ Erro:
   ''' <summary>
   ''' Preenche nome do banco
   ''' </summary>
-  Private Sub UpdateSecondDescription(ByVal am As Object, ByVal an As System.EventArgs)
+  Private Sub UpdateSecondDescription(ByVal sender As Object, ByVal e As System.EventArgs)
     ' The lookup key is built with Val, so empty or non-numeric text in txtLinkedCode looks up key
     ' 0.
     DFTxtBanco.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276682506), StringResources.GetCachedString(1276644309) & Val(txtLinkedCode.Text), False)
@@ -136,7 +136,7 @@ Erro:
   ''' <summary>
   ''' Preenche nome da agência
   ''' </summary>
-  Private Sub UpdateFirstDescription(ByVal am As Object, ByVal an As System.EventArgs)
+  Private Sub UpdateFirstDescription(ByVal sender As Object, ByVal e As System.EventArgs)
     ' The lookup key is built with Val, so empty or non-numeric text in txtCompanyCode looks up key 0.
     DFTxtAgencia.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & Val(txtCompanyCode.Text), False)
   End Sub

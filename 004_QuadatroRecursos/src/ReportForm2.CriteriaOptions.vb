@@ -5,7 +5,7 @@ Partial Public NotInheritable Class ReportForm2
     ''' Rebuilds the tickable fields, filter defaults and visible filter boxes whenever the report
     ''' type changes. It runs as an event handler, so it may run many times on the same form.
     ''' </summary>
-    Private Sub UpdateCriteriaOptions(am As Object, an As EventArgs)
+    Private Sub UpdateCriteriaOptions(sender As Object, e As EventArgs)
         StatusCombo.Enabled = True
 
         ' The list is cleared before each rebuild, otherwise fields from the previous report type
@@ -299,14 +299,14 @@ Partial Public NotInheritable Class ReportForm2
     ''' <summary>
     ''' Hides the criteria panel.
     ''' </summary>
-    Private Sub HideCriteria(am As Object, an As EventArgs)
+    Private Sub HideCriteria(sender As Object, e As EventArgs)
         ApplySelection(False)
     End Sub
 
     ''' <summary>
     ''' Shows the criteria panel again.
     ''' </summary>
-    Private Sub ShowCriteria(am As Object, an As EventArgs)
+    Private Sub ShowCriteria(sender As Object, e As EventArgs)
         ApplySelection(True)
     End Sub
 

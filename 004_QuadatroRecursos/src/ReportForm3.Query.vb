@@ -221,19 +221,19 @@ Partial NotInheritable Class ReportForm3
             Call NORRARA.Visual.Forms.Foco(Me, True, True)
         End If
     End Sub
-    Private Sub LookupFromFirstBox(ByVal am As System.Object, ByVal an As System.EventArgs)
+    Private Sub LookupFromFirstBox(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Call FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276646232), Me.GetMinValueTextBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
-    Private Sub LookupFromSecondBox(ByVal am As System.Object, ByVal an As System.EventArgs)
+    Private Sub LookupFromSecondBox(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Call FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276643818), Me.GetSupplierTextBox, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
     End Sub
-    Private Sub HandleLoad(ByVal am As System.Object, ByVal an As System.EventArgs) Handles MyBase.Load
+    Private Sub HandleLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
         Call AppHost.AppSession.GetWindowRegistry().UpdateWindowEntry(Me.Text, Me.Name, False)
         ' Passing False means a second Load does not rebuild lists or lose the user's filters.
         Call Me.Initialize(False)
     End Sub
-    Private Sub HandleFormClosed(ByVal am As System.Object, ByVal an As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub HandleFormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Call AppHost.AppSession.GetWindowRegistry().UpdateWindowEntry(Me.Text, Me.Name, False)
         Call MyBase.Dispose()
     End Sub
