@@ -1,6 +1,6 @@
 ''' <summary>
 ''' MainForm's pieces name the designer's controls (MainForm.Controls.Designer.vb and the fields of
-''' RepVendas.DK.Eventos.VB.Formularios.vb) under several names; these members hand each name on
+''' MainForm.Initialize.vb) under several names; these members hand each name on
 ''' to its control. The constructor builds the designer's controls and wires their events to the
 ''' handlers of the pieces.
 ''' </summary>
