@@ -104,7 +104,7 @@ Partial Public NotInheritable Class AboutForm
     End Sub
 
     Private Sub SupportButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SupportButton.Click
-        AppSession.Session.FieldValues.adu("Empresa Exemplo", "suporte.example", "suporte.example/Board.aspx", True)
+        AppSession.Session.FieldValues.SaveValue("Empresa Exemplo", "suporte.example", "suporte.example/Board.aspx", True)
         Call NORRARA.Geral.MsgBox("Sincronizar informações.", MsgBoxStyle.Information, String.Empty)
         ' The message box blocks first, so the user reads it before the application closes.
         AppSession.CloseApplication(False)

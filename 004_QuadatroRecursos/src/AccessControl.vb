@@ -169,7 +169,7 @@ Module AccessControl
                             Case Else
                                 For Each restriction In NORRARA.Geral.Enumerar(GetType(Quadatro.Recursos.Config.RestricoesUsuarios))
                                     If catalog.HasRestriction(feature, restriction, mode) Then
-                                        If AppSession.Session.Logger.ghc(restriction) Then
+                                        If AppSession.Session.Logger.IsGranted(restriction) Then
                                             allowed = False
                                             catalog = Nothing
                                             If showMessage Then
@@ -240,13 +240,13 @@ Module AccessControl
         rights.IsValid = True
         rights.HasWarnings = True
 
-        If AppSession.Session.Logger.ghc(2) Then
+        If AppSession.Session.Logger.IsGranted(2) Then
             rights.IsLocked = False
             If recordId <> -1 Then
-                If Val(AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276682548))) = 0 Or Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276644844), StringResources.GetCachedString(1276682506), StringResources.GetCachedString(1276682519) & Val(AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276682548))), False)) = 0 Then
+                If Val(AppSession.Session.Logger.ReadValue(StringResources.GetCachedString(1276682548))) = 0 Or Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276644844), StringResources.GetCachedString(1276682506), StringResources.GetCachedString(1276682519) & Val(AppSession.Session.Logger.ReadValue(StringResources.GetCachedString(1276682548))), False)) = 0 Then
                     rights.IsValid = False
                 Else
-                    If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276682506), StringResources.GetCachedString(1276682519) & Val(AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276682548))) & StringResources.GetCachedString(1276682602) & recordId, True, StringResources.GetCachedString(1276682617)) Then
+                    If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276682506), StringResources.GetCachedString(1276682519) & Val(AppSession.Session.Logger.ReadValue(StringResources.GetCachedString(1276682548))) & StringResources.GetCachedString(1276682602) & recordId, True, StringResources.GetCachedString(1276682617)) Then
                         rights.HasWarnings = False
                         rights.IsValid = False
                         rights.HasErrors = False
@@ -258,11 +258,11 @@ Module AccessControl
     End Function
 
     Public Function HasFullAccess() As Boolean
-        Return AppSession.Session.Logger.GetRowCount > 0 AndAlso AppSession.Session.Logger.ghc(4)
+        Return AppSession.Session.Logger.GetRowCount > 0 AndAlso AppSession.Session.Logger.IsGranted(4)
     End Function
 
     Public Function CanUseDesktopMode() As Boolean
-        Return CBool(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276682561), StringResources.GetCachedString(1276682573))) AndAlso Not AppSession.Session.Logger.IsReadOnly
+        Return CBool(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276682561), StringResources.GetCachedString(1276682573))) AndAlso Not AppSession.Session.Logger.IsReadOnly
     End Function
 
     Private Function ValidateCredentials( _

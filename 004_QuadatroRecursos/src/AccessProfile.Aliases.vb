@@ -4,31 +4,6 @@
 ''' </summary>
 Partial Public NotInheritable Class AccessProfile
 
-    ''' <summary>A user setting (section, name).</summary>
-    Public Function ghc(ByVal section As String, ByVal name As String, ByVal lowerCase As Boolean) As String
-        Return GetSetting(section, name, lowerCase)
-    End Function
-
-    ''' <summary>Stores a user setting (section, name, value).</summary>
-    Public Function ghc(ByVal section As String, ByVal name As String, ByVal value As String, ByVal updateCache As Boolean, ByVal lowerCase As Boolean) As Boolean
-        Return SetSetting(section, name, value, updateCache, lowerCase)
-    End Function
-
-    ''' <summary>A field of the user's profile row.</summary>
-    Public Function ghc(ByVal fieldName As String) As String
-        Return ReadValue(fieldName)
-    End Function
-
-    ''' <summary>Whether the user was granted the item.</summary>
-    Public Function ghc(ByVal itemId As Integer) As Boolean
-        Return IsGranted(itemId)
-    End Function
-
-    ''' <summary>Writes an entry to the event log (action, description, kind, detail).</summary>
-    Public Sub ghc(ByVal action As String, ByVal description As String, ByVal logType As NORRARA.Dados.TiposLog, ByVal detail As String)
-        LogEvent(action, description, logType, detail)
-    End Sub
-
     Public Function SubConfig(ByVal section As String, ByVal name As String, ByVal lowerCase As Boolean) As String
         Return GetSetting(section, name, lowerCase)
     End Function
@@ -139,7 +114,7 @@ Partial Public NotInheritable Class AccessProfile
     End Function
 
     ' Names of the stock, product and item selection screens. The item tests (IsFlagSet, IsRestricted,
-    ' HasPermission ...) take an item number as ghc(item) does and hand on to IsGranted, as ghc(item) does.
+    ' HasPermission ...) take an item number and hand on to IsGranted.
     Public Sub WriteLog(ByVal action As String, ByVal description As String, Optional ByVal logType As NORRARA.Dados.TiposLog = NORRARA.Dados.TiposLog.Outros, Optional ByVal detail As String = "")
         LogEvent(action, description, logType, detail)
     End Sub
@@ -313,17 +288,12 @@ Partial Public NotInheritable Class AccessProfile
         Return SetSetting(section, name, value, updateCache, lowerCase)
     End Function
 
-    ''' <summary>With no argument (RecordForm14, after saving the user's rights): reload the profile.</summary>
-    Public Sub ghc()
-        Reload()
-    End Sub
-
     ''' <summary>Guess (no caller decides it): the user has full access.</summary>
     Public Function IsEnabled() As Boolean
         Return IsFullAccess()
     End Function
 
-    ''' <summary>A stored value of the profile row by field name (one argument: ghc(field)'s shape).</summary>
+    ''' <summary>A stored value of the profile row by field name (one argument, as ReadValue).</summary>
     Public Function GetSetting(ByVal fieldName As String) As String
         Return ReadValue(fieldName)
     End Function

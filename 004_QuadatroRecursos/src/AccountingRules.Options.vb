@@ -68,24 +68,24 @@ Partial Public NotInheritable Class AccountingRules
 
     Public Shared Function IsFirstFlagEnabled() As Boolean
         ' Only a parsed value of exactly 1 enables the flag; 2 or 0.5 read as off.
-        Dim value As Double = NORRARA.Numeros.Val(AppSession.CurrentState.FieldValues.adu(StringResources.GetCachedString(1276990798), StringResources.GetCachedString(1276989635)))
+        Dim value As Double = NORRARA.Numeros.Val(AppSession.CurrentState.FieldValues.GetStoredValue(StringResources.GetCachedString(1276990798), StringResources.GetCachedString(1276989635)))
         Return value = 1
     End Function
 
     Public Shared Function IsSecondFlagEnabled() As Boolean
-        Dim value As Double = NORRARA.Numeros.Val(AppSession.CurrentState.FieldValues.adu(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276375968)))
+        Dim value As Double = NORRARA.Numeros.Val(AppSession.CurrentState.FieldValues.GetStoredValue(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276375968)))
         Return value = 1
     End Function
 
 
     Public Shared Function IsThirdFlagEnabled() As Boolean
-        Dim value As Double = NORRARA.Numeros.Val(AppSession.CurrentState.FieldValues.adu(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276375941)))
+        Dim value As Double = NORRARA.Numeros.Val(AppSession.CurrentState.FieldValues.GetStoredValue(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276375941)))
         Return value = 1
     End Function
 
 
     Public Shared Function IsFourthFlagEnabled() As Boolean
-        Dim value As Double = NORRARA.Numeros.Val(AppSession.CurrentState.FieldValues.adu(StringResources.GetCachedString(1276993459), StringResources.GetCachedString(1276376041)))
+        Dim value As Double = NORRARA.Numeros.Val(AppSession.CurrentState.FieldValues.GetStoredValue(StringResources.GetCachedString(1276993459), StringResources.GetCachedString(1276376041)))
         Return value = 1
     End Function
 

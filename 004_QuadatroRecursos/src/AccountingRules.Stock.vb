@@ -121,7 +121,7 @@ Partial Public NotInheritable Class AccountingRules
 
         If strItemCode = StringResources.Lookup(1277117186) Or strItemCode = StringResources.Lookup(1277117206) Then
             Return True
-        ElseIf NORRARA.Numeros.Val(AppSession.CurrentState.FieldValues.adu(StringResources.Lookup(1276641681), StringResources.Lookup(1276352379))) = 0 Then
+        ElseIf NORRARA.Numeros.Val(AppSession.CurrentState.FieldValues.GetStoredValue(StringResources.Lookup(1276641681), StringResources.Lookup(1276352379))) = 0 Then
             Return True
         ElseIf Not IsActiveRecord(strItemCode) Then
             Return True
@@ -424,14 +424,14 @@ Partial Public NotInheritable Class AccountingRules
 
     Public Shared Function GetDefaultUnitCode() As String
 
-        Dim strValue As String = Trim(AppSession.CurrentState.FieldValues.adu(StringResources.Lookup(1276989655), StringResources.Lookup(1276989496)))
+        Dim strValue As String = Trim(AppSession.CurrentState.FieldValues.GetStoredValue(StringResources.Lookup(1276989655), StringResources.Lookup(1276989496)))
         Return If(strValue = String.Empty, StringResources.Lookup(1276353583), strValue)
 
     End Function
 
     Public Shared Function GetDefaultUnitName() As String
 
-        Dim strValue As String = Trim(AppSession.CurrentState.FieldValues.adu(StringResources.Lookup(1276989655), StringResources.Lookup(1276989445)))
+        Dim strValue As String = Trim(AppSession.CurrentState.FieldValues.GetStoredValue(StringResources.Lookup(1276989655), StringResources.Lookup(1276989445)))
         Return If(strValue = String.Empty, StringResources.Lookup(1276353539), strValue)
 
     End Function

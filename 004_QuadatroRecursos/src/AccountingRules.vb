@@ -215,7 +215,7 @@ pros_erro:
     Public Shared Function CanAddQuantity(ByVal productCode As Integer, ByVal quantity As Double) As Boolean
         Dim allowed As Boolean
         'retorna se é possível continuar
-        If Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276990724), StringResources.GetCachedString(1276990742))) <> 1 Then
+        If Numeros.Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276990724), StringResources.GetCachedString(1276990742))) <> 1 Then
             allowed = True
         ElseIf Not (AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & productCode, True, StringResources.GetCachedString(1276682617))) Then
             allowed = True
@@ -223,7 +223,7 @@ pros_erro:
             Dim records As NORRARA.Dados.Recordset = Nothing
             Dim limit As Double = Numeros.ValEx(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276349492), StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & productCode, False))
             If limit <= 0 Then
-                limit = Numeros.ValEx(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276990724), StringResources.GetCachedString(1276990829)))
+                limit = Numeros.ValEx(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276990724), StringResources.GetCachedString(1276990829)))
             End If
             Dim query As String = StringResources.GetCachedString(1276349448) & productCode & StringResources.GetCachedString(1276349855)
             Dim current As Double = 0
@@ -279,23 +279,23 @@ pros_erro:
     End Function
 
     Public Shared Function IsSettingOneEnabled() As Boolean
-        Return (Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276348452))) = 1)
+        Return (Numeros.Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276348452))) = 1)
     End Function
 
     Public Shared Function IsSettingTwoEnabled() As Boolean
-        Return (Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276348417))) = 1)
+        Return (Numeros.Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276348417))) = 1)
     End Function
 
     Public Shared Function IsSettingThreeEnabled() As Boolean
-        Return (Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276348522))) = 1)
+        Return (Numeros.Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276348522))) = 1)
     End Function
 
     Public Shared Function IsSettingFourEnabled() As Boolean
-        Return (Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276348493))) = 1)
+        Return (Numeros.Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276348493))) = 1)
     End Function
 
     Public Shared Function IsSettingFiveEnabled() As Boolean
-        Return (Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276348844))) = 1)
+        Return (Numeros.Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276348844))) = 1)
     End Function
 
     Public Shared Function GetProductLevel(ByVal productCode As Integer) As Integer

@@ -22,18 +22,6 @@ Partial Public NotInheritable Class AddressProfile
         Return GetAddressField(fieldName)
     End Function
 
-    Public Function adu(ByVal entity As String, ByVal key As String) As String
-        Return GetStoredValue(entity, key)
-    End Function
-
-    Public Function adu(ByVal fieldName As String) As String
-        Return GetAddressField(fieldName)
-    End Function
-
-    Public Function adu(ByVal entity As String, ByVal key As String, ByVal value As String, ByVal updateCache As Boolean) As Boolean
-        Return SaveValue(entity, key, value, updateCache)
-    End Function
-
     Public Function Setting(ByVal entity As String, ByVal key As String) As String
         Return GetStoredValue(entity, key)
     End Function

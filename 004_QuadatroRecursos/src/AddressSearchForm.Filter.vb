@@ -224,7 +224,7 @@ Partial Public NotInheritable Class AddressSearchForm
         End Select
 
 
-        If Val(AppSession.Session.Logger.ghc("EstadoBt", "Visible", False)) = 1 Then
+        If Val(AppSession.Session.Logger.GetSetting("EstadoBt", "Visible", False)) = 1 Then
             FormStateHelpers.LoadFormFields(Me, ActiveCode)
         End If
 
@@ -358,7 +358,7 @@ Partial Public NotInheritable Class AddressSearchForm
         ' Libera o objeto
         catalog = Nothing
         Dim slotNumber As Integer
-        slotNumber = Val(AppSession.Session.Logger.ghc(Me.Text, "tabNumero", False))
+        slotNumber = Val(AppSession.Session.Logger.GetSetting(Me.Text, "tabNumero", False))
 
         If slotNumber <= 0 Then slotNumber = 1
 

@@ -253,7 +253,7 @@ Trata_Erro:
   End Function
 
   Public Shared Function IsSystemEnabled() As Boolean
-    Return Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1275780689), StringResources.GetCachedString(1275781024))) = 1
+    Return Numeros.Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1275780689), StringResources.GetCachedString(1275781024))) = 1
   End Function
 
   Public Shared Function IsNotRegistered(ByVal Contrato As Integer, ByVal Equipamento As String, ByVal Setor As String) As Boolean
@@ -301,14 +301,14 @@ Trata_Erro:
 
   Public Shared Function CheckEditionAndLicense() As Object
     Return AppSession.Session.FeatureFlags.vvv() = 3 AndAlso
-           Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1275780689), StringResources.GetCachedString(1275780940))) = 1
+           Numeros.Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1275780689), StringResources.GetCachedString(1275780940))) = 1
   End Function
 
   Public Shared Function BuildOrderedItems(ByRef HierarquiasNomes() As String,
                                            ByRef Hierarquias() As PriceRecalculator.CalcMethod,
                                            ByRef Ordem As Integer,
                                            ByVal OmitirOpcional As Boolean) As String()
-    Ordem = CInt(Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276993459), StringResources.GetCachedString(1276993416))))
+    Ordem = CInt(Numeros.Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276993459), StringResources.GetCachedString(1276993416))))
     Dim Lista As New List(Of String)
     Dim Contador As Integer
     Dim Item As String
@@ -448,7 +448,7 @@ Trata_Erro:
         Sql.MoveNext()
       Loop
 
-      If Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276993459), StringResources.GetCachedString(1275780558))) = 1 Then
+      If Numeros.Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276993459), StringResources.GetCachedString(1275780558))) = 1 Then
         Ret += UnidadeFracao * Numeros.ValEx(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277140728), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & CodigoEquipamento & StringResources.GetCachedString(1276645316), False), 0)
       End If
 
@@ -484,7 +484,7 @@ Trata_Erro:
   End Function
 
   Public Shared Function CanUseModule(ByVal CodigoEquipamento As String) As Boolean
-    If (AppSession.Session.FeatureFlags.mym() AndAlso Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1275728523), StringResources.GetCachedString(1275735084))) = 1 AndAlso
+    If (AppSession.Session.FeatureFlags.mym() AndAlso Numeros.Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1275728523), StringResources.GetCachedString(1275735084))) = 1 AndAlso
          Not AccountingRules.IsActiveRecord(CodigoEquipamento) AndAlso
          AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276751985), StringResources.GetCachedString(1276645115) & CodigoEquipamento & StringResources.GetCachedString(1276885380), True, StringResources.GetCachedString(1276682617))) Then
       Return True

@@ -374,9 +374,9 @@ Partial Public NotInheritable Class BankSlipRenderer
         ' A type field equal to 1 formats the shared document number as CPF with its prefix; any
         ' other value takes the CNPJ branch. Unlike the two lines above it, this line is not
         ' truncated.
-        text = If(Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276682126))) = 1, _
-                    StringResources.GetCachedString(1276680332) & Formatacao.Formata_CPF(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679439))), _
-                    StringResources.GetCachedString(1276680426) & Formatacao.Formata_CNPJ(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679439))))
+        text = If(Numeros.Val(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276682126))) = 1, _
+                    StringResources.GetCachedString(1276680332) & Formatacao.Formata_CPF(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679439))), _
+                    StringResources.GetCachedString(1276680426) & Formatacao.Formata_CNPJ(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679439))))
         y += 3.0
         PdfCreator().PDFCell(text, x, y + 0.6, w, h, , 5.0)
 
@@ -532,9 +532,9 @@ Partial Public NotInheritable Class BankSlipRenderer
         x = 143.7
         w = pageWidth - 26.0 - 74.5
 
-        PdfCreator().PDFCell(If(Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276682126))) = 1, _
-                            Formatacao.Formata_CPF(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679439))), _
-                            Formatacao.Formata_CNPJ(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679439)))) _
+        PdfCreator().PDFCell(If(Numeros.Val(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276682126))) = 1, _
+                            Formatacao.Formata_CPF(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679439))), _
+                            Formatacao.Formata_CNPJ(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679439)))) _
                             , x, y, w, h, , 5.0)
 
         x = 5.0 + pageWidth - 26.0 - 0.6

@@ -40,17 +40,17 @@ Partial Public NotInheritable Class BankSlipRenderer
         ce = 60
         PdfCreator().SetAlignment(NORRARA.PDF.PDFCreator.PDFAlignValue.alCenter)
         PdfCreator().SetFont(NORRARA.PDF.PDFCreatorFonts.PDFFontTypeName.ftHelvetica, 4, NORRARA.PDF.PDFCreator.PDFFontStl.flRegular, "")
-        PdfCreator().PDFCell(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276645214)), ce, by, ba, cf, "", 3)
+        PdfCreator().PDFCell(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276645214)), ce, by, ba, cf, "", 3)
 
         ' dg counts payee rows. Each row prints at by + 2 × dg, and dg only advances when the row
         ' had text, so empty fields leave no blank row.
         dg = 1
-        WDY_PESSOA_CEDENTE = AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679521))
-        Cnpj_cedente = AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679439))
+        WDY_PESSOA_CEDENTE = AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679521))
+        Cnpj_cedente = AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679439))
         Dim IPF As Boolean
         ' IPF is true only when the field's numeric value is exactly 1. It chooses between the two
         ' formatters and their prefixes, both here and for the second row below.
-        IPF = NORRARA.Numeros.Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276682126))) = 1
+        IPF = NORRARA.Numeros.Val(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276682126))) = 1
         Dim DISTING_TEXT As Integer
         ' Horizontal offset so the ID prints 16 to the right of the name on the same row.
         DISTING_TEXT = 16
@@ -64,8 +64,8 @@ Partial Public NotInheritable Class BankSlipRenderer
             dg += 1
         End If
 
-        du1 = AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679533))
-        dv1 = AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679450))
+        du1 = AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679533))
+        dv1 = AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679450))
 
         If du1 <> String.Empty OrElse dv1 <> String.Empty Then
             If du1 <> String.Empty Then PdfCreator().PDFCell(du1, ce, by + (2 * dg), ba, cf, "", 3)
@@ -73,12 +73,12 @@ Partial Public NotInheritable Class BankSlipRenderer
             dg += 1
         End If
 
-        df = AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276681375))
+        df = AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276681375))
         ' In a single-line If, every statement after Then runs under the condition, so dg only
         ' advances when the cell is drawn.
         If df <> String.Empty Then PdfCreator().PDFCell(df, ce, by + (2 * dg), ba, cf, "", 3) : dg += 1
 
-        df = AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276681437))
+        df = AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276681437))
         If df <> String.Empty Then PdfCreator().PDFCell(df, ce, by + (2 * dg), ba, cf, "", 3) : dg += 1
 
         ' The logo box spans 105 to 135, inside the 140-wide title area.

@@ -81,9 +81,9 @@ Partial Public NotInheritable Class BankSlipRenderer
             PdfCreator.SetFont(PDFCreatorFonts.PDFFontTypeName.Helvetica, 9, PDFCreator.PDFFontStl.Normal)
             PdfCreator.PDFCell(RecordSource.GetUpperGroupName, x1, y1, x2, y2, "", 8)
             x1 = 126 : x2 = mx - 38 - 120
-            ' A marker of 1 in adu(4) formats adu(3) as a CPF, and any other value formats it as a
+            ' A marker of 1 in GetAddressField(4) formats GetAddressField(3) as a CPF, and any other value formats it as a
             ' CNPJ.
-            PdfCreator.PDFCell(If(Numeros.Val(AppSession.Session.FieldValues.adu(4)) = 1, Formatacao.Formata_CPF(AppSession.Session.FieldValues.adu(3)), Formatacao.Formata_CNPJ(AppSession.Session.FieldValues.adu(3))), x1, y1, x2, y2, "", 8)
+            PdfCreator.PDFCell(If(Numeros.Val(AppSession.Session.FieldValues.GetAddressField(4)) = 1, Formatacao.Formata_CPF(AppSession.Session.FieldValues.GetAddressField(3)), Formatacao.Formata_CNPJ(AppSession.Session.FieldValues.GetAddressField(3))), x1, y1, x2, y2, "", 8)
             x1 = 5 + mx - 38 - 1 : x2 = 38
             PdfCreator.SetAlignment(PDFCreator.PDFAlignValue.Right)
             PdfCreator.PDFCell(RecordSource.GetSourceKey, x1, y1, x2, y2, "", 8)

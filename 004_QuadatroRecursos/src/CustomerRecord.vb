@@ -542,7 +542,7 @@ Partial Public NotInheritable Class CustomerRecord
             ' Every successful load resets the paid flag; it is never read from the row.
             _Paid = False
             ' The group name comes from the session, not from the loaded row.
-            _GroupName = AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276645214))
+            _GroupName = AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276645214))
             _FullName = UCase(Trim(CStr(rs.Value(StringResources.GetCachedString(1276502860)))))
             _Active = rs.ValueInteger(StringResources.GetCachedString(1275681546)) = 1
             _CityName = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276868315), StringResources.GetCachedString(1276660816), StringResources.GetCachedString(1276644309) & CStr(Numeros.Val(CStr(rs.Value(StringResources.GetCachedString(1276870051))))), False)

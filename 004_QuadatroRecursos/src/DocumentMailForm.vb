@@ -229,7 +229,7 @@ Public NotInheritable Class DocumentMailForm
 
                 If Trim(TEMP_TextoEmail) = String.Empty Then
 
-                    TEMP_TextoEmail = AppSession.Session.FieldValues.adu("View_Talvetor_Staff")
+                    TEMP_TextoEmail = AppSession.Session.FieldValues.GetAddressField("View_Talvetor_Staff")
 
                 End If
 

@@ -10,60 +10,60 @@ Module FormStateHelpers
                 If TypeOf ctl Is TextBox Then
                     With CType(ctl, TextBox)
                         If .Enabled AndAlso Not .ReadOnly Then
-                            AppSession.Session.Logger.ghc(section, .Name, ctl.Text, True, False)
+                            AppSession.Session.Logger.SetSetting(section, .Name, ctl.Text, True, False)
                         End If
                     End With
                 ElseIf TypeOf ctl Is NORRARA.Visual.TextBox Then
                     With CType(ctl, NORRARA.Visual.TextBox)
                         If .Enabled AndAlso Not .ReadOnly Then
-                            AppSession.Session.Logger.ghc(section, .Name, ctl.Text, True, False)
+                            AppSession.Session.Logger.SetSetting(section, .Name, ctl.Text, True, False)
                         End If
                     End With
                 ElseIf TypeOf ctl Is NumericUpDown Then
                     With CType(ctl, NumericUpDown)
                         If .Enabled AndAlso Not .ReadOnly Then
-                            AppSession.Session.Logger.ghc(section, .Name, CType(ctl, NumericUpDown).Value, True, False)
+                            AppSession.Session.Logger.SetSetting(section, .Name, CType(ctl, NumericUpDown).Value, True, False)
                         End If
                     End With
                 ElseIf TypeOf ctl Is NORRARA.Visual.CampoVariavel Then
                     With CType(ctl, NORRARA.Visual.CampoVariavel)
                         If .Enabled Then
-                            AppSession.Session.Logger.ghc(section, .Name, ctl.Text, True, False)
-                            AppSession.Session.Logger.ghc(section, .Name & StringResources.GetCachedString(1276641739), .DataIni, True, False)
-                            AppSession.Session.Logger.ghc(section, .Name & StringResources.GetCachedString(1276641754), .DataFim, True, False)
+                            AppSession.Session.Logger.SetSetting(section, .Name, ctl.Text, True, False)
+                            AppSession.Session.Logger.SetSetting(section, .Name & StringResources.GetCachedString(1276641739), .DataIni, True, False)
+                            AppSession.Session.Logger.SetSetting(section, .Name & StringResources.GetCachedString(1276641754), .DataFim, True, False)
                         End If
                     End With
                 ElseIf TypeOf ctl Is DateTimePicker Then
                     With CType(ctl, DateTimePicker)
                         If .Enabled Then
-                            AppSession.Session.Logger.ghc(section, .Name, If(.Value < #1/1/1753#, #1/1/1753#, .Value), True, False)
+                            AppSession.Session.Logger.SetSetting(section, .Name, If(.Value < #1/1/1753#, #1/1/1753#, .Value), True, False)
                         End If
                     End With
                 ElseIf TypeOf ctl Is CheckBox Then
                     With CType(ctl, CheckBox)
                         If .Enabled Then
-                            AppSession.Session.Logger.ghc(section, .Name, If(.Checked, 1, 0), True, False)
+                            AppSession.Session.Logger.SetSetting(section, .Name, If(.Checked, 1, 0), True, False)
                         End If
                     End With
                 ElseIf TypeOf ctl Is NORRARA.Visual.CheckBox Then
                     With CType(ctl, NORRARA.Visual.CheckBox)
                         If .Enabled Then
-                            AppSession.Session.Logger.ghc(section, .Name, If(.Checked, 1, 0), True, False)
+                            AppSession.Session.Logger.SetSetting(section, .Name, If(.Checked, 1, 0), True, False)
                         End If
                     End With
                 ElseIf TypeOf ctl Is RadioButton Then
                     With CType(ctl, RadioButton)
                         If .Enabled Then
-                            AppSession.Session.Logger.ghc(section, .Name, If(.Checked, 1, 0), True, False)
+                            AppSession.Session.Logger.SetSetting(section, .Name, If(.Checked, 1, 0), True, False)
                         End If
                     End With
                 ElseIf TypeOf ctl Is NORRARA.Visual.ComboBox Then 'tem que vir antes, pois é derivada de combo
                     With CType(ctl, NORRARA.Visual.ComboBox)
-                        AppSession.Session.Logger.ghc(section, .Name, ctl.Text, True, False)
+                        AppSession.Session.Logger.SetSetting(section, .Name, ctl.Text, True, False)
                     End With
                 ElseIf TypeOf ctl Is ComboBox Then
                     With CType(ctl, ComboBox)
-                        AppSession.Session.Logger.ghc(section, .Name, ctl.Text, True, False)
+                        AppSession.Session.Logger.SetSetting(section, .Name, ctl.Text, True, False)
                     End With
                 End If
             Next
@@ -80,36 +80,36 @@ Module FormStateHelpers
                 If TypeOf ctl Is TextBox Then
                     With CType(ctl, TextBox)
                         If .Enabled AndAlso Not .ReadOnly Then
-                            .Text = AppSession.Session.Logger.ghc(sSecao, .Name, False)
+                            .Text = AppSession.Session.Logger.GetSetting(sSecao, .Name, False)
                         End If
                     End With
                 ElseIf TypeOf ctl Is NORRARA.Visual.TextBox Then
                     With CType(ctl, NORRARA.Visual.TextBox)
                         If .Enabled AndAlso Not .ReadOnly Then
-                            .Text = AppSession.Session.Logger.ghc(sSecao, .Name, False)
+                            .Text = AppSession.Session.Logger.GetSetting(sSecao, .Name, False)
                         End If
                     End With
                 ElseIf TypeOf ctl Is NumericUpDown Then
                     With CType(ctl, NumericUpDown)
                         If .Enabled AndAlso Not .ReadOnly Then
                             Dim sNum As String
-                            sNum = AppSession.Session.Logger.ghc(sSecao, .Name, False)
+                            sNum = AppSession.Session.Logger.GetSetting(sSecao, .Name, False)
                             If IsNumeric(sNum) Then .Value = CDec(sNum)
                         End If
                     End With
                 ElseIf TypeOf ctl Is NORRARA.Visual.CampoVariavel Then
                     With CType(ctl, NORRARA.Visual.CampoVariavel)
                         If .Enabled Then
-                            .Text = AppSession.Session.Logger.ghc(sSecao, .Name, False)
-                            .DataIni = AppSession.Session.Logger.ghc(sSecao, .Name & StringResources.GetCachedString(1276641739), False)
-                            .DataFim = AppSession.Session.Logger.ghc(sSecao, .Name & StringResources.GetCachedString(1276641754), False)
+                            .Text = AppSession.Session.Logger.GetSetting(sSecao, .Name, False)
+                            .DataIni = AppSession.Session.Logger.GetSetting(sSecao, .Name & StringResources.GetCachedString(1276641739), False)
+                            .DataFim = AppSession.Session.Logger.GetSetting(sSecao, .Name & StringResources.GetCachedString(1276641754), False)
                         End If
                     End With
                 ElseIf TypeOf ctl Is DateTimePicker Then
                     Dim sData As String
                     With CType(ctl, DateTimePicker)
                         If .Enabled Then
-                            sData = AppSession.Session.Logger.ghc(sSecao, .Name, False)
+                            sData = AppSession.Session.Logger.GetSetting(sSecao, .Name, False)
                             If (.Checked = False OrElse .ShowCheckBox = True) AndAlso (sData = String.Empty OrElse CDate(sData) = #1/1/1753#) Then
                                 .Value = #1/1/1753#
                                 .Checked = False
@@ -122,7 +122,7 @@ Module FormStateHelpers
                     With CType(ctl, CheckBox)
                         If .Enabled Then
                             Dim Verificar As String
-                            Verificar = AppSession.Session.Logger.ghc(sSecao, .Name, False)
+                            Verificar = AppSession.Session.Logger.GetSetting(sSecao, .Name, False)
                             If IsNumeric(Verificar) Then .Checked = Val(Verificar) <> 0
                         End If
                     End With
@@ -130,7 +130,7 @@ Module FormStateHelpers
                     With CType(ctl, NORRARA.Visual.CheckBox)
                         If .Enabled Then
                             Dim sVal As String
-                            sVal = AppSession.Session.Logger.ghc(sSecao, .Name, False)
+                            sVal = AppSession.Session.Logger.GetSetting(sSecao, .Name, False)
                             If IsNumeric(sVal) Then .Checked = Val(sVal) <> 0
                         End If
                     End With
@@ -138,14 +138,14 @@ Module FormStateHelpers
                     With CType(ctl, RadioButton)
                         If .Enabled Then
                             Dim sVal As String
-                            sVal = AppSession.Session.Logger.ghc(sSecao, .Name, False)
+                            sVal = AppSession.Session.Logger.GetSetting(sSecao, .Name, False)
                             If IsNumeric(sVal) Then .Checked = Val(sVal) <> 0
                         End If
                     End With
                 ElseIf TypeOf ctl Is ComboBox Then
                     Dim sTxt As String
                     With CType(ctl, ComboBox)
-                        sTxt = AppSession.Session.Logger.ghc(sSecao, .Name, False)
+                        sTxt = AppSession.Session.Logger.GetSetting(sSecao, .Name, False)
                         If .DropDownStyle = ComboBoxStyle.Simple Then
                             .Text = sTxt
                         Else
@@ -155,7 +155,7 @@ Module FormStateHelpers
                 ElseIf TypeOf ctl Is NORRARA.Visual.ComboBox Then
                     Dim sTxt As String
                     With CType(ctl, NORRARA.Visual.ComboBox)
-                        sTxt = AppSession.Session.Logger.ghc(sSecao, .Name, False)
+                        sTxt = AppSession.Session.Logger.GetSetting(sSecao, .Name, False)
                         If .DropDownStyle = ComboBoxStyle.Simple Then
                             .Text = sTxt
                         Else
@@ -169,12 +169,12 @@ Module FormStateHelpers
     Public Sub SaveSelectedTab(ByRef tabs As TabControl)
         If tabs.SelectedTab Is Nothing Then
         Else
-            AppSession.Session.Logger.ghc(tabs.Parent.Name & StringResources.GetCachedString(1276641573) & tabs.Name, StringResources.GetCachedString(1276641581), tabs.SelectedTab.Name, True, False)
+            AppSession.Session.Logger.SetSetting(tabs.Parent.Name & StringResources.GetCachedString(1276641573) & tabs.Name, StringResources.GetCachedString(1276641581), tabs.SelectedTab.Name, True, False)
         End If
     End Sub
     Public Sub RestoreSelectedTab(ByRef tabs As TabControl)
         Try
-            tabs.SelectedTab = tabs.TabPages.Item(AppSession.Session.Logger.ghc(tabs.Parent.Name & StringResources.GetCachedString(1276641573) & tabs.Name, StringResources.GetCachedString(1276641581), False))
+            tabs.SelectedTab = tabs.TabPages.Item(AppSession.Session.Logger.GetSetting(tabs.Parent.Name & StringResources.GetCachedString(1276641573) & tabs.Name, StringResources.GetCachedString(1276641581), False))
             If tabs.SelectedTab Is Nothing Then
                 tabs.SelectedTab = tabs.TabPages.Item(0)
             End If
@@ -277,7 +277,7 @@ Module FormStateHelpers
                     Loop
                 End If
                 If combo.Items.Count > 0 Then combo.SelectedIndex = 0
-                combo.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(combo, StringResources.GetCachedString(1276645193) & AppSession.Session.Logger.GetUserName() & StringResources.GetCachedString(1276645201) & Trim(AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276645214))) & StringResources.GetCachedString(1276644486) & roleSuffix, False, False, -1)
+                combo.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(combo, StringResources.GetCachedString(1276645193) & AppSession.Session.Logger.GetUserName() & StringResources.GetCachedString(1276645201) & Trim(AppSession.Session.Logger.ReadValue(StringResources.GetCachedString(1276645214))) & StringResources.GetCachedString(1276644486) & roleSuffix, False, False, -1)
                 rs = Nothing
                 combo.Enabled = True
             End If
@@ -381,7 +381,7 @@ Module FormStateHelpers
     Public Sub HookFormClosingSave(ByRef targetForm As Form)
         Try
             If Not targetForm.Name.ToLower.Contains(StringResources.GetCachedString(1276643915)) Then Exit Sub
-            If Val(AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1276644266), False)) <> 1 Then Exit Sub
+            If Val(AppSession.Session.Logger.GetSetting(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1276644266), False)) <> 1 Then Exit Sub
             LoadFormFields(targetForm, String.Empty)
             AddHandler targetForm.FormClosing, AddressOf OnFormClosingSave
         Catch e As Exception

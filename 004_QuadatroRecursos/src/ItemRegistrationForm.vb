@@ -721,7 +721,7 @@ Public NotInheritable Class ItemRegistrationForm
                     ' the file was written.
                     LogFile = Arquivos.RetornaNovoArquivoTemp(StringResources.GetCachedString(1276874488), StringResources.GetCachedString(1276636291), False, String.Empty)
                     If Arquivos.GravarArquivoTexto(LogFile,
-                        StringResources.GetCachedString(1276636385) & AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276649654)) &
+                        StringResources.GetCachedString(1276636385) & AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276649654)) &
                         StringResources.GetCachedString(1276636415) & Now.ToString() &
                         StringResources.GetCachedString(1276636198) & CStr(Count) &
                         StringResources.GetCachedString(1276636221) & Errors.ToString(),

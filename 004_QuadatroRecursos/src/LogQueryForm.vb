@@ -42,7 +42,7 @@ Public NotInheritable Class LogQueryForm
 			End If
 
 			' The deletion is logged after it runs and before the grid refreshes.
-			AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276957660), String.Empty, CType(1, TiposLog), String.Empty)
+			AppSession.Session.Logger.LogEvent(StringResources.GetCachedString(1276957660), String.Empty, CType(1, TiposLog), String.Empty)
 
 			' Re-runs the search so the grid and count show what is left after the delete. The
 			' date check there can still stop it.
@@ -144,7 +144,7 @@ Public NotInheritable Class LogQueryForm
 
 		' Restores the ID value saved under this form's name and key by Form_Closing. Val turns
 		' missing or non-numeric text into 0, so the CDbl below always gets a number.
-		IdTextBox.Text = CStr(Val(AppSession.Session.Logger.ghc(Me.Name, StringResources.GetCachedString(1276956995), False)))
+		IdTextBox.Text = CStr(Val(AppSession.Session.Logger.GetSetting(Me.Name, StringResources.GetCachedString(1276956995), False)))
 		If CDbl(IdTextBox.Text) <= 0 Then
 			IdTextBox.Text = StringResources.GetCachedString(1276957535)
 		End If
@@ -189,7 +189,7 @@ Public NotInheritable Class LogQueryForm
 	Private Sub Form_Closing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 		' Saves the ID under the same form name and key that Initialize reads, so the value
 		' carries over to the next opening.
-		AppSession.Session.Logger.ghc(Me.Name, StringResources.GetCachedString(1276956995), CStr(Val(IdTextBox.Text)), True, False)
+		AppSession.Session.Logger.SetSetting(Me.Name, StringResources.GetCachedString(1276956995), CStr(Val(IdTextBox.Text)), True, False)
 	End Sub
 
 	Private Sub ResultGrid_DblClick(ByVal Row As System.Int32, ByVal Col As System.Int32) Handles ResultGrid.DblClick

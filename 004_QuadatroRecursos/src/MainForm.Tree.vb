@@ -59,17 +59,17 @@ Partial Public Class MainForm
     Public Sub ToggleFlagOne(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Any stored value other than 1 flips to 1, including an empty or missing one, which Val
         ' reads as 0. Only 1 flips to 0.
-        Dim newValue As Integer = IIf(Val(AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1276644266), False)) = 1, 0, 1)
+        Dim newValue As Integer = IIf(Val(AppSession.Session.Logger.GetSetting(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1276644266), False)) = 1, 0, 1)
         ' The flipped value is passed back under the same section and key before the view settings
         ' are reloaded.
-        AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1276644266), newValue, True, False)
+        AppSession.Session.Logger.SetSetting(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1276644266), newValue, True, False)
         Me.LoadViewSettings()
     End Sub
 
     Public Sub ToggleFlagTwo(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Same rule as ToggleFlagOne, on a different key in the same section.
-        Dim newValue As Integer = IIf(Val(AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1276902961), False)) = 1, 0, 1)
-        AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1276902961), newValue, True, False)
+        Dim newValue As Integer = IIf(Val(AppSession.Session.Logger.GetSetting(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1276902961), False)) = 1, 0, 1)
+        AppSession.Session.Logger.SetSetting(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1276902961), newValue, True, False)
         Me.LoadViewSettings()
     End Sub
 
@@ -88,7 +88,7 @@ Partial Public Class MainForm
     Public Sub RunCommandByMode(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Two session values pick their own command. Any other value, including an empty one,
         ' falls through to the default below.
-        Select Case AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276647743))
+        Select Case AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276647743))
             Case StringResources.GetCachedString(1276974383)
                 Geral.ExecutarCMD(StringResources.GetCachedString(1275823125), String.Empty, False, True)
                 Return
@@ -368,7 +368,7 @@ Partial Public Class MainForm
                 ' its value apart from a 1366-pixel one. Nothing is saved while disconnected,
                 ' while the form is hidden, or while the left splitter's Tag reads as 1.
                 If Not AppSession.GetDatabase() Is Nothing AndAlso AppSession.GetDatabase().DBConectado() AndAlso Val(Me.GetLeftSplitter().Tag) <> 1 AndAlso Me.Visible Then
-                    AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1275820621) & Visual.Screen.Width, e.SplitX, True, False)
+                    AppSession.Session.Logger.SetSetting(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1275820621) & Visual.Screen.Width, e.SplitX, True, False)
                 End If
             Catch
 
@@ -381,7 +381,7 @@ Partial Public Class MainForm
         ' Same per-screen rule using the height, so 1080 and 768 keep separate values. A details
         ' splitter Tag of 1 suppresses saving.
         If Not AppSession.GetDatabase() Is Nothing AndAlso AppSession.GetDatabase().DBConectado() AndAlso Val(Me.GetDetailsSplitter().Tag) <> 1 AndAlso Me.Visible Then
-            AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1275820664) & Visual.Screen.Height, e.SplitY, True, False)
+            AppSession.Session.Logger.SetSetting(StringResources.GetCachedString(1276643931), StringResources.GetCachedString(1275820664) & Visual.Screen.Height, e.SplitY, True, False)
         End If
     End Sub
 

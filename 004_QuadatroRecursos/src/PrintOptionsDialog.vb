@@ -19,7 +19,7 @@ Public NotInheritable Class PrintOptionsDialog
         ' The stored mode must be read before any radio button changes, because each
         ' CheckedChanged handler saves the current mode over it. The designer already checks
         ' standardModeRadio. Anything Val cannot parse becomes 0 and falls to the last branch.
-        Dim modoPadrao As Integer = CInt(Val(AppSession.Session.Logger.ghc(Me.Name & If(keySuffix = String.Empty, String.Empty, StringResources.GetCachedString(1276648436) & keySuffix), StringResources.GetCachedString(1276684152), False)))
+        Dim modoPadrao As Integer = CInt(Val(AppSession.Session.Logger.GetSetting(Me.Name & If(keySuffix = String.Empty, String.Empty, StringResources.GetCachedString(1276648436) & keySuffix), StringResources.GetCachedString(1276684152), False)))
 
         If AppSession.OutputMode = NORRARA.Visual.TiposSaida.Preview Then
             titleLabel.Text = StringResources.GetCachedString(1275832207)
@@ -214,7 +214,7 @@ Public NotInheritable Class PrintOptionsDialog
     Private Sub LoadCheckedPrinters()
         For i As Integer = 0 To printerCheckList.Items.Count - 1
             ' An item is checked only when its stored value parses to exactly 1.
-            printerCheckList.SetItemChecked(i, Val(AppSession.Session.Logger.ghc( _
+            printerCheckList.SetItemChecked(i, Val(AppSession.Session.Logger.GetSetting( _
                 Me.Name & If(keySuffix = String.Empty, String.Empty, StringResources.GetCachedString(1276648436) & keySuffix), _
                 CStr(printerCheckList.Items(i)), _
                 False)) = 1)
@@ -225,7 +225,7 @@ Public NotInheritable Class PrintOptionsDialog
 
             ' Stores 1 for checked and 0 for unchecked, keyed by the item text. Renaming an item
             ' loses its saved state.
-            AppSession.Session.Logger.ghc(Me.Name & If(keySuffix = String.Empty, String.Empty, _
+            AppSession.Session.Logger.SetSetting(Me.Name & If(keySuffix = String.Empty, String.Empty, _
                 StringResources.GetCachedString(1276648436) & keySuffix), CStr(printerCheckList.Items(i)), CStr(If(printerCheckList.GetItemChecked(i), 1, 0)), True, False)
         Next
 
@@ -302,7 +302,7 @@ Public NotInheritable Class PrintOptionsDialog
             modeValue = StringResources.GetCachedString(1276963728)
         End If
 
-        AppSession.Session.Logger.ghc(Me.Name & If(keySuffix = String.Empty, String.Empty, StringResources.GetCachedString(1276648436) & keySuffix), StringResources.GetCachedString(1276684152), modeValue, True, False)
+        AppSession.Session.Logger.SetSetting(Me.Name & If(keySuffix = String.Empty, String.Empty, StringResources.GetCachedString(1276648436) & keySuffix), StringResources.GetCachedString(1276684152), modeValue, True, False)
 
     End Sub 'Salvando configurações
 

@@ -882,7 +882,7 @@ Partial Public NotInheritable Class Printer2
     PosiY += _etiqueta_pontuacao_Linha
     Etq_bDescricao(New String("-"c, 75), PosiX, PosiY, 0, False, False)
     PosiY += _etiqueta_pontuacao_Linha
-    Etq_bDescricao(StringResources.GetCachedString(1276486072) & AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276645214)) & StringResources.GetCachedString(1276486020), PosiX, PosiY, 0, False, False)
+    Etq_bDescricao(StringResources.GetCachedString(1276486072) & AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276645214)) & StringResources.GetCachedString(1276486020), PosiX, PosiY, 0, False, False)
 
     Imprime_Etiqueta()
 

@@ -106,7 +106,7 @@ Partial Public NotInheritable Class ProductForm
 
             ' True only when the setting's leading number is exactly 1; an empty or non-numeric
             ' value gives 0 and leaves it False.
-            _isLoaded = (Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1275607259))) = 1)
+            _isLoaded = (Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1275607259))) = 1)
 
             ' Calls the attachment handler directly, with the check box as sender, so the button
             ' matches the current check state at startup.

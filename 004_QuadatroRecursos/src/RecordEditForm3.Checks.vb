@@ -303,7 +303,7 @@ Partial Public NotInheritable Class RecordEditForm3
                     If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276872131), StringResources.GetCachedString(1276708845),
                        StringResources.GetCachedString(1276870961) & GetProductCodeBox().Text.Replace("'", "''") &
                        StringResources.GetCachedString(1276870915) & NORRARA.Numeros.ValExStr(GetRecordNumberBox().Text, True), False)) = 0 Or
-                       Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276652795), StringResources.GetCachedString(1276518763))) = 1 And
+                       Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276652795), StringResources.GetCachedString(1276518763))) = 1 And
                        Not Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276872145), StringResources.GetCachedString(1276702072),
                        StringResources.GetCachedString(1276872088) & CStr(Val(GetOperationNumberBox().Text)) &
                        StringResources.GetCachedString(1276872175) & GetBranchNameBox().Text.Replace("'", "''") &

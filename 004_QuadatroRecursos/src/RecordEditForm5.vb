@@ -190,7 +190,7 @@ Public NotInheritable Class RecordEditForm5
 
                 ' The fallback option hides every input field and leaves only the heading.
                 RunButton.Text = "Outros"
-                HeadingLabel.Text = "Imprime manual " & AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276647743)) & ", de acesso livre pela receita"
+                HeadingLabel.Text = "Imprime manual " & AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276647743)) & ", de acesso livre pela receita"
             End If
         End If
     End Sub
@@ -281,7 +281,7 @@ Public NotInheritable Class RecordEditForm5
             Case StringResources.GetCachedString(1277144512)
                 ' Only the two listed state codes open anything. Any other value falls through the
                 ' Select Case with no action.
-                strUf = UCase(Trim(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276647716))))
+                strUf = UCase(Trim(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276647716))))
                 Select Case strUf
                     Case StringResources.GetCachedString(1277145651)
                         If AccessChecker.HasUserAccess() Then
@@ -299,7 +299,7 @@ Public NotInheritable Class RecordEditForm5
             Case StringResources.GetCachedString(1277144485)
                 ' This option has no access branch here. The manager flag is passed into GetUfName
                 ' instead.
-                NORRARA.Geral.ExecutarCMD(NfceUtilities.GetUfName(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276647743)), AccessChecker.HasManagerAccess()), String.Empty, False, True)
+                NORRARA.Geral.ExecutarCMD(NfceUtilities.GetUfName(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276647743)), AccessChecker.HasManagerAccess()), String.Empty, False, True)
         End Select
     End Sub
 
@@ -311,7 +311,7 @@ Public NotInheritable Class RecordEditForm5
             OperationSelector.Enabled = False
             OperationSelector.Items.Clear()
 
-            OperationSelector.Items.Add("Exportações para o " & AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276647743)) & StringResources.GetCachedString(1276644587))
+            OperationSelector.Items.Add("Exportações para o " & AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276647743)) & StringResources.GetCachedString(1276644587))
             OperationSelector.Items.Add("Exportações LIVRES DE PAGAMENTO")
             OperationSelector.Items.Add("Exportações com SUSPENSÃO")
             OperationSelector.Items.Add("Exportações com DIFERIMENTO")
@@ -569,7 +569,7 @@ Public NotInheritable Class RecordEditForm5
 
         Dim objNfe As New AccessChecker2
         strMsg = String.Empty
-        strUf = Trim(UCase(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276647743))))
+        strUf = Trim(UCase(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276647743))))
         blnAdmin = AccessChecker.HasAdminAccess()
         ' The first call always passes False. The call with True is made only when the feature
         ' flag is on, and both calls share the same message variable.

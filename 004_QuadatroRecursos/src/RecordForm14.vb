@@ -648,7 +648,7 @@ Public Class RecordForm14
             Me.Enabled = True
 
             If (bGravado = True) Then
-                AppSession.CurrentState.Logger.ghc()
+                AppSession.CurrentState.Logger.Reload()
                 AppSession.LoadMailSettings()
 
             Else

@@ -98,7 +98,7 @@ Partial Public NotInheritable Class RecordMaintenanceForm3
                             End If
                             ' Read once, before the loop. When the session value is 1, every row's
                             ' code must also be registered for the responsible code.
-                            Dim JaExiste As Boolean = (Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1277155047), StringResources.GetCachedString(1276129753))) = 1)
+                            Dim JaExiste As Boolean = (Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1277155047), StringResources.GetCachedString(1276129753))) = 1)
                             ' The loop stops at the first failing row. It selects that row and the
                             ' failing column so the user lands on the cell. Messages report i + 1,
                             ' so index 0 is shown as row 1.

@@ -262,7 +262,7 @@ Public NotInheritable Class RecordMaintenanceForm8
                 txtBuyerCode.Text = String.Empty
                 ' A new record's rep code defaults to the session value stored under the same
                 ' field name as the record's rep column.
-                txtRepCode.Text = AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276682548))
+                txtRepCode.Text = AppSession.Session.Logger.ReadValue(StringResources.GetCachedString(1276682548))
                 txtAmount.Text = String.Empty
                 txtTransferAmount.Text = String.Empty
                 ' Same unset transfer date as the type handler uses for type 0.

@@ -221,9 +221,9 @@ Partial Public NotInheritable Class ReportBuilder2
             Return False
         End If
         strSQL_Estacao = strSQL_Estacao & StringResources.GetCachedString(1276874654) & dblQuantidade & StringResources.GetCachedString(1276644595) & strCodProduto & StringResources.GetCachedString(1276679749) & strModelImpres
-        Dim strCidade_Unid As String = AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276874740))
+        Dim strCidade_Unid As String = AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276874740))
         strCidade_Unid = If(strCidade_Unid = String.Empty, String.Empty, StringResources.GetCachedString(1276874691) & strCidade_Unid & StringResources.GetCachedString(1276684218) & strCidade_Unid & StringResources.GetCachedString(1276874541))
-        Dim strSelect As String = StringResources.GetCachedString(1276874552) & Trim(Replace(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276645214)), StringResources.GetCachedString(1276683158), String.Empty, 1, -1, CompareMethod.Text)) & strCidade_Unid & StringResources.GetCachedString(1276843182)
+        Dim strSelect As String = StringResources.GetCachedString(1276874552) & Trim(Replace(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276645214)), StringResources.GetCachedString(1276683158), String.Empty, 1, -1, CompareMethod.Text)) & strCidade_Unid & StringResources.GetCachedString(1276843182)
         If semAltera AndAlso (NORRARA.Geral.MsgBox_Pergunta(StringResources.GetCachedString(1276874520) & dblQuantidade & StringResources.GetCachedString(1276871006) & strCodProduto & StringResources.GetCachedString(1276874561) & intLinha & StringResources.GetCachedString(1276645201) & strModelImpres & StringResources.GetCachedString(1276653428), MsgBoxStyle.OkOnly, String.Empty) = False) Then
             Return False
         Else
@@ -242,9 +242,9 @@ Partial Public NotInheritable Class ReportBuilder2
             NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276874590) & strCodProduto & StringResources.GetCachedString(1276873859) & intLinha & StringResources.GetCachedString(1276645201) & strModelImpres & StringResources.GetCachedString(1276874368), MsgBoxStyle.Exclamation, String.Empty)
             Return False
         End If
-        Dim strCidade_Unid As String = AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276874740))
+        Dim strCidade_Unid As String = AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276874740))
         strCidade_Unid = If(strCidade_Unid = String.Empty, String.Empty, StringResources.GetCachedString(1276874691) & strCidade_Unid & StringResources.GetCachedString(1276684218) & strCidade_Unid & StringResources.GetCachedString(1276874541))
-        Dim strSelect As String = StringResources.GetCachedString(1276874552) & Trim(Replace(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276645214)), StringResources.GetCachedString(1276683158), String.Empty, 1, -1, CompareMethod.Text)) & strCidade_Unid & StringResources.GetCachedString(1276843182)
+        Dim strSelect As String = StringResources.GetCachedString(1276874552) & Trim(Replace(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276645214)), StringResources.GetCachedString(1276683158), String.Empty, 1, -1, CompareMethod.Text)) & strCidade_Unid & StringResources.GetCachedString(1276843182)
         If semAltera AndAlso (NORRARA.Geral.MsgBox_Pergunta(StringResources.GetCachedString(1276873959) & strCodProduto & StringResources.GetCachedString(1276874561) & intLinha & StringResources.GetCachedString(1276645201) & strModelImpres & StringResources.GetCachedString(1276653428), MsgBoxStyle.OkOnly, String.Empty) = False) Then
             Return False
         Else

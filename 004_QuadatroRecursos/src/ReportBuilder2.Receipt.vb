@@ -58,7 +58,7 @@ Partial Public NotInheritable Class ReportBuilder2
                html &= StringResources.GetCachedString(1276866465)
 
                If includeSignerName Then
-                  html &= StringResources.GetCachedString(1276866439) & AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276645214)) & StringResources.GetCachedString(1276678418)
+                  html &= StringResources.GetCachedString(1276866439) & AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276645214)) & StringResources.GetCachedString(1276678418)
                Else
                   html &= StringResources.GetCachedString(1276866439) & New String("_"c, 40) & StringResources.GetCachedString(1276678418)
                End If
@@ -122,7 +122,7 @@ Partial Public NotInheritable Class ReportBuilder2
                If includeSignerName Then
                   ' The mask has 40 positions, the same as the 40 underscores used when the name
                   ' is left out.
-                  html &= NORRARA.Formatacao.FormatEx(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276645214)), New String("@"c, 40) & StringResources.GetCachedString(1276641638), _
+                  html &= NORRARA.Formatacao.FormatEx(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276645214)), New String("@"c, 40) & StringResources.GetCachedString(1276641638), _
                                                    False, True, False, False)
                Else
                   html &= New String("_"c, 40)

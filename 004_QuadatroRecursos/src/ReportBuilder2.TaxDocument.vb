@@ -51,7 +51,7 @@ Partial Public NotInheritable Class ReportBuilder2
 
         texto.Append(StringResources.GetCachedString(1276891451))
         texto.Append(StringResources.GetCachedString(1276891488) & CStr(Sequencia) & StringResources.GetCachedString(1276891477))
-        texto.Append(StringResources.GetCachedString(1276894890) & AppSession.Session.FieldValues.adu(True) & StringResources.GetCachedString(1276679197))
+        texto.Append(StringResources.GetCachedString(1276894890) & AppSession.Session.FieldValues.GetAddressField(True) & StringResources.GetCachedString(1276679197))
 
         textoAdicional = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276644303), StringResources.GetCachedString(1276644303), StringResources.GetCachedString(1276853970), False))
         If textoAdicional.Length > 0 Then
@@ -84,8 +84,8 @@ Partial Public NotInheritable Class ReportBuilder2
         ' then receives the session's state and country for every item.
         If tRst.ValueInteger(StringResources.GetCachedString(1276685264)) = 0 Then
             texto.Append(StringResources.GetCachedString(1276895162) & tRst.Value(StringResources.GetCachedString(1276853852)) & StringResources.GetCachedString(1276679749))
-            Destino.UF = AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276647743))
-            Destino.Pais = AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276647684))
+            Destino.UF = AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276647743))
+            Destino.Pais = AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276647684))
             texto.Append(StringResources.GetCachedString(1276839415) & Trim(CStr(tRst.Value(StringResources.GetCachedString(1276684804)))) & StringResources.GetCachedString(1276679749))
         Else
             texto.Append(StringResources.GetCachedString(1276895162) & tRst.Value(StringResources.GetCachedString(1276869894)) & StringResources.GetCachedString(1276679749))
@@ -266,34 +266,34 @@ Partial Public NotInheritable Class ReportBuilder2
         ' -----------------------------------------------------------------------------------
         rodape = New System.Text.StringBuilder(StringResources.GetCachedString(1276894170))
         rodape.Append(StringResources.GetCachedString(1276895145))
-        rodape.Append(UCase(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276645214))) & StringResources.GetCachedString(1276679749))
+        rodape.Append(UCase(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276645214))) & StringResources.GetCachedString(1276679749))
 
         ' The company address is always loaded with id 1.
         Origem = AppSession.Session.FieldValues.GetAddressLoader().LoadEndereco(EnderecoService.TipoEntidade.Empresa, 1, EnderecoService.TipoRegistro.Principal)
-        rodape.Append(NORRARA.Enderecos.MontaEndereco(Origem.Rua, Origem.Numero, Origem.Complemento, StringResources.GetCachedString(1276647805)) & quebralinha & AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276647716)) & StringResources.GetCachedString(1276685616) & UCase(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276647743))))
+        rodape.Append(NORRARA.Enderecos.MontaEndereco(Origem.Rua, Origem.Numero, Origem.Complemento, StringResources.GetCachedString(1276647805)) & quebralinha & AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276647716)) & StringResources.GetCachedString(1276685616) & UCase(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276647743))))
 
         ' This follows the same rule as the recipient: 1 selects CPF, and anything else selects
         ' CNPJ plus the extra line.
-        If Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276682126))) = 1 Then
-            rodape.Append(StringResources.GetCachedString(1276653067) & NORRARA.Formatacao.Formata_CPF(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679439))) & quebralinha)
+        If Val(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276682126))) = 1 Then
+            rodape.Append(StringResources.GetCachedString(1276653067) & NORRARA.Formatacao.Formata_CPF(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679439))) & quebralinha)
         Else
-            rodape.Append(StringResources.GetCachedString(1276653078) & NORRARA.Formatacao.Formata_CNPJ(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679439))) & quebralinha & StringResources.GetCachedString(1276679504) & AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679450)))
+            rodape.Append(StringResources.GetCachedString(1276653078) & NORRARA.Formatacao.Formata_CNPJ(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679439))) & quebralinha & StringResources.GetCachedString(1276679504) & AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679450)))
         End If
         rodape.Append(StringResources.GetCachedString(1276679749))
 
         ' Only the digits are compared, so numbers that differ only in punctuation count as equal
         ' and are printed once. When they differ, both are printed.
-        If NORRARA.Formatacao.So_Numeros(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679521)), False) = NORRARA.Formatacao.So_Numeros(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276682164)), False) Then
-            rodape.Append(StringResources.GetCachedString(1276893970) & AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679521)))
+        If NORRARA.Formatacao.So_Numeros(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679521)), False) = NORRARA.Formatacao.So_Numeros(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276682164)), False) Then
+            rodape.Append(StringResources.GetCachedString(1276893970) & AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679521)))
         Else
-            rodape.Append(StringResources.GetCachedString(1276681707) & AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276679521)) & StringResources.GetCachedString(1276894051) & AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276682164)))
+            rodape.Append(StringResources.GetCachedString(1276681707) & AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276679521)) & StringResources.GetCachedString(1276894051) & AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276682164)))
         End If
 
         ' When UsaEmailDoDocumento is set, the document's field is used even if it is blank. There
         ' is no fallback to the session value.
-        emailContato = LCase(If(UsaEmailDoDocumento, tRst.ValueStr(StringResources.GetCachedString(1276853768)), AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276681375))))
+        emailContato = LCase(If(UsaEmailDoDocumento, tRst.ValueStr(StringResources.GetCachedString(1276853768)), AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276681375))))
         rodape.Append(quebralinha & StringResources.GetCachedString(1276681494) & emailContato)
-        rodape.Append(quebralinha & StringResources.GetCachedString(1276681569) & LCase(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276681437))) & StringResources.GetCachedString(1276679749))
+        rodape.Append(quebralinha & StringResources.GetCachedString(1276681569) & LCase(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276681437))) & StringResources.GetCachedString(1276679749))
 
         Origem = Nothing
         rodape.Append(StringResources.GetCachedString(1276679588))

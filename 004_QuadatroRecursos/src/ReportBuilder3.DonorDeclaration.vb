@@ -29,11 +29,11 @@ Partial Public NotInheritable Class ReportBuilder3
 				StringResources.GetCachedString(1276320389) & StringResources.GetCachedString(1276678343)
 			' A value of 1 formats the entity document as a CPF. Any other value, including a
 			' non-numeric one (Val gives 0), formats it as a CNPJ.
-			Dim entityDocument As String = If(Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276893463))) = 1, StringResources.GetCachedString(1276338276) & NORRARA.Formatacao.Formata_CPF(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276893536))), StringResources.GetCachedString(1276338195) & NORRARA.Formatacao.Formata_CNPJ(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276893536))))
-			Dim entityName As String = UCase(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276649654)))
+			Dim entityDocument As String = If(Val(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276893463))) = 1, StringResources.GetCachedString(1276338276) & NORRARA.Formatacao.Formata_CPF(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276893536))), StringResources.GetCachedString(1276338195) & NORRARA.Formatacao.Formata_CNPJ(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276893536))))
+			Dim entityName As String = UCase(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276649654)))
 			' Fifty underscores give a handwritten line in place of the amount in words.
 			Dim amountInWords As String = If(blankFields, New String("_"c, 50), NORRARA.Numeros.Numero_Extenso(CStr(monthlyAmount), 0, 0, True, String.Empty))
-			Dim addressLine As String = UCase(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276651351)) & StringResources.GetCachedString(1276641789) & AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276650656)))
+			Dim addressLine As String = UCase(AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276651351)) & StringResources.GetCachedString(1276641789) & AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276650656)))
 			html &= StringResources.GetCachedString(1276338296) &
 				If(blankFields, StringResources.GetCachedString(1276338416), declarationDate.Day) & StringResources.GetCachedString(1276338256) &
 				If(blankFields, StringResources.GetCachedString(1276338431), LCase(MonthName(declarationDate.Month))) & StringResources.GetCachedString(1276338601) &

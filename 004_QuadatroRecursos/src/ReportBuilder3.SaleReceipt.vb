@@ -60,7 +60,7 @@ Partial NotInheritable Class ReportBuilder3
 			Dim productCode, totalsLine As String
 			' A missing order returns an empty string before any output is built.
 			If database.TBExecutaSql(sql, orderData, String.Empty, True, String.Empty, False) <= 0 Then Return String.Empty
-			Dim ipiRate As Double = Val(AppSession.Session.FieldValues.adu("NU_TAXA_IPI"))
+			Dim ipiRate As Double = Val(AppSession.Session.FieldValues.GetAddressField("NU_TAXA_IPI"))
 			output = If(useEscCodes, _textPrinter.LinhaMenor, String.Empty) & StringResources.GetCachedString(1276644990)
 			output &= StringResources.GetCachedString(1276340222) & If(useEscCodes, _textPrinter.LinhaNormal, String.Empty) & StringResources.GetCachedString(1276644135) & If(useEscCodes, _textPrinter.LinhaMenor, String.Empty)
 			output &= orderData.Value(StringResources.GetCachedString(1276325777)) & StringResources.GetCachedString(1276641359) & orderData.Value(StringResources.GetCachedString(1276712464)) & _

@@ -94,7 +94,7 @@ Public NotInheritable Class ReportFilterForm6
 
         ' The saved keys and the row keys are both upper-cased, so pre-checking last time's choice
         ' ignores case.
-        savedKeys = If(AppSession.Session.Logger.ghc(Me.Name, StringResources.GetCachedString(1275721965), False) = String.Empty, New String() {}, Split(AppSession.Session.Logger.ghc(Me.Name, StringResources.GetCachedString(1275721965), False).ToUpper, StringResources.GetCachedString(1276644857)))
+        savedKeys = If(AppSession.Session.Logger.GetSetting(Me.Name, StringResources.GetCachedString(1275721965), False) = String.Empty, New String() {}, Split(AppSession.Session.Logger.GetSetting(Me.Name, StringResources.GetCachedString(1275721965), False).ToUpper, StringResources.GetCachedString(1276644857)))
         If savedKeys IsNot Nothing OrElse savedKeys.Length > 0 Then
             For rowIndex = 0 To selector.TotalLinhas - 1
                 ' Column 1 of DadosSelecao holds the key. It is used both for matching saved keys
@@ -242,7 +242,7 @@ Public NotInheritable Class ReportFilterForm6
                 If selectedItems Is Nothing Then selectedItems = {}
                 ' The choice is saved before the export runs, so it is remembered even if the
                 ' export fails.
-                AppSession.Session.Logger.ghc(Me.Name, StringResources.GetCachedString(1275721965), Join(selectedItems, StringResources.GetCachedString(1276644857)), True, False)
+                AppSession.Session.Logger.SetSetting(Me.Name, StringResources.GetCachedString(1275721965), Join(selectedItems, StringResources.GetCachedString(1276644857)), True, False)
                 result = reporter.ExportDocument(StartDatePicker.Value, EndDatePicker.Value, exportLayout, DetailCheck.Checked, Trim(CodeTextBox.Text), AppSession.Session.FeatureFlags.myd(), True, FilterCheck.Checked, ConfirmCheck.Checked, NotifyCheck.Checked, message, SecondRadio.Checked, selectedItems)
             End If
         End If

@@ -143,7 +143,7 @@ Partial Public NotInheritable Class SearchForm4
 
                 If _totals.mfv + _totals.mfx > 0.0R AndAlso _totals.mfw > 0.0R Then
                     creditoAux = String.Empty
-                    If Not AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276647743)).Equals(BranchTextBox.Text, StringComparison.InvariantCultureIgnoreCase) AndAlso CheckBoxActive.Checked Then
+                    If Not AppSession.Session.FieldValues.GetAddressField(StringResources.GetCachedString(1276647743)).Equals(BranchTextBox.Text, StringComparison.InvariantCultureIgnoreCase) AndAlso CheckBoxActive.Checked Then
                         If String.IsNullOrWhiteSpace(CityTextBox.Text) OrElse CheckBoxDetails.Checked Then
                             creditoAux = StringResources.GetCachedString(1277139989)
                         End If
@@ -179,7 +179,7 @@ Partial Public NotInheritable Class SearchForm4
         End If
 
         If exibirDeb Then
-            If Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1277140347))) = 1 Then
+            If Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1277140347))) = 1 Then
                 popAcoes.AddMenu(StringResources.GetCachedString(1277140319), StringResources.GetCachedString(1277139636))
             End If
             popAcoes.AddMenu(StringResources.GetCachedString(1277139594), StringResources.GetCachedString(1277139684))
@@ -240,7 +240,7 @@ Partial Public NotInheritable Class SearchForm4
         popAcoes.AddMenu(StringResources.GetCachedString(1277142698), StringResources.GetCachedString(1277142671))
 
         If exibirDeb Then
-            If Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1277142756))) = 1 Then
+            If Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1277142756))) = 1 Then
                 pmnGoogle = New NORRARA.Visual.PopUpMenu
                 pmnGoogle.Title = StringResources.GetCachedString(1277142734)
                 pmnGoogle.AddMenu(StringResources.GetCachedString(1277142561), StringResources.GetCachedString(1277142540))

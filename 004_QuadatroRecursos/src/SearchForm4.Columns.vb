@@ -100,7 +100,7 @@ Partial Public NotInheritable Class SearchForm4
 
         ' The check state is passed as 1 or 0 together with the form and box names before the grid
         ' columns change.
-        AppSession.Session.Logger.ghc(Me.Name, CheckBoxSales.Name, CStr(If(CheckBoxSales.Checked, 1, 0)), True, False)
+        AppSession.Session.Logger.SetSetting(Me.Name, CheckBoxSales.Name, CStr(If(CheckBoxSales.Checked, 1, 0)), True, False)
 
         ' The column indices are fixed positions in GridColumns. If grid columns are inserted or
         ' reordered, every index list below must change with them.
@@ -114,7 +114,7 @@ Partial Public NotInheritable Class SearchForm4
 
     Private Sub ToggleCostColumns(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        AppSession.Session.Logger.ghc(Me.Name, CheckBoxCosts.Name, CStr(If(CheckBoxCosts.Checked, 1, 0)), True, False)
+        AppSession.Session.Logger.SetSetting(Me.Name, CheckBoxCosts.Name, CStr(If(CheckBoxCosts.Checked, 1, 0)), True, False)
 
         ' This box covers columns 24 to 29, set here in no particular order.
         GridColumns.ColVisible(28) = CheckBoxCosts.Checked
@@ -128,7 +128,7 @@ Partial Public NotInheritable Class SearchForm4
 
     Private Sub ToggleTaxColumns(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        AppSession.Session.Logger.ghc(Me.Name, CheckBoxTaxes.Name, CStr(If(CheckBoxTaxes.Checked, 1, 0)), True, False)
+        AppSession.Session.Logger.SetSetting(Me.Name, CheckBoxTaxes.Name, CStr(If(CheckBoxTaxes.Checked, 1, 0)), True, False)
 
         ' Only columns 31, 32, 33 and 35 follow this box; column 34 is left as it is.
         GridColumns.ColVisible(33) = CheckBoxTaxes.Checked
@@ -140,7 +140,7 @@ Partial Public NotInheritable Class SearchForm4
 
     Private Sub ToggleStockColumns(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        AppSession.Session.Logger.ghc(Me.Name, CheckBoxStock.Name, CStr(If(CheckBoxStock.Checked, 1, 0)), True, False)
+        AppSession.Session.Logger.SetSetting(Me.Name, CheckBoxStock.Name, CStr(If(CheckBoxStock.Checked, 1, 0)), True, False)
 
         ' This box covers columns 36 to 39.
         GridColumns.ColVisible(39) = CheckBoxStock.Checked
@@ -152,7 +152,7 @@ Partial Public NotInheritable Class SearchForm4
 
     Private Sub ToggleBalanceColumns(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        AppSession.Session.Logger.ghc(Me.Name, CheckBoxBalance.Name, CStr(If(CheckBoxBalance.Checked, 1, 0)), True, False)
+        AppSession.Session.Logger.SetSetting(Me.Name, CheckBoxBalance.Name, CStr(If(CheckBoxBalance.Checked, 1, 0)), True, False)
 
         ' This box covers all eight columns from 40 to 47.
         GridColumns.ColVisible(42) = CheckBoxBalance.Checked

@@ -32,13 +32,13 @@ Partial Public NotInheritable Class SelectionForm
             menu.AddSep()
             menu.AddMenu(StringResources.GetCachedString(1276129829), StringResources.GetCachedString(1276129797), False, False, True, True, Nothing)
             menu.AddMenu(StringResources.GetCachedString(1276129819), StringResources.GetCachedString(1276129859), False, False, True, True, Nothing)
-            If Not AppSession.Session.Logger.ghc(3) Then
+            If Not AppSession.Session.Logger.IsGranted(3) Then
                 menu.AddSep()
                 menu.AddMenu(StringResources.GetCachedString(1276135971), StringResources.GetCachedString(1276135946), False, False, True, True, Nothing)
             End If
             If recordExists Then
                 ' Needs both vvv() of at least 3 and the stored setting equal to 1.
-                If AppSession.Session.FeatureFlags.vvv() >= 3 AndAlso Val(AppSession.Session.FieldValues.adu(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276135964))) = 1 Then
+                If AppSession.Session.FeatureFlags.vvv() >= 3 AndAlso Val(AppSession.Session.FieldValues.GetStoredValue(StringResources.GetCachedString(1276641681), StringResources.GetCachedString(1276135964))) = 1 Then
                     menu.AddSep()
                     menu.AddMenu(StringResources.GetCachedString(1276136009), StringResources.GetCachedString(1276136375), False, False, True, True, Nothing)
                 End If
@@ -202,9 +202,9 @@ Partial Public NotInheritable Class SelectionForm
             Case StringResources.GetCachedString(1276135820)
                 SendRecordsToServer()
             Case StringResources.GetCachedString(1276135946)
-                ' The same ghc(3) gate as the menu item is checked again before asking for the
+                ' The same IsGranted(3) gate as the menu item is checked again before asking for the
                 ' value.
-                If Not AppSession.Session.Logger.ghc(3) AndAlso Forms.Digitar(StringResources.GetCachedString(1276135971), StringResources.GetCachedString(1276138778), ms, 10, 2, False, String.Empty) Then
+                If Not AppSession.Session.Logger.IsGranted(3) AndAlso Forms.Digitar(StringResources.GetCachedString(1276135971), StringResources.GetCachedString(1276138778), ms, 10, 2, False, String.Empty) Then
                     For rowIndex As Integer = 0 To GetResultsGrid().Rows - 1
                         ' The typed value is formatted to two decimals and parsed back, so every
                         ' row gets the same rounded figure in column 11.

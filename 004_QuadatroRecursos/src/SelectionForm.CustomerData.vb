@@ -151,7 +151,7 @@ Partial Public Class SelectionForm
                 SeventeenthTextBox.Text = Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276644303), StringResources.GetCachedString(1276644303), StringResources.GetCachedString(1276147973), False))
                 CodeTextBox.Text = String.Empty
                 NameTextBox.Text = String.Empty
-                CityTextBox.Text = AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276682548))
+                CityTextBox.Text = AppSession.Session.Logger.ReadValue(StringResources.GetCachedString(1276682548))
                 ComplementTextBox.Text = String.Empty
                 AmountTextBox.Text = ReportHelper.FormatTwoDecimals(StringResources.GetCachedString(1276648305), String.Empty)
 

@@ -95,7 +95,7 @@ Public NotInheritable Class TimeEntryForm
     ''' The selected tab is stored here and restored in Initialize.
     ''' </summary>
     Private Sub Form_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        AppSession.Session.Logger.ghc(Me.Name, StringResources.GetCachedString(1276825091), String.Empty, True, False)
+        AppSession.Session.Logger.SetSetting(Me.Name, StringResources.GetCachedString(1276825091), String.Empty, True, False)
         FormStateHelpers.SaveSelectedTab(MainTabs)
     End Sub
     ''' <summary>
@@ -358,7 +358,7 @@ Public NotInheritable Class TimeEntryForm
             Else
                 TypeCombo.SelectedIndex = 0
                 Call TypeCombo_SelectedIndexChanged(TypeCombo, New System.EventArgs())
-                SecondaryCodeBox.Text = AppSession.Session.Logger.ghc(StringResources.GetCachedString(1276682548))
+                SecondaryCodeBox.Text = AppSession.Session.Logger.ReadValue(StringResources.GetCachedString(1276682548))
                 PrimaryCodeBox.Text = String.Empty
                 StartTimePicker.Value = Today
                 StartDatePicker.Value = Today
