@@ -490,8 +490,8 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.RecordEditForm9
         End Function
 
-        ''' <summary>The chart window ReportForm8 fills (Initialize, pqd, ShowDialog; set to Nothing to drop
-        ''' it): ChartBuilder, the chart the other report screens fill through the same pqd.</summary>
+        ''' <summary>The chart window ReportForm8 fills (Initialize, BeginChart, AddSeries, ShowDialog; set to Nothing to drop
+        ''' it): ChartBuilder, the chart the other report screens fill the same way.</summary>
         Public Property ChartBuilder As ChartBuilder
             Get
                 Return My.Forms.ChartBuilder

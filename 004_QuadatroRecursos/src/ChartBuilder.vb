@@ -2,9 +2,8 @@
 ''' The chart window the report screens fill and show (My.Forms.ChartBuilder: QueryForm23,
 ''' ReportFilterForm4, ReportFilterForm7). No file of the program holds it; written from its callers
 ''' with the members they call, on 001's chart control: a chart is begun with its type, title and
-''' a text under it (BeginChart, SetupChart and pqd are the callers' names for that step), then one
-''' series per call (AddSeries, pqd) from the (caption, value) pairs the screen has read, in the
-''' colour the screen picked; ShowDialog shows it.
+''' a text under it (BeginChart, also SetupChart), then one series per call (AddSeries) from the
+''' (caption, value) pairs the screen has read, in the colour the screen picked; ShowDialog shows it.
 ''' </summary>
 Public Class ChartBuilder
     Inherits System.Windows.Forms.Form
@@ -51,10 +50,6 @@ Public Class ChartBuilder
         BeginChart(chartType, title, allowTypeChange, notes)
     End Sub
 
-    Public Sub pqd(ByVal chartType As NORRARA.Visual.Chart.enChartType, ByVal title As String, ByVal allowTypeChange As Boolean, ByVal notes As String)
-        BeginChart(chartType, title, allowTypeChange, notes)
-    End Sub
-
     ''' <summary>
     ''' Adds a series: its points are the (caption, value) pairs, in order. The last argument (2 in
     ''' every call) is the number of decimals of the values; the chart draws the values as given.
@@ -68,10 +63,6 @@ Public Class ChartBuilder
         End If
         Me.ChartView.Series.Add("S" & CStr(Me.ChartView.Series.Count), caption, String.Empty, color, list)
         Me.ChartView.DoDrawChart()
-    End Sub
-
-    Public Sub pqd(ByVal points As List(Of KeyValuePair(Of String, Double)), ByVal color As System.Drawing.KnownColor, ByVal caption As String, ByVal decimals As Integer)
-        AddSeries(points, color, caption, decimals)
     End Sub
 
 End Class

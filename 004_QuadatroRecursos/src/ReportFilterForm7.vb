@@ -909,12 +909,12 @@ trata_erro:
         ' The first call sets up the chart, and each later call adds one series. The Debit, Credit
         ' and difference series are added only when their flags were set. The balance series is
         ' added in every case.
-        Call My.Forms.ChartBuilder.pqd(CType(1, Visual.Chart.enChartType), StringResources.GetCachedString(1275639740) & Me.CodeTextBox.Text & StringResources.GetCachedString(1276645201) & Me.DescriptionBox.Text, True, SFiltroDtAq)
+        Call My.Forms.ChartBuilder.BeginChart(CType(1, Visual.Chart.enChartType), StringResources.GetCachedString(1275639740) & Me.CodeTextBox.Text & StringResources.GetCachedString(1276645201) & Me.DescriptionBox.Text, True, SFiltroDtAq)
 
-        If AchouBaixado Then Call My.Forms.ChartBuilder.pqd(vlstSerieBaixas, System.Drawing.KnownColor.Red, StringResources.GetCachedString(1276547967), 2)
-        If AchouAtivo Then Call My.Forms.ChartBuilder.pqd(vlstSerieAtivos, System.Drawing.KnownColor.Blue, StringResources.GetCachedString(1276547912), 2)
-        If AchouAtivo And AchouBaixado Then Call My.Forms.ChartBuilder.pqd(vlstSerieDiferenca, System.Drawing.KnownColor.Lime, StringResources.GetCachedString(1275639705), 2)
-        Call My.Forms.ChartBuilder.pqd(vlstSerieAteleAcessada, System.Drawing.KnownColor.Magenta, StringResources.GetCachedString(1275639792), 2)
+        If AchouBaixado Then Call My.Forms.ChartBuilder.AddSeries(vlstSerieBaixas, System.Drawing.KnownColor.Red, StringResources.GetCachedString(1276547967), 2)
+        If AchouAtivo Then Call My.Forms.ChartBuilder.AddSeries(vlstSerieAtivos, System.Drawing.KnownColor.Blue, StringResources.GetCachedString(1276547912), 2)
+        If AchouAtivo And AchouBaixado Then Call My.Forms.ChartBuilder.AddSeries(vlstSerieDiferenca, System.Drawing.KnownColor.Lime, StringResources.GetCachedString(1275639705), 2)
+        Call My.Forms.ChartBuilder.AddSeries(vlstSerieAteleAcessada, System.Drawing.KnownColor.Magenta, StringResources.GetCachedString(1275639792), 2)
 
         vlstSerieAtivos = Nothing
         vlstSerieBaixas = Nothing

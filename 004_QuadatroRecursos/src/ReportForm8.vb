@@ -508,11 +508,11 @@ Sair:
 
             ' The series are added in this order: paid, received, then balance. Each one is added
             ' only when its direction was queried.
-            AppHost.AppSession.ChartBuilder.pqd(CType(0, Visual.Chart.enChartType), StringResources.GetCachedString(1276547853), True, title)
+            AppHost.AppSession.ChartBuilder.BeginChart(CType(0, Visual.Chart.enChartType), StringResources.GetCachedString(1276547853), True, title)
 
-            If hasPaid Then AppHost.AppSession.ChartBuilder.pqd(paidList, System.Drawing.KnownColor.Red, StringResources.GetCachedString(1276547967), 2)
-            If hasReceived Then AppHost.AppSession.ChartBuilder.pqd(receivedList, System.Drawing.KnownColor.Blue, StringResources.GetCachedString(1276547912), 2)
-            If hasReceived And hasPaid Then AppHost.AppSession.ChartBuilder.pqd(balanceList, System.Drawing.KnownColor.Lime, StringResources.GetCachedString(1276547931), 2)
+            If hasPaid Then AppHost.AppSession.ChartBuilder.AddSeries(paidList, System.Drawing.KnownColor.Red, StringResources.GetCachedString(1276547967), 2)
+            If hasReceived Then AppHost.AppSession.ChartBuilder.AddSeries(receivedList, System.Drawing.KnownColor.Blue, StringResources.GetCachedString(1276547912), 2)
+            If hasReceived And hasPaid Then AppHost.AppSession.ChartBuilder.AddSeries(balanceList, System.Drawing.KnownColor.Lime, StringResources.GetCachedString(1276547931), 2)
 
             receivedList = Nothing
             paidList = Nothing
