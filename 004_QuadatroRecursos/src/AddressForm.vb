@@ -100,13 +100,13 @@ Public NotInheritable Class AddressForm
         Me.Icon = ResourceLoader.LoadIcon("Img_Modulos", 0)
 
         ''Zera Tag Informações Sobre o Formulário Apartir da Hierarquia:
-        AppHost.AppSession.GetHierarchy().ResetFormTag(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().ResetFormTag(Me.Text, Me.Name, False)
         Me.Initialize(False)
     End Sub
 
     Private Sub AddressForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ''Zera Tag Informações Sobre o Formulário Apartir da Hierarquia:
-        AppHost.AppSession.GetHierarchy().ResetFormTag(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().ResetFormTag(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

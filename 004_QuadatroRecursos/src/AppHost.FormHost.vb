@@ -55,10 +55,6 @@ Partial Friend NotInheritable Class AppHost
             My.Forms.MainForm = value
         End Sub
 
-        Public Function GetOpenWindows() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
         Public Function GetAboutForm() As AboutForm
             Return My.Forms.AboutForm
         End Function
@@ -98,11 +94,6 @@ Partial Friend NotInheritable Class AppHost
                 Return My.Forms.PrintPreviewForm
             End Get
         End Property
-
-        ''' <summary>The main window, which keeps the list of open windows (ContractForm2, RateCalculatorForm).</summary>
-        Public Function GetWindowRegistry() As MainForm
-            Return My.Forms.MainForm
-        End Function
 
         Public Function ScreenTracker() As MainForm
             Return My.Forms.MainForm
@@ -297,16 +288,6 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        ''' <summary>The main window (its list of open windows).</summary>
-        Public Function WindowRegistry() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        ''' <summary>The main window (its list of open windows).</summary>
-        Public Function UserPermissions() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
         Public Property RecordForm9() As RecordForm9
             Get
                 Return My.Forms.RecordForm9
@@ -388,11 +369,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        ''' <summary>The main window (its list of open windows).</summary>
-        Public Function GetWindowList() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
         Public Function GetRecordForm9() As RecordForm9
             Return My.Forms.RecordForm9
         End Function
@@ -411,21 +387,6 @@ Partial Friend NotInheritable Class AppHost
 
         Public Function GetProductForm() As ProductForm
             Return My.Forms.ProductForm
-        End Function
-
-        ''' <summary>The main window (its list of open windows).</summary>
-        Public Function GetMainForm() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        ''' <summary>The main window (its list of open windows).</summary>
-        Public Function GetFormRegistry() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        ''' <summary>The main window (its list of open windows).</summary>
-        Public Function FormRegistry() As MainForm
-            Return My.Forms.MainForm
         End Function
 
         Public Property CustomerForm() As CustomerForm
@@ -519,26 +480,6 @@ Partial Friend NotInheritable Class AppHost
         Public Function CreatePrintPreview() As PrintPreviewForm
             Return Me.GetPrintPreview()
         End Function
-
-        ''' <summary>The main window's list of opened screens (ReportForm2 registers itself there: LogWindow).</summary>
-        Public Function GetActivityLog() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        ''' <summary>The main window's list of opened screens (ReportForm4 registers itself there).</summary>
-        Public ReadOnly Property ScreenLog As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        ''' <summary>The main window's list of opened screens (ReportForm6 registers itself there, as the
-        ''' other screens do through ScreenTracker).</summary>
-        Public ReadOnly Property AccessLog As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
 
         ' Names the report, query and print screens use. The names (GetPrintPreview, RecordEditorForm5, ...) are read from the
         ' callers: the form each one's result is cast to (klo) or the members used on it.
@@ -650,68 +591,7 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        ''' <summary>The main window, under the names the screens use to report their window.</summary>
-        Public ReadOnly Property GerenciadorJanelas As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property FrmPrincipal As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property MainFrn As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property FormLog As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property FormLayout As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property ChildWindows As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property Victory As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property vSO As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
         Public Function OpenWindows() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function WindowList() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function Recentes() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetUserData() As MainForm
             Return My.Forms.MainForm
         End Function
 
@@ -875,15 +755,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property MainScreen As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-            Set(value As MainForm)
-                My.Forms.MainForm = value
-            End Set
-        End Property
-
         Public Property RecordEditForm10 As RecordEditForm10
             Get
                 Return My.Forms.RecordEditForm10
@@ -929,38 +800,8 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property WindowMenu As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-            Set(value As MainForm)
-                My.Forms.MainForm = value
-            End Set
-        End Property
-
-        Public Property WindowStates As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-            Set(value As MainForm)
-                My.Forms.MainForm = value
-            End Set
-        End Property
-
         Public Function GetAccountForm() As AccountForm
             Return My.Forms.AccountForm
-        End Function
-
-        Public Function GetDialogs() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetHierarchy() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetMainWindow() As MainForm
-            Return My.Forms.MainForm
         End Function
 
         Public Function GetRecordEditorForm5() As RecordEditorForm5
@@ -969,10 +810,6 @@ Partial Friend NotInheritable Class AppHost
 
         Public Function GetRecordEditorForm7() As RecordEditorForm7
             Return My.Forms.RecordEditorForm7
-        End Function
-
-        Public Function GetScreenLog() As MainForm
-            Return My.Forms.MainForm
         End Function
 
         Public Function PreviewForm() As PrintPreviewForm
@@ -1081,25 +918,7 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        Public ReadOnly Property oSetup As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property mnuSisconf As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
         Public ReadOnly Property mdi_princ As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property MasterForm As MainForm
             Get
                 Return My.Forms.MainForm
             End Get
@@ -1111,22 +930,6 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        Public Function GetHomeScreen() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetWindowMenu() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetWindowTracker() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetScreenTracker() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
         ''' <summary>ConsultaForm's record form: callers cast it to RecordForm14 and fill its shortCodeInput.</summary>
         Public Function RecordForm14() As RecordForm14
             Return My.Forms.RecordForm14
@@ -1137,7 +940,7 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.RecordEditForm15
         End Function
 
-        ' Obfuscated names of record forms, read from the form each caller casts the same
+        ' Record forms the callers reach here, read from the form each caller casts the same
         ' instance to right beside (FormHost.klo(CType(frm, X))) or from the members it fills.
 
         ''' <summary>SearchForm's record editor: the dispatcher pairs SearchForm (query) with RecordForm8 (edit) under one code (#1276647273); RecordForm8 has ProductBox and LoadRecord.</summary>

@@ -108,12 +108,12 @@ Public NotInheritable Class CategoryLookupForm
 
     Private Sub CategoryLookupForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        AppHost.AppSession.WindowRegistry().UpdateEntry(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().UpdateEntry(Me.Text, Me.Name, False)
         Initialize()
     End Sub 'CategoryLookupForm_Load - Carrega o Formulário na Memória
 
     Private Sub CategoryLookupForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.WindowRegistry().UpdateEntry(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().UpdateEntry(Me.Text, Me.Name, False)
         ' The form disposes itself once closed, so a closed instance cannot be shown again.
         Me.Dispose()
     End Sub 'CategoryLookupForm_FormClosed - Descarrega/Finaliza/Libera/Libera/Destroy o Formulário

@@ -1,11 +1,11 @@
 Partial Class ContractForm2
   Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-    Call AppHost.AppSession.GetWindowRegistry().Notify(Me.Text, Me.Name, False)
+    Call AppHost.AppSession.MainWindow().Notify(Me.Text, Me.Name, False)
     Call Me.Initialize(False)
   End Sub
   Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-    Call AppHost.AppSession.GetWindowRegistry().Notify(Me.Text, Me.Name, False)
+    Call AppHost.AppSession.MainWindow().Notify(Me.Text, Me.Name, False)
     Call MyBase.Dispose()
   End Sub
   Public Sub Initialize(Optional ByVal force As Boolean = False)

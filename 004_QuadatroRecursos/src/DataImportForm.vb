@@ -260,13 +260,13 @@ Public NotInheritable Class DataImportForm
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276961019), 0)
 
         BrowseButton.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1276156712), 0)
-        AppHost.AppSession.GetWindowList().Update(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Update(Me.Text, Me.Name, False)
         Me.Initialize(False)
     End Sub
 
     Private Sub DataImportForm_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
-        AppHost.AppSession.GetWindowList().Update(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Update(Me.Text, Me.Name, False)
         ' After this Dispose, the instance cannot be shown again once it is closed.
         MyBase.Dispose()
 

@@ -148,7 +148,7 @@ Public Class DataQueryForm
     Private Sub DataQueryForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
 
-        AppHost.AppSession.GerenciadorJanelas.GerenciaJanelas(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.GerenciaJanelas(Me.Text, Me.Name, False)
 
         Me.Initialize(False)
     End Sub
@@ -158,7 +158,7 @@ Public Class DataQueryForm
     ''' instance cannot be shown again after closing.
     ''' </summary>
     Private Sub DataQueryForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.GerenciadorJanelas.GerenciaJanelas(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.GerenciaJanelas(Me.Text, Me.Name, False)
         Me.Dispose()
     End Sub
 

@@ -3,12 +3,12 @@ Public NotInheritable Class EntryForm2
   Private Sub EntryForm2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
     'Prepara os componentes da janela
     Me.Icon = ResourceLoader.LoadIcon("ccb", 0)
-    AppHost.AppSession.GetDialogs().SetOpen(Me.Text, Me.Name, False)
+    AppHost.AppSession.MainWindow().SetOpen(Me.Text, Me.Name, False)
     'Inicializações
     Me.Initialize()
   End Sub
   Private Sub EntryForm2_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-    AppHost.AppSession.GetDialogs().SetOpen(Me.Text, Me.Name, False)
+    AppHost.AppSession.MainWindow().SetOpen(Me.Text, Me.Name, False)
     'Libera da memória os recursos desta janela
     MyBase.Dispose()
   End Sub

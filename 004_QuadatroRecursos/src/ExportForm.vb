@@ -4,7 +4,7 @@ Public NotInheritable Class ExportForm
 
     Private Sub ExportForm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
 
-        AppHost.AppSession.WindowList().Refresh(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Refresh(Me.Text, Me.Name, False)
 
         Me.Dispose()
 
@@ -13,7 +13,7 @@ Public NotInheritable Class ExportForm
     Private Sub ExportForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Icon = ResourceLoader.LoadIcon("ImagemRelatorio", 0)
-        AppHost.AppSession.WindowList().Refresh(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Refresh(Me.Text, Me.Name, False)
 
         Me.Initialize(False)
 

@@ -104,13 +104,13 @@ Partial Public NotInheritable Class HoraDecimalConverterForm
 
     Private Sub HoraDecimalConverterForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon("ico", 0)
-        AppHost.AppSession.MasterForm.RegistraPainelLista(Text, Name, False)
+        AppHost.AppSession.MainWindow.RegistraPainelLista(Text, Name, False)
 
         Initialize()
     End Sub
 
     Private Sub HoraDecimalConverterForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.MasterForm.RegistraPainelLista(Text, Name, False)
+        AppHost.AppSession.MainWindow.RegistraPainelLista(Text, Name, False)
         MyBase.Dispose()
     End Sub
 

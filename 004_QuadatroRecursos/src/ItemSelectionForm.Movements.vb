@@ -192,7 +192,7 @@ Partial NotInheritable Class ItemSelectionForm
     IconPicture1.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1277127616), 0)
     IconPicture2.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1277127616), 0)
 
-    AppHost.AppSession.FormRegistry.Track(Text, Name, False)
+    AppHost.AppSession.MainWindow.Track(Text, Name, False)
 
     Call Initialize()
 
@@ -221,7 +221,7 @@ Partial NotInheritable Class ItemSelectionForm
   Private Sub OnFormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) _
   Handles Me.FormClosed
 
-    AppHost.AppSession.FormRegistry.Track(Text, Name, False)
+    AppHost.AppSession.MainWindow.Track(Text, Name, False)
 
     ' The form disposes itself once it has closed. This instance is not meant to be shown again.
     Dispose()

@@ -418,7 +418,7 @@ Trata_Erro:
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1277002618), 0)
         Me.PicIcone.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1276643535), 32)
 
-        AppHost.AppSession.GetFormRegistry().RegisterForm(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RegisterForm(Me.Text, Me.Name, False)
 
         ' Initialize runs after the form is registered so that its message boxes appear over a
         ' registered form.
@@ -428,7 +428,7 @@ Trata_Erro:
     End Sub
 
     Private Sub LabelPrintForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.GetFormRegistry().RegisterForm(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RegisterForm(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

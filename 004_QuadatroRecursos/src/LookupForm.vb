@@ -9,12 +9,12 @@ Partial Public NotInheritable Class LookupForm
     Private Sub Form_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon("Comissoes.ico", 0)
 
-        AppHost.AppSession.mnuSisconf.SalvarPosicaoTela(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.SalvarPosicaoTela(Me.Text, Me.Name, False)
         Me.Initialize(False)
     End Sub
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
         ' Salva o estado da Tela ( Dimensão e Localização )
-        AppHost.AppSession.mnuSisconf.SalvarPosicaoTela(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.SalvarPosicaoTela(Me.Text, Me.Name, False)
 
         ' Limpando objetos
         MyBase.Dispose()

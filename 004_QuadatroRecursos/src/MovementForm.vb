@@ -336,14 +336,14 @@ Public NotInheritable Class MovementForm
 
         'INICIALIZA FORM
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        AppHost.AppSession.GetMainForm().RefreshWindowMenu(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshWindowMenu(Me.Text, Me.Name, False)
         Me.Initialize(False)
 
     End Sub
 
     Private Sub MovementForm_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
-        AppHost.AppSession.GetMainForm().RefreshWindowMenu(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshWindowMenu(Me.Text, Me.Name, False)
         MyBase.Dispose()
 
     End Sub

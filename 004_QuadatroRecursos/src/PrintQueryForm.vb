@@ -110,7 +110,7 @@ Partial Public NotInheritable Class PrintQueryForm
 
     Private Sub PrintQueryForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.Recentes().adcRecentes(Text, Name, False)
+        AppHost.AppSession.MainWindow().adcRecentes(Text, Name, False)
         Me.Initialize(False)
     End Sub
 
@@ -118,7 +118,7 @@ Partial Public NotInheritable Class PrintQueryForm
     ''' The form is registered again in the recent list and then disposed.
     ''' </summary>
     Private Sub PrintQueryForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.Recentes().adcRecentes(Text, Name, False)
+        AppHost.AppSession.MainWindow().adcRecentes(Text, Name, False)
         MyBase.Dispose()
     End Sub
 

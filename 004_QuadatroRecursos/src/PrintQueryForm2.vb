@@ -77,14 +77,14 @@ Public NotInheritable Class PrintQueryForm2
    Private Sub PrintQueryForm2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
       Me.Icon = ResourceLoader.LoadIcon("", 0)
-      AppHost.AppSession.vSO.GerenciaPosicaoTamanhoForm(Me.Text, Me.Name, False)
+      AppHost.AppSession.MainWindow.GerenciaPosicaoTamanhoForm(Me.Text, Me.Name, False)
 
       Call Initialize()
 
    End Sub
 
    Private Sub PrintQueryForm2_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-      AppHost.AppSession.vSO.GerenciaPosicaoTamanhoForm(Me.Text, Me.Name, False)
+      AppHost.AppSession.MainWindow.GerenciaPosicaoTamanhoForm(Me.Text, Me.Name, False)
       MyBase.Dispose()
    End Sub
 

@@ -87,13 +87,13 @@ Public NotInheritable Class PrintSelectionForm
     ' -------------------------------------------------------------------------------------------------------------------------
     Private Sub Form_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon("quadatro", 0)
-        AppHost.AppSession.GetWindowList().Register(Text, Name, False)
+        AppHost.AppSession.MainWindow().Register(Text, Name, False)
         ' -------------------------------------------------------------------------- 
         Initialize(False)
     End Sub
     '============================================================================================================================
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.GetWindowList().Register(Text, Name, False)
+        AppHost.AppSession.MainWindow().Register(Text, Name, False)
         ' The form disposes itself once closed, so it cannot be shown again.
         Dispose()
     End Sub

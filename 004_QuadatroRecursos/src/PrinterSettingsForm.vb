@@ -38,7 +38,7 @@ Partial Public NotInheritable Class PrinterSettingsForm
 
             If Global_Executador_Principal_16Bits Then
 
-                AppHost.AppSession.FrmPrincipal.Initialize(True)
+                AppHost.AppSession.MainWindow.Initialize(True)
 
                 NORRARA.Visual.Forms.Foco(Me, True, True)
             End If
@@ -47,12 +47,12 @@ Partial Public NotInheritable Class PrinterSettingsForm
 
     Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon("impressora", 0)
-        AppHost.AppSession.FrmPrincipal.AtualizarTela(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.AtualizarTela(Text, Me.Name, False)
         Initialize(False)
     End Sub
 
     Private Sub Form_Closed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.FrmPrincipal.AtualizarTela(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.AtualizarTela(Text, Me.Name, False)
         ' The form is disposed on close, so the instance cannot be shown again.
         Dispose()
     End Sub
@@ -119,7 +119,7 @@ Partial Public NotInheritable Class PrinterSettingsForm
 
             '-- carrega a listview em memória
             '=======================================================================
-            PrinterList.ImageList = AppHost.AppSession.FrmPrincipal.ImagenListItem16Nova
+            PrinterList.ImageList = AppHost.AppSession.MainWindow.ImagenListItem16Nova
 
             ' Clearing the list keeps a forced reinitialise from listing printers twice.
             PrinterList.Items.Clear()

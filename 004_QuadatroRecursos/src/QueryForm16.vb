@@ -125,14 +125,14 @@ Partial Public NotInheritable Class QueryForm16
     Private Sub Listagem_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.Victory.SaveLoadPreference(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.SaveLoadPreference(Me.Text, Me.Name, False)
         Me.Initialize()
 
     End Sub
 
     Private Sub Me_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
-        AppHost.AppSession.Victory.SaveLoadPreference(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.SaveLoadPreference(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -16,13 +16,13 @@ Public NotInheritable Class QueryForm19
     Public vConsultaOk As SituacaoConsultas
 
     Private Sub sh_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.GetWindowRegistry().RegistraJanela(Text, Name, False)
+        AppHost.AppSession.MainWindow().RegistraJanela(Text, Name, False)
         MyBase.Dispose()
     End Sub
 
     Private Sub sh_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon("sl.bmp", 0)
-        AppHost.AppSession.GetWindowRegistry().RegistraJanela(Text, Name, False)
+        AppHost.AppSession.MainWindow().RegistraJanela(Text, Name, False)
         Initialize(False)
     End Sub
 

@@ -281,11 +281,11 @@ Partial Public NotInheritable Class QueryForm20
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
         ' Load and close both register the window with the same arguments, using the form's
         ' current Text and Name.
-        AppHost.AppSession.GetWindowList().Track(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Track(Me.Text, Me.Name, False)
         Initialize()
     End Sub
     Private Sub OnFormClosed(ByVal LG_Sender As Object, ByVal LG_EventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.GetWindowList().Track(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Track(Me.Text, Me.Name, False)
         ' After this call the form is disposed and cannot be shown again. A new instance is
         ' needed.
         MyBase.Dispose()

@@ -82,13 +82,13 @@ Public NotInheritable Class QueryForm22
         Call NORRARA.Visual.Forms.Foco(FilterBox, True, True)
 
         ' ** Inicializar 
-        Call AppHost.AppSession.FormLog.LimparLogDoForm(Me.Text, Me.Name, False)
+        Call AppHost.AppSession.MainWindow.LimparLogDoForm(Me.Text, Me.Name, False)
         Call Initialize()
     End Sub
 
     Private Sub Cr_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' ** Finalizar o form
-        Call AppHost.AppSession.FormLog.LimparLogDoForm(Me.Text, Me.Name, False)
+        Call AppHost.AppSession.MainWindow.LimparLogDoForm(Me.Text, Me.Name, False)
         Call MyBase.Dispose()
 
     End Sub

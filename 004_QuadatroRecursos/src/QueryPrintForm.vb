@@ -83,13 +83,13 @@ Partial Public NotInheritable Class QueryPrintForm
     Private Sub QueryPrintForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon("SERVICODEPARTAMENTO", 0)
 
-        AppHost.AppSession.MainFrn.AdicionaMDI(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.AdicionaMDI(Me.Text, Me.Name, False)
 
         Initialize()
     End Sub
 
     Private Sub FormFechar(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.MainFrn.AdicionaMDI(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.AdicionaMDI(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

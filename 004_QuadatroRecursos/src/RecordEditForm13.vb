@@ -459,7 +459,7 @@ Public NotInheritable Class RecordEditForm13
     Private Sub PopulateFields(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
 
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        AppHost.AppSession.WindowMenu.Refresh(Text, Name, False)
+        AppHost.AppSession.MainWindow.Refresh(Text, Name, False)
 
         Initialize(False)
 
@@ -469,7 +469,7 @@ Public NotInheritable Class RecordEditForm13
     ''' The instance is disposed on close, so a closed form cannot be shown again.
     ''' </summary>
     Private Sub FormClose(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.WindowMenu.Refresh(Text, Name, False)
+        AppHost.AppSession.MainWindow.Refresh(Text, Name, False)
         MyBase.Dispose()
     End Sub
 

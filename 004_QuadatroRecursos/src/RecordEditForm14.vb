@@ -15,7 +15,7 @@ Public NotInheritable Class RecordEditForm14
     'Finalização do formulário
 
     Private Sub Fechar(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.GetMainWindow().UpdateWindowList(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().UpdateWindowList(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 
@@ -114,7 +114,7 @@ Public NotInheritable Class RecordEditForm14
 
     Private Sub Me_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        AppHost.AppSession.GetMainWindow().UpdateWindowList(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().UpdateWindowList(Me.Text, Me.Name, False)
         Initialize(False)
     End Sub
 

@@ -13,13 +13,13 @@ Partial Public NotInheritable Class RecordEditForm18
 
     Private Sub RecordEditForm18_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.Lookup(1276819725), 0)
-        AppHost.AppSession.MainScreen.UpdateWindowList(Text, Name, False)
+        AppHost.AppSession.MainWindow.UpdateWindowList(Text, Name, False)
 
         Initialize()
     End Sub
 
     Private Sub RecordEditForm18_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.MainScreen.UpdateWindowList(Text, Name, False)
+        AppHost.AppSession.MainWindow.UpdateWindowList(Text, Name, False)
 
         ' Disposes on close, so the instance cannot be shown again.
         Me.Dispose()

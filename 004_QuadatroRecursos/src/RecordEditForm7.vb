@@ -90,12 +90,12 @@ Public NotInheritable Class RecordEditForm7
 
     Private Sub RecordEditForm7_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon("Organico.ico", 0)
-        AppHost.AppSession.GetWindowList().Update(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Update(Me.Text, Me.Name, False)
         Initialize()
     End Sub
 
     Private Sub RecordEditForm7_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.GetWindowList().Update(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Update(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -168,12 +168,12 @@ Public NotInheritable Class RecordEditForm9
 
     Private Sub FrmAgrupamento_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        AppHost.AppSession.GetScreenLog().RegisterScreen(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RegisterScreen(Me.Text, Me.Name, False)
         Me.Initialize(False)
     End Sub
 
     Private Sub FrmAgrupamento_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.GetScreenLog().RegisterScreen(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RegisterScreen(Me.Text, Me.Name, False)
         Me.Dispose()
     End Sub
 

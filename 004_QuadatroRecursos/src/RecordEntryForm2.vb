@@ -79,7 +79,7 @@ Partial Public NotInheritable Class RecordEntryForm2
 
 		Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
 
-		AppHost.AppSession.WindowStates.Register(Text, Me.Name, False)
+		AppHost.AppSession.MainWindow.Register(Text, Me.Name, False)
 
 		'Inicializa o Form
 		Initialize(False)
@@ -91,7 +91,7 @@ Partial Public NotInheritable Class RecordEntryForm2
 	''' </summary>
 	Private Sub CAD_Dispose(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
 
-		AppHost.AppSession.WindowStates.Register(Text, Me.Name, False)
+		AppHost.AppSession.MainWindow.Register(Text, Me.Name, False)
 
 		'Libera o Form da memória
 		MyBase.Dispose()

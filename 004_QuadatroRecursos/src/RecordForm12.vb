@@ -19,7 +19,7 @@ Public NotInheritable Class RecordForm12
    Private Sub Form_Dispose(ByVal sender As Object,
                             ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
       ' Registra na tela do Início que este formulário foi fechado
-      AppHost.AppSession.GetHomeScreen().RegisterForm(Me.Text, Me.Name, False)
+      AppHost.AppSession.MainWindow().RegisterForm(Me.Text, Me.Name, False)
 
       MyBase.Dispose()
    End Sub
@@ -153,7 +153,7 @@ Public NotInheritable Class RecordForm12
       Me.Icon = ResourceLoader.LoadIcon(ImageColetor, 0)
 
       ' Registra na tela do Início que este formulário foi carregado
-      AppHost.AppSession.GetHomeScreen().RegisterForm(Me.Text, Me.Name, False)
+      AppHost.AppSession.MainWindow().RegisterForm(Me.Text, Me.Name, False)
 
       '--------------------------------------------------------------------------------
       ' Inicializa o formulário

@@ -184,7 +184,7 @@ Partial Public NotInheritable Class RecordForm13
     Private Sub RecordForm13_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Icon = ResourceLoader.LoadIcon("AO_Tabelas_81.ico", 0)
-        AppHost.AppSession.GetScreenTracker().UpdateScreen(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().UpdateScreen(Me.Text, Me.Name, False)
 
         ' Passing False makes repeat calls do nothing. The Static flag in an instance method is
         ' kept per form instance.
@@ -194,7 +194,7 @@ Partial Public NotInheritable Class RecordForm13
 
     Private Sub RecordForm13_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
 
-        AppHost.AppSession.GetScreenTracker().UpdateScreen(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().UpdateScreen(Me.Text, Me.Name, False)
         MyBase.Dispose()
 
     End Sub

@@ -269,13 +269,13 @@ Partial Public NotInheritable Class RecordForm8
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
         OkButton.Image = ResourceLoader.LoadImage(StringResources.GetCachedString(1277127616), 0)
         ' The window is registered before Initialize runs.
-        AppHost.AppSession.GetWindowList().Register(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Register(Text, Me.Name, False)
         Initialize(False)
     End Sub
 
     Private Sub OnFormClosedCleanup(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         ' Makes the same Register call as the Load handler, using the same caption and name.
-        AppHost.AppSession.GetWindowList().Register(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Register(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 End Class

@@ -116,12 +116,12 @@ Partial Public NotInheritable Class RecordMaintenanceForm2
 
     Private Sub RecordMaintenanceForm2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon("g", 0)
-        AppHost.AppSession.GetWindowRegistry().Update(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Update(Me.Text, Me.Name, False)
         Initialize()
     End Sub
 
     Private Sub RecordMaintenanceForm2_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.GetWindowRegistry().Update(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Update(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

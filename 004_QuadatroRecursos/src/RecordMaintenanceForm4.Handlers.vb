@@ -349,12 +349,12 @@ Partial Public NotInheritable Class RecordMaintenanceForm4
 
     Private Sub OnFormLoad(sender As Object, e As EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        AppHost.AppSession.GetWindowTracker().Track(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Track(Text, Me.Name, False)
         Initialize(False)
     End Sub
 
     Private Overloads Sub OnFormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.GetWindowTracker().Track(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Track(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 End Class

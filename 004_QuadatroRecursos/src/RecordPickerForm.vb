@@ -77,14 +77,14 @@ Partial Public Class RecordPickerForm
     Me.Icon = ResourceLoader.LoadIcon("ico_Fatura", 0)
 
     'Registra o Histórico do Formulário
-    AppHost.AppSession.oSetup.RegistraHistorico(Me.Text, Me.Name, False)
+    AppHost.AppSession.MainWindow.RegistraHistorico(Me.Text, Me.Name, False)
     'Inicializa o Formulário
     Me.Initialize()
   End Sub
 
   Private Sub RecordPickerForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
     'Registra o Histórico do Formulário
-    AppHost.AppSession.oSetup.RegistraHistorico(Me.Text, Me.Name, False)
+    AppHost.AppSession.MainWindow.RegistraHistorico(Me.Text, Me.Name, False)
     MyBase.Dispose()
   End Sub
 

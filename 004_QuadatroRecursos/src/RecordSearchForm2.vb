@@ -715,12 +715,12 @@ Public NotInheritable Class RecordSearchForm2
 
     Private Sub RecordSearchForm2_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276945963), 0)
-        AppHost.AppSession.FormRegistry.UpdateEntry(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.UpdateEntry(Me.Text, Me.Name, False)
         Initialize(False)
     End Sub
 
     Private Sub RecordSearchForm2_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.FormRegistry.UpdateEntry(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.UpdateEntry(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

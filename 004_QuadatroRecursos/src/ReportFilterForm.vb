@@ -233,7 +233,7 @@ Partial Public Class ReportFilterForm
 
         'Adiciona o icone e configura a janela
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.FormLayout.Apply(Text, Name, False)
+        AppHost.AppSession.MainWindow.Apply(Text, Name, False)
 
         'Executa o procedimento de inicialização
         Me.Initialize(False)
@@ -243,7 +243,7 @@ Partial Public Class ReportFilterForm
     Private Sub ReportFilterForm_FormClosed(ByVal Sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
         'Guarda o estado da janela
-        AppHost.AppSession.FormLayout.Apply(Text, Name, False)
+        AppHost.AppSession.MainWindow.Apply(Text, Name, False)
 
         'Dispoe os valores
         MyBase.Dispose()

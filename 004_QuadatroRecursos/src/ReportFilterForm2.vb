@@ -26,11 +26,11 @@ Partial Public Class ReportFilterForm2
     Private Sub FRM_DM_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon("Imagem_Icone", 0)
 
-        AppHost.AppSession.GetUserData().AjustaFoco(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().AjustaFoco(Me.Text, Me.Name, False)
         Initialize(False)
     End Sub
     Private Sub FRM_DM_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.GetUserData().AjustaFoco(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().AjustaFoco(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
     Public Sub Initialize(Optional ByVal pResetar As Boolean = False)

@@ -452,7 +452,7 @@ Partial Public NotInheritable Class ReportForm
 
         ' The main window's entry for this form is refreshed with its Text and Name. The same call
         ' is made when the form closes.
-        AppHost.AppSession.GetMainWindow().RefreshWindowEntry(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshWindowEntry(Text, Name, False)
 
         Me.Initialize(False)
 
@@ -460,7 +460,7 @@ Partial Public NotInheritable Class ReportForm
     Private Sub HandleFormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
         ' The main window entry is refreshed before the form is disposed.
-        AppHost.AppSession.GetMainWindow().RefreshWindowEntry(Text, Name, False)
+        AppHost.AppSession.MainWindow().RefreshWindowEntry(Text, Name, False)
 
         MyBase.Dispose()
 

@@ -414,7 +414,7 @@ TratarErro:
     ''' </summary>
     Private Sub ResetForm(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.GetActivityLog().LogWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().LogWindow(Text, Me.Name, False)
         Initialize(False)
     End Sub
 
@@ -422,7 +422,7 @@ TratarErro:
     ''' Logs the window again on close and then disposes the form.
     ''' </summary>
     Private Sub OnFormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.GetActivityLog().LogWindow(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().LogWindow(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

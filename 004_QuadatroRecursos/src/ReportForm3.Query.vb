@@ -229,12 +229,12 @@ Partial NotInheritable Class ReportForm3
     End Sub
     Private Sub HandleLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        Call AppHost.AppSession.GetWindowRegistry().UpdateWindowEntry(Me.Text, Me.Name, False)
+        Call AppHost.AppSession.MainWindow().UpdateWindowEntry(Me.Text, Me.Name, False)
         ' Passing False means a second Load does not rebuild lists or lose the user's filters.
         Call Me.Initialize(False)
     End Sub
     Private Sub HandleFormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Call AppHost.AppSession.GetWindowRegistry().UpdateWindowEntry(Me.Text, Me.Name, False)
+        Call AppHost.AppSession.MainWindow().UpdateWindowEntry(Me.Text, Me.Name, False)
         Call MyBase.Dispose()
     End Sub
     ''' <summary>

@@ -151,13 +151,13 @@ Partial Public NotInheritable Class ReportForm4
 	Private Sub ReportForm4_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		Icon = ResourceLoader.LoadIcon("Quadatro.Contabil", 0)
 
-		AppHost.AppSession.ScreenLog.Register(Text, Name, False)
+		AppHost.AppSession.MainWindow.Register(Text, Name, False)
 
 		Initialize(False)
 	End Sub
 
 	Private Sub ReportForm4_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-		AppHost.AppSession.ScreenLog.Register(Text, Name, False)
+		AppHost.AppSession.MainWindow.Register(Text, Name, False)
 		MyBase.Dispose()
 	End Sub
 

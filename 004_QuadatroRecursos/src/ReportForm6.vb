@@ -71,13 +71,13 @@ Partial Public NotInheritable Class ReportForm6 : Inherits Form
     Private Sub frmRotinas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon("uctConsultas", 0)
         ' Access is registered with the same arguments on load and on close.
-        AppHost.AppSession.AccessLog.Register(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.Register(Me.Text, Me.Name, False)
 
         Initialize(False)
     End Sub
 
     Private Sub ReportForm6_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.AccessLog.Register(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.Register(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

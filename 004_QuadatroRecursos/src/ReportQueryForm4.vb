@@ -224,7 +224,7 @@ Partial Public NotInheritable Class ReportQueryForm4
     Private Sub ReportQueryForm4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.WindowList.UpdateEntry(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.UpdateEntry(Me.Text, Me.Name, False)
         Initialize(False)
 
     End Sub
@@ -232,7 +232,7 @@ Partial Public NotInheritable Class ReportQueryForm4
     Private Sub ReportQueryForm4_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
         ' Text and Name are read here, so this update has to come before the Dispose call.
-        AppHost.AppSession.WindowList.UpdateEntry(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.UpdateEntry(Me.Text, Me.Name, False)
         Me.Dispose()
 
     End Sub

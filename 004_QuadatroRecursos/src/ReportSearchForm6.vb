@@ -124,12 +124,12 @@ Trata_Erro:
 
     Private Sub VisualizaConsultas_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(g_erp_icon, 0)
-        AppHost.AppSession.ChildWindows.SetChildWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.SetChildWindow(Me.Text, Me.Name, False)
         Me.Initialize()
     End Sub
 
     Private Sub VisualizaConsultas_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.ChildWindows.SetChildWindow(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.SetChildWindow(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
     Public Sub Initialize(Optional ByVal bReiniciar As Boolean = False)

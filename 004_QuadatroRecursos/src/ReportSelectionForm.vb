@@ -74,14 +74,14 @@ Public NotInheritable Class ReportSelectionForm
     '-----------------------------------------------------------------------------------------------------
     Private Sub ReportSelectionForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.UserPermissions().RegisterView(Text, Name, False)
+        AppHost.AppSession.MainWindow().RegisterView(Text, Name, False)
         Call Initialize()
     End Sub
 
 
     '-----------------------------------------------------------------------------------------------------
     Private Sub ReportSelectionForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.UserPermissions().RegisterView(Text, Name, False)
+        AppHost.AppSession.MainWindow().RegisterView(Text, Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -169,12 +169,12 @@ errHandler:
         Me.SaveButton.Image = ResourceLoader.LoadImage("disco.bmp", 0)
 
         ' The same call runs again on FormClosed, so the two calls must stay paired.
-        AppHost.AppSession.GetOpenWindows().Toggle(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Toggle(Me.Text, Me.Name, False)
 
         Me.Initialize(False)
     End Sub
     Private Sub SqlScriptForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.GetOpenWindows().Toggle(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Toggle(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -139,12 +139,12 @@ Public NotInheritable Class RecordForm3
 #Region "Mostrando a lista de itens"
     Private Sub RecordForm3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
-        AppHost.AppSession.GetWindowMenu().UpdateEntry(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().UpdateEntry(Text, Me.Name, False)
         Call Me.Initialize(False)
     End Sub
 
     Private Sub RecordForm3_FormClosed(ByVal sender As System.Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.GetWindowMenu().UpdateEntry(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().UpdateEntry(Text, Me.Name, False)
         Call MyBase.Dispose()
     End Sub
 #End Region

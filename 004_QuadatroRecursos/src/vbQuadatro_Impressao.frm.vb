@@ -17,12 +17,12 @@ Partial Public NotInheritable Class QueryForm
 #Region "Arrangementen"
     Private Sub Form_Load(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(vbSysFolderPath, 0)
-        AppHost.AppSession.WindowMenu.UpdateWindowEntry(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.UpdateWindowEntry(Me.Text, Me.Name, False)
         Call Initialize(False)
     End Sub 'Form_Load
     Private Sub Form_FormClosed(ByVal Sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         'Venster status opgeslagen
-        AppHost.AppSession.WindowMenu.UpdateWindowEntry(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.UpdateWindowEntry(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub 'Form_FormClosed
     Private Sub SearchModeCombo_SelectedIndexChanged(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles SearchModeCombo.SelectedIndexChanged
