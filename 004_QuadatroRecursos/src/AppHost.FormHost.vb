@@ -63,11 +63,6 @@ Partial Friend NotInheritable Class AppHost
             My.Forms.AboutForm = value
         End Sub
 
-        ''' <summary>The print preview window.</summary>
-        Public Function GetPrintPreview() As PrintPreviewForm
-            Return My.Forms.PrintPreviewForm
-        End Function
-
         Public Sub ReleasePrintPreview(ByVal value As PrintPreviewForm)
             My.Forms.PrintPreviewForm = value
         End Sub
@@ -78,26 +73,13 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        Public Function GetInstance() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
         ' Names the finance screens use for forms of My.Forms.
-
-        ''' <summary>The print preview (QueryForm8's reports fill it).</summary>
-        Public Function GetPrintPreviewForm() As PrintPreviewForm
-            Return My.Forms.PrintPreviewForm
-        End Function
 
         Public ReadOnly Property PrintPreviewForm As PrintPreviewForm
             Get
                 Return My.Forms.PrintPreviewForm
             End Get
         End Property
-
-        Public Function ScreenTracker() As MainForm
-            Return My.Forms.MainForm
-        End Function
 
         Public ReadOnly Property ProductForm As ProductForm
             Get
@@ -125,9 +107,6 @@ Partial Friend NotInheritable Class AppHost
 
         ' Names the stock, product and item selection screens use. Names no class of the sources answers
         ' to (the members the code uses on them fit no form) fail with NotSupportedException when used.
-        Public Function GetPreviewForm() As PrintPreviewForm
-            Return My.Forms.PrintPreviewForm
-        End Function
 
         Public Property AddressForm() As AddressForm
             Get
@@ -223,10 +202,6 @@ Partial Friend NotInheritable Class AppHost
                 My.Forms.ReportForm3 = value
             End Set
         End Property
-
-        Public Function GetItemEntryForm() As ItemEntryForm
-            Return My.Forms.ItemEntryForm
-        End Function
 
         Public Property RecordPickerForm() As Object
             Get
@@ -377,16 +352,8 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.RecordForm12
         End Function
 
-        Public Function GetRecordEntryForm() As RecordEntryForm
-            Return My.Forms.RecordEntryForm
-        End Function
-
         Public Function GetRecordEditForm7() As RecordEditForm7
             Return My.Forms.RecordEditForm7
-        End Function
-
-        Public Function GetProductForm() As ProductForm
-            Return My.Forms.ProductForm
         End Function
 
         Public Property CustomerForm() As CustomerForm
@@ -421,7 +388,7 @@ Partial Friend NotInheritable Class AppHost
         Public Sub Finish(ByVal value As Object)
         End Sub
 
-        ' Names the report engine uses for the print preview: GetPrintPreview() is the preview the
+        ' Names the report engine uses for the print preview: PrintPreviewForm is the preview the
         ' report builders add pages to (AddPage, ConfigureSource: PrintPreviewForm's members);
         ' ClosePreview(Nothing) drops the preview's default instance, as ReleasePrintPreview.
 
@@ -478,10 +445,10 @@ Partial Friend NotInheritable Class AppHost
 
         ''' <summary>The print preview ReportForm2 hands its query to (ConfigureSource).</summary>
         Public Function CreatePrintPreview() As PrintPreviewForm
-            Return Me.GetPrintPreview()
+            Return Me.PrintPreviewForm()
         End Function
 
-        ' Names the report, query and print screens use. The names (GetPrintPreview, RecordEditorForm5, ...) are read from the
+        ' Names the report, query and print screens use. The names (PrintPreviewForm, RecordEditorForm5, ...) are read from the
         ' callers: the form each one's result is cast to (klo) or the members used on it.
         Public Property ContractForm2 As ContractForm2
             Get
@@ -591,10 +558,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Function OpenWindows() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
         Public Function FichaEditForm() As FichaEditForm
             Return My.Forms.FichaEditForm
         End Function
@@ -605,18 +568,6 @@ Partial Friend NotInheritable Class AppHost
 
         Public Function RecordEditForm() As RecordEditForm
             Return My.Forms.RecordEditForm
-        End Function
-
-        ''' <summary>The print preview window.</summary>
-        Public ReadOnly Property PrintPreview As PrintPreviewForm
-            Get
-                Return My.Forms.PrintPreviewForm
-            End Get
-        End Property
-
-        ''' <summary>The record search screen (SearchForm4) that ExportForm fills and saves.</summary>
-        Public Function SearchScreen() As SearchForm4
-            Return My.Forms.SearchForm4
         End Function
 
         Public Sub ReleaseSearchScreen(ByVal value As SearchForm4)
@@ -672,8 +623,7 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        ' Names the record editors use (AddressEditor = the address dialog ClientRecord; PreviewForm /
-        ' GetPrintPreview = the print preview; the window-list names = the main window).
+        ' Names the record editors use (AddressEditor = the address dialog ClientRecord).
         Public Property AddressEditor As ClientRecord
             Get
                 Return My.Forms.ClientRecord
@@ -804,16 +754,8 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.AccountForm
         End Function
 
-        Public Function GetRecordEditorForm5() As RecordEditorForm5
-            Return My.Forms.RecordEditorForm5
-        End Function
-
         Public Function GetRecordEditorForm7() As RecordEditorForm7
             Return My.Forms.RecordEditorForm7
-        End Function
-
-        Public Function PreviewForm() As PrintPreviewForm
-            Return My.Forms.PrintPreviewForm
         End Function
 
         Public Sub SetAccountForm(ByVal value As AccountForm)
@@ -912,23 +854,6 @@ Partial Friend NotInheritable Class AppHost
         End Property
 
         ' The main window, which keeps the list of open windows: the screens tell it (caption, name, False) on load and close.
-        Public ReadOnly Property Registra As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property mdi_princ As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property Page As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
 
         ''' <summary>ConsultaForm's record form: callers cast it to RecordForm14 and fill its shortCodeInput.</summary>
         Public Function RecordForm14() As RecordForm14
@@ -960,13 +885,6 @@ Partial Friend NotInheritable Class AppHost
         Public Function EntryEditForm() As EntryEditForm
             Return My.Forms.EntryEditForm
         End Function
-
-        ''' <summary>The product form (caption "Produto"; its PhoneBox is filled, as through ProductForm).</summary>
-        Public ReadOnly Property MasterFormAtivo As ProductForm
-            Get
-                Return My.Forms.ProductForm
-            End Get
-        End Property
 
         ' SearchResultsForm fills it (TabeladeOrigem, IsAvoParaExclusao, sChaveUnicaRegistro, CampoPai...) and shows it as
         ' a dialog from its "ok" menu item; no form of the sources has these members.

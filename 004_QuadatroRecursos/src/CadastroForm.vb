@@ -300,12 +300,12 @@ Public NotInheritable Class CadastroForm
             Select Case opcao
                 Case 1
                     ReportHelper.ShowPrintPreview(NORRARA.Visual.ModosImpressao.Impressora)
-                    AppHost.AppSession.GetPrintPreview().AddPage(relatorio.BuildCompanyDataReport(False, False), relatorio.BuildCompanyDataReport(True, False), True, False)
+                    AppHost.AppSession.PrintPreviewForm().AddPage(relatorio.BuildCompanyDataReport(False, False), relatorio.BuildCompanyDataReport(True, False), True, False)
                     relatorio = Nothing
                     ReportHelper.FinishPrintOutput(NORRARA.Visual.ModosImpressao.Impressora, True, False, False, String.Empty, False)
                 Case 2
                     ReportHelper.ShowPrintPreview(NORRARA.Visual.ModosImpressao.Visualizacao)
-                    AppHost.AppSession.GetPrintPreview().AddPage(relatorio.BuildCompanyDataReport(False, True), String.Empty, True, False)
+                    AppHost.AppSession.PrintPreviewForm().AddPage(relatorio.BuildCompanyDataReport(False, True), String.Empty, True, False)
                     relatorio = Nothing
                     ReportHelper.FinishPrintOutput(NORRARA.Visual.ModosImpressao.Visualizacao, True, False, False, String.Empty, False)
             End Select

@@ -378,7 +378,7 @@ Partial Public NotInheritable Class CarReportForm
 #Region "Load"
     Private Sub OnLoadForm(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        AppHost.AppSession.GetInstance().LogFormAccess(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().LogFormAccess(Text, Me.Name, False)
         Initialize(False)
     End Sub
 
@@ -386,7 +386,7 @@ Partial Public NotInheritable Class CarReportForm
     ''' The access is logged again on close with the same arguments used on load.
     ''' </summary>
     Private Sub OnFormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.GetInstance().LogFormAccess(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().LogFormAccess(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 #End Region

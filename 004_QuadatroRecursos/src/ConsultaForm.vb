@@ -98,7 +98,7 @@ Public NotInheritable Class ConsultaForm
         If isPrinting Then
             ' This column list matches the one in binder.Fill. Change both together so the
             ' printout and the grid show the same columns.
-            AppHost.AppSession.GetPrintPreview().ConfigureSource("General..PRODUTO",
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource("General..PRODUTO",
                     sql,
                     New String() {"grid", New String("@"c, 40) & ("RIGHT(Codigo_Completo_Produto, 40)" & " AS " & """" & "Código" & """"), "descricao" & " AS " & """" & "Descrição" & """", "codigo" & " AS " & """" & "Código" & """"},
                     String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)

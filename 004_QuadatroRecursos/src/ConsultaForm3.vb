@@ -53,12 +53,12 @@ Public NotInheritable Class ConsultaForm3
 
   Private Sub Inicializar(ByVal Sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     Me.Icon = ResourceLoader.LoadIcon("gv25c00.gif", 0)
-    Call AppHost.AppSession.Page.setWindowText(Me.Text, Me.Name, False)
+    Call AppHost.AppSession.MainWindow.setWindowText(Me.Text, Me.Name, False)
     Call Me.Initialize()
   End Sub
 
   Private Sub Finalizar(ByVal Sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-    Call AppHost.AppSession.Page.setWindowText(Me.Text, Me.Name, False)
+    Call AppHost.AppSession.MainWindow.setWindowText(Me.Text, Me.Name, False)
     MyBase.Dispose()
   End Sub
 
@@ -95,7 +95,7 @@ Public NotInheritable Class ConsultaForm3
           "AND (NUMERO_GERAL IN(" & tot & "))"
     ' Print requests only set up the preview source and leave the grid unchanged.
     If printRequested Then
-      Call AppHost.AppSession.PrintPreview.ConfigureSource("", sql, New String() {"", New String("@"c, 40) & ""}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+      Call AppHost.AppSession.PrintPreviewForm.ConfigureSource("", sql, New String() {"", New String("@"c, 40) & ""}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
       Exit Sub
     End If
     Call listBinder.Fill("", sql, New String() {"", New String("@"c, 40) & ""}, True, True, Nothing)

@@ -125,12 +125,12 @@ Partial Public NotInheritable Class ConsultaForm6
 
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
 
-        Call AppHost.AppSession.ScreenTracker.Track(Me.Text, Me.Name, False)
+        Call AppHost.AppSession.MainWindow.Track(Me.Text, Me.Name, False)
         Me.Initialize(False)
     End Sub
 
     Private Sub OnFormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        Call AppHost.AppSession.ScreenTracker.Track(Me.Text, Me.Name, False)
+        Call AppHost.AppSession.MainWindow.Track(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -187,7 +187,7 @@ Partial Public NotInheritable Class ConsultaForm7
             ' New String("@"c, n) builds n at-signs ahead of the shared suffix. For example, 10
             ' gives @@@@@@@@@@. Exit Sub skips Fill, so the grid keeps its previous rows in
             ' preview mode.
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1275763773), sSql, _
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.GetCachedString(1275763773), sSql, _
                 New String() {StringResources.GetCachedString(1276829225), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1275763783), _
                               StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1275763783), _
                               New String("@"c, 10) & StringResources.GetCachedString(1276641638), New String("@"c, 30) & StringResources.GetCachedString(1276641638), _
@@ -233,7 +233,7 @@ L0:
         sSql = sSql & StringResources.GetCachedString(1275762866) & sWHERE & StringResources.GetCachedString(1275763159)
         sSql = sSql & StringResources.GetCachedString(1276644595) & sOrderBy
         If VisualizarTela Then
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1275762944), sSql, _
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.GetCachedString(1275762944), sSql, _
                 New String() {CStr(-1), CStr(-1), StringResources.GetCachedString(1276829225), StringResources.GetCachedString(1276829242), _
                               StringResources.GetCachedString(1275763783), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1275763783), _
                               New String("@"c, 10) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1275763019), _
@@ -271,7 +271,7 @@ L0:
         sOrderBy = FormStateHelpers.JoinCheckedItemNames(ResultList, True, String.Empty)
         sSql = StringResources.GetCachedString(1275766300) & sWHERE & StringResources.GetCachedString(1275766553) & sOrderBy
         If VisualizarTela Then
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1275766620), sSql, _
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.GetCachedString(1275766620), sSql, _
                 New String() {StringResources.GetCachedString(1275765889), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276479501)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub

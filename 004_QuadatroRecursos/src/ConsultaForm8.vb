@@ -111,7 +111,7 @@ Partial Public NotInheritable Class ConsultaForm8
         Dim cf As String = StringResources.GetCachedString(1275675892) & ce & StringResources.GetCachedString(1276644595) & cm
 
         If mbVisualizacao Then
-            AppHost.AppSession.GetPrintPreview().ConfigureSource("pessoas",
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource("pessoas",
                                                      cf,
                                                      New String() {"PAC_PES.PES_CODI", New String("@"c, 40) & " WHERE PES_CODI = ''"},
                                                      String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)

@@ -120,7 +120,7 @@ Public NotInheritable Class ConsultaForm9
 		Dim stCampos As String = FormStateHelpers.JoinCheckedItemNames(lsvConsultas, True, String.Empty)
 		Dim SQL As String = "SELECT RowLabelNum, Codigo_Papel_Meta, " & stWhere & " FROM (" & stCampos
 		If xCallFromInclude Then
-			With AppHost.AppSession.GetPrintPreview
+			With AppHost.AppSession.PrintPreviewForm
 				.ConfigureSource("Áreas Jurídicas", SQL,
 						 New String() {"&Papel", New String("@"c, 40) & " AS Papel"},
 						 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)

@@ -10,13 +10,13 @@ Partial Public NotInheritable Class DateQueryForm
     Private initialized As Boolean
     Private Sub Evento_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' The window is marked as not open before the form is disposed.
-        AppHost.AppSession.OpenWindows().SetWindowState(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().SetWindowState(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 
     Private Sub Evento_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon("ZZ089_Principal_BasePrincipal", 0)
-        AppHost.AppSession.OpenWindows().SetWindowState(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().SetWindowState(Me.Text, Me.Name, False)
         Initialize(False)
     End Sub
 

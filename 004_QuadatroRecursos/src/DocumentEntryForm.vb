@@ -583,7 +583,7 @@ Partial Public NotInheritable Class DocumentEntryForm
             relatorio = New ReportBuilder2()
             If escolha = 1 Then
                 ReportHelper.ShowPrintPreview(NORRARA.Visual.ModosImpressao.Grafico)
-                Dim visualizador As PrintPreviewForm = AppHost.AppSession.GetPrintPreview
+                Dim visualizador As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm
                 primeiroTexto = relatorio.BuildPrintReport(CInt(Val(CodigoDocBox.Text)), SerieBox.Text, NumeroBox.Text, CInt(Val(CodigoAlvoBox.Text)), False, NORRARA.Visual.ModosImpressao.Grafico)
                 segundoTexto = relatorio.BuildPrintReport(CInt(Val(CodigoDocBox.Text)), SerieBox.Text, NumeroBox.Text, CInt(Val(CodigoAlvoBox.Text)), True, NORRARA.Visual.ModosImpressao.Grafico)
                 confirmar = True
@@ -592,7 +592,7 @@ Partial Public NotInheritable Class DocumentEntryForm
                 ReportHelper.FinishPrintOutput(NORRARA.Visual.ModosImpressao.Grafico, True, False, False, String.Empty, False)
             ElseIf escolha = 2 Then
                 ReportHelper.ShowPrintPreview(NORRARA.Visual.ModosImpressao.Texto)
-                Dim visualizador As PrintPreviewForm = AppHost.AppSession.GetPrintPreview
+                Dim visualizador As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm
                 primeiroTexto = relatorio.BuildPrintReport(CInt(Val(CodigoDocBox.Text)), SerieBox.Text, NumeroBox.Text, CInt(Val(CodigoAlvoBox.Text)), False, NORRARA.Visual.ModosImpressao.Texto)
                 segundoTexto = String.Empty
                 confirmar = True

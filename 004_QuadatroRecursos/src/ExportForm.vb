@@ -167,9 +167,9 @@ Saida:
         ' The progress popup is sized to the row count and advanced once per title.
         AppSession.ProgressPopup.Hide2()
         AppSession.ProgressPopup.Show(rs.RecordCount, "", "Gerando arquivo...", True, True)
-        AppHost.AppSession.SearchScreen().Initialize(False)
+        AppHost.AppSession.GetSearchForm4().Initialize(False)
         ' The search screen is driven in code while hidden, and it is released after the loop.
-        AppHost.AppSession.SearchScreen().Visible = False
+        AppHost.AppSession.GetSearchForm4().Visible = False
 
         Dim Arq As Short = FreeFile()
 
@@ -192,22 +192,22 @@ Saida:
         While Not rs.EOF
             ' Key and value must be set before LoadRecord. The fields read below reflect the
             ' loaded title only after that call.
-            AppHost.AppSession.SearchScreen().SearchKeyTextBox.Text = rs.Value("tit_sequ")
-            AppHost.AppSession.SearchScreen().ValueTextBox.Text = Val(rs.Value("tit_nota"))
-            AppHost.AppSession.SearchScreen().LoadRecord()
+            AppHost.AppSession.GetSearchForm4().SearchKeyTextBox.Text = rs.Value("tit_sequ")
+            AppHost.AppSession.GetSearchForm4().ValueTextBox.Text = Val(rs.Value("tit_nota"))
+            AppHost.AppSession.GetSearchForm4().LoadRecord()
 
             Application.DoEvents()
 
-            PrintLine(Arq, "Nota Fiscal: " & Val(rs.Value("tit_nota")) & " - Sequência: " & rs.Value("tit_sequ") & " - Qtd Parc Pagas: " & Val(AppHost.AppSession.SearchScreen().NotesTextBox.Text) & " - " & AppHost.AppSession.SearchScreen().Label2.Text)
+            PrintLine(Arq, "Nota Fiscal: " & Val(rs.Value("tit_nota")) & " - Sequência: " & rs.Value("tit_sequ") & " - Qtd Parc Pagas: " & Val(AppHost.AppSession.GetSearchForm4().NotesTextBox.Text) & " - " & AppHost.AppSession.GetSearchForm4().Label2.Text)
 
             ' This adds up the per-title amounts for the footer, which prints them with two
             ' decimals.
-            murmurar += NORRARA.Numeros.ValEx(AppHost.AppSession.SearchScreen().VisualTextBox20.Text)
+            murmurar += NORRARA.Numeros.ValEx(AppHost.AppSession.GetSearchForm4().VisualTextBox20.Text)
 
             ' The screen is made read-only before its save handler runs for each title.
-            AppHost.AppSession.SearchScreen().IsReadOnly = True
+            AppHost.AppSession.GetSearchForm4().IsReadOnly = True
 
-            AppHost.AppSession.SearchScreen().SaveButtonClick(Nothing, Nothing)
+            AppHost.AppSession.GetSearchForm4().SaveButtonClick(Nothing, Nothing)
 
             AppSession.ProgressPopup.Update(-1, "", False)
 

@@ -221,8 +221,8 @@ Partial Public NotInheritable Class HoraDecimalConverterForm
 
 
     Public Sub OnLookupLinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LookupLink.LinkClicked
-        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.MasterFormAtivo, False, False, True, True, "Produto", DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
-            AppHost.AppSession.MasterFormAtivo.PhoneBox.Text = CodeBox.Text
+        If FormStateHelpers.ShowOrActivateForm(AppHost.AppSession.ProductForm, False, False, True, True, "Produto", DialogMode.Normal, System.Windows.Forms.DialogResult.None) Then
+            AppHost.AppSession.ProductForm.PhoneBox.Text = CodeBox.Text
         End If
     End Sub
 

@@ -322,7 +322,7 @@ Partial Public NotInheritable Class ImportForm
         Me.Icon = ResourceLoader.LoadIcon(GetCachedString(1276819725), 0)
         Me.ConfirmButton.Image = ResourceLoader.LoadImage(GetCachedString(1277127616), 0)
         ' Called on both load and close, with the same title and name.
-        AppHost.AppSession.GetInstance().RefreshFormList(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RefreshFormList(Me.Text, Me.Name, False)
 
         Call Initialize(False)
 
@@ -330,7 +330,7 @@ Partial Public NotInheritable Class ImportForm
 
     Private Sub HandleFormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
 
-        Call AppHost.AppSession.GetInstance().RefreshFormList(Me.Text, Me.Name, False)
+        Call AppHost.AppSession.MainWindow().RefreshFormList(Me.Text, Me.Name, False)
         MyBase.Dispose()
 
     End Sub

@@ -136,7 +136,7 @@ Partial Public NotInheritable Class LookupForm3
         If blVisualizar Then
             ' The preview and the grid get the same six-entry format array, so keep both calls in
             ' step when changing either.
-            Dim frmVisualizar As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+            Dim frmVisualizar As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
             frmVisualizar.ConfigureSource(StringResources.GetCachedString(1275777646), SQL_Principal, New String() {StringResources.GetCachedString(1276834912), New String("@"c, 30) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276834912), New String("@"c, 38) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276856608) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276856608) & ReportHelper.BuildDelimiterText(True)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             vGrade.Fill(StringResources.GetCachedString(1275777646), SQL_Principal, New String() {StringResources.GetCachedString(1276834912), New String("@"c, 30) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276834912), New String("@"c, 38) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276856608) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276856608) & ReportHelper.BuildDelimiterText(True)}, True, True, Nothing)

@@ -49,7 +49,7 @@ Public NotInheritable Class PageQueryForm
 
         If _toPrint Then
 
-            AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276184307), _sql, _
+            AppHost.AppSession.PrintPreviewForm.ConfigureSource(StringResources.GetCachedString(1276184307), _sql, _
                                 {StringResources.GetCachedString(1276676932), StringResources.GetCachedString(1276944192), StringResources.GetCachedString(1276881001)}, "", -1, _
                                 False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else

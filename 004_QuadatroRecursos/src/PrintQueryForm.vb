@@ -181,7 +181,7 @@ Partial Public NotInheritable Class PrintQueryForm
         Dim sSQL As String = StringResources.GetCachedString(1276304618) & EnderecoService.BuildKeyString(StringResources.GetCachedString(1276904181), EnderecoService.TipoEntidade.Recurso, EnderecoService.TipoRegistro.Principal) & StringResources.GetCachedString(1276645201) & sCriterios_Static & StringResources.GetCachedString(1276644595) & sCampos
 
         If vIsConsultaTelaSistema Then
-            With AppHost.AppSession.GetPrintPreviewForm()
+            With AppHost.AppSession.PrintPreviewForm()
                 ' This column array must stay identical to the one passed to Fill below, so
                 ' preview and grid show the same layout.
                 .ConfigureSource(StringResources.GetCachedString(1276304501), sSQL, New String() {StringResources.GetCachedString(1276829225), New String("@"c, 39) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277035333), StringResources.GetCachedString(1276207130) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276842724) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276829242), New String("@"c, 50) & StringResources.GetCachedString(1276641638)}, "", -1, False, False, True, 0, -1, Nothing, "", "")
@@ -216,7 +216,7 @@ TrataErro:
         Dim sSQL As String = StringResources.GetCachedString(1276304472) & EnderecoService.BuildKeyString(StringResources.GetCachedString(1276904181), EnderecoService.TipoEntidade.Recurso, EnderecoService.TipoRegistro.Principal) & StringResources.GetCachedString(1276645201) & sCriterios_Static & StringResources.GetCachedString(1276644595) & sCampos
 
         If vIsConsultaTelaSistema Then
-            With AppHost.AppSession.GetPrintPreviewForm()
+            With AppHost.AppSession.PrintPreviewForm()
                 ' Keep this array in step with the Fill call below.
                 .ConfigureSource(StringResources.GetCachedString(1276304739), sSQL, New String() {StringResources.GetCachedString(1276829225), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277035333), New String("@"c, 20) & StringResources.GetCachedString(1276641638), New String("@"c, 20) & StringResources.GetCachedString(1276641638)}, "", -1, False, False, True, 0, -1, Nothing, "", "")
             End With
@@ -250,7 +250,7 @@ TrataErro:
         Dim sSQL As String = StringResources.GetCachedString(1276304721) & EnderecoService.BuildKeyString(StringResources.GetCachedString(1276904181), EnderecoService.TipoEntidade.Recurso, EnderecoService.TipoRegistro.Principal) & StringResources.GetCachedString(1276645201) & sCriterios_Static & StringResources.GetCachedString(1276644595) & sCampos
 
         If vIsConsultaTelaSistema Then
-            With AppHost.AppSession.GetPrintPreviewForm()
+            With AppHost.AppSession.PrintPreviewForm()
                 ' Keep this array in step with the Fill call below.
                 .ConfigureSource(StringResources.GetCachedString(1276303891), sSQL, New String() {StringResources.GetCachedString(1276829225), New String("@"c, 20) & StringResources.GetCachedString(1276641638), New String("@"c, 32) & StringResources.GetCachedString(1276641638), New String("@"c, 10) & StringResources.GetCachedString(1276641638), New String("@"c, 10) & StringResources.GetCachedString(1276641638), New String("@"c, 15) & StringResources.GetCachedString(1276641638), New String("@"c, 15) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276829189), StringResources.GetCachedString(1276680204)}, "", -1, False, False, True, 0, -1, Nothing, "", "")
             End With

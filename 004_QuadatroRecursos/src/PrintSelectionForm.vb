@@ -146,7 +146,7 @@ Public NotInheritable Class PrintSelectionForm
         If miFlagVisualizacaoImpressao Then
             '--------------------------------------------------------------------
             'O preenchimento é por meio da visualização de impressão
-            AppHost.AppSession.GetPrintPreview().ConfigureSource("Orçamento", mySQL, New String() {"DATA", New String("@"c, 40) & ", @@CorreioElet@@", "V.ORC", "V.ORC", New String("@"c, 20) & ", @@CorreioElet@@", "STATUS"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource("Orçamento", mySQL, New String() {"DATA", New String("@"c, 40) & ", @@CorreioElet@@", "V.ORC", "V.ORC", New String("@"c, 20) & ", @@CorreioElet@@", "STATUS"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             '--------------------------------------------------------------------------------------------
             'O preenchimento é por meio de tabela

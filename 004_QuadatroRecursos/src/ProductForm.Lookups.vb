@@ -28,7 +28,7 @@ Partial Public NotInheritable Class ProductForm
 
     Public Sub OnSecondLinkClicked2(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
         Dim host As AppHost.FormHost = AppHost.AppSession
-        Dim targetForm As Form = host.GetItemEntryForm()
+        Dim targetForm As Form = host.ItemEntryForm()
         Dim firstFlag As Boolean = False
         Dim secondFlag As Boolean = False
         Dim thirdFlag As Boolean = True
@@ -43,7 +43,7 @@ Partial Public NotInheritable Class ProductForm
         host.SetForm(DirectCast(targetForm, ItemEntryForm))
 
         If shown Then
-            AppHost.AppSession.GetItemEntryForm().CodeBox().Text = PhoneBox().Text
+            AppHost.AppSession.ItemEntryForm().CodeBox().Text = PhoneBox().Text
         End If
     End Sub
 

@@ -102,7 +102,7 @@ Public NotInheritable Class QueryForm10
         If vVisualizar Then
             ' Preview only sets up the report source; FinishPrintOutput in Consultar(Boolean)
             ' produces the output afterwards.
-            AppHost.AppSession.GetPrintPreview().ConfigureSource("Grupo", rCampos, {"CODGRUPO", New String("@"c, 40) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource("Grupo", rCampos, {"CODGRUPO", New String("@"c, 40) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
         End If
         vEditor.Fill("Grupo", rCampos, {"CODGRUPO", New String("@"c, 40) & StringResources.GetCachedString(1276641638)}, True, True, Nothing)

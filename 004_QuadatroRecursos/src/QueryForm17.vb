@@ -158,7 +158,7 @@ Partial Public NotInheritable Class QueryForm17
         If vbConsultada Then
             ' Keep this column array identical to the one passed to Fill, so preview and grid show
             ' the same columns.
-            AppHost.AppSession.GetPrintPreview().ConfigureSource("NAFFPerdasOrig", vSelect, _
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource("NAFFPerdasOrig", vSelect, _
                 New String() {"Num_Ordem", "CD_Posto", New String("@"c, 40) & "|", New String("@"c, 20) & "|", "Num_Ordem", "Data_Perda", "Status", New String("@"c, 16) & "|"}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub

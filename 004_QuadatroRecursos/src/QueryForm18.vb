@@ -93,7 +93,7 @@ Partial Public NotInheritable Class QueryForm18
         StrWhere = "" & Ordenacao & "" & Fera
 
         If FEstaImpresso Then
-            Dim TabelaRel As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+            Dim TabelaRel As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
             TabelaRel.ConfigureSource("Feriados", StrWhere, New String() {"Feriados", New String("@"c, 40) & "", "", "", "", "Dados1", "Dados1", "", "Dados1"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             OClasseAcoes.Fill("Feriados", StrWhere, New String() {"Feriados", New String("@"c, 40) & "", "", "", "", "Dados1", "Dados1", "", "Dados1"}, True, True, Nothing)

@@ -98,7 +98,7 @@ Public NotInheritable Class QueryForm19
         Dim vTiposFases As String = FormStateHelpers.JoinCheckedItemNames(vListaCriteriosFases, True, String.Empty)
         Dim vSql As String = String.Concat("SELECT * FROM c0007 WHERE ", vCriterioLetras, vLsqlU.OperadoresCriterio.[And], vTiposFases)
         If vCarregaDados = True Then
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(NomePrgImpressaoPadrao, vSql, New String() {"Cod Modelo", String.Concat(New String("@"c, 40), "Modelos")}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(NomePrgImpressaoPadrao, vSql, New String() {"Cod Modelo", String.Concat(New String("@"c, 40), "Modelos")}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             vAtalhoSql.Fill(NomePrgImpressaoPadrao, vSql, New String() {"Cod Modelo", String.Concat(New String("@"c, 40), "Modelos")}, True, True, Nothing)
         End If

@@ -57,7 +57,7 @@ Partial Public NotInheritable Class QueryForm20
         ' binder.
         If Me._previewMode = True Then
             'Monta view
-            Dim oRep As PrintPreviewForm = AppHost.AppSession.GetPrintPreviewForm()
+            Dim oRep As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
             Dim Assunto As String
 
             ' The title uses BancodeDados.RecordCount, so the command must run above before this
@@ -248,7 +248,7 @@ ExibeErros:
         Comando &= StringResources.GetCachedString(1275673086) & EnderecoService.BuildKeyString(StringResources.GetCachedString(1276858089), EnderecoService.TipoEntidade.Quadatro, EnderecoService.TipoRegistro.xfReal) & StringResources.GetCachedString(1275669818) & SQL & StringResources.GetCachedString(1275676316) & StringResources.GetCachedString(1276644595) & A_Ordem
 
         If Me._previewMode = True Then
-            Dim oRep As PrintPreviewForm = AppHost.AppSession.GetPrintPreviewForm()
+            Dim oRep As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
             Dim Assunto As String
 
             ' No record count appears here, because this method never executes the command. The

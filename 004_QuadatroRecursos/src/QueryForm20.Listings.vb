@@ -71,7 +71,7 @@ Partial Public NotInheritable Class QueryForm20
             ' The title picks one of three labels from the type combo: an exact match on one text,
             ' then Val = 0, then any other number. The row count and, when filled, the phone text
             ' follow.
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1275672554) _
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.GetCachedString(1275672554) _
                 & If(GetTypeCombo().Text = StringResources.GetCachedString(1276644933), StringResources.GetCachedString(1276671940), If(Val(GetTypeCombo().Text) = 0, StringResources.GetCachedString(1275669172), StringResources.GetCachedString(1275669152))) _
                 & StringResources.GetCachedString(1276641359) & Rst.RecordCount _
                 & StringResources.GetCachedString(1276645201) _
@@ -175,7 +175,7 @@ labelErr:
         End If
 
         If _previewMode Then
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1275672058) & qxPad, bxSql, _
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.GetCachedString(1275672058) & qxPad, bxSql, _
              New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993) _
             , New String("@"c, 40) & StringResources.GetCachedString(1276641638) _
             , New String("@"c, 14) & StringResources.GetCachedString(1276641638) _
@@ -246,7 +246,7 @@ labelErr:
         If _previewMode Then
             ' The first seven column specs match the listing. A change to those shared columns
             ' belongs in both methods.
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1275672554) _
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.GetCachedString(1275672554) _
                 & If(GetTypeCombo().Text = StringResources.GetCachedString(1276644933), StringResources.GetCachedString(1276671940), If(Val(GetTypeCombo().Text) = 0, StringResources.GetCachedString(1275669172), StringResources.GetCachedString(1275669152))) _
                 & StringResources.GetCachedString(1276641359) & Rst.RecordCount _
                 & StringResources.GetCachedString(1276645201) _

@@ -214,7 +214,7 @@ Partial Public NotInheritable Class QueryForm21
         ' In preview mode the SQL only configures the report source, and FinishPrintOutput in the
         ' caller produces the output. _impressora must already be set before this overload runs.
         If _impressora Then
-            AppHost.AppSession.GetPrintPreview().ConfigureSource("Consulta", vSql, New String() {"Campo", New String("@"c, 40) & "Descrição"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource("Consulta", vSql, New String() {"Campo", New String("@"c, 40) & "Descrição"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
         End If
 

@@ -287,7 +287,7 @@ Partial Public NotInheritable Class QueryForm23
 
         If IsLoaded Then
 
-            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
 
             ' New String("@"c, 40) builds a run of 40 '@' characters ahead of the shared suffix.
             ' The same widths appear in the grid call below.
@@ -365,7 +365,7 @@ L0:
 
         If IsLoaded Then
 
-            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
 
             preview.ConfigureSource(StringResources.GetCachedString(1276288801), sql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276834912), String.Concat(New String("@"c, 29), StringResources.GetCachedString(1276641638)), StringResources.GetCachedString(1276844944), String.Concat(StringResources.GetCachedString(1276843871), ReportHelper.BuildPaddedUnitText(False, True)), String.Concat(StringResources.GetCachedString(1276834650), ReportHelper.BuildDelimiterText(True)), String.Concat(StringResources.GetCachedString(1276843871), ReportHelper.BuildPaddedUnitText(False, True)), String.Concat(StringResources.GetCachedString(1276834650), ReportHelper.BuildDelimiterText(True))}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
 
@@ -436,7 +436,7 @@ L0:
 
         If IsLoaded Then
 
-            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
 
             preview.ConfigureSource(StringResources.GetCachedString(1276287571), sql, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276858993), String.Concat(New String("@"c, 13), StringResources.GetCachedString(1276641638)), String.Concat(New String("@"c, 13), StringResources.GetCachedString(1276641638)), String.Concat(New String("@"c, 40), StringResources.GetCachedString(1276641638)), StringResources.GetCachedString(1276844944), String.Concat(StringResources.GetCachedString(1276843871), ReportHelper.BuildPaddedUnitText(True, True)), String.Concat(StringResources.GetCachedString(1276843871), ReportHelper.BuildPaddedUnitText(True, True)), String.Concat(New String("@"c, 20), StringResources.GetCachedString(1276641638))}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
 

@@ -145,7 +145,7 @@ Public NotInheritable Class QueryForm6
         Dim vSql As String = "EXEC DBO.stp_obtem_rpt_adeodon " & vCriterio & ", RTRIM('" & vStatusSel & "')"
 
         If Me.fConsultarManual Then
-            Call AppHost.AppSession.GetPrintPreview.ConfigureSource("REL_ADESOES_ODONTO", vSql, New String() {"PESSOA|S|14|;CO_PROPOSTA|S|9|;TP_ADESAO|S|9|", New String("@"c, 40) & "|S|22|;TP_BENEFICIO|S|12|", "QTD|N|4|"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            Call AppHost.AppSession.PrintPreviewForm.ConfigureSource("REL_ADESOES_ODONTO", vSql, New String() {"PESSOA|S|14|;CO_PROPOSTA|S|9|;TP_ADESAO|S|9|", New String("@"c, 40) & "|S|22|;TP_BENEFICIO|S|12|", "QTD|N|4|"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             Me.tySql.Fill("REL_ADESOES_ODONTO", vSql, New String() {"PESSOA|S|14|;CO_PROPOSTA|S|9|;TP_ADESAO|S|9|", New String("@"c, 40) & "|S|22|;TP_BENEFICIO|S|12|", "QTD|N|4|"}, True, True, Nothing)
         End If

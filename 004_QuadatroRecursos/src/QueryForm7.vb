@@ -180,7 +180,7 @@ Partial Public NotInheritable Class QueryForm7
 
 		If (printRequested) Then
 
-			AppHost.AppSession.GetPrintPreview().ConfigureSource("XPESVLRTRIMESTRE", ord, _
+			AppHost.AppSession.PrintPreviewForm().ConfigureSource("XPESVLRTRIMESTRE", ord, _
 						   New String() {"crc", New String("@"c, 40) & "Simulador", "crc", New String("@"c, 40) & "Simulador"}, _
 						   String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
 
@@ -252,7 +252,7 @@ ResposeMode:
 
 		If (printRequested) Then
 
-			AppHost.AppSession.GetPrintPreview().ConfigureSource("WXRELSIMULACAO", sql, _
+			AppHost.AppSession.PrintPreviewForm().ConfigureSource("WXRELSIMULACAO", sql, _
 						   New String() {-1, -1, "@", New String("@"c, 40) & "Simulador"}, _
 						   String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
 

@@ -52,7 +52,7 @@ Partial Public NotInheritable Class QueryForm8
             EnderecoService.BuildKeyString(StringResources.GetCachedString(1277033519), EnderecoService.TipoEntidade.Contrato, EnderecoService.TipoRegistro.Principal) & StringResources.GetCachedString(1277037594) & AppSession.GetDatabase().MontaCriteriosSql(periodColumns & criteria, True) & StringResources.GetCachedString(1277038851)
         sql &= StringResources.GetCachedString(1276644595) & paymentColumn
         If _printRequested Then
-            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
             Dim title As String = StringResources.GetCachedString(1277038945)
             Dim columns As String() = New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1277038934), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277042342), StringResources.GetCachedString(1277042342), StringResources.GetCachedString(1277042342), StringResources.GetCachedString(1277038244), orderColumn, orderColumn, StringResources.GetCachedString(1277042359)}
             Dim summary As String = Trim(If(Val(EndCodeTextBox.Text) = 0, String.Empty, StringResources.GetCachedString(1277034675) & EndCodeTextBox.Text & StringResources.GetCachedString(1276645201) & FilterTextBox.Text & If(_printRequested And _printMode = NORRARA.Visual.ModosImpressao.UmaTabelaPorPessoa, If(_printMode = NORRARA.Visual.ModosImpressao.UmaTabelaPorPessoa, StringResources.GetCachedString(1276679749), StringResources.GetCachedString(1276644135)) & GetPeriodSummary(-1), String.Empty)) & _
@@ -103,7 +103,7 @@ Partial Public NotInheritable Class QueryForm8
         columns = New String() {StringResources.GetCachedString(1276679783), New String("@"c, 10) & StringResources.GetCachedString(1276641638), New String("@"c, 10) & StringResources.GetCachedString(1276641638), New String("@"c, 30) & StringResources.GetCachedString(1276641638), New String("@"c, 10) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277041412), StringResources.GetCachedString(1277034657), StringResources.GetCachedString(1277034657), If(showExport, StringResources.GetCachedString(1277034657), StringResources.GetCachedString(1276644140)), StringResources.GetCachedString(1277034657), New String("@"c, 15) & StringResources.GetCachedString(1276641638), New String("@"c, 20) & StringResources.GetCachedString(1276641638), If(ActiveCheckBox.Checked, StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276644140)), If(ActiveCheckBox.Checked, StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276644140)), If(showLookup, StringResources.GetCachedString(1277034657), StringResources.GetCachedString(1276644140)), If(showLookup, StringResources.GetCachedString(1277034657), StringResources.GetCachedString(1276644140))}
         'Se emitindo em Tela:
         If _printRequested Then
-            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
             Dim title As String = StringResources.GetCachedString(1277041427)
 
             Dim summary As String = If(_printMode = NORRARA.Visual.ModosImpressao.UmaTabelaPorPagina, String.Empty, If(_printMode = NORRARA.Visual.ModosImpressao.UmaTabelaPorPessoa, StringResources.GetCachedString(1277041476), String.Empty) & StringResources.GetCachedString(1277034675) & EndCodeTextBox.Text & StringResources.GetCachedString(1276645201) & FilterTextBox.Text & _
@@ -201,7 +201,7 @@ Partial Public NotInheritable Class QueryForm8
         html = Nothing
         'Se for Tela
         If _printRequested Then
-            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
             Dim pageCaption As String = String.Empty
             Dim addAsPage As Boolean = True
             preview.AddPage(page, pageCaption, addAsPage, False)

@@ -233,7 +233,7 @@ Partial Public NotInheritable Class QueryForm8
         End If
 
         If Me._printRequested Then
-            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreviewForm()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
             ' An empty header falls back to a fixed text. The current user's name is always
             ' appended.
             preview.ConfigureSource(StringResources.GetCachedString(1277045414) & If(Me.GetThirdRadioButton().Checked, StringResources.GetCachedString(1277045399), String.Empty) & If(Me.GetFirstRadioButton().Checked, StringResources.GetCachedString(1277045500), String.Empty) & If(Me.GetSecondRadioButton().Checked, StringResources.GetCachedString(1277045464), String.Empty), sql, columns, If(statusFilter = String.Empty, StringResources.GetCachedString(1277045251), statusFilter) & InstallmentData.GetCurrentUserName(), -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
@@ -271,7 +271,7 @@ Partial Public NotInheritable Class QueryForm8
         criteria = If(Val(Me.GetEndCodeTextBox().Text) = 0, String.Empty, StringResources.GetCachedString(1277034675) & Me.GetEndCodeTextBox().Text & StringResources.GetCachedString(1276645201) & Me.GetFilterTextBox().Text) & If(Trim(Me.GetDetailTextBox().Text) <> String.Empty, StringResources.GetCachedString(1277046129) & Me.GetDetailTextBox().Text, String.Empty) & If(Trim(Me.GetNotesTextBox().Text) <> String.Empty, StringResources.GetCachedString(1277046080) & Me.GetNotesTextBox().Text, String.Empty) & If(Trim(Me.GetObservationTextBox().Text) <> String.Empty, StringResources.GetCachedString(1277046099) & Me.GetObservationTextBox().Text, String.Empty)
 
         If Me._printRequested Then
-            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreviewForm()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
 
             ' This column list is repeated for the grid branch below. The two must stay identical,
             ' or print and screen show different layouts.
@@ -357,7 +357,7 @@ New String("@"c, 10) & StringResources.GetCachedString(1276641638)
         }
 
         If Me._printRequested Then
-            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreviewForm()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
             ' In Nenhum mode the header is only the user name. Lista mode adds its opening and
             ' closing pieces around the code and filter text, then the date range, then the detail
             ' text when present.

@@ -98,7 +98,7 @@ Public NotInheritable Class QueryListForm2
                         criteria
 
         If previewMode Then
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(Superior.Desktop.Constantes.Tabela_Ordens_Servico, sql, New String() {Superior.Constantes.Numero_Documento, New String("@"c, 40) + Superior.Constantes.Cliente}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(Superior.Desktop.Constantes.Tabela_Ordens_Servico, sql, New String() {Superior.Constantes.Numero_Documento, New String("@"c, 40) + Superior.Constantes.Cliente}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             binder.Fill(Superior.Desktop.Constantes.Tabela_Ordens_Servico, sql, New String() {Superior.Constantes.Numero_Documento, New String("@"c, 40) + Superior.Constantes.Cliente}, True, True, Nothing)
         End If

@@ -189,7 +189,7 @@ Partial Public NotInheritable Class QueryPrintForm
      mvarCriteriosMarcados
 
         If bPressioneiImprimir = True Then
-            AppHost.AppSession.PrintPreview.ConfigureSource("Pedidos de Exames", mvarSQLarranje, _
+            AppHost.AppSession.PrintPreviewForm.ConfigureSource("Pedidos de Exames", mvarSQLarranje, _
               New String() _
                {"", _
                 New String("@"c, 40) & ":Estoque por Paciente", _

@@ -10,12 +10,12 @@ Partial Public NotInheritable Class RateCalculatorForm
 
     Private Sub RateCalculatorForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon("IconeGlobo", 0)
-        AppHost.AppSession.ScreenTracker().Register(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Register(Me.Text, Me.Name, False)
         Call Me.Initialize(False)
     End Sub
 
     Private Sub RateCalculatorForm_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.ScreenTracker().Register(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().Register(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

@@ -100,13 +100,13 @@ Public NotInheritable Class RecordEditForm12
         ' Icone
         Me.Icon = ResourceLoader.LoadIcon("so.ico", 0)
 
-        AppHost.AppSession.GetInstance().UpdateOpenWindows(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().UpdateOpenWindows(Text, Me.Name, False)
 
         Initialize(False)
     End Sub
 
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.GetInstance().UpdateOpenWindows(Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().UpdateOpenWindows(Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

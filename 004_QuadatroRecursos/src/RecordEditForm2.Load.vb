@@ -262,11 +262,11 @@ Partial Public NotInheritable Class RecordEditForm2
     ''' </summary>
     Public Sub OpenItemLookup(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
         Dim Host As AppHost.FormHost = AppHost.AppSession
-        Dim LookupForm As Form = Host.GetRecordEditorForm5()
+        Dim LookupForm As Form = Host.RecordEditorForm5()
         Dim X As Boolean = FormStateHelpers.ShowOrActivateForm(LookupForm, False, False, True, True, StringResources.GetCachedString(1276646232), DialogMode.Normal, DialogResult.None)
         Host.SetRecordEditorForm5(LookupForm)
         If X Then
-            AppHost.AppSession.GetRecordEditorForm5().GetFilterNameTextBox().Text = Me.GetNameTextBox().Text
+            AppHost.AppSession.RecordEditorForm5().GetFilterNameTextBox().Text = Me.GetNameTextBox().Text
         End If
     End Sub
 
@@ -402,13 +402,13 @@ Partial Public NotInheritable Class RecordEditForm2
         Dim Key As String = LCase(Trim(itemName))
         If Key = StringResources.GetCachedString(1276646325) Then
             Dim Host As AppHost.FormHost = AppHost.AppSession
-            Dim ItemForm As Form = Host.GetProductForm()
+            Dim ItemForm As Form = Host.ProductForm()
             Dim X As Boolean = FormStateHelpers.ShowOrActivateForm(ItemForm, False, False, True, True, StringResources.GetCachedString(1276646325), DialogMode.Normal, DialogResult.None)
             Host.SetProductForm(ItemForm)
             ' The grid code is copied only when the form was shown and both row and column are
             ' non-negative.
             If X AndAlso (row >= 0 And col >= 0) Then
-                AppHost.AppSession.GetProductForm().PhoneBox.Text = Me.GetItemsGrid().TextMatrix(row, 0)
+                AppHost.AppSession.ProductForm().PhoneBox.Text = Me.GetItemsGrid().TextMatrix(row, 0)
             End If
         End If
     End Sub

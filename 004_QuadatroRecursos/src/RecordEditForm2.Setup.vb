@@ -95,7 +95,7 @@ Partial Public NotInheritable Class RecordEditForm2
     Private Sub OnFormLoad(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
         ' The tracker receives the same arguments on load and on close.
-        AppHost.AppSession.ScreenTracker.Track(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.Track(Me.Text, Me.Name, False)
         Initialize(False)
         ' When the feature is on, the accounting controls are shown and the method returns before
         ' the hiding branch.
@@ -135,7 +135,7 @@ Partial Public NotInheritable Class RecordEditForm2
     End Sub
 
     Private Sub OnFormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.ScreenTracker.Track(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.Track(Me.Text, Me.Name, False)
         ' The form disposes itself on close, so a reference held elsewhere points to a disposed
         ' form afterwards.
         MyBase.Dispose()

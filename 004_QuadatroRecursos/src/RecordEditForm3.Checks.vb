@@ -92,7 +92,7 @@ Partial Public NotInheritable Class RecordEditForm3
         ReportHelper.ShowPrintPreview(NORRARA.Visual.ModosImpressao.Visualizar)
 
         Dim builder As New ReportBuilder2
-        Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+        Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
         ' The summary gets the numeric record number from ValEx, while the filters above use its
         ' text form from ValExStr.
         Dim pageText As String = builder.BuildSummary(GetProductCodeBox().Text, NORRARA.Numeros.ValEx(GetRecordNumberBox().Text))

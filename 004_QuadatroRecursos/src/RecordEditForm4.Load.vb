@@ -359,34 +359,34 @@ Partial Public NotInheritable Class RecordEditForm4
                 Select Case choice
                     Case 4
                         ReportHelper.ShowPrintPreview(ModosImpressao.Rapida)
-                        AppHost.AppSession.PreviewForm().CopyCount = CInt(Val(EntityIdTextBox.Text))
-                        AppHost.AppSession.PreviewForm()._documentTitle = StringResources.GetCachedString(1276924842)
+                        AppHost.AppSession.PrintPreviewForm().CopyCount = CInt(Val(EntityIdTextBox.Text))
+                        AppHost.AppSession.PrintPreviewForm()._documentTitle = StringResources.GetCachedString(1276924842)
                         ' The builders take printOption1 before printOption0; keep that order when
                         ' adding layouts.
-                        AppHost.AppSession.PreviewForm().AddPage(builder.BuildDocumentHtml(CInt(Val(IdTextBox.Text)), printOption1, printOption0, printOption2, printOption3, printOption4, printOption5), String.Empty, True, False)
+                        AppHost.AppSession.PrintPreviewForm().AddPage(builder.BuildDocumentHtml(CInt(Val(IdTextBox.Text)), printOption1, printOption0, printOption2, printOption3, printOption4, printOption5), String.Empty, True, False)
                         builder = Nothing
                         ReportHelper.FinishPrintOutput(ModosImpressao.Rapida, True, False, False, String.Empty, False)
                     Case 3
                         ReportHelper.ShowPrintPreview(ModosImpressao.Rapida)
-                        AppHost.AppSession.PreviewForm().CopyCount = CInt(Val(EntityIdTextBox.Text))
-                        AppHost.AppSession.PreviewForm()._documentTitle = StringResources.GetCachedString(1276924842)
-                        AppHost.AppSession.PreviewForm().AddPage(builder.BuildReportHtml(CInt(Val(IdTextBox.Text)), printOption1, printOption0, printOption2, printOption3, printOption4, printOption5), String.Empty, True, False)
+                        AppHost.AppSession.PrintPreviewForm().CopyCount = CInt(Val(EntityIdTextBox.Text))
+                        AppHost.AppSession.PrintPreviewForm()._documentTitle = StringResources.GetCachedString(1276924842)
+                        AppHost.AppSession.PrintPreviewForm().AddPage(builder.BuildReportHtml(CInt(Val(IdTextBox.Text)), printOption1, printOption0, printOption2, printOption3, printOption4, printOption5), String.Empty, True, False)
                         builder = Nothing
                         ReportHelper.FinishPrintOutput(ModosImpressao.Rapida, True, False, False, String.Empty, False)
                     Case 2
                         ReportHelper.ShowPrintPreview(ModosImpressao.Rapida)
-                        AppHost.AppSession.PreviewForm().CopyCount = CInt(Val(EntityIdTextBox.Text))
-                        AppHost.AppSession.PreviewForm()._documentTitle = StringResources.GetCachedString(1276924842)
-                        AppHost.AppSession.PreviewForm().AddPage(builder.BuildPaginatedReport(CInt(Val(IdTextBox.Text)), printOption1, printOption0, False, printOption2, printOption3, printOption4, printOption5), String.Empty, True, False)
+                        AppHost.AppSession.PrintPreviewForm().CopyCount = CInt(Val(EntityIdTextBox.Text))
+                        AppHost.AppSession.PrintPreviewForm()._documentTitle = StringResources.GetCachedString(1276924842)
+                        AppHost.AppSession.PrintPreviewForm().AddPage(builder.BuildPaginatedReport(CInt(Val(IdTextBox.Text)), printOption1, printOption0, False, printOption2, printOption3, printOption4, printOption5), String.Empty, True, False)
                         builder = Nothing
                         ReportHelper.FinishPrintOutput(ModosImpressao.Rapida, True, False, False, String.Empty, False)
                     Case 1
                         ReportHelper.ShowPrintPreview(ModosImpressao.Normal)
-                        AppHost.AppSession.PreviewForm().CopyCount = CInt(Val(EntityIdTextBox.Text))
-                        AppHost.AppSession.PreviewForm()._documentTitle = StringResources.GetCachedString(1276924842)
+                        AppHost.AppSession.PrintPreviewForm().CopyCount = CInt(Val(EntityIdTextBox.Text))
+                        AppHost.AppSession.PrintPreviewForm()._documentTitle = StringResources.GetCachedString(1276924842)
                         ' The normal layout passes two pages, built with the second argument False
                         ' and then True.
-                        AppHost.AppSession.PreviewForm().AddPage(builder.BuildReport(CInt(Val(IdTextBox.Text)), False, printOption1, printOption0, printOption2, printOption3, printOption4, printOption5), builder.BuildReport(CInt(Val(IdTextBox.Text)), True, printOption1, printOption0, printOption2, printOption3, printOption4, printOption5), True, False)
+                        AppHost.AppSession.PrintPreviewForm().AddPage(builder.BuildReport(CInt(Val(IdTextBox.Text)), False, printOption1, printOption0, printOption2, printOption3, printOption4, printOption5), builder.BuildReport(CInt(Val(IdTextBox.Text)), True, printOption1, printOption0, printOption2, printOption3, printOption4, printOption5), True, False)
                         builder = Nothing
                         ReportHelper.FinishPrintOutput(ModosImpressao.Normal, True, False, False, String.Empty, False)
                 End Select

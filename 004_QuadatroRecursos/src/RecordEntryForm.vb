@@ -189,7 +189,7 @@ Public NotInheritable Class RecordEntryForm
       Me.Icon = ResourceLoader.LoadIcon("LEMUREGE", 0)
 
       'Indica que o formulário atual está aberto
-      AppHost.AppSession.GetInstance().Form_Aberto(Me.Text, Me.Name, False)
+      AppHost.AppSession.MainWindow().Form_Aberto(Me.Text, Me.Name, False)
 
       'Códigos de inicialização unificados no método Initialize()
       Initialize(False)
@@ -197,7 +197,7 @@ Public NotInheritable Class RecordEntryForm
 
    Private Sub FormClose(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
       'Indica que o formulário atual está fechado
-      AppHost.AppSession.GetInstance().Form_Aberto(Me.Text, Me.Name, False)
+      AppHost.AppSession.MainWindow().Form_Aberto(Me.Text, Me.Name, False)
       MyBase.Dispose()
    End Sub
 

@@ -18,7 +18,7 @@ Public NotInheritable Class RecordForm10
 	Private Sub RecordForm10_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
 		'finalizar o form (fechado pela função fecha_janela do mdi_princ)
-		AppHost.AppSession.mdi_princ.RegistraJanela(Me.Text, Me.Name, False)
+		AppHost.AppSession.MainWindow.RegistraJanela(Me.Text, Me.Name, False)
 		' The instance is disposed on close, so it cannot be shown again.
 		MyBase.Dispose()
 
@@ -29,7 +29,7 @@ Public NotInheritable Class RecordForm10
 		Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276819725), 0)
 
 		'informar a existência desta janela para a função fecha_janela do mdi_princ
-		AppHost.AppSession.mdi_princ.RegistraJanela(Me.Text, Me.Name, False)
+		AppHost.AppSession.MainWindow.RegistraJanela(Me.Text, Me.Name, False)
 
 		'carregar os dados da janela
 		Initialize(False)

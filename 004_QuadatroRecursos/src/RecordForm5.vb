@@ -111,13 +111,13 @@ Public NotInheritable Class RecordForm5
 
     Private Sub RecordForm5_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon("Cliente", 0)
-        AppHost.AppSession.Registra.TelaAberta(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.TelaAberta(Me.Text, Me.Name, False)
 
         Initialize(False)
     End Sub
 
     Private Sub RecordForm5_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.Registra.TelaAberta(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow.TelaAberta(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

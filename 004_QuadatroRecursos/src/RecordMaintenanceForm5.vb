@@ -89,12 +89,12 @@ Public NotInheritable Class RecordMaintenanceForm5
 
     Private Sub RecordMaintenanceForm5_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.Icon = ResourceLoader.LoadIcon("NAIcone", 0)
-        AppHost.AppSession.GetInstance().RegistraUsoPrograma(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RegistraUsoPrograma(Me.Text, Me.Name, False)
         Me.Initialize(False)
     End Sub
 
     Private Sub RecordMaintenanceForm5_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.GetInstance().RegistraUsoPrograma(Me.Text, Me.Name, False)
+        AppHost.AppSession.MainWindow().RegistraUsoPrograma(Me.Text, Me.Name, False)
         MyBase.Dispose()
     End Sub
 

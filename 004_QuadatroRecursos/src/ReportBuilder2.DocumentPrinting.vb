@@ -190,7 +190,7 @@ Partial Public NotInheritable Class ReportBuilder2
                     '
                     If schedule = False Then
                         '
-                        With AppHost.AppSession.GetPreviewForm()
+                        With AppHost.AppSession.PrintPreviewForm()
                             '
                             text = _
                              If(isFirst = True, _

@@ -142,7 +142,7 @@ Partial Public NotInheritable Class ReportBuilder2
                 Select Case intTipoTela
                     Case 6
                         strImpresso = objEtiqueta.BuildDocument(strFrase, dblQuantidade, Visual.ModosImpressao.VisualInstancia, intImpresso, intUBound2, booImprimeCod2df5)
-                        If Not SemExibirVisual Then AppHost.AppSession.GetPrintPreview().AddPage(strImpresso, String.Empty, True, False)
+                        If Not SemExibirVisual Then AppHost.AppSession.PrintPreviewForm().AddPage(strImpresso, String.Empty, True, False)
                     Case 5
                         Dim intTipoImpres As Double = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276872070), StringResources.GetCachedString(1276702072), StringResources.GetCachedString(1276872088) & intLinha & StringResources.GetCachedString(1276872175) & strSelIndexPatri & StringResources.GetCachedString(1276645316), False))
                         If (intTipoImpres = 4) Then
@@ -151,26 +151,26 @@ Partial Public NotInheritable Class ReportBuilder2
                             objEtiqueta.FormatPrintField(strFrase, dblQuantidade, False, Visual.ModosImpressao.Direta, intImpresso, intUBound2, objAcesso, SemExibirVisual, strTextoOcorrenc)
                         ElseIf (intTipoImpres = 2) Then
                             strImpresso = objEtiqueta.FormatPrintField(strFrase, dblQuantidade, False, Visual.ModosImpressao.VisualInstancia, intImpresso, intUBound2, objAcesso, SemExibirVisual, String.Empty)
-                            If Not SemExibirVisual Then AppHost.AppSession.GetPrintPreview().AddPage(strImpresso, String.Empty, True, (intIndice Mod 3 = 0))
+                            If Not SemExibirVisual Then AppHost.AppSession.PrintPreviewForm().AddPage(strImpresso, String.Empty, True, (intIndice Mod 3 = 0))
                         ElseIf (intTipoImpres = 1) Then
                             strImpresso = objEtiqueta.FormatPrintField(strFrase, dblQuantidade, False, Visual.ModosImpressao.VisualInstancia, intImpresso, intUBound2, objAcesso, SemExibirVisual, String.Empty)
-                            If Not SemExibirVisual Then AppHost.AppSession.GetPrintPreview().AddPage(strImpresso, String.Empty, True, False)
+                            If Not SemExibirVisual Then AppHost.AppSession.PrintPreviewForm().AddPage(strImpresso, String.Empty, True, False)
                         Else
                             strImpresso = objEtiqueta.FormatPrintField(strFrase, dblQuantidade, False, Visual.ModosImpressao.Padrao, intImpresso, intUBound2, Nothing, SemExibirVisual, String.Empty)
-                            If Not SemExibirVisual Then AppHost.AppSession.GetPrintPreview().AddPage(strImpresso, objEtiqueta.FormatPrintField(strFrase, dblQuantidade, True, Visual.ModosImpressao.Padrao, intImpresso, intUBound2, Nothing, False, String.Empty), True, False)
+                            If Not SemExibirVisual Then AppHost.AppSession.PrintPreviewForm().AddPage(strImpresso, objEtiqueta.FormatPrintField(strFrase, dblQuantidade, True, Visual.ModosImpressao.Padrao, intImpresso, intUBound2, Nothing, False, String.Empty), True, False)
                         End If
                     Case 4
                         strImpresso = objEtiqueta.BuildDocument(strFrase, dblQuantidade, Visual.ModosImpressao.VisualInstancia, intImpresso, intUBound2, booQtdePatrimonio, booImprimeCod2df5)
-                        If Not SemExibirVisual Then AppHost.AppSession.GetPrintPreview().AddPage(strImpresso, String.Empty, True, False)
+                        If Not SemExibirVisual Then AppHost.AppSession.PrintPreviewForm().AddPage(strImpresso, String.Empty, True, False)
                     Case 3
                         strImpresso = objEtiqueta.BuildPrintText(strFrase, dblQuantidade, False, Visual.ModosImpressao.VisualInstancia, False, True, intImpresso, intUBound2, booRetorno)
-                        If Not SemExibirVisual Then AppHost.AppSession.GetPrintPreview().AddPage(strImpresso, String.Empty, True, False)
+                        If Not SemExibirVisual Then AppHost.AppSession.PrintPreviewForm().AddPage(strImpresso, String.Empty, True, False)
                     Case 2
                         strImpresso = objEtiqueta.BuildPrintText(strFrase, dblQuantidade, False, Visual.ModosImpressao.VisualInstancia, True, False, intImpresso, intUBound2, booRetorno)
-                        If Not SemExibirVisual Then AppHost.AppSession.GetPrintPreview().AddPage(strImpresso, String.Empty, True, False)
+                        If Not SemExibirVisual Then AppHost.AppSession.PrintPreviewForm().AddPage(strImpresso, String.Empty, True, False)
                     Case 1
                         strImpresso = objEtiqueta.BuildPrintText(strFrase, dblQuantidade, False, Visual.ModosImpressao.Padrao, True, False, intImpresso, intUBound2, False)
-                        If Not SemExibirVisual Then AppHost.AppSession.GetPrintPreview().AddPage(strImpresso, objEtiqueta.BuildPrintText(strFrase, dblQuantidade, True, Visual.ModosImpressao.Padrao, True, False, intImpresso, intUBound2, False), True, False)
+                        If Not SemExibirVisual Then AppHost.AppSession.PrintPreviewForm().AddPage(strImpresso, objEtiqueta.BuildPrintText(strFrase, dblQuantidade, True, Visual.ModosImpressao.Padrao, True, False, intImpresso, intUBound2, False), True, False)
                 End Select
                 If SemExibirVisual Then
                     If (strImpresso.Length > 0) OrElse (strTextoOcorrenc.Length > 0) Then

@@ -117,9 +117,9 @@ Partial Public NotInheritable Class ReportForm
                 ' mode wraps the page in markup instead.
                 If _printMode = NORRARA.Visual.ModosImpressao.Texto Then
                     PrinterEsc = New NORRARA.Impressao.TextPrinterEsc(ReportHelper.IsTextPrintEnabled(AppSession.DefaultPrinter.DeviceName))
-                    AppHost.AppSession.GetPrintPreview().AddPage(TITLE, PrinterEsc.Compactado & TITLE, True, False)
+                    AppHost.AppSession.PrintPreviewForm().AddPage(TITLE, PrinterEsc.Compactado & TITLE, True, False)
                 ElseIf _printMode = NORRARA.Visual.ModosImpressao.Grafico Then
-                    AppHost.AppSession.GetPrintPreview().AddPage(StringResources.GetCachedString(1276207684) & TITLE & StringResources.GetCachedString(1276207708), "", True, False)
+                    AppHost.AppSession.PrintPreviewForm().AddPage(StringResources.GetCachedString(1276207684) & TITLE & StringResources.GetCachedString(1276207708), "", True, False)
                 End If
                 ' The buffer is cleared so the next page starts with only its own items.
                 TITLE = String.Empty

@@ -29,7 +29,7 @@ Partial Public NotInheritable Class ReportForm
         sql = sql & StringResources.GetCachedString(1276644595) & order
 
         If _previewMode Then
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276224056), sql, _
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.GetCachedString(1276224056), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276858993), _
                               StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276858993), _
                               New String("@"c, 40) & StringResources.GetCachedString(1276641638), _
@@ -81,7 +81,7 @@ ErrorHandler:
         sql = sql & StringResources.GetCachedString(1276644595) & order
 
         If _previewMode Then
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276227227), sql, _
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.GetCachedString(1276227227), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), _
                               New String("@"c, 40) & StringResources.GetCachedString(1276641638), _
                               StringResources.GetCachedString(1276832721), StringResources.GetCachedString(1276832721)}, _
@@ -130,7 +130,7 @@ ErrorHandler:
         sql = sql & StringResources.GetCachedString(1276644595) & order
 
         If _previewMode Then
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276225745), sql, _
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.GetCachedString(1276225745), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), _
                               StringResources.GetCachedString(1276676439), StringResources.GetCachedString(1276858993), _
                               New String("@"c, 40) & StringResources.GetCachedString(1276641638), _
@@ -187,7 +187,7 @@ ErrorHandler:
         sql = sql & StringResources.GetCachedString(1276644595) & order
 
         If _previewMode Then
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276228523) & If(extraFilter, StringResources.GetCachedString(1276228587), String.Empty), sql, _
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.GetCachedString(1276228523) & If(extraFilter, StringResources.GetCachedString(1276228587), String.Empty), sql, _
                 New String() {StringResources.GetCachedString(1276644140), New String("@"c, 15), StringResources.GetCachedString(1276858993), _
                               New String("@"c, 40) & StringResources.GetCachedString(1276641638), _
                               StringResources.GetCachedString(1276643175), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276858993), _
@@ -245,7 +245,7 @@ ErrorHandler:
         sql = sql & StringResources.GetCachedString(1276644595) & order
 
         If _previewMode Then
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(StringResources.GetCachedString(1276227976) & If(extraFilter, StringResources.GetCachedString(1276228587), String.Empty), sql, _
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.GetCachedString(1276227976) & If(extraFilter, StringResources.GetCachedString(1276228587), String.Empty), sql, _
                 New String() {New String("@"c, 15), StringResources.GetCachedString(1276858993), _
                               New String("@"c, 40) & StringResources.GetCachedString(1276641638), _
                               StringResources.GetCachedString(1276643175), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276858993), _

@@ -94,7 +94,7 @@ Partial Public NotInheritable Class ReportForm
                     StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276843871) & ReportHelper.BuildPaddedUnitText(True, True)}
 
             ' Exit Sub stops here so the grid is not filled as well.
-            AppHost.AppSession.GetPreviewForm().ConfigureSource(titulo, sql, colunas, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(titulo, sql, colunas, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
         End If
 
@@ -171,7 +171,7 @@ ErrorHandler:
             Dim colunas() As String = {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1277035345), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276832721), StringResources.GetCachedString(1276832721), StringResources.GetCachedString(1276832721), StringResources.GetCachedString(1277035345), New String("@"c, 30) & _
                     StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277035345), New String("@"c, 30) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277042342)}
 
-            AppHost.AppSession.GetPreviewForm().ConfigureSource(titulo, sql, colunas, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(titulo, sql, colunas, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
 
             Exit Sub
 
@@ -239,7 +239,7 @@ ErrorHandler:
             Dim colunas() As String = {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), New String("@"c, 40) & _
                     StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277054351), StringResources.GetCachedString(1276832721)}
 
-            AppHost.AppSession.GetPreviewForm().ConfigureSource(titulo, sql, colunas, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(titulo, sql, colunas, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
 
             Exit Sub
 
@@ -298,7 +298,7 @@ ErrorHandler:
                 StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276643175), StringResources.GetCachedString(1276827962), New String("@"c, 254) &
                 StringResources.GetCachedString(1276641638)}
 
-            AppHost.AppSession.GetPreviewForm().ConfigureSource(titulo, sql, colunas, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(titulo, sql, colunas, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
 
             Exit Sub
 
@@ -385,7 +385,7 @@ ErrorHandler:
             Dim subtitulo As String = StringResources.GetCachedString(1276237750) & CDataBrasil(dtp1.Value, False, StringResources.GetCachedString(1276649005)) & StringResources.GetCachedString(1276237699) &
                 CDataBrasil(dtp2.Value, False, StringResources.GetCachedString(1276649005))
 
-            AppHost.AppSession.GetPreviewForm().ConfigureSource(titulo, sql, colunas, subtitulo, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(titulo, sql, colunas, subtitulo, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
         End If
 

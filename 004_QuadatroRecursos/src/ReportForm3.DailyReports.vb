@@ -126,7 +126,7 @@ Partial Public NotInheritable Class ReportForm3
             If _isLoaded = True Then
                 ' New String("@"c, 60) builds a 60-character mask. The masks here are 60, 15, 15,
                 ' 50, 15 and 50 characters, in column order.
-                AppHost.AppSession.PreviewForm.ConfigureSource(StringResources.GetCachedString(1276578863), sql, {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276579234), StringResources.GetCachedString(1276216808),
+                AppHost.AppSession.PrintPreviewForm.ConfigureSource(StringResources.GetCachedString(1276578863), sql, {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276579234), StringResources.GetCachedString(1276216808),
                                                          New String("@"c, 60) + StringResources.GetCachedString(1276641638),
                                                          New String("@"c, 15) + StringResources.GetCachedString(1276641638),
                                                          New String("@"c, 15) + StringResources.GetCachedString(1276641638),
@@ -267,7 +267,7 @@ Partial Public NotInheritable Class ReportForm3
             sql &= StringResources.GetCachedString(1276644595) & orderClause
 
             If _isLoaded = True Then
-                AppHost.AppSession.PreviewForm.ConfigureSource(StringResources.GetCachedString(1276581720), sql, {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276562931),
+                AppHost.AppSession.PrintPreviewForm.ConfigureSource(StringResources.GetCachedString(1276581720), sql, {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276562931),
                                                          New String("@"c, 60) + StringResources.GetCachedString(1276641638),
                                                          New String("@"c, 15) + StringResources.GetCachedString(1276641638),
                                                          New String("@"c, 15) + StringResources.GetCachedString(1276641638),
@@ -409,7 +409,7 @@ Partial Public NotInheritable Class ReportForm3
 
             If _isLoaded = True Then
                 ' The title appends today's date, formatted by Formatacao.CDataBrasil.
-                AppHost.AppSession.PreviewForm.ConfigureSource(StringResources.GetCachedString(1276583842) & Formatacao.CDataBrasil(Today, False, StringResources.GetCachedString(1276649005)), sql, {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276562931), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1277056400), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 40) + StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0S, -1, Nothing, String.Empty, String.Empty)
+                AppHost.AppSession.PrintPreviewForm.ConfigureSource(StringResources.GetCachedString(1276583842) & Formatacao.CDataBrasil(Today, False, StringResources.GetCachedString(1276649005)), sql, {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276562931), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1277056400), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 40) + StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0S, -1, Nothing, String.Empty, String.Empty)
             Else
                 _reportSender.Fill(StringResources.GetCachedString(1276583842) & Formatacao.CDataBrasil(Today, False, StringResources.GetCachedString(1276649005)), sql, {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276562931), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1277056400), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 40) + StringResources.GetCachedString(1276641638)}, True, True, Nothing)
             End If

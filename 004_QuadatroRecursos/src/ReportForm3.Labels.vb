@@ -190,9 +190,9 @@ Partial Public NotInheritable Class ReportForm3
                 For i = 0 To pages.Count - 1
                     ' pages(i) and layouts(i) must be passed as a pair. They stay aligned because
                     ' both lists are only ever changed together.
-                    AppHost.AppSession.PrintPreview.AddPage(pages(i), layouts(i), False, False)
+                    AppHost.AppSession.PrintPreviewForm.AddPage(pages(i), layouts(i), False, False)
                 Next
-                AppHost.AppSession.PrintPreview.UpdateNavigation(0)
+                AppHost.AppSession.PrintPreviewForm.UpdateNavigation(0)
             Else
                 Throw New Exception(StringResources.GetCachedString(1276587339))
             End If
@@ -376,9 +376,9 @@ Partial Public NotInheritable Class ReportForm3
             ' Catch.
             If _isLoaded Then
                 For i = 0 To pages.Count - 1
-                    AppHost.AppSession.PrintPreview.AddPage(pages(i), layouts(i), False, False)
+                    AppHost.AppSession.PrintPreviewForm.AddPage(pages(i), layouts(i), False, False)
                 Next
-                AppHost.AppSession.PrintPreview.UpdateNavigation(0)
+                AppHost.AppSession.PrintPreviewForm.UpdateNavigation(0)
             Else
                 Throw New Exception(StringResources.GetCachedString(1276587339))
             End If

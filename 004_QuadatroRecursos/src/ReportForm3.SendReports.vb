@@ -83,7 +83,7 @@ Partial Public NotInheritable Class ReportForm3
         ' The preview branch and the grid branch must get the same title, SQL and column format
         ' array, so a change to one array must be copied to the other. The counts 22 and 15 set
         ' how many "@" characters come before that format entry.
-        AppHost.AppSession.GetPrintPreviewForm().ConfigureSource(StringResources.Lookup(1276564167), sql,
+        AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.Lookup(1276564167), sql,
           New String() {StringResources.Lookup(1276644140), StringResources.Lookup(1276644140), StringResources.Lookup(1276644140), StringResources.Lookup(1276844944), StringResources.Lookup(1277038934),
                         New String("@"c, 22) & StringResources.Lookup(1276641638), StringResources.Lookup(1276833962), StringResources.Lookup(1276833962), StringResources.Lookup(1276833962),
                         New String("@"c, 15) & StringResources.Lookup(1276641638), StringResources.Lookup(1277051744), StringResources.Lookup(1276149530), StringResources.Lookup(1276149530),
@@ -122,13 +122,13 @@ Partial Public NotInheritable Class ReportForm3
 
   Public Sub PickSecondFilter(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
     With AppHost.AppSession
-      Dim frm As Form = .GetRecordEditorForm5(), status As Boolean
+      Dim frm As Form = .RecordEditorForm5(), status As Boolean
       status = FormStateHelpers.ShowOrActivateForm(frm, False, False, True, True, StringResources.Lookup(1276646232), Nothing, DialogResult.None)
 
       .SetForm(DirectCast(frm, RecordEditorForm5))
       If Not status Then Exit Sub
 
-      AppHost.AppSession.GetRecordEditorForm5().GetCodeTextBox().Text = GetMinValueTextBox().Text
+      AppHost.AppSession.RecordEditorForm5().GetCodeTextBox().Text = GetMinValueTextBox().Text
     End With
   End Sub
 
@@ -228,7 +228,7 @@ Partial Public NotInheritable Class ReportForm3
       sql &= StringResources.Lookup(1276644595) & orderBy
 
       If _isLoaded Then
-        AppHost.AppSession.GetPrintPreviewForm().ConfigureSource(StringResources.Lookup(1276567010), sql,
+        AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.Lookup(1276567010), sql,
           New String() {StringResources.Lookup(1276644140), StringResources.Lookup(1276844944), StringResources.Lookup(1277038934), StringResources.Lookup(1276829242),
                         New String("@"c, 30) & StringResources.Lookup(1276641638), StringResources.Lookup(1276829242), New String("@"c, 20) & StringResources.Lookup(1276641638),
                         StringResources.Lookup(1277051744), StringResources.Lookup(1276830526) & ReportHelper.BuildDelimiterText(True), StringResources.Lookup(1276207130) & ReportHelper.BuildDelimiterText(True)},
@@ -297,7 +297,7 @@ Partial Public NotInheritable Class ReportForm3
       If _isLoaded Then
         ' The page argument is 1 here and -1 in the other reports. The heading text is passed in
         ' place of an empty string.
-        AppHost.AppSession.GetPrintPreviewForm().ConfigureSource(StringResources.Lookup(1276569237), sql,
+        AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.Lookup(1276569237), sql,
           New String() {StringResources.Lookup(1276644140), StringResources.Lookup(1276644140), StringResources.Lookup(1276829242), StringResources.Lookup(1276829242), StringResources.Lookup(1277042342),
                         StringResources.Lookup(1276844944), New String("@"c, 20) & StringResources.Lookup(1276641638), StringResources.Lookup(1276843871) & ReportHelper.BuildDelimiterText(True),
                         StringResources.Lookup(1276843871) & ReportHelper.BuildDelimiterText(True), StringResources.Lookup(1277051744), StringResources.Lookup(1276843871) & ReportHelper.BuildDelimiterText(True),

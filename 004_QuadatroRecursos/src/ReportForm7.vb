@@ -335,7 +335,7 @@ Public NotInheritable Class ReportForm7
         Variavel = StringResources.GetCachedString(1277057477) & Criterio & StringResources.GetCachedString(1276644595) & vHistorico
 
         If Me.printing Then
-            With AppHost.AppSession.GetPrintPreview()
+            With AppHost.AppSession.PrintPreviewForm()
                 .ConfigureSource("Geral.qeOpcoes.Guia.Logs", Variavel,
                      New String() {New String("@"c, 20) & StringResources.GetCachedString(1276641638), New String("@"c, 20) & StringResources.GetCachedString(1276641638), "dd/mm/yyyy", "dd/mm/yyyy"},
                      String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
@@ -544,7 +544,7 @@ Erro:
                 Formatacao.Formata_Data(Me.StartDatePicker.Value, FormatoDatas.Data) &
                 StringResources.GetCachedString(1277059611) & Formatacao.Formata_Data(Me.EndDatePicker.Value, FormatoDatas.Data) & StringResources.GetCachedString(1276644207)
 
-            With AppHost.AppSession.GetPrintPreview()
+            With AppHost.AppSession.PrintPreviewForm()
                 Dim vCabecalho As ReportHelper.ReportHeader = Nothing
 
                 .AddPage(XHtml.GeraHtmlPaginadoTabela(StringResources.GetCachedString(1277059660), vMsg, StringResources.GetCachedString(1277060019), vTextoTot.ToString(),
@@ -800,7 +800,7 @@ Erro:
         ' The HTML is always built, but only a print run adds it as a page.
         If Not Me.printing Then Exit Sub
 
-        AppHost.AppSession.GetPrintPreview().AddPage(vHtml, String.Empty, True, False)
+        AppHost.AppSession.PrintPreviewForm().AddPage(vHtml, String.Empty, True, False)
 
         Exit Sub
 Erro:
@@ -879,7 +879,7 @@ Erro:
         End If
 
         If Me.printing Then
-            With AppHost.AppSession.GetPrintPreview()
+            With AppHost.AppSession.PrintPreviewForm()
                 .ConfigureSource("Geral.qeOpcoes.ListaManual.Logs", Variavel, vFormatos,
                     String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             End With
@@ -904,7 +904,7 @@ Erro:
 
         Dim vCabeçalho1() As String = New String() {New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276858993)}
         If Me.printing Then
-            With AppHost.AppSession.GetPrintPreview()
+            With AppHost.AppSession.PrintPreviewForm()
                 .ConfigureSource("Geral.qeOpcoes.Frase.Despedida", vObs, vCabeçalho1, "vPesquisa:Data;" & Now.ToString,
                     -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             End With

@@ -183,7 +183,7 @@ Partial Public NotInheritable Class ReportForm8
     End Sub
 
     Private Sub RunQuery(ByVal toPrinter As Boolean)
-        ' The Show* methods read printing to choose between registering the query with GetPrintPreview and
+        ' The Show* methods read printing to choose between registering the query with PrintPreviewForm and
         ' filling the grid. It has to be set before any of them run.
         Me.printing = toPrinter
         ' The form stays disabled while a report runs, so a second click cannot start another run.
@@ -321,7 +321,7 @@ Partial Public NotInheritable Class ReportForm8
         End If
 
         ' Print output is finished once here, after the Show* method or page printer has
-        ' configured GetPrintPreview.
+        ' configured PrintPreviewForm.
         If toPrinter Then Call ReportHelper.FinishPrintOutput(Me.printMode, True, False, False, String.Empty, False)
 
         Me.BringToFront()
@@ -378,10 +378,10 @@ Partial Public NotInheritable Class ReportForm8
         If Me.printing Then
             ' The column formats are listed twice, once for printing and once for the grid. Keep
             ' both arrays in step with the columns of the query.
-            Call AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276547809), sql, _
+            Call AppHost.AppSession.PrintPreviewForm.ConfigureSource(StringResources.GetCachedString(1276547809), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), New String("@"c, 20) & StringResources.GetCachedString(1276641638), New String("@"c, 27) & StringResources.GetCachedString(1276641638), New String("@"c, 27) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276547784), StringResources.GetCachedString(1276547784), StringResources.GetCachedString(1276181513)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
-            ' When printing, the query is only registered with GetPrintPreview, and the grid keeps its
+            ' When printing, the query is only registered with PrintPreviewForm, and the grid keeps its
             ' previous contents.
             Exit Sub
         End If
@@ -681,7 +681,7 @@ Sair:
                 ' AddPage receives the page twice: plain, and with the printer's Compactado prefix
                 ' in front.
                 printer = New Impressao.TextPrinterEsc(CType(ReportHelper.IsTextPrintEnabled(AppSession.DefaultPrinter.DeviceName), Impressao.TextPrinterEsc.PadroesImpressaoModoTexto))
-                Call AppHost.AppSession.GetPrintPreview.AddPage(pageText, printer.Compactado & pageText, True, False)
+                Call AppHost.AppSession.PrintPreviewForm.AddPage(pageText, printer.Compactado & pageText, True, False)
                 pageText = String.Empty
                 lineCount = 0
                 pageNumber += 1
@@ -832,7 +832,7 @@ Sair:
                            New String("-"c, 134) & StringResources.GetCachedString(1276207630) & Space(94) & StringResources.GetCachedString(1276210983) & _
                            New String("-"c, 134) & StringResources.GetCachedString(1276644135) & pageText
                 printer = New Impressao.TextPrinterEsc(CType(ReportHelper.IsTextPrintEnabled(AppSession.DefaultPrinter.DeviceName), Impressao.TextPrinterEsc.PadroesImpressaoModoTexto))
-                Call AppHost.AppSession.GetPrintPreview.AddPage(pageText, printer.Compactado & pageText, True, False)
+                Call AppHost.AppSession.PrintPreviewForm.AddPage(pageText, printer.Compactado & pageText, True, False)
                 pageText = String.Empty
                 lineCount = 0
                 pageNumber += 1
@@ -905,7 +905,7 @@ Sair:
         sql = sql & StringResources.GetCachedString(1276644595) & checkedItems
 
         If Me.printing Then
-            Call AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276549368), sql, _
+            Call AppHost.AppSession.PrintPreviewForm.ConfigureSource(StringResources.GetCachedString(1276549368), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276216808), StringResources.GetCachedString(1276549169), StringResources.GetCachedString(1276549182), StringResources.GetCachedString(1276549182), StringResources.GetCachedString(1276549137)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
@@ -1003,7 +1003,7 @@ Sair:
         If Me.printing Then
             ' The title names the account code and description when one is entered, and uses a
             ' fixed text otherwise.
-            Call AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276551623) & If(Val(Me.FourthCode.Text) = 0, StringResources.GetCachedString(1276551470), StringResources.GetCachedString(1276645193) & Val(Me.FourthCode.Text) & StringResources.GetCachedString(1276645201) & Me.FourthDescription.Text), sql, _
+            Call AppHost.AppSession.PrintPreviewForm.ConfigureSource(StringResources.GetCachedString(1276551623) & If(Val(Me.FourthCode.Text) = 0, StringResources.GetCachedString(1276551470), StringResources.GetCachedString(1276645193) & Val(Me.FourthCode.Text) & StringResources.GetCachedString(1276645201) & Me.FourthDescription.Text), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276829242), StringResources.GetCachedString(1276551424), New String("@"c, 30) & StringResources.GetCachedString(1276641638), New String("@"c, 20) & StringResources.GetCachedString(1276641638), New String("@"c, 20) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276680204), New String("@"c, 12) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276843871) & ReportHelper.BuildDelimiterText(True), StringResources.GetCachedString(1276676439)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
@@ -1077,7 +1077,7 @@ Sair:
         sql = sql & StringResources.GetCachedString(1276644595) & checkedItems
 
         If Me.printing Then
-            Call AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276554448), sql, _
+            Call AppHost.AppSession.PrintPreviewForm.ConfigureSource(StringResources.GetCachedString(1276554448), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276551424), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276547784), StringResources.GetCachedString(1276547784), StringResources.GetCachedString(1276547784)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
@@ -1124,7 +1124,7 @@ Sair:
         sql = sql & StringResources.GetCachedString(1276644595) & checkedItems
 
         If Me.printing Then
-            Call AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276553809), sql, _
+            Call AppHost.AppSession.PrintPreviewForm.ConfigureSource(StringResources.GetCachedString(1276553809), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), New String("@"c, 20) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276547784)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub
@@ -1161,7 +1161,7 @@ Sair:
         sql = sql & StringResources.GetCachedString(1276644595) & checkedItems
 
         If Me.printing Then
-            Call AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276554043), sql, _
+            Call AppHost.AppSession.PrintPreviewForm.ConfigureSource(StringResources.GetCachedString(1276554043), sql, _
                 New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276858993), New String("@"c, 20) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276848256), StringResources.GetCachedString(1276881001)}, _
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Exit Sub

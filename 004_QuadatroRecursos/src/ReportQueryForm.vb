@@ -341,7 +341,7 @@ Handles MyBase.Load
         If emitirRelatorio Then
             ' The name, command and twelve column entries match the Fill call below, so change
             ' both together.
-            AppHost.AppSession.GetPrintPreview.ConfigureSource(StringResources.GetCachedString(1276302604) & If(porFornecedor, StringResources.GetCachedString(1276302708), String.Empty), comando,
+            AppHost.AppSession.PrintPreviewForm.ConfigureSource(StringResources.GetCachedString(1276302604) & If(porFornecedor, StringResources.GetCachedString(1276302708), String.Empty), comando,
                 New String() {StringResources.GetCachedString(1276858993),
                     StringResources.GetCachedString(1277050649),
                     New String("@"c, 10) & StringResources.GetCachedString(1276641638),

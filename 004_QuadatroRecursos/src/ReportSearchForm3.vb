@@ -333,7 +333,7 @@ Public Class ReportSearchForm3
         sql = StringResources.GetCachedString(1277054833) & criteria & StringResources.GetCachedString(1276644595) & orderBy
         ' A print run stops after configuring the preview and never touches the grid.
         If PermitePesquisaAnalitica Then
-            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
             preview.ConfigureSource(StringResources.GetCachedString(1277054031), sql,
                 New String() {StringResources.GetCachedString(1276858993), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276858993), New String("@"c, 40) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277054351)},
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
@@ -359,7 +359,7 @@ L0:
         orderBy = FormStateHelpers.JoinCheckedItemNames(ResultListView, True, String.Empty)
         sql = StringResources.GetCachedString(1277054363) & criteria & StringResources.GetCachedString(1276644595) & orderBy
         If PermitePesquisaAnalitica Then
-            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
             preview.ConfigureSource(StringResources.GetCachedString(1277053646), sql,
                 New String() {StringResources.GetCachedString(1276858993), StringResources.GetCachedString(1276858993), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276858993), New String("@"c, 40) & StringResources.GetCachedString(1276641638), New String("@"c, 10) & StringResources.GetCachedString(1276641638)},
                 String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
@@ -429,7 +429,7 @@ L0:
             If(detailed, StringResources.GetCachedString(1277056400), StringResources.GetCachedString(1276641573))}
         Dim title, header As String
         If PermitePesquisaAnalitica Then
-            Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+            Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
             title = StringResources.GetCachedString(1277056481)
             ' Text mode gets no header. HTML wraps the customer line in extra markup and uses HTML
             ' breaks between lines where other modes use a plain token.
@@ -674,7 +674,7 @@ L0:
             StringResources.GetCachedString(1277049659) & AppSession.Session.FieldValues.GetAddressLoader().GetAddressMemo(CInt(Val(FilterTextBox.Text)), EnderecoService.TipoEntidade.Cliente, EnderecoService.TipoRegistro.Principal, False, True) &
             StringResources.GetCachedString(1277058201) & FormatReferenceDate(StringResources.GetCachedString(1276643175), StringResources.GetCachedString(1277040814))
         tableStyle = StringResources.GetCachedString(1277058292)
-        Dim preview As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+        Dim preview As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
         Dim html As String = NORRARA.XHtml.GeraHtmlPaginadoTabela(title, String.Empty, columnHeaders, rows.ToString(),
             ReportHelper.BuildReportHeader(title, subtitle, True, -1, True, True, True, False, False, Nothing),
             columnCount, True, False, tableStyle, 8, String.Empty, String.Empty,

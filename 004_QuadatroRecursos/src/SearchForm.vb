@@ -169,7 +169,7 @@ Public NotInheritable Class SearchForm
         vParametro = New String() {"Contas a Receber", "-", "Emissão", "-", New String("@"c, 40) & "Cliente", "Título", "Valor"}
 
         If vImpressaoAutomatica Then
-            Call AppHost.AppSession.GetPrintPreview().ConfigureSource("Contas a Receber", vSqlExec, vParametro, String.Empty, -1, False, False, True, 0, -1, AddressOf Log_RelatorioOk, String.Empty, String.Empty)
+            Call AppHost.AppSession.PrintPreviewForm().ConfigureSource("Contas a Receber", vSqlExec, vParametro, String.Empty, -1, False, False, True, 0, -1, AddressOf Log_RelatorioOk, String.Empty, String.Empty)
 
         Else
             Call vRelDinamico.Fill("Contas a Receber", vSqlExec, vParametro, True, True, AddressOf Log_RelatorioOk)

@@ -521,7 +521,7 @@ Partial Public NotInheritable Class SearchForm4
                     builder = New ReportBuilder3
 
                     'Configuracao da impressao
-                    AppHost.AppSession.GetPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Automatico, True)
+                    AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Automatico, True)
 
                     'Faz a impressao dos dados
                     AppSession.ProgressPopup.Show(lastPage - firstPage, String.Empty, String.Empty, True, True)
@@ -535,7 +535,7 @@ Partial Public NotInheritable Class SearchForm4
                         Dim backText As String = builder.BuildTextReport(Me.SearchKeyTextBox.Text, i, True)
 
                         'Vai imprimindo os dados
-                        If pageText.Length > 0 Then AppHost.AppSession.GetPreviewForm().AddPage(pageText, backText, True, False)
+                        If pageText.Length > 0 Then AppHost.AppSession.PrintPreviewForm().AddPage(pageText, backText, True, False)
 
                         AppSession.ProgressPopup.Update(-1, String.Empty, False)
                     Next i
@@ -558,7 +558,7 @@ Partial Public NotInheritable Class SearchForm4
                 builder = New ReportBuilder3
 
                 'Configuracao da impressao
-                AppHost.AppSession.GetPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
+                AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
 
                 'Faz a impressao dos dados
                 AppSession.ProgressPopup.Show(lastPage - firstPage, String.Empty, String.Empty, True, True)
@@ -569,7 +569,7 @@ Partial Public NotInheritable Class SearchForm4
                     content = builder.BuildHtmlReport(Me.SearchKeyTextBox.Text, i)
 
                     'Vai imprimindo os dados
-                    If Not Trim(content) = String.Empty Then AppHost.AppSession.GetPreviewForm().AddPage(content, String.Empty, True, False)
+                    If Not Trim(content) = String.Empty Then AppHost.AppSession.PrintPreviewForm().AddPage(content, String.Empty, True, False)
 
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next i
@@ -586,7 +586,7 @@ Partial Public NotInheritable Class SearchForm4
                 builder = New ReportBuilder3
 
                 'Configuracao da impressao
-                AppHost.AppSession.GetPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
+                AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
 
                 'Faz a impressao dos dados
                 AppSession.ProgressPopup.Show(lastPage - firstPage, String.Empty, String.Empty, True, True)
@@ -597,7 +597,7 @@ Partial Public NotInheritable Class SearchForm4
                     content = builder.BuildListingHtml(Me.SearchKeyTextBox.Text, i)
 
                     'Vai imprimindo os dados
-                    If Not Trim(content) = String.Empty Then AppHost.AppSession.GetPreviewForm().AddPage(content, String.Empty, True, False)
+                    If Not Trim(content) = String.Empty Then AppHost.AppSession.PrintPreviewForm().AddPage(content, String.Empty, True, False)
 
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next i
@@ -614,7 +614,7 @@ Partial Public NotInheritable Class SearchForm4
                 builder = New ReportBuilder3
 
                 'Configuracao da impressao
-                AppHost.AppSession.GetPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
+                AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
 
                 'Faz a impressao dos dados
                 AppSession.ProgressPopup.Show(lastPage - firstPage, String.Empty, String.Empty, True, True)
@@ -626,7 +626,7 @@ Partial Public NotInheritable Class SearchForm4
                     content = builder.BuildRecordHtml(Me.SearchKeyTextBox.Text, i, printMode = 5)
 
                     'Vai imprimindo os dados
-                    If Not Trim(content) = String.Empty Then AppHost.AppSession.GetPreviewForm().AddPage(content, String.Empty, True, False)
+                    If Not Trim(content) = String.Empty Then AppHost.AppSession.PrintPreviewForm().AddPage(content, String.Empty, True, False)
 
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next i
@@ -643,7 +643,7 @@ Partial Public NotInheritable Class SearchForm4
                 builder = New ReportBuilder3
 
                 'Configuracao da impressao
-                AppHost.AppSession.GetPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
+                AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
 
                 'Faz a impressao dos dados
                 AppSession.ProgressPopup.Show(lastPage - firstPage, String.Empty, String.Empty, True, True)
@@ -654,7 +654,7 @@ Partial Public NotInheritable Class SearchForm4
                     content = builder.BuildRecordPage(Me.SearchKeyTextBox.Text, i)
 
                     'Vai imprimindo os dados
-                    If Not Trim(content) = String.Empty Then AppHost.AppSession.GetPreviewForm().AddPage(content, String.Empty, True, False)
+                    If Not Trim(content) = String.Empty Then AppHost.AppSession.PrintPreviewForm().AddPage(content, String.Empty, True, False)
 
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next i
@@ -671,7 +671,7 @@ Partial Public NotInheritable Class SearchForm4
                 builder = New ReportBuilder3
 
                 'Configuracao da impressao
-                AppHost.AppSession.GetPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
+                AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
 
                 'Faz a impressao dos dados
                 AppSession.ProgressPopup.Show(lastPage - firstPage, String.Empty, String.Empty, True, True)
@@ -682,7 +682,7 @@ Partial Public NotInheritable Class SearchForm4
                     content = builder.BuildHtmlReport(Me.SearchKeyTextBox.Text, i, True)
 
                     'Vai imprimindo os dados
-                    If Not Trim(content) = String.Empty Then AppHost.AppSession.GetPreviewForm().AddPage(content, String.Empty, True, False)
+                    If Not Trim(content) = String.Empty Then AppHost.AppSession.PrintPreviewForm().AddPage(content, String.Empty, True, False)
 
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next i
@@ -699,7 +699,7 @@ Partial Public NotInheritable Class SearchForm4
                 builder = New ReportBuilder3
 
                 'Configuracao da impressao
-                AppHost.AppSession.GetPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
+                AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
 
                 'Faz a impressao dos dados
                 AppSession.ProgressPopup.Show(lastPage - firstPage, String.Empty, String.Empty, True, True)
@@ -710,7 +710,7 @@ Partial Public NotInheritable Class SearchForm4
                     content = builder.BuildStatementPage(Me.SearchKeyTextBox.Text, i)
 
                     'Vai imprimindo os dados
-                    If Not Trim(content) = String.Empty Then AppHost.AppSession.GetPreviewForm().AddPage(content, String.Empty, True, False)
+                    If Not Trim(content) = String.Empty Then AppHost.AppSession.PrintPreviewForm().AddPage(content, String.Empty, True, False)
 
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next i
@@ -727,7 +727,7 @@ Partial Public NotInheritable Class SearchForm4
                 builder = New ReportBuilder3
 
                 'Configuracao da impressao
-                AppHost.AppSession.GetPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
+                AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
 
                 'Faz a impressao dos dados
                 AppSession.ProgressPopup.Show(lastPage - firstPage, String.Empty, String.Empty, True, True)
@@ -738,7 +738,7 @@ Partial Public NotInheritable Class SearchForm4
                     content = builder.BuildDetailedPage(Me.SearchKeyTextBox.Text, i)
 
                     'Vai imprimindo os dados
-                    If Not Trim(content) = String.Empty Then AppHost.AppSession.GetPreviewForm().AddPage(content, String.Empty, True, False)
+                    If Not Trim(content) = String.Empty Then AppHost.AppSession.PrintPreviewForm().AddPage(content, String.Empty, True, False)
 
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next i
@@ -755,7 +755,7 @@ Partial Public NotInheritable Class SearchForm4
                 builder = New ReportBuilder3
 
                 'Configuracao da impressao
-                AppHost.AppSession.GetPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
+                AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
 
                 'Faz a impressao dos dados
                 AppSession.ProgressPopup.Show(lastPage - firstPage, String.Empty, String.Empty, True, True)
@@ -766,7 +766,7 @@ Partial Public NotInheritable Class SearchForm4
                     content = builder.BuildReceiptHtml(Me.SearchKeyTextBox.Text, i)
 
                     'Vai imprimindo os dados
-                    If Not Trim(content) = String.Empty Then AppHost.AppSession.GetPreviewForm().AddPage(content, String.Empty, True, False)
+                    If Not Trim(content) = String.Empty Then AppHost.AppSession.PrintPreviewForm().AddPage(content, String.Empty, True, False)
 
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next i
@@ -783,7 +783,7 @@ Partial Public NotInheritable Class SearchForm4
                 builder = New ReportBuilder3
 
                 'Configuracao da impressao
-                AppHost.AppSession.GetPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
+                AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Manual, True)
 
                 'Faz a impressao dos dados
                 AppSession.ProgressPopup.Show(lastPage - firstPage, String.Empty, String.Empty, True, True)
@@ -794,7 +794,7 @@ Partial Public NotInheritable Class SearchForm4
                     content = builder.BuildHtmlReport2(Me.SearchKeyTextBox.Text, i)
 
                     'Vai imprimindo os dados
-                    If Not Trim(content) = String.Empty Then AppHost.AppSession.GetPreviewForm().AddPage(content, String.Empty, True, False)
+                    If Not Trim(content) = String.Empty Then AppHost.AppSession.PrintPreviewForm().AddPage(content, String.Empty, True, False)
 
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next i

@@ -326,8 +326,8 @@ Partial Public NotInheritable Class SelectionForm
                             If Trim(sg_DocumentoPDF) <> String.Empty Then
                                 ' The copy count is read again for every page. Non-numeric text
                                 ' gives 0, and CInt rounds halves to even, so "2.5" gives 2.
-                                AppHost.AppSession.GetPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
-                                AppHost.AppSession.GetPreviewForm().AddPage(sg_DocumentoPDF, String.Empty, True, False)
+                                AppHost.AppSession.PrintPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
+                                AppHost.AppSession.PrintPreviewForm().AddPage(sg_DocumentoPDF, String.Empty, True, False)
                             End If '05/02/2016:: FIM
                             AppSession.ProgressPopup.Update(-1, String.Empty, False)
                         Next
@@ -343,8 +343,8 @@ Partial Public NotInheritable Class SelectionForm
                             sg_DocumentoPDF = tl.BuildHtmlReport(i, bo_RelDescriminarAguaEsgoto, bo_RelSubCategoria, bo_ForcarAtualizacao, bo_TrazerDeducaoSubCategorias, bo_ImprimirCodigoDebitoAutomatico)
 
                             If Trim(sg_DocumentoPDF) <> String.Empty Then
-                                AppHost.AppSession.GetPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
-                                AppHost.AppSession.GetPreviewForm().AddPage(sg_DocumentoPDF, String.Empty, True, False)
+                                AppHost.AppSession.PrintPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
+                                AppHost.AppSession.PrintPreviewForm().AddPage(sg_DocumentoPDF, String.Empty, True, False)
                             End If '05/02/2016:: FIM
                             AppSession.ProgressPopup.Update(-1, String.Empty, False)
                         Next
@@ -366,8 +366,8 @@ Partial Public NotInheritable Class SelectionForm
                                              bo_TrazerDeducaoSubCategorias, bo_ImprimirCodigoDebitoAutomatico)
 
                     If Trim(sg_DocumentoPDF) <> String.Empty Then
-                        AppHost.AppSession.GetPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
-                        AppHost.AppSession.GetPreviewForm().AddPage(sg_DocumentoPDF, String.Empty, True, False)
+                        AppHost.AppSession.PrintPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
+                        AppHost.AppSession.PrintPreviewForm().AddPage(sg_DocumentoPDF, String.Empty, True, False)
                     End If '05/02/2016:: FIM
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next
@@ -387,8 +387,8 @@ Partial Public NotInheritable Class SelectionForm
                                              bo_TrazerDeducaoSubCategorias, bo_ImprimirCodigoDebitoAutomatico)
 
                     If Trim(sg_DocumentoPDF) <> String.Empty Then
-                        AppHost.AppSession.GetPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
-                        AppHost.AppSession.GetPreviewForm().AddPage(sg_DocumentoPDF, String.Empty, True, False)
+                        AppHost.AppSession.PrintPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
+                        AppHost.AppSession.PrintPreviewForm().AddPage(sg_DocumentoPDF, String.Empty, True, False)
                     End If '05/02/2016:: FIM
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next
@@ -408,8 +408,8 @@ Partial Public NotInheritable Class SelectionForm
                                              bo_TrazerDeducaoSubCategorias, bo_ImprimirCodigoDebitoAutomatico)
 
                     If Trim(sg_DocumentoPDF) <> String.Empty Then
-                        AppHost.AppSession.GetPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
-                        AppHost.AppSession.GetPreviewForm().AddPage(sg_DocumentoPDF, String.Empty, True, False)
+                        AppHost.AppSession.PrintPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
+                        AppHost.AppSession.PrintPreviewForm().AddPage(sg_DocumentoPDF, String.Empty, True, False)
                     End If '05/02/2016:: FIM
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next
@@ -424,8 +424,8 @@ Partial Public NotInheritable Class SelectionForm
 
                     sg_DocumentoPDF = tl.BuildPaginatedReport(i, bo_RelTabelaValores, bo_RelCodigoBarra, bo_RelHistoricoConsumo, bo_RelAtrasoNaoRecebidoAnterior, bo_RelNotaDebito, bo_RelAtrasoNaoRecebidoAvencer, bo_RelDescriminarAguaEsgoto, bo_RelSubCategoria, bo_RelGrupamento, bo_AplicarCorNaoRecebido, bo_ValoresUnicosDaSubcategoria, bo_TrazerZerosImpressao, bo_TrazerTotalizadorImovel, bo_TrazerTotalizadorAgrupamento, bo_TrazerDeducaoSubCategorias, bo_ImprimirCodigoDebitoAutomatico)
                     If Trim(sg_DocumentoPDF) <> String.Empty Then
-                        AppHost.AppSession.GetPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
-                        AppHost.AppSession.GetPreviewForm().AddPage(sg_DocumentoPDF, String.Empty, True, False)
+                        AppHost.AppSession.PrintPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
+                        AppHost.AppSession.PrintPreviewForm().AddPage(sg_DocumentoPDF, String.Empty, True, False)
                     End If '05/02/2016:: FIM
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next
@@ -443,8 +443,8 @@ Partial Public NotInheritable Class SelectionForm
                     ' the True build is passed as the second argument to AddPage.
                     sg_DocumentoPDF = tl.BuildReport(i, False, bo_RelTabelaValores, bo_RelCodigoBarra, bo_RelHistoricoConsumo, bo_RelAtrasoNaoRecebidoAnterior, bo_RelNotaDebito, bo_RelAtrasoNaoRecebidoAvencer, bo_RelDescriminarAguaEsgoto, bo_RelSubCategoria, bo_RelGrupamento, bo_AplicarCorNaoRecebido, bo_TituloFigura, bo_ValoresUnicosDaSubcategoria, bo_TrazerZerosImpressao, bo_TrazerDeducaoSubCategorias, bo_ImprimirCodigoDebitoAutomatico)
                     If Trim(sg_DocumentoPDF) <> String.Empty Then
-                        AppHost.AppSession.GetPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
-                        AppHost.AppSession.GetPreviewForm().AddPage(sg_DocumentoPDF, tl.BuildReport(i, True, bo_RelTabelaValores, bo_RelCodigoBarra, bo_RelHistoricoConsumo, bo_RelAtrasoNaoRecebidoAnterior, bo_RelNotaDebito, bo_RelAtrasoNaoRecebidoAvencer, bo_RelDescriminarAguaEsgoto, bo_RelSubCategoria, bo_RelGrupamento, bo_AplicarCorNaoRecebido, bo_TituloFigura, bo_ValoresUnicosDaSubcategoria, bo_TrazerZerosImpressao, bo_TrazerDeducaoSubCategorias, bo_ImprimirCodigoDebitoAutomatico), True, False)
+                        AppHost.AppSession.PrintPreviewForm().CopyCount = CInt(Val(GetComplementTextBox().Text))
+                        AppHost.AppSession.PrintPreviewForm().AddPage(sg_DocumentoPDF, tl.BuildReport(i, True, bo_RelTabelaValores, bo_RelCodigoBarra, bo_RelHistoricoConsumo, bo_RelAtrasoNaoRecebidoAnterior, bo_RelNotaDebito, bo_RelAtrasoNaoRecebidoAvencer, bo_RelDescriminarAguaEsgoto, bo_RelSubCategoria, bo_RelGrupamento, bo_AplicarCorNaoRecebido, bo_TituloFigura, bo_ValoresUnicosDaSubcategoria, bo_TrazerZerosImpressao, bo_TrazerDeducaoSubCategorias, bo_ImprimirCodigoDebitoAutomatico), True, False)
                     End If '05/02/2016:: FIM
                     AppSession.ProgressPopup.Update(-1, String.Empty, False)
                 Next

@@ -315,14 +315,14 @@ Partial Public NotInheritable Class SelectionForm
             Case StringResources.GetCachedString(1276646325)
 
                 formHost = AppHost.AppSession
-                targetForm = formHost.GetProductForm()
+                targetForm = formHost.ProductForm()
                 opened = FormStateHelpers.ShowOrActivateForm(targetForm, False, False, True, True, StringResources.GetCachedString(1276646325), 0, formResult)
                 formHost.SetForm(CType(targetForm, ProductForm))
                 If opened Then
                     ' The form opens for any row. Row data is copied only when both row and col
                     ' are valid, and col defaults to -1.
                     If (row >= 0) And (col >= 0) Then
-                        AppHost.AppSession.GetProductForm().PhoneBox().Text = Me.GetResultsGrid().TextMatrix(row, 0)
+                        AppHost.AppSession.ProductForm().PhoneBox().Text = Me.GetResultsGrid().TextMatrix(row, 0)
                     End If
                 End If
 
@@ -356,14 +356,14 @@ Partial Public NotInheritable Class SelectionForm
             Case StringResources.GetCachedString(1276673354)
 
                 formHost = AppHost.AppSession
-                targetForm = formHost.GetItemEntryForm()
+                targetForm = formHost.ItemEntryForm()
                 opened = FormStateHelpers.ShowOrActivateForm(targetForm, False, False, True, True, StringResources.GetCachedString(1276646392), 0, formResult)
                 formHost.SetForm(CType(targetForm, ItemEntryForm))
                 If opened Then
                     ' The complement text is passed even when no row is selected.
-                    AppHost.AppSession.GetItemEntryForm().ItemCodeBox().Text = Me.GetComplementTextBox().Text
+                    AppHost.AppSession.ItemEntryForm().ItemCodeBox().Text = Me.GetComplementTextBox().Text
                     If (row >= 0) And (col >= 0) Then
-                        AppHost.AppSession.GetItemEntryForm().CodeBox().Text = Me.GetResultsGrid().TextMatrix(row, 0)
+                        AppHost.AppSession.ItemEntryForm().CodeBox().Text = Me.GetResultsGrid().TextMatrix(row, 0)
                     End If
                 End If
 
@@ -627,7 +627,7 @@ Partial Public NotInheritable Class SelectionForm
         Dim opened As Boolean
 
         formHost = AppHost.AppSession
-        targetForm = formHost.GetRecordEntryForm()
+        targetForm = formHost.RecordEntryForm()
         opened = FormStateHelpers.ShowOrActivateForm(targetForm, False, False, True, True, StringResources.GetCachedString(1276647365), 0, formResult)
         formHost.SetForm(CType(targetForm, RecordEntryForm))
         If opened Then
@@ -636,7 +636,7 @@ Partial Public NotInheritable Class SelectionForm
             Me.SetFilterComboBox(filterCombo)
             ' The record entry form receives the selected price table id only when it is nonzero.
             If Val(itemKey) <> 0 Then
-                Dim entryCodeBox As NORRARA.Visual.TextBox = AppHost.AppSession.GetRecordEntryForm().CodeBox()
+                Dim entryCodeBox As NORRARA.Visual.TextBox = AppHost.AppSession.RecordEntryForm().CodeBox()
                 filterCombo = Me.GetFilterComboBox()
                 itemKey = NORRARA.Visual.Forms.ItemData(filterCombo, -1)
                 Me.SetFilterComboBox(filterCombo)

@@ -403,7 +403,7 @@ Partial Public NotInheritable Class SettingsForm
             LoadMailSettings()
             ' Reinitialisation happens only when a flagged module switch changed.
             If deControle Then
-                AppHost.AppSession.GetInstance().Initialize(True)
+                AppHost.AppSession.MainWindow().Initialize(True)
             End If
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()

@@ -34,19 +34,19 @@ errHandler:
 
         ' The preview is shared, so it is hidden and cleared here; otherwise pages from an earlier
         ' run would carry over.
-        AppHost.AppSession.GetPrintPreview().Hide()
-        AppHost.AppSession.GetPrintPreview().ClearPages()
+        AppHost.AppSession.PrintPreviewForm().Hide()
+        AppHost.AppSession.PrintPreviewForm().ClearPages()
 
         If isRtf Then
             ' Landscape is used only when the second print mode is selected; anything else
             ' prints in portrait.
             If 1 = Me.PrintModeCombo.SelectedIndex Then
-                AppHost.AppSession.GetPrintPreview().Initialize(NORRARA.Visual.ModosImpressao.Landscape, True)
+                AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Landscape, True)
             Else
-                AppHost.AppSession.GetPrintPreview().Initialize(NORRARA.Visual.ModosImpressao.Portrait, True)
+                AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Portrait, True)
             End If
         Else
-            AppHost.AppSession.GetPrintPreview().Initialize(NORRARA.Visual.ModosImpressao.Portrait, True)
+            AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Portrait, True)
         End If
 
         Dim commandCount As Integer
@@ -54,7 +54,7 @@ errHandler:
         If isRtf Then
             ' hasText is False only when the RTF source reports nothing to print; on the SQL path
             ' it stays True.
-            hasText = AppHost.AppSession.GetPrintPreview().ConfigureSource("Landscape", scriptText, Nothing, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            hasText = AppHost.AppSession.PrintPreviewForm().ConfigureSource("Landscape", scriptText, Nothing, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             If Not Geral.MsgBox_Pergunta("Pretende Avançar Com a Execução do Código SQL", MsgBoxStyle.OkOnly, String.Empty) Then
                 Me.Enabled = True
@@ -77,12 +77,12 @@ errHandler:
                 resultMessage = "SQL Falhou A Seguinte Alteração: " & vbNewLine & New String("-"c, 134) & vbNewLine & resultMessage
             End If
 
-            AppHost.AppSession.GetPrintPreview().Initialize(NORRARA.Visual.ModosImpressao.Portrait, True)
-            AppHost.AppSession.GetPrintPreview().AddPage(resultMessage, resultMessage, True, False)
+            AppHost.AppSession.PrintPreviewForm().Initialize(NORRARA.Visual.ModosImpressao.Portrait, True)
+            AppHost.AppSession.PrintPreviewForm().AddPage(resultMessage, resultMessage, True, False)
         End If
         ' With no pages the preview is released without being shown, and the warning appears only
         ' if hasText is True.
-        If AppHost.AppSession.GetPrintPreview()._pageCount <= 0 Then
+        If AppHost.AppSession.PrintPreviewForm()._pageCount <= 0 Then
             AppHost.AppSession.ReleasePrintPreview(Nothing)
             If hasText Then
                 Geral.MsgBox("Sem texto para imprimir" & vbCrLf & "Verifique se o programa imprime na impressora predefinida", MsgBoxStyle.Information, String.Empty)
@@ -93,9 +93,9 @@ errHandler:
             Exit Sub
         End If
 
-        AppHost.AppSession.GetPrintPreview().UpdateNavigation(0)
+        AppHost.AppSession.PrintPreviewForm().UpdateNavigation(0)
 
-        AppHost.AppSession.GetPrintPreview().ShowDialog()
+        AppHost.AppSession.PrintPreviewForm().ShowDialog()
         AppHost.AppSession.ReleasePrintPreview(Nothing)
 
         Me.Enabled = True

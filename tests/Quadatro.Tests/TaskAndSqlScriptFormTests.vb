@@ -38,7 +38,7 @@ Public Class TaskAndSqlScriptFormTests
             tela.Initialize(True)
             tela.PrintModeCombo.SelectedIndex = 1
             tela.ScriptBox.Text = "{\rtf1 Teste de impressao}"
-            Dim previa As PrintPreviewForm = AppHost.AppSession.GetPrintPreview()
+            Dim previa As PrintPreviewForm = AppHost.AppSession.PrintPreviewForm()
             Caixas(Sub() GetType(SqlScriptForm).GetMethod("RunButton_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tela, {tela.RunButton, EventArgs.Empty}))
             Dim modo As Object = GetType(PrintPreviewForm).GetField("_printMode", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(previa)
             Assert.Equal(NORRARA.Visual.ModosImpressao.Landscape, CType(modo, NORRARA.Visual.ModosImpressao))
