@@ -55,10 +55,6 @@ Partial Friend NotInheritable Class AppHost
             My.Forms.MainForm = value
         End Sub
 
-        Public Function GetOpenWindows() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
         Public Function GetAboutForm() As AboutForm
             Return My.Forms.AboutForm
         End Function
@@ -66,11 +62,6 @@ Partial Friend NotInheritable Class AppHost
         Public Sub SetAboutForm(ByVal value As AboutForm)
             My.Forms.AboutForm = value
         End Sub
-
-        ''' <summary>The print preview window.</summary>
-        Public Function GetPrintPreview() As PrintPreviewForm
-            Return My.Forms.PrintPreviewForm
-        End Function
 
         Public Sub ReleasePrintPreview(ByVal value As PrintPreviewForm)
             My.Forms.PrintPreviewForm = value
@@ -82,31 +73,13 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        Public Function GetInstance() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
         ' Names the finance screens use for forms of My.Forms.
-
-        ''' <summary>The print preview (QueryForm8's reports fill it).</summary>
-        Public Function GetPrintPreviewForm() As PrintPreviewForm
-            Return My.Forms.PrintPreviewForm
-        End Function
 
         Public ReadOnly Property PrintPreviewForm As PrintPreviewForm
             Get
                 Return My.Forms.PrintPreviewForm
             End Get
         End Property
-
-        ''' <summary>The main window, which keeps the list of open windows (ContractForm2, RateCalculatorForm).</summary>
-        Public Function GetWindowRegistry() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function ScreenTracker() As MainForm
-            Return My.Forms.MainForm
-        End Function
 
         Public ReadOnly Property ProductForm As ProductForm
             Get
@@ -134,9 +107,6 @@ Partial Friend NotInheritable Class AppHost
 
         ' Names the stock, product and item selection screens use. Names no class of the sources answers
         ' to (the members the code uses on them fit no form) fail with NotSupportedException when used.
-        Public Function GetPreviewForm() As PrintPreviewForm
-            Return My.Forms.PrintPreviewForm
-        End Function
 
         Public Property AddressForm() As AddressForm
             Get
@@ -233,10 +203,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Function GetItemEntryForm() As ItemEntryForm
-            Return My.Forms.ItemEntryForm
-        End Function
-
         Public Property RecordPickerForm() As Object
             Get
                 Throw New NotSupportedException("AppHost.AppSession.RecordPickerForm: no class in the sources answers to this name")
@@ -296,16 +262,6 @@ Partial Friend NotInheritable Class AppHost
                 Throw New NotSupportedException("AppHost.AppSession.vla: no class in the sources answers to this name")
             End Get
         End Property
-
-        ''' <summary>The main window (its list of open windows).</summary>
-        Public Function WindowRegistry() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        ''' <summary>The main window (its list of open windows).</summary>
-        Public Function UserPermissions() As MainForm
-            Return My.Forms.MainForm
-        End Function
 
         Public Property RecordForm9() As RecordForm9
             Get
@@ -388,11 +344,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        ''' <summary>The main window (its list of open windows).</summary>
-        Public Function GetWindowList() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
         Public Function GetRecordForm9() As RecordForm9
             Return My.Forms.RecordForm9
         End Function
@@ -401,31 +352,8 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.RecordForm12
         End Function
 
-        Public Function GetRecordEntryForm() As RecordEntryForm
-            Return My.Forms.RecordEntryForm
-        End Function
-
         Public Function GetRecordEditForm7() As RecordEditForm7
             Return My.Forms.RecordEditForm7
-        End Function
-
-        Public Function GetProductForm() As ProductForm
-            Return My.Forms.ProductForm
-        End Function
-
-        ''' <summary>The main window (its list of open windows).</summary>
-        Public Function GetMainForm() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        ''' <summary>The main window (its list of open windows).</summary>
-        Public Function GetFormRegistry() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        ''' <summary>The main window (its list of open windows).</summary>
-        Public Function FormRegistry() As MainForm
-            Return My.Forms.MainForm
         End Function
 
         Public Property CustomerForm() As CustomerForm
@@ -460,7 +388,7 @@ Partial Friend NotInheritable Class AppHost
         Public Sub Finish(ByVal value As Object)
         End Sub
 
-        ' Names the report engine uses for the print preview: GetPrintPreview() is the preview the
+        ' Names the report engine uses for the print preview: PrintPreviewForm is the preview the
         ' report builders add pages to (AddPage, ConfigureSource: PrintPreviewForm's members);
         ' ClosePreview(Nothing) drops the preview's default instance, as ReleasePrintPreview.
 
@@ -490,8 +418,8 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.RecordEditForm9
         End Function
 
-        ''' <summary>The chart window ReportForm8 fills (Initialize, pqd, ShowDialog; set to Nothing to drop
-        ''' it): ChartBuilder, the chart the other report screens fill through the same pqd.</summary>
+        ''' <summary>The chart window ReportForm8 fills (Initialize, BeginChart, AddSeries, ShowDialog; set to Nothing to drop
+        ''' it): ChartBuilder, the chart the other report screens fill the same way.</summary>
         Public Property ChartBuilder As ChartBuilder
             Get
                 Return My.Forms.ChartBuilder
@@ -517,30 +445,10 @@ Partial Friend NotInheritable Class AppHost
 
         ''' <summary>The print preview ReportForm2 hands its query to (ConfigureSource).</summary>
         Public Function CreatePrintPreview() As PrintPreviewForm
-            Return Me.GetPrintPreview()
+            Return Me.PrintPreviewForm()
         End Function
 
-        ''' <summary>The main window's list of opened screens (ReportForm2 registers itself there: LogWindow).</summary>
-        Public Function GetActivityLog() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        ''' <summary>The main window's list of opened screens (ReportForm4 registers itself there).</summary>
-        Public ReadOnly Property ScreenLog As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        ''' <summary>The main window's list of opened screens (ReportForm6 registers itself there, as the
-        ''' other screens do through ScreenTracker).</summary>
-        Public ReadOnly Property AccessLog As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        ' Names the report, query and print screens use. The names (GetPrintPreview, RecordEditorForm5, ...) are read from the
+        ' Names the report, query and print screens use. The names (PrintPreviewForm, RecordEditorForm5, ...) are read from the
         ' callers: the form each one's result is cast to (klo) or the members used on it.
         Public Property ContractForm2 As ContractForm2
             Get
@@ -650,71 +558,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        ''' <summary>The main window, under the names the screens use to report their window.</summary>
-        Public ReadOnly Property GerenciadorJanelas As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property FrmPrincipal As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property MainFrn As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property FormLog As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property FormLayout As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property ChildWindows As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property Victory As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property vSO As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public Function OpenWindows() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function WindowList() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function Recentes() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetUserData() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
         Public Function FichaEditForm() As FichaEditForm
             Return My.Forms.FichaEditForm
         End Function
@@ -725,18 +568,6 @@ Partial Friend NotInheritable Class AppHost
 
         Public Function RecordEditForm() As RecordEditForm
             Return My.Forms.RecordEditForm
-        End Function
-
-        ''' <summary>The print preview window.</summary>
-        Public ReadOnly Property PrintPreview As PrintPreviewForm
-            Get
-                Return My.Forms.PrintPreviewForm
-            End Get
-        End Property
-
-        ''' <summary>The record search screen (SearchForm4) that ExportForm fills and saves.</summary>
-        Public Function SearchScreen() As SearchForm4
-            Return My.Forms.SearchForm4
         End Function
 
         Public Sub ReleaseSearchScreen(ByVal value As SearchForm4)
@@ -792,8 +623,7 @@ Partial Friend NotInheritable Class AppHost
             End Get
         End Property
 
-        ' Names the record editors use (AddressEditor = the address dialog ClientRecord; PreviewForm /
-        ' GetPrintPreview = the print preview; the window-list names = the main window).
+        ' Names the record editors use (AddressEditor = the address dialog ClientRecord).
         Public Property AddressEditor As ClientRecord
             Get
                 Return My.Forms.ClientRecord
@@ -875,15 +705,6 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property MainScreen As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-            Set(value As MainForm)
-                My.Forms.MainForm = value
-            End Set
-        End Property
-
         Public Property RecordEditForm10 As RecordEditForm10
             Get
                 Return My.Forms.RecordEditForm10
@@ -929,54 +750,12 @@ Partial Friend NotInheritable Class AppHost
             End Set
         End Property
 
-        Public Property WindowMenu As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-            Set(value As MainForm)
-                My.Forms.MainForm = value
-            End Set
-        End Property
-
-        Public Property WindowStates As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-            Set(value As MainForm)
-                My.Forms.MainForm = value
-            End Set
-        End Property
-
         Public Function GetAccountForm() As AccountForm
             Return My.Forms.AccountForm
         End Function
 
-        Public Function GetDialogs() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetHierarchy() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetMainWindow() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetRecordEditorForm5() As RecordEditorForm5
-            Return My.Forms.RecordEditorForm5
-        End Function
-
         Public Function GetRecordEditorForm7() As RecordEditorForm7
             Return My.Forms.RecordEditorForm7
-        End Function
-
-        Public Function GetScreenLog() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function PreviewForm() As PrintPreviewForm
-            Return My.Forms.PrintPreviewForm
         End Function
 
         Public Sub SetAccountForm(ByVal value As AccountForm)
@@ -1075,57 +854,6 @@ Partial Friend NotInheritable Class AppHost
         End Property
 
         ' The main window, which keeps the list of open windows: the screens tell it (caption, name, False) on load and close.
-        Public ReadOnly Property Registra As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property oSetup As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property mnuSisconf As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property mdi_princ As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property MasterForm As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public ReadOnly Property Page As MainForm
-            Get
-                Return My.Forms.MainForm
-            End Get
-        End Property
-
-        Public Function GetHomeScreen() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetWindowMenu() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetWindowTracker() As MainForm
-            Return My.Forms.MainForm
-        End Function
-
-        Public Function GetScreenTracker() As MainForm
-            Return My.Forms.MainForm
-        End Function
 
         ''' <summary>ConsultaForm's record form: callers cast it to RecordForm14 and fill its shortCodeInput.</summary>
         Public Function RecordForm14() As RecordForm14
@@ -1137,7 +865,7 @@ Partial Friend NotInheritable Class AppHost
             Return My.Forms.RecordEditForm15
         End Function
 
-        ' Obfuscated names of record forms, read from the form each caller casts the same
+        ' Record forms the callers reach here, read from the form each caller casts the same
         ' instance to right beside (FormHost.klo(CType(frm, X))) or from the members it fills.
 
         ''' <summary>SearchForm's record editor: the dispatcher pairs SearchForm (query) with RecordForm8 (edit) under one code (#1276647273); RecordForm8 has ProductBox and LoadRecord.</summary>
@@ -1157,13 +885,6 @@ Partial Friend NotInheritable Class AppHost
         Public Function EntryEditForm() As EntryEditForm
             Return My.Forms.EntryEditForm
         End Function
-
-        ''' <summary>The product form (caption "Produto"; its PhoneBox is filled, as through ProductForm).</summary>
-        Public ReadOnly Property MasterFormAtivo As ProductForm
-            Get
-                Return My.Forms.ProductForm
-            End Get
-        End Property
 
         ' SearchResultsForm fills it (TabeladeOrigem, IsAvoParaExclusao, sChaveUnicaRegistro, CampoPai...) and shows it as
         ' a dialog from its "ok" menu item; no form of the sources has these members.

@@ -87,13 +87,13 @@ Public NotInheritable Class PrintSelectionForm
     ' -------------------------------------------------------------------------------------------------------------------------
     Private Sub Form_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon("quadatro", 0)
-        AppHost.AppSession.GetWindowList().Register(Text, Name, False)
+        AppHost.AppSession.MainWindow().Register(Text, Name, False)
         ' -------------------------------------------------------------------------- 
         Initialize(False)
     End Sub
     '============================================================================================================================
     Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
-        AppHost.AppSession.GetWindowList().Register(Text, Name, False)
+        AppHost.AppSession.MainWindow().Register(Text, Name, False)
         ' The form disposes itself once closed, so it cannot be shown again.
         Dispose()
     End Sub
@@ -146,7 +146,7 @@ Public NotInheritable Class PrintSelectionForm
         If miFlagVisualizacaoImpressao Then
             '--------------------------------------------------------------------
             'O preenchimento é por meio da visualização de impressão
-            AppHost.AppSession.GetPrintPreview().ConfigureSource("Orçamento", mySQL, New String() {"DATA", New String("@"c, 40) & ", @@CorreioElet@@", "V.ORC", "V.ORC", New String("@"c, 20) & ", @@CorreioElet@@", "STATUS"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource("Orçamento", mySQL, New String() {"DATA", New String("@"c, 40) & ", @@CorreioElet@@", "V.ORC", "V.ORC", New String("@"c, 20) & ", @@CorreioElet@@", "STATUS"}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             '--------------------------------------------------------------------------------------------
             'O preenchimento é por meio de tabela

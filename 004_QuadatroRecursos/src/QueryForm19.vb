@@ -16,13 +16,13 @@ Public NotInheritable Class QueryForm19
     Public vConsultaOk As SituacaoConsultas
 
     Private Sub sh_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        AppHost.AppSession.GetWindowRegistry().RegistraJanela(Text, Name, False)
+        AppHost.AppSession.MainWindow().RegistraJanela(Text, Name, False)
         MyBase.Dispose()
     End Sub
 
     Private Sub sh_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Icon = ResourceLoader.LoadIcon("sl.bmp", 0)
-        AppHost.AppSession.GetWindowRegistry().RegistraJanela(Text, Name, False)
+        AppHost.AppSession.MainWindow().RegistraJanela(Text, Name, False)
         Initialize(False)
     End Sub
 
@@ -98,7 +98,7 @@ Public NotInheritable Class QueryForm19
         Dim vTiposFases As String = FormStateHelpers.JoinCheckedItemNames(vListaCriteriosFases, True, String.Empty)
         Dim vSql As String = String.Concat("SELECT * FROM c0007 WHERE ", vCriterioLetras, vLsqlU.OperadoresCriterio.[And], vTiposFases)
         If vCarregaDados = True Then
-            AppHost.AppSession.GetPrintPreview().ConfigureSource(NomePrgImpressaoPadrao, vSql, New String() {"Cod Modelo", String.Concat(New String("@"c, 40), "Modelos")}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+            AppHost.AppSession.PrintPreviewForm().ConfigureSource(NomePrgImpressaoPadrao, vSql, New String() {"Cod Modelo", String.Concat(New String("@"c, 40), "Modelos")}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
         Else
             vAtalhoSql.Fill(NomePrgImpressaoPadrao, vSql, New String() {"Cod Modelo", String.Concat(New String("@"c, 40), "Modelos")}, True, True, Nothing)
         End If

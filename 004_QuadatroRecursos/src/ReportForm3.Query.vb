@@ -229,12 +229,12 @@ Partial NotInheritable Class ReportForm3
     End Sub
     Private Sub HandleLoad(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = ResourceLoader.LoadIcon(StringResources.GetCachedString(1276825701), 0)
-        Call AppHost.AppSession.GetWindowRegistry().UpdateWindowEntry(Me.Text, Me.Name, False)
+        Call AppHost.AppSession.MainWindow().UpdateWindowEntry(Me.Text, Me.Name, False)
         ' Passing False means a second Load does not rebuild lists or lose the user's filters.
         Call Me.Initialize(False)
     End Sub
     Private Sub HandleFormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
-        Call AppHost.AppSession.GetWindowRegistry().UpdateWindowEntry(Me.Text, Me.Name, False)
+        Call AppHost.AppSession.MainWindow().UpdateWindowEntry(Me.Text, Me.Name, False)
         Call MyBase.Dispose()
     End Sub
     ''' <summary>
@@ -483,7 +483,7 @@ Partial NotInheritable Class ReportForm3
             an = an & StringResources.GetCachedString(1276644595) & am
             ' True only in print mode, as set by RunQuery.
             If _isLoaded Then
-                AppHost.AppSession.GetPrintPreviewForm().ConfigureSource(StringResources.GetCachedString(1276562872), an, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276562931), New String("@"c, 21) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276149530), New String("@"c, 15) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277051744), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 22) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
+                AppHost.AppSession.PrintPreviewForm().ConfigureSource(StringResources.GetCachedString(1276562872), an, New String() {StringResources.GetCachedString(1276644140), StringResources.GetCachedString(1276844944), StringResources.GetCachedString(1276562931), New String("@"c, 21) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276833962), StringResources.GetCachedString(1276149530), New String("@"c, 15) & StringResources.GetCachedString(1276641638), StringResources.GetCachedString(1277051744), StringResources.GetCachedString(1276830526) & ReportHelper.BuildDelimiterText(True), New String("@"c, 22) & StringResources.GetCachedString(1276641638)}, String.Empty, -1, False, False, True, 0, -1, Nothing, String.Empty, String.Empty)
             Else
                 ' This column array must match the preview array above entry for entry, including
                 ' the counts of the repeated characters, or the grid and the printout will differ.
