@@ -57,7 +57,7 @@ Public NotInheritable Class BackupRunner
     End If
 
     If progress IsNot Nothing Then progress.BarraProgressoFinaliza(True)
-    Logger.GravarErro(prefix & StringResolver.Lookup(1702741523) & If(hasErrors, StringResolver.Lookup(1702741543), String.Empty), hasErrors, log, String.Empty)
+    Logger.GravarLog(prefix & StringResolver.Lookup(1702741523) & If(hasErrors, StringResolver.Lookup(1702741543), String.Empty), hasErrors, log, String.Empty)
 
     ' The report is emailed only when IsEncrypted() holds and the stored SMTP access loads and
     ' checks out. The body carries the whole log.
@@ -272,7 +272,7 @@ Public NotInheritable Class BackupRunner
           End If
         Next
       End If
-      Logger.GravarErro(String.Concat(prefix, StringResolver.Lookup(1702740730)), False, log, String.Empty)
+      Logger.GravarLog(String.Concat(prefix, StringResolver.Lookup(1702740730)), False, log, String.Empty)
     End If
 
     If progress IsNot Nothing Then progress.BarraProgresso2Atualiza(-1, False, String.Empty)
@@ -280,7 +280,7 @@ Public NotInheritable Class BackupRunner
     files = Nothing
 
     ' True means an archive was written; hasErrors still tells the caller about slots that failed.
-    Logger.GravarErro(String.Concat(prefix, StringResolver.Lookup(1702743327), If(hasErrors, StringResolver.Lookup(1702741543), String.Empty)), hasErrors, log, String.Empty)
+    Logger.GravarLog(String.Concat(prefix, StringResolver.Lookup(1702743327), If(hasErrors, StringResolver.Lookup(1702741543), String.Empty)), hasErrors, log, String.Empty)
 
     If progress IsNot Nothing Then progress.BarraProgresso2Finaliza()
     Return True

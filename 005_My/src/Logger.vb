@@ -31,10 +31,6 @@ Public NotInheritable Class Logger
         End Try
     End Sub
 
-    Public Shared Sub GravarErro(ByVal msg As String, ByVal bErro As Boolean, ByVal sb As StringBuilder, ByVal detalhe As String)
-        Registrar(msg, bErro, sb, detalhe)
-    End Sub
-
     Public Shared Sub GravarLog(ByVal msg As String, ByVal bErro As Boolean, ByVal sb As StringBuilder, ByVal detalhe As String)
         Registrar(msg, bErro, sb, detalhe)
     End Sub
