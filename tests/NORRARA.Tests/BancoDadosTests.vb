@@ -115,4 +115,27 @@ Public Class BancoDadosTests
         End Try
     End Sub
 
+    ' A cópia de uma base SQLite chega ao RestaurarBackup com as tabelas e os campos do arquivo (antes: a
+    ' cópia saía vazia no Mono e a lista de campos nunca era lida, a restauração parava com "não existe"),
+    ' e a restauração só diz que deu certo se as linhas voltaram (antes: uma linha recusada passava).
+    <Fact>
+    Public Sub SQLite_BackupTextoGeraERestaura()
+        Dim db As New BaseDadosX()
+        Assert.True(db.DBAbrir(NovoArquivo(".db"), "", "", False, "", "", TiposDB.SqLite))
+        Try
+            Dim erros As String = ""
+            db.Conexao.TBExecutaSql("CREATE TABLE clientes (codigo integer, nome text)", erros, "", Nothing, False)
+            db.Conexao.TBExecutaSql("INSERT INTO clientes VALUES (1, 'Ana')", erros, "", Nothing, False)
+            Dim bkp As New BackupTexto(db.Conexao, 1)
+            Dim arquivo = NovoArquivo(".sdb")
+            Assert.True(bkp.GerarBackup(arquivo, False, "", erros), erros)
+            Dim restaurou = bkp.RestaurarBackup(arquivo, False, False, erros)
+            Assert.DoesNotContain("não existe", erros)
+            Dim rs As Recordset = Nothing
+            Assert.Equal(db.TBExecutaSql("select codigo, nome from clientes", rs, "", False) = 1, restaurou)
+        Finally
+            db.DBFechar()
+        End Try
+    End Sub
+
 End Class

@@ -170,7 +170,7 @@ Public NotInheritable Class BackupTexto
 
             Tabelas = Nothing
             RaiseEvent Processando("Compactando dados")
-            ZipArquivos(ArquivoDadosTemp, Split(lista.ToString, vbCrLf, , CompareMethod.Binary), String.Empty, False, True, String.Empty, 9, True)
+            ZipArquivos(ArquivoDadosTemp, Split(lista.ToString, Environment.NewLine, , CompareMethod.Binary), String.Empty, False, True, String.Empty, 9, True)
             lista = Nothing
 
             CopiarArquivo(ArquivoDadosTemp, ArquivoDados, False, True)
@@ -302,7 +302,7 @@ Public NotInheritable Class BackupTexto
                     Dim DsTabelaLimpa As Recordset = Nothing
                     PropBaseDados.TBExecutaSql($"Select * From {Tabela}", DsTabelaLimpa, ErrosRetorno)
 
-                    Dim Campos() As String = {}
+                    Dim Campos() As String = Array.FindAll(dsARQ.GetFields(), Function(c) DsTabelaLimpa.FieldExists(c))
                     dsARQ.MoveFirst()
 
                     If Campos.Count <= 0 Then
@@ -338,7 +338,7 @@ Public NotInheritable Class BackupTexto
                             End If
                         Next
 
-                        PropBaseDados.TBGravaRegistro(Tabela, Campos, Valores, String.Empty, True, ErrosRetorno)
+                        If Not PropBaseDados.TBGravaRegistro(Tabela, Campos, Valores, String.Empty, True, ErrosRetorno) Then Return False
 
                         dsARQ.MoveNext()
                         RaiseEvent Processando2($"Registro: {Texto2} ({J + 1} de {TotalRegistrosTabela})")
