@@ -138,4 +138,29 @@ Public Class BancoDadosTests
         End Try
     End Sub
 
+    ' Mudar o tipo de um campo numa tabela SQLite existente troca a coluna (antes: o nome da coluna a
+    ' apagar levava o resto de "drop table ", nada saía e a nova coluna falhava por já existir).
+    <Fact>
+    Public Sub SQLite_DBCriaTabelaMudaOTipoDoCampo()
+        Dim db As New BaseDadosX()
+        Assert.True(db.DBAbrir(NovoArquivo(".db"), "", "", False, "", "", TiposDB.SqLite))
+        Try
+            Dim t As New ITabelas.InfoTabela
+            t.Nome = "produtos"
+            t.Campos.Add(ITabelas.InfoCampo.Criar("codigo", TiposDadosDB.dbInteger))
+            t.Campos.Add(ITabelas.InfoCampo.Criar("preco", TiposDadosDB.dbText, 20))
+            Dim erros As String = ""
+            Assert.True(db.Conexao.DBCriaTabela(t, erros), erros)
+            db.Conexao.TBExecutaSql("INSERT INTO produtos (codigo, preco) VALUES (1, '12.5')", erros, "", Nothing, False)
+            t.Campos(1) = ITabelas.InfoCampo.Criar("preco", TiposDadosDB.dbDouble)
+            Assert.True(db.Conexao.DBCriaTabela(t, erros), erros)
+            Dim rs As Recordset = Nothing
+            Assert.Equal(1, db.TBExecutaSql("select codigo, preco from produtos", rs, erros, False, "", True))
+            Assert.Equal(12.5, rs.ValueDouble("preco"))
+            Assert.Equal(TiposDadosDB.dbDouble, rs.FieldType("preco"))
+        Finally
+            db.DBFechar()
+        End Try
+    End Sub
+
 End Class

@@ -498,7 +498,7 @@ Public NotInheritable Class BaseSqLite
                                 ' database. They are routed to AplicaIndice, which removes the
                                 ' column by rebuilding the whole table.
                                 If s.StartsWith("drop table ") Then
-                                    AplicaIndice(NomeTabela, Texto.RightStr(s, s.Length - 1), ErrosRetorno, listaIndicesApagados)
+                                    AplicaIndice(NomeTabela, Texto.RightStr(s, s.Length - "drop table ".Length), ErrosRetorno, listaIndicesApagados)
                                 Else
                                     Me.TBExecutaSql(s, ErrosRetorno, , Nothing, False)
                                 End If
