@@ -323,6 +323,8 @@ Public NotInheritable Class Geral
                 p2.StartInfo.StandardOutputEncoding = If(Encoding Is Nothing, DOSEncoding(), Encoding)
             End If
             p2.Start()
+            ' The output is read while the process runs, so a full pipe cannot block it.
+            Dim Leitura As Threading.Tasks.Task(Of String) = If(UseShellExecute, Nothing, p2.StandardOutput.ReadToEndAsync())
             If SegundosTimeOut <= 0 Then
                 p2.WaitForExit()
             Else
@@ -330,8 +332,8 @@ Public NotInheritable Class Geral
                 ' product overflows Integer, which is caught below and returns -1.
                 p2.WaitForExit(SegundosTimeOut * 1000)
             End If
-            ' In the redirect case, output is read only after the wait above has returned.
-            If Not UseShellExecute Then Saida = p2.StandardOutput.ReadToEnd()
+            ' The output is taken only from a process that has ended, so the timeout still holds.
+            If Not UseShellExecute AndAlso p2.HasExited Then Saida = Leitura.Result
 
             ' If the timed wait ran out while the process is still running, reading ExitCode
             ' throws and the method returns -1.
