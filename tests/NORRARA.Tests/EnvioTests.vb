@@ -1,4 +1,4 @@
-''' <summary>E-mail pelo SmtpClientSSL e PDF pelo PDFCreator.</summary>
+''' <summary>E-mail pelo SmtpClientSSL, PDF pelo PDFCreator e impressão pelo Printer.</summary>
 Public Class EnvioTests
 
     <Fact>
@@ -57,6 +57,35 @@ Public Class EnvioTests
         Dim conteudo = File.ReadAllText(arquivo, Text.Encoding.GetEncoding(1252))
         Assert.Contains("Relatorio de teste", conteudo)
         Assert.Contains("Segunda pagina", conteudo)
+    End Sub
+
+    ' Um Cancel vale só para o trabalho em curso: o seguinte da mesma impressora desenha as páginas
+    ' (antes: todos os trabalhos depois do Cancel paravam na primeira página).
+    <Fact>
+    Public Sub Printer_DepoisDeUmCancelOProximoTrabalhoImprime()
+        Dim p As New Impressao.Printer
+        Dim paginas As Integer = 0
+        AddHandler p.DrawPage, Sub(e)
+                                   paginas += 1
+                                   If paginas = 1 Then p.Cancel()
+                               End Sub
+        ImprimeUmaPagina(p.GetDrawHandle)
+        ImprimeUmaPagina(p.GetDrawHandle)
+        Assert.Equal(2, paginas)
+    End Sub
+
+    ''' <summary>
+    ''' Os eventos de um trabalho de uma página, na ordem do PrintDocument.Print: a máquina de testes
+    ''' não tem impressora, e o Print do Mono exige uma.
+    ''' </summary>
+    Private Shared Sub ImprimeUmaPagina(doc As System.Drawing.Printing.PrintDocument)
+        Dim chama = Sub(nome As String, args As Object) GetType(System.Drawing.Printing.PrintDocument).GetMethod(nome, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(doc, {args})
+        Using folha As New System.Drawing.Bitmap(100, 100), g = System.Drawing.Graphics.FromImage(folha)
+            chama("OnBeginPrint", New System.Drawing.Printing.PrintEventArgs)
+            Dim pagina As New System.Drawing.Printing.PrintPageEventArgs(g, New System.Drawing.Rectangle(0, 0, 100, 100), New System.Drawing.Rectangle(0, 0, 100, 100), New System.Drawing.Printing.PageSettings)
+            chama("OnPrintPage", pagina)
+            chama("OnEndPrint", New System.Drawing.Printing.PrintEventArgs)
+        End Using
     End Sub
 
 End Class

@@ -23,7 +23,7 @@ Namespace Impressao
         Public Event StartPrint()
         ''' <summary>
         ''' Handlers draw one page into e.Graphics and set e.HasMorePages. After Cancel has been
-        ''' called, this event is not raised.
+        ''' called, this event is not raised for the rest of that job.
         ''' </summary>
         Public Event DrawPage(ByVal e As PrintPageEventArgs)
         Public Event EndPrint()
@@ -46,6 +46,7 @@ Namespace Impressao
         End Sub
 
         Private Sub mprtDoc_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles mprtDoc.BeginPrint
+            mCancelPrint = False
             RaiseEvent StartPrint()
         End Sub
 
@@ -57,8 +58,7 @@ Namespace Impressao
         End Sub
 
         Private Sub mprtDoc_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles mprtDoc.PrintPage
-            ' mCancelPrint is only ever set to True in this class. After Cancel, every later job,
-            ' preview or Print on this instance stops at its first page.
+            ' After Cancel, the rest of this job stops here; BeginPrint clears the flag for the next job.
             If mCancelPrint Then
                 e.Cancel = True
                 Return
