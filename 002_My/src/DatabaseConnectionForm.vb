@@ -107,9 +107,7 @@ Partial Public NotInheritable Class DatabaseConnectionForm
             ' UseDefaultCheck and ShowPasswordCheck carry the primary and secondary enabled flags,
             ' mirroring SetEnabledPrimary and SetEnabledSecondary on save.
             Me.UseDefaultCheck.Checked = obEmp.IsEnabledPrimary()
-            ' This field is never read back. A later save writes whatever is typed here, which is
-            ' empty unless the user re-enters it.
-            Me.ExtraTextBox.Text = String.Empty
+            Me.ExtraTextBox.Text = obEmp.GetPrimaryText()
 
             ' Recupera o conteúdo das informações do banco de dados secundário
             obDB = obEmp.GetSecondaryDbInfo()
