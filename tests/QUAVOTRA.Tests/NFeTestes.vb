@@ -69,6 +69,36 @@ Public Class NFeTestes
         Assert.Equal(0, oNota.TotalProdutos)
     End Sub
 
+    ''' <summary>
+    ''' What the load reads before it stops at the items: a referenced fiscal coupon (refECF) stays a coupon reference,
+    ''' and the FCP total (vFCP) stays when the note carries no destination-state FCP total.
+    ''' </summary>
+    <Fact>
+    Public Sub CargaXml_CupomReferenciadoETotalDoFCP()
+        Dim oNota As New EstruturaNFe.NFeNotaFiscal()
+        Dim sXml As String = XmlNFe(ChaveTeste()).Replace("</verProc>", "</verProc><NFref><refECF><mod>2D</mod><nECF>1</nECF><nCOO>123</nCOO></refECF></NFref>").Replace("<vFCP>0.00</vFCP>", "<vFCP>2</vFCP>")
+
+        Assert.Throws(Of ArgumentNullException)(Function() New CarregaXmlNFe(EmitenteCNPJ).CarregaXml(sXml, oNota, ""))
+        Assert.Equal(EstruturaNFe.NFeReferTipos.TipoECF, Assert.Single(oNota.Cabecalho.NFsReferenciadas).Tipo)
+        Assert.Equal(2.0, oNota.Totais.ICMS.ValorICMS_FCP)
+    End Sub
+
+    ''' <summary>The NFC-e QR code link is the state's consult address with one query marker, followed by the key.</summary>
+    <Fact>
+    Public Sub QrCodeNFCe_LinkComUmaInterrogacao()
+        Dim oNota As New EstruturaNFe.NFeNotaFiscal()
+        oNota.Emitente.Endereco.UF = "SP"
+        oNota.Cabecalho.TipoAmbiente = EstruturaNFe.NFETiposAmbientes.NFETipoAmbientesHomologacao
+        oNota.Cabecalho.Info.ChaveNFe = ChaveTeste()
+        oNota.Cabecalho.DataEmissao = New Date(2024, 5, 10)
+        oNota.Cabecalho.HoraEmissao = "10:00:00"
+        Dim sLink As String = String.Empty
+
+        Assert.True(FuncoesNFe.QrCodeMontaImagemBase64(oNota, "1", "CSC", "", "AB", "", sLink, "", True))
+        Assert.StartsWith(FuncoesNFe.RetornaSiteNFCe("SP", True) & ChaveTeste() & "|", sLink)
+        Assert.Single(sLink.Where(Function(c) c = "?"c))
+    End Sub
+
     <Fact>
     Public Sub CargaXml_XmlInvalidoFalhaComAMensagemDoLeitor()
         Dim oNota As New EstruturaNFe.NFeNotaFiscal()

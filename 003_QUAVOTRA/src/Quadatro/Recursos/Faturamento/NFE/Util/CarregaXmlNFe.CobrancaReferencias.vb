@@ -271,7 +271,7 @@ Partial Public NotInheritable Class CarregaXmlNFe
                         NFeRefer.IncrementaArray(referencias)
                         With referencias(UBound(referencias))
                             .Chave = String.Empty
-                            .Tipo = NFeReferTipos.TipoNFP
+                            .Tipo = NFeReferTipos.TipoECF
                             .Serie = XHtml.LerTag("serie", nodeRef.InnerXml, True, String.Empty, False)
                             .Numero = Val(XHtml.LerTag("ccf", nodeRef.InnerXml, True, String.Empty, False))
                         End With

@@ -231,7 +231,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                 .ICMS.ValorICMS_FCP = ValEx(LeCampoXML(NFe.nci_Totais_vFCP, caminho, String.Empty, False, False), 0)
                 .ICMS.ValorICMS_Destino = ValEx(LeCampoXML(NFe.nci_Totais_VICMSUFDEST, caminho, String.Empty, False, False), 0)
                 .ICMS.ValorICMS_Remetente = ValEx(LeCampoXML(NFe.nci_Totais_vICMSUFRemet, caminho, String.Empty, False, False), 0)
-                .ICMS.ValorICMS_FCP = ValEx(LeCampoXML(NFe.nci_Totais_vFCPUFDest, caminho, String.Empty, False, False), 0)
+                If .ICMS.ValorICMS_FCP = 0 Then .ICMS.ValorICMS_FCP = ValEx(LeCampoXML(NFe.nci_Totais_vFCPUFDest, caminho, String.Empty, False, False), 0)
                 .ICMS.ValorICMS_FCP_ST = ValEx(LeCampoXML(NFe.nci_Totais_vFCPST, caminho, String.Empty, False, False), 0)
                 .ICMS.ValorICMS_FCP_RetAntST = ValEx(LeCampoXML(NFe.nci_Totais_vFCPSTRet, caminho, String.Empty, False, False), 0)
                 ' Retained ST totals are summed from items with CST 060 and rounded to 2 places,
