@@ -526,7 +526,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                                                        Optional ByRef sLinkNFCe As String = "") As Boolean
 
             'Encontrar o link da NFCe de acordo com a UF e o tipo de ambiente (homologação/produção) para que seja montada a tag "<urlChave>" no formato "https://www.sefaz.<UF>.gov.br/NFCeConsultaPublica/Paginas/ConsultaPublica.aspx".
-            sLinkNFCe = RetornaSiteNFCe(vNFe.Emitente.Endereco.UF, vNFe.Cabecalho.TipoAmbiente = EstruturaNFe.NFETiposAmbientes.NFETipoAmbientesHomologacao) & "?p="
+            sLinkNFCe = RetornaSiteNFCe(vNFe.Emitente.Endereco.UF, vNFe.Cabecalho.TipoAmbiente = EstruturaNFe.NFETiposAmbientes.NFETipoAmbientesHomologacao)
 
             'Efetuando os ajustes pedidos pela Receita Estadual.
             Dim sChNFe As String : sChNFe = ImpZeros(vNFe.Cabecalho.Info.ChaveNFe, 44, False, True, False)
