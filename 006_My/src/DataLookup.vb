@@ -5,7 +5,7 @@ Public NotInheritable Class DataLookup
         Dim rs As NORRARA.Dados.Recordset = Nothing
         Dim result As NORRARA.Geral.TiposRetornos
         record.Key = key
-        result = NORRARA.Geral.TestaRetorno(AppRuntime.GetDatabase().TBExecutaSql(ResourceStrings.Lookup(735114299) & key & ResourceStrings.Lookup(735114258) & filter & ResourceStrings.Lookup(735076448), rs, message, False, String.Empty, False))
+        result = NORRARA.Geral.TestaRetorno(AppRuntime.GetDatabase().TBExecutaSql(ResourceStrings.Lookup(735114299) & Replace(key, "'", "''") & ResourceStrings.Lookup(735114258) & Replace(filter, "'", "''") & ResourceStrings.Lookup(735076448), rs, message, False, String.Empty, False))
         If result = NORRARA.Geral.TiposRetornos.Ok Then
             record.Description = rs.ValueStr(ResourceStrings.Lookup(735077373))
             record.Status = rs.ValueStr(ResourceStrings.Lookup(735075898))

@@ -30,7 +30,7 @@ Public NotInheritable Class SaleRecordLoader
         If AppRuntime.GetDatabase().TBExecutaSql(ResourceStrings.Lookup(735068099) & CStr(Codigo), RS, MsgErro, False, String.Empty, False) > 0 Then
             Saldo = Math.Round(RS.ValueDouble(ResourceStrings.Lookup(735068115), 9), 2)
             Dim RSSaldo As NORRARA.Dados.Recordset = Nothing
-            If AppRuntime.GetDatabase().TBExecutaSql(ResourceStrings.Lookup(735068048) & CStr(Codigo) & ResourceStrings.Lookup(735066337) & CStr(Tipo) & ResourceStrings.Lookup(735066266) & Filtro & ResourceStrings.Lookup(735066197) & If(Valor <= 0, String.Empty, ResourceStrings.Lookup(735066114) & NORRARA.Numeros.ValExStr(Valor.ToString(), True) & ResourceStrings.Lookup(735066526)) & ResourceStrings.Lookup(735066519), RSSaldo, MsgErro, False, String.Empty, False) > 0 Then
+            If AppRuntime.GetDatabase().TBExecutaSql(ResourceStrings.Lookup(735068048) & CStr(Codigo) & ResourceStrings.Lookup(735066337) & CStr(Tipo) & ResourceStrings.Lookup(735066266) & Replace(Filtro, "'", "''") & ResourceStrings.Lookup(735066197) & If(Valor <= 0, String.Empty, ResourceStrings.Lookup(735066114) & NORRARA.Numeros.ValExStr(Valor.ToString(), True) & ResourceStrings.Lookup(735066526)) & ResourceStrings.Lookup(735066519), RSSaldo, MsgErro, False, String.Empty, False) > 0 Then
                 Saldo = Math.Round(RSSaldo.ValueDouble(ResourceStrings.Lookup(735068115), 9), 2)
             End If
             RSSaldo = Nothing
