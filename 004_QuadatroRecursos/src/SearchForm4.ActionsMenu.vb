@@ -136,7 +136,7 @@ Partial Public NotInheritable Class SearchForm4
                     tempBool = True
                 End If
 
-                If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1277118792), StringResources.GetCachedString(1277127649) & SearchKeyTextBox.Text & StringResources.GetCachedString(1277079195) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1277140188), True, StringResources.GetCachedString(1276682617)) Then
+                If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1277118792), StringResources.GetCachedString(1277127649) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1277079195) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1277140188), True, StringResources.GetCachedString(1276682617)) Then
                     popAcoes.AddMenu(StringResources.GetCachedString(1277140022), StringResources.GetCachedString(1277139973), True, True, False)
                 End If
 
@@ -205,7 +205,7 @@ Partial Public NotInheritable Class SearchForm4
 
         If exibirDeb AndAlso AccountingRules.IsThirdFlagEnabled() Then
             If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277124605), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276870961) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1277079195) & Val(ValueTextBox.Text), False)) <> 1 AndAlso
-                AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276689951), StringResources.GetCachedString(1277015593) & 3 & StringResources.GetCachedString(1277015612) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1277127831) & SearchKeyTextBox.Text & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+                AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276689951), StringResources.GetCachedString(1277015593) & 3 & StringResources.GetCachedString(1277015612) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1277127831) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
 
                 popAcoes.AddMenu(StringResources.GetCachedString(1277139377), StringResources.GetCachedString(1277139351))
             Else
@@ -256,7 +256,7 @@ Partial Public NotInheritable Class SearchForm4
                 pmnGoogle.AddMenu(StringResources.GetCachedString(1277142425), StringResources.GetCachedString(1277142493))
                 popAcoes.AddMenu(StringResources.GetCachedString(1277142277), StringResources.GetCachedString(1277142375), False, False, True, True, pmnGoogle)
             End If
-            popAcoes.AddMenu(StringResources.GetCachedString(1277142393), StringResources.GetCachedString(1277141694), False, Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277141651), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276823411) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1276871736) & SearchKeyTextBox.Text & StringResources.GetCachedString(1276645316), False)) <> String.Empty, True, True)
+            popAcoes.AddMenu(StringResources.GetCachedString(1277142393), StringResources.GetCachedString(1277141694), False, Trim(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277141651), StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276823411) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1276871736) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1276645316), False)) <> String.Empty, True, True)
         End If
 
         If AppSession.Session.FeatureFlags.myn() AndAlso PendingItems IsNot Nothing AndAlso PendingItems.Count > 0 Then

@@ -51,7 +51,7 @@ Partial Public NotInheritable Class SearchForm4
         selector.Hide() : selector.ObrigarSelecionarUmItem = True
         Dim database As BaseDadosX = AppSession.GetDatabase()
         Dim loaded As Boolean = selector.PassarSQL(database,
-            StringResources.GetCachedString(1277148040) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1277147342) & SearchKeyTextBox.Text & StringResources.GetCachedString(1277147188), False)
+            StringResources.GetCachedString(1277148040) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1277147342) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1277147188), False)
         AppSession.SetDatabase(database)
         If loaded Then
             selector.ConfiguraForm(StringResources.GetCachedString(1277147212), StringResources.GetCachedString(1277147534) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1277147602) & SearchKeyTextBox.Text & StringResources.GetCachedString(1276952463), False, False)
@@ -111,7 +111,7 @@ Partial Public NotInheritable Class SearchForm4
             If recordExists And Not sameRecordExists Then
                 errorText = String.Empty
                 AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1277144989), {StringResources.GetCachedString(1277123082), StringResources.GetCachedString(1277123100), StringResources.GetCachedString(1277123194), StringResources.GetCachedString(1277123151), StringResources.GetCachedString(1277123160), StringResources.GetCachedString(1277123503), StringResources.GetCachedString(1277123462)}, {CStr(If(_documentSettings.IsActive, 1, 0)), CStr(If(_documentSettings.IsDeleted, 1, 0)), CStr(_documentSettings.CreatedAt), Trim(_documentSettings.CreatedBy), Trim(_documentSettings.Notes), CStr(_documentSettings.Gift), CStr(_documentSettings.ExpiresAt)}, StringResources.GetCachedString(1276870961) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1276870915) & Val(ValueTextBox.Text), False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), True, False, False, String.Empty, errorText)
-                AccountingRules.DeleteRecordByKey(StringResources.GetCachedString(1277015593) & CStr(RecordKind.Servico) & StringResources.GetCachedString(1277015612) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1277127831) & SearchKeyTextBox.Text & StringResources.GetCachedString(1276645316), True)
+                AccountingRules.DeleteRecordByKey(StringResources.GetCachedString(1277015593) & CStr(RecordKind.Servico) & StringResources.GetCachedString(1277015612) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1277127831) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1276645316), True)
                 If Not _documentSettings.IsActive OrElse (_documentSettings.IsActive AndAlso _documentSettings.IsDeleted) Then
                     For row = 0 To GridColumns.Rows - 1
                         If Val(GridColumns.TextMatrix(row, 1)) = 0 Then
@@ -132,7 +132,7 @@ Partial Public NotInheritable Class SearchForm4
     End Sub
 
     Private Sub OpenRegistrationEditor()
-        If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276823411) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1276871736) & SearchKeyTextBox.Text & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+        If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276718919), StringResources.GetCachedString(1276823411) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1276871736) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
             If AccessControl.CheckAccess(StringResources.GetCachedString(1276643613), StringResources.GetCachedString(1276644140), DialogMode.consulta, True, String.Empty, False) AndAlso AccessControl.CheckAccess(StringResources.GetCachedString(1276646610), StringResources.GetCachedString(1276644140), DialogMode.consulta, True, String.Empty, False) Then
                 My.Forms.RegistrationForm.Initialize(StringResources.GetCachedString(1277151231), False) : My.Forms.RegistrationForm.GetTypeComboBox().SelectedIndex = 0 : My.Forms.RegistrationForm.GetKeyBox().Text = SearchKeyTextBox.Text
                 My.Forms.RegistrationForm.GetValueBox().Text = ValueTextBox.Text : My.Forms.RegistrationForm.GetNotesBox().Text = NotesTextBox.Text
@@ -173,7 +173,7 @@ Partial Public NotInheritable Class SearchForm4
             baseAmount = limit : firstExtra = 0 : secondExtra = 0 : thirdExtra = 0
             If _totals.Value10 > 0 And _totals.Value05 > 0 And _totals.Value14 > 0 AndAlso (UCase(Trim(EmailTextBox.Text)) <> StringResources.GetCachedString(1276974306) And ActiveCheckBox.Checked = False) Then
                 Dim startDate As Date = CDate(StringResources.GetCachedString(1276828391) & Month(DatePicker.Value) & StringResources.GetCachedString(1276685616) & Year(DatePicker.Value))
-                Dim db As BaseDadosX = AppSession.GetDatabase(), sql As String = StringResources.GetCachedString(1277151182) & Val(NotesTextBox.Text) & StringResources.GetCachedString(1277150343) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1276871736) & SearchKeyTextBox.Text & StringResources.GetCachedString(1277150244) & AppSession.GetDatabase().CDataDB(startDate, True) & StringResources.GetCachedString(1277051571) & AppSession.GetDatabase().CDataDB(DatePicker.Value, True)
+                Dim db As BaseDadosX = AppSession.GetDatabase(), sql As String = StringResources.GetCachedString(1277151182) & Val(NotesTextBox.Text) & StringResources.GetCachedString(1277150343) & Val(ValueTextBox.Text) & StringResources.GetCachedString(1276871736) & Replace(SearchKeyTextBox.Text, "'", "''") & StringResources.GetCachedString(1277150244) & AppSession.GetDatabase().CDataDB(startDate, True) & StringResources.GetCachedString(1277051571) & AppSession.GetDatabase().CDataDB(DatePicker.Value, True)
                 Dim errorText As String = String.Empty
                 If db.TBExecutaSql(sql, rs, errorText, True, String.Empty, False) > 0 Then
                     baseAmount += Numeros.ValEx(rs.Value(StringResources.GetCachedString(1276900229)))

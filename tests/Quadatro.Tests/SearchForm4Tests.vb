@@ -57,4 +57,23 @@ Public Class SearchForm4Tests
         End Try
     End Sub
 
+    ''' <summary>A key with an apostrophe goes into the item picker's query with the apostrophe doubled, as a text in quotes takes it.</summary>
+    <Fact>
+    Public Sub EscolherItemLevaChaveComApostrofoAoSql()
+        Dim arquivo As String = AbrirSessaoSemLicenca("documento")
+        Try
+            Dim tela As SearchForm4 = Nothing
+            Caixas(Sub() tela = New SearchForm4())
+            tela.SearchKeyTextBox.Text = "D'Ávila"
+            tela.ValueTextBox.Text = "7"
+            Dim erro As Exception = Nothing
+            Caixas(Sub() erro = Chama(tela, "PickAndFillItem"))
+            Assert.Null(erro)
+            Assert.Contains("D''Ávila", AppSession.GetDatabase().UltimaInstrucaoSQL())
+            tela.Dispose()
+        Finally
+            FecharJanelasESessao(arquivo)
+        End Try
+    End Sub
+
 End Class
