@@ -217,8 +217,8 @@ Partial Public NotInheritable Class SearchForm4
             tempBool = False
             For tempOrdem = GridColumns.Rows - 1 To 0 Step -1
                 If Val(GridColumns.TextMatrix(tempOrdem, 1)) = 1 Then
-                    If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086658), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & GridColumns.TextMatrix(tempOrdem, 2) & StringResources.GetCachedString(1276979104), False)) = 7 Then
-                        tempBool = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276756998), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & GridColumns.TextMatrix(tempOrdem, 2) & StringResources.GetCachedString(1276979104), False)) = 1
+                    If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086658), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & SqlText(GridColumns.TextMatrix(tempOrdem, 2)) & StringResources.GetCachedString(1276979104), False)) = 7 Then
+                        tempBool = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276756998), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & SqlText(GridColumns.TextMatrix(tempOrdem, 2)) & StringResources.GetCachedString(1276979104), False)) = 1
                     End If
 
                     If tempBool Then Exit For
@@ -226,8 +226,8 @@ Partial Public NotInheritable Class SearchForm4
             Next
 
             If tempBool = False Then
-                If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086658), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & ParentKeyTextBox.Text & StringResources.GetCachedString(1277086302) & Val(AmountTextBox.Text), False)) = 7 Then
-                    tempBool = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276756998), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & ParentKeyTextBox.Text & StringResources.GetCachedString(1277086302) & Val(AmountTextBox.Text), False)) = 1
+                If Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086658), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & SqlText(ParentKeyTextBox.Text) & StringResources.GetCachedString(1277086302) & Val(AmountTextBox.Text), False)) = 7 Then
+                    tempBool = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276756998), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & SqlText(ParentKeyTextBox.Text) & StringResources.GetCachedString(1277086302) & Val(AmountTextBox.Text), False)) = 1
                 End If
             End If
 

@@ -326,7 +326,7 @@ Partial Public NotInheritable Class SearchForm4
                 If pAplicaDescricao Or pComplemento = String.Empty Then
                     pAchar = pComplemento = StringResources.GetCachedString(1277117186)
                 Else
-                    pTipoProd = CShort(Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276843665), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & pComplemento & StringResources.GetCachedString(1276645316), False)))
+                    pTipoProd = CShort(Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276843665), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & SqlText(pComplemento) & StringResources.GetCachedString(1276645316), False)))
                     pAchar = pTipoProd = 1 Or pTipoProd = 3 Or pTipoProd = 4 Or pTipoProd = 5 Or pTipoProd = 6
                 End If
 
@@ -412,8 +412,8 @@ Partial Public NotInheritable Class SearchForm4
         pParametros.Kind = FiscalItemRules.LookupKind(CInt(Val(NotesTextBox.Text)))
         pParametros.IsValid = FiscalItemRules.IsCodeAvailable(GroupCodeTextBox.Text, CInt(Val(AmountTextBox.Text)))
         pParametros.FlagC = UCase(Trim(QuickSearchTextBox.Text)) <> StringResources.GetCachedString(1277138831)
-        pParametros.Value = ValEx(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277138841), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & pItem & StringResources.GetCachedString(1276645316), False))
-        pParametros.Sequence = ValInt(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276650324), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & pItem & StringResources.GetCachedString(1276645316), False))
+        pParametros.Value = ValEx(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277138841), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & SqlText(pItem) & StringResources.GetCachedString(1276645316), False))
+        pParametros.Sequence = ValInt(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276650324), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & SqlText(pItem) & StringResources.GetCachedString(1276645316), False))
 
         If FiscalItemRules.IsFeatureEnabled() Then
             pParametros.Spare = 1
@@ -442,14 +442,14 @@ Partial Public NotInheritable Class SearchForm4
                     If GridColumns.TextMatrix(I, 2) = StringResources.GetCachedString(1277117186) Then
                         pPositivo = True
                     Else
-                        pTipoProd = CInt(Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276843665), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & GridColumns.TextMatrix(I, 2) & StringResources.GetCachedString(1276645316), False)))
+                        pTipoProd = CInt(Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276843665), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & SqlText(GridColumns.TextMatrix(I, 2)) & StringResources.GetCachedString(1276645316), False)))
                         pPositivo = pTipoProd = 1 Or pTipoProd = 3 Or pTipoProd = 4 Or pTipoProd = 5 Or pTipoProd = 6
                     End If
 
                     pUltimoNegativo = Not pPositivo
 
                 Case 1
-                    pPositivo = Not (Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276979188), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & GridColumns.TextMatrix(I, 2) & StringResources.GetCachedString(1277138925), False)) = 1)
+                    pPositivo = Not (Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276979188), StringResources.GetCachedString(1276712464), StringResources.GetCachedString(1276648071) & SqlText(GridColumns.TextMatrix(I, 2)) & StringResources.GetCachedString(1277138925), False)) = 1)
                     pUltimoNegativo = Not pPositivo
 
                 Case 2

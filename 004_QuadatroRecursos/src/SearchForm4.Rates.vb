@@ -138,7 +138,7 @@ Partial Public NotInheritable Class SearchForm4
         If usarCalculosImportacao = True Then
             var = NORRARA.Numeros.ValEx(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277140681), _
                                                                                StringResources.GetCachedString(1276645091), _
-                                                                               StringResources.GetCachedString(1276645115) & codigo & StringResources.GetCachedString(1276645067) & CStr(idIdioma), False), 0)
+                                                                               StringResources.GetCachedString(1276645115) & SqlText(codigo) & StringResources.GetCachedString(1276645067) & CStr(idIdioma), False), 0)
             If var <> 0 Then soma = var
         End If
 
@@ -146,11 +146,11 @@ Partial Public NotInheritable Class SearchForm4
             If usarTabelaImportacao = True Then
                 soma = NORRARA.Numeros.ValEx(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277095145), _
                                                                                     StringResources.GetCachedString(1276684451), _
-                                                                                    StringResources.GetCachedString(1276645115) & codigo & StringResources.GetCachedString(1276870915) & CStr(idCliente), False), 0)
+                                                                                    StringResources.GetCachedString(1276645115) & SqlText(codigo) & StringResources.GetCachedString(1276870915) & CStr(idCliente), False), 0)
             Else
                 soma = NORRARA.Numeros.ValEx(AppSession.GetDatabase().TBLerCampoTabela(campoIdioma, _
                                                                                     StringResources.GetCachedString(1276685106), _
-                                                                                    StringResources.GetCachedString(1276648071) & codigo & StringResources.GetCachedString(1276645316), False), 0)
+                                                                                    StringResources.GetCachedString(1276648071) & SqlText(codigo) & StringResources.GetCachedString(1276645316), False), 0)
             End If
         End If
 
@@ -234,7 +234,7 @@ Partial Public NotInheritable Class SearchForm4
 
         calcularComissao = Not (Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086669), _
                                                                               StringResources.GetCachedString(1276712464), _
-                                                                              StringResources.GetCachedString(1276648071) & txtNumeroDI.Text & StringResources.GetCachedString(1277086302) & CStr(Val(AmountTextBox.Text)), False)) = 1)
+                                                                              StringResources.GetCachedString(1276648071) & SqlText(txtNumeroDI.Text) & StringResources.GetCachedString(1277086302) & CStr(Val(AmountTextBox.Text)), False)) = 1)
         soma = 0
 
         Dim tipoLinha As Double, percentualLinha As Double
@@ -244,7 +244,7 @@ Partial Public NotInheritable Class SearchForm4
             If tipoLinha = 1 Then
                 calcularComissao = Not (Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086669), _
                                                                                       StringResources.GetCachedString(1276712464), _
-                                                                                      StringResources.GetCachedString(1276648071) & GridColumns.TextMatrix(row, 2) & StringResources.GetCachedString(1276979104), False)) = 1)
+                                                                                      StringResources.GetCachedString(1276648071) & SqlText(GridColumns.TextMatrix(row, 2)) & StringResources.GetCachedString(1276979104), False)) = 1)
             ElseIf tipoLinha = 0 Then
                 If calcularComissao = True Then
                     percentualLinha = NORRARA.Numeros.ValEx(GridColumns.TextMatrix(row, 13), 0)
@@ -272,12 +272,12 @@ Partial Public NotInheritable Class SearchForm4
             End If
         ElseIf ResolveValue(codigo, chave, NORRARA.Numeros.ValEx(AppSession.GetDatabase().TBLerCampoTabela(If(alternativo, StringResources.GetCachedString(1277086546), StringResources.GetCachedString(1276979173)), _
                                                                                                         StringResources.GetCachedString(1276712464), _
-                                                                                                        StringResources.GetCachedString(1276648071) & codigoPai & StringResources.GetCachedString(1277086302) & CStr(nivel), False), 0), alternativo) <= 0 Then
+                                                                                                        StringResources.GetCachedString(1276648071) & SqlText(codigoPai) & StringResources.GetCachedString(1277086302) & CStr(nivel), False), 0), alternativo) <= 0 Then
             ComputeItemValue = 0
         Else
             Dim operacaoEspecial As Boolean = Val(OperationTypeTextBox.Text) = 3 OrElse Val(OperationTypeTextBox.Text) = 7 OrElse Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086658), _
                                                                                                                                                                             StringResources.GetCachedString(1276712464), _
-                                                                                                                                                                            StringResources.GetCachedString(1276648071) & codigoPai & StringResources.GetCachedString(1277086302) & CStr(nivel), False)) = 4
+                                                                                                                                                                            StringResources.GetCachedString(1276648071) & SqlText(codigoPai) & StringResources.GetCachedString(1277086302) & CStr(nivel), False)) = 4
             Dim contingencia As Boolean = NfceUtilities.IsContingencyCandidate(AppSession.Session.FieldValues.GetValue(StringResources.GetCachedString(1276647743)), _
                                                                                FiscalItemRules.IsFeatureEnabled() AndAlso Not FiscalItemRules.IsSubModeEnabled(), _
                                                                                _calcScope.IsCancelled, _
@@ -327,7 +327,7 @@ Partial Public NotInheritable Class SearchForm4
     Private Function ReadItemLevel(ByVal codigo As String, ByVal codigoProduto As String, ByVal codigoPai As String, ByVal nivel As Short) As Integer
         ReadItemLevel = CInt(Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086094), _
                                                                            StringResources.GetCachedString(1276712464), _
-                                                                           StringResources.GetCachedString(1276648071) & codigoPai & StringResources.GetCachedString(1277086302) & CStr(nivel), False)))
+                                                                           StringResources.GetCachedString(1276648071) & SqlText(codigoPai) & StringResources.GetCachedString(1277086302) & CStr(nivel), False)))
         If ReadItemLevel <= 0 Then
             ReadItemLevel = 0
         End If
@@ -341,7 +341,7 @@ Partial Public NotInheritable Class SearchForm4
     Private Function ReadItemFlag(ByVal codigo As String, ByVal codigoProduto As String, ByVal codigoPai As String, ByVal nivel As Short) As Integer
         ReadItemFlag = CInt(Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277086105), _
                                                                           StringResources.GetCachedString(1276712464), _
-                                                                          StringResources.GetCachedString(1276648071) & codigoPai & StringResources.GetCachedString(1277086302) & CStr(nivel), False)))
+                                                                          StringResources.GetCachedString(1276648071) & SqlText(codigoPai) & StringResources.GetCachedString(1277086302) & CStr(nivel), False)))
         If ReadItemFlag <= 0 Then
             ReadItemFlag = 0
         End If
@@ -393,7 +393,7 @@ Partial Public NotInheritable Class SearchForm4
         End If
 
         If AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276712464), _
-                                                     StringResources.GetCachedString(1276648071) & codigoPai & StringResources.GetCachedString(1277086302) & CStr(nivel), _
+                                                     StringResources.GetCachedString(1276648071) & SqlText(codigoPai) & StringResources.GetCachedString(1277086302) & CStr(nivel), _
                                                      True, _
                                                      StringResources.GetCachedString(1276682617)) Then
             FindParentCode = True
