@@ -163,7 +163,7 @@ Partial Public NotInheritable Class ReportForm
             BuildPeriodCriteria() &
             BuildItemList(True, StringResources.GetCachedString(1276718919)) &
             BuildTextFilter(StringResources.GetCachedString(1276718919)) &
-            If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & txtSearchText.Text & StringResources.GetCachedString(1276189780))
+            If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276189780))
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
         Dim columns, subQuery As String

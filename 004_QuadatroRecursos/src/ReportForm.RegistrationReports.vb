@@ -16,7 +16,7 @@ Partial Public NotInheritable Class ReportForm
                                  BuildPeriodCriteria() & _
                                  BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                                  BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
-                                 If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & txtSearchText.Text & StringResources.GetCachedString(1276189780))
+                                 If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276189780))
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
@@ -68,7 +68,7 @@ ErrorHandler:
                                  StringResources.GetCachedString(1276214458) & _
                                  BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                                  BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
-                                 If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & txtSearchText.Text & StringResources.GetCachedString(1276885380))
+                                 If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380))
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
@@ -114,7 +114,7 @@ ErrorHandler:
                                  BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                                  BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
                                  GetCheckedItemsText() & _
-                                 If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & txtSearchText.Text & StringResources.GetCachedString(1276885380))
+                                 If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1277163131) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380))
 
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
 
@@ -170,7 +170,7 @@ ErrorHandler:
                    BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                    BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
                    GetCheckedItemsText() & _
-                   If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276225996) & txtSearchText.Text & StringResources.GetCachedString(1276885380))
+                   If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276225996) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380))
 
         If extraFilter Then
             extra &= StringResources.GetCachedString(1276225846)
@@ -230,7 +230,7 @@ ErrorHandler:
                                  BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                                  BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
                                  GetCheckedItemsText() & _
-                                 If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276225996) & txtSearchText.Text & StringResources.GetCachedString(1276885380))
+                                 If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276225996) & txtSearchText.Text.Replace("'", "''") & StringResources.GetCachedString(1276885380))
 
         If extraFilter Then
             criteria &= StringResources.GetCachedString(1276225846)

@@ -156,4 +156,38 @@ Public Class ReportFormTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The reader code box (txtSearchText, filled by its lookup) is quoted in each report's criteria: a code with an
+    ''' apostrophe (O'Neil) reaches the preview's SQL with the quote doubled, in the detail report (RunReport) and in
+    ''' the registration reports. The report number is read from a hidden item text, so each report is run directly
+    ''' in preview mode; the preview keeps the SQL handed to it (its rows are hidden SQL and don't come).
+    ''' </summary>
+    <Fact>
+    Public Sub ReportForm_CodigoComApostrofoFicaNoLiteral()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim erros As New List(Of Exception)
+            Dim vistas As New List(Of String)
+            Dim tela As ReportForm = AbrirTela(erros, vistas)
+            Assert.NotNull(tela)
+            tela.txtSearchText.Text = "O'Neil"
+            GetType(ReportForm).GetField("_previewMode", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(tela, True)
+            For Each relatorio In {"RunReport", "PrintRegistrations", "PrintBasicList", "PrintFullRegistrations", "PrintGroupedReport:", "PrintSortedReport:"}
+                ' A name ending in ":" is the report's overload that takes the extra-filter flag (given False).
+                Dim comFlag As Boolean = relatorio.EndsWith(":")
+                relatorio = relatorio.TrimEnd(":"c)
+                Dim metodo As MethodInfo = GetType(ReportForm).GetMethod(relatorio, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, If(comFlag, {GetType(Boolean)}, Type.EmptyTypes), Nothing)
+                Dim sql As String = Nothing
+                CaixasMenosTela(Sub()
+                                    metodo.Invoke(tela, If(comFlag, New Object() {False}, Nothing))
+                                    sql = AppHost.AppSession.PrintPreviewForm.GetDocumentSource()
+                                End Sub, erros)
+                saida.WriteLine(relatorio & ": " & sql)
+                Assert.Contains("O''Neil", sql)
+            Next
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
 End Class
