@@ -77,9 +77,9 @@ Partial Public NotInheritable Class ProductForm
         Dim separator As String
         Dim numberValue As String
 
-        firstValue = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276692697), StringResources.GetCachedString(1276648071) & GetTextBox17().Text & StringResources.GetCachedString(1276645316), False)
+        firstValue = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276650351), StringResources.GetCachedString(1276692697), StringResources.GetCachedString(1276648071) & EscapeSqlText(GetTextBox17().Text) & StringResources.GetCachedString(1276645316), False)
         separator = StringResources.GetCachedString(1275609700)
-        numberValue = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276842891), StringResources.GetCachedString(1276692697), StringResources.GetCachedString(1276648071) & GetTextBox17().Text & StringResources.GetCachedString(1276645316), False)
+        numberValue = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276842891), StringResources.GetCachedString(1276692697), StringResources.GetCachedString(1276648071) & EscapeSqlText(GetTextBox17().Text) & StringResources.GetCachedString(1276645316), False)
 
         target.Text = firstValue & separator & NORRARA.Formatacao.Formata_Numeros(numberValue, 2, False, String.Empty)
     End Sub

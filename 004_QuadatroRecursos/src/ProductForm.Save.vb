@@ -37,13 +37,13 @@ Partial Public NotInheritable Class ProductForm
                     NORRARA.Visual.Forms.Foco(PhoneBox, True, True)
                     Exit Sub
                 End If
-                If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685091), StringResources.GetCachedString(1276648071) & Trim(Strings.Left(NoteBox.Text, 3)) & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+                If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685091), StringResources.GetCachedString(1276648071) & EscapeSqlText(Trim(Strings.Left(NoteBox.Text, 3))) & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
                     NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275608847), MsgBoxStyle.Exclamation, String.Empty)
                     NORRARA.Visual.Forms.Foco(NoteBox, True, True)
                     Exit Sub
                 End If
                 If Trim(GetPeriodEndBox.Text).Length > 0 Then
-                    If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685091), StringResources.GetCachedString(1276648071) & Trim(Strings.Left(GetPeriodEndBox.Text, 3)) & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+                    If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685091), StringResources.GetCachedString(1276648071) & EscapeSqlText(Trim(Strings.Left(GetPeriodEndBox.Text, 3))) & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
                         NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275608953), MsgBoxStyle.Exclamation, String.Empty)
                         NORRARA.Visual.Forms.Foco(GetPeriodEndBox, True, True)
                         Exit Sub
@@ -80,7 +80,7 @@ Partial Public NotInheritable Class ProductForm
                 End If
 
                 If GetTextBox17.Text <> String.Empty Then
-                    If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276692697), StringResources.GetCachedString(1276648071) & GetTextBox17.Text & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+                    If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276692697), StringResources.GetCachedString(1276648071) & EscapeSqlText(GetTextBox17.Text) & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
                         If GetMainTabs.TabPages.Contains(GetTabPage35) Then GetMainTabs.SelectedTab = GetTabPage35
                         NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275608190), MsgBoxStyle.Exclamation, String.Empty)
                         NORRARA.Visual.Forms.Foco(GetTextBox17, True, True)
@@ -97,7 +97,7 @@ Partial Public NotInheritable Class ProductForm
 
                 If AppSession.Session.FeatureFlags.IsEnabled() Then
                     If Trim(GetAccountBox.Text) <> String.Empty Then
-                        If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276765666), StringResources.GetCachedString(1276648071) & GetAccountBox.Text & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+                        If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276765666), StringResources.GetCachedString(1276648071) & EscapeSqlText(GetAccountBox.Text) & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
                             NORRARA.Geral.MsgBox(StringResources.GetCachedString(1277015822), MsgBoxStyle.Exclamation, String.Empty)
                             NORRARA.Visual.Forms.Foco(GetAccountBox, True, True)
                             Exit Sub
@@ -144,12 +144,12 @@ Partial Public NotInheritable Class ProductForm
                 End If
 
                 If GetFilterBox.Text <> String.Empty Then
-                    If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & GetFilterBox.Text & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
+                    If Not AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & EscapeSqlText(GetFilterBox.Text) & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) Then
                         If GetMainTabs.TabPages.Contains(DetailsTab) Then GetMainTabs.SelectedTab = DetailsTab
                         NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275607657), MsgBoxStyle.Exclamation, String.Empty)
                         NORRARA.Visual.Forms.Foco(GetFilterBox, True, True)
                         Exit Sub
-                    ElseIf Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276842031), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & GetFilterBox.Text & StringResources.GetCachedString(1276645316), False)) <> 1 Then
+                    ElseIf Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276842031), StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & EscapeSqlText(GetFilterBox.Text) & StringResources.GetCachedString(1276645316), False)) <> 1 Then
                         If GetMainTabs.TabPages.Contains(DetailsTab) Then GetMainTabs.SelectedTab = DetailsTab
                         NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275607642), MsgBoxStyle.Exclamation, String.Empty)
                         NORRARA.Visual.Forms.Foco(GetFilterBox, True, True)
@@ -179,7 +179,7 @@ Partial Public NotInheritable Class ProductForm
 
                 End If
                 Me.Enabled = False
-                If GetStatusFlag.IsGray And AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & PhoneBox.Text & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) And IsNumeric(PhoneBox.Text) Then
+                If GetStatusFlag.IsGray And AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276685106), StringResources.GetCachedString(1276648071) & EscapeSqlText(PhoneBox.Text) & StringResources.GetCachedString(1276645316), True, StringResources.GetCachedString(1276682617)) And IsNumeric(PhoneBox.Text) Then
                     CType(GetLockCheck, CheckBox).Checked = True
                     Call CreateNewRecord(GetNewButton, New EventArgs())
                     CType(GetLockCheck, CheckBox).Checked = False
@@ -286,7 +286,7 @@ Partial Public NotInheritable Class ProductForm
                                               CStr(Val(GetStatusCombo.Text)),
                                               If(GetStatusCombo.SelectedIndex > 0, StringResources.GetCachedString(1276651315), StringResources.GetCachedString(1276648305)),
                                               Trim(GetAccountBox.Text)},
-                                StringResources.GetCachedString(1276648071) & PhoneBox.Text & StringResources.GetCachedString(1276645316),
+                                StringResources.GetCachedString(1276648071) & EscapeSqlText(PhoneBox.Text) & StringResources.GetCachedString(1276645316),
                                 Not _hasAttachment,
                                 True,
                                 StringResources.GetCachedString(1276648086),
@@ -300,7 +300,7 @@ Partial Public NotInheritable Class ProductForm
 
                     AppSession.GetDatabase().TBApagaRegistro(
                             StringResources.GetCachedString(1276684451),
-                            StringResources.GetCachedString(1276645115) & PhoneBox.Text & StringResources.GetCachedString(1276645316),
+                            StringResources.GetCachedString(1276645115) & EscapeSqlText(PhoneBox.Text) & StringResources.GetCachedString(1276645316),
                             False,
                             True,
                             True,
@@ -312,7 +312,7 @@ Partial Public NotInheritable Class ProductForm
                                 StringResources.GetCachedString(1276684451),
                                 New String() {StringResources.GetCachedString(1276647699), StringResources.GetCachedString(1277095145), StringResources.GetCachedString(1276684478)},
                                 New Object() {Val(GetFlexGrid44.TextMatrix(intLinha, 0)), NORRARA.Numeros.ValEx(ReportHelper.FormatQuantityCell(GetFlexGrid44.TextMatrix(intLinha, 2), String.Empty, True)), PhoneBox.Text},
-                                StringResources.GetCachedString(1276645115) & PhoneBox.Text & StringResources.GetCachedString(1276870915) & Val(GetFlexGrid44.TextMatrix(intLinha, 0)),
+                                StringResources.GetCachedString(1276645115) & EscapeSqlText(PhoneBox.Text) & StringResources.GetCachedString(1276870915) & Val(GetFlexGrid44.TextMatrix(intLinha, 0)),
                                 False,
                                 True,
                                 StringResources.GetCachedString(1276648086),
