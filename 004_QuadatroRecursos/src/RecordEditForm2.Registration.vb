@@ -122,7 +122,7 @@ Partial Public NotInheritable Class RecordEditForm2
                         printer.SetModel(ReportHelper.GetRightMargin())
                         printer.SetInterfaceFromName(AppSession.DefaultPrinter.Port, ReportHelper.GetPrinterModel())
                         Dim bankData As String = If(Val(AppSession.Session.FieldValues.ReadValue(StringResources.GetCachedString(1276653497), StringResources.GetCachedString(1277011066))) = 1, entries.Value(StringResources.GetCachedString(1277004799)), String.Empty)
-                        Dim hideProcessDate = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277011024), StringResources.GetCachedString(1276765666), StringResources.GetCachedString(1276648071) & entries.Value(StringResources.GetCachedString(1276644508)) & StringResources.GetCachedString(1276645316))) = 1
+                        Dim hideProcessDate = Val(AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1277011024), StringResources.GetCachedString(1276765666), StringResources.GetCachedString(1276648071) & Replace(entries.Value(StringResources.GetCachedString(1276644508)), "'", "''") & StringResources.GetCachedString(1276645316))) = 1
                         Dim processDate As String = If(entries.ValueDate(StringResources.GetCachedString(1277010338)) > #1/1/1753#, Formata_Data(entries.ValueDate(StringResources.GetCachedString(1277010338)), FormatoDatas.ddMMyyyy), String.Empty)
                         If hideProcessDate AndAlso Val(AppSession.Session.FieldValues.ReadValue(StringResources.GetCachedString(1276653497), StringResources.GetCachedString(1277011360))) = 1 Then
                             processDate = String.Empty
