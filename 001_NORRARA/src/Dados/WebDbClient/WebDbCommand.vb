@@ -191,7 +191,6 @@ Inherits System.Data.Common.DbCommand
     Public Overrides Function ExecuteNonQuery() As Integer
         If pTransaction Is Nothing Then
             Dim RetornoTexto As String = DirStructWebCommand(Me.CommandText)
-            If RetornoTexto.Length = 0 Then Return 0 'IsOk: o servidor não informa registros afetados
             Dim CodigoDados As String = ".php" & CStr(CByte(255)) & "" & WebDbConnection.WebDbReturnCodes.ReturningData.ToString() & ""
             Dim CodigoOk As String = ".php" & CStr(CByte(254)) & "" & WebDbConnection.WebDbReturnCodes.IsOk.ToString() & ""
             If RetornoTexto.Length > 0 Then
@@ -204,7 +203,8 @@ Inherits System.Data.Common.DbCommand
                     Return Afetados
                 End If
             End If
-            Throw New Exception(RetornoTexto)
+            If RetornoTexto.Length > 0 Then Throw New Exception(RetornoTexto)
+            Return 0 'IsOk: o servidor não informa registros afetados
         Else
             pTransaction._commands.Add(Me.CommandText)
             Return 0
