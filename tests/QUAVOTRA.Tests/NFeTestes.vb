@@ -206,4 +206,22 @@ Public Class NFeTestes
         Assert.False(String.IsNullOrEmpty(sErros))
     End Sub
 
+    ''' <summary>An outbound sale to a foreign customer (UF EX) carries its origin note as an obsCont inside infAdic.</summary>
+    <Fact>
+    Public Sub GerarXml_ExportacaoObsContDentroDeInfAdic()
+        Dim oNota As New EstruturaNFe.NFeNotaFiscal()
+        oNota.Terceiro.Endereco.UF = "EX"
+        oNota.Emitente.Endereco.UF = "SP"
+        oNota.Cabecalho.DataEmissao = New Date(2024, 5, 10)
+        oNota.Cabecalho.HoraEmissao = "10:00:00"
+        oNota.Cabecalho.TipoEmissao = EstruturaNFe.NFeTiposEmissao.NFeTipoEmissaoNormal
+        Dim oDoc As New XmlDocument()
+        oDoc.LoadXml(EstruturaNFe.GerarXmlNFe(oNota))
+        Dim oNs As New XmlNamespaceManager(oDoc.NameTable)
+        oNs.AddNamespace("n", "http://www.portalfiscal.inf.br/nfe")
+
+        Assert.Null(oDoc.SelectSingleNode("//n:infNFe/n:obsCont", oNs))
+        Assert.Contains("UF :SP", oDoc.SelectSingleNode("//n:infAdic/n:obsCont/n:xTexto", oNs).InnerText)
+    End Sub
+
 End Class

@@ -1201,8 +1201,6 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
         sXMLNFe.Append("</obsCont>")
       End If
 
-      sXMLNFe.Append("</infAdic>")
-
       ' Exportação: informa a UF e a cidade de origem da mercadoria
       If Not vNFe.Cabecalho.TipoEntrada And Not vNFe.Cabecalho.NFImportacao And UCase(vNFe.Terceiro.Endereco.UF) = "EX" Then
         sXMLNFe.Append("<obsCont>")
@@ -1210,6 +1208,8 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
         sXMLNFe.Append("  Cidade: " & vNFe.Emitente.Endereco.Cidade & "</xTexto>")
         sXMLNFe.Append("</obsCont>")
       End If
+
+      sXMLNFe.Append("</infAdic>")
 
       Dim sTextoPadraoNet As String = RetornaTextoPadraoInfAdic(vNFe.Cabecalho.Info.ChaveNFe, vNFe.Emitente.Endereco.UF)
       If Not String.IsNullOrWhiteSpace(sTextoPadraoNet) Then
