@@ -6,7 +6,8 @@
 ' o código de verificação que devolve, com um protocolo, e cada nota do lote fica pela chave (refNF);
 ' a consulta do lote (obterReciboLote) responde a partir do lote guardado; a consulta da nota
 ' (consultarNotaFiscal, ConsDet) dá a situação e o protocolo de uma nota guardada e recusa a chave que
-' não recebeu; o cancelamento (cancelarNotaFiscal) cancela uma nota guardada e recusa as outras; a
+' não recebeu; o cancelamento (cancelarNotaFiscal) cancela uma nota guardada (fora de prazo quando a
+' emissão é de um mês anterior) e recusa as outras; a
 ' inutilização registra os números e recusa um número já inutilizado; os pedidos de detalhe
 ' (obterNotaFiscalXml, obterNotasEmPDF) devolvem o XML da nota guardada ou o erro.
 Option Strict Off
@@ -26,12 +27,13 @@ Namespace NFSeCaxias
         Private Const NsSoap11 As String = "http://schemas.xmlsoap.org/soap/envelope/"
         Private Const NsSoap12 As String = "http://www.w3.org/2003/05/soap-envelope"
 
-        ''' <summary>Nota recebida num lote: o XML enviado, a situação (104 autorizada, 101 cancelada: os códigos que o NFSeConsultaNF do 003 lê) e o protocolo.</summary>
+        ''' <summary>Nota recebida num lote: o XML enviado, a data de emissão (aaaa-mm-dd), a situação (104 autorizada, 101 cancelada, 151 cancelada fora de prazo: os códigos que o NFSeConsultaNF do 003 lê) e o protocolo.</summary>
         Private NotInheritable Class Nota
             Public Chave As String
             Public Xml As String
             Public Situacao As String
             Public Protocolo As String
+            Public Emissao As String
         End Class
 
         ''' <summary>Lote recebido: número, CNPJ do prestador, protocolo e as notas.</summary>
@@ -164,7 +166,7 @@ Namespace NFSeCaxias
         Private Function ReceberLote(ByVal oMensagem As XmlElement) As String
             Dim oLote As New Lote With {.Numero = Valor(oMensagem, "NumeroLote"), .Cnpj = Valor(oMensagem, "Cnpj"), .Protocolo = NovoProtocolo()}
             For Each oRps As XmlElement In oMensagem.SelectNodes("*[local-name()='ListaRps']/*")
-                Dim oNota As New Nota With {.Chave = Valor(oRps, "refNF"), .Xml = oRps.OuterXml, .Situacao = "104", .Protocolo = oLote.Protocolo}
+                Dim oNota As New Nota With {.Chave = Valor(oRps, "refNF"), .Xml = oRps.OuterXml, .Situacao = "104", .Protocolo = oLote.Protocolo, .Emissao = Valor(oRps, "Data_Emissao")}
                 oLote.Notas.Add(oNota)
                 oNotas(oNota.Chave) = oNota
             Next
@@ -199,15 +201,15 @@ Namespace NFSeCaxias
             Return "<ConsultResult><chave>" & sChave & "</chave><xMotivo>100 - Consulta realizada</xMotivo><cStat>" & oNota.Situacao & "</cStat><nProt>" & oNota.Protocolo & "</nProt></ConsultResult>"
         End Function
 
-        ''' <summary>Cancela uma nota guardada (a situação passa a 101); chave desconhecida ou nota já cancelada é recusada.</summary>
+        ''' <summary>Cancela uma nota guardada (a situação passa a 101, ou 151 se a Data_Emissao do RPS é de um mês anterior ao atual); chave desconhecida ou nota já cancelada é recusada.</summary>
         Private Function Cancelar(ByVal sChave As String) As String
             Dim oNota As Nota = Nothing
             If Not oNotas.TryGetValue(sChave, oNota) Then
                 Return "<RetornoCancelamento><Situacao>200</Situacao><Descricao>NFS-e nao encontrada para a chave " & sChave & "</Descricao></RetornoCancelamento>"
-            ElseIf oNota.Situacao = "101" Then
+            ElseIf oNota.Situacao <> "104" Then
                 Return "<RetornoCancelamento><Situacao>200</Situacao><Descricao>NFS-e ja cancelada: " & sChave & "</Descricao></RetornoCancelamento>"
             End If
-            oNota.Situacao = "101"
+            oNota.Situacao = If(String.CompareOrdinal(oNota.Emissao, DateTime.Today.ToString("yyyy-MM")) < 0, "151", "101")
             Return "<RetornoCancelamento><Situacao>100</Situacao><Descricao>Cancelamento da NFS-e " & sChave & " homologado</Descricao><Protocolo>" & NovoProtocolo() & "</Protocolo></RetornoCancelamento>"
         End Function
 

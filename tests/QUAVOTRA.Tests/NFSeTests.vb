@@ -133,6 +133,27 @@ Public Class NFSeTests
                    End Sub)
     End Sub
 
+    ''' <summary>A note of an earlier month cancelled now is cancelled after the deadline (151): the query reports it cancelled.</summary>
+    <Fact>
+    Public Sub ConsultarNF_CanceladaForaDoPrazoVoltaCancelada()
+        NoServidor(Sub(oUtil, sSujeito)
+                Dim vNota As EstruturaNFe.NFeNotaFiscal = Nota(301)
+                vNota.Cabecalho.DataEmissao = Today.AddMonths(-2)
+                Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty, sChave As String = String.Empty
+                Dim bOk As Boolean
+                FechandoCaixas(Sub() bOk = oUtil.NFeEnviarNF("RS", vNota, False, sSujeito, sErros, sDistribuicao, sChave, False, "Caxias", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+                FechandoCaixas(Sub() bOk = oUtil.NFeCancelarNF("RS", sChave, String.Empty, "Cancelado", False, sSujeito, sErros, sDistribuicao, False, "Caxias do Sul", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+
+                Dim vSituacao As EstruturaNFe.NFeSituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
+                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("RS", sChave, False, sSujeito, sErros, sDistribuicao, vSituacao, Cidade:="Caxias", TipoNFe:=TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+                Assert.Contains("<cStat>151</cStat>", sDistribuicao)
+                Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoCancelada, vSituacao)
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub InutilizarNF_NumerosRegistradosEmHomologacaoEEmProducao()
         NoServidor(Sub(oUtil, sSujeito)

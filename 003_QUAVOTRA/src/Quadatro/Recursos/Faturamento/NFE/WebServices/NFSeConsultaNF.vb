@@ -207,14 +207,13 @@ Public NotInheritable Class NFSeConsultaNF
                     ' were, and execution continues to the success path.
                     Select Case cStatNF
                         Case NFeSituacaoRetornoNFe.NFeSituacaoRetornoLoteRecebido, _
-                                NFeSituacaoRetornoNFe.NFeSituacaoRetornoLoteProcessado, _
-                                NFeSituacaoRetornoNFe.NFeSituacaoRetornoNFCanceladaExtemporaneamente
-                            ' These return codes, including extemporaneous cancellation, map to an
-                            ' authorized invoice with its nProt.
+                                NFeSituacaoRetornoNFe.NFeSituacaoRetornoLoteProcessado
+                            ' These return codes map to an authorized invoice with its nProt.
                             sProtocoloAutorizacaoNFe = Trim(XHtml.LerTag("<nProt>", XMLString, True, String.Empty, False))
                             vSituacaoNFe = NFeSituacaoNF.NFeSituacaoAutorizada
 
                         Case NFeSituacaoRetornoNFe.NFeSituacaoRetornoCanceladoPorRejeicao, _
+                                NFeSituacaoRetornoNFe.NFeSituacaoRetornoNFCanceladaExtemporaneamente, _
                                 NFeSituacaoRetornoNFe.NFeSituacaoRetornoCanceladoPorOutroMotivo
                             ' For cancelled invoices nProt is stored in the authorization protocol
                             ' output.
