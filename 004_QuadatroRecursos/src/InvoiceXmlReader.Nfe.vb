@@ -284,7 +284,9 @@ Partial Public NotInheritable Class InvoiceXmlReader
             .Summary.IpiTotal = ValEx(FindNode(StringResources.GetCachedString(1276399620), campos, String.Empty, False, False))
             .Summary.DiscountTotal = ValEx(FindNode(StringResources.GetCachedString(1276399637), campos, String.Empty, False, False))
             .Summary.OtherTotal = ValEx(FindNode(StringResources.GetCachedString(1276399723), campos, String.Empty, False, False))
-            .Summary.IpiTotal = ValEx(FindNode(StringResources.GetCachedString(1276399742), campos, String.Empty, False, False))
+            ' This node and the one read into IpiTotal above are the two places the writer puts this
+            ' total (the other gets zero), so the second is added, not put over the first.
+            .Summary.IpiTotal += ValEx(FindNode(StringResources.GetCachedString(1276399742), campos, String.Empty, False, False))
             .Summary.PisTotal = ValEx(FindNode(StringResources.GetCachedString(1276399685), campos, String.Empty, False, False))
             .Summary.CofinsTotal = ValEx(FindNode(StringResources.GetCachedString(1276399702), campos, String.Empty, False, False))
             ' Freight is summed only over items with CST 40 to 49, and insurance only over items
