@@ -260,46 +260,41 @@ Partial Public NotInheritable Class EntryForm
                         ' the whole item set after a save.
                         Lancamento = LancamentoItens_Apaga(CInt(Val(seriesBox.Text)), CInt(Val(accountCodeBox.Text)))
 
-                        ' For type 2 nothing below runs, so no item rows are rewritten after the
-                        ' deletion above and the entry is left with no stored items.
-                        If Val(typeCombo.Text) <> 2 Then
-
-                            ' For type 1 with money left over, one statement entry for the balance
-                            ' is posted on the due date. A blank description falls back to fixed
-                            ' text.
-                            If Val(typeCombo.Text) = 1 Then
-                                If NORRARA.Numeros.ValEx(balanceValueLabel.Tag) > 0 Then
-                                    If Not BillingCalculator.RegisterScoreEvent(If(Trim(phoneBox.Text) = String.Empty, StringResources.GetCachedString(1276533158), phoneBox.Text), CDbl(NORRARA.Numeros.ValEx(balanceValueLabel.Tag)), StringResources.GetCachedString(1276533127) & phoneBox.Text, False, EntryKind.Statement, String.Empty, CStr(Val(accountCodeBox.Text)), 0, 0, CInt(Val(seriesBox.Text)), dueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
-                                        NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276507938), MsgBoxStyle.Exclamation, String.Empty)
-                                    End If
+                        ' For type 1 with money left over, one statement entry for the balance
+                        ' is posted on the due date. A blank description falls back to fixed
+                        ' text.
+                        If Val(typeCombo.Text) = 1 Then
+                            If NORRARA.Numeros.ValEx(balanceValueLabel.Tag) > 0 Then
+                                If Not BillingCalculator.RegisterScoreEvent(If(Trim(phoneBox.Text) = String.Empty, StringResources.GetCachedString(1276533158), phoneBox.Text), CDbl(NORRARA.Numeros.ValEx(balanceValueLabel.Tag)), StringResources.GetCachedString(1276533127) & phoneBox.Text, False, EntryKind.Statement, String.Empty, CStr(Val(accountCodeBox.Text)), 0, 0, CInt(Val(seriesBox.Text)), dueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
+                                    NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276507938), MsgBoxStyle.Exclamation, String.Empty)
                                 End If
                             End If
-
-                            NORRARA.Visual.Forms.Cursor(Cursors.WaitCursor, Nothing)
-
-                            For Q = 0 To itemsGrid.Rows - 1
-
-                                ' Failed postings only show a message. The loop continues, and the
-                                ' header is already saved.
-                                If Not BillingCalculator.RegisterScoreEvent(StringResources.GetCachedString(1276507920), 0, String.Empty, False, EntryKind.Item, UCase(Trim(itemsGrid.TextMatrix(Q, 0))), Trim(itemsGrid.TextMatrix(Q, 1)), CInt(Val(customerCodeBox.Text)), 0, CInt(Val(seriesBox.Text)), issueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
-                                    NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276533226) & (Q + 1) & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
-                                End If
-
-                                ' Type 1 also posts each row's amount, rounded to two decimals, on
-                                ' the due date.
-                                If Val(typeCombo.Text) = 1 AndAlso Not BillingCalculator.RegisterScoreEvent(StringResources.GetCachedString(1276527927), NORRARA.Numeros.ValEx(ReportHelper.FormatTwoDecimals(CStr(NORRARA.Numeros.ValEx(itemsGrid.TextMatrix(Q, 3))), String.Empty)), String.Empty, False, EntryKind.Item, UCase(Trim(itemsGrid.TextMatrix(Q, 0))), Trim(itemsGrid.TextMatrix(Q, 1)), CInt(Val(customerCodeBox.Text)), 0, CInt(Val(seriesBox.Text)), dueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
-                                    NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276533043) & (Q + 1) & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
-                                End If
-
-                                AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276702937),
-                                    New String() {StringResources.GetCachedString(1276647699), StringResources.GetCachedString(1276870083), StringResources.GetCachedString(1276867844), StringResources.GetCachedString(1276846295), StringResources.GetCachedString(1276685264), StringResources.GetCachedString(1276867912)},
-                                    New Object() {Val(accountCodeBox.Text), Val(seriesBox.Text), Trim(itemsGrid.TextMatrix(Q, 1)), UCase(Trim(itemsGrid.TextMatrix(Q, 0))), Val(customerCodeBox.Text), NORRARA.Numeros.ValEx(ReportHelper.FormatTwoDecimals(CStr(NORRARA.Numeros.ValEx(itemsGrid.TextMatrix(Q, 3))), String.Empty))},
-                                    StringResources.GetCachedString(1276823411) & Val(accountCodeBox.Text) & StringResources.GetCachedString(1276533729) & Val(seriesBox.Text) & StringResources.GetCachedString(1276533102) & TextoSql(Trim(itemsGrid.TextMatrix(Q, 1))) & StringResources.GetCachedString(1277094009) & TextoSql(UCase(Trim(itemsGrid.TextMatrix(Q, 0)))) & StringResources.GetCachedString(1276645067) & Val(customerCodeBox.Text),
-                                    False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), False, False, False, String.Empty, String.Empty)
-
-                            Next
-
                         End If
+
+                        NORRARA.Visual.Forms.Cursor(Cursors.WaitCursor, Nothing)
+
+                        For Q = 0 To itemsGrid.Rows - 1
+
+                            ' Type 2 posts nothing; the item row itself is still written back
+                            ' below. Failed postings only show a message. The loop continues,
+                            ' and the header is already saved.
+                            If Val(typeCombo.Text) <> 2 AndAlso Not BillingCalculator.RegisterScoreEvent(StringResources.GetCachedString(1276507920), 0, String.Empty, False, EntryKind.Item, UCase(Trim(itemsGrid.TextMatrix(Q, 0))), Trim(itemsGrid.TextMatrix(Q, 1)), CInt(Val(customerCodeBox.Text)), 0, CInt(Val(seriesBox.Text)), issueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
+                                NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276533226) & (Q + 1) & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
+                            End If
+
+                            ' Type 1 also posts each row's amount, rounded to two decimals, on
+                            ' the due date.
+                            If Val(typeCombo.Text) = 1 AndAlso Not BillingCalculator.RegisterScoreEvent(StringResources.GetCachedString(1276527927), NORRARA.Numeros.ValEx(ReportHelper.FormatTwoDecimals(CStr(NORRARA.Numeros.ValEx(itemsGrid.TextMatrix(Q, 3))), String.Empty)), String.Empty, False, EntryKind.Item, UCase(Trim(itemsGrid.TextMatrix(Q, 0))), Trim(itemsGrid.TextMatrix(Q, 1)), CInt(Val(customerCodeBox.Text)), 0, CInt(Val(seriesBox.Text)), dueDatePicker.Value, True, 0, 0, CInt(Val(accountCodeBox.Text)), CStr(Val(seriesBox.Text)), 0, String.Empty, CInt(Val(itemNameBox.Text)), True, Lancamento, accountCodeBox.Text, ChoiceMode.None) Then
+                                NORRARA.Geral.MsgBox(StringResources.GetCachedString(1276533043) & (Q + 1) & StringResources.GetCachedString(1276507271), MsgBoxStyle.Exclamation, String.Empty)
+                            End If
+
+                            AppSession.GetDatabase().TBGravaRegistro(StringResources.GetCachedString(1276702937),
+                                New String() {StringResources.GetCachedString(1276647699), StringResources.GetCachedString(1276870083), StringResources.GetCachedString(1276867844), StringResources.GetCachedString(1276846295), StringResources.GetCachedString(1276685264), StringResources.GetCachedString(1276867912)},
+                                New Object() {Val(accountCodeBox.Text), Val(seriesBox.Text), Trim(itemsGrid.TextMatrix(Q, 1)), UCase(Trim(itemsGrid.TextMatrix(Q, 0))), Val(customerCodeBox.Text), NORRARA.Numeros.ValEx(ReportHelper.FormatTwoDecimals(CStr(NORRARA.Numeros.ValEx(itemsGrid.TextMatrix(Q, 3))), String.Empty))},
+                                StringResources.GetCachedString(1276823411) & Val(accountCodeBox.Text) & StringResources.GetCachedString(1276533729) & Val(seriesBox.Text) & StringResources.GetCachedString(1276533102) & TextoSql(Trim(itemsGrid.TextMatrix(Q, 1))) & StringResources.GetCachedString(1277094009) & TextoSql(UCase(Trim(itemsGrid.TextMatrix(Q, 0)))) & StringResources.GetCachedString(1276645067) & Val(customerCodeBox.Text),
+                                False, True, StringResources.GetCachedString(1276648086), StringResources.GetCachedString(1276648177), False, False, False, String.Empty, String.Empty)
+
+                        Next
 
                         NORRARA.Visual.Forms.Cursor(Nothing, Nothing)
 
