@@ -171,4 +171,19 @@ Public Class NFSeTests
                    End Sub)
     End Sub
 
+    ''' <summary>The city refuses a number already voided (situacao 200): the voiding fails with the service's message.</summary>
+    <Fact>
+    Public Sub InutilizarNF_NumeroJaInutilizadoRecusado()
+        NoServidor(Sub(oUtil, sSujeito)
+                Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty
+                Dim bOk As Boolean
+                FechandoCaixas(Sub() bOk = oUtil.NFeInutilizarNF("RS", Prestador, "1", 8, 8, String.Empty, True, sSujeito, sErros, sDistribuicao, "Caxias do Sul", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+
+                FechandoCaixas(Sub() bOk = oUtil.NFeInutilizarNF("RS", Prestador, "1", 8, 8, String.Empty, True, sSujeito, sErros, sDistribuicao, "Caxias do Sul", TiposNFe.NFSe))
+                Assert.False(bOk)
+                Assert.Contains("Numero 8 da serie 1 ja inutilizado", sErros)
+                   End Sub)
+    End Sub
+
 End Class

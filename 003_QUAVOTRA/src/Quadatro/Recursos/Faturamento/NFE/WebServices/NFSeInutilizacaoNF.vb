@@ -172,14 +172,21 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                     ' turns that into False with a message.
                     oXMLDocumentRetornoNFSe.LoadXml(sRetornoNotaFAT)
 
+                    ' The status is the answer's situacao; an answer without one keeps 99.
                     Dim sStatusNFSe As String = "99"
 
                     Dim oNoRoot As XmlNode
-                    For Each oNoRoot In oXMLDocumentRetornoNFSe.ChildNodes
-                        If LCase(oNoRoot.Name) = "retorno4" Then
-                            sStatusNFSe &= "<StatusNFSe>" & oNoRoot.Value & "</StatusNFSe>"
+                    For Each oNoRoot In oXMLDocumentRetornoNFSe.DocumentElement.ChildNodes
+                        If LCase(oNoRoot.Name) = "situacao" Then
+                            sStatusNFSe = Trim(oNoRoot.InnerText)
                         End If
                     Next
+
+                    ' Only 100 is a voiding the city accepted; a rejection or an error fails with its message.
+                    If sStatusNFSe <> "100" Then
+                        sErrosRetorno = "Inutilização não realizada [" & sStatusNFSe & "] - " & FuncoesNFe.RetornaTextoTodasTags(sRetornoNotaFAT, "mensagem")
+                        Return False
+                    End If
 
                     'Compila o XML de Distribuição do Processamento
                     sXMLDistribuicaoOk = "<distribuicaoInutilizacao>" & oXMLDocument.DocumentElement.OuterXml & FuncoesNFe.RetornaOuterXml(sRetornoNotaFAT) & "</distribuicaoInutilizacao>"
