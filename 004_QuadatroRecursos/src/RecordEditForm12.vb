@@ -37,7 +37,7 @@ Public NotInheritable Class RecordEditForm12
         Me.Enabled = False
 
         ' Inserir branco
-        If StatusFlag.IsGray And AppSession.GetDatabase().TBRegistroExiste("rdm_secao", "codsecaordm=" & Val(CodeBox.Text), True, "Já existe este Código Secao RDM no Sistema. Deseja incluir na primeira posição livre?") Then
+        If StatusFlag.IsGray AndAlso AppSession.GetDatabase().TBRegistroExiste("rdm_secao", "codsecaordm=" & Val(CodeBox.Text), True, "codsecaordm") Then
             ' Locking suppresses the CodeBox_TextChanged reload while NewButton_Click swaps in a
             ' free code. Without it, the typed description and notes would be overwritten or
             ' cleared before the save.

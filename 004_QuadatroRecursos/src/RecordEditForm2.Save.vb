@@ -503,7 +503,7 @@ Partial Public NotInheritable Class RecordEditForm2
                 ' When the info flag is gray and a record with this order number already exists,
                 ' NewRecord runs with the lock button checked, and the button is unchecked again
                 ' afterwards.
-                If GetInfoFlag().IsGray And AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276653497), StringResources.GetCachedString(1276823411) & Val(GetQuickSearchTextBox().Text), True, StringResources.GetCachedString(1276682617)) Then
+                If GetInfoFlag().IsGray AndAlso AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276653497), StringResources.GetCachedString(1276823411) & Val(GetQuickSearchTextBox().Text), True, StringResources.GetCachedString(1276682617)) Then
                     GetLockButton().Checked = True
                     NewRecord(GetNewButton(), New System.EventArgs)
                     GetLockButton().Checked = False

@@ -117,7 +117,7 @@ Partial Public Class RecordEditor
                 ' A new (gray) entry whose code was taken by another record since New was pressed
                 ' would overwrite it. Instead it gets a fresh code, and the typed fields are saved
                 ' under that code.
-                If StatusFlag.IsGray And AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276676040), StringResources.GetCachedString(1276644309) & Val(PrimaryCodeBox.Text), True, StringResources.GetCachedString(1276682617)) Then
+                If StatusFlag.IsGray AndAlso AppSession.GetDatabase().TBRegistroExiste(StringResources.GetCachedString(1276676040), StringResources.GetCachedString(1276644309) & Val(PrimaryCodeBox.Text), True, StringResources.GetCachedString(1276682617)) Then
                     ' Checking the lock stops PrimaryCodeBox_TextChanged from reloading or
                     ' clearing the fields when the new code is assigned. Without it the user's
                     ' input would be lost before the write.
