@@ -212,11 +212,11 @@ Partial Public Class RecordEditor
                 ValueBox.Text = ReportHelper.FormatTwoDecimals(CStr(rs.Value(StringResources.GetCachedString(1276651479))), String.Empty)
                 SecondaryCodeBox.Text = CStr(rs.Value(StringResources.GetCachedString(1276685207)))
                 OwnerCodeBox.Text = CStr(rs.Value(StringResources.GetCachedString(1276685264)))
+                ' The status is set before the dates. If the index changes, its handler resets the
+                ' end date to today or 1/1/1753, and the stored dates then replace that.
+                StatusCombo.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(StatusCombo, CStr(Val(rs.Value(StringResources.GetCachedString(1276824784)))), True, True, -1)
                 EndDatePicker.Value = rs.ValueDate(StringResources.GetCachedString(1276824596))
                 StartDatePicker.Value = rs.ValueDate(StringResources.GetCachedString(1276824581))
-                ' The status is set after the dates. If the index changes, its handler resets the
-                ' end date to today or 1/1/1753.
-                StatusCombo.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(StatusCombo, CStr(Val(rs.Value(StringResources.GetCachedString(1276824784)))), True, True, -1)
                 StatusFlag.Signal(NORRARA.Visual.InfoFlag.Flags.Green)
             Else
                 TitleBox.Text = String.Empty
