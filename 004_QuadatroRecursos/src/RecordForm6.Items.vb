@@ -601,7 +601,7 @@ Partial Public NotInheritable Class RecordForm6
                                     vbNullString,
                                     GetNotesTextBox().Text,
                                     GetItemsGrid().TextMatrix(row, 0)), "'", "''") _
-                              & " AND DECLARACAO = " _
+                              & "' AND DECLARACAO = " _
                               & Val(GetItemsGrid().TextMatrix(row, 1)) _
                               & " AND ANO = " _
                               & Val(GetSearchTextBox().Text)
