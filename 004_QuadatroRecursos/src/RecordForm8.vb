@@ -5,7 +5,7 @@ Partial Public NotInheritable Class RecordForm8
     ''' Builds a pop-up of contract amendments and period choices from the product in ProductBox,
     ''' then acts on the key of the chosen item.
     ''' </summary>
-    Private Sub ShowPeriodMenu(sender As Object, e As EventArgs) Handles Me.FormClosing, Me.FormClosed
+    Private Sub ShowPeriodMenu(sender As Object, e As EventArgs) Handles CancelButton.Click
         Dim vMenu As NORRARA.Visual.PopUpMenu
         Dim pTipo As String
         Dim vPopUp As New NORRARA.Visual.PopUpMenu

@@ -45,8 +45,6 @@ Public Class RecordAndLookupScreensTests
     ''' <summary>Closes every window left open; one whose closing fails (see the FlexGrid note) is disposed.</summary>
     Private Shared Sub FecharTelas()
         For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            ' RecordForm8's FormClosing handler shows a pop-up menu and waits for a choice: disposed, not closed.
-            If TypeOf janela Is RecordForm8 Then janela.Dispose() : Continue For
             Try : janela.Close() : Catch : End Try
             If Not janela.IsDisposed AndAlso Application.OpenForms.Cast(Of Form)().Contains(janela) Then
                 Try : janela.Dispose() : Catch : End Try

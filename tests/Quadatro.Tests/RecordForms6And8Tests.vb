@@ -54,10 +54,53 @@ Public Class RecordForms6And8Tests
                 Assert.False(tela.ItemGrid.ColVisible(6))
                 Assert.Equal("1", tela.ProductBox.Text)
             Finally
-                ' Disposed, not closed: its FormClosing handler waits on a pop-up menu.
                 If tela IsNot Nothing Then tela.Dispose()
                 Fechar()
             End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' RecordForm8's period pop-up (anchored on CancelButton) opens when that button is clicked, and
+    ''' closing the screen shows no pop-up: the screen closes and is disposed.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordForm8_MenuDePeriodo_NoBotaoENaoAoFechar()
+        Using caixas As New FechaMensagens()
+            AbrirSessao(UserRole.Mestre)
+            Dim tela As RecordForm8 = Nothing
+            Dim menus As New List(Of String)
+            Using relogio As New Timer() With {.Interval = 50}
+                AddHandler relogio.Tick,
+                    Sub()
+                        For Each item In CType(GetType(ToolStripManager).GetField("toolstrips", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), IEnumerable).Cast(Of Object)().ToList()
+                            Dim menu As ContextMenuStrip = TryCast(If(TypeOf item Is WeakReference, DirectCast(item, WeakReference).Target, item), ContextMenuStrip)
+                            If menu IsNot Nothing AndAlso menu.Visible Then
+                                menus.Add(String.Join("|", menu.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Text)))
+                                menu.Close()
+                            End If
+                        Next
+                    End Sub
+                Try
+                    FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276647273))
+                    tela = Application.OpenForms.OfType(Of RecordForm8)().FirstOrDefault()
+                    Assert.NotNull(tela)
+                    relogio.Start()
+                    tela.CancelButton.PerformClick()
+                    saida.WriteLine("clique: " & String.Join(" // ", menus))
+                    Assert.Single(menus)
+                    Assert.StartsWith(StringResources.GetCachedString(1276154006), menus(0))
+                    menus.Clear()
+                    tela.Close()
+                    saida.WriteLine("fechar: " & String.Join(" // ", menus))
+                    Assert.Empty(menus)
+                    Assert.True(tela.IsDisposed)
+                Finally
+                    relogio.Stop()
+                    If tela IsNot Nothing AndAlso Not tela.IsDisposed Then tela.Dispose()
+                    Fechar()
+                End Try
+            End Using
         End Using
     End Sub
 
