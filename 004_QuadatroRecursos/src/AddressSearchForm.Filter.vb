@@ -374,6 +374,8 @@ Partial Public NotInheritable Class AddressSearchForm
 
         ElseIf isValid = Me.ProcessAction() Then
             isValid = True
+        Else
+            isValid = False
         End If
 
         Me.ActiveCode = Me.RequestedCode

@@ -334,4 +334,20 @@ Public Class RecordEditorsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The lookup dialog (ShowLookupDialog) asks AddressSearchForm.SearchByCode whether it knows the
+    ''' code: a code that neither the address search nor any of its actions sets up is not found.
+    ''' </summary>
+    <Fact>
+    Public Sub AddressSearchForm_CodigoDesconhecidoNaoEncontrado()
+        Using caixas As New FechaCaixas
+            Dim sessao As String = AbrirSessao()
+            Try
+                Assert.False(New AddressSearchForm().SearchByCode("XYZ", False))
+            Finally
+                FecharSessao(sessao)
+            End Try
+        End Using
+    End Sub
+
 End Class
