@@ -250,7 +250,7 @@ Public NotInheritable Class BankSlip
     ''' Non-digits are stripped first, and if nothing is left the result is -1. Weights run from the
     ''' rightmost digit, 2 to 7 or 2 to 9, and repeat. Slot 0 of the products array is never filled
     ''' or summed. For "123": 3×2 + 2×3 + 1×4 = 16, remainder 5, digit 6. Remainder 10 gives 1 and
-    ''' remainder 0 gives 0.
+    ''' remainders 0 and 1 give 0.
     ''' </summary>
     Private Function Digit_Nosso_Numero_Agencia_CC(ByVal Codigo As String, ByVal Seis_Pesos As Boolean) As Short
         Codigo = Formatacao.So_Numeros(Codigo, False)
@@ -286,7 +286,7 @@ Public NotInheritable Class BankSlip
         Select Case N_Resultado Mod 11
             Case Is > 9
                 Return 1
-            Case Is = 0
+            Case Is <= 1
                 Return 0
             Case Else
                 Return CShort(11 - N_Resultado Mod 11)

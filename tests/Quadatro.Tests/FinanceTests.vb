@@ -298,4 +298,15 @@ Public Class FinanceTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' BankSlip's agency/account check digit (ValidateEntry) for "6": weighted sum 12, remainder 1,
+    ''' so 11 - 1 = 10 does not fit one digit and the digit is 0, as remainder 0 gives.
+    ''' </summary>
+    <Fact>
+    Public Sub BankSlip_DigitoDeRestoUmEZero()
+        Dim argumentos As Object() = {"6", False, ""}
+        GetType(BankSlip).GetMethod("ValidateEntry", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(New BankSlip(), argumentos)
+        Assert.Equal("0", CStr(argumentos(2)))
+    End Sub
+
 End Class
