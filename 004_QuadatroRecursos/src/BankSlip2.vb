@@ -63,12 +63,13 @@ Public NotInheritable Class BankSlip2
         ' long. Non-digits are stripped, and the big-integer round trip drops leading zeros.
         ourNumber = CStr(Numeros.ValBigInt(Formatacao.So_Numeros(Trim(Mid(record, 38 + Len(prefix), 20 - Len(prefix))), False)))
         If Len(ourNumber) >= 15 Then ourNumber = Right(ourNumber, 15)
-        ' These are the same prefixes FormatNossoNumero adds for wallets 24, 14 and 12. The
-        ' two-character prefixes are tested before the one-character ones, so the longer match
-        ' wins.
-        If Left(ourNumber, 2) = StringResources.GetCachedString(1276966311) OrElse Left(ourNumber, 2) = StringResources.GetCachedString(1276963289) Then
+        ' These are the same prefixes FormatNossoNumero adds for wallets 24, 14 and 12, where the
+        ' prefix, the padded number and the check digit fill 11 digits; a shorter number has no
+        ' prefix. The two-character prefixes are tested before the one-character ones, so the
+        ' longer match wins.
+        If Len(ourNumber) = 11 AndAlso (Left(ourNumber, 2) = StringResources.GetCachedString(1276966311) OrElse Left(ourNumber, 2) = StringResources.GetCachedString(1276963289)) Then
             ourNumber = Right(ourNumber, Len(ourNumber) - 2)
-        ElseIf Left(ourNumber, 1) = StringResources.GetCachedString(1276963011) Or Left(ourNumber, 1) = StringResources.GetCachedString(1276962959) Then
+        ElseIf Len(ourNumber) = 11 AndAlso (Left(ourNumber, 1) = StringResources.GetCachedString(1276963011) Or Left(ourNumber, 1) = StringResources.GetCachedString(1276962959)) Then
             ourNumber = Right(ourNumber, Len(ourNumber) - 1)
         End If
         ' Expects at least one character here. The last character is the check digit and is
