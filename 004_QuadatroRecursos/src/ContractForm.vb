@@ -51,11 +51,11 @@ Partial Public NotInheritable Class ContractForm
     End Sub
 
     Private Sub OnPrintClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintButton.Click
-        ' Printing reuses the preview handler with output switched to Visualizar. Afterwards the
-        ' mode is set to Impressora regardless of its value before.
-        AppSession.OutputMode = NORRARA.Visual.TiposSaida.Visualizar
-        OnPrintPreviewClick(Me.PrintPreviewButton, New System.EventArgs)
+        ' Printing reuses the preview handler with output switched to Impressora. Afterwards the
+        ' mode is set to Visualizar regardless of its value before.
         AppSession.OutputMode = NORRARA.Visual.TiposSaida.Impressora
+        OnPrintPreviewClick(Me.PrintPreviewButton, New System.EventArgs)
+        AppSession.OutputMode = NORRARA.Visual.TiposSaida.Visualizar
 
     End Sub
 
