@@ -190,10 +190,10 @@ Public NotInheritable Class PrintOptionsDialog
                 NORRARA.Geral.MsgBox(StringResources.GetCachedString(1275831481), MsgBoxStyle.Exclamation, String.Empty)
             End If
 
-            printerList.Visible = False
+            printerList.Visible = True
             printTabs.SelectedIndex = 0
         Else
-            printerList.Visible = True
+            printerList.Visible = False
         End If
 
     End Sub
