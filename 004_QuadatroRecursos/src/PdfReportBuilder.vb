@@ -306,6 +306,9 @@ Public NotInheritable Class PdfReportBuilder
                             AppSession.ProgressPopup.Update(-1, String.Empty, False)
                             Application.DoEvents()
                             source.MoveNext()
+                            ' A positive limit ends the run once that many records are done.
+                            recordLimit -= 1
+                            If recordLimit = 0 Then source.AbsolutePosition = source.RecordCount
                             Application.DoEvents()
                             lineRepeat = 1
                             If Not source.EOF Then

@@ -210,6 +210,32 @@ Public Class ReportEngineTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A positive record limit below the rows' count: only that many rows are drawn (limit 1: the
+    ''' first product reaches the PDF, the other two don't).
+    ''' </summary>
+    <Fact>
+    Public Sub PdfReportBuilder_DesenhaSoAteOLimiteDeRegistros()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim modelo As New HtmlRecord With {.Height = 5, .Width = 5, .Left = 90, .Top = 20, .Bottom = 4, .Right = 2, .Rows = 2, .Depth = 10, .Columns = 0, .Spacing = 0, .Padding = 0}
+            modelo.Items = New List(Of RecordState)
+            modelo.Items.Add(New RecordState With {.Title = "Codigo", .Width = 2, .Height = 2, .Label = "arial", .Count = 10, .Kind = RecordState.RecordKind.Texto, .Selected = True})
+            Dim construtor As New PdfReportBuilder()
+            Dim pdf As String = construtor.ExposeCreator().FileName
+            Dim feito As Boolean = False
+            Mostra(Caixas(Sub() feito = construtor.RenderRecordsetToPdf(modelo, Linhas(), True, False, 0, 1, 1, False)))
+            Assert.True(feito)
+            Dim conteudo As String = File.ReadAllText(pdf, System.Text.Encoding.GetEncoding(28591))
+            Assert.Contains("P001", conteudo)
+            Assert.DoesNotContain("P002", conteudo)
+            Assert.DoesNotContain("P003", conteudo)
+            Try : File.Delete(pdf) : Catch : End Try
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
     ''' <summary>Like Caixas, but keeps every text of each window (also those inside panels).</summary>
     Private Shared Function CaixasTudo(acao As Action) As List(Of String)
         Dim vistas As New List(Of String)
