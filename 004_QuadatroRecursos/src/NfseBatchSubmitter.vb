@@ -134,7 +134,7 @@ Public NotInheritable Class NfseBatchSubmitter
     End Function
 
     ''' <summary>
-    ''' Only one city and one service version are mapped. The test flag picks the homologation
+    ''' Only one state (Caxias do Sul's) and one service version are mapped. The test flag picks the homologation
     ''' endpoint.
     ''' </summary>
     Private Function CriarServico(ByVal codigoCidade As Byte, _
@@ -144,7 +144,7 @@ Public NotInheritable Class NfseBatchSubmitter
         Try
             Dim nomeCidade As String
             nomeCidade = UCase(Trim(NfceUtilities.FormatUfSigla(codigoCidade)))
-            If nomeCidade = "CAXIAS DO SUL" Then
+            If nomeCidade = StringResources.GetCachedString(1276964519) Then
                 Select Case versao
                     Case "VERSAO 1.0.0"
                         If (homologacao) Then
