@@ -107,7 +107,7 @@ Partial Public NotInheritable Class LookupForm3
             ' which fills the result list.
             GetCompanyCombo.SelectedIndex = 0
 
-            CodeBox.Configura(TiposDados.Data, QuickSearchButton, LinkLabel1, 0, False)
+            CodeBox.Configura(TiposDados.NumerosLetras, QuickSearchButton, LinkLabel1, 0, False)
 
             vGrade = New GridBinder()
             vGrade.Initialize(GetDetailGrid, False)

@@ -135,7 +135,7 @@ Public NotInheritable Class LookupForm5
         ' fills the sort list.
         TypeCombo.SelectedIndex = 0
 
-        CodeTextBox.Configura(NORRARA.Visual.TiposDados.Data, QuickSearchButton, CodeLookupLink, 0, False)
+        CodeTextBox.Configura(NORRARA.Visual.TiposDados.Inteiro, QuickSearchButton, CodeLookupLink, 0, False)
 
         ' The binder must exist before any grid search, because MontaSQL fills through it.
         aoConsultaOut = New GridBinder
