@@ -133,6 +133,27 @@ Public Class NFSeTests
                    End Sub)
     End Sub
 
+    ''' <summary>A note of an earlier month cancelled now is cancelled after the deadline (151): the query reports it cancelled.</summary>
+    <Fact>
+    Public Sub ConsultarNF_CanceladaForaDoPrazoVoltaCancelada()
+        NoServidor(Sub(oUtil, sSujeito)
+                Dim vNota As EstruturaNFe.NFeNotaFiscal = Nota(301)
+                vNota.Cabecalho.DataEmissao = Today.AddMonths(-2)
+                Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty, sChave As String = String.Empty
+                Dim bOk As Boolean
+                FechandoCaixas(Sub() bOk = oUtil.NFeEnviarNF("RS", vNota, False, sSujeito, sErros, sDistribuicao, sChave, False, "Caxias", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+                FechandoCaixas(Sub() bOk = oUtil.NFeCancelarNF("RS", sChave, String.Empty, "Cancelado", False, sSujeito, sErros, sDistribuicao, False, "Caxias do Sul", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+
+                Dim vSituacao As EstruturaNFe.NFeSituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
+                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("RS", sChave, False, sSujeito, sErros, sDistribuicao, vSituacao, Cidade:="Caxias", TipoNFe:=TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+                Assert.Contains("<cStat>151</cStat>", sDistribuicao)
+                Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoCancelada, vSituacao)
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub InutilizarNF_NumerosRegistradosEmHomologacaoEEmProducao()
         NoServidor(Sub(oUtil, sSujeito)
@@ -147,6 +168,21 @@ Public Class NFSeTests
                 FechandoCaixas(Sub() bOk = oUtil.NFeInutilizarNF("RS", Prestador, "1", 7, 7, String.Empty, False, sSujeito, sErros, sDistribuicao, "Caxias do Sul", TiposNFe.NFSe))
                 Assert.True(bOk, sErros)
                 Assert.Contains("<situacao>100</situacao>", sDistribuicao)
+                   End Sub)
+    End Sub
+
+    ''' <summary>The city refuses a number already voided (situacao 200): the voiding fails with the service's message.</summary>
+    <Fact>
+    Public Sub InutilizarNF_NumeroJaInutilizadoRecusado()
+        NoServidor(Sub(oUtil, sSujeito)
+                Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty
+                Dim bOk As Boolean
+                FechandoCaixas(Sub() bOk = oUtil.NFeInutilizarNF("RS", Prestador, "1", 8, 8, String.Empty, True, sSujeito, sErros, sDistribuicao, "Caxias do Sul", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+
+                FechandoCaixas(Sub() bOk = oUtil.NFeInutilizarNF("RS", Prestador, "1", 8, 8, String.Empty, True, sSujeito, sErros, sDistribuicao, "Caxias do Sul", TiposNFe.NFSe))
+                Assert.False(bOk)
+                Assert.Contains("Numero 8 da serie 1 ja inutilizado", sErros)
                    End Sub)
     End Sub
 
