@@ -465,7 +465,7 @@ Public NotInheritable Class BackupTexto
                 ResultadoSql &= $"{LCase(NomeCampo)}{If(i < Campos.Count - 1, ",", ")")}"
                 ResultadoDadosInsertinto &= $"{Aspas}{Valor.ToString}{Aspas}{If(i < Campos.Count - 1, ",", "")}"
             Else
-                ResultadoSql &= $"{NomeCampo.ToLower}|={Aspas}{Valor.ToString}{Aspas}{If(i < Campos.Count - 1, ",", String.Empty)}"
+                ResultadoSql &= $"{NomeCampo.ToLower}={Aspas}{Valor.ToString}{Aspas}{If(i < Campos.Count - 1, ",", String.Empty)}"
             End If
 
         Next
