@@ -628,10 +628,10 @@ Public MustInherit Class BaseDados
 
         Select Case dt.FieldCount
             Case 1
-                'SQL LITE
                 indColTabela = 0
                 indColNomeTabela = -1
             Case 2
+                'SQL LITE
             Case Else
                 indColTabela = dt.GetOrdinal("Table_Name")
                 indColNomeTabela = dt.GetOrdinal("TABLE_TYPE")
@@ -678,8 +678,8 @@ Public MustInherit Class BaseDados
 
         Select Case indColNomeTabela
             Case 1
-                'SQL LITE
             Case 2
+                'SQL LITE
             Case Else
                 indColTabela = dt.GetOrdinal("Table_Name")
 
@@ -1690,8 +1690,8 @@ Public MustInherit Class BaseDados
 
             Dim sqLiteCommand As System.Data.SQLite.SQLiteCommand = vConexao.CreateCommand
             If NomeTabela.Trim.Length = 0 Then
-                ' Lista de tabelas: só a coluna do nome (DBRetornaListaTabelas lê uma coluna no SQLite).
-                sqLiteCommand.CommandText = "SELECT name FROM sqlite_master WHERE type = 'table'"
+                ' Lista de tabelas e views: nome e tipo, que DBRetornaListaTabelas usa para deixar as views de fora.
+                sqLiteCommand.CommandText = "SELECT name, type FROM sqlite_master WHERE type IN ('table', 'view')"
             Else
                 sqLiteCommand.CommandText = "SELECT * FROM " & NomeTabela.Trim.ToLower & " WHERE type = 'table'"
             End If
