@@ -244,9 +244,7 @@ Public NotInheritable Class UploadTable
                                     s1 = _thumb.CriaMiniaturaImagem(Recursos.RecImagem(s1, Nothing), _
                                                                             72, 0, String.Empty, Drawing.KnownColor.White)
 
-                                    _cel.InnerHtml = "<img src='" & System.Web.HttpUtility.HtmlEncode(Arquivos.AdDirSep(_DirectoryFiles, True, String.Empty, False) & _
-                                                            _list_files(index).Name) & _
-                                                            "' " & s1 & " border=0'>"
+                                    _cel.InnerHtml = "<img src='" & s1 & "' border=0>"
                             End Select
                             _row.Cells.Add(_cel)
 
