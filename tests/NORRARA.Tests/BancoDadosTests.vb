@@ -163,4 +163,39 @@ Public Class BancoDadosTests
         End Try
     End Sub
 
+    ' O UPDATE que MontaSqlAdicionar monta roda na base (antes: "nome|='Bia'" dava erro de sintaxe).
+    <Fact>
+    Public Sub SQLite_MontaSqlAdicionarAtualiza()
+        Dim db As New BaseDadosX()
+        Assert.True(db.DBAbrir(NovoArquivo(".db"), "", "", False, "", "", TiposDB.SqLite))
+        Try
+            Dim erros As String = ""
+            db.Conexao.TBExecutaSql("CREATE TABLE clientes (codigo integer, nome text)", erros, "", Nothing, False)
+            db.Conexao.TBExecutaSql("INSERT INTO clientes VALUES (1, 'Ana')", erros, "", Nothing, False)
+            Dim info As New Hashtable From {{"nome|Tipo", TiposDadosDB.dbText}}
+            Dim sql = BackupTexto.MontaSqlAdicionar("clientes", {"nome"}, {"Bia"}, "codigo = 1", False, TiposDB.SqLite, info, "'", erros, "")
+            db.Conexao.TBExecutaSql(sql, erros, "", Nothing, False)
+            Assert.Equal("", erros)
+            Assert.Equal("Bia", db.TBLerCampoTabela("nome", "clientes", "codigo = 1"))
+        Finally
+            db.DBFechar()
+        End Try
+    End Sub
+
+    ' Uma view SQLite que já existe é refeita (antes: a lista de views só tinha tabelas e o CREATE VIEW falhava).
+    <Fact>
+    Public Sub SQLite_DBCriaViewRefazViewExistente()
+        Dim db As New BaseDadosX()
+        Assert.True(db.DBAbrir(NovoArquivo(".db"), "", "", False, "", "", TiposDB.SqLite))
+        Try
+            Dim erros As String = ""
+            db.Conexao.TBExecutaSql("CREATE TABLE clientes (codigo integer, nome text)", erros, "", Nothing, False)
+            Assert.True(db.Conexao.DBCriaView("vclientes", "select codigo from clientes", erros), erros)
+            Assert.True(db.Conexao.DBCriaView("vclientes", "select nome from clientes", erros), erros)
+            Assert.DoesNotContain("vclientes", db.Conexao.DBRetornaListaTabelas())
+        Finally
+            db.DBFechar()
+        End Try
+    End Sub
+
 End Class
