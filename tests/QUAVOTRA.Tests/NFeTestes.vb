@@ -99,6 +99,20 @@ Public Class NFeTestes
         Assert.Single(sLink.Where(Function(c) c = "?"c))
     End Sub
 
+    ''' <summary>A note in the current layout keeps the date and the time of its emission and of its departure (dhEmi, dhSaiEnt).</summary>
+    <Fact>
+    Public Sub CargaXml_DataEHoraDaEmissaoEDaSaida()
+        Dim oNota As New EstruturaNFe.NFeNotaFiscal()
+        Dim sXml As String = XmlNFe(ChaveTeste()).Replace("</dhEmi>", "</dhEmi><dhSaiEnt>2024-05-11T11:30:00-03:00</dhSaiEnt>")
+        Dim dEmissao As Date = CDate("2024-05-10T10:00:00-03:00"), dSaida As Date = CDate("2024-05-11T11:30:00-03:00")
+
+        Assert.Throws(Of ArgumentNullException)(Function() New CarregaXmlNFe(EmitenteCNPJ).CarregaXml(sXml, oNota, ""))
+        Assert.Equal(dEmissao.Date, oNota.Cabecalho.DataEmissao)
+        Assert.Equal(dEmissao.ToString("HH:mm:ss"), oNota.Cabecalho.HoraEmissao)
+        Assert.Equal(dSaida.Date, oNota.Cabecalho.EmbarqueData)
+        Assert.Equal(dSaida.ToString("HH:mm:ss"), oNota.Cabecalho.EmbarqueHora)
+    End Sub
+
     <Fact>
     Public Sub CargaXml_XmlInvalidoFalhaComAMensagemDoLeitor()
         Dim oNota As New EstruturaNFe.NFeNotaFiscal()

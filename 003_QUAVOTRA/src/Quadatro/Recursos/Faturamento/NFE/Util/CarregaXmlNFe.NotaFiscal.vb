@@ -33,11 +33,11 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                 .DescricaoCFOP = Trim(LeCampoXML(NFe.nci_natOp, caminho, String.Empty, False, False))
                 .SerieNF = Trim(LeCampoXML(NFe.nci_serie, caminho, String.Empty, False, False))
                 .NumeroNF = Val(LeCampoXML(NFe.nci_nNF, caminho, String.Empty, False, False))
-                ' The combined date-and-time field is tried first. Only when it is empty does the
-                ' date-only field get used, and only that branch fills HoraEmissao.
-                valor = LeCampoXML(NFe.nci_dhEmi, caminho, String.Empty, False, False)
+                ' The date-only field of the older layout is tried first. Only when it is empty does
+                ' the combined date-and-time field get used, and only that branch fills HoraEmissao.
+                valor = LeCampoXML(NFe.nci_dEmi, caminho, String.Empty, False, False)
                 If valor.Equals(String.Empty) Then
-                    valor = LeCampoXML(NFe.nci_dEmi, caminho, String.Empty, True, False)
+                    valor = LeCampoXML(NFe.nci_dhEmi, caminho, String.Empty, True, False)
                     ' 1753-01-01 serves throughout this method as the "no date" value.
                     Dim dataEmissao As DateTime = New DateTime(1753, 1, 1)
                     If DateTime.TryParse(valor, dataEmissao) Then
@@ -56,9 +56,9 @@ Namespace Quadatro.Recursos.Faturamento.NFE.Util
                 End If
                 ' The departure/entry date follows the same preference as the emission date. When
                 ' both fields are empty, it stores the 1753 value and an empty time.
-                valor = LeCampoXML(NFe.nci_dhSaiEnt, caminho, String.Empty, False, False)
+                valor = LeCampoXML(NFe.nci_dSaiEnt, caminho, String.Empty, False, False)
                 If valor.Equals(String.Empty) Then
-                    valor = LeCampoXML(NFe.nci_dSaiEnt, caminho, String.Empty, True, False)
+                    valor = LeCampoXML(NFe.nci_dhSaiEnt, caminho, String.Empty, True, False)
                     If valor.Equals(String.Empty) Then
                         .EmbarqueData = New DateTime(1753, 1, 1)
                         .EmbarqueHora = String.Empty
