@@ -113,6 +113,14 @@ Public Class NFeTestes
         Assert.Equal(dSaida.ToString("HH:mm:ss"), oNota.Cabecalho.EmbarqueHora)
     End Sub
 
+    ''' <summary>In production the NFC-e QR code of these states leads to the state's production portal, not to its homologation one.</summary>
+    <Fact>
+    Public Sub QrCodeNFCe_ProducaoNaoApontaAHomologacao()
+        For Each sUF As String In {"AM", "AP", "GO", "MA", "PA", "PE", "RN", "RR"}
+            Assert.NotEqual(FuncoesNFe.RetornaSiteNFCe(sUF, True), FuncoesNFe.RetornaSiteNFCe(sUF, False))
+        Next
+    End Sub
+
     <Fact>
     Public Sub CargaXml_XmlInvalidoFalhaComAMensagemDoLeitor()
         Dim oNota As New EstruturaNFe.NFeNotaFiscal()
