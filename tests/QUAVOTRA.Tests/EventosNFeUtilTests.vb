@@ -70,6 +70,7 @@ Public Class EventosNFeUtilTests
                               Assert.True(oNFe.NFeCancelarNF("35", sChave, sProtocolo, "Cancelamento por erro de digitacao", True, sSujeito, sErros, sDistribuicao), sErros)
                               Dim sProtocoloCancelamento As String = NORRARA.XHtml.LerTag("nProt", NORRARA.XHtml.LerTag("infEvento", sDistribuicao))
                               Assert.Equal(15, sProtocoloCancelamento.Length)
+                              Assert.Equal("#ID110111" & sChave & "01", Referencia(sDistribuicao, "cancNFe", oCertificado))
 
                               Assert.False(oNFe.NFeCancelarNF("35", sChave, sProtocolo, "Cancelamento por erro de digitacao", True, sSujeito, sErros, sDistribuicao))
                               Assert.Contains("573", sErros)

@@ -159,15 +159,15 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                     sIDRecepcao = ImpZeros(dAgora.Year, 4) & ImpZeros(dAgora.DayOfYear, 3) & _
                                   ImpZeros(dAgora.Hour, 2) & ImpZeros(dAgora.Minute, 2) & ImpZeros(dAgora.Second, 2)
 
-                    sTipoEvento = ""
+                    sTipoEvento = "110111"
                     ' Sent five minutes behind the local clock, with no time-zone offset.
                     sDHEvento = Format(DateAdd(DateInterval.Minute, -5, Now), "yyyy-MM-ddTHH:mm:ss")
                     ' On the retry pass, the timestamp taken from the 578 reply replaces the local
                     ' one.
                     If bRejeicao614 AndAlso Trim(sNewDHReceb) <> String.Empty Then sDHEvento = sNewDHReceb
 
-                    ' sTipoEvento is empty, so Id is "ID", then the 44-digit key, then "01". That
-                    ' is 48 characters.
+                    ' Id is "ID", then the event type 110111, then the 44-digit key, then "01". That
+                    ' is 54 characters.
                     sEventoCancelamento = "ID" & sTipoEvento & sChaveNFe & ImpZeros(iSeqEvento, 2)
                     sXml = "<cancNFe xmlns=""http://www.portalfiscal.inf.br/nfe"" " & _
                                 "versao=""2.00"">" & _
@@ -177,7 +177,7 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                                     "<CNPJ>" & sCNPJEmitente & "</CNPJ>" & _
                                     "<chNFe>" & sChaveNFe & "</chNFe>" & _
                                     "<dhRecbto>" & sDHEvento & "</dhRecbto>" & _
-                                    sTipoEvento & "<nSeqEvento>" & iSeqEvento & "</nSeqEvento>" & _
+                                    "<tpEvento>" & sTipoEvento & "</tpEvento><nSeqEvento>" & iSeqEvento & "</nSeqEvento>" & _
                                     "<nProt>" & sProtocolo & "</nProt>" & _
                                     "<xJust>" & Left(sMotivo, 255) & "</xJust>" & _
                                 "</infCanc>" & _
