@@ -45,6 +45,14 @@ Public Class ConsultaSituacaoTests
                 Assert.Contains("217 - Rejeicao: NF-e nao consta na base de dados da SEFAZ", sErros)
                 Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma, vSituacao)
                 Assert.Equal(String.Empty, sProtocolo)
+
+                ' A cancelled note answered with its protNFe and no retCancNFe, then with neither.
+                Dim oNota As Object = CType(GetType(SefazSoap.SefazSoapServidor).GetField("oNotas", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(oServidor), IDictionary)(sChave)
+                oNota.GetType().GetField("Status").SetValue(oNota, "101")
+                Assert.True(New NFeConsultaNF().ConsultarNF("35", sChave, True, sSujeito, sErros, sDistribuicao, sProtocolo, sCancelamento, vSituacao), sErros)
+                Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoCancelada, vSituacao)
+                oNota.GetType().GetField("ProtNFe").SetValue(oNota, String.Empty)
+                Assert.True(New NFeConsultaNF().ConsultarNF("35", sChave, True, sSujeito, sErros, sDistribuicao, sProtocolo, sCancelamento, vSituacao), sErros)
             Finally
                 CertificadoTeste.Remover(oCertificado)
             End Try
