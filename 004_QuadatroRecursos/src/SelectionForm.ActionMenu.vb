@@ -7,7 +7,7 @@ Imports NORRARA.Formatacao
 Partial Public NotInheritable Class SelectionForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub ShowActionMenu(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.FormClosing, MyBase.FormClosed
+    Private Sub ShowActionMenu(ByVal sender As Object, ByVal e As System.EventArgs) Handles _fourthActionButton.Click
         Dim menu As New PopUpMenu
         Dim ms As String = String.Empty
         Dim titleSuffix As String = String.Empty

@@ -9,10 +9,10 @@ Public Class SelectionAndSearchResultsTests
 
     ''' <summary>
     ''' Runs the action while a timer answers Yes to the message boxes, closes other dialogs and the
-    ''' pop-up menus (SelectionForm's closing shows one) or picks their item escolha; returns what
+    ''' pop-up menus (keeping their item texts in menus) or picks their item escolha; returns what
     ''' the action threw.
     ''' </summary>
-    Private Shared Function ComSim(acao As Action, Optional escolha As String = Nothing) As List(Of Exception)
+    Private Shared Function ComSim(acao As Action, Optional escolha As String = Nothing, Optional menus As List(Of String) = Nothing) As List(Of Exception)
         Dim erros As New List(Of Exception)
         Using relogio As New Timer() With {.Interval = 50}
             AddHandler relogio.Tick,
@@ -20,6 +20,7 @@ Public Class SelectionAndSearchResultsTests
                     For Each menu In CType(GetType(ToolStripManager).GetField("toolstrips", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing), IEnumerable).Cast(Of Object)().ToList()
                         Dim aberto As ContextMenuStrip = TryCast(If(TypeOf menu Is WeakReference, DirectCast(menu, WeakReference).Target, menu), ContextMenuStrip)
                         If aberto Is Nothing OrElse Not aberto.Visible Then Continue For
+                        If menus IsNot Nothing Then menus.Add(String.Join("|", aberto.Items.Cast(Of ToolStripItem)().Select(Function(i) i.Text)))
                         Dim item As ToolStripItem = aberto.Items.Cast(Of ToolStripItem)().FirstOrDefault(Function(i) i.Text = escolha)
                         If item IsNot Nothing Then item.PerformClick()
                         aberto.Close()
@@ -82,6 +83,29 @@ Public Class SelectionAndSearchResultsTests
             Dim erros = ComSim(Sub() GetType(SearchResultsForm).GetMethod("submenu", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(busca, New Object() {Nothing}), "Abrir o subitem deste item")
             Assert.Empty(erros)
             Assert.Contains(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is RecordForm11 AndAlso f.Visible)
+        Finally
+            FecharJanelasESessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' SelectionForm's action menu (anchored on its fourth action button) opens when that button is
+    ''' clicked, and closing the screen shows no menu (it was wired to FormClosing and FormClosed).
+    ''' </summary>
+    <Fact>
+    Public Sub SelectionForm_MenuDeAcoes_NoBotaoENaoAoFechar()
+        Dim arquivo As String = AbrirSessaoLicenciada("selecao", NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica)
+        AppSession.ProgressPopup = New NORRARA.Visual.PopUpProgress()
+        Try
+            ComSim(Sub() FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276647189)))
+            Dim tela As SelectionForm = Quadatro.Recursos.My.MyProject.Forms.SelectionForm
+            Dim clique As New List(Of String), fechar As New List(Of String)
+            Assert.Empty(ComSim(Sub() tela.FourthActionButton.PerformClick(), menus:=clique))
+            Assert.Empty(ComSim(Sub() tela.Close(), menus:=fechar))
+            Assert.Single(clique)
+            Assert.StartsWith(StringResources.GetCachedString(1276136128), clique(0))
+            Assert.Empty(fechar)
+            Assert.True(tela.IsDisposed)
         Finally
             FecharJanelasESessao(arquivo)
         End Try
