@@ -239,7 +239,7 @@ Handles MyBase.Load
         Dim complemento As String = String.Empty
         Dim criterio As String = StringResources.GetCachedString(1276299972) & Val(Me.ReportTypeCombo.Text)
         If Me.ColumnCombo.SelectedIndex > 0 Then
-            criterio = StringResources.GetCachedString(1276299998) & Val(Me.ColumnCombo.Text)
+            criterio = criterio & StringResources.GetCachedString(1276299998) & Val(Me.ColumnCombo.Text)
         End If
         If Val(Me.SituationCombo.Text) > 0 Then
             criterio = criterio & StringResources.GetCachedString(1276299820) & Val(Me.SituationCombo.Text)

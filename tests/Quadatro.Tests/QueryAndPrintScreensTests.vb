@@ -421,4 +421,32 @@ Public Class QueryAndPrintScreensTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' ReportQueryForm's query with a column option other than the first: the column's criterion
+    ''' (#1276299998) is added to the report type's (#1276299972), and the preview's SQL holds both.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportQueryForm_ColunaSomaAoTipoDeRelatorio()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim erros As New List(Of Exception)
+            Dim tela As ReportQueryForm = Nothing
+            Dim vistas As List(Of String) = CaixasMenos(
+                Sub()
+                    FormStateHelpers.OpenScreenByCode(True, StringResources.GetCachedString(1276647070))
+                    tela = Application.OpenForms.OfType(Of ReportQueryForm)().First()
+                    tela.ColumnCombo.SelectedIndex = 1
+                    DefinirMembro(tela, "emitirRelatorio", True)
+                    GetType(ReportQueryForm).GetMethod("MontaConsulta", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tela, New Object() {False})
+                End Sub, erros, GetType(ReportQueryForm))
+            Mostrar(vistas, erros)
+            Dim sql As String = AppHost.AppSession.PrintPreviewForm.GetDocumentSource()
+            saida.WriteLine(sql)
+            Assert.Contains("#1276299972", sql)
+            Assert.Contains("#1276299998", sql)
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
 End Class
