@@ -276,7 +276,8 @@ ErrorHandler:
                CStr(Val(txtSecondValue.Text))) & BuildPeriodCriteria() & BuildItemList(True, StringResources.GetCachedString(1276718919)) & _
                BuildTextFilter(StringResources.GetCachedString(1276718919)) & _
              If(txtSearchText.Text = String.Empty, String.Empty, StringResources.GetCachedString(1276189890) &
-               Replace(txtSearchText.Text, "'", "''") & StringResources.GetCachedString(1276189780))
+               Replace(txtSearchText.Text, "'", "''") & StringResources.GetCachedString(1276189780)) & _
+             BuildNameFilter()
 
         ' The extra fragment is added inside the call, so it passes through MontaCriteriosSql with
         ' the on-screen filters.

@@ -21,10 +21,9 @@ Public Sub OpenLinkedCustomer()
 End Sub
 
 ''' <summary>
-''' Runs on FormClosed, after the form has closed. It opens the lookup dialog with
-''' txtLinkedCode as the field to fill.
+''' Opens the lookup dialog with txtLinkedCode as the field to fill.
 ''' </summary>
-Private Sub HandleFormClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FormClosed
+Private Sub HandleFormClosed(ByVal sender As Object, ByVal e As System.EventArgs)
 
    FormStateHelpers.ShowLookupDialog(StringResources.GetCachedString(1276645988), txtLinkedCode, String.Empty, String.Empty, AddressSearchForm.FieldSlot.None, String.Empty)
 

@@ -29,7 +29,7 @@ Public Class ReportFormTests
     End Function
 
     Private Shared Sub FecharSessao(arquivo As String)
-        ' Closing ReportForm runs its FormClosed handlers (one opens a lookup window): those are closed too.
+        ' Closing ReportForm runs its FormClosed handlers: any window they leave is closed too.
         Caixas(Sub()
                    For Each janela As Form In Application.OpenForms.Cast(Of Form)().ToList()
                        Try : janela.Close() : janela.Dispose() : Catch : End Try
@@ -185,6 +185,53 @@ Public Class ReportFormTests
                 saida.WriteLine(relatorio & ": " & sql)
                 Assert.Contains("O''Neil", sql)
             Next
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The grouped layout (PrintGroupedReport, report 36) takes the product name box (BuildNameFilter)
+    ''' into its criteria as the other layouts of ReportForm.ReportLayouts do: the name reaches the
+    ''' preview's SQL.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportForm_AgrupadoFiltraPeloNome()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim erros As New List(Of Exception)
+            Dim tela As ReportForm = AbrirTela(erros, New List(Of String))
+            Assert.NotNull(tela)
+            tela.CmbProdutos.Text = "Parafuso"
+            GetType(ReportForm).GetField("_previewMode", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(tela, True)
+            Dim sql As String = Nothing
+            CaixasMenosTela(Sub()
+                                GetType(ReportForm).GetMethod("PrintGroupedReport", BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, Type.EmptyTypes, Nothing).Invoke(tela, Nothing)
+                                sql = AppHost.AppSession.PrintPreviewForm.GetDocumentSource()
+                            End Sub, erros)
+            saida.WriteLine(sql)
+            Assert.Contains("parafuso", sql)
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Closing ReportForm shows no lookup (the one for txtLinkedCode was wired to FormClosed): no
+    ''' other window comes up and the screen is disposed.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportForm_FecharNaoAbreConsulta()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim erros As New List(Of Exception)
+            Dim tela As ReportForm = AbrirTela(erros, New List(Of String))
+            Assert.NotNull(tela)
+            erros.Clear()
+            Dim vistas As List(Of String) = CaixasMenosTela(Sub() tela.Close(), erros)
+            Mostra(vistas, erros)
+            Assert.Empty(vistas)
+            Assert.True(tela.IsDisposed)
         Finally
             FecharSessao(arquivo)
         End Try
