@@ -83,12 +83,11 @@ Public NotInheritable Class ConsultaForm
     Private Sub ExecuteQuery()
         On Error GoTo TratarErro
         ' Quotes in the search text are doubled so the text stays inside the SQL literal. Empty
-        ' text adds no description filter. The CarLike marker goes on both sides of the text.
-        Dim criteria As String = IIf(SearchTextBox.Text <> String.Empty, "WHERE descricao LIKE '" & AppSession.GetDatabase().CarLike & SearchTextBox.Text.Replace("'", "''") & AppSession.GetDatabase().CarLike & "'", String.Empty)
-        ' The first entry, "ciPorProduto", adds no code filter. Any other entry filters on Val of
-        ' its text, which reads only leading digits, so "Por Código" gives "codigo = 0". AND is
-        ' used only when a description filter already exists.
-        criteria &= IIf(CriteriaComboBox.Text <> "ciPorProduto", IIf(criteria = String.Empty, "WHERE ", " AND ") & "codigo = " & Val(CriteriaComboBox.Text), String.Empty)
+        ' text or "Por Código" adds no description filter. The CarLike marker goes on both sides.
+        Dim criteria As String = IIf(SearchTextBox.Text <> String.Empty And CriteriaComboBox.Text <> "Por Código", "WHERE descricao LIKE '" & AppSession.GetDatabase().CarLike & SearchTextBox.Text.Replace("'", "''") & AppSession.GetDatabase().CarLike & "'", String.Empty)
+        ' Only "Por Código" filters on the code, Val of the search text. AND is used only when a
+        ' description filter already exists.
+        criteria &= IIf(CriteriaComboBox.Text = "Por Código" And SearchTextBox.Text <> String.Empty, IIf(criteria = String.Empty, "WHERE ", " AND ") & "codigo = " & Val(SearchTextBox.Text), String.Empty)
         'Filtro para a Empresa
         criteria = AppSession.GetDatabase().MontaCriteriosSql(criteria, True)
         'Montagem da consulta SQL baseada nde todas as informações anteriores

@@ -696,4 +696,22 @@ Public Class RecordAndLookupScreensTests
         End Try
     End Sub
 
+    ''' <summary>ConsultaForm by code: the printout's query filters on the code typed in the search box.</summary>
+    <Fact>
+    Public Sub ConsultaForm_PorCodigo_FiltraOCodigoDigitado()
+        Dim sessao As String = AbrirSessao(UserRole.Mestre)
+        Try
+            Dim tela As New ConsultaForm()
+            tela.CriteriaComboBox.Items.AddRange({"ciPorProduto", "Por Código", "Por Descrição"})
+            tela.CriteriaComboBox.SelectedIndex = 1
+            tela.SearchTextBox.Text = "12"
+            Dim privado As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            GetType(ConsultaForm).GetField("isPrinting", privado).SetValue(tela, True)
+            Mensagens(Sub() GetType(ConsultaForm).GetMethod("ExecuteQuery", privado).Invoke(tela, Nothing))
+            Assert.Contains(" WHERE codigo = 12 AND", AppHost.AppSession.PrintPreviewForm().GetDocumentSource())
+        Finally
+            FecharSessao(sessao)
+        End Try
+    End Sub
+
 End Class
