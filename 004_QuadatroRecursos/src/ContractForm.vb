@@ -605,7 +605,7 @@ Partial Public NotInheritable Class ContractForm
                         Me.ItemsGrid.TextMatrix(row, 7) = StringResources.GetCachedString(1276955682)
                     ElseIf relationType = 2 Then
                         Me.ItemsGrid.TextMatrix(row, 7) = StringResources.GetCachedString(1276926388)
-                    ElseIf relationType = 4 Then
+                    ElseIf relationType = 3 Then
                         Me.ItemsGrid.TextMatrix(row, 7) = StringResources.GetCachedString(1276926359)
                     ElseIf relationType = 4 Then
                         Me.ItemsGrid.TextMatrix(row, 7) = StringResources.GetCachedString(1276955696)
