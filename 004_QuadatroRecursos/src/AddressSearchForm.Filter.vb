@@ -96,12 +96,12 @@ Partial Public NotInheritable Class AddressSearchForm
                         If tmCriterio <> String.Empty Then
                             ' Se o critério de comparação for semelhante...
                             If LCase(operatorText) = "contém" Then
-                                operatorText = "like " & AppSession.GetDatabase().CarLike
+                                operatorText = " like '" & AppSession.GetDatabase().CarLike
                                 criteria = criteria & " AND " & GetFieldBySlot(slotIndex).CampoCriterio & operatorText & tmCriterio & AppSession.GetDatabase().CarLike & "'"
 
                                 ' Se o critério de comparação for semelhante...
                             ElseIf LCase(operatorText) = "não contém" Then
-                                operatorText = "like "
+                                operatorText = " not like '" & AppSession.GetDatabase().CarLike
                                 criteria = criteria & " AND " & GetFieldBySlot(slotIndex).CampoCriterio & operatorText & tmCriterio & AppSession.GetDatabase().CarLike & "'"
                             Else
                                 criteria = criteria & " AND " & GetFieldBySlot(slotIndex).CampoCriterio & operatorText & separatorText & If(separatorText = String.Empty, NORRARA.Numeros.ValExStr(tmCriterio, True), tmCriterio) & separatorText
