@@ -32,7 +32,7 @@ Partial Public NotInheritable Class DateQueryForm
 
             ' Val keeps only the leading number of the box and appends it right after the digits
             ' 1820, so a code of 5 queries CodVersaoBD=18205, and an empty box gives 18200.
-            Dim strSql As String = "SELECT top 1 NomeTabela,DataModificacao FROM vsistemaversoes_cliente where CodVersaoBD=1820" & Val(ValueBox.Text)
+            Dim strSql As String = "SELECT top 1 NomeTabela,DataModificacao,PrecoProduto,CodMoeda FROM vsistemaversoes_cliente where CodVersaoBD=1820" & Val(ValueBox.Text)
             Dim strGetRows As String = String.Empty
             Dim lngQtdRegistros As Long = objBD.TBExecutaSql(strSql, objRst, strGetRows)
             If lngQtdRegistros > 0 Then
