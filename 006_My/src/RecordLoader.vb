@@ -84,12 +84,12 @@ Public NotInheritable Class RecordLoader
 
     ''' <summary>
     ''' Returns whatever FillRecord left in the structure, which is the defaults when the read
-    ''' failed.
+    ''' failed; Retorno gets the read result.
     ''' </summary>
-    Public Shared Function Load(ByVal k As Integer, ByVal Retorno As TiposRetornos, ByRef vError As String) As LoadedRecord
+    Public Shared Function Load(ByVal k As Integer, ByRef Retorno As TiposRetornos, ByRef vError As String) As LoadedRecord
         Dim x As New RecordLoader()
         Dim V As LoadedRecord
-        x.FillRecord(k, V, vError)
+        Retorno = x.FillRecord(k, V, vError)
         Return V
     End Function
 

@@ -48,6 +48,14 @@ Public Class GridScreensAndMenusTests
     End Sub
 
     <Fact>
+    Public Sub RecordLoadGivesTheReadResult()
+        ' The record's statement (hidden SQL) is refused, as in the document's load above.
+        Dim ret As NORRARA.Geral.TiposRetornos = NORRARA.Geral.TiposRetornos.Ok
+        Ui.Run(Sub() RecordLoader.Load(7, ret, String.Empty))
+        Assert.Equal(NORRARA.Geral.TiposRetornos.Erro, ret)
+    End Sub
+
+    <Fact>
     Public Sub RecordSearch2RunsItsSearch()
         Session.OpenFromMain(K.Relatorios, 0, False)
         Assert.True(Session.IsOpen(Of RecordSearchForm2)(), String.Join(",", Ui.OpenWindows()))
