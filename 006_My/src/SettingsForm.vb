@@ -448,6 +448,7 @@ Partial Public NotInheritable Class SettingsForm
                     grdItens.TextMatrix(intRet, intColVlDesc) = CStr(objItem.Surcharge)
                     grdItens.TextMatrix(intRet, intColPerDesc) = CStr(objItem.Quantity)
                     grdItens.TextMatrix(intRet, intColTipoDesc) = CStr(objItem.Discount)
+                    grdItens.TextMatrix(intRet, intColVlTot) = If(objItem.Kind = QuoteService.AdjustmentKind.Surcharge, ResourceStrings.Lookup(735061167), ResourceStrings.Lookup(735078579))
                     grdItens.TextMatrix(intRet, intColVlMinRepasse) = CStr(objItem.BasePrice)
                     grdItens.TextMatrix(intRet, intColVlMaxRepasse) = CStr(objItem.GetTotal())
                     _RefazGridItens = False
