@@ -250,14 +250,14 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                     vSituacaoNFe = NFeSituacaoNF.NFeSituacaoAutorizada
                 Case 101, 151
                     '101 - Nota Cancelada (151 - fora de prazo)
-                    sExtensaoRetorno = If(RetornaNodeXML(xmlNo, "retCancNFe") Is Nothing, String.Empty, RetornaNodeXML(xmlNo, "retCancNFe").OuterXml)
+                    sExtensaoRetorno = If(RetornaNodeXML(xmlNo, "retCancNFe")?.OuterXml, String.Empty)
                     sProtocoloAutorizacaoNFe = Trim(LerTag("//nProt", sExtensaoRetorno, True))
                     ' For a cancelled invoice the cancellation protocol comes from protNFe when
                     ' the reply has one. Otherwise it comes from procCancNFe/infCanc, and only if
                     ' that block's own cStat is 101; if not, sProtocoloCancelamentoNFe keeps its
                     ' incoming value.
                     If RetornaNodeXML(xmlNo, "protNFe") Is Nothing Then
-                        sExtensaoRetorno = If(RetornaNodeXML(xmlNo, "procCancNFe", "infCanc") Is Nothing, String.Empty, RetornaNodeXML(xmlNo, "procCancNFe", "infCanc").OuterXml)
+                        sExtensaoRetorno = If(RetornaNodeXML(xmlNo, "procCancNFe", "infCanc")?.OuterXml, String.Empty)
                         If Trim(LerTag("//cStat", sExtensaoRetorno, True)) = "101" Then
                             'Pegando no nó principal é por que teve o lugar trocado... 
                             sProtocoloCancelamentoNFe = Trim(LerTag("//nProt", sExtensaoRetorno, True))
