@@ -182,6 +182,27 @@ Public Class BancoDadosTests
         End Try
     End Sub
 
+    ' Um valor nulo num campo Double entra como 0, igual ao campo inteiro (antes: NullReferenceException).
+    <Fact>
+    Public Sub SQLite_MontaSqlAdicionarDoubleNulo()
+        Dim db As New BaseDadosX()
+        Assert.True(db.DBAbrir(NovoArquivo(".db"), "", "", False, "", "", TiposDB.SqLite))
+        Try
+            Dim erros As String = ""
+            db.Conexao.TBExecutaSql("CREATE TABLE produtos (codigo integer, preco double)", erros, "", Nothing, False)
+            db.Conexao.TBExecutaSql("INSERT INTO produtos VALUES (1, 12.5)", erros, "", Nothing, False)
+            Dim info As New Hashtable From {{"preco|Tipo", TiposDadosDB.dbDouble}}
+            Dim sql = BackupTexto.MontaSqlAdicionar("produtos", {"preco"}, {Nothing}, "codigo = 1", False, TiposDB.SqLite, info, "'", erros, "")
+            db.Conexao.TBExecutaSql(sql, erros, "", Nothing, False)
+            Assert.Equal("", erros)
+            Dim rs As Recordset = Nothing
+            Assert.Equal(1, db.TBExecutaSql("select preco from produtos", rs, erros, False))
+            Assert.Equal(0.0, rs.ValueDouble("preco"))
+        Finally
+            db.DBFechar()
+        End Try
+    End Sub
+
     ' Uma view SQLite que já existe é refeita (antes: a lista de views só tinha tabelas e o CREATE VIEW falhava).
     <Fact>
     Public Sub SQLite_DBCriaViewRefazViewExistente()

@@ -448,6 +448,7 @@ Public NotInheritable Class BackupTexto
                     End If
                     Valor = CInt(Val(Valor))
                 Case TiposDadosDB.dbDouble
+                    If Valor Is Nothing Then Valor = 0
                     Valor = ValExStr(Valor.ToString, True)
                 Case TiposDadosDB.dbObject
                     ErrosRetorno = "Não pode usar campos do tipo 'Object' no SQL direto."
