@@ -203,6 +203,31 @@ Public Class BancoDadosTests
         End Try
     End Sub
 
+    ' O INSERT que MontaSqlAdicionar monta para o MySQL roda na base (antes: "insert into clientes(codigo,nome)(1,'Ana')",
+    ' sem VALUES, dava erro de sintaxe).
+    <Fact>
+    Public Sub MariaDB_MontaSqlAdicionarInclui()
+        If Environment.GetEnvironmentVariable("TEST_MYSQL") <> "1" Then Return
+        Dim nome = "norrara_" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim db As New BaseDadosX()
+        Assert.True(db.DBAbrir("mysql", "root", "test", False, "", "127.0.0.1", TiposDB.MySql))
+        db.TBExecutaSql("CREATE DATABASE " & nome, False)
+        db.DBFechar()
+        Assert.True(db.DBAbrir(nome, "root", "test", False, "", "127.0.0.1", TiposDB.MySql, False, True, "utf8"))
+        Try
+            Dim erros As String = ""
+            db.Conexao.TBExecutaSql("CREATE TABLE clientes (codigo integer, nome varchar(50))", erros, "", Nothing, False)
+            Dim info As New Hashtable From {{"codigo|Tipo", TiposDadosDB.dbInteger}, {"nome|Tipo", TiposDadosDB.dbText}}
+            Dim sql = BackupTexto.MontaSqlAdicionar("clientes", {"codigo", "nome"}, {1, "Ana"}, "", True, TiposDB.MySql, info, "'", erros, "")
+            db.Conexao.TBExecutaSql(sql, erros, "", Nothing, False)
+            Assert.Equal("", erros)
+            Assert.Equal("Ana", db.TBLerCampoTabela("nome", "clientes", "codigo = 1"))
+        Finally
+            db.TBExecutaSql("DROP DATABASE " & nome, False)
+            db.DBFechar()
+        End Try
+    End Sub
+
     ' Uma view SQLite que já existe é refeita (antes: a lista de views só tinha tabelas e o CREATE VIEW falhava).
     <Fact>
     Public Sub SQLite_DBCriaViewRefazViewExistente()

@@ -493,7 +493,7 @@ Public NotInheritable Class BackupTexto
                 Case TiposDB.SqLite, TiposDB.PostgreSQL
                     ResultadoSql &= $" values ({ResultadoDadosInsertinto})"
                 Case Else
-                    ResultadoSql &= $"({ResultadoDadosInsertinto})"
+                    ResultadoSql &= $" values ({ResultadoDadosInsertinto})"
             End Select
         Else
             If Criterios.Length > 0 Then ResultadoSql &= $" Where {Criterios.Trim}"
