@@ -190,8 +190,10 @@ Public NotInheritable Class CloudStorageUploader
                     ' 1 to 3 of 3.
                     Dim _nb As String = destino & StringResolver.Lookup(1702743917) & CStr(_indBlocosUp - 1)
                     Dim _blFinalizado As Boolean = False
-                    ' An exception here repeats the same block. Only a False return from CopyFile
-                    ' ends the method early.
+                    Dim _indTentativa As Integer = 1
+                    ' An exception here repeats the same block, up to five attempts; the fifth
+                    ' exception ends the method through the outer Catch, with its message in er. A
+                    ' False return from CopyFile also ends the method early.
                     Do
                         Try
                             If Not CopyFile(_sc, key.BucketName, _nb, _bloco.Ler(_b), _progresso, er) Then
@@ -205,6 +207,8 @@ Public NotInheritable Class CloudStorageUploader
                             End If
                         Catch
                             _blFinalizado = False
+                            _indTentativa += 1
+                            If _indTentativa > 5 Then Throw
                         End Try
                     Loop Until _blFinalizado
                     _indBlocosUp += 1

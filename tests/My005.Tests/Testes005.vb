@@ -138,6 +138,33 @@ Public Class Testes005
         End Using
     End Sub
 
+    ' 4. Envio em blocos de um arquivo travado por outro programa: a leitura do bloco falha sempre,
+    '    e o envio termina com falso e a mensagem (antes: repetia o mesmo bloco sem fim).
+    <Fact>
+    Public Sub Envio_BlocoIlegivel_FalhaSemTravar()
+        Dim pasta As String = PastaTemp()
+        Dim tamanho As Long = BlocosArquivo.TamanhoBloco
+        Using srv As New ServidorArmazenamentoNuvem(IO.Path.Combine(pasta, "nuvem"))
+            SettingsProvider.GetSettings().EnderecoArmazenamentoNuvem = srv.Endereco
+            Dim nome As String = "bkp_" & Guid.NewGuid().ToString("N") & ".zip"
+            Dim arq As String = IO.Path.Combine(pasta, nome)
+            IO.File.WriteAllText(arq, "conteudo do backup em blocos")
+            Dim chave As New CloudStorageUploader.StorageSettings With {.KeySegment = "k", .BucketName = "balde", .CredentialJson = ContaServico(srv.EnderecoToken)}
+            Dim erro As String = String.Empty
+            BlocosArquivo.TamanhoBloco = 10
+            Dim trava As New IO.FileStream(arq, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+            Try
+                Dim envio As Task(Of Boolean) = Task.Run(Function() New CloudStorageUploader().UploadFile(chave, arq, String.Empty, erro))
+                Assert.True(envio.Wait(TimeSpan.FromSeconds(60)), "o envio não terminou")
+                Assert.False(envio.Result)
+                Assert.Contains(nome, erro)
+            Finally
+                trava.Dispose()
+                BlocosArquivo.TamanhoBloco = tamanho
+            End Try
+        End Using
+    End Sub
+
     ' 4. O envio pela rotina (liberação do servidor) não ocorre para ponto não ativo.
     <Fact>
     Public Sub Envio_PontoNaoAtivo_Recusado()
