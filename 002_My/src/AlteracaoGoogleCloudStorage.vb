@@ -321,11 +321,13 @@ Public NotInheritable Class CloudUploader
                     ' to 3 of 3.
                     Dim ArquivoEnviado As String = arquivoCloud & "_Parte" & _parte - 1
                     Dim enviou As Boolean = False
+                    Dim tentativa As Integer = 1
 
-                    ' This loop has no attempt limit. An exception thrown while building the part
-                    ' stream or uploading repeats the same part. A False result from
+                    ' An exception thrown while building the part stream or uploading repeats the
+                    ' same part, up to five attempts; the fifth exception ends the whole method
+                    ' through the outer Catch, with its message in retornoErro. A False result from
                     ' UploadArquivoGoogle, which has already made up to five attempts, ends the
-                    ' whole method instead.
+                    ' whole method too.
                     Do
 
                         Try
@@ -362,6 +364,8 @@ Public NotInheritable Class CloudUploader
                                 Logger.GravaLogProcessamento("" & _nomeClasse & "Erro " & _parte & "", Nothing, ex.Message)
                             End If
                             enviou = False
+                            tentativa += 1
+                            If tentativa > 5 Then Throw
                         End Try
 
                     Loop Until enviou

@@ -110,6 +110,33 @@ Public Class Testes002
         End Using
     End Sub
 
+    ' 4. Envio em partes de um arquivo travado por outro programa: a leitura da parte falha sempre,
+    '    e o envio termina com falso e a mensagem (antes: repetia a mesma parte sem fim).
+    <Fact>
+    Public Sub Envio_ParteIlegivel_FalhaSemTravar()
+        Dim pasta As String = PastaTemp()
+        Dim tamanho As Long = ConnectionParser.TamanhoParte
+        Using srv As New ServidorArmazenamentoNuvem(IO.Path.Combine(pasta, "nuvem"))
+            Global.My.MySettings.Default.EnderecoArmazenamentoNuvem = srv.Endereco
+            Dim nome As String = "bkp_" & Guid.NewGuid().ToString("N") & ".zip"
+            Dim arq As String = IO.Path.Combine(pasta, nome)
+            IO.File.WriteAllText(arq, "conteudo do backup em partes")
+            Dim info As New ConnectionParser.ConnectionInfo With {.DadosBucket = "balde", .ConteudoChave = ContaServico(srv.EnderecoToken)}
+            Dim erro As String = String.Empty
+            ConnectionParser.TamanhoParte = 10
+            Dim trava As New IO.FileStream(arq, IO.FileMode.Open, IO.FileAccess.ReadWrite, IO.FileShare.None)
+            Try
+                Dim envio As Task(Of Boolean) = Task.Run(Function() New CloudUploader().UploadFile(info, arq, String.Empty, erro))
+                Assert.True(envio.Wait(TimeSpan.FromSeconds(60)), "o envio não terminou")
+                Assert.False(envio.Result)
+                Assert.Contains(nome, erro)
+            Finally
+                trava.Dispose()
+                ConnectionParser.TamanhoParte = tamanho
+            End Try
+        End Using
+    End Sub
+
     ' 4. Chave de conta de serviço inválida: o envio falha com a mensagem do erro.
     <Fact>
     Public Sub Envio_ChaveInvalida_Falha()
