@@ -186,25 +186,25 @@ Partial Public NotInheritable Class SmtpSettingsForm
         ' every field unchanged.
         Select Case myPick
             Case "Microsoft Outlook.com (Seu E-Mail)", "Yahoo Mail (Seu E-Mail)"
-                Me.cbbPortaSMTP.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(Me.cbbPortaSMTP, "Microsoft Outlook.com (Seu E-Mail)", True, True, -1)
-                Me.txtServidorEMail.Text = "TLS"
-                Me.txtEMail.Text = "587"
-                ' Presets clear login and password so values typed for another server are not
-                ' kept.
+                Me.cbbPortaSMTP.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(Me.cbbPortaSMTP, "587", True, True, -1)
+                Me.txtServidorEMail.Text = If(myPick.StartsWith("Yahoo"), "smtp.mail.yahoo.com", "smtp.live.com")
+                Me.txtEMail.Text = String.Empty
+                ' Presets clear e-mail, login and password so values typed for another server
+                ' are not kept.
                 Me.txtLoginSMTP.Text = String.Empty
                 Me.txtSenhaEMail.Text = String.Empty
                 Me.cbbUsarCriptografia.SelectedIndex = 0
             Case "Google GMail (Seu E-Mail)"
-                Me.cbbPortaSMTP.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(Me.cbbPortaSMTP, "Yahoo Mail (Seu E-Mail)", True, True, -1)
-                Me.txtServidorEMail.Text = "TLS"
-                Me.txtEMail.Text = "587"
+                Me.cbbPortaSMTP.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(Me.cbbPortaSMTP, "587", True, True, -1)
+                Me.txtServidorEMail.Text = "smtp.gmail.com"
+                Me.txtEMail.Text = String.Empty
                 Me.txtLoginSMTP.Text = String.Empty
                 Me.txtSenhaEMail.Text = String.Empty
                 Me.cbbUsarCriptografia.SelectedIndex = 0
             Case "Yandex (Seu E-Mail)"
-                Me.cbbPortaSMTP.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(Me.cbbPortaSMTP, "Microsoft Outlook.com (Seu E-Mail)", True, True, -1)
-                Me.txtServidorEMail.Text = "TLS"
-                Me.txtEMail.Text = "587"
+                Me.cbbPortaSMTP.SelectedIndex = NORRARA.Visual.Forms.LocalizaItemCombo(Me.cbbPortaSMTP, "587", True, True, -1)
+                Me.txtServidorEMail.Text = "smtp.yandex.com"
+                Me.txtEMail.Text = String.Empty
                 Me.txtLoginSMTP.Text = String.Empty
                 Me.txtSenhaEMail.Text = String.Empty
                 Me.cbbUsarCriptografia.SelectedIndex = 0

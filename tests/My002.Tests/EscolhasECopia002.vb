@@ -98,8 +98,14 @@ Public Class EscolhasECopia002
         Try
             email.txtServidorEMail.Text = String.Empty
             Escolher(Sub() email.Button2.PerformClick(), "Google GMail (Seu E-Mail)")
-            Assert.Equal("TLS", email.txtServidorEMail.Text)
-            Assert.Equal("587", email.txtEMail.Text)
+            Assert.Equal("smtp.gmail.com", email.txtServidorEMail.Text)
+            Assert.Equal("587", email.cbbPortaSMTP.Text)
+            Assert.Equal(String.Empty, email.txtEMail.Text)
+            ' Modelo do Yahoo, que divide o caso com o Outlook: o servidor é o do Yahoo (antes: o
+            ' servidor recebia "TLS" e o e-mail a porta, e a porta ficava sem escolha).
+            Escolher(Sub() email.Button2.PerformClick(), "Yahoo Mail (Seu E-Mail)")
+            Assert.Equal("smtp.mail.yahoo.com", email.txtServidorEMail.Text)
+            Assert.Equal("587", email.cbbPortaSMTP.Text)
         Finally
             email.Dispose()
         End Try
