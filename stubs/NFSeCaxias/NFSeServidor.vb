@@ -151,8 +151,8 @@ Namespace NFSeCaxias
                 Case "consultarNotaFiscal"
                     Return ConsultarNota(oMensagem.GetAttribute("chave"))
                 Case "cancelarNotaFiscal"
-                    ' O NFSeCancelamentoNF do 003 manda o envelope inteiro como texto, com a chave em CpfCnpj.
-                    Return Cancelar(Valor(oMensagem, "CpfCnpj"))
+                    ' O NFSeCancelamentoNF do 003 manda o envelope inteiro como texto, com a chave em NumeroNfse.
+                    Return Cancelar(Valor(oMensagem, "NumeroNfse"))
                 Case "inutilizacao"
                     Return Inutilizar(oMensagem)
                 Case "obterNotaFiscalXml", "obterNotasEmPDF"

@@ -121,6 +121,9 @@ Public Class NFSeTests
                 FechandoCaixas(Sub() bOk = oUtil.NFeCancelarNF("RS", sChave, String.Empty, "Cancelado", False, sSujeito, sErros, sDistribuicao, False, "Caxias do Sul", TiposNFe.NFSe))
                 Assert.True(bOk, sErros)
                 Call New System.Xml.XmlDocument().LoadXml(sDistribuicao)
+                ' The request sent: the note's key as its number, the prestador's CNPJ as the tax ID.
+                Assert.Equal(sChave, NORRARA.XHtml.LerTag("NumeroNfse", sDistribuicao))
+                Assert.Equal(Prestador, NORRARA.XHtml.LerTag("CpfCnpj", sDistribuicao))
                 Dim vSituacao As EstruturaNFe.NFeSituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
                 FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("RS", sChave, False, sSujeito, sErros, sDistribuicao, vSituacao, Cidade:="Caxias", TipoNFe:=TiposNFe.NFSe))
                 Assert.True(bOk, sErros)

@@ -52,8 +52,8 @@ Namespace Quadatro.Recursos.Faturamento.NFE.WebServices
                 Dim sArquivo As String
 
                 sXML = "<p1:cancelarNfse xmlns:p1=""http://www.abrasf.org.br/nfse.xsd"">" & _
-                        "<NumeroNfse xmlns="""">" & sCNPJEmitente & "</NumeroNfse>" & _
-                        "<CpfCnpj xmlns="""">" & sChaveNFe & "</CpfCnpj>" & _
+                        "<NumeroNfse xmlns="""">" & sChaveNFe & "</NumeroNfse>" & _
+                        "<CpfCnpj xmlns="""">" & sCNPJEmitente & "</CpfCnpj>" & _
                         "<Cancelamento xmlns="""">" & iMotivo & "</Cancelamento>" & _
                     "</p1:cancelarNfse>"
 
