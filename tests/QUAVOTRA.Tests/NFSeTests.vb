@@ -109,6 +109,29 @@ Public Class NFSeTests
                    End Sub)
     End Sub
 
+    ''' <summary>Given an emission XML with no chNFe but with infNFe/ide/cNF, the query compares that code with the key's code.</summary>
+    <Fact>
+    Public Sub ConsultarNF_XmlDeEmissaoComCNFDaChaveConsulta()
+        NoServidor(Sub(oUtil, sSujeito)
+                Dim vNota As EstruturaNFe.NFeNotaFiscal = Nota(111)
+                Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty, sChave As String = String.Empty
+                Dim bOk As Boolean
+                FechandoCaixas(Sub() bOk = oUtil.NFeEnviarNF("RS", vNota, False, sSujeito, sErros, sDistribuicao, sChave, False, "Caxias", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+
+                Dim sEmissao As String = "<NFe><infNFe><ide><cNF>" & Mid(sChave, 31, 8) & "</cNF></ide></infNFe></NFe>"
+                Dim vSituacao As EstruturaNFe.NFeSituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
+                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("RS", sChave, sEmissao, False, sSujeito, sErros, sDistribuicao, vSituacao, Cidade:="Caxias", TipoNFe:=TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+                Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoAutorizada, vSituacao)
+
+                ' Another note's code still differs.
+                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("RS", sChave, sEmissao.Replace(Mid(sChave, 31, 8), "00000001"), False, sSujeito, sErros, sDistribuicao, vSituacao, Cidade:="Caxias", TipoNFe:=TiposNFe.NFSe))
+                Assert.False(bOk)
+                Assert.Equal("A chave da NFe definida no XML diverge da chave enviada para consulta!", sErros)
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub CancelarNF_NotaEnviadaFicaCancelada_ChaveNuncaEnviadaRecusada()
         NoServidor(Sub(oUtil, sSujeito)

@@ -116,6 +116,8 @@ Public NotInheritable Class NFSeConsultaNF
                                 ' Recupera o node de cNF dos dados de envio da NFe
                                 Dim xmlNode As XmlNode = FuncoesNFe.RetornaNodeXML(xmlNodeEnvioAux, "cNF", String.Empty, False, False)
                                 If Not xmlNode Is Nothing Then sChaveNFeNoXMLEnvio = Validacoes.NaoNulo(xmlNode.Value, xmlNode.InnerText, False)
+                                ' cNF is only the code, the key's eight characters before its check digit: a code that agrees stands for the key
+                                If sChaveNFeNoXMLEnvio <> String.Empty AndAlso sChaveNFeNoXMLEnvio = Right(Left(Trim(sChaveNFe), Len(Trim(sChaveNFe)) - 1), 8) Then sChaveNFeNoXMLEnvio = Trim(sChaveNFe)
                                 xmlNode = Nothing
                             End If
                             xmlNodeEnvioAux = Nothing
