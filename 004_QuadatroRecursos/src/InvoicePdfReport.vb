@@ -418,7 +418,8 @@ Public NotInheritable Class InvoicePdfReport
             For rowCont = 0 To Me.CurrentDocument.ItemCount - 1
 
                 ' The item text is changed in place on the document entry. Both runs walk the same
-                ' entries, and the prefix check below stops the separator from being added twice.
+                ' entries, and the prefix check below stops the separator from being added twice;
+                ' the extra texts are appended in the counting run only, so the writing run finds them.
                 Me.CurrentDocument.Entries(rowCont).Product.FullDescription = Replace(Me.CurrentDocument.Entries(rowCont).Product.FullDescription, StringResources.GetCachedString(1277152209), StringResources.GetCachedString(1276644135))
 
                 If Trim(Me.CurrentDocument.Entries(rowCont).Product.FullDescription) <> String.Empty Then
@@ -429,12 +430,12 @@ Public NotInheritable Class InvoicePdfReport
                     End If
                 End If
 
-                If Trim(Me.CurrentDocument.Entries(rowCont).Product.Manufacture) <> String.Empty Then
-                    Me.CurrentDocument.Entries(rowCont).Product.FullDescription = If(Right(Me.CurrentDocument.Entries(rowCont).Product.FullDescription, 2) <> StringResources.GetCachedString(1276644135), StringResources.GetCachedString(1276644135), String.Empty) & StringResources.GetCachedString(1276418482) & Me.CurrentDocument.Entries(rowCont).Product.Manufacture
+                If Me.countingPages AndAlso Trim(Me.CurrentDocument.Entries(rowCont).Product.Manufacture) <> String.Empty Then
+                    Me.CurrentDocument.Entries(rowCont).Product.FullDescription &= If(Right(Me.CurrentDocument.Entries(rowCont).Product.FullDescription, 2) <> StringResources.GetCachedString(1276644135), StringResources.GetCachedString(1276644135), String.Empty) & StringResources.GetCachedString(1276418482) & Me.CurrentDocument.Entries(rowCont).Product.Manufacture
                 End If
 
-                If Trim(Me.CurrentDocument.Entries(rowCont).Product.Order) <> String.Empty Then
-                    Me.CurrentDocument.Entries(rowCont).Product.FullDescription = If(Right(Me.CurrentDocument.Entries(rowCont).Product.FullDescription, 2) <> StringResources.GetCachedString(1276644135), StringResources.GetCachedString(1276644135), String.Empty) & StringResources.GetCachedString(1276418437) & Me.CurrentDocument.Entries(rowCont).Product.Order
+                If Me.countingPages AndAlso Trim(Me.CurrentDocument.Entries(rowCont).Product.Order) <> String.Empty Then
+                    Me.CurrentDocument.Entries(rowCont).Product.FullDescription &= If(Right(Me.CurrentDocument.Entries(rowCont).Product.FullDescription, 2) <> StringResources.GetCachedString(1276644135), StringResources.GetCachedString(1276644135), String.Empty) & StringResources.GetCachedString(1276418437) & Me.CurrentDocument.Entries(rowCont).Product.Order
                 End If
 
                 ' Height of one line for the 7-point item font: the text height minus 4 mm.
