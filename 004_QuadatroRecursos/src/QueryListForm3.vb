@@ -135,7 +135,7 @@ Partial Public Class QueryListForm3
         If(Val(ClientCodeBox.Text) <> 0, _
                StringResources.GetCachedString(1276553651) & Val(ClientCodeBox.Text), String.Empty) & _
         If(StatusCombo.Text = StringResources.GetCachedString(1276644933), String.Empty, _
-              If(Val(StatusCombo.Text) = 0, StringResources.GetCachedString(1276553721), StringResources.GetCachedString(1276553620) & Val(StatusCombo.Text))) & _
+              If(StatusCombo.Text = "Não Impresso", StringResources.GetCachedString(1276553721), StringResources.GetCachedString(1276553620) & 1)) & _
         StringResources.GetCachedString(1276553504) & AppSession.GetDatabase().CDataDB(CStr(StartDatePicker.Value), True) & _
         StringResources.GetCachedString(1276553477) & AppSession.GetDatabase().CDataDB(CStr(EndDatePicker.Value), True)
         ' The combined clauses pass through MontaCriteriosSql once, and the result is then
@@ -231,7 +231,7 @@ Err_btnVisualizar_Click_Click:
         If(Val(ClientCodeBox.Text) <> 0, _
                StringResources.GetCachedString(1276553651) & Val(ClientCodeBox.Text), String.Empty) & _
         If(StatusCombo.Text = StringResources.GetCachedString(1276644933), String.Empty, _
-              If(Val(StatusCombo.Text) = 0, StringResources.GetCachedString(1276553721), StringResources.GetCachedString(1276553620) & Val(StatusCombo.Text))) & _
+              If(StatusCombo.Text = "Não Impresso", StringResources.GetCachedString(1276553721), StringResources.GetCachedString(1276553620) & 1)) & _
         StringResources.GetCachedString(1276553504) & AppSession.GetDatabase().CDataDB(CStr(StartDatePicker.Value), True) & _
         StringResources.GetCachedString(1276553477) & AppSession.GetDatabase().CDataDB(CStr(EndDatePicker.Value), True)
         Sql = AppSession.GetDatabase().MontaCriteriosSql(Sql, True)

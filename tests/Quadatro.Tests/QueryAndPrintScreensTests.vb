@@ -449,4 +449,47 @@ Public Class QueryAndPrintScreensTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' QueryListForm3's status filter (quotes and orders): "Impresso" and the not-printed item each give their
+    ''' own clause, the printed value (#1276553620 and 1) and the not-printed clause (#1276553721). The
+    ''' screen's Load stops at the hidden control names (see above) before it fills the status list; the
+    ''' test adds its items as Initialize does and runs each query for print, whose SQL the preview keeps.
+    ''' </summary>
+    <Fact>
+    Public Sub QueryListForm3_ImpressoENaoImpressoFiltramDiferente()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim erros As New List(Of Exception)
+            Dim fontes As New List(Of String)
+            Dim vistas As List(Of String) = CaixasMenos(
+                Sub()
+                    FormStateHelpers.OpenScreenByCode(True, StringResources.GetCachedString(1276643653))
+                    Dim tela As QueryListForm3 = Application.OpenForms.OfType(Of QueryListForm3)().First()
+                    Dim status As ComboBox = Membro(Of ComboBox)(tela, "StatusCombo")
+                    status.Items.Clear()
+                    status.Items.Add(StringResources.GetCachedString(1276644933))
+                    status.Items.Add("Impresso")
+                    status.Items.Add("N" & ChrW(&HE3) & "o Impresso")
+                    DefinirMembro(tela, "isPrint", True)
+                    For Each consulta As String In {"LoadQuotes", "LoadOrders"}
+                        For indice As Integer = 1 To 2
+                            status.SelectedIndex = indice
+                            GetType(QueryListForm3).GetMethod(consulta, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tela, Nothing)
+                            fontes.Add(AppHost.AppSession.PrintPreviewForm.GetDocumentSource())
+                        Next
+                    Next
+                End Sub, erros, GetType(QueryListForm3))
+            Mostrar(vistas, erros)
+            For Each fonte In fontes : saida.WriteLine(fonte) : Next
+            For Each par As Integer In {0, 2}
+                Assert.Contains("#12765536201#1276553504", fontes(par))
+                Assert.DoesNotContain("#1276553721", fontes(par))
+                Assert.Contains("#1276553721#1276553504", fontes(par + 1))
+                Assert.DoesNotContain("#1276553620", fontes(par + 1))
+            Next
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
 End Class
