@@ -104,7 +104,7 @@ Partial Public NotInheritable Class RecordForm8
                 ' The year-end date is built from today's year, so it never depends on the
                 ' month-end helper.
                 Call ImportSelectedItems(pSoMensal, New Date(Now.Year, 12, 31), True, pTipo.EndsWith(StringResources.GetCachedString(1276156771)))
-            Case StringResources.GetCachedString(1276157686)
+            Case StringResources.GetCachedString(1276157686), StringResources.GetCachedString(1276157411)
                 ' The 1753 value is only a starting value; RetornaUltimoDiaMes writes the
                 ' month-end date into vData.
                 Dim vData As Date = #1/1/1753#

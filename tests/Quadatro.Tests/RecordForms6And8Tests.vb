@@ -105,6 +105,71 @@ Public Class RecordForms6And8Tests
     End Sub
 
     ''' <summary>
+    ''' RecordForm8's period pop-up with a client typed and the licence a restored activation would hold
+    ''' (edition Basica, set as the login would leave it): the period submenus are offered, and the fourth
+    ''' item of the third one (#1276157207, key #1276157411) runs the import of that period like the
+    ''' first submenu's fourth item (#1276154282, key #1276157686): ImportSelectedItems starts, and stops
+    ''' where QueryForm8.ComputePeriodEnd builds a date from hidden strings (InvalidCastException).
+    ''' </summary>
+    <Fact>
+    Public Sub RecordForm8_MenuDePeriodo_QuartoItemDoTerceiroSubmenuImporta()
+        Using caixas As New FechaMensagens()
+            AbrirSessao(UserRole.Mestre)
+            Dim licenca As LicenseManager = AppSession.CurrentState.Issuer
+            Dim campo As Reflection.FieldInfo = GetType(LicenseManager).GetField("BDL", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Dim dados As NORRARA.Licencas.Lorrania.LicencasQuadatro = CType(campo.GetValue(licenca), NORRARA.Licencas.Lorrania.LicencasQuadatro)
+            dados.Versao_Sistema = NORRARA.Licencas.Lorrania.EdicoesQuadatro.Basica
+            campo.SetValue(licenca, dados)
+            Dim tela As RecordForm8 = Nothing
+            Dim alvo As String = String.Empty
+            Dim escolhido As String = String.Empty
+            Using relogio As New Timer() With {.Interval = 50}
+                AddHandler relogio.Tick,
+                    Sub()
+                        For Each item In CType(GetType(ToolStripManager).GetField("toolstrips", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), IEnumerable).Cast(Of Object)().ToList()
+                            Dim menu As ContextMenuStrip = TryCast(If(TypeOf item Is WeakReference, DirectCast(item, WeakReference).Target, item), ContextMenuStrip)
+                            If menu IsNot Nothing AndAlso menu.Visible AndAlso escolhido = String.Empty Then
+                                Dim submenu As ToolStripMenuItem = menu.Items.OfType(Of ToolStripMenuItem)().FirstOrDefault(Function(i) i.Text = alvo)
+                                If submenu Is Nothing Then
+                                    escolhido = "-"
+                                    menu.Close()
+                                Else
+                                    escolhido = submenu.DropDownItems(3).Name
+                                    submenu.DropDownItems(3).PerformClick()
+                                End If
+                            End If
+                        Next
+                    End Sub
+                Try
+                    FormStateHelpers.OpenScreenByCode(False, StringResources.GetCachedString(1276647273))
+                    tela = Application.OpenForms.OfType(Of RecordForm8)().FirstOrDefault()
+                    Assert.NotNull(tela)
+                    tela.ClientBox.Text = "3"
+                    Dim falhas As New List(Of Exception)
+                    For Each submenu As String In {StringResources.GetCachedString(1276154282), StringResources.GetCachedString(1276157207)}
+                        alvo = submenu
+                        escolhido = String.Empty
+                        caixas.Textos.Clear()
+                        relogio.Start()
+                        falhas.Add(Record.Exception(Sub() tela.CancelButton.PerformClick()))
+                        relogio.Stop()
+                        saida.WriteLine("escolhido: " & escolhido & " // " & If(falhas.Last() Is Nothing, "", falhas.Last().ToString()))
+                    Next
+                    Assert.Equal(StringResources.GetCachedString(1276157411), escolhido)
+                    For Each falha As Exception In falhas
+                        Assert.IsType(Of InvalidCastException)(falha)
+                        Assert.Contains("ImportSelectedItems", falha.StackTrace)
+                    Next
+                Finally
+                    relogio.Stop()
+                    If tela IsNot Nothing AndAlso Not tela.IsDisposed Then tela.Dispose()
+                    Fechar()
+                End Try
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A document written in the test looked up the way SearchForm hands a row to its editor
     ''' (AppSession.RecordForm8: ProductBox, then LoadRecord). The record's SQL is a hidden key followed by
     ''' the number typed (#1276158093 &amp; 7): SQLite refuses it, the screen takes the "new document"
