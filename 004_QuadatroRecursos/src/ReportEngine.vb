@@ -107,14 +107,14 @@ Public Class ReportEngine
 
          Me.paperSizeCombo.Enabled = False
          Me.paperSizeCombo.Items.Clear()
-         Me.paperSizeCombo.Items.Add("Papel Laser 108 x 228 mm")
+         Me.paperSizeCombo.Items.Add("0 - Papel Laser 108 x 228 mm")
          If AppSession.Session.FeatureFlags.myd(False, False) Then
-            Me.paperSizeCombo.Items.Add("Papel Laser 110 x 230 mm")
+            Me.paperSizeCombo.Items.Add("1 - Papel Laser 110 x 230 mm")
          End If
-         Me.paperSizeCombo.Items.Add("Papel Carta 216 x 280 mm")
+         Me.paperSizeCombo.Items.Add("2 - Papel Carta 216 x 280 mm")
          If AppSession.Session.FeatureFlags.myd(True, False) Then
-            Me.paperSizeCombo.Items.Add("Papel A5 148 x 210 mm")
-            Me.paperSizeCombo.Items.Add("Especial")
+            Me.paperSizeCombo.Items.Add("3 - Papel A5 148 x 210 mm")
+            Me.paperSizeCombo.Items.Add("4 - Especial")
          End If
          ' Enabled is restored before SelectedIndex here, unlike the other combos, so the change
          ' handler runs and builds the select statements and the field list.
@@ -1112,8 +1112,8 @@ Public Class ReportEngine
         Me.rowsTextBox.Text = myDocumento.Rows
         Me.columnsTextBox.Text = myDocumento.Columns
         Me.spacingTextBox.Text = myDocumento.Spacing
-      ' Matched by text, not by index, because the paper list varies with the feature flags, so
-      ' the same entry can sit at different positions.
+      ' Matched by the code at the start of the text, not by index, because the paper list varies
+      ' with the feature flags, so the same entry can sit at different positions.
       Me.paperSizeCombo.SelectedIndex = Forms.LocalizaItemCombo(Me.paperSizeCombo, CStr(myDocumento.Padding), True, True, -1)
 
       ' Called directly because assigning SelectedIndex raises the change event only when the

@@ -357,6 +357,36 @@ Public Class ReportEngineTests
     End Sub
 
     ''' <summary>
+    ''' The paper of the layout editor: choosing the letter paper ("Papel Carta") builds that
+    ''' paper's field select (its code 2), not the first paper's.
+    ''' </summary>
+    <Fact>
+    Public Sub ReportEngine_PapelEscolhidoMudaOSelect()
+        Dim arquivo As String = AbrirSessao()
+        Try
+            Dim editor As ReportEngine = Nothing
+            Dim erro As Exception = Nothing
+            Dim vistas As List(Of String) = CaixasTudo(Sub()
+                                                           Try
+                                                               editor = New ReportEngine()
+                                                               editor.Initialize(True)
+                                                               editor.paperSizeCombo.SelectedIndex = editor.paperSizeCombo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) CStr(i).Contains("Carta"))
+                                                           Catch ex As Exception
+                                                               erro = ex
+                                                           End Try
+                                                       End Sub)
+            Mostra(vistas)
+            Assert.Null(erro)
+            Dim selecao As String = CStr(GetType(ReportEngine).GetField("strSelectEtiqueta", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(editor))
+            saida.WriteLine("paper: " & editor.paperSizeCombo.Text & " select: " & selecao)
+            Assert.Contains("Renomeação", selecao)
+            editor.Dispose()
+        Finally
+            FecharSessao(arquivo)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' The report file of an export: ReportFileWriter opens the file, writes a line and closes it;
     ''' after the close it no longer says that a file is open.
     ''' </summary>
