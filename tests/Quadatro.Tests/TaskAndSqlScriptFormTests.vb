@@ -28,6 +28,30 @@ Public Class TaskAndSqlScriptFormTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' TaskForm: each task type gets its own fields. "Documentação" (type 2) asks for no client
+    ''' row, "Telefone" (type 4) does.
+    ''' </summary>
+    <Fact>
+    Public Sub TaskForm_TipoDeTarefaMudaOsCampos()
+        Dim arquivo As String = AbrirSessaoSemLicenca("tarefa")
+        Try
+            Dim tela As TaskForm = Nothing
+            Caixas(Sub()
+                       tela = New TaskForm()
+                       tela.Initialize(True)
+                   End Sub)
+            Dim indice = Function(nome As String) tela.TaskTypeCombo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) CStr(i).EndsWith(nome))
+            tela.TaskTypeCombo.SelectedIndex = indice("Documentação")
+            Assert.False(tela.SecondaryCodeBox.Enabled)
+            tela.TaskTypeCombo.SelectedIndex = indice("Telefone")
+            Assert.True(tela.SecondaryCodeBox.Enabled)
+            tela.Dispose()
+        Finally
+            FecharJanelasESessao(arquivo)
+        End Try
+    End Sub
+
     ''' <summary>SqlScriptForm: an RTF script run with the second print mode chosen is previewed in landscape.</summary>
     <Fact>
     Public Sub SqlScriptForm_SegundoModoImprimeRtfEmPaisagem()
