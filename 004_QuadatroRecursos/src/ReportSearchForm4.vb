@@ -768,7 +768,7 @@ Erro:
                 Case 4
                     ObterCampoPeriodo = StringResources.GetCachedString(1276989496)
                 Case 5
-                    ObterCampoPeriodo = StringResources.GetCachedString(1276989462)
+                    ObterCampoPeriodo = StringResources.GetCachedString(1276989445)
                 Case 6
                     ObterCampoPeriodo = StringResources.GetCachedString(1276989462)
                 Case 7
