@@ -128,17 +128,17 @@ Erro:
   ''' Preenche nome do banco
   ''' </summary>
   Private Sub UpdateSecondDescription(ByVal sender As Object, ByVal e As System.EventArgs)
-    ' The lookup key is built with Val, so empty or non-numeric text in txtLinkedCode looks up key
+    ' The lookup key is built with Val, so empty or non-numeric text in txtCompanyCode looks up key
     ' 0.
-    DFTxtBanco.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276682506), StringResources.GetCachedString(1276644309) & Val(txtLinkedCode.Text), False)
+    DFTxtBanco.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276682506), StringResources.GetCachedString(1276644309) & Val(txtCompanyCode.Text), False)
   End Sub
 
   ''' <summary>
   ''' Preenche nome da agência
   ''' </summary>
   Private Sub UpdateFirstDescription(ByVal sender As Object, ByVal e As System.EventArgs)
-    ' The lookup key is built with Val, so empty or non-numeric text in txtCompanyCode looks up key 0.
-    DFTxtAgencia.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & Val(txtCompanyCode.Text), False)
+    ' The lookup key is built with Val, so empty or non-numeric text in txtLinkedCode looks up key 0.
+    DFTxtAgencia.Text = AppSession.GetDatabase().TBLerCampoTabela(StringResources.GetCachedString(1276645214), StringResources.GetCachedString(1276671940), StringResources.GetCachedString(1276644309) & Val(txtLinkedCode.Text), False)
   End Sub
 #End Region
 
