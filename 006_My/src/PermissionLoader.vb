@@ -37,7 +37,7 @@ Public NotInheritable Class PermissionLoader
         Dim BlockPrint As Boolean
         Dim BlockAll As Boolean
         Dim Order As Integer
-        Dim StepValues As List(Of Integer)
+        Dim StepValues As List(Of Double)
     End Structure
 
 #End Region
@@ -76,7 +76,7 @@ Public NotInheritable Class PermissionLoader
             ' read, and its name is built from a prefix, the step number and a suffix. For
             ' example, Steps = 3 reads the columns numbered 1, 2 and 3. Steps of 0 or less reads
             ' none.
-            vDados.StepValues = New List(Of Integer)
+            vDados.StepValues = New List(Of Double)
             If vDados.IsSingle Then
             Else
                 For i As Int16 = 1 To vDados.Steps
@@ -94,7 +94,7 @@ Public NotInheritable Class PermissionLoader
             vDados.IsSingle = False
             vDados.Priority = 0
             vDados.IsActive = False
-            vDados.StepValues = New List(Of Integer)
+            vDados.StepValues = New List(Of Double)
             vDados.BlockInsert = False
             vDados.BlockUpdate = False
             vDados.BlockDelete = False
@@ -143,7 +143,7 @@ Public NotInheritable Class PermissionLoader
                 Dados.BlockPrint = rsAux.ValueInteger(ResourceStrings.Lookup(735108982)) = 1
                 Dados.BlockAll = rsAux.ValueInteger(ResourceStrings.Lookup(735108960)) = 1
 
-                Dados.StepValues = New List(Of Integer)
+                Dados.StepValues = New List(Of Double)
                 If Dados.IsSingle Then
                 Else
                     For i As Int16 = 1 To Dados.Steps
