@@ -28,10 +28,15 @@ Partial Public NotInheritable Class RecordSearchForm2
 
          ' The criteria come from what the controls show at the moment of the click, not from the
          ' last search. If a filter was edited after searching, rows that were never shown can be
-         ' deleted. Unlike the search, no company code and no non-admin criterion are added here.
-         ' The delete therefore reaches every company's entries that match the other filters.
+         ' deleted. As in the search, users other than AdminMaster, AdminRep and AdminSql get the
+         ' base criterion from lookup 735065414. The company code is not added here.
          sSQLExc = ResourceStrings.Lookup(735065204) &
                    AppRuntime.GetDatabase().MontaCriteriosSql(
+                                            If(AppRuntime.Paths.CurrentUser.UserType = TiposUsuarios.AdminMaster OrElse
+                                               AppRuntime.Paths.CurrentUser.UserType = TiposUsuarios.AdminRep OrElse
+                                               AppRuntime.Paths.CurrentUser.UserType = TiposUsuarios.AdminSql,
+                                               String.Empty,
+                                               ResourceStrings.Lookup(735065414)) &
                                             If(FilterTextBox.Text <> String.Empty,
                                                 ResourceStrings.Lookup(735065174) & AppRuntime.StarSeparator & EscapeSql(FilterTextBox.Text) & AppRuntime.StarSeparator & ResourceStrings.Lookup(735076448),
                                                 String.Empty) &

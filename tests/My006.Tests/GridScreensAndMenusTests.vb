@@ -68,6 +68,49 @@ Public Class GridScreensAndMenusTests
     End Sub
 
     <Fact>
+    Public Sub RecordSearch2DeleteKeepsTheSearchBaseCriterion()
+        Session.OpenFromMain(K.Relatorios, 0, False)
+        Dim f = Session.FormOf(Of RecordSearchForm2)()
+        Dim usuario = AppRuntime.Paths.CurrentUser
+        Dim tabelas = AppRuntime.Tables
+        ' The search after the delete stops at its date check, and the log entry is not written,
+        ' so the database keeps the delete statement as its last one.
+        World.Exec("ALTER TABLE logeventos RENAME TO logeventos_fora")
+        Try
+            ' A SuperMaster sees the delete button; the search gives him the base criterion. The
+            ' table list is the one LicenseManager.RunLoginLoop leaves.
+            Ui.Run(Sub()
+                       Dim db = AppRuntime.GetDatabase()
+                       AppRuntime.Tables = New QUAVOTRA.Core.TabelasRepVendas(db.Info.Tipo, db.CarLike, db.CarData, True)
+                       usuario.UserType = NORRARA.Licencas.Lorrania.TiposUsuarios.SuperMaster
+                       f.Initialize(True)
+                       f.EndDatePicker.Value = Today
+                       f.ToDatePicker.Value = Today.AddDays(-1)
+                   End Sub)
+            Ui.ClearDialogs()
+            Ui.Handlers.Add(Function(m As Form) As Boolean
+                                If Not Ui.TextOf(m).Contains("EXCLUIR") Then Return False
+                                m.DialogResult = DialogResult.Yes
+                                m.Close()
+                                Return True
+                            End Function)
+            Session.Click(f.DeleteButton)
+            Dim sql As String = Ui.Get(Function() AppRuntime.GetDatabase().UltimaInstrucaoSQL(False))
+            Assert.Contains("#735065204", sql)
+            Assert.Contains("#735065414", sql)
+        Finally
+            World.Exec("ALTER TABLE logeventos_fora RENAME TO logeventos")
+            Ui.Run(Sub()
+                       usuario.UserType = NORRARA.Licencas.Lorrania.TiposUsuarios.Administrador
+                       AppRuntime.Tables = tabelas
+                       f.Initialize(True)
+                       f.Hide()
+                   End Sub)
+            Ui.ClearDialogs()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AboutOpensAndFailsOnClose()
         Dim titulo As String = Nothing
         Dim seen As New List(Of String)
