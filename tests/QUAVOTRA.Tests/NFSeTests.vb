@@ -109,6 +109,29 @@ Public Class NFSeTests
                    End Sub)
     End Sub
 
+    ''' <summary>Given an emission XML with no chNFe but with infNFe/ide/cNF, the query compares that code with the key's code.</summary>
+    <Fact>
+    Public Sub ConsultarNF_XmlDeEmissaoComCNFDaChaveConsulta()
+        NoServidor(Sub(oUtil, sSujeito)
+                Dim vNota As EstruturaNFe.NFeNotaFiscal = Nota(111)
+                Dim sErros As String = String.Empty, sDistribuicao As String = String.Empty, sChave As String = String.Empty
+                Dim bOk As Boolean
+                FechandoCaixas(Sub() bOk = oUtil.NFeEnviarNF("RS", vNota, False, sSujeito, sErros, sDistribuicao, sChave, False, "Caxias", TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+
+                Dim sEmissao As String = "<NFe><infNFe><ide><cNF>" & Mid(sChave, 31, 8) & "</cNF></ide></infNFe></NFe>"
+                Dim vSituacao As EstruturaNFe.NFeSituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
+                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("RS", sChave, sEmissao, False, sSujeito, sErros, sDistribuicao, vSituacao, Cidade:="Caxias", TipoNFe:=TiposNFe.NFSe))
+                Assert.True(bOk, sErros)
+                Assert.Equal(EstruturaNFe.NFeSituacaoNF.NFeSituacaoAutorizada, vSituacao)
+
+                ' Another note's code still differs.
+                FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("RS", sChave, sEmissao.Replace(Mid(sChave, 31, 8), "00000001"), False, sSujeito, sErros, sDistribuicao, vSituacao, Cidade:="Caxias", TipoNFe:=TiposNFe.NFSe))
+                Assert.False(bOk)
+                Assert.Equal("A chave da NFe definida no XML diverge da chave enviada para consulta!", sErros)
+                   End Sub)
+    End Sub
+
     <Fact>
     Public Sub CancelarNF_NotaEnviadaFicaCancelada_ChaveNuncaEnviadaRecusada()
         NoServidor(Sub(oUtil, sSujeito)
@@ -121,6 +144,9 @@ Public Class NFSeTests
                 FechandoCaixas(Sub() bOk = oUtil.NFeCancelarNF("RS", sChave, String.Empty, "Cancelado", False, sSujeito, sErros, sDistribuicao, False, "Caxias do Sul", TiposNFe.NFSe))
                 Assert.True(bOk, sErros)
                 Call New System.Xml.XmlDocument().LoadXml(sDistribuicao)
+                ' The request sent: the note's key as its number, the prestador's CNPJ as the tax ID.
+                Assert.Equal(sChave, NORRARA.XHtml.LerTag("NumeroNfse", sDistribuicao))
+                Assert.Equal(Prestador, NORRARA.XHtml.LerTag("CpfCnpj", sDistribuicao))
                 Dim vSituacao As EstruturaNFe.NFeSituacaoNF = EstruturaNFe.NFeSituacaoNF.NFeSituacaoNenhuma
                 FechandoCaixas(Sub() bOk = oUtil.NFeConsultarNF("RS", sChave, False, sSujeito, sErros, sDistribuicao, vSituacao, Cidade:="Caxias", TipoNFe:=TiposNFe.NFSe))
                 Assert.True(bOk, sErros)

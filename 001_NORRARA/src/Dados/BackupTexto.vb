@@ -448,6 +448,7 @@ Public NotInheritable Class BackupTexto
                     End If
                     Valor = CInt(Val(Valor))
                 Case TiposDadosDB.dbDouble
+                    If Valor Is Nothing Then Valor = 0
                     Valor = ValExStr(Valor.ToString, True)
                 Case TiposDadosDB.dbObject
                     ErrosRetorno = "Não pode usar campos do tipo 'Object' no SQL direto."
@@ -492,7 +493,7 @@ Public NotInheritable Class BackupTexto
                 Case TiposDB.SqLite, TiposDB.PostgreSQL
                     ResultadoSql &= $" values ({ResultadoDadosInsertinto})"
                 Case Else
-                    ResultadoSql &= $"({ResultadoDadosInsertinto})"
+                    ResultadoSql &= $" values ({ResultadoDadosInsertinto})"
             End Select
         Else
             If Criterios.Length > 0 Then ResultadoSql &= $" Where {Criterios.Trim}"
